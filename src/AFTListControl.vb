@@ -1,0 +1,7 @@
+''' <summary>
+''' Two parameterless hooks with no result, declared as a pair.
+''' </summary>
+Public Interface AFTListControl
+    Sub BindStart()
+    Sub BindEnd()
+End Interface

@@ -1,0 +1,60 @@
+Partial Class ControlValveForm
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
+    Public WithEvents LBL_DesignFactor As System.Windows.Forms.Label
+    Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_SpecialCondition_NoControl As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Optimize_Optimize As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
+    Public WithEvents LST_CVList As AFTListBox
+    Public WithEvents LST_Constraints As AFTCheckedListBox
+    Public WithEvents OPT_Linking_LinkTo As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Linking_LinkBasis As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Linking_NoLink As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_LinkToCV As AFTComboBox
+    Public WithEvents FRM_Linking As System.Windows.Forms.GroupBox
+    Public WithEvents LST_CostsInfo As AFTListBox
+    Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
+    Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
+    Public WithEvents BTN_Constraints As System.Windows.Forms.Button
+    Public WithEvents LBL_CVList As System.Windows.Forms.Label
+    Public WithEvents LBL_Constraints As System.Windows.Forms.Label
+    Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents BTN_ClearText As System.Windows.Forms.Button
+    Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
+    Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents LST_Undefined As AFTListBox
+    Public WithEvents LBL_Undefined As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
+    Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
+    Public WithEvents LBL_SameAs As System.Windows.Forms.Label
+    Public WithEvents LBL_Name As System.Windows.Forms.Label
+    Public WithEvents LBL_CustomList As System.Windows.Forms.Label
+#End Region
+End Class

@@ -1,0 +1,51 @@
+Partial Class ControlValveForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProvider_ControlValve As System.Windows.Forms.HelpProvider
+    Public WithEvents OPT_Loss_KvConstant As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_LossSource As System.Windows.Forms.GroupBox
+    Friend WithEvents LBL_OptionalTabNote As System.Windows.Forms.Label
+    Friend WithEvents OPT_FromOpenPctTable As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_FixedLoss As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_LossSourceFixed As System.Windows.Forms.TextBox
+    Public WithEvents LBL_LossSourceFixed As System.Windows.Forms.Label
+    Public WithEvents LBL_Loss As System.Windows.Forms.Label
+    Friend WithEvents FRM_RateLimits As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_ClearRateLimitTable As System.Windows.Forms.Button
+    Friend WithEvents FRM_ApplyLimits As System.Windows.Forms.GroupBox
+    Friend WithEvents CHK_ApplyClosingRate As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_ApplyOpeningRate As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_NumRatePoints As AFTComboBox
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents GRD_RateLimits As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
+    Public WithEvents BTN_DAAll As System.Windows.Forms.Button
+    Public WithEvents BTN_DANone As System.Windows.Forms.Button
+    Public WithEvents BTN_DAManager As System.Windows.Forms.Button
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCvVsOpenPct As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents BTN_AlwaysControlDefault As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents FRM_TransientParameter As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_TransientParameter_SetPoint As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_TransientParameter_Cv As System.Windows.Forms.RadioButton
+    Public WithEvents BTN_CreateCvOpenPct As System.Windows.Forms.Button
+    Friend WithEvents BTN_EditFailureTransGrid_ClosingTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditFailureTransGrid_OpeningTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditControlTransGrid_FirstTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditControlTransGrid_SecondTransient As AFTButtonSplit
+    Public WithEvents BTN_ShowControlGraph_SecondTransient As System.Windows.Forms.Button
+    Public WithEvents CHK_RepeatControlTransient_SecondTransient As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,51 @@
+Partial Class DatabaseManagerForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents LST_CostDatabases As AFTListBox
+    Public WithEvents GRD_GlobalMultipliers As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_Comment As Label
+    Public WithEvents LBL_ScaleTableFlags As Label
+    Public WithEvents LBL_CostDatabases As Label
+    Public WithEvents LBL_Global As Label
+    Public WithEvents TAB_CostDatabaseInfo As WeltaRenPage
+    Public WithEvents TAB_Associations As WeltaRenPage
+    Public WithEvents BTN_TransferItems_Move As Button
+    Public WithEvents BTN_TransferItems_Copy As Button
+    Public WithEvents BTN_SelTarget_All As Button
+    Public WithEvents BTN_SelTarget_None As Button
+    Public WithEvents BTN_DeleteTargetItem As Button
+    Public WithEvents BTN_SelTarget_Invert As Button
+    Public WithEvents CMB_TargetSection As AFTComboBox
+    Public WithEvents BTN_DeleteSection As Button
+    Public WithEvents LST_TargetDBItems As AFTCheckedListBox
+    Public WithEvents BTN_DeleteDB As Button
+    Public WithEvents BTN_AddNewDB As Button
+    Public WithEvents BTN_SelectTargetDB As Button
+    Public WithEvents BTN_TargetContent As Button
+    Public WithEvents LBL_ChangingSectionType As Label
+    Public WithEvents LBL_TargetDBFileName As Label
+    Public WithEvents LBL_ChangingDBTitleHeader As Label
+    Public WithEvents LBL_TargetDBTitle As Label
+    Public WithEvents LBL_ChangingDBFileNameHeader As Label
+    Public WithEvents LBL_TargetItemsHeader As Label
+    Public WithEvents FRM_EditDB As GroupBox
+    Public WithEvents BTN_SelSource_All As Button
+    Public WithEvents BTN_SelSource_None As Button
+    Public WithEvents BTN_SelSource_Invert As Button
+    Public WithEvents CMB_SourceSection As AFTComboBox
+    Public WithEvents BTN_SelectSourceDB As Button
+    Public WithEvents LST_SourceDBItems As AFTCheckedListBox
+    Public WithEvents OPT_SourceDBType_Other As RadioButton
+    Public WithEvents OPT_SourceDBType_LocalUDB As RadioButton
+    Public WithEvents OPT_SourceDBType_CurrentModel As RadioButton
+    Public WithEvents OPT_SourceDBType_AvailableExt As RadioButton
+    Public WithEvents LBL_SourceSectionType As Label
+    Public WithEvents LBL_SourceDBTitle As Label
+    Public WithEvents LBL_SourceDBTitleHeader As Label
+    Public WithEvents LBL_SourceDBFileName As Label
+    Public WithEvents LBL_SourceItemsHeader As Label
+    Public WithEvents LBL_SourceDBFileNameHeader As Label
+    Public WithEvents FRM_SourceDB As GroupBox
+    Public WithEvents TAB_EditDatabase As WeltaRenPage
+    Public WithEvents TAB_Databases As WeltaRen
+End Class

@@ -1,0 +1,66 @@
+Partial Class GraphDataForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Opt_ProfileAnimateOutput As System.Windows.Forms.RadioButton
+    Friend WithEvents opt_ProfileAnimateNone As System.Windows.Forms.RadioButton
+    Public WithEvents lbl_ProfileAnimationTimeUnits As System.Windows.Forms.Label
+    Friend WithEvents cmb_ProfileAnimationTimeUnits As RENVEVIAComboBox
+    Friend WithEvents pnl_GradelineAnimate As System.Windows.Forms.Panel
+    Friend WithEvents OPT_GradelineAnimateSolver As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_GradelineAnimateOutput As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_GradelineAnimateNone As System.Windows.Forms.RadioButton
+    Friend WithEvents pnl_GradelineMaxMin As System.Windows.Forms.Panel
+    Public WithEvents chk_GradelineMin As System.Windows.Forms.CheckBox
+    Public WithEvents chk_GradelineMax As System.Windows.Forms.CheckBox
+    Friend WithEvents cmb_GradelineAnimationTimeUnits As RENVEVIAComboBox
+    Public WithEvents lbl_GradelineAnimationTimeUnits As System.Windows.Forms.Label
+    Public WithEvents lbl_TransientPipeSelectPipeStationsHeader As System.Windows.Forms.Label
+    Friend WithEvents tl_TransientPipeTimes As System.Windows.Forms.TableLayoutPanel
+    Public WithEvents lbl_TransientJunctionTimes As System.Windows.Forms.Label
+    Friend WithEvents tl_TransientJunctionTimes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tvw_ProfileParameters As CodeBase.GraphDatMultiGraph
+    Friend WithEvents tl_ForcesTimes As System.Windows.Forms.TableLayoutPanel
+    Public WithEvents lbl_ForcesTimes As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Public WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Public WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Public WithEvents cmb_YUnits_ForcesY2 As RENVEVIAComboBox
+    Public WithEvents lbl_ForcesYUnitsY2 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Public WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents mnu_Generate As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuGenerateReset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGenerate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tl_PvSFlowRateUser As System.Windows.Forms.TableLayoutPanel
+    Public WithEvents txt_PvSFlowEnd As System.Windows.Forms.TextBox
+    Public WithEvents txt_PvSFlowStart As System.Windows.Forms.TextBox
+    Public WithEvents lbl_PvSFlowRateUser As System.Windows.Forms.Label
+    Friend WithEvents pnl_SolutionsParameter As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents tvw_XTSParameters As CodeBase.GraphDatMultiGraph
+    Friend WithEvents lbl_XTSTimes As System.Windows.Forms.Label
+    Friend WithEvents tl_XTSTimes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbl_Stacked As System.Windows.Forms.Label
+    Friend WithEvents tab_PFA As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents RenveviaTableLayout4 As CodeBase.RENVEVIATableLayout
+    Public WithEvents cmb_PFAPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents lbl_PFAPipeStationSelect As System.Windows.Forms.Label
+    Public WithEvents pnl_PFAPipeStationSelected As System.Windows.Forms.Panel
+    Public WithEvents lbl_PFAPipeStationSelectedStationHeader As System.Windows.Forms.Label
+    Public WithEvents lbl_PFAPipeStationSelectedPipeHeader As System.Windows.Forms.Label
+    Public WithEvents lbl_PFAPressureUnits As System.Windows.Forms.Label
+    Public WithEvents lbl_PFAPipeStationExisting As System.Windows.Forms.Label
+    Public WithEvents lbl_PFAPipeStationSelected As System.Windows.Forms.Label
+    Public WithEvents pnl_PFAPipeStationSelect As System.Windows.Forms.Panel
+    Public WithEvents tvw_PFAPipeStationSelect As System.Windows.Forms.TreeView
+    Friend WithEvents pnl_PFAPipeStationSelectCmds As System.Windows.Forms.Panel
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class GraphDataForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents txt_XTSTimeRangeStop As System.Windows.Forms.TextBox
+    Public WithEvents txt_XTSTimeRangeStart As System.Windows.Forms.TextBox
+    Public WithEvents chklst_XTSObjects As RENVEVIACheckedListBox
+    Public WithEvents btn_XTSObjects_Special As System.Windows.Forms.Button
+    Public WithEvents btn_XTSObjects_All As System.Windows.Forms.Button
+    Public WithEvents btn_XTSObjects_None As System.Windows.Forms.Button
+    Public WithEvents btn_XTSObjects_Invert As System.Windows.Forms.Button
+    Public WithEvents btn_XTSObjects_Workspace As System.Windows.Forms.Button
+    Public WithEvents lbl_XTSObjects As System.Windows.Forms.Label
+    Public WithEvents chk_XTSDesignAlerts As System.Windows.Forms.CheckBox
+    Public WithEvents lbl_XTSParameterY2 As System.Windows.Forms.Label
+    Public WithEvents lbl_XTSXUnits As System.Windows.Forms.Label
+    Public WithEvents tab_XTS As DevExpress.XtraTab.XtraTabPage
+    Public WithEvents chk_SlurryShowWaterCurve As System.Windows.Forms.CheckBox
+    Public WithEvents cmb_SlurryXUnits As RENVEVIAComboBox
+    Public WithEvents cmb_SlurryYUnits As RENVEVIAComboBox
+    Public WithEvents cmb_SlurryFlowParameter As RENVEVIAComboBox
+    Public WithEvents cmb_SlurryPressureParameter As RENVEVIAComboBox
+    Public WithEvents txt_SlurryStart As System.Windows.Forms.TextBox
+    Public WithEvents txt_SlurryEnd As System.Windows.Forms.TextBox
+    Public WithEvents cmb_SlurryDataPoints As RENVEVIAComboBox
+    Public WithEvents lbl_SlurryStartSystemCurve As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryOperatingPointHeader As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryVsmHeader As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryStart As System.Windows.Forms.Label
+    Public WithEvents lbl_DataPointsSlurrySystem As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryOperatingPoint As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryVsm As System.Windows.Forms.Label
+    Public WithEvents chk_SlurryShowPumpCurve As System.Windows.Forms.CheckBox
+    Public WithEvents lbl_SlurryFlowParameter As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryPressureParameter As System.Windows.Forms.Label
+    Public WithEvents lbl_SlurryInverseTime As System.Windows.Forms.Label
+    Public WithEvents tab_SlurrySystem As DevExpress.XtraTab.XtraTabPage
+    Public WithEvents txt_Stoptimeforce As System.Windows.Forms.TextBox
+    Public WithEvents txt_StartTimeForce As System.Windows.Forms.TextBox
+    Public WithEvents opt_StartStoptimeForce_AllTimes As System.Windows.Forms.RadioButton
+    Public WithEvents opt_StartStoptimeForce_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents frm_TimeFrameForce As System.Windows.Forms.Panel
+    Public WithEvents cmb_XUnits_Forces As RENVEVIAComboBox
+    Public WithEvents cmb_YUnits_Forces As RENVEVIAComboBox
+    Public WithEvents opt_DisplayPairs_ShowApplied As System.Windows.Forms.RadioButton
+    Public WithEvents opt_DisplayPairs_ShowAll As System.Windows.Forms.RadioButton
+    Public WithEvents btn_SelectGridPair_Invert As System.Windows.Forms.Button
+    Public WithEvents btn_SelectGridPair_None As System.Windows.Forms.Button
+    Public WithEvents btn_SelectGridPair_All As System.Windows.Forms.Button
+    Public WithEvents chk_ForcesComponentsMomentum As System.Windows.Forms.CheckBox
+    Public WithEvents chk_ForcesComponentsFriction As System.Windows.Forms.CheckBox
+    Public WithEvents btn_ForcesComponentsDefault As System.Windows.Forms.Button
+    Public WithEvents btn_ForcesComponentsIncludeFrictionHelp As System.Windows.Forms.Button
+    Public WithEvents lst_ForceWarnings As RENVEVIAListBox
+    Public WithEvents btn_ForcesWarningHelp As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,59 @@
+Partial Class PumpForm
+    Inherits System.Windows.Forms.Form
+    Implements JUNCTION.iCommonJunctionForm, JUNCTION.iSpecWinCurveData, JUNCTION.iCommonJunctionTransientform
+
+    Public WithEvents OPT_ControlExceed_BelowSetting As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlExceed_ExceedsSetting As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlExceed_Always As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_ControlExceed As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_ControlType_SuctionHead As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlType_SuctionPressure As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlType_DischargePressure As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_StagnationControl_Static As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_StagnationControl_Stagnation As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_StagnationControl As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_ControlSetpointUnits As RENVEVIAComboBox
+    Public WithEvents TXT_ControlSetpoint As System.Windows.Forms.TextBox
+    Public WithEvents OPT_ControlType_DischargeHead As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlType_MassFlow As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlType_VolumetricFlow As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_ControlFlowTypeSlurry As System.Windows.Forms.Label
+    Public WithEvents LBL_ControlledSetting As System.Windows.Forms.Label
+    Public WithEvents FRM_Control As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_Speed As System.Windows.Forms.TextBox
+    Public WithEvents FRM_Speed As System.Windows.Forms.GroupBox
+    Public WithEvents LBL_Speed As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_VariableSpeed As WeltaRenPage
+    Public WithEvents TXT_ThermalPercentage As System.Windows.Forms.TextBox
+    Public WithEvents OPT_HeatAddedType_PercentOfInefficiency As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeatAddedType_PercentOfIdeal As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeatAddedType_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_ThermalPercentageUnits As RENVEVIAComboBox
+    Public WithEvents FRM_Thermal As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Thermal As WeltaRenPage
+    Public WithEvents OPT_EffDerating_EffSameAsHead As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_EffDerating As System.Windows.Forms.TextBox
+    Public WithEvents OPT_EffDerating_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_EffDerating As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_DeratingMethod_HIStandard As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DeratingMethod_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_DeratingMethod As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_DerateImpellerSizeUnits As RENVEVIAComboBox
+    Public WithEvents TXT_DerateImpellerSize As System.Windows.Forms.TextBox
+    Public WithEvents TXT_DeratePercentFines As System.Windows.Forms.TextBox
+    Public WithEvents OPT_DeratingImpellerLink_LinkToPumpCurve As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DeratingImpellerLink_Specify As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_DerateImpellerSize As System.Windows.Forms.Label
+    Public WithEvents LBL_DeratePercentFinesUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_DeratePercentFines As System.Windows.Forms.Label
+    Public WithEvents FRM_DeratingData As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_DeRating As WeltaRenPage
+    Public WithEvents CMB_TorqueUnits As RENVEVIAComboBox
+    Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
+    Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
+End Class

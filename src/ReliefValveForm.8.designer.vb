@@ -1,0 +1,67 @@
+Partial Class ReliefValveForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
+    Friend WithEvents GRA_Curve As AFTGraph
+    Public WithEvents BTN_ClearText As System.Windows.Forms.Button
+    Friend WithEvents TAB_LossModel As WeltaRenPage
+    Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_Constants As System.Windows.Forms.Button
+    Public WithEvents OPT_Loss_KvVariable As System.Windows.Forms.RadioButton
+    Public WithEvents BTN_CVInfo As System.Windows.Forms.Button
+    Public WithEvents OPT_Loss_KvConstant As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Loss_CvVariable As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Loss_CvConstant As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_ValveSetpoints As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_ExitPressure As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_RemoteSensing As System.Windows.Forms.GroupBox
+    Friend WithEvents CHK_RemoteSensing As System.Windows.Forms.CheckBox
+    Friend WithEvents OPT_RemoteOutlet As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_RemoteInlet As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_RemotePipe As AFTComboBox
+    Friend WithEvents LBL_RemotePipe As System.Windows.Forms.Label
+    Public WithEvents CMB_BlowdownPressureUnits As AFTComboBox
+    Public WithEvents TXT_BlowdownPressure As System.Windows.Forms.TextBox
+    Public WithEvents LBL_BlowdownPressure As System.Windows.Forms.Label
+    Public WithEvents CMB_OverpressureUnits As AFTComboBox
+    Public WithEvents TXT_Overpressure As System.Windows.Forms.TextBox
+    Public WithEvents LBL_OverPressure As System.Windows.Forms.Label
+    Friend WithEvents CHK_ConstantBackpressure As System.Windows.Forms.CheckBox
+    Public WithEvents OPT_PressureControlType_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_PressureControlType_Head As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_ClosingType As System.Windows.Forms.GroupBox
+    Friend WithEvents OPT_CloseType_Time As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_CloseType_Snap As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_CloseType_Pressure As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_OpeningType As System.Windows.Forms.GroupBox
+    Friend WithEvents OPT_OpenType_Time As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_OpenType_Snap As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_OpenType_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_PressureControlType As System.Windows.Forms.Label
+    Friend WithEvents LBL_InlineExit As System.Windows.Forms.Label
+    Friend WithEvents LBL_Exit As System.Windows.Forms.Label
+    Friend WithEvents LBL_Internal As System.Windows.Forms.Label
+    Friend WithEvents FRM_Profiles As System.Windows.Forms.GroupBox
+    Friend WithEvents OPT_CloseType_Never As System.Windows.Forms.RadioButton
+
+    Friend WithEvents PIC_PressureIllustration As System.Windows.Forms.PictureBox
+    Friend WithEvents LBL_PicturePressure As System.Windows.Forms.Label
+    Friend WithEvents LBL_PictureCv As System.Windows.Forms.Label
+    Friend WithEvents PIC_Overpressure As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_SetPressure As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_Blowdown As System.Windows.Forms.PictureBox
+    Friend WithEvents IMG_PressureIllustrations As System.Windows.Forms.ImageList
+    Public WithEvents TXT_FullOpenLoss As System.Windows.Forms.TextBox
+    Public WithEvents LBL_FullOpenLoss As System.Windows.Forms.Label
+    Friend WithEvents OPT_NonlinearLoss As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_LinearLoss As System.Windows.Forms.RadioButton
+    Friend WithEvents FRM_VariableLossData As System.Windows.Forms.GroupBox
+End Class

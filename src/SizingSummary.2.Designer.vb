@@ -1,0 +1,54 @@
+Partial Class SizingSummary
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LST_Summary As RENVEVIAListBox
+    Friend WithEvents DiagramTree1 As DiagramTreeView
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents mDiag As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mExpandAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCollapseAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mExpandNodeChildrenSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SSTAB_Diagram As WeltaRenPage
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlDiagram As System.Windows.Forms.Panel
+    Friend WithEvents IML_SSTab As System.Windows.Forms.ImageList
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Chk_CandidateSets As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_SizeCostAssign As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_DesignRequirements As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Pipes As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_AssignedCostDatabases As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents mExpandAllDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCollapseAllSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mExpandNodeChildren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mExpandNodeChildrenDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCollapseNodeChildrenSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mCollapseNodeChildren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mShowParentNodesSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mCopyDatatoClipBoardTree As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCopyDatatoClipBoardNode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mShowParentNodes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCopyDatatoClipBoardTreeSeparator As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+	Friend WithEvents Bar3 As DevExpress.XtraBars.Bar
+	Friend WithEvents tbiCollapse As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiExpandNodeMenu As DevExpress.XtraBars.BarSubItem
+	Friend WithEvents tbiExpandTreeMenu As DevExpress.XtraBars.BarSubItem
+	Friend WithEvents tbiPrintPreview As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiStatus As DevExpress.XtraBars.BarStaticItem
+	Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+	Friend WithEvents tbiExpandCurrentNode As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiExpandCurrentNodeAndDetails As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiExpandTreeAllNodesOnly As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiExpandTreeAllNodesAndDetails As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiZoomFit As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiZoom100 As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents tbiZoomGlobalTrack As DevExpress.XtraBars.BarEditItem
+	Friend WithEvents RepositoryItemZoomTrackBar1 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar
+	Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+End Class

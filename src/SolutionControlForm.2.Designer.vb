@@ -1,0 +1,69 @@
+Partial Class SolutionControlForm
+	Inherits System.Windows.Forms.Form
+#Region " Windows Form Designer generated code "
+	Public WithEvents OPT_PressureToleranceType_Absolute As System.Windows.Forms.RadioButton
+	Public WithEvents TXT_Pressure_Tolerance_Absolute As System.Windows.Forms.TextBox
+	Public WithEvents OPT_PressureToleranceType_Either As System.Windows.Forms.RadioButton
+	Public WithEvents OPT_PressureToleranceType_Both As System.Windows.Forms.RadioButton
+	Public WithEvents LBL_Pressure_Tolerance_Absolute As System.Windows.Forms.Label
+	Public WithEvents LBL_Pressure_Tolerance_Relative As System.Windows.Forms.Label
+	Public WithEvents Label3 As System.Windows.Forms.Label
+	Public WithEvents FRM_Pressure As System.Windows.Forms.GroupBox
+	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+	Public WithEvents SSTab_Tolerance As WeltaRenPage
+	Public WithEvents TXT_AutoDetect As System.Windows.Forms.TextBox
+	Public WithEvents TXT_MaxIterations As System.Windows.Forms.TextBox
+	Public WithEvents TXT_LocalIterations As System.Windows.Forms.TextBox
+	Public WithEvents LBL_AutoDetect As System.Windows.Forms.Label
+	Public WithEvents LBL_MaxIterations As System.Windows.Forms.Label
+	Public WithEvents LBL_LocalIterations As System.Windows.Forms.Label
+	Public WithEvents FRM_MaxIterations As System.Windows.Forms.GroupBox
+	Public WithEvents TXT_MaximumPressureLimit As System.Windows.Forms.TextBox
+	Public WithEvents TXT_MinimumPressureLimit As System.Windows.Forms.TextBox
+	Public WithEvents CMB_PressureLimitUnits As AFTComboBox
+	Public WithEvents LBL_MaximumPressureLimit As System.Windows.Forms.Label
+	Public WithEvents LBL_MinimumPressureLimit As System.Windows.Forms.Label
+	Public WithEvents FRM_GlobalPressureLimits As System.Windows.Forms.GroupBox
+	Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
+	Public WithEvents CMB_LocalIteration As AFTComboBox
+	Public WithEvents LBL_LocalIterationTolerance As System.Windows.Forms.Label
+	Public WithEvents LBL_LocalIteration As System.Windows.Forms.Label
+	Public WithEvents FRM_LocalIteration As System.Windows.Forms.GroupBox
+	Public WithEvents CMB_MatrixMethod As AFTComboBox
+	Public WithEvents FRM_MatrixMethod As System.Windows.Forms.GroupBox
+	Public WithEvents CHK_KeepHistory As System.Windows.Forms.CheckBox
+	Public WithEvents TXT_ResistanceRelaxation As System.Windows.Forms.TextBox
+	Public WithEvents CHK_UseAutoRelax As System.Windows.Forms.CheckBox
+	Public WithEvents TXT_FlowRelaxation As System.Windows.Forms.TextBox
+	Public WithEvents TXT_PressureRelaxation As System.Windows.Forms.TextBox
+	Public WithEvents OPT_Relax_Automatic As System.Windows.Forms.RadioButton
+	Public WithEvents OPT_Relax_Fixed As System.Windows.Forms.RadioButton
+	Public WithEvents LBL_ResistanceRelaxation As System.Windows.Forms.Label
+	Public WithEvents LBL_PressureRelaxation As System.Windows.Forms.Label
+	Public WithEvents LBL_FlowRelaxation As System.Windows.Forms.Label
+	Public WithEvents FRM_Relax As System.Windows.Forms.GroupBox
+	Public WithEvents CMB_TemperatureLimitUnits As AFTComboBox
+	Public WithEvents TXT_MinimumTemperatureLimit As System.Windows.Forms.TextBox
+	Public WithEvents TXT_MaximumTemperatureLimit As System.Windows.Forms.TextBox
+	Public WithEvents LBL_MinimumTemperatureLimit As System.Windows.Forms.Label
+	Public WithEvents LBL_MaximumTemperatureLimit As System.Windows.Forms.Label
+	Public WithEvents FRM_GlobalTemperatureLimits As System.Windows.Forms.GroupBox
+	Public WithEvents CHK_NoEnergyBalance As System.Windows.Forms.CheckBox
+	Public WithEvents CHK_NoFlowBalance As System.Windows.Forms.CheckBox
+	Public WithEvents FRM_Disable As System.Windows.Forms.GroupBox
+	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+	Public WithEvents SSTab_General As WeltaRenPage
+	Public WithEvents TXT_SolverNonprogress As System.Windows.Forms.TextBox
+	Public WithEvents LBL_SolverNonprogress As System.Windows.Forms.Label
+	Public WithEvents FRM_SolverNonprogress As System.Windows.Forms.GroupBox
+	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+	Public WithEvents SSTab_OptimizationSpecific As WeltaRenPage
+	Public WithEvents SSTab As WeltaRen
+	Public WithEvents BTN_Help As System.Windows.Forms.Button
+	Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button
+	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
+	Public WithEvents BTN_OK As System.Windows.Forms.Button
+	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
+
+#End Region
+End Class

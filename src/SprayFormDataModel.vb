@@ -1,0 +1,4 @@
+Partial Class SprayForm
+    Inherits System.Windows.Forms.Form
+
+End Class

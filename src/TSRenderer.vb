@@ -1,0 +1,15 @@
+Friend Class TSRenderer
+    Inherits ToolStripProfessionalRenderer
+
+    Protected Overrides Sub OnRenderButtonBackground(e As System.Windows.Forms.ToolStripItemRenderEventArgs)
+        Dim b As ToolStripButton = CType(e.Item, ToolStripButton)
+        ' Buttons whose name starts with "tbc" are filled flat with their own BackColor; all other
+        ' buttons keep the standard look.
+        If b IsNot Nothing And b.Name.StartsWith("tbc") Then
+            Dim rc As New Rectangle(Point.Empty, e.Item.Size)
+            e.Graphics.FillRectangle(New SolidBrush(b.BackColor), rc)
+        Else
+            MyBase.OnRenderButtonBackground(e)
+        End If
+    End Sub
+End Class

@@ -1,0 +1,11 @@
+Class TransientEventMultiConditionCollection
+	Inherits SortedDictionary(Of String, TransientEventMultiCondition)
+
+	''' <summary>
+	''' Sets the event's ParentList to this collection before adding it; a duplicate ID throws.
+	''' </summary>
+	Public Shadows Sub Add(ByVal ID As String, ByVal val As TransientEventMultiCondition)
+		val.ParentList = Me
+		MyBase.Add(ID, val)
+	End Sub
+End Class

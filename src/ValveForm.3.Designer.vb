@@ -1,0 +1,52 @@
+Partial Class ValveForm
+    Inherits System.Windows.Forms.Form
+    Implements JUNCTION.iCommonJunctionForm, JUNCTION.iSpecWinCurveData, JUNCTION.iCommonJunctionTransientform, JUNCTION.iSpecWinOptimization
+
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
+    Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
+    Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
+    Public WithEvents TAB_Event As WeltaRen
+    Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
+    Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
+    Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
+    Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
+    Public WithEvents TAB_TransientData_FirstTransient As WeltaRenPage
+    Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
+    Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
+    Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData As WeltaRen
+    Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Transient As WeltaRenPage
+    Public WithEvents BTN_ShowCVOpenPctGraph As System.Windows.Forms.Button
+    Public WithEvents CMB_AutofillGrid As AFTComboBox
+    Public WithEvents BTN_AutofillGrid As System.Windows.Forms.Button
+    Public WithEvents TXT_CheckOpenPct As System.Windows.Forms.TextBox
+    Public WithEvents CMB_FlowAreaUnits As AFTComboBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class VenturiForm
+	Inherits System.Windows.Forms.Form
+
+	Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
+	Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
+	Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
+	Public WithEvents BTN_Jump As System.Windows.Forms.Button
+	Public WithEvents CMB_Name As CodeBase.AFTComboBox
+	Public WithEvents BTN_OK As System.Windows.Forms.Button
+	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
+	Public WithEvents BTN_Help As System.Windows.Forms.Button
+	Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
+	Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
+	Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
+	Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
+	Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
+	Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
+	Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
+	Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
+	Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
+	Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
+	Public WithEvents CMB_FlowAreaUnits As CodeBase.AFTComboBox
+	Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
+	Public WithEvents LBL_AreaRatioUpstreamHeader As System.Windows.Forms.Label
+	Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
+	Public WithEvents FRM_VenturiDimensions As System.Windows.Forms.GroupBox
+	Public WithEvents BTN_Constants As System.Windows.Forms.Button
+	Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
+	Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
+	Public WithEvents OPT_Loss_Cd As System.Windows.Forms.RadioButton
+	Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
+	Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
+	Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
+	Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+	Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+	Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.AFTComboBox
+	Public WithEvents TXT_Check As System.Windows.Forms.TextBox
+	Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
+	Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
+	Public WithEvents TAB_Curve_LossMultipliers As CodeBase.WeltaRenPage
+	Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
+	Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
+	Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
+	Public WithEvents TAB_Curve_Graph As CodeBase.WeltaRenPage
+	Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+	Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+	Public WithEvents TAB_Curve_ParametersAndConstants As CodeBase.WeltaRenPage
+	Public WithEvents TAB_Curve As CodeBase.WeltaRen
+	Public WithEvents LBL_Loss As System.Windows.Forms.Label
+	Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+	Public WithEvents TAB_LossModel As CodeBase.WeltaRenPage
+	Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+	Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+	Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+	Public WithEvents CMB_InitialPressureUnits As CodeBase.AFTComboBox
+End Class
