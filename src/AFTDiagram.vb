@@ -42,24 +42,24 @@ Imports Northwoods.Go
 
     Friend Property AFTListJunctionsSelected As New List(Of AFTDiagramJunction)
 
-    Friend Property AFTBoundsSelectedPipes As New WORKMOD.AFTBounds
+    Friend Property AFTBoundsSelectedPipes As New WORKMOD.RENVEVIABounds
 
-    Friend Property AFTListAnnotationsSelected As New List(Of AFTDiagramAnnotation)
+    Friend Property AFTListAnnotationsSelected As New List(Of RENVEVIADiagramAnnotation)
 
-    Friend Property AFTBoundsSelectedAnnotations As New WORKMOD.AFTBounds
+    Friend Property AFTBoundsSelectedAnnotations As New WORKMOD.RENVEVIABounds
 
-    Friend Property AFTBoundsSelectedJunctions As New WORKMOD.AFTBounds
+    Friend Property AFTBoundsSelectedJunctions As New WORKMOD.RENVEVIABounds
 
-    Friend Property AFTBoundsSelectedAll As New WORKMOD.AFTBounds
+    Friend Property AFTBoundsSelectedAll As New WORKMOD.RENVEVIABounds
 
-    Friend Property AFTBoundsSelectedAllAlign As New WORKMOD.AFTBounds
+    Friend Property AFTBoundsSelectedAllAlign As New WORKMOD.RENVEVIABounds
 
-    Friend Property AFTBoundsSelectedJunctionsAlign As New WORKMOD.AFTBounds
+    Friend Property AFTBoundsSelectedJunctionsAlign As New WORKMOD.RENVEVIABounds
 
     Friend Property AFTMaxPrintPages As Integer = 100
 
     Friend Property AFTCancelPrint As Boolean
-    Friend Property AFTMouseDownAFTDiagramPipeRealLinks As New List(Of AFTDiagramPipeRealLink)
+    Friend Property AFTMouseDownAFTDiagramPipeRealLinks As New List(Of RENVEVIADiagramPipeRealLink)
     Friend Property TimerAnimate As New Timer
     ''' <summary>
     ''' Document bounds measured from the origin, at least 128 by 128. For example, content of
@@ -125,7 +125,7 @@ Imports Northwoods.Go
             If Not pipe Is Nothing Then
                 ' Every pipe's RealLink must be an AFTDiagramPipeRealLink, or this cast
                 ' throws.
-                CType(pipe.RealLink, AFTDiagramPipeRealLink).StepPaint()
+                CType(pipe.RealLink, RENVEVIADiagramPipeRealLink).StepPaint()
             End If
         Next
         Document.SkipsUndoManager = False
@@ -148,7 +148,7 @@ Imports Northwoods.Go
         AllowCopy = False
         AllowDragOut = False
         ' Undo keeps at most two edits.
-        Document.UndoManager = New AFTUndoManager
+        Document.UndoManager = New RENVEVIAUndoManager
         Document.UndoManager.MaximumEditCount = 2
 
         PrintsViewObjects = True
@@ -290,11 +290,11 @@ Imports Northwoods.Go
         MyBase.OnMouseUp(evt)
     End Sub
 
-    Protected Overrides Sub PaintBackgroundDecoration(g As Graphics, clipRect As RectangleF)
+    Protected Overrides Sub PaintBackgroundDecoration(g As System.Drawing.Graphics, clipRect As RectangleF)
         MyBase.PaintBackgroundDecoration(g, clipRect)
     End Sub
 
-    Protected Overrides Sub PaintObjects(doc As Boolean, view As Boolean, g As Graphics, clipRect As RectangleF)
+    Protected Overrides Sub PaintObjects(doc As Boolean, view As Boolean, g As System.Drawing.Graphics, clipRect As RectangleF)
         ' A painting exception is discarded so it does not escape the paint pass.
         Try
             MyBase.PaintObjects(doc, view, g, clipRect)
@@ -303,7 +303,7 @@ Imports Northwoods.Go
         End Try
     End Sub
 
-    Protected Overrides Sub PaintView(g As Graphics, clipRect As RectangleF)
+    Protected Overrides Sub PaintView(g As System.Drawing.Graphics, clipRect As RectangleF)
 
         MyBase.PaintView(g, clipRect)
     End Sub
@@ -443,7 +443,7 @@ Imports Northwoods.Go
         ' A single annotation or pre-paste object may reach the origin itself. Labels and text
         ' items stop 16 units short, measured on their own bounds. Every other selection stops
         ' 16 units short, measured on its computed bounds.
-        If (Selection.Count = 1 And (TypeOf Selection.First Is AFTDiagramAnnotation Or TypeOf Selection.First Is WorkspacePrePaste)) Then
+        If (Selection.Count = 1 And (TypeOf Selection.First Is RENVEVIADiagramAnnotation Or TypeOf Selection.First Is WorkspacePrePaste)) Then
             If rect.Left <= 0 Then
                 If offset.Width < 0 Then
                     offset.Width = 0
@@ -524,7 +524,7 @@ Imports Northwoods.Go
 
             ' Isometric grid points are rebuilt before the new style is stored, and even in
             ' design mode.
-            CType(Grid, AFTViewGrid).InitializeIsoGridPoints()
+            CType(Grid, RENVEVIAViewGrid).InitializeIsoGridPoints()
             mAFTPipeDrawStyle = value
             If Me.DesignMode Then Exit Property
             Dim sel As GoCollection = PickObjectsInRectangle(True, True, Me.ComputeDocumentBounds, GoPickInRectangleStyle.Contained, Nothing, 10000)
@@ -565,7 +565,7 @@ Imports Northwoods.Go
         End Set
     End Property
 
-    Friend Function AFTGetAvailableRectangle(ByVal b As WORKMOD.AFTBounds, ByVal startpoint As PointF) As RectangleF
+    Friend Function AFTGetAvailableRectangle(ByVal b As WORKMOD.RENVEVIABounds, ByVal startpoint As PointF) As RectangleF
         Return AFTGetAvailableRectangle(b.Right - b.Left, b.Bottom - b.Top, startpoint)
     End Function
 
@@ -582,7 +582,7 @@ Imports Northwoods.Go
             Case AFTSetCenterEnum.Selection
                 If Selection.Count = 0 Then Exit Sub
                 AFTBoundsCompute(True)
-                Dim pf As PointF = AFTDiagramGlobal.Centerf(AFTBoundsSelectedAll)
+                Dim pf As PointF = RENVEVIADiagramGlobal.Centerf(AFTBoundsSelectedAll)
                 Dim dbl As Single
 
                 Dim h As Single = Width / (AFTBoundsSelectedAll.Right - AFTBoundsSelectedAll.Left)
@@ -597,7 +597,7 @@ Imports Northwoods.Go
             Case AFTSetCenterEnum.SelectionNoRescale
                 If Selection.Count = 0 Then Exit Sub
                 AFTBoundsCompute(True)
-                Dim pf As PointF = AFTDiagramGlobal.Centerf(AFTBoundsSelectedAll)
+                Dim pf As PointF = RENVEVIADiagramGlobal.Centerf(AFTBoundsSelectedAll)
                 RescaleWithCenter(DocScale, pf)
             Case AFTSetCenterEnum.Point
                 Dim x As Integer = CInt(AFTBoundsAll.Right)
@@ -982,7 +982,7 @@ Imports Northwoods.Go
         End If
         Dim ajct As AFTDiagramJunction
         Dim apipe As AFTDiagramPipe
-        Dim anannotation As AFTDiagramAnnotation
+        Dim anannotation As RENVEVIADiagramAnnotation
 
         For i As Integer = 0 To selectedcnt - 1
 
@@ -1127,10 +1127,10 @@ Imports Northwoods.Go
                 End If
 
                 AFTListPipesSelected.Add(apipe)
-            ElseIf TypeOf enum1.Current Is AFTDiagramAnnotation Then  '********Annotations
+            ElseIf TypeOf enum1.Current Is RENVEVIADiagramAnnotation Then  '********Annotations
 
 
-                anannotation = CType(enum1.Current, AFTDiagramAnnotation)
+                anannotation = CType(enum1.Current, RENVEVIADiagramAnnotation)
                 'left
                 If AFTBoundsSelectedAnnotations.Left > anannotation.Left Then
                     AFTBoundsSelectedAnnotations.Left = anannotation.Left
@@ -1276,13 +1276,13 @@ Imports Northwoods.Go
         Set(value As System.Drawing.SizeF)
             ' The base size is set first so the isometric points use the new size.
             MyBase.GridCellSize = value
-            CType(Grid, AFTViewGrid).InitializeIsoGridPoints()
+            CType(Grid, RENVEVIAViewGrid).InitializeIsoGridPoints()
 
         End Set
     End Property
 
     Public Overrides Function CreateGrid() As GoGrid
-        Dim grid As GoGrid = New AFTViewGrid()
+        Dim grid As GoGrid = New RENVEVIAViewGrid()
         ' The grid is made unbounded and starts with no style.
         grid.SnapOpaque = True
         grid.Width = Single.MaxValue
@@ -1299,7 +1299,7 @@ Imports Northwoods.Go
     ''' vpnum is -1, hpnum is already the page number. Page (0,0) is page 1, and every later
     ''' call adds one.
     ''' </summary>
-    Protected Overrides Sub PrintDecoration(ByVal g As Graphics, ByVal e As PrintPageEventArgs, ByVal hpnum As Integer, ByVal hpmax As Integer, ByVal vpnum As Integer, ByVal vpmax As Integer)
+    Protected Overrides Sub PrintDecoration(ByVal g As System.Drawing.Graphics, ByVal e As PrintPageEventArgs, ByVal hpnum As Integer, ByVal hpmax As Integer, ByVal vpnum As Integer, ByVal vpmax As Integer)
         If AFTCustomPagePrinting Then
             If AFTCancelPrint Then
                 Exit Sub
@@ -1975,7 +1975,7 @@ Imports Northwoods.Go
         Next c
     End Sub
 
-    Public Function CheckPageinfo(Firstpage As Boolean, pgcount As Integer, objcount As Integer, g As Graphics) As Boolean
+    Public Function CheckPageinfo(Firstpage As Boolean, pgcount As Integer, objcount As Integer, g As System.Drawing.Graphics) As Boolean
         Dim retval As Boolean
 
         Return retval
@@ -2026,7 +2026,7 @@ Imports Northwoods.Go
 
 
     End Sub
-    Protected Overrides Sub PrintView(ByVal g As Graphics, ByVal clipRect As RectangleF)
+    Protected Overrides Sub PrintView(ByVal g As System.Drawing.Graphics, ByVal clipRect As RectangleF)
         MyBase.PrintView(g, clipRect)
 
     End Sub
@@ -2162,7 +2162,7 @@ Imports Northwoods.Go
     Friend Sub AFTRotateSelection(Clockwise As Boolean)
         AFTBoundsCompute(True)
         Dim centerall As PointF
-        centerall = AFTDiagramGlobal.Centerf(AFTBoundsSelectedAll)
+        centerall = RENVEVIADiagramGlobal.Centerf(AFTBoundsSelectedAll)
 
         ' Rotating by 90 degrees turns the selection's width into its height around the pivot,
         ' so the rotated top lands at centerall.Y minus half the width. When the centre is not
@@ -2201,7 +2201,7 @@ Imports Northwoods.Go
                         NoSnap = True
                         Exit For
                     End If
-                    Distance = Math.Abs(AFTDiagramPipeRealLink.Distance(ajct.Center, centerall))
+                    Distance = Math.Abs(RENVEVIADiagramPipeRealLink.Distance(ajct.Center, centerall))
                     If Distance < DistanceMin Then
                         BestMatch = ajct.Center
                         DistanceMin = Distance

@@ -6,7 +6,7 @@ Imports Northwoods.Go
 Friend Class AFTDiagramAnnotationLine
     Inherits GoLink
 
-    Friend parentAnnotation As AFTDiagramAnnotation
+    Friend parentAnnotation As RENVEVIADiagramAnnotation
 
     ''' <summary>
     ''' A value of 0 means no anchor is chosen yet, since no ContentAlignment member has the value
@@ -215,7 +215,7 @@ Friend Class AFTDiagramAnnotationLine
         SetPoint(1, Lockpoint(lockedalign))
 
     End Sub
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         MyBase.Paint(g, view)
     End Sub
     Public Overrides Sub DoMove(ByVal view As GoView, ByVal origLoc As PointF, ByVal newLoc As PointF)

@@ -6,7 +6,7 @@ Imports Northwoods.Go
 Class AFTDiagramHexLink
     Inherits GoStroke
 
-    Public Overrides Sub Paint(g As Graphics, view As GoView)
+    Public Overrides Sub Paint(g As System.Drawing.Graphics, view As GoView)
         Dim myPen As New Pen(Brushes.SkyBlue)
         Dim connectColor As New Pen(Brushes.Tomato)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias

@@ -22,7 +22,7 @@ Imports Northwoods.Go
     Friend Property DiagramVRLabel As AFTDiagramLabel
     Private mAFTImage As AFTDiagramImage
     Private _AFTPaintSelected As Boolean
-    Friend AFTAnchoredAnnotation As AFTDiagramAnnotation
+    Friend AFTAnchoredAnnotation As RENVEVIADiagramAnnotation
 #End Region
 
 #Region " Public Properties "
@@ -226,10 +226,10 @@ Imports Northwoods.Go
             End If
 
             If AFTAnchoredAnnotation IsNot Nothing Then
-                If AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And AFTAnchoredAnnotation.AFTAnnotation.AnchorType = CEnums.AnchorTypeEnum.atJunction Then
+                If AFTAnchoredAnnotation.RENVEVIAAnnotation.AnchorObjTag > 0 And AFTAnchoredAnnotation.RENVEVIAAnnotation.AnchorType = CEnums.AnchorTypeEnum.atJunction Then
                     ' The annotation is moved only when its anchor tag resolves to this very
                     ' junction object, not merely to a junction.
-                    If JctObj(WORKMOD.JctIndexFromTag(AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag)).GoJunction Is Me Then
+                    If JctObj(WORKMOD.JctIndexFromTag(AFTAnchoredAnnotation.RENVEVIAAnnotation.AnchorObjTag)).GoJunction Is Me Then
                         If (FORMWorkspace.DiagramWS.Selection.Contains(AFTAnchoredAnnotation) = False) Then    ' Skip if Annotation is selected 
                             AFTAnchoredAnnotation.Top += Top - old.Top
                             AFTAnchoredAnnotation.Left += Left - old.Left
@@ -255,10 +255,10 @@ Imports Northwoods.Go
     End Sub
 
 
-    Public Sub SetProperties(ByVal g As Graphics, ByVal view As GoView)
+    Public Sub SetProperties(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
 
     End Sub
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
 #If Not DebugFPCT Then
         ' In DebugFPCT builds there is no Try, so paint exceptions propagate.
         Try
@@ -498,8 +498,8 @@ SkipRedSelection:
 
         If point3dorigin.IsEmpty Then
             Dim iGridX, iGridY As Integer
-            pt3d = DirectCast(View.Grid, AFTViewGrid).GetIsoGridPoint(Image.Center, iGridX, iGridY)
-            pt3d = DirectCast(View.Grid, AFTViewGrid).Get2DGridPoint(iGridX, iGridY)
+            pt3d = DirectCast(View.Grid, RENVEVIAViewGrid).GetIsoGridPoint(Image.Center, iGridX, iGridY)
+            pt3d = DirectCast(View.Grid, RENVEVIAViewGrid).Get2DGridPoint(iGridX, iGridY)
         Else
             pt3d = Point2DOriginal
         End If
@@ -525,8 +525,8 @@ SkipRedSelection:
         ' the width as well, then offset by ISOStartLine and made positive; with y = 200 and
         ' ISOStartLine 4 the row is |10 - 4| = 6.
         ptg.X = CInt((pt.X - pt.X Mod View.GridCellSize.Width) / View.GridCellSize.Width)
-        ptg.Y = CInt(Math.Abs((pt.Y - pt.Y Mod View.GridCellSize.Width) / View.GridCellSize.Width - DirectCast(View.Grid, AFTViewGrid).ISOStartLine))
-        pt3d = DirectCast(View.Grid, AFTViewGrid).GetIsoGridPoint(ptg.X, ptg.Y)
+        ptg.Y = CInt(Math.Abs((pt.Y - pt.Y Mod View.GridCellSize.Width) / View.GridCellSize.Width - DirectCast(View.Grid, RENVEVIAViewGrid).ISOStartLine))
+        pt3d = DirectCast(View.Grid, RENVEVIAViewGrid).GetIsoGridPoint(ptg.X, ptg.Y)
 
         Dim dx As Single = Image.Center.X - pt3d.X
         Dim dy As Single = Image.Center.Y - pt3d.Y

@@ -33,19 +33,19 @@ Imports Northwoods.Go
         CMStrip.Items.Add("-")
         If TypeOf ParentObj Is AFTDiagramJunction Then
             Dim Obj As AFTDiagramJunction = CType(ParentObj, AFTDiagramJunction)
-            Dim ItmAlignLabel As New ToolStripMenuItem("Align Label", Transparent(My.Resources.aft16_Align9TopLeft))
+            Dim ItmAlignLabel As New ToolStripMenuItem("Align Label", Transparent(My.Resources.renvevia16_Align9TopLeft))
             ' Every alignment entry calls the same handler, so the entries differ only in
             ' their text and image.
-            ItmAlignLabel.DropDownItems.Add("Top Left", Transparent(My.Resources.aft16_Align9TopLeft), AddressOf Obj.AlignAFTLabel)
-            ItmAlignLabel.DropDownItems.Add("Top Center", Transparent(My.Resources.aft16_Align9TopCenter), AddressOf Obj.AlignAFTLabel)
-            ItmAlignLabel.DropDownItems.Add("Top Right", Transparent(My.Resources.aft16_Align9TopCenter), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Top Left", Transparent(My.Resources.renvevia16_Align9TopLeft), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Top Center", Transparent(My.Resources.renvevia16_Align9TopCenter), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Top Right", Transparent(My.Resources.renvevia16_Align9TopCenter), AddressOf Obj.AlignAFTLabel)
             ItmAlignLabel.DropDownItems.Add("-")
-            ItmAlignLabel.DropDownItems.Add("Middle Left", Transparent(My.Resources.aft16_Align9MiddleLeft), AddressOf Obj.AlignAFTLabel)
-            ItmAlignLabel.DropDownItems.Add("Middle Right", Transparent(My.Resources.aft16_Align9MiddleRight), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Middle Left", Transparent(My.Resources.renvevia16_Align9MiddleLeft), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Middle Right", Transparent(My.Resources.renvevia16_Align9MiddleRight), AddressOf Obj.AlignAFTLabel)
             ItmAlignLabel.DropDownItems.Add("-")
-            ItmAlignLabel.DropDownItems.Add("Bottom Left", Transparent(My.Resources.aft16_Align9BottomLeft), AddressOf Obj.AlignAFTLabel)
-            ItmAlignLabel.DropDownItems.Add("Bottom Center", Transparent(My.Resources.aft16_Align9BottomCenter), AddressOf Obj.AlignAFTLabel)
-            ItmAlignLabel.DropDownItems.Add("Bottom Right", Transparent(My.Resources.aft16_Align9BottomRight), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Bottom Left", Transparent(My.Resources.renvevia16_Align9BottomLeft), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Bottom Center", Transparent(My.Resources.renvevia16_Align9BottomCenter), AddressOf Obj.AlignAFTLabel)
+            ItmAlignLabel.DropDownItems.Add("Bottom Right", Transparent(My.Resources.renvevia16_Align9BottomRight), AddressOf Obj.AlignAFTLabel)
             CMStrip.Items.Add(ItmAlignLabel)
         End If
         CMStrip.Items.Add("Reset Label Location", Transparent(My.Resources.aft16_Control_Button_Reset), AddressOf ResetLabel)
@@ -83,7 +83,7 @@ Imports Northwoods.Go
         End If
     End Sub
 
-    Public Overrides Sub Paint(g As Graphics, view As GoView)
+    Public Overrides Sub Paint(g As System.Drawing.Graphics, view As GoView)
         Try
             ' The label paints only in its own view and in the renumber view; elsewhere it is
             ' invisible.

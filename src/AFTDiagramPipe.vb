@@ -12,7 +12,7 @@ Imports Northwoods.Go
     ''' that.
     ''' </summary>
     Public Overrides Function CreateRealLink() As GoLink
-        Dim link As GoLink = New AFTDiagramPipeRealLink
+        Dim link As GoLink = New RENVEVIADiagramPipeRealLink
         Return link
     End Function
 
@@ -99,7 +99,7 @@ Imports Northwoods.Go
         End Set
     End Property
 
-    Friend AFTAnchoredAnnotation As AFTDiagramAnnotation
+    Friend AFTAnchoredAnnotation As RENVEVIADiagramAnnotation
 
     Private PaintLock As Boolean
 
@@ -132,7 +132,7 @@ Imports Northwoods.Go
                 ' anchor is pipe-type (2) with a positive tag that resolves to this pipe, and the
                 ' annotation is not itself in the workspace selection.
                 If AFTAnchoredAnnotation Is Nothing Then
-                ElseIf AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And AFTAnchoredAnnotation.AFTAnnotation.AnchorType = 2 AndAlso PipeObj(PipeIndexFromTag(AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag)).GoPipe Is Me Then
+                ElseIf AFTAnchoredAnnotation.RENVEVIAAnnotation.AnchorObjTag > 0 And AFTAnchoredAnnotation.RENVEVIAAnnotation.AnchorType = 2 AndAlso PipeObj(PipeIndexFromTag(AFTAnchoredAnnotation.RENVEVIAAnnotation.AnchorObjTag)).GoPipe Is Me Then
                     If FORMWorkspace.DiagramWS.Selection.Contains(AFTAnchoredAnnotation) Then
                     Else
                         'the line will move this text.
@@ -486,7 +486,7 @@ Imports Northwoods.Go
     Private Selected As Boolean
     Private CurrentColor As Color = Color.Empty
 
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         If view.DocScale < view.PaintGreekScale And Not view.IsPrinting Then
             MyBase.Paint(g, view)
         Else
@@ -730,8 +730,8 @@ Imports Northwoods.Go
                 Dim endPoint2 As PointF = mylink.GetPoint(InsertAt)
                 Dim startPoint As PointF = mylink.GetPoint(InsertAt - 1)
                 Dim endpoint As PointF = mylink.GetPoint(InsertAt + 1)
-                Dim bend1 As PointF = AFTDiagramPipeRealLink.MidPoint(startPoint, endPoint2)
-                Dim bend2 As PointF = AFTDiagramPipeRealLink.MidPoint(endPoint2, endpoint)
+                Dim bend1 As PointF = RENVEVIADiagramPipeRealLink.MidPoint(startPoint, endPoint2)
+                Dim bend2 As PointF = RENVEVIADiagramPipeRealLink.MidPoint(endPoint2, endpoint)
                 Dim r As RectangleF = AFTDiagram.AFTGetRectangleFrom2Points(bend1, bend2)
                 '//corner is any corner of bounding rectangle
                 Dim corner = New PointF(r.Left, r.Top)
@@ -792,12 +792,12 @@ Imports Northwoods.Go
             Dim corner2 As New PointF(pt.X, ptnext.Y)
             Dim mid As New PointF(((pt.X + ptnext.X) / 2), ((pt.Y + ptnext.Y) / 2))
             ' The midpoint is snapped with the DiagramWS grid, whatever view is passed in.
-            mid = CType(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).GetIsoGridPoint(mid)
+            mid = CType(FORMWorkspace.DiagramWS.Grid, RENVEVIAViewGrid).GetIsoGridPoint(mid)
             RealLink.InsertPoint(IntInsert + 1, mid)
             ' AFTSnapToGrid reads this index and value so the snap keeps the new point where it
             ' was placed.
-            DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointIndex = IntInsert + 1
-            DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointValue = mid
+            DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointIndex = IntInsert + 1
+            DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointValue = mid
 
         End If
 
@@ -1120,7 +1120,7 @@ o1:         '/ no current drawing handle information, have to try to guess which
                 Dim mylink As GoStroke = RealLink
                 Dim startpoint As PointF = mylink.GetPoint(0)
                 Dim endpoint As PointF = mylink.GetPoint(1)
-                If AFTDiagramPipeRealLink.Distance(startpoint, endpoint) < view.GridCellSize.Width Then
+                If RENVEVIADiagramPipeRealLink.Distance(startpoint, endpoint) < view.GridCellSize.Width Then
                     mylink.SetPoint(1, New PointF(startpoint.X + view.GridCellSize.Width, startpoint.Y))
                 End If
             End If
@@ -1133,7 +1133,7 @@ o1:         '/ no current drawing handle information, have to try to guess which
             '/ is already going
 
             '//determine if pipe has a curved corner and distruct the corner point
-            DirectCast(RealLink, AFTDiagramPipeRealLink).AFTCornerRectangle = RectangleF.Empty
+            DirectCast(RealLink, RENVEVIADiagramPipeRealLink).RENVEVIACornerRectangle = RectangleF.Empty
             If view.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Orthogonal Then
 
                 ' Corner fixing works on a copy, and the result is written back in one SetPoints
@@ -1265,18 +1265,18 @@ o1:         '/ no current drawing handle information, have to try to guess which
             If view.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
                 ' And binds tighter than Or, so this reads as (preferred index set and more than
                 ' two points) or a forced insert.
-                If DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointIndex > -1 And RealLink.PointsCount > 2 Or
-                        DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredForceInsert Then
-                    Dim pt As PointF = DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointValue
+                If DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointIndex > -1 And RealLink.PointsCount > 2 Or
+                        DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredForceInsert Then
+                    Dim pt As PointF = DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointValue
                     Dim myroundedpipe As GoStroke = CType(Me.RealLink.Copy, GoStroke)
-                    If DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredForceInsert Then
-                        myroundedpipe.InsertPoint(DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointIndex, DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointValue)
+                    If DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredForceInsert Then
+                        myroundedpipe.InsertPoint(DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointIndex, DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointValue)
                     Else
-                        myroundedpipe.SetPoint(DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointIndex, DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointValue)
+                        myroundedpipe.SetPoint(DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointIndex, DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointValue)
                     End If
                     ' Clearing the flag makes a forced insert apply to a single snap only.
                     ' SnapPreferredPointIndex and SnapPreferredPointValue are left as they are.
-                    DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredForceInsert = False
+                    DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredForceInsert = False
 
                     'delete adjacent pts that are the same
                     For I = 1 To myroundedpipe.PointsCount - 1
@@ -1318,7 +1318,7 @@ o1:         '/ no current drawing handle information, have to try to guess which
                     Dim startpoint As PointF = myroundedpipe2.GetPoint(0)
                     Dim endpoint As PointF = myroundedpipe2.GetPoint(1)
                     Dim corner As PointF = New PointF(startpoint.X, endpoint.Y)
-                    Dim pipesegment As List(Of PointF) = AFTDiagramPipeRealLink.GetIsoPoints(startpoint, endpoint, corner, EndSegPoint, Nothing, False)
+                    Dim pipesegment As List(Of PointF) = RENVEVIADiagramPipeRealLink.GetIsoPoints(startpoint, endpoint, corner, EndSegPoint, Nothing, False)
                     Dim linkslope = ((endpoint.Y - startpoint.Y) / (endpoint.X - startpoint.X))
                     If Single.IsInfinity(linkslope) Then
                     Else
@@ -1328,8 +1328,8 @@ o1:         '/ no current drawing handle information, have to try to guess which
                         If Math.Abs(linkslope) = 0.5 Then
                             'Dont split pipe
                         Else
-                            If DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointIndex > -1 AndAlso pipesegment.Contains(DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointValue) Then
-                                EndSegPoint = DirectCast(RealLink, AFTDiagramPipeRealLink).SnapPreferredPointValue
+                            If DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointIndex > -1 AndAlso pipesegment.Contains(DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointValue) Then
+                                EndSegPoint = DirectCast(RealLink, RENVEVIADiagramPipeRealLink).SnapPreferredPointValue
                             End If
                             ' EndSegPoint becomes the single bend of the two-point pipe. The
                             ' preferred point is used instead when it is among the points returned
@@ -1351,7 +1351,7 @@ o1:         '/ no current drawing handle information, have to try to guess which
                             Exit For 'end of segments
                         End Try
 
-                        Dim pipesegment As ICollection(Of PointF) = AFTDiagramPipeRealLink.GetIsoPoints(startpoint, endpoint, segpoint, EndSegPoint, Nothing, True)
+                        Dim pipesegment As ICollection(Of PointF) = RENVEVIADiagramPipeRealLink.GetIsoPoints(startpoint, endpoint, segpoint, EndSegPoint, Nothing, True)
                         ' A middle point already among the isometric points is kept and becomes
                         ' the reference EndSegPoint. Otherwise it is moved to the current
                         ' EndSegPoint.
@@ -1430,8 +1430,8 @@ o1:         '/ no current drawing handle information, have to try to guess which
         If Point2DOriginal.Count < 2 Then
             For I = 0 To RealLink.PointsCount - 1
                 Dim myPoint As PointF = RealLink.GetPoint(I)
-                myPoint = CType(View.Grid, AFTViewGrid).GetIsoGridPoint(myPoint, isox1, isoy1)
-                Points.Add(CType(View.Grid, AFTViewGrid).Get2DGridPoint(isox1, isoy1))
+                myPoint = CType(View.Grid, RENVEVIAViewGrid).GetIsoGridPoint(myPoint, isox1, isoy1)
+                Points.Add(CType(View.Grid, RENVEVIAViewGrid).Get2DGridPoint(isox1, isoy1))
             Next
         Else
             For Each mypt As PointF In Point2DOriginal.Values
@@ -1454,8 +1454,8 @@ o1:         '/ no current drawing handle information, have to try to guess which
             myPoint = View.SnapPoint(myPoint, Nothing)
             Point2DOriginal.Add(I, myPoint)
             myPoint.X = Math.Abs(myPoint.X / View.GridCellSize.Width)
-            myPoint.Y = Math.Abs(myPoint.Y / View.GridCellSize.Width - CType(View.Grid, AFTViewGrid).ISOStartLine)
-            Points.Add(CType(View.Grid, AFTViewGrid).GetIsoGridPoint(CInt(myPoint.X), CInt(myPoint.Y)))
+            myPoint.Y = Math.Abs(myPoint.Y / View.GridCellSize.Width - CType(View.Grid, RENVEVIAViewGrid).ISOStartLine)
+            Points.Add(CType(View.Grid, RENVEVIAViewGrid).GetIsoGridPoint(CInt(myPoint.X), CInt(myPoint.Y)))
         Next
 
         ' DeltaPoint is only ever lowered to the smallest X and Y, so the caller must start it at

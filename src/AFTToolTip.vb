@@ -22,13 +22,50 @@ Partial Public Class AFTToolTip
         Public AlphaFormat As Byte
     End Structure
 
-    Private Declare Function UpdateLayeredWindow Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal hdcDst As IntPtr, ByRef pptDst As Point, ByRef psize As Size, ByVal hdcSrc As IntPtr, ByRef pptSrc As Point, ByVal crKey As Integer, ByRef pBlend As BLENDFUNCTION, ByVal dwFlags As Integer) As Boolean
-    Private Declare Function GetDC Lib "user32.dll" (ByVal hWnd As IntPtr) As IntPtr
-    Private Declare Function ReleaseDC Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
-    Private Declare Function CreateCompatibleDC Lib "gdi32.dll" (ByVal hDC As IntPtr) As IntPtr
-    Private Declare Function DeleteDC Lib "gdi32.dll" (ByVal hDC As IntPtr) As Boolean
-    Private Declare Function SelectObject Lib "gdi32.dll" (ByVal hDC As IntPtr, ByVal hObject As IntPtr) As IntPtr
-    Private Declare Function DeleteObject Lib "gdi32.dll" (ByVal hObject As IntPtr) As Boolean
+    ' The user32/gdi32 calls that put the tip's bitmap on screen, done here (Mono has no user32 and
+    ' its gdi32 lacks these): a device context is a handle these functions keep with the object
+    ' selected into it; UpdateLayeredWindow moves and sizes the window and shows the bitmap selected
+    ' into hdcSrc as its background; DeleteObject frees a GetHbitmap handle, which under Mono is a
+    ' GDI+ image (elsewhere gdi32 frees it).
+    Private Shared ReadOnly DCObjects As New Dictionary(Of IntPtr, IntPtr)
+    Private Shared LastDC As Integer
+    Private Shared Function UpdateLayeredWindow(ByVal hWnd As IntPtr, ByVal hdcDst As IntPtr, ByRef pptDst As Point, ByRef psize As Size, ByVal hdcSrc As IntPtr, ByRef pptSrc As Point, ByVal crKey As Integer, ByRef pBlend As BLENDFUNCTION, ByVal dwFlags As Integer) As Boolean
+        Dim Window As System.Windows.Forms.Form = TryCast(System.Windows.Forms.Control.FromHandle(hWnd), System.Windows.Forms.Form)
+        If Window Is Nothing OrElse Not DCObjects.ContainsKey(hdcSrc) OrElse DCObjects(hdcSrc) = IntPtr.Zero Then Return False
+        Dim OldImage As System.Drawing.Image = Window.BackgroundImage
+        Window.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
+        Window.BackgroundImage = System.Drawing.Image.FromHbitmap(DCObjects(hdcSrc))
+        Window.Bounds = New System.Drawing.Rectangle(pptDst, psize)
+        If pBlend.SourceConstantAlpha < 255 Then Window.Opacity = pBlend.SourceConstantAlpha / 255
+        If OldImage IsNot Nothing Then OldImage.Dispose()
+        Return True
+    End Function
+    Private Shared Function GetDC(ByVal hWnd As IntPtr) As IntPtr
+        Return CreateCompatibleDC(IntPtr.Zero)
+    End Function
+    Private Shared Function ReleaseDC(ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
+        Return If(DCObjects.Remove(hDC), 1, 0)
+    End Function
+    Private Shared Function CreateCompatibleDC(ByVal hDC As IntPtr) As IntPtr
+        LastDC += 1
+        DCObjects(New IntPtr(LastDC)) = IntPtr.Zero
+        Return New IntPtr(LastDC)
+    End Function
+    Private Shared Function DeleteDC(ByVal hDC As IntPtr) As Boolean
+        Return DCObjects.Remove(hDC)
+    End Function
+    Private Shared Function SelectObject(ByVal hDC As IntPtr, ByVal hObject As IntPtr) As IntPtr
+        If Not DCObjects.ContainsKey(hDC) Then Return IntPtr.Zero
+        SelectObject = DCObjects(hDC)
+        DCObjects(hDC) = hObject
+    End Function
+    Private Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Return GdipDisposeImage(hObject) = 0
+        Return Gdi32DeleteObject(hObject)
+    End Function
+    Private Declare Function Gdi32DeleteObject Lib "gdi32.dll" Alias "DeleteObject" (ByVal hObject As IntPtr) As Boolean
+    <DllImport("gdiplus")> Private Shared Function GdipDisposeImage(ByVal image As IntPtr) As Integer
+    End Function
     Private Declare Function ShowWindow Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nCmdShow As Integer) As Integer
 
     Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
@@ -449,7 +486,7 @@ Partial Public Class AFTToolTip
         MyBase.Dispose(disposing)
     End Sub
 
-    Private Sub invokeDraw(ByVal g As Graphics, ByVal rect As Rectangle)
+    Private Sub invokeDraw(ByVal g As System.Drawing.Graphics, ByVal rect As Rectangle)
 
         ' Either owner-draw flag sends content drawing to the Draw event, so setting only
         ' OwnerDrawBackground also drops the built-in text rendering.
@@ -466,7 +503,7 @@ Partial Public Class AFTToolTip
         End If
     End Sub
 
-    Private Sub invokeDrawBackground(ByVal g As Graphics, ByVal rect As Rectangle)
+    Private Sub invokeDrawBackground(ByVal g As System.Drawing.Graphics, ByVal rect As Rectangle)
         Dim args As DrawEventArgs
         args = New DrawEventArgs(g, rect)
 
@@ -722,7 +759,7 @@ Partial Public Class AFTToolTip
             Next
         End Sub
 
-        Private Sub drawBackground(ByVal g As Graphics)
+        Private Sub drawBackground(ByVal g As System.Drawing.Graphics)
             If (mPopup._ownerDrawBackground = False) Then
                 If (mPopup._showShadow) Then
 
@@ -828,7 +865,7 @@ Partial Public Class AFTToolTip
         End Sub
 
         Private Sub drawBitmap()
-            Dim g As Graphics
+            Dim g As System.Drawing.Graphics
             g = Drawing.Graphics.FromImage(bgBitmap)
             drawBackground(g)
 

@@ -5,7 +5,7 @@ Imports Northwoods.Go.Draw
 ''' Dialog that edits one annotation, or several at once in global edit. Changes go into a preview
 ''' copy shown on DiagramAn and are written to the manager objects only when OK is pressed.
 ''' </summary>
-Friend Class AnnotationForm
+Partial Friend Class AnnotationForm
     Inherits System.Windows.Forms.Form
     Private Enum formusageEnum
         formUsageWorkspace = 1
@@ -13,7 +13,7 @@ Friend Class AnnotationForm
         formUsageManagerEdit = 3
         formUsageGlobalEdit = 4
     End Enum
-    Friend CurrentGoAnnotation As AFTDiagramAnnotation
+    Friend CurrentGoAnnotation As RENVEVIADiagramAnnotation
     Friend ParentFormType As Integer
     Friend ObjIndex As Integer
     Friend AnchorX As Single
@@ -30,7 +30,7 @@ Friend Class AnnotationForm
     ''' Preview copy drawn on DiagramAn. The font and text saved on OK are read back from it, so the
     ''' font dialog and the text box write only here.
     ''' </summary>
-    Dim GoAnnot As New AFTDiagramAnnotation
+    Dim GoAnnot As New RENVEVIADiagramAnnotation
     Dim mvarFormUsageType As formusageEnum
     Dim mvarEditAnnotList As CodeBase.CDynArray
     Friend TempAnnotation As CodeBase.CAnnotation
@@ -44,7 +44,7 @@ Friend Class AnnotationForm
     ''' copied into every listed annotation with an index above zero. The list is read from index 1.
     ''' </summary>
     Private Sub GlobalAnnotEdit()
-        TempAnnotation = New CAnnotation(New AFTDiagramAnnotation)
+        TempAnnotation = New CAnnotation(New RENVEVIADiagramAnnotation)
         TransferAnnotationData(TempAnnotation, True)
         With New PipeSameAsForm
             .OtherObjTag = 0
@@ -266,7 +266,7 @@ Friend Class AnnotationForm
         End If
 
         If ObjIndex = 0 Then
-            TempObj = New CodeBase.CAnnotation(New AFTDiagramAnnotation)
+            TempObj = New CodeBase.CAnnotation(New RENVEVIADiagramAnnotation)
             Me.Text = "Global Annotation Edit"
             mvarFormUsageType = formusageEnum.formUsageGlobalEdit
             mvarEditAnnotList = New CodeBase.CDynArray
@@ -464,7 +464,7 @@ Friend Class AnnotationForm
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        TempAnno = New CAnnotation(New AFTDiagramAnnotation)
+        TempAnno = New CAnnotation(New RENVEVIADiagramAnnotation)
         TransferAnnotationData(TempAnno, True)
         Call Write_INI_AnnotDefault((TempAnno.BuildData))
         TempAnno = Nothing
@@ -491,7 +491,7 @@ Friend Class AnnotationForm
         Dim sString As String
         Dim TempObj As CAnnotation
         sString = Read_INI_AnnotDefault()
-        TempObj = New CAnnotation(New AFTDiagramAnnotation)
+        TempObj = New CAnnotation(New RENVEVIADiagramAnnotation)
         Call TempObj.ParseData(sString, appNumbers.appNumberCurrent, 0)
         Call Me.LoadObjData(TempObj)
         TempObj = Nothing
@@ -601,15 +601,15 @@ Friend Class AnnotationForm
             TempObj.GoAnnotation.Resizable = True
             TempObj.GoAnnotation.Movable = True
             TempObj.GoAnnotation.Line.lockedalign = CurrentGoAnnotation.Line.lockedalign
-            TempObj.ImageKeepAspect = Me.CurrentGoAnnotation.AFTAnnotation.ImageKeepAspect
-            TempObj.ImageStretch = Me.CurrentGoAnnotation.AFTAnnotation.ImageStretch
+            TempObj.ImageKeepAspect = Me.CurrentGoAnnotation.RENVEVIAAnnotation.ImageKeepAspect
+            TempObj.ImageStretch = Me.CurrentGoAnnotation.RENVEVIAAnnotation.ImageStretch
             If Me.rbOrderTop.Checked Then
                 TempObj.ZOrder = 0
             Else
                 TempObj.ZOrder = -1
             End If
 
-            TempObj.ContentAlignment = Me.CurrentGoAnnotation.AFTAnnotation.ContentAlignment
+            TempObj.ContentAlignment = Me.CurrentGoAnnotation.RENVEVIAAnnotation.ContentAlignment
             ' The start-point selector wins over the alignment copied from the diagram object
             ' above.
             TempObj.GoAnnotation.Line.lockedalign = Me.chkStartPoint.Value
@@ -709,7 +709,7 @@ Friend Class AnnotationForm
     ''' Loads the form without showing it, so the caller shows it. An index of 0 means Annot is not
     ''' in the manager and is treated as new.
     ''' </summary>
-    Friend Sub ShowAnnotation(ByVal Diagram As AFTDiagram, ByVal Annot As AFTDiagramAnnotation)
+    Friend Sub ShowAnnotation(ByVal Diagram As AFTDiagram, ByVal Annot As RENVEVIADiagramAnnotation)
 
         'if the index=0 then we are adding a new object and properties (not location)
         'are loaded from the defaults, otherwise, we load the object (that has been passed in)
@@ -1082,16 +1082,16 @@ Friend Class AnnotationForm
     End Sub
     Private Sub chkStretch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
 
-        GoAnnot.AFTAnnotation.ImageStretch = Me.chkStretch.Checked
+        GoAnnot.RENVEVIAAnnotation.ImageStretch = Me.chkStretch.Checked
         Me.DiagramAn.Refresh()
     End Sub
     Private Sub chkAspect_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAspect.CheckedChanged
 
-        GoAnnot.AFTAnnotation.ImageKeepAspect = Me.chkAspect.Checked
+        GoAnnot.RENVEVIAAnnotation.ImageKeepAspect = Me.chkAspect.Checked
         Me.DiagramAn.Refresh()
     End Sub
     Private Sub chkAlign_ValueChanged(ByVal o As CodeBase.AFTContentAlign) Handles chkAlign.ValueChanged
-        GoAnnot.AFTAnnotation.ContentAlignment = CType(chkAlign.Value, ContentAlignment)
+        GoAnnot.RENVEVIAAnnotation.ContentAlignment = CType(chkAlign.Value, ContentAlignment)
         Me.DiagramAn.Refresh()
     End Sub
 

@@ -57,7 +57,7 @@ Partial Class AboutForm
         Me.BTN_Credits.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Credits.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Credits.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Credits.Image = My.Resources.Resources.renvevia16_text_columns
+        Me.BTN_Credits.Image = My.Resources.Resources.aft16_text_columns
         Me.BTN_Credits.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Credits.Location = New System.Drawing.Point(328, 348)
         Me.BTN_Credits.Name = "BTN_Credits"
@@ -72,7 +72,7 @@ Partial Class AboutForm
         Me.BTN_Caution.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Caution.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Caution.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Caution.Image = My.Resources.Resources.renvevia16_warning_yellowTriangle
+        Me.BTN_Caution.Image = My.Resources.Resources.aft16_warning_yellowTriangle
         Me.BTN_Caution.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Caution.Location = New System.Drawing.Point(328, 318)
         Me.BTN_Caution.Name = "BTN_Caution"
@@ -88,7 +88,7 @@ Partial Class AboutForm
         Me.cmdOK.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdOK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.cmdOK.Image = My.Resources.Resources.renvevia16_check
+        Me.cmdOK.Image = My.Resources.Resources.aft16_check
         Me.cmdOK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdOK.Location = New System.Drawing.Point(328, 258)
         Me.cmdOK.Name = "cmdOK"
@@ -103,7 +103,7 @@ Partial Class AboutForm
         Me.cmdSysInfo.BackColor = System.Drawing.SystemColors.Control
         Me.cmdSysInfo.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdSysInfo.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.cmdSysInfo.Image = My.Resources.Resources.renvevia16_computer
+        Me.cmdSysInfo.Image = My.Resources.Resources.aft16_computer
         Me.cmdSysInfo.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdSysInfo.Location = New System.Drawing.Point(328, 288)
         Me.cmdSysInfo.Name = "cmdSysInfo"

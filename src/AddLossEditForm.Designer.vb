@@ -24,13 +24,13 @@ Partial Class AddLossEditForm
     Public WithEvents BTN_CancelEdit As System.Windows.Forms.Button
     Public WithEvents BTN_Accept As System.Windows.Forms.Button
     Public WithEvents BTN_Edit As System.Windows.Forms.Button
-    Public WithEvents CMB_Source As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Category As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Type As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_SubType As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Geometry As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Source As CodeBase.AFTComboBox
+    Public WithEvents CMB_Category As CodeBase.AFTComboBox
+    Public WithEvents CMB_Type As CodeBase.AFTComboBox
+    Public WithEvents CMB_SubType As CodeBase.AFTComboBox
+    Public WithEvents CMB_Geometry As CodeBase.AFTComboBox
 	Public WithEvents TXT_GeometryValue As System.Windows.Forms.TextBox
-    Public WithEvents CMB_LossModel As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_LossModel As CodeBase.AFTComboBox
 	Public WithEvents TXT_LossValue As System.Windows.Forms.TextBox
 	Public WithEvents TXT_Reference As System.Windows.Forms.TextBox
 	Public WithEvents LBL_DBDesc As System.Windows.Forms.Label
@@ -70,13 +70,13 @@ Partial Class AddLossEditForm
         Me.BTN_CancelEdit = New System.Windows.Forms.Button()
         Me.BTN_Accept = New System.Windows.Forms.Button()
         Me.BTN_Edit = New System.Windows.Forms.Button()
-        Me.CMB_Source = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Category = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Type = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_SubType = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Geometry = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Source = New CodeBase.AFTComboBox()
+        Me.CMB_Category = New CodeBase.AFTComboBox()
+        Me.CMB_Type = New CodeBase.AFTComboBox()
+        Me.CMB_SubType = New CodeBase.AFTComboBox()
+        Me.CMB_Geometry = New CodeBase.AFTComboBox()
         Me.TXT_GeometryValue = New System.Windows.Forms.TextBox()
-        Me.CMB_LossModel = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_LossModel = New CodeBase.AFTComboBox()
         Me.TXT_LossValue = New System.Windows.Forms.TextBox()
         Me.TXT_Reference = New System.Windows.Forms.TextBox()
         Me.LBL_DBDesc = New System.Windows.Forms.Label()
@@ -151,7 +151,7 @@ Partial Class AddLossEditForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(416, 508)
         Me.BTN_Help.Name = "BTN_Help"
@@ -166,7 +166,7 @@ Partial Class AddLossEditForm
         Me.BTN_New.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_New.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_New.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_New.Image = My.Resources.Resources.renvevia16_Database_New1
+        Me.BTN_New.Image = My.Resources.Resources.aft16_Database_New1
         Me.BTN_New.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_New.Location = New System.Drawing.Point(518, 508)
         Me.BTN_New.Name = "BTN_New"
@@ -221,7 +221,7 @@ Partial Class AddLossEditForm
         Me.BTN_Delete.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Delete.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Delete.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Delete.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_Delete.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_Delete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Delete.Location = New System.Drawing.Point(296, 442)
         Me.BTN_Delete.Name = "BTN_Delete"
@@ -236,7 +236,7 @@ Partial Class AddLossEditForm
         Me.BTN_CancelEdit.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_CancelEdit.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_CancelEdit.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_CancelEdit.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_CancelEdit.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_CancelEdit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_CancelEdit.Location = New System.Drawing.Point(202, 442)
         Me.BTN_CancelEdit.Name = "BTN_CancelEdit"
@@ -251,7 +251,7 @@ Partial Class AddLossEditForm
         Me.BTN_Accept.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Accept.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Accept.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Accept.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_Accept.Image = My.Resources.Resources.aft16_check
         Me.BTN_Accept.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Accept.Location = New System.Drawing.Point(108, 442)
         Me.BTN_Accept.Name = "BTN_Accept"
@@ -266,7 +266,7 @@ Partial Class AddLossEditForm
         Me.BTN_Edit.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Edit.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Edit.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Edit.Image = My.Resources.Resources.renvevia16_database_edit2
+        Me.BTN_Edit.Image = My.Resources.Resources.aft16_database_edit2
         Me.BTN_Edit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Edit.Location = New System.Drawing.Point(14, 442)
         Me.BTN_Edit.Name = "BTN_Edit"
@@ -563,7 +563,7 @@ Partial Class AddLossEditForm
         Me.BTN_Close.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(666, 508)
         Me.BTN_Close.Name = "BTN_Close"
@@ -595,7 +595,7 @@ Partial Class AddLossEditForm
         'BTN_Import
         '
         Me.BTN_Import.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Import.Image = My.Resources.Resources.renvevia16_load
+        Me.BTN_Import.Image = My.Resources.Resources.aft16_load
         Me.BTN_Import.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Import.Location = New System.Drawing.Point(310, 508)
         Me.BTN_Import.Name = "BTN_Import"

@@ -124,38 +124,38 @@ Partial Friend Class AddLossEditForm
             Call CMB_Source.BindStart()
             ' In display mode each combo holds exactly one entry, the stored value, so selecting
             ' Item(0) shows it and the combo is then disabled.
-            CMB_Source.RENVEVIAListAdd(AddLossMgr.GetSourceTextFromNumber(AddLossTemp.Source), -1)
+            CMB_Source.AFTListAdd(AddLossMgr.GetSourceTextFromNumber(AddLossTemp.Source), -1)
             Call CMB_Source.BindEnd()
-            CMB_Source.SelectedItem = CMB_Source.RENVEVIAList.Item(0)
+            CMB_Source.SelectedItem = CMB_Source.AFTList.Item(0)
             Call EnableComboBox(Me.CMB_Source, False, False)
 
 
             Call CMB_Category.BindStart()
-            CMB_Category.RENVEVIAListAdd(AddLossMgr.GetAddLossCatText(AddLossTemp.Category, 0), AddLossTemp.Category)
+            CMB_Category.AFTListAdd(AddLossMgr.GetAddLossCatText(AddLossTemp.Category, 0), AddLossTemp.Category)
             Call CMB_Category.BindEnd()
-            CMB_Category.SelectedItem = CMB_Category.RENVEVIAList.Item(0)
+            CMB_Category.SelectedItem = CMB_Category.AFTList.Item(0)
             Call EnableComboBox(Me.CMB_Category, False, False)
 
 
             Call CMB_Type.BindStart()
-            CMB_Type.RENVEVIAListAdd(AddLossTemp.AddLossType, -1)
+            CMB_Type.AFTListAdd(AddLossTemp.AddLossType, -1)
             Call CMB_Type.BindEnd()
-            CMB_Type.SelectedItem = CMB_Type.RENVEVIAList.Item(0)
+            CMB_Type.SelectedItem = CMB_Type.AFTList.Item(0)
             Call EnableComboBox(Me.CMB_Type, False, False)
 
             ' An item without a sub type leaves the sub type combo empty.
             If Not String.IsNullOrEmpty(AddLossTemp.AddLossSubType) Then
                 Call CMB_SubType.BindStart()
-                CMB_SubType.RENVEVIAListAdd(AddLossTemp.AddLossSubType, -1)
+                CMB_SubType.AFTListAdd(AddLossTemp.AddLossSubType, -1)
                 Call CMB_SubType.BindEnd()
-                CMB_SubType.SelectedItem = CMB_SubType.RENVEVIAList.Item(0)
+                CMB_SubType.SelectedItem = CMB_SubType.AFTList.Item(0)
             End If
             Call EnableComboBox(Me.CMB_SubType, False, False)
 
             Call CMB_Geometry.BindStart()
-            CMB_Geometry.RENVEVIAListAdd(AddLossMgr.GetGeometryTextFromNumber(AddLossTemp.AddLossGeometry), AddLossTemp.AddLossGeometry)
+            CMB_Geometry.AFTListAdd(AddLossMgr.GetGeometryTextFromNumber(AddLossTemp.AddLossGeometry), AddLossTemp.AddLossGeometry)
             Call CMB_Geometry.BindEnd()
-            CMB_Geometry.SelectedItem = CMB_Geometry.RENVEVIAList.Item(0)
+            CMB_Geometry.SelectedItem = CMB_Geometry.AFTList.Item(0)
             Call EnableComboBox(Me.CMB_Geometry, False, False)
 
             If AddLossTemp.AddLossGeometry = CAddLoss.addlossGeometryEnum.addlossGeometryNone Then
@@ -170,9 +170,9 @@ Partial Friend Class AddLossEditForm
             ' hidden rather than shown.
             If AddLossTemp.Category = CAddLoss.addlossCatEnum.addlossCatFlange Then
                 Call CMB_LossModel.BindStart()
-                CMB_LossModel.RENVEVIAListAdd(AddLossMgr.GetLossModelTextFromNumber(lossModelEnum.lossModelKConstant), -1)
+                CMB_LossModel.AFTListAdd(AddLossMgr.GetLossModelTextFromNumber(lossModelEnum.lossModelKConstant), -1)
                 Call CMB_LossModel.BindEnd()
-                CMB_LossModel.SelectedItem = CMB_LossModel.RENVEVIAList.Item(0)
+                CMB_LossModel.SelectedItem = CMB_LossModel.AFTList.Item(0)
                 TXT_LossValue.Text = "0"
 
                 LBL_LossModel.Visible = False
@@ -182,9 +182,9 @@ Partial Friend Class AddLossEditForm
             Else
                 'Select Current record Elements excluding Loss Values
                 Call CMB_LossModel.BindStart()
-                CMB_LossModel.RENVEVIAListAdd(AddLossMgr.GetLossModelTextFromNumber(AddLossTemp.LossModelType), -1)
+                CMB_LossModel.AFTListAdd(AddLossMgr.GetLossModelTextFromNumber(AddLossTemp.LossModelType), -1)
                 Call CMB_LossModel.BindEnd()
-                CMB_LossModel.SelectedItem = CMB_LossModel.RENVEVIAList.Item(0)
+                CMB_LossModel.SelectedItem = CMB_LossModel.AFTList.Item(0)
                 Call EnableComboBox(Me.CMB_LossModel, False, False)
 
                 'Select Current record Elements
@@ -234,28 +234,28 @@ Partial Friend Class AddLossEditForm
             'Select Current record Elements excluding Loss Values
             Call CMB_Source.BindStart()
             If LossIndex > 0 Then
-                CMB_Source.RENVEVIAListAdd(AddLossMgr.GetSourceTextFromNumber(AddLossMgr.AddLossItem(LossIndex).Source), -1)
+                CMB_Source.AFTListAdd(AddLossMgr.GetSourceTextFromNumber(AddLossMgr.AddLossItem(LossIndex).Source), -1)
             Else
-                CMB_Source.RENVEVIAListAdd(AddLossMgr.GetSourceTextFromNumber(CAddLoss.addlossSourceEnum.addlossSourceUser), -1)
+                CMB_Source.AFTListAdd(AddLossMgr.GetSourceTextFromNumber(CAddLoss.addlossSourceEnum.addlossSourceUser), -1)
             End If
             Call CMB_Source.BindEnd()
-            CMB_Source.SelectedItem = CMB_Source.RENVEVIAList.Item(0)
+            CMB_Source.SelectedItem = CMB_Source.AFTList.Item(0)
             Call EnableComboBox(Me.CMB_Source, False, False)
 
             'Select Current record Elements excluding Loss Values
             Call CMB_Category.BindStart()
             If LossIndex > 0 Then
-                CMB_Category.RENVEVIAListAdd(AddLossMgr.GetAddLossCatText(AddLossMgr.AddLossItem(LossIndex).Category, 0), AddLossMgr.AddLossItem(LossIndex).Category)
+                CMB_Category.AFTListAdd(AddLossMgr.GetAddLossCatText(AddLossMgr.AddLossItem(LossIndex).Category, 0), AddLossMgr.AddLossItem(LossIndex).Category)
                 Call EnableComboBox(Me.CMB_Category, False, False)
             Else
                 ' Categories 1 to 7 are offered, which is the same range that LoadLossTree walks.
                 For CategoryNum = 1 To 7
-                    CMB_Category.RENVEVIAListAdd(AddLossMgr.GetAddLossCatText(CategoryNum, 0), CategoryNum)
+                    CMB_Category.AFTListAdd(AddLossMgr.GetAddLossCatText(CategoryNum, 0), CategoryNum)
                 Next CategoryNum
                 Call EnableComboBox(Me.CMB_Category, True, False)
             End If
             Call CMB_Category.BindEnd()
-            CMB_Category.SelectedItem = CMB_Category.RENVEVIAList.Item(0)
+            CMB_Category.SelectedItem = CMB_Category.AFTList.Item(0)
 
             'Fill the Type information
             CatNum = CMB_Category.SelectedItem.value
@@ -286,7 +286,7 @@ Partial Friend Class AddLossEditForm
 
             If LossIndex > 0 Then
                 'Fill the Geometry Index
-                LocalIndex = CMB_Geometry.RENVEVIAListGetIndex(CInt(AddLossMgr.AddLossItem(LossIndex).AddLossGeometry))
+                LocalIndex = CMB_Geometry.AFTListGetIndex(CInt(AddLossMgr.AddLossItem(LossIndex).AddLossGeometry))
                 ' If the stored geometry is not in the list for the category, the first entry
                 ' stays selected.
                 If LocalIndex > -1 Then CMB_Geometry.SelectedIndex = LocalIndex
@@ -310,14 +310,14 @@ Partial Friend Class AddLossEditForm
             Call CMB_LossModel.BindStart()
             ' Only K constant and K/fT can be chosen in this form. The second argument is the
             ' value that SelectedItem.value later returns.
-            CMB_LossModel.RENVEVIAListAdd(AddLossMgr.GetLossModelTextFromNumber(lossModelEnum.lossModelKConstant), 1)
-            CMB_LossModel.RENVEVIAListAdd(AddLossMgr.GetLossModelTextFromNumber(lossModelEnum.lossModelKdivfT), -3)
+            CMB_LossModel.AFTListAdd(AddLossMgr.GetLossModelTextFromNumber(lossModelEnum.lossModelKConstant), 1)
+            CMB_LossModel.AFTListAdd(AddLossMgr.GetLossModelTextFromNumber(lossModelEnum.lossModelKdivfT), -3)
             Call CMB_LossModel.BindEnd()
-            CMB_LossModel.SelectedItem = CMB_LossModel.RENVEVIAList.Item(0)
+            CMB_LossModel.SelectedItem = CMB_LossModel.AFTList.Item(0)
             If LossIndex > 0 Then
                 ' If the item's model matches no list value, K constant, the first entry, stays
                 ' selected.
-                LocalIndex = CMB_LossModel.RENVEVIAListGetIndex(CInt(AddLossMgr.AddLossItem(LossIndex).LossModelType))
+                LocalIndex = CMB_LossModel.AFTListGetIndex(CInt(AddLossMgr.AddLossItem(LossIndex).LossModelType))
                 If LocalIndex > -1 Then CMB_LossModel.SelectedIndex = LocalIndex
             End If
 
@@ -763,8 +763,8 @@ Partial Friend Class AddLossEditForm
 
         ' Skipped while loading, so a stored geometry value shown by LoadInfoArea is not cleared.
         If LoadFlag Then Exit Sub
-        If CMB_Geometry.RENVEVIAList.Count = 0 Then Exit Sub
-        If CMB_Geometry.SelectedItem Is Nothing Then CMB_Geometry.SelectedItem = CMB_Geometry.RENVEVIAList.Item(0)
+        If CMB_Geometry.AFTList.Count = 0 Then Exit Sub
+        If CMB_Geometry.SelectedItem Is Nothing Then CMB_Geometry.SelectedItem = CMB_Geometry.AFTList.Item(0)
 
         If CMB_Geometry.SelectedItem.Value = CAddLoss.addlossGeometryEnum.addlossGeometryNone Then
             Call EnableTextBox(Me.TXT_GeometryValue, False, False, True)
@@ -785,9 +785,9 @@ Partial Friend Class AddLossEditForm
 
         ' A default selection is set before the LoadFlag check, so both combos hold an item even
         ' during a load.
-        If CMB_Category.RENVEVIAList.Count = 0 Then Exit Sub
-        If CMB_Category.SelectedItem Is Nothing Then CMB_Category.SelectedItem = CMB_Category.RENVEVIAList.Item(0)
-        If CMB_Type.SelectedItem Is Nothing Then CMB_Type.SelectedItem = CMB_Type.RENVEVIAList.Item(0)
+        If CMB_Category.AFTList.Count = 0 Then Exit Sub
+        If CMB_Category.SelectedItem Is Nothing Then CMB_Category.SelectedItem = CMB_Category.AFTList.Item(0)
+        If CMB_Type.SelectedItem Is Nothing Then CMB_Type.SelectedItem = CMB_Type.AFTList.Item(0)
 
         If LoadFlag Then Exit Sub
 
@@ -1051,26 +1051,26 @@ Partial Friend Class AddLossEditForm
             If ErrorList.Count > 0 Then
 
                 If .LST_Info.Items.Count > 0 Then
-                    .LST_Info.RENVEVIAListAdd(" ")
+                    .LST_Info.AFTListAdd(" ")
                 End If
-                .LST_Info.RENVEVIAListAdd("The following " & ToSTR(ErrorList.Count) & " ERROR(S) occurred reading the loss items.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("The following " & ToSTR(ErrorList.Count) & " ERROR(S) occurred reading the loss items.")
+                .LST_Info.AFTListAdd(" ")
 
                 For Count = 0 To ErrorList.Count - 1
-                    .LST_Info.RENVEVIAListAdd(ErrorList(Count))
+                    .LST_Info.AFTListAdd(ErrorList(Count))
                 Next
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd(" ")
             End If
 
-            .LST_Info.RENVEVIAListAdd("The following " & ToSTR(StatusList.Count) & " loss item(s) were successfully read.")
-            .LST_Info.RENVEVIAListAdd(" ")
+            .LST_Info.AFTListAdd("The following " & ToSTR(StatusList.Count) & " loss item(s) were successfully read.")
+            .LST_Info.AFTListAdd(" ")
 
             If StatusList.Count = 0 Then
-                .LST_Info.RENVEVIAListAdd("***** NONE *****")
+                .LST_Info.AFTListAdd("***** NONE *****")
             End If
 
             For Count = 0 To StatusList.Count - 1
-                .LST_Info.RENVEVIAListAdd(StatusList(Count))
+                .LST_Info.AFTListAdd(StatusList(Count))
             Next
 
             .ShowData(0, 0, True)

@@ -45,7 +45,7 @@ Partial Class AddLossPipeForm
 		Me.BTN_Editor = New System.Windows.Forms.Button
 		Me.BTN_DeleteSummary = New System.Windows.Forms.Button
 		Me.BTN_Clear = New System.Windows.Forms.Button
-		Me.LST_Summary = New LanvoTix
+		Me.LST_Summary = New AFTListBox
 		Me.FRA_PipeInfo = New System.Windows.Forms.GroupBox
 		Me.LBL_Diameter_Feet = New System.Windows.Forms.Label
 		Me.LBL_PipeSpec = New System.Windows.Forms.Label
@@ -94,7 +94,7 @@ Partial Class AddLossPipeForm
 		Me.FRM_Source_Valves = New System.Windows.Forms.GroupBox
 		Me.CHK_Valve_Darby3K = New System.Windows.Forms.CheckBox
 		Me.CHK_Valve_User = New System.Windows.Forms.CheckBox
-		Me.CMB_ValveTypes = New ValtaZa
+		Me.CMB_ValveTypes = New AFTComboBox
 		Me.CHK_Valve_Miller = New System.Windows.Forms.CheckBox
 		Me.CHK_Valve_Idelchik = New System.Windows.Forms.CheckBox
 		Me.CHK_Valve_Crane = New System.Windows.Forms.CheckBox
@@ -159,9 +159,9 @@ Partial Class AddLossPipeForm
 		Me.OPT_AreaChangeType_Exp_to_PipeArea = New System.Windows.Forms.RadioButton
 		Me.OPT_AreaChangeType_Cont_to_PipeArea = New System.Windows.Forms.RadioButton
 		Me.OPT_AreaChangeType_Exp_to_LargerArea = New System.Windows.Forms.RadioButton
-		Me.CMB_AreaChangeAreaRatio = New ValtaZa
+		Me.CMB_AreaChangeAreaRatio = New AFTComboBox
 		Me.FRA_AreaChangeShape = New System.Windows.Forms.GroupBox
-		Me.CMB_AreaChangeAngle = New ValtaZa
+		Me.CMB_AreaChangeAngle = New AFTComboBox
 		Me.OPT_Shape_Conical = New System.Windows.Forms.RadioButton
 		Me.OPT_Shape_Abrupt = New System.Windows.Forms.RadioButton
 		Me.LBL_AreaChangeAngleHeader = New System.Windows.Forms.Label
@@ -170,7 +170,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_AreaRatioHeader = New System.Windows.Forms.Label
 		Me.LBL_AvailableK = New System.Windows.Forms.Label
 		Me.LBL_LossK_AreaChanges = New System.Windows.Forms.Label
-		Me.LST_PipeLosses = New LanvoTix
+		Me.LST_PipeLosses = New AFTListBox
 		Me.BTN_DeleteLoss = New System.Windows.Forms.Button
 		Me.TXT_EditQuant = New System.Windows.Forms.TextBox
 		Me.IMG_Component_AreaChanges = New System.Windows.Forms.PictureBox
@@ -199,7 +199,7 @@ Partial Class AddLossPipeForm
 		Me.CHK_ShowFavorites_Other = New System.Windows.Forms.CheckBox
 		Me.FRM_Source_Others = New System.Windows.Forms.GroupBox
 		Me.CHK_Other_User = New System.Windows.Forms.CheckBox
-		Me.CMB_OtherTypes = New ValtaZa
+		Me.CMB_OtherTypes = New AFTComboBox
 		Me.CHK_Other_Idelchik = New System.Windows.Forms.CheckBox
 		Me.CHK_Other_Miller = New System.Windows.Forms.CheckBox
 		Me.LBL_OtherTypeTitle = New System.Windows.Forms.Label

@@ -181,22 +181,22 @@ Partial Friend Class AddLossPipeForm
 
         ' Entries from the pipe-loss list are written as four fields, value:quantity:angle:AR,
         ' after all grid tokens.
-        If LST_PipeLosses.RENVEVIAList.Count > 0 Then 'at least 1 loss
+        If LST_PipeLosses.AFTList.Count > 0 Then 'at least 1 loss
             With LST_PipeLosses
 
-                For index = 0 To .RENVEVIAList.Count - 1
+                For index = 0 To .AFTList.Count - 1
                     If Not String.IsNullOrEmpty(LDS) Then
                         LDS &= " "
 
                     End If
-                    LDS = LDS & CommonStrings.ToSTR(LST_PipeLosses.RENVEVIAList(index).Value)
+                    LDS = LDS & CommonStrings.ToSTR(LST_PipeLosses.AFTList(index).Value)
 
                     LDS = LDS & ":" & CommonStrings.ToSTR(PIPEMod.GetQuantity(LST_PipeLosses, index))
 
                     ' Angle and AR are parsed back out of the entry's display name, so that name's
                     ' layout must stay in step with PIPEMod.
-                    LDS = LDS & ":" & CommonNumbers.CDecimalWrite(CommonStrings.ToSTR(PIPEMod.GetAngleInStr(LST_PipeLosses.RENVEVIAList(index).Name)))
-                    LDS = LDS & ":" & CommonNumbers.CDecimalWrite(CommonStrings.ToSTR(PIPEMod.GetARInStr(LST_PipeLosses.RENVEVIAList(index).Name)))
+                    LDS = LDS & ":" & CommonNumbers.CDecimalWrite(CommonStrings.ToSTR(PIPEMod.GetAngleInStr(LST_PipeLosses.AFTList(index).Name)))
+                    LDS = LDS & ":" & CommonNumbers.CDecimalWrite(CommonStrings.ToSTR(PIPEMod.GetARInStr(LST_PipeLosses.AFTList(index).Name)))
                 Next index
             End With
         End If
@@ -246,7 +246,7 @@ Partial Friend Class AddLossPipeForm
 
         If Not IsNothing(LST_Summary.DataSource) Then
             ' An empty name or a negative value both mean nothing is selected.
-            If (String.IsNullOrEmpty(LST_Summary.RENVEVIAListSelectedNameText) OrElse LST_Summary.RENVEVIAListSelectedValue < 0) Then ' no item selected
+            If (String.IsNullOrEmpty(LST_Summary.AFTListSelectedNameText) OrElse LST_Summary.AFTListSelectedValue < 0) Then ' no item selected
 
                 BTN_DeleteSummary.Enabled = False
             Else
@@ -303,13 +303,13 @@ Partial Friend Class AddLossPipeForm
 
         ' Both lists get three tab stops. The summary list's stops sit further right than those of
         ' LST_PipeLosses.
-        R = CommonControls.SetTabStopsInRENVEVIAListBox(LST_PipeLosses, StopIndex)
+        R = CommonControls.SetTabStopsInAFTListBox(LST_PipeLosses, StopIndex)
 
         StopIndex(0) = 300
         StopIndex(1) = 345
         StopIndex(2) = 385
 
-        R = CommonControls.SetTabStopsInRENVEVIAListBox(LST_Summary, StopIndex)
+        R = CommonControls.SetTabStopsInAFTListBox(LST_Summary, StopIndex)
 
     End Sub
 

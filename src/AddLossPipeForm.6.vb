@@ -349,9 +349,9 @@ NextRow7:
 
                             Select Case AddLossCatNum
                                 Case 1
-                                    LST_PipeLosses.RENVEVIAListAdd("Contraction to Smaller Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
+                                    LST_PipeLosses.AFTListAdd("Contraction to Smaller Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
                                 Case 2
-                                    LST_PipeLosses.RENVEVIAListAdd("Expansion to Pipe Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
+                                    LST_PipeLosses.AFTListAdd("Expansion to Pipe Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
                                 Case 3
                                     ' Contraction to pipe area and expansion to larger area show K
                                     ' divided by the square of the area ratio, so K 0.80 with AR=2
@@ -359,11 +359,11 @@ NextRow7:
                                     ' separated by tabs, and the area-change number goes with it.
                                     Temp = Temp / (ARFactor ^ 2)
                                     TempStr = Format(Temp, "###0.00")
-                                    LST_PipeLosses.RENVEVIAListAdd("Contraction to Pipe Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
+                                    LST_PipeLosses.AFTListAdd("Contraction to Pipe Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
                                 Case 4
                                     Temp = Temp / (ARFactor ^ 2)
                                     TempStr = Format(Temp, "###0.00")
-                                    LST_PipeLosses.RENVEVIAListAdd("Expansion to Larger Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
+                                    LST_PipeLosses.AFTListAdd("Expansion to Larger Area, " & InString_Renamed & ", AR=" & ToSTR(ARFactor) & vbTab & TempStr & vbTab & ToSTR(AddLossQuantity), AddLossCatNum)
                             End Select
                         Case 800
 

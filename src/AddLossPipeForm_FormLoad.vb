@@ -65,10 +65,10 @@ Partial Class AddLossPipeForm
                 If mvarCatCount(Index) > 0 Then
 
                     ' A blank separator tagged -1 goes before every header except the first.
-                    If .RENVEVIAList.Count > 0 Then .RENVEVIAListAdd("", -1)
+                    If .AFTList.Count > 0 Then .AFTListAdd("", -1)
                     ' Headers are tagged with the negated category value so they can be told apart
                     ' from item rows tagged with AddLossID.
-                    .RENVEVIAListAdd(ToUpperRENVEVIA(COMPDATA.AddLossMgr.GetAddLossCatText(Index, 0)), -Index)
+                    .AFTListAdd(ToUpperAFT(COMPDATA.AddLossMgr.GetAddLossCatText(Index, 0)), -Index)
 
                     Dim rowIdx As Integer
                     Dim AddLossID As Integer
@@ -118,7 +118,7 @@ Partial Class AddLossPipeForm
                                     End If
                                     ' The four leading spaces indent items under their header; the
                                     ' row tag is the item ID.
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
 
                                     ' Only check valves, bends and valves are tested for the Darby
                                     ' 3K source. Items in the other categories never make the
@@ -157,7 +157,7 @@ Partial Class AddLossPipeForm
                                         DataStr &= vbTab & CStr(DataIdx)
                                         DataStr &= vbTab & Format(GRD_AddLoss_Bends.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
 
                                     If COMPDATA.AddLossMgr.AddLossItem(AddLossID).Source = addlossSourceDarby3K Then
                                         HasDynamicLosses = True
@@ -193,7 +193,7 @@ Partial Class AddLossPipeForm
                                         DataStr &= vbTab & CStr(DataIdx)
                                         DataStr &= vbTab & Format(GRD_AddLoss_EntranceExits.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
                             End If
                         Next rowIdx
@@ -213,7 +213,7 @@ Partial Class AddLossPipeForm
                                     DataStr &= vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                     DataStr &= vbTab & GRD_AddLoss_Flanges.TextMatrix(rowIdx, 1)
                                     DataStr &= vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
                             End If
                         Next rowIdx
@@ -246,7 +246,7 @@ Partial Class AddLossPipeForm
                                         DataStr &= vbTab & CStr(DataIdx)
                                         DataStr &= vbTab & Format(GRD_AddLoss_Orifices.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
                             End If
                         Next rowIdx
@@ -283,7 +283,7 @@ Partial Class AddLossPipeForm
                                         DataStr &= vbTab & CStr(DataIdx)
                                         DataStr &= vbTab & Format(GRD_AddLoss_Others.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
                             End If
                         Next rowIdx
@@ -314,7 +314,7 @@ Partial Class AddLossPipeForm
                                         DataStr &= vbTab & CStr(DataIdx)
                                         DataStr &= vbTab & Format(GRD_AddLoss_Valves.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
-                                    .RENVEVIAListAdd("    " & DataStr, AddLossID)
+                                    .AFTListAdd("    " & DataStr, AddLossID)
 
                                     If COMPDATA.AddLossMgr.AddLossItem(AddLossID).Source = addlossSourceDarby3K Then
                                         HasDynamicLosses = True
@@ -331,8 +331,8 @@ Partial Class AddLossPipeForm
             ' The special pipe-loss section comes last. Its header text is requested with 1 as the
             ' second argument, where the other categories use 0.
             If mvarCatCount(addlossCatSpecial) > 0 Then
-                If .RENVEVIAList.Count > 0 Then .RENVEVIAListAdd("", -1)
-                .RENVEVIAListAdd(ToUpperRENVEVIA(COMPDATA.AddLossMgr.GetAddLossCatText(addlossCatSpecial, 1)), ACStartTag)
+                If .AFTList.Count > 0 Then .AFTListAdd("", -1)
+                .AFTListAdd(ToUpperAFT(COMPDATA.AddLossMgr.GetAddLossCatText(addlossCatSpecial, 1)), ACStartTag)
                 ' Index is reused here as a plain position in LST_PipeLosses.
                 For Index = 0 To LST_PipeLosses.Items.Count - 1
                     DataIdx = GetQuantity(LST_PipeLosses, Index)
@@ -341,7 +341,7 @@ Partial Class AddLossPipeForm
                     SourceStr = Me.Get_K(LST_PipeLosses, Index) * DataIdx
                     ' The row tag is ACStartTag + position + 1, so the first pipe loss is tagged
                     ' -9998, the second -9997, and so on.
-                    .RENVEVIAListAdd("    " & LST_PipeLosses.RENVEVIAList(Index).Name & vbTab & Format(SourceStr, "###0.00"), ACStartTag + Index + 1)
+                    .AFTListAdd("    " & LST_PipeLosses.AFTList(Index).Name & vbTab & Format(SourceStr, "###0.00"), ACStartTag + Index + 1)
                 Next Index
             End If
 

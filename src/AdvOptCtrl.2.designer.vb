@@ -6,7 +6,7 @@ Partial Class AdvOptCtrl
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents FRM_Discrete As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Penalty As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_DiscretesAroundPenalty As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_DiscretesAroundPenalty As CodeBase.AFTComboBox
     Public WithEvents LBL_DiscretesAroundPenalty As System.Windows.Forms.Label
     Public WithEvents TXT_PenaltyParameterMultiplier As System.Windows.Forms.TextBox
     Public WithEvents LBL_PenaltyParameterMultiplier As System.Windows.Forms.Label
@@ -38,7 +38,7 @@ Partial Class AdvOptCtrl
     Public WithEvents FRM_Gradient As System.Windows.Forms.GroupBox
     Public WithEvents TXT_AbsoluteFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_AbsoluteFiniteDifference As System.Windows.Forms.Label
-    Public WithEvents CMB_GradientMethod As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_GradientMethod As CodeBase.AFTComboBox
     Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_GradientMethod As System.Windows.Forms.Label
     Public WithEvents lbl_RelativeFiniteDifference As System.Windows.Forms.Label

@@ -69,7 +69,7 @@ Partial Class AncestralData
         '
         Me.BTN_Compare.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BTN_Compare.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Compare.Image = My.Resources.Resources.aft_16x16_Compare
+        Me.BTN_Compare.Image = My.Resources.Resources.renvevia_16x16_Compare
         Me.BTN_Compare.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Compare.Location = New System.Drawing.Point(785, 560)
         Me.BTN_Compare.Name = "BTN_Compare"
@@ -83,7 +83,7 @@ Partial Class AncestralData
         '
         Me.BTN_ReturnToSelect.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BTN_ReturnToSelect.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_ReturnToSelect.Image = My.Resources.Resources.aft_16x16_CompareEdit
+        Me.BTN_ReturnToSelect.Image = My.Resources.Resources.renvevia_16x16_CompareEdit
         Me.BTN_ReturnToSelect.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ReturnToSelect.Location = New System.Drawing.Point(790, 560)
         Me.BTN_ReturnToSelect.Name = "BTN_ReturnToSelect"

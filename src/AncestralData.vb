@@ -5,7 +5,7 @@ Imports DevExpress.XtraEditors
 ''' are read from the general preferences on load and written back only when the Close button is
 ''' used.
 ''' </summary>
-Public Class AncestralData
+Partial Public Class AncestralData
 
     ''' <summary>
     ''' While True, the Resize handler only enforces the minimum width and leaves the grid size
@@ -89,7 +89,7 @@ Public Class AncestralData
 
         'change the title of the form
         Text = "Scenario Comparison - Comparison Grid"
-        Icon = System.Drawing.Icon.FromHandle(My.Resources.aft_16x16_Compare.GetHicon())
+        Icon = System.Drawing.Icon.FromHandle(My.Resources.renvevia_16x16_Compare.GetHicon())
         ShowIcon = True
 
         'change the control box and button availability
@@ -165,7 +165,7 @@ Public Class AncestralData
 
         'change the title of the form
         Text = "Scenario Comparison - Selection"
-        Icon = System.Drawing.Icon.FromHandle(My.Resources.aft_16x16_CompareEdit.GetHicon())
+        Icon = System.Drawing.Icon.FromHandle(My.Resources.renvevia_16x16_CompareEdit.GetHicon())
         ShowIcon = True
 
         'change the control box and button availability
@@ -218,7 +218,7 @@ Public Class AncestralData
 
         'change the title of the form
         Text = "Scenario Comparison - Selection"
-        Icon = System.Drawing.Icon.FromHandle(My.Resources.aft_16x16_CompareEdit.GetHicon())
+        Icon = System.Drawing.Icon.FromHandle(My.Resources.renvevia_16x16_CompareEdit.GetHicon())
         ShowIcon = True
 
         'change the control box and button availability

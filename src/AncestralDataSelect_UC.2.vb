@@ -243,8 +243,8 @@ Partial Public Class AncestralDataSelect_UC
             JctSrtLst = New SortedList(Of String, Integer)
             LoadJctTypes(CMB_JunctionTypes, False)
             Dim JctTypesSorted As New SortedList(Of String, Integer)
-            For I As Integer = 0 To CMB_JunctionTypes.RENVEVIAList.Count - 1
-                JctTypesSorted.Add(CMB_JunctionTypes.RENVEVIAList(I).Name, CMB_JunctionTypes.RENVEVIAList(I).Value)
+            For I As Integer = 0 To CMB_JunctionTypes.AFTList.Count - 1
+                JctTypesSorted.Add(CMB_JunctionTypes.AFTList(I).Name, CMB_JunctionTypes.AFTList(I).Value)
             Next
             For Each JctType As KeyValuePair(Of String, Integer) In JctTypesSorted
                 AddCheckBoxGridHeaderSection(GRD_MDJcts, JctType.Key, 0, 0, True)
@@ -346,8 +346,8 @@ Partial Public Class AncestralDataSelect_UC
         'Junctions
         LoadJctTypes(CMB_JunctionTypes, False)
         Dim JctDict As New SortedList(Of String, Integer)
-        For I = 0 To CMB_JunctionTypes.RENVEVIAList.Count - 1
-            JctDict.Add(CMB_JunctionTypes.RENVEVIAList(I).Name, CMB_JunctionTypes.RENVEVIAList(I).Value)
+        For I = 0 To CMB_JunctionTypes.AFTList.Count - 1
+            JctDict.Add(CMB_JunctionTypes.AFTList(I).Name, CMB_JunctionTypes.AFTList(I).Value)
         Next
         For Each JctType As KeyValuePair(Of String, Integer) In JctDict
             Dim J As Integer

@@ -1,7 +1,7 @@
 Partial Class AncestralDataSelect_UC
     Inherits System.Windows.Forms.UserControl
 
-    Friend WithEvents GRD_General As AFTGrid
+    Friend WithEvents GRD_General As RENVEVIAGrid
     Public WithEvents BTN_SelectNone_General As System.Windows.Forms.Button
     Public WithEvents BTN_SelectAll_General As System.Windows.Forms.Button
     Public WithEvents BTN_SelectInvert_General As System.Windows.Forms.Button
@@ -28,8 +28,8 @@ Partial Class AncestralDataSelect_UC
     Public WithEvents OPT_ShowPipes_CollapseAll As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowPipes_ExpandAll As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowPipes_ExpandSelected As System.Windows.Forms.RadioButton
-    Friend WithEvents GRD_ShowJcts As AFTGrid
-    Friend WithEvents GRD_ShowPipes As AFTGrid
+    Friend WithEvents GRD_ShowJcts As RENVEVIAGrid
+    Friend WithEvents GRD_ShowPipes As RENVEVIAGrid
     Friend WithEvents IMGs_Tree As System.Windows.Forms.ImageList
     Public WithEvents CMB_JunctionTypes As AFTComboBox
     Public WithEvents LBL_NumSelectedGeneral As System.Windows.Forms.Label

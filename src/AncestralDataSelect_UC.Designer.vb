@@ -89,7 +89,7 @@ Partial Class AncestralDataSelect_UC
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Panel7 = New System.Windows.Forms.Panel()
-        Me.CMB_JunctionTypes = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_JunctionTypes = New CodeBase.AFTComboBox()
         Me.mSelectScenarios = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cSelectParent = New System.Windows.Forms.ToolStripMenuItem()
         Me.cSelectAncestors = New System.Windows.Forms.ToolStripMenuItem()
@@ -1029,7 +1029,7 @@ Partial Class AncestralDataSelect_UC
         Me.ACC_PipeJctProps.Appearance.Normal.Options.UseForeColor = True
         Me.ACC_PipeJctProps.ContentContainer = Me.AccordionContentContainer2
         Me.ACC_PipeJctProps.HeaderIndent = 10
-        Me.ACC_PipeJctProps.ImageOptions.Image = My.Resources.Resources.renvevia16_Notebook_Blue_Details
+        Me.ACC_PipeJctProps.ImageOptions.Image = My.Resources.Resources.aft16_Notebook_Blue_Details
         Me.ACC_PipeJctProps.Name = "ACC_PipeJctProps"
         Me.ACC_PipeJctProps.Style = DevExpress.XtraBars.Navigation.ElementStyle.Item
         Me.ACC_PipeJctProps.Text = "Select Pipe and Junction Properties"

@@ -42,7 +42,7 @@ Partial Class AncestralDataView_UC
         Me.Panel4 = New System.Windows.Forms.Panel()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.Panel2 = New System.Windows.Forms.Panel()
-        Me.GRD_AncestralData = New CodeBase.AFTGrid()
+        Me.GRD_AncestralData = New CodeBase.RENVEVIAGrid()
         Me.TT_Info = New System.Windows.Forms.ToolTip(Me.components)
         Me.MNU_ViewOptions = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ViewDetailsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -311,7 +311,7 @@ Partial Class AncestralDataView_UC
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents GRD_AncestralData As AFTGrid
+    Friend WithEvents GRD_AncestralData As RENVEVIAGrid
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel

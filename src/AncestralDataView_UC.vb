@@ -7,7 +7,7 @@ Imports DevExpress.XtraEditors
 ''' columns 0 (Item) and 1 (Parameter) are fixed, and each scenario has one column from ColFirstScen
 ''' on. RowData of every content row holds a GrdRowTypeEnum value that all later passes rely on.
 ''' </summary>
-Public Class AncestralDataView_UC
+Partial Public Class AncestralDataView_UC
 
     ''' <summary>
     ''' Scenario columns start at 2. Several loops use the literal 2, and iCol - 2 as the list
@@ -189,7 +189,7 @@ Public Class AncestralDataView_UC
             .MergeRow(0) = True
             .MergeCol(0) = True
             .MergeCol(1) = True
-            .InitAFTGrid(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
         End With
     End Sub
 

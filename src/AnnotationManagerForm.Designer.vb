@@ -91,7 +91,7 @@ Partial Class AnnotationManagerForm
         Me.BTN_Edit.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Edit.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Edit.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Edit.Image = Global.CodeBase.My.Resources.Resources.aft16_annotation_edit
+        Me.BTN_Edit.Image = Global.CodeBase.My.Resources.Resources.renvevia16_annotation_edit
         Me.BTN_Edit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Edit.Location = New System.Drawing.Point(660, 100)
         Me.BTN_Edit.Name = "BTN_Edit"

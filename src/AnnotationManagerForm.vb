@@ -11,7 +11,7 @@ Imports ArrowViewer.UnitManager
 ''' COMPDATA.AnnotationMgr, and row 0 is the header. Every handler relies on that match between rows
 ''' and annotation indexes.
 ''' </summary>
-Friend Class AnnotationManagerForm
+Partial Friend Class AnnotationManagerForm
 	Inherits System.Windows.Forms.Form
 
 	Dim SelectedDynArray As CDynArray

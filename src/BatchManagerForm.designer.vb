@@ -106,7 +106,7 @@ Partial Class BatchManagerForm
         Me.LBL_ValveNumber_6 = New System.Windows.Forms.Label()
         Me.chk_MultiScenario = New System.Windows.Forms.CheckBox()
         Me.cmb_MultiScenario = New CodeBase.AFTComboBox()
-        Me.FRM_ExcelExport = New AFTCheckedGroupBox()
+        Me.FRM_ExcelExport = New RENVEVIACheckedGroupBox()
         Me.CHK_ExportOnly = New System.Windows.Forms.CheckBox()
         Me.LBL_ExcelMemoryNote = New System.Windows.Forms.Label()
         Me.OPT_ExcelExportSeparateWorkbooks = New System.Windows.Forms.RadioButton()
@@ -798,8 +798,8 @@ Partial Class BatchManagerForm
         '
         'FRM_ExcelExport
         '
-        Me.FRM_ExcelExport.AFTLineColor = System.Drawing.Color.LightGray
-        Me.FRM_ExcelExport.AFTText = "Save Using Excel Export Manager"
+        Me.FRM_ExcelExport.RENVEVIALineColor = System.Drawing.Color.LightGray
+        Me.FRM_ExcelExport.RENVEVIAText = "Save Using Excel Export Manager"
         Me.FRM_ExcelExport.Controls.Add(Me.CHK_ExportOnly)
         Me.FRM_ExcelExport.Controls.Add(Me.LBL_ExcelMemoryNote)
         Me.FRM_ExcelExport.Controls.Add(Me.OPT_ExcelExportSeparateWorkbooks)
@@ -1148,7 +1148,7 @@ Partial Class BatchManagerForm
     Friend WithEvents LBL_ValveNumber_4 As System.Windows.Forms.Label
     Friend WithEvents LBL_ValveNumber_5 As System.Windows.Forms.Label
     Friend WithEvents LBL_ValveNumber_6 As System.Windows.Forms.Label
-	Friend WithEvents FRM_ExcelExport As AFTCheckedGroupBox
+	Friend WithEvents FRM_ExcelExport As RENVEVIACheckedGroupBox
     Public WithEvents LBL_ExcelMemoryNote As System.Windows.Forms.Label
     Public WithEvents OPT_ExcelExportSeparateWorkbooks As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ExcelExportSeparateSheets As System.Windows.Forms.RadioButton

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Friend Class BatchManagerForm
+Partial Friend Class BatchManagerForm
   Inherits System.Windows.Forms.Form
   Private NumberOfScenariosInFile() As Integer
   Private NumberOfModelFiles, NumberOfScenarios As Integer
@@ -417,7 +417,7 @@ Friend Class BatchManagerForm
     ' Excel export applies only to scenario runs. Mode 1 means separate sheets and mode 2 separate
     ' workbooks. Any other run type stores 0, and Load reads the same value back to restore the
     ' choice next time.
-    If BatchRunTypeSelected = BatchRunTypeEnum.SelectedScenarios AndAlso FRM_ExcelExport.AFTChecked Then
+    If BatchRunTypeSelected = BatchRunTypeEnum.SelectedScenarios AndAlso FRM_ExcelExport.RENVEVIAChecked Then
       ExcelExportMgr.ClearAllErrorsAndCompletedTasks()
       If OPT_ExcelExportSeparateSheets.Checked Then
         ExcelExportMgr.BatchExportMode = 1
@@ -458,7 +458,7 @@ Friend Class BatchManagerForm
         OrigScenPath = ScenarioMgr.CurrentPathName
       End If
       RunBatch()
-      If FRM_ExcelExport.AFTChecked Then
+      If FRM_ExcelExport.RENVEVIAChecked Then
         ExcelExportMgr.FinalizeBatchRun()
       End If
 
@@ -587,12 +587,12 @@ Friend Class BatchManagerForm
     ' Restores the Excel export choice from the mode stored by the last Start.
     Select Case ExcelExportMgr.BatchExportMode
       Case 0
-        FRM_ExcelExport.AFTCheckAndInitialize = False
+        FRM_ExcelExport.RENVEVIACheckAndInitialize = False
       Case 1
-        FRM_ExcelExport.AFTCheckAndInitialize = True
+        FRM_ExcelExport.RENVEVIACheckAndInitialize = True
         OPT_ExcelExportSeparateSheets.Checked = True
       Case 2
-        FRM_ExcelExport.AFTCheckAndInitialize = True
+        FRM_ExcelExport.RENVEVIACheckAndInitialize = True
         OPT_ExcelExportSeparateWorkbooks.Checked = True
     End Select
     Me.Width = 619
@@ -1037,7 +1037,7 @@ ErrorHandler:
   ''' always set.
   ''' </summary>
   Private Sub FRM_ExcelExport_CheckedChanged() Handles FRM_ExcelExport.CheckedChanged
-    If FRM_ExcelExport.AFTChecked Then
+    If FRM_ExcelExport.RENVEVIAChecked Then
       If OPT_ExcelExportSeparateSheets.Checked = False And OPT_ExcelExportSeparateWorkbooks.Checked = False Then
         OPT_ExcelExportSeparateSheets.Checked = True
       End If

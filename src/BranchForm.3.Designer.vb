@@ -10,7 +10,7 @@ Partial Class BranchForm
     Friend WithEvents BTN_ClearText As System.Windows.Forms.Button
     Friend WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Friend WithEvents TAB_Notes As WeltaRenPage
-    Friend WithEvents LST_Undefined As RENVEVIAListBox
+    Friend WithEvents LST_Undefined As AFTListBox
     Friend WithEvents LBL_Undefined As System.Windows.Forms.Label
     Friend WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Friend WithEvents TAB_Status As WeltaRenPage

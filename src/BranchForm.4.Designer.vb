@@ -8,21 +8,21 @@ Partial Class BranchForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_SameAs = New CodeBase.AFTComboBox()
         Me.BTN_Jump = New System.Windows.Forms.Button()
-        Me.CMB_Name = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Name = New CodeBase.AFTComboBox()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
-        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_CustomList = New CodeBase.AFTComboBox()
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
-        Me.CMB_ElevationUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New CodeBase.AFTComboBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
         Me.TAB_Specs = New CodeBase.WeltaRen()
         Me.TAB_LossCoefficients = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
-        Me.CMB_ElevDeltaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ElevDeltaUnits = New CodeBase.AFTComboBox()
         Me.BTN_MakePipesSame = New System.Windows.Forms.Button()
         Me.GRD_PipeData = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.TAB_Transient = New CodeBase.WeltaRenPage()
@@ -33,7 +33,7 @@ Partial Class BranchForm
         Me.TAB_TransientData = New CodeBase.WeltaRen()
         Me.TAB_TransientData_FirstTransient = New CodeBase.WeltaRenPage()
         Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditControlTransGrid_FirstTransient = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_EditControlTransGrid_FirstTransient = New CodeBase.AFTButtonSplit()
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -48,7 +48,7 @@ Partial Class BranchForm
         Me.GRD_TransientData_FirstTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.TAB_TransientData_SecondTransient = New CodeBase.WeltaRenPage()
         Me.FRM_TransientTab_SecondTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditControlTransGrid_SecondTransient = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_EditControlTransGrid_SecondTransient = New CodeBase.AFTButtonSplit()
         Me.GRD_TransientData_SecondTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.BTN_ShowGraph_SecondTransient = New System.Windows.Forms.Button()
         Me.CHK_RepeatTransient_SecondTransient = New System.Windows.Forms.CheckBox()
@@ -60,14 +60,14 @@ Partial Class BranchForm
         Me.TAB_Event = New CodeBase.WeltaRen()
         Me.TAB_Event_FirstEvent = New CodeBase.WeltaRenPage()
         Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel()
-        Me.CMB_EventOperator_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondObject_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondLocation_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventFirstObject_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventFirstLocation_FirstEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventOperator_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondObject_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondLocation_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventFirstObject_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventFirstLocation_FirstEvent = New CodeBase.AFTComboBox()
         Me.TXT_EventValue_FirstEvent = New System.Windows.Forms.TextBox()
-        Me.CMB_EventValueUnits_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventParameter_FirstEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventValueUnits_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventParameter_FirstEvent = New CodeBase.AFTComboBox()
         Me.LBL_Operator_FirstEvent = New System.Windows.Forms.Label()
         Me.LBL_EventSecondObject_FirstEvent = New System.Windows.Forms.Label()
         Me.LBL_EventFirstObject_FirstEvent = New System.Windows.Forms.Label()
@@ -75,14 +75,14 @@ Partial Class BranchForm
         Me.LBL_EventParameter_FirstEvent = New System.Windows.Forms.Label()
         Me.TAB_Event_SecondEvent = New CodeBase.WeltaRenPage()
         Me.FRM_EventTab_SecondEvent = New System.Windows.Forms.Panel()
-        Me.CMB_EventParameter_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventValueUnits_SecondEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventParameter_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventValueUnits_SecondEvent = New CodeBase.AFTComboBox()
         Me.TXT_EventValue_SecondEvent = New System.Windows.Forms.TextBox()
-        Me.CMB_EventFirstLocation_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventFirstObject_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondLocation_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondObject_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventOperator_SecondEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventFirstLocation_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventFirstObject_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondLocation_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondObject_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventOperator_SecondEvent = New CodeBase.AFTComboBox()
         Me.LBL_EventParameter_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventValue_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventFirstObject_SecondEvent = New System.Windows.Forms.Label()
@@ -96,7 +96,7 @@ Partial Class BranchForm
         Me.CHK_ImposedFlow = New System.Windows.Forms.CheckBox()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
-        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_IconSize = New CodeBase.AFTComboBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
@@ -108,8 +108,8 @@ Partial Class BranchForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label()
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialTemperatureUnits = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_InitialPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialTemperatureUnits = New CodeBase.AFTComboBox()
+        Me.CMB_InitialPressureUnits = New CodeBase.AFTComboBox()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
@@ -121,11 +121,11 @@ Partial Class BranchForm
         Me.FRM_Flow = New System.Windows.Forms.GroupBox()
         Me.OPT_Flow_Volumetric = New System.Windows.Forms.RadioButton()
         Me.OPT_Flow_Mass = New System.Windows.Forms.RadioButton()
-        Me.CMB_FlowUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_FlowUnits = New CodeBase.AFTComboBox()
         Me.TXT_Flow = New System.Windows.Forms.TextBox()
         Me.TXT_BoundaryTemperature = New System.Windows.Forms.TextBox()
-        Me.CMB_BoundaryTemperatureUnits = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Fluid = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BoundaryTemperatureUnits = New CodeBase.AFTComboBox()
+        Me.CMB_Fluid = New CodeBase.AFTComboBox()
         Me.OPT_Temperature_Enthalpy = New System.Windows.Forms.RadioButton()
         Me.OPT_Temperature_Temperature = New System.Windows.Forms.RadioButton()
         Me.LBL_Fluid = New System.Windows.Forms.Label()
@@ -138,10 +138,10 @@ Partial Class BranchForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox()
         Me.TAB_Sizing = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
-        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox()
+        Me.LST_CostsInfo = New CodeBase.AFTListBox()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
@@ -154,7 +154,7 @@ Partial Class BranchForm
         Me.BTN_ClearText = New System.Windows.Forms.Button()
         Me.TAB_Status = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New CodeBase.RENVEVIAListBox()
+        Me.LST_Undefined = New CodeBase.AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
@@ -228,7 +228,7 @@ Partial Class BranchForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(567, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -255,7 +255,7 @@ Partial Class BranchForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(567, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -271,7 +271,7 @@ Partial Class BranchForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(567, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -286,7 +286,7 @@ Partial Class BranchForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(567, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -580,7 +580,7 @@ Partial Class BranchForm
         'BTN_EditControlTransGrid_FirstTransient
         '
         Me.BTN_EditControlTransGrid_FirstTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditControlTransGrid_FirstTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditControlTransGrid_FirstTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditControlTransGrid_FirstTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditControlTransGrid_FirstTransient.Location = New System.Drawing.Point(5, 281)
         Me.BTN_EditControlTransGrid_FirstTransient.Name = "BTN_EditControlTransGrid_FirstTransient"
@@ -600,14 +600,14 @@ Partial Class BranchForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(295, 26)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(295, 26)
         Me.mClear.Text = "Clear All Data"
@@ -620,7 +620,7 @@ Partial Class BranchForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(295, 26)
         Me.mCopy.Text = "C&opy to Clipboard"
@@ -724,7 +724,7 @@ Partial Class BranchForm
         'BTN_EditControlTransGrid_SecondTransient
         '
         Me.BTN_EditControlTransGrid_SecondTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditControlTransGrid_SecondTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditControlTransGrid_SecondTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditControlTransGrid_SecondTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditControlTransGrid_SecondTransient.Location = New System.Drawing.Point(5, 281)
         Me.BTN_EditControlTransGrid_SecondTransient.Name = "BTN_EditControlTransGrid_SecondTransient"

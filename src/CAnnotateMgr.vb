@@ -92,7 +92,7 @@ Friend Class CAnnotateMgr
             End If
         End Set
     End Property
-    Friend ReadOnly Property GetAnnotationIndex(ByVal annot As AFTDiagramAnnotation) As Integer
+    Friend ReadOnly Property GetAnnotationIndex(ByVal annot As RENVEVIADiagramAnnotation) As Integer
         Get
             Dim idx As Integer
 
@@ -227,7 +227,7 @@ Friend Class CAnnotateMgr
         End If
 
     End Sub
-    Friend Sub DoAnnotationDoubleClick(ByRef OwnerForm As Integer, ByVal annot As AFTDiagramAnnotation)
+    Friend Sub DoAnnotationDoubleClick(ByRef OwnerForm As Integer, ByVal annot As RENVEVIADiagramAnnotation)
 
         If EXE_Mode Then
             On Error Resume Next
@@ -282,7 +282,7 @@ Friend Class CAnnotateMgr
 
 
     End Sub
-    Friend Function CreateNew(ByVal goAnnot As AFTDiagramAnnotation) As CAnnotation
+    Friend Function CreateNew(ByVal goAnnot As RENVEVIADiagramAnnotation) As CAnnotation
         ' This function creates a new annotation object and returns that object to the calling
         ' program so that it can set any properities of the object. Returns Nothing on error
 
@@ -386,7 +386,7 @@ Friend Class CAnnotateMgr
 
 
     End Function
-    Friend Function FindAnnotationNumber(ByVal annot As AFTDiagramAnnotation) As Integer
+    Friend Function FindAnnotationNumber(ByVal annot As RENVEVIADiagramAnnotation) As Integer
         ' this function returns the index of the Annotation that holds the
         ' diagram annotation passed in.  If it is not found then
         ' zero is returned
@@ -481,7 +481,7 @@ Friend Class CAnnotateMgr
             ' A missing "Annotation n" entry is skipped, so the later ones are renumbered without
             ' gaps.
             If Pos > 0 Then
-                tempNewAnnot = Me.CreateNew(New AFTDiagramAnnotation)
+                tempNewAnnot = Me.CreateNew(New RENVEVIADiagramAnnotation)
                 ' This is the annotation CreateNew just added, the same object as tempNewAnnot.
                 Call Me.mvarAnnotate(Me.mvarNumAnnotations).ParseData(Buf, OrigFileAppNum, OrigFileVer)
             End If

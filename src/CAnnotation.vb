@@ -101,11 +101,11 @@ Friend Class CAnnotation
                 Case 2 'Pipe
                     lThisIndex = WORKMOD.PipeIndexFromTag(Value)
                     If lThisIndex <= 0 Then GoTo NoAnchorObject
-                    PipeObj(lThisIndex).GoPipe.RENVEVIAAnchoredAnnotation = GoAnnotation
+                    PipeObj(lThisIndex).GoPipe.AFTAnchoredAnnotation = GoAnnotation
                 Case 1 'Junction
                     lThisIndex = WORKMOD.JctIndexFromTag(Value)
                     If lThisIndex <= 0 Then GoTo NoAnchorObject
-                    JctObj(lThisIndex).GoJunction.RENVEVIAAnchoredAnnotation = GoAnnotation
+                    JctObj(lThisIndex).GoJunction.AFTAnchoredAnnotation = GoAnnotation
             End Select
 NoAnchorObject:
         End Set
@@ -611,7 +611,7 @@ NoAnchorObject:
 		' Entries after the match move down one slot so the 1-based list has no gap before the
 		' count drops. Removing B from A, B, C leaves A, C.
 		For i = 1 To NumScenariosShown
-			If ToUpperRENVEVIA(mvarScenarioName(i)) = ToUpperRENVEVIA(FullPathName) Then
+			If ToUpperAFT(mvarScenarioName(i)) = ToUpperAFT(FullPathName) Then
 				foundIndex = i
 			ElseIf foundIndex > 0 Then 
 				mvarScenarioName(i - 1) = mvarScenarioName(i)

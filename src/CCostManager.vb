@@ -560,7 +560,7 @@ Friend Class CCostManager
             If MatIndex = 0 Then
                 ' A name that is not found is accepted only when it starts with "ALL" after
                 ' ToUpperRENVEVIA. A field shorter than three characters makes Substring throw.
-                If ToUpperRENVEVIA(TempString.Substring(0, 3)) <> "ALL" Then
+                If ToUpperAFT(TempString.Substring(0, 3)) <> "ALL" Then
                     AddPipeMatCost = -2 '-2=BadPipeRefersToParams
                     Return AddPipeMatCost
                 End If
@@ -571,7 +571,7 @@ Friend Class CCostManager
                 SizeIndex = MaterialsObj(MatIndex).GetSizeIndex(TempString)
                 If SizeIndex = 0 Then
                     'Could be ALL pipes of this material
-                    If ToUpperRENVEVIA(TempString.Substring(0, 3)) <> "ALL" Then
+                    If ToUpperAFT(TempString.Substring(0, 3)) <> "ALL" Then
                         AddPipeMatCost = -2 '-2=BadPipeRefersToParams
                         Return AddPipeMatCost
                     End If
@@ -581,7 +581,7 @@ Friend Class CCostManager
                 TempString = GetFieldFromReference(3, NewRefersToName, sepTypeEnum.SepTypeComma)
                 TypeIndex = MaterialsObj(MatIndex).PipeSize(SizeIndex).GetTypeIndex(TempString)
                 If TypeIndex = 0 Then
-                    If ToUpperRENVEVIA(TempString.Substring(0, 3)) <> "ALL" Then
+                    If ToUpperAFT(TempString.Substring(0, 3)) <> "ALL" Then
                         AddPipeMatCost = -2 '-2=BadPipeRefersToParams
                         Return AddPipeMatCost
                     End If
@@ -782,13 +782,13 @@ InsertGroup:
         If LocalObjType = objtypesEnum.objtypePipe Then
 
             RefersToIndex = 1
-            STDMatchString1 = ToUpperRENVEVIA(GetFieldFromReference(RefersToIndex, CostRefersToName, sepTypeEnum.SepTypeComma))
+            STDMatchString1 = ToUpperAFT(GetFieldFromReference(RefersToIndex, CostRefersToName, sepTypeEnum.SepTypeComma))
 
             RefersToIndex = 2
-            STDMatchString2 = ToUpperRENVEVIA(GetFieldFromReference(RefersToIndex, CostRefersToName, sepTypeEnum.SepTypeComma))
+            STDMatchString2 = ToUpperAFT(GetFieldFromReference(RefersToIndex, CostRefersToName, sepTypeEnum.SepTypeComma))
 
             RefersToIndex = 3
-            STDMatchString3 = ToUpperRENVEVIA(GetFieldFromReference(RefersToIndex, CostRefersToName, sepTypeEnum.SepTypeComma))
+            STDMatchString3 = ToUpperAFT(GetFieldFromReference(RefersToIndex, CostRefersToName, sepTypeEnum.SepTypeComma))
 
             'Compare for the normal approach to finding XS/XXS/STD pipes... named in a certain way.
             If STDMatchString3.IndexOf("STD") >= 0 Then
@@ -819,17 +819,17 @@ InsertGroup:
                     RefersToIndex = 1
                     TempName1 = GetFieldFromReference(RefersToIndex, mvarCostGroup(GroupIndex).RefersToName, sepTypeEnum.SepTypeComma)
 
-                    If ToUpperRENVEVIA(TempName1) = STDMatchString1 Then
+                    If ToUpperAFT(TempName1) = STDMatchString1 Then
 
                         RefersToIndex = 2
                         TempName2 = GetFieldFromReference(RefersToIndex, mvarCostGroup(GroupIndex).RefersToName, sepTypeEnum.SepTypeComma)
 
-                        If ToUpperRENVEVIA(TempName2) = STDMatchString2 Then
+                        If ToUpperAFT(TempName2) = STDMatchString2 Then
 
                             RefersToIndex = 3
                             TempName3 = GetFieldFromReference(RefersToIndex, mvarCostGroup(GroupIndex).RefersToName, sepTypeEnum.SepTypeComma)
 
-                            TempName = ToUpperRENVEVIA(TempName3)
+                            TempName = ToUpperAFT(TempName3)
 
                             ' The first two fields must be equal after ToUpperRENVEVIA, and the
                             ' third is left to MSTMatch.
@@ -2294,7 +2294,7 @@ InsertGroup:
     ''' <summary>
     ''' Lists "(None)" first, then the tables of the given type whose format matches or is None.
     ''' </summary>
-    Friend Sub FillScaleTables(ByRef Combo1 As RENVEVIAComboBox, ByRef TableType As scaletableEnum, ByRef TableFormat As tableUsageEnum)
+    Friend Sub FillScaleTables(ByRef Combo1 As AFTComboBox, ByRef TableType As scaletableEnum, ByRef TableFormat As tableUsageEnum)
         If EXE_Mode Then
             On Error Resume Next
         End If
@@ -2313,13 +2313,13 @@ InsertGroup:
             End If
             .BindStart()
             .BindEnd()
-            .RENVEVIAListAdd("(None)", -1)
+            .AFTListAdd("(None)", -1)
 
             'And ... Set up some costing items like option-type menu items ...
             For ScaleTableIndex = 1 To mvarNumberOfScaleTables
                 If mvarScaleTableType(ScaleTableIndex) = TableType Then
                     If ((mvarScaleTableFormat(ScaleTableIndex) = TableFormat) Or (mvarScaleTableFormat(ScaleTableIndex) = tableUsageEnum.tableUsageNone)) Then
-                        .RENVEVIAListAdd(mvarScaleTableName(ScaleTableIndex), -1)
+                        .AFTListAdd(mvarScaleTableName(ScaleTableIndex), -1)
                     End If
                 End If
             Next ScaleTableIndex

@@ -62,7 +62,7 @@ Friend Class CDesignAlertSet
     ''' DAIndex 0 lists every parameter; a positive DAIndex lists only that one. List item data is
     ''' the one-based parameter index.
     ''' </summary>
-    Friend Sub FillDAParamListBox(ByRef LocalListBox As RENVEVIAListBox, ByVal DAIndex As Integer)
+    Friend Sub FillDAParamListBox(ByRef LocalListBox As AFTListBox, ByVal DAIndex As Integer)
         Dim ListSize As Integer             'Current number of items in list
         Dim ParamIndex As Integer           'Iterator
         Dim ListText As String
@@ -82,7 +82,7 @@ Friend Class CDesignAlertSet
             LocalListBox.BindStart()
             For ParamIndex = ParamIndex To ListSize
                 ListText = Me.DesignAlertParam(ParamIndex).GetDisplayString
-                LocalListBox.RENVEVIAListAdd(ListText, ParamIndex)
+                LocalListBox.AFTListAdd(ListText, ParamIndex)
             Next ParamIndex
             LocalListBox.BindEnd()
             LocalListBox.ClearSelected()

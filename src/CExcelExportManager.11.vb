@@ -51,7 +51,7 @@ Partial Friend Class CExcelExportManager
     ''' is added to the list if it matches the clicked cell on export type, source object type,
     ''' object index, parameter ID and units.
     ''' </summary>
-    Friend Function ExportItemAlreadyExists(ByRef QuickGrid As AFTGrid, Optional ByRef LocatedExportItemID As List(Of Integer) = Nothing) As Object
+    Friend Function ExportItemAlreadyExists(ByRef QuickGrid As RENVEVIAGrid, Optional ByRef LocatedExportItemID As List(Of Integer) = Nothing) As Object
 
         Dim ObjectIndex As Integer
         Dim ExportType As ExportTypeEnum
@@ -113,7 +113,7 @@ Partial Friend Class CExcelExportManager
     ''' parameter text and units. ObjectType is ByRef and not reset here; the summary-table search
     ''' below only runs if it arrives as objtypeBoth.
     ''' </summary>
-    Friend Sub GetInfoFromGridClick(ByRef QuickGrid As AFTGrid, ByRef ExportType As ExportTypeEnum, ByRef ObjectType As CodeBase.COMPDATA.objtypesEnum, ByRef ObjectIndex As Integer, ByRef ParameterIDSelected As Integer, ByRef ParameterTextSelected As String, ByRef UnitsSelected As String)
+    Friend Sub GetInfoFromGridClick(ByRef QuickGrid As RENVEVIAGrid, ByRef ExportType As ExportTypeEnum, ByRef ObjectType As CodeBase.COMPDATA.objtypesEnum, ByRef ObjectIndex As Integer, ByRef ParameterIDSelected As Integer, ByRef ParameterTextSelected As String, ByRef UnitsSelected As String)
 
         'Export type is derived from ExportType enum
         'This data type already exists in this version, so we need to leave it alone, as it is already tied into the console
@@ -258,7 +258,7 @@ Partial Friend Class CExcelExportManager
     ''' and column clicks call this, so MouseDownCol is at least 1. Outputs not set on a path keep
     ''' the caller's values.
     ''' </summary>
-    Private Sub GetParameterIDAndTextAndUnitsText(ByRef QuickGrid As AFTGrid, ByRef ObjectType As CodeBase.COMPDATA.objtypesEnum, ByRef ParameterIDReturned As Integer, ByRef ParameterTextReturned As String, ByRef UnitsReturned As String)
+    Private Sub GetParameterIDAndTextAndUnitsText(ByRef QuickGrid As RENVEVIAGrid, ByRef ObjectType As CodeBase.COMPDATA.objtypesEnum, ByRef ParameterIDReturned As Integer, ByRef ParameterTextReturned As String, ByRef UnitsReturned As String)
 
         Dim ColDisplayOrderList() As OutputDisplayStruct
         Dim ColReferenceList() As COutputParam
@@ -435,7 +435,7 @@ Partial Friend Class CExcelExportManager
     ''' Applies the ForExistingItems policy once a duplicate is known. LocalExportItemID holds the
     ''' IDs found by ExportItemAlreadyExists.
     ''' </summary>
-    Friend Sub ForExistingItemsAsk(ByRef FormExcelExportManager As ExcelExportManagerForm, ByRef QuickGrid As AFTGrid, ByRef LocalExportItemID As List(Of Integer))
+    Friend Sub ForExistingItemsAsk(ByRef FormExcelExportManager As ExcelExportManagerForm, ByRef QuickGrid As RENVEVIAGrid, ByRef LocalExportItemID As List(Of Integer))
         'First, check and see if we are just going to put them in or ask.
         'User should NOT be prompted to add multiple similar items to the Excel Manager
         'If the item already exists, we should ask the user what to do.

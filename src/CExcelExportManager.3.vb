@@ -2,8 +2,8 @@ Option Explicit On
 Option Infer Off
 Imports System.Runtime.InteropServices
 Imports Microsoft.Office.Core
-Imports RENVEVIA.RegExp
-Imports RENVEVIA.Clipboard
+Imports AFT.RegExp
+Imports AFT.Clipboard
 Imports Microsoft.Office.Interop.Excel
 
 Partial Friend Class CExcelExportManager
@@ -82,7 +82,7 @@ Partial Friend Class CExcelExportManager
             If (IsBatchMode) AndAlso (Me.StopProcessing) Then
                 Exit Sub
             ElseIf (Not (IsBatchMode)) OrElse (IsBatchMode AndAlso (Me.ExportCancelled OrElse Me.ExceptionThrown)) Then
-                AddError(RENVEVIAAppName & " could not find a workbook to write to. Please try again.")
+                AddError(AFTAppName & " could not find a workbook to write to. Please try again.")
                 Exit Sub
             End If
         End If

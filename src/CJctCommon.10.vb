@@ -3,7 +3,7 @@ Imports System
 Imports System.Math
 Imports System.Drawing
 Imports Northwoods.Go
-Imports RENVEVIA.UnitConversion
+Imports AFT.UnitConversion
 #End Region
 
 Partial Friend Class CJctCommon

@@ -21,7 +21,7 @@ Partial Class CJctCommon
         Dim m As Integer
         Dim o As Integer
         Dim oItem As GoObject
-        Dim pip As RENVEVIADiagramPipe
+        Dim pip As AFTDiagramPipe
         Dim iRet As Integer
         Dim Pt As RectangleF
         If EXE_Mode Then On Error Resume Next
@@ -78,10 +78,10 @@ Partial Class CJctCommon
         ' At most 100 objects are picked, so pipes beyond that are not seen.
         oColl = FORMWorkspace.DiagramWS.PickObjectsInRectangle(True, True, CType(GoJunction.Image, GoObject).Bounds, GoPickInRectangleStyle.AnyContained, Nothing, 100)
         For Each oItem In oColl
-            If TypeOf oItem Is RENVEVIADiagramPipe Then
-                J = CType(oItem, RENVEVIADiagramPipe).RENVEVIAPipe.PipeIndex
+            If TypeOf oItem Is AFTDiagramPipe Then
+                J = CType(oItem, AFTDiagramPipe).AFTPipe.PipeIndex
                 If J = 0 Then
-                    J = WORKMOD.PipeIndexFromTag(CType(oItem, RENVEVIADiagramPipe).RENVEVIAPipe.Number)
+                    J = WORKMOD.PipeIndexFromTag(CType(oItem, AFTDiagramPipe).AFTPipe.Number)
                 End If
                 If J = 0 Then Continue For
                 Pt = CType(GoJunction.Image, GoObject).Bounds()
@@ -144,13 +144,13 @@ Ending:
                 Else
                     Me.GoJunction.Port.AddDestinationLink(pip)
                 End If
-                pip.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                pip.AFTSnaptoGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
             ElseIf iPn > 0 Then 'pipe goes SRC here
                 If Me.GoJunction.Port.ContainsLink(pip) Then
                 Else
                     Me.GoJunction.Port.AddSourceLink(pip)
                 End If
-                pip.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                pip.AFTSnaptoGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
             End If
         Next m
     End Function

@@ -125,13 +125,13 @@ Partial Friend Class CJctCommon
 
     Public ReadOnly Property AbsoluteLabelX() As Single
         Get
-            Return GoJunction.RENVEVIALabel.Left
+            Return GoJunction.AFTLabel.Left
         End Get
     End Property
 
     Public ReadOnly Property AbsoluteLabelY() As Single
         Get
-            Return GoJunction.RENVEVIALabel.Top
+            Return GoJunction.AFTLabel.Top
         End Get
     End Property
 

@@ -112,7 +112,7 @@ Partial Friend Class CJctCommon
     ''' object mark its own entries. TypeSpecificStart and TypeSpecificEnd are passed back to the
     ''' caller as GetMDParamDictionary set them.
     ''' </summary>
-    Public Sub FillMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef LocalJctType As Integer, ByRef TypeSpecificStart As Integer, ByRef TypeSpecificEnd As Integer)
+    Public Sub FillMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef LocalJctType As Integer, ByRef TypeSpecificStart As Integer, ByRef TypeSpecificEnd As Integer)
         '
         If EXE_Mode = True Then On Error Resume Next
         Dim sText As String
@@ -130,7 +130,7 @@ Partial Friend Class CJctCommon
                 ' Each item is added with its parameter ID alongside its text, so the key, not its
                 ' position, identifies the item.
                 sText = MDParamDictionary(iMDParam)
-                LocalList.RENVEVIAListAdd(sText, iMDParam)
+                LocalList.AFTListAdd(sText, iMDParam)
             Next iMDParam
 
             .BindEnd()

@@ -3,8 +3,8 @@ Partial Friend Class CJctCommon
     ''' Backing field for GoJunction. CenterX, CenterY and Locked read it directly, so it must be
     ''' set before any of them is used.
     ''' </summary>
-    Private mGoJunction As RENVEVIADiagramJunction
-    Public Property VRObject As RENVEVIADiagramJunction
+    Private mGoJunction As AFTDiagramJunction
+    Public Property VRObject As AFTDiagramJunction
 
 #Region "CJctCommon Declarations"
     Public JctType As Integer 'Type of junction.
@@ -268,7 +268,7 @@ Partial Friend Class CJctCommon
     Private mvarPropDefStatus() As Integer
 #End Region
     'Returns a reference to the GoJunction member of the current object.
-    Public ReadOnly Property GoJunction() As RENVEVIADiagramJunction
+    Public ReadOnly Property GoJunction() As AFTDiagramJunction
         Get
             GoJunction = mGoJunction
         End Get
@@ -284,7 +284,7 @@ Partial Friend Class CJctCommon
         End Get
         Set(ByVal Value As Boolean)
             mGoJunction.Image.Movable = Not Value
-            mGoJunction.RENVEVIALabel.Movable = Not Value
+            mGoJunction.AFTLabel.Movable = Not Value
         End Set
     End Property
     'Relative X of junction label.
@@ -292,7 +292,7 @@ Partial Friend Class CJctCommon
         Get
             ' Offset of the label from the image's left edge. For example, label Left 130 with
             ' image Left 100 gives 30.
-            LabelX = GoJunction.RENVEVIALabel.Left - GoJunction.Image.Left
+            LabelX = GoJunction.AFTLabel.Left - GoJunction.Image.Left
         End Get
         Set(ByVal Value As Single)
             Dim oldX As Single
@@ -301,7 +301,7 @@ Partial Friend Class CJctCommon
             ' first and written back afterwards. Without the restore, the icon could move along
             ' with its label.
             oldX = CenterX : oldY = CenterY
-            GoJunction.RENVEVIALabel.Left = GoJunction.Image.Left + Value
+            GoJunction.AFTLabel.Left = GoJunction.Image.Left + Value
             ' When a view is attached, the saved center is not written back and the view is left
             ' to handle the move. The restore below runs only for junctions that have no view.
             If GoJunction.View IsNot Nothing Then Return 'only array is ever redrawn
@@ -315,7 +315,7 @@ Partial Friend Class CJctCommon
         Get
             ' Offset of the label from the image's top edge. For example, label Top 80 with image
             ' Top 50 gives 30.
-            LabelY = GoJunction.RENVEVIALabel.Top - GoJunction.Image.Top
+            LabelY = GoJunction.AFTLabel.Top - GoJunction.Image.Top
         End Get
         Set(ByVal Value As Single)
             Dim oldX As Single
@@ -323,7 +323,7 @@ Partial Friend Class CJctCommon
             ' Same save-and-restore as LabelX. Moving the label's Top may move the junction
             ' center, which is put back when there is no view.
             oldX = CenterX : oldY = CenterY
-            GoJunction.RENVEVIALabel.Top = GoJunction.Image.Top + Value
+            GoJunction.AFTLabel.Top = GoJunction.Image.Top + Value
             If GoJunction.View IsNot Nothing Then Return 'only array is ever redrawn
             CenterX = oldX : CenterY = oldY
         End Set
@@ -417,10 +417,10 @@ Partial Friend Class CJctCommon
 
     Public Property LabelText() As String
         Get
-            Return GoJunction.RENVEVIALabel.Text
+            Return GoJunction.AFTLabel.Text
         End Get
         Set(ByVal Value As String)
-            GoJunction.RENVEVIALabel.Text = Value
+            GoJunction.AFTLabel.Text = Value
         End Set
     End Property
     Public Property TransientJctNetFlow() As Double

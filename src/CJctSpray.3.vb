@@ -388,14 +388,14 @@ Partial Friend Class CJctSpray
     ''' Checks or clears each list item by its position in the list, taking the item's Value as the
     ''' parameter code to look up.
     ''' </summary>
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
 
         Dim idx As Integer
 
         With LocalList
 
-            For idx = 0 To .RENVEVIAList.Count - 1
-                .SetItemChecked(idx, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(idx).Value))
+            For idx = 0 To .AFTList.Count - 1
+                .SetItemChecked(idx, JctTypeMDParamIsSelected(LocalList.AFTList(idx).Value))
             Next idx
 
         End With

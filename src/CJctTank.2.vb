@@ -8,15 +8,6 @@ Partial Friend Class CJctTank
 
     'Transient Event Variables (these are used to store the event data from the GIS)
 
-    Public WriteOnly Property PipeDepthElev(ByVal Index As Integer) As Single
-        Set(ByVal Value As Single)
-            If EXE_Mode Then On Error Resume Next
-            ' Indexes outside 1..NumJctTypePipes are ignored silently.
-            If Index >= 1 And Index <= NumJctTypePipes Then
-                mvarPipeDepthElev(Index) = Value
-            End If
-        End Set
-    End Property
 
     Public Property K_Out(ByVal Index As Integer) As Single
         Get

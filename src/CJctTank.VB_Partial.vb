@@ -430,11 +430,11 @@ Partial Friend Class CJctTank
     ''' Every item is set, so items whose Value is not selected are unchecked rather than left as
     ''' they were.
     ''' </summary>
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
         Dim i As Integer
         With LocalList
-            For i = 0 To .RENVEVIAList.Count - 1
-                .SetItemChecked(i, JctTypeMDParamIsSelected(.RENVEVIAList.Item(i).Value))
+            For i = 0 To .AFTList.Count - 1
+                .SetItemChecked(i, JctTypeMDParamIsSelected(.AFTList.Item(i).Value))
             Next i
         End With
     End Sub

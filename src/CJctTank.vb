@@ -861,7 +861,7 @@ Partial Friend Class CJctTank
         End Set
     End Property
 
-    Public ReadOnly Property PipeDepthElev(ByVal Index As Integer) As Single
+    Public Property PipeDepthElev(ByVal Index As Integer) As Single
         Get
             If EXE_Mode Then
                 On Error Resume Next
@@ -871,6 +871,13 @@ Partial Friend Class CJctTank
                 PipeDepthElev = Me.mvarPipeDepthElev(Index)
             End If
         End Get
+        Set(ByVal Value As Single)
+            If EXE_Mode Then On Error Resume Next
+            ' Indexes outside 1..NumJctTypePipes are ignored silently.
+            If Index >= 1 And Index <= NumJctTypePipes Then
+                mvarPipeDepthElev(Index) = Value
+            End If
+        End Set
 
     End Property
 

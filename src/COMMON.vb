@@ -104,18 +104,49 @@ Declare Function WriteProfileString _
   , ByVal lpszString As String) _
   As Integer
 
-Declare Function WritePrivateProfileString _
-  Lib "kernel32" _
-  Alias "WritePrivateProfileStringA" _
+' kernel32's WritePrivateProfileStringA, done here over the named file: sets Key=value in [Section]
+' (adding the section or key where missing), a Nothing value removes the key and a Nothing key the
+' section. Returns 0 when the file cannot be written, else 1.
+Function WritePrivateProfileString _
   (ByVal lpApplicationName As String _
   , ByVal lpKeyName As String _
   , ByVal lpString As String _
   , ByVal lpFileName As String) _
   As Integer
+    Try
+        Dim Lines As New List(Of String)
+        If File.Exists(lpFileName) Then Lines.AddRange(File.ReadAllLines(lpFileName, IniEncoding))
+        Dim First As Integer, Last As Integer
+        If Not FindIniSection(Lines, lpApplicationName, First, Last) Then
+            If lpKeyName Is Nothing OrElse lpString Is Nothing Then Return 1
+            Lines.Add("[" & lpApplicationName & "]")
+            First = Lines.Count : Last = Lines.Count
+        End If
+        If lpKeyName Is Nothing Then
+            Lines.RemoveRange(First - 1, Last - First + 1)
+        Else
+            Dim KeyLine As Integer = FindIniKey(Lines, First, Last, lpKeyName, Nothing)
+            If KeyLine >= 0 AndAlso lpString Is Nothing Then
+                Lines.RemoveAt(KeyLine)
+            ElseIf KeyLine >= 0 Then
+                Lines(KeyLine) = Lines(KeyLine).Substring(0, Lines(KeyLine).IndexOf("="c)).Trim & "=" & lpString
+            ElseIf lpString IsNot Nothing Then
+                While Last > First AndAlso Lines(Last - 1).Trim = "" : Last -= 1 : End While
+                Lines.Insert(Last, lpKeyName & "=" & lpString)
+            End If
+        End If
+        File.WriteAllLines(lpFileName, Lines, IniEncoding)
+        Return 1
+    Catch ex As Exception
+        Return 0
+    End Try
+End Function
 
-Declare Function GetPrivateProfileString _
-  Lib "kernel32" _
-  Alias "GetPrivateProfileStringA" _
+' kernel32's GetPrivateProfileStringA, done here over the named file: copies the value of Key in
+' [Section] (sections and keys matched without regard to case, value trimmed and unquoted), or
+' lpDefault when the file, section or key is missing, into lpReturnedString, cut to nSize - 1
+' characters, and returns the number of characters copied.
+Function GetPrivateProfileString _
   (ByVal lpAppName As String _
   , ByVal lpKeyName As String _
   , ByVal lpDefault As String _
@@ -123,6 +154,60 @@ Declare Function GetPrivateProfileString _
   , ByVal nSize As Integer _
   , ByVal lpFileName As String) _
   As Integer
+    Dim Value As String = If(lpDefault, "").TrimEnd(" "c)
+    Try
+        If File.Exists(lpFileName) Then
+            Dim Lines As New List(Of String)(File.ReadAllLines(lpFileName, IniEncoding))
+            Dim First As Integer, Last As Integer, Found As String = Nothing
+            If FindIniSection(Lines, lpAppName, First, Last) AndAlso FindIniKey(Lines, First, Last, lpKeyName, Found) >= 0 Then
+                Value = Found
+            End If
+        End If
+    Catch ex As Exception
+    End Try
+    If Value.Length > nSize - 1 Then Value = Value.Substring(0, Math.Max(nSize - 1, 0))
+    lpReturnedString.Length = 0
+    lpReturnedString.Append(Value)
+    Return Value.Length
+End Function
+
+' INI files are ANSI text; Latin-1 keeps every byte as it is.
+Private ReadOnly IniEncoding As Text.Encoding = Text.Encoding.GetEncoding(28591)
+
+' Finds "[Section]": First is the line after the header, Last the index of the next header (or the
+' line count).
+Private Function FindIniSection(ByVal Lines As List(Of String), ByVal Section As String, ByRef First As Integer, ByRef Last As Integer) As Boolean
+    For i As Integer = 0 To Lines.Count - 1
+        Dim Line As String = Lines(i).Trim
+        If Line.StartsWith("[") AndAlso Line.IndexOf("]"c) > 0 AndAlso
+           String.Equals(Line.Substring(1, Line.IndexOf("]"c) - 1).Trim, If(Section, "").Trim, StringComparison.OrdinalIgnoreCase) Then
+            First = i + 1
+            Last = First
+            While Last < Lines.Count AndAlso Not Lines(Last).TrimStart.StartsWith("[")
+                Last += 1
+            End While
+            Return True
+        End If
+    Next
+    Return False
+End Function
+
+' Finds "Key=value" between lines First and Last - 1 and returns its line index (-1 if absent), with
+' the value trimmed and stripped of enclosing quotes.
+Private Function FindIniKey(ByVal Lines As List(Of String), ByVal First As Integer, ByVal Last As Integer, ByVal Key As String, ByRef Value As String) As Integer
+    For i As Integer = First To Last - 1
+        Dim Eq As Integer = Lines(i).IndexOf("="c)
+        If Eq >= 0 AndAlso Not Lines(i).TrimStart.StartsWith(";") AndAlso
+           String.Equals(Lines(i).Substring(0, Eq).Trim, If(Key, "").Trim, StringComparison.OrdinalIgnoreCase) Then
+            Value = Lines(i).Substring(Eq + 1).Trim
+            If Value.Length >= 2 AndAlso (Value(0) = """"c OrElse Value(0) = "'"c) AndAlso Value(Value.Length - 1) = Value(0) Then
+                Value = Value.Substring(1, Value.Length - 2)
+            End If
+            Return i
+        End If
+    Next
+    Return -1
+End Function
 #End Region
 
 #Region "Registry API's"

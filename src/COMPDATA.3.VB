@@ -25,8 +25,8 @@ Partial Module COMPDATA
 
         EnableJalbeliaFeatures = False
         UseOldJalbeliaProps = False
-        EnableBrownGarnerelFeatures = False
-        ShowBrownGarnerelMenu = False
+        EnableMisaVoFeatures = False
+        ShowMisaVoMenu = False
 
         UseOldVRDMethods = False
         ShowSolutionsGraph = False

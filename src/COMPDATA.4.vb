@@ -190,7 +190,7 @@ Partial Friend Module COMPDATA
             Else
 
                 ' "N" or "NO" skips the row. Any other non-blank value includes it.
-                If ToUpperRENVEVIA(CellText) = "N" Or ToUpperRENVEVIA(CellText) = "NO" Then
+                If ToUpperAFT(CellText) = "N" Or ToUpperAFT(CellText) = "NO" Then
                     LineIsValid = False
                 Else
 
@@ -785,30 +785,30 @@ Partial Friend Module COMPDATA
             .LBL_Header.Text = ""
             If .HelpTopic = Nothing Then .HelpTopic = 600
             If ErrCount > 0 Then
-                If .LST_Info.Items.Count > 0 Then .LST_Info.RENVEVIAListAdd(" ")
+                If .LST_Info.Items.Count > 0 Then .LST_Info.AFTListAdd(" ")
                 If ErrCount = 1 Then
-                    .LST_Info.RENVEVIAListAdd("The following error occurred processing the changes.")
+                    .LST_Info.AFTListAdd("The following error occurred processing the changes.")
                 Else
-                    .LST_Info.RENVEVIAListAdd("The following " & ToSTR(ErrCount) & " ERROR(S) occurred processing the changes.")
+                    .LST_Info.AFTListAdd("The following " & ToSTR(ErrCount) & " ERROR(S) occurred processing the changes.")
                 End If
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd(" ")
                 For I = 1 To ErrCount
-                    .LST_Info.RENVEVIAListAdd(ErrStrings(I))
+                    .LST_Info.AFTListAdd(ErrStrings(I))
                 Next
             End If
             If .LST_Info.Items.Count > 0 Then
-                .LST_Info.RENVEVIAListAdd(" ")
-                .LST_Info.RENVEVIAListAdd(New String("="c, 50))
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd(" ")
+                .LST_Info.AFTListAdd(New String("="c, 50))
+                .LST_Info.AFTListAdd(" ")
             End If
             ' With no changes the heading still reads in the singular and is followed by the NONE
             ' line.
-            If ChangeCount <= 1 Then .LST_Info.RENVEVIAListAdd("The following change was made.")
-            If ChangeCount > 1 Then .LST_Info.RENVEVIAListAdd("The following " & ToSTR(ChangeCount) & " changes were made.")
-            .LST_Info.RENVEVIAListAdd(" ")
-            If ChangeCount = 0 Then .LST_Info.RENVEVIAListAdd("***** NONE *****")
+            If ChangeCount <= 1 Then .LST_Info.AFTListAdd("The following change was made.")
+            If ChangeCount > 1 Then .LST_Info.AFTListAdd("The following " & ToSTR(ChangeCount) & " changes were made.")
+            .LST_Info.AFTListAdd(" ")
+            If ChangeCount = 0 Then .LST_Info.AFTListAdd("***** NONE *****")
             For I = 1 To ChangeCount
-                .LST_Info.RENVEVIAListAdd(ChangeStrings(I))
+                .LST_Info.AFTListAdd(ChangeStrings(I))
             Next
             .ShowData(0, 0, True)
             Cursor.Current = Cursors.Default

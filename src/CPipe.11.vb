@@ -8,7 +8,7 @@ Partial Friend Class CPipe
     ''' Builds one tab-separated row for this pipe, with columns in the order of mvarMDParameters. A
     ''' GridRow of 0 appends the row to LocalGrid, and any other value overwrites that row.
     ''' </summary>
-    Friend Sub FillMDGrid(ByRef GridRow As Integer, ByRef LocalGrid As AFTGrid, Optional ByRef ScenarioName As String = "")
+    Friend Sub FillMDGrid(ByRef GridRow As Integer, ByRef LocalGrid As RENVEVIAGrid, Optional ByRef ScenarioName As String = "")
         Dim rowString, StrBuff As String
         Dim LenUnits As String
         Dim GroupName As String

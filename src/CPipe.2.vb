@@ -1109,7 +1109,7 @@ ExitProperty:
         End Get
     End Property
 
-    Friend ReadOnly Property OutputTemperatureStag(ByVal Location As Integer) As Double
+    Friend Property OutputTemperatureStag(ByVal Location As Integer) As Double
         Get
             If EXE_Mode Then On Error Resume Next
             ' Returns the same inlet and outlet fields as OutputPipeTemperature.
@@ -1121,5 +1121,18 @@ ExitProperty:
 ExitProperty:
             Exit Property
         End Get
+        Set(ByVal Value As Double)
+            'DO NOT USE - SET PROPERTY TO CONSTRAIN IN HTGP
+
+            If EXE_Mode Then On Error Resume Next
+
+            ' Location 1 is the inlet. Every other value writes the outlet.
+            If Location = 1 Then
+                mvarPipeTempInlet = Value
+            Else
+                mvarPipeTempOutlet = Value
+            End If
+
+        End Set
     End Property
 End Class

@@ -75,8 +75,8 @@ Partial Friend Class CPipe
 
         ' A new link object replaces the old one; every later reference to mGoPipe, including the
         ' port reattachment below, must use this new link.
-        mGoPipe = New RENVEVIADiagramPipe("")
-        mGoPipe.RENVEVIAPipe = Me
+        mGoPipe = New AFTDiagramPipe("")
+        mGoPipe.AFTPipe = Me
 
         For JctNumber = 0 To NewPoints.Length - 1
             mGoPipe.RealLink.AddPoint(NewPoints(JctNumber))

@@ -12,49 +12,6 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Friend Class CPipe
 
-    Private mvarNumber As Integer ' Pipe number only - NOT being used to reference into pipe collection - sometimes out of date.
-    Private mvarRoughnessDB As String
-    Private mvarRoughnessType As Integer
-    Private mvarRoughness As Single
-    '   Pipe is converted to an equivalent diameter. The # of equivalent plumbing fittings is counted for different sized pipe.
-    '   The equivalent diameters are  added together and used to replace any plumbing fittings that have been
-    '   removed from the fluid flow path
-    '       .PipeEquivLengthTableQuantities(0)-.PipeEquivLengthTableQuantities(7) stores the number of plumbing fittings and
-    '       short(7) series valves;
-    '       .PipeEquivLengthTableQuantities(8) stores the adjustment to the roughness
-    Friend PipeEquivLengthTableQuantities() As Single
-    Private mvarDesignFactor As Single
-    Friend NumDesignAlerts As Integer
-    ''' <summary>
-    ''' Parallel arrays of set IDs and versions, 1-based with element 0 unused.
-    ''' </summary>
-    Private mvarDesignAlertSetID() As Integer
-    Private mvarDesignAlertVersion() As Integer
-
-    Private mvarOptimizeFlag As Integer
-    Private mvarHTResistance() As CHTResistance '   Collection of all soil/insulation layers.
-    Private mvarScalingFactor As Single '   Scaling factor for heat transfer resistance
-    ''' <summary>
-    ''' The DesignFactor and ScalingFactor getters read this field and ScalingFactorSolver as unset
-    ''' at zero or below. For the AFT roughness options, DesignFactorSolver also carries the
-    ''' roughness value.
-    ''' </summary>
-    Friend DesignFactorSolver As Single '   Design Factor for solver engine
-    Friend epsSolver As Single '   Absolute roughness used in the solver engine
-    Friend ScalingFactorSolver As Single '   Scaling factor used in the solver engine
-    ''' <summary>
-    ''' These hold user values while a GSC solver value stands in their place; ResetFlag restores
-    ''' them.
-    ''' </summary>
-    Private mvarStoredDesignFactor As Single
-    Private mvarStoredRoughness As Single
-    Private mvarStoredScalingFactor As Single
-    Private mvarStoredInsulationThickness As Single
-    Private mvarNumCostTypeAmounts As Integer
-    Private mvarNumAddLossCostTypeAmounts As Integer
-    Private mvareps As Single
-    Private mvarSolverRoughness As Single   'Uses specific units
-    Private mvarSolverRoughnessUnits As String
 
     ''' <summary>
     ''' Every member has an explicit number and the numbering has gaps, so a new member needs an

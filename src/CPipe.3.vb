@@ -4,22 +4,6 @@ Option Explicit On
 Imports Northwoods.Go
 
 Partial Friend Class CPipe
-    Friend WriteOnly Property OutputTemperatureStag(ByVal Location As Integer) As Double
-        Set(ByVal Value As Double)
-            'DO NOT USE - SET PROPERTY TO CONSTRAIN IN HTGP
-
-            If EXE_Mode Then On Error Resume Next
-
-            ' Location 1 is the inlet. Every other value writes the outlet.
-            If Location = 1 Then
-                mvarPipeTempInlet = Value
-            Else
-                mvarPipeTempOutlet = Value
-            End If
-
-        End Set
-
-    End Property
     Friend Property OutputPressureStag(ByVal Location As Integer) As Double
         Get
             'DO NOT USE - SET PROPERTY TO CONSTRAIN IN HTGP

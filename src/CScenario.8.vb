@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports EpanetNG
-Imports RENVEVIA.Calc
+Imports AFT.Calc
 
 Partial Friend Class CScenario
 
@@ -150,7 +150,7 @@ Partial Friend Class CScenario
             ' Assigning into mvarVRData while its Keys are being enumerated throws on .NET
             ' Framework.
             For Each Key In mvarVRData.Keys
-                If ToUpperRENVEVIA(Key) = "VRTITLELOCATION" Then
+                If ToUpperAFT(Key) = "VRTITLELOCATION" Then
                     ReadXYValues(mvarVRData(Key), XPosition, YPosition, ErrLocation)
                     ' Only positions with both coordinates above zero are converted; others are
                     ' written back unchanged.
@@ -160,7 +160,7 @@ Partial Friend Class CScenario
                     End If
                     NewScDict.Add(Key, XPosition.ToString & "," & YPosition.ToString)
                 End If
-                If ToUpperRENVEVIA(Key) = "VRLEGENDLOCATION" Then
+                If ToUpperAFT(Key) = "VRLEGENDLOCATION" Then
                     ReadXYValues(mvarVRData(Key), XPosition, YPosition, ErrLocation)
                     If XPosition > 0 And YPosition > 0 Then
                         XPosition = ConvertTwipsToPixelsX(XPosition)

@@ -53,7 +53,7 @@ Partial Module CUSTOM
                     ReDim Preserve EngDBIsPipeMatType(NumEngDBs)
                     EngDBFilename(NumEngDBs) = TempStr
                     EngDBDescription(NumEngDBs) = GetDBName(TempStr, False)
-                    EngDBSourceType(NumEngDBs) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                    EngDBSourceType(NumEngDBs) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                     EngDBIsPipeMatType(NumEngDBs) = True
 
                 End If
@@ -353,14 +353,14 @@ ERR_MESG:
         'Uppercase strings are used to avoid "Case" sensitivity issues.  I.E. could not find custom jct
         'that was stored in the arrow material database as type "Temperature" input as "TEMPERATURE"
         If EXE_Mode Then On Error Resume Next
-        CompName = ToUpperRENVEVIA(CompName)
+        CompName = ToUpperAFT(CompName)
 
         ' Under Option Compare Text this test ignores case, so "None" in any case returns 0
         ' without searching.
         If CompName <> "None" Then
             ' Returns the first match by position (1-based); 0 means nothing matched.
             For CompIndex As Integer = 1 To NumCustomJcts
-                If ToUpperRENVEVIA(CustomJctObj(CompIndex).CustomName) = CompName Then
+                If ToUpperAFT(CustomJctObj(CompIndex).CustomName) = CompName Then
                     GetCustomCompIndex = CompIndex
                     Exit Function
                 End If
@@ -377,12 +377,12 @@ ERR_MESG:
 
         If EXE_Mode Then On Error Resume Next
 
-        FluidName = ToUpperRENVEVIA(FluidName)
+        FluidName = ToUpperAFT(FluidName)
 
         ' Returns the first match by position (1-based); 0 means nothing matched, including when
         ' NumCustomFluids is 0.
         For FluidIndex As Integer = 1 To NumCustomFluids
-            If ToUpperRENVEVIA(CustomFluidObj(FluidIndex).FluidName) = FluidName Then
+            If ToUpperAFT(CustomFluidObj(FluidIndex).FluidName) = FluidName Then
                 GetCustomFluidIndex = FluidIndex
                 Exit Function
             End If

@@ -223,7 +223,7 @@ Partial Friend Class CalcCvVsTime
                  OpenPctProfileEnum.OpenPctProfilePreDefinedQuick
                     OPT_Type_PreDefined.Checked = True
                     OPT_TypePreDefined_CheckedChanged(Nothing, Nothing)
-                    cmb_PreDefinedValues.RENVEVIAListSetSelectedItem(OpenPctProf, True)
+                    cmb_PreDefinedValues.AFTListSetSelectedItem(OpenPctProf, True)
                 ' This is the default when no profile type is passed. PreDefined is hidden and
                 ' setup ends here.
                 Case -1

@@ -105,7 +105,7 @@ Partial Friend Class CalcCvVsTime
         SetCvVsOpenPercentGridHeaders()
 
         ' Dictionary.Item throws if the selected value has no profile entry.
-        Dim LocalUserValuesCVVsTime As OpenPctProfilesValues = PreDefinedCVVsTimeValuesList.Item(cmb_PreDefinedValues.RENVEVIAListSelectedValue())
+        Dim LocalUserValuesCVVsTime As OpenPctProfilesValues = PreDefinedCVVsTimeValuesList.Item(cmb_PreDefinedValues.AFTListSelectedValue())
 
         ' Grid row 0 holds the headers, so profile entry i goes to row i + 1, with percent open in
         ' column 1 and Cv in column 2.

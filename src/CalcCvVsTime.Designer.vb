@@ -38,7 +38,7 @@ Partial Class CalcCvVsTime
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem()
         Me.FRM_OpenPercentType = New System.Windows.Forms.GroupBox()
-        Me.cmb_PreDefinedValues = New CodeBase.RENVEVIAComboBox()
+        Me.cmb_PreDefinedValues = New CodeBase.AFTComboBox()
         Me.OPT_Type_PreDefined = New System.Windows.Forms.RadioButton()
         Me.BTN_EqualPercentageInfo = New System.Windows.Forms.Button()
         Me.BTN_RangeabilityInfo = New System.Windows.Forms.Button()
@@ -55,8 +55,8 @@ Partial Class CalcCvVsTime
         Me.LBL_TransferredInfo = New System.Windows.Forms.Label()
         Me.LBL_CvTimeCalcInfo = New System.Windows.Forms.Label()
         Me.FRM_CvTimeControls = New System.Windows.Forms.Panel()
-        Me.BTN_EditCVTimeGrid = New CodeBase.RENVEVIAButtonSplit()
-        Me.BTN_EditPctOpenGrid = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_EditCVTimeGrid = New CodeBase.AFTButtonSplit()
+        Me.BTN_EditPctOpenGrid = New CodeBase.AFTButtonSplit()
         CType(Me.GRD_CvVsOpenPercent, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GRD_CvVsTime, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FRM_TransientType.SuspendLayout()
@@ -69,7 +69,7 @@ Partial Class CalcCvVsTime
         '
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(631, 466)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -82,7 +82,7 @@ Partial Class CalcCvVsTime
         'BTN_Transfer
         '
         Me.BTN_Transfer.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_Transfer.Image = My.Resources.Resources.renvevia16_Database_Backup
+        Me.BTN_Transfer.Image = My.Resources.Resources.aft16_Database_Backup
         Me.BTN_Transfer.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Transfer.Location = New System.Drawing.Point(506, 466)
         Me.BTN_Transfer.Name = "BTN_Transfer"
@@ -545,7 +545,7 @@ Partial Class CalcCvVsTime
         'BTN_EditCVTimeGrid
         '
         Me.BTN_EditCVTimeGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditCVTimeGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditCVTimeGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditCVTimeGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditCVTimeGrid.Location = New System.Drawing.Point(474, 430)
         Me.BTN_EditCVTimeGrid.Name = "BTN_EditCVTimeGrid"
@@ -559,7 +559,7 @@ Partial Class CalcCvVsTime
         'BTN_EditPctOpenGrid
         '
         Me.BTN_EditPctOpenGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditPctOpenGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditPctOpenGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditPctOpenGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditPctOpenGrid.Location = New System.Drawing.Point(29, 430)
         Me.BTN_EditPctOpenGrid.Name = "BTN_EditPctOpenGrid"

@@ -17,8 +17,8 @@ Partial Class CalcCvVsTime
     Public WithEvents GRD_CvVsTime As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_EqualPercentageInfo As System.Windows.Forms.Button
     Public WithEvents BTN_RangeabilityInfo As System.Windows.Forms.Button
-    Public WithEvents BTN_EditCVTimeGrid As RENVEVIAButtonSplit
-    Public WithEvents BTN_EditPctOpenGrid As RENVEVIAButtonSplit
+    Public WithEvents BTN_EditCVTimeGrid As AFTButtonSplit
+    Public WithEvents BTN_EditPctOpenGrid As AFTButtonSplit
 
 	'Percent_Open profile options
 	

@@ -2,7 +2,7 @@
 ''' Small status window, modal for Kbase read, build and validate and modeless for startup and
 ''' general messages, with Cancel shown only when requested.
 ''' </summary>
-Friend Class CancelForm
+Partial Friend Class CancelForm
 
     Private Enum formusageEnum As Integer
         formusageStandardModeless
@@ -137,7 +137,7 @@ Friend Class CancelForm
     Friend Sub ShowFileConversion(ByRef LocalFileName As String)
 
         Me.Text = "File Conversion"
-        LBL_Info.Text = "Converting '" & LocalFileName & "' to " & RENVEVIAAppNameVer & " format. Please wait."
+        LBL_Info.Text = "Converting '" & LocalFileName & "' to " & AFTAppNameVer & " format. Please wait."
         CancelButtonShown = True
         ArangeForm()
 
@@ -178,9 +178,9 @@ Friend Class CancelForm
                 LBL_Info.Text = "Looking for application and module licenses. This may take a minute or two. Please wait."
         End Select
         If AtStartup = True Then
-            Me.Text = RENVEVIAAppNameVer & " Startup"
+            Me.Text = AFTAppNameVer & " Startup"
         Else
-            Me.Text = RENVEVIAAppNameVer & " Protection Check"
+            Me.Text = AFTAppNameVer & " Protection Check"
         End If
         BTN_Cancel.Visible = False
         CommonControls.SetFormHeight(Me, LBL_Info, 10)

@@ -9,7 +9,7 @@ Partial Friend Class CheckValveForm
         Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(Me.components)
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
-        Me.CMB_ElevationUnits = New RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New AFTComboBox()
         Me.TXT_ElevationOut = New System.Windows.Forms.TextBox()
         Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox()
         Me.LBL_ElevationIn = New System.Windows.Forms.Label()
@@ -19,21 +19,21 @@ Partial Friend Class CheckValveForm
         Me.LBL_ConnectedPipe_Upstream = New System.Windows.Forms.Label()
         Me.LBL_DownstreamPipe = New System.Windows.Forms.Label()
         Me.LBL_UpstreamPipe = New System.Windows.Forms.Label()
-        Me.CMB_SameAs = New RENVEVIAComboBox()
+        Me.CMB_SameAs = New AFTComboBox()
         Me.BTN_Jump = New System.Windows.Forms.Button()
-        Me.CMB_Name = New RENVEVIAComboBox()
+        Me.CMB_Name = New AFTComboBox()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
-        Me.CMB_CustomList = New RENVEVIAComboBox()
+        Me.CMB_CustomList = New AFTComboBox()
         Me.TAB_Specs = New WeltaRen()
         Me.TAB_ValveModel = New WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.TAB_Curve = New WeltaRen()
         Me.TAB_LossMultipliers = New WeltaRenPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.BTN_EditLossGrid = New RENVEVIAButtonSplit()
+        Me.BTN_EditLossGrid = New AFTButtonSplit()
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -49,7 +49,7 @@ Partial Friend Class CheckValveForm
         Me.LBL_OptionalColor = New System.Windows.Forms.Label()
         Me.BTN_GetNominalID = New System.Windows.Forms.Button()
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button()
-        Me.CMB_MultiplierDiameterUnits = New RENVEVIAComboBox()
+        Me.CMB_MultiplierDiameterUnits = New AFTComboBox()
         Me.TXT_Check = New System.Windows.Forms.TextBox()
         Me.TAB_Curve_Graph = New WeltaRenPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -71,22 +71,22 @@ Partial Friend Class CheckValveForm
         Me.CMB_ValveOrientationAngle = New System.Windows.Forms.ComboBox()
         Me.PIC_ValveOrientationAngle = New System.Windows.Forms.PictureBox()
         Me.LBL_ValveOrientationAngle = New System.Windows.Forms.Label()
-        Me.CMB_ValveClosedTorqueUnits = New RENVEVIAComboBox()
+        Me.CMB_ValveClosedTorqueUnits = New AFTComboBox()
         Me.PIC_CheckValveDiagram = New System.Windows.Forms.PictureBox()
         Me.TXT_FullyClosedAngle = New System.Windows.Forms.TextBox()
-        Me.CMB_SpringConstantUnits = New RENVEVIAComboBox()
+        Me.CMB_SpringConstantUnits = New AFTComboBox()
         Me.LBL_FullyClosedAngle = New System.Windows.Forms.Label()
         Me.LBL_SpringConstant = New System.Windows.Forms.Label()
         Me.TXT_FullyOpenAngle = New System.Windows.Forms.TextBox()
         Me.TXT_SpringConstant = New System.Windows.Forms.TextBox()
         Me.TXT_ValveClosedTorque = New System.Windows.Forms.TextBox()
         Me.LBL_ValveClosedTorque = New System.Windows.Forms.Label()
-        Me.CMB_DiskInertiaUnits = New RENVEVIAComboBox()
-        Me.CMB_DiskAreaUnits = New RENVEVIAComboBox()
+        Me.CMB_DiskInertiaUnits = New AFTComboBox()
+        Me.CMB_DiskAreaUnits = New AFTComboBox()
         Me.LBL_DiskInertia = New System.Windows.Forms.Label()
-        Me.CMB_LengthToCGUnits = New RENVEVIAComboBox()
+        Me.CMB_LengthToCGUnits = New AFTComboBox()
         Me.TXT_DiskInertia = New System.Windows.Forms.TextBox()
-        Me.CMB_DiskWeightUnits = New RENVEVIAComboBox()
+        Me.CMB_DiskWeightUnits = New AFTComboBox()
         Me.TXT_DiskArea = New System.Windows.Forms.TextBox()
         Me.LBL_DiskArea = New System.Windows.Forms.Label()
         Me.TXT_DiskWeight = New System.Windows.Forms.TextBox()
@@ -94,7 +94,7 @@ Partial Friend Class CheckValveForm
         Me.LBL_DiskWeight = New System.Windows.Forms.Label()
         Me.LBL_LengthToCG = New System.Windows.Forms.Label()
         Me.LBL_FullyOpenAngle = New System.Windows.Forms.Label()
-        Me.CMB_DynPerformance = New RENVEVIAComboBox()
+        Me.CMB_DynPerformance = New AFTComboBox()
         Me.LBL_DynamicPerf = New System.Windows.Forms.Label()
         Me.FRM_ValveCvData = New System.Windows.Forms.GroupBox()
         Me.BTN_ShowCVThetaGraph = New System.Windows.Forms.Button()
@@ -103,12 +103,12 @@ Partial Friend Class CheckValveForm
         Me.GRD_CvVsTheta = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.FRM_CloseVelocity = New System.Windows.Forms.GroupBox()
         Me.TXT_CloseVelocity = New System.Windows.Forms.TextBox()
-        Me.CMB_CloseVelocityUnits = New RENVEVIAComboBox()
+        Me.CMB_CloseVelocityUnits = New AFTComboBox()
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox()
         Me.TXT_FD = New System.Windows.Forms.TextBox()
         Me.TXT_FL = New System.Windows.Forms.TextBox()
         Me.TXT_xt = New System.Windows.Forms.TextBox()
-        Me.CMB_IDUnits = New RENVEVIAComboBox()
+        Me.CMB_IDUnits = New AFTComboBox()
         Me.TXT_ID = New System.Windows.Forms.TextBox()
         Me.BTN_IDInfo = New System.Windows.Forms.Button()
         Me.BTN_FDInfo = New System.Windows.Forms.Button()
@@ -131,11 +131,11 @@ Partial Friend Class CheckValveForm
         Me.LBL_FLOptional = New System.Windows.Forms.Label()
         Me.LBL_Loss = New System.Windows.Forms.Label()
         Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox()
-        Me.CMB_BaseAreaType = New RENVEVIAComboBox()
+        Me.CMB_BaseAreaType = New AFTComboBox()
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox()
-        Me.CMB_UserBaseAreaUnits = New RENVEVIAComboBox()
+        Me.CMB_UserBaseAreaUnits = New AFTComboBox()
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox()
-        Me.CMB_RestrictedAreaUnits = New RENVEVIAComboBox()
+        Me.CMB_RestrictedAreaUnits = New AFTComboBox()
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox()
         Me.FRM_InertiaModel = New System.Windows.Forms.GroupBox()
         Me.OPT_Inertia_SwingCheck = New System.Windows.Forms.RadioButton()
@@ -143,15 +143,15 @@ Partial Friend Class CheckValveForm
         Me.OPT_Inertia_Traditional = New System.Windows.Forms.RadioButton()
         Me.LBL_WithInertia = New System.Windows.Forms.Label()
         Me.LBL_WithoutInertia = New System.Windows.Forms.Label()
-        Me.PNL_WithoutInertia = New RENVEVIAPanel()
-        Me.PNL_WithInertia = New RENVEVIAPanel()
+        Me.PNL_WithoutInertia = New AFTPanel()
+        Me.PNL_WithInertia = New AFTPanel()
         Me.OPT_Inertia_Decelerate = New System.Windows.Forms.RadioButton()
         Me.LBL_ThorleyReference = New System.Windows.Forms.Label()
         Me.PIC_DynamicPerf = New System.Windows.Forms.PictureBox()
         Me.FRM_DeltaPressure = New System.Windows.Forms.GroupBox()
         Me.OPT_DeltaPressureType_Head = New System.Windows.Forms.RadioButton()
         Me.OPT_DeltaPressureType_Pressure = New System.Windows.Forms.RadioButton()
-        Me.CMB_DeltaPressureUnits = New RENVEVIAComboBox()
+        Me.CMB_DeltaPressureUnits = New AFTComboBox()
         Me.TXT_DeltaPressure = New System.Windows.Forms.TextBox()
         Me.LBL_DeltaPressure = New System.Windows.Forms.Label()
         Me.TAB_Transient = New WeltaRenPage()
@@ -162,12 +162,12 @@ Partial Friend Class CheckValveForm
         Me.TAB_TransientData = New WeltaRen()
         Me.TAB_OpeningTransient = New WeltaRenPage()
         Me.FRM_TransientTab_OpeningTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditTransGrid_OpeningTransient = New RENVEVIAButtonSplit()
+        Me.BTN_EditTransGrid_OpeningTransient = New AFTButtonSplit()
         Me.BTN_ShowGraph_OpeningTransient = New System.Windows.Forms.Button()
         Me.GRD_TransientData_OpeningTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.TAB_ClosingTransient = New WeltaRenPage()
         Me.FRM_TransientTab_ClosingTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditTransGrid_ClosingTransient = New RENVEVIAButtonSplit()
+        Me.BTN_EditTransGrid_ClosingTransient = New AFTButtonSplit()
         Me.BTN_ShowGraph_ClosingTransient = New System.Windows.Forms.Button()
         Me.GRD_TransientData_ClosingTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.FRM_ApplyTransient = New System.Windows.Forms.GroupBox()
@@ -187,8 +187,8 @@ Partial Friend Class CheckValveForm
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialPressureUnits = New RENVEVIAComboBox()
-        Me.CMB_InitialTemperatureUnits = New RENVEVIAComboBox()
+        Me.CMB_InitialPressureUnits = New AFTComboBox()
+        Me.CMB_InitialTemperatureUnits = New AFTComboBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
         Me.LBL_InitialTemperature = New System.Windows.Forms.Label()
         Me.LBL_InitialPressure = New System.Windows.Forms.Label()
@@ -197,7 +197,7 @@ Partial Friend Class CheckValveForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
-        Me.CMB_IconSize = New RENVEVIAComboBox()
+        Me.CMB_IconSize = New AFTComboBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
@@ -208,16 +208,16 @@ Partial Friend Class CheckValveForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New AFTCheckedListBox()
         Me.TAB_Sizing = New WeltaRenPage()
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
-        Me.LST_Constraints = New RENVEVIACheckedListBox()
+        Me.LST_Constraints = New AFTCheckedListBox()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton()
         Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
-        Me.LST_CostsInfo = New RENVEVIAListBox()
+        Me.LST_CostsInfo = New AFTListBox()
         Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button()
         Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button()
         Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button()
@@ -231,7 +231,7 @@ Partial Friend Class CheckValveForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox()
         Me.TAB_Status = New WeltaRenPage()
         Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New RENVEVIAListBox()
+        Me.LST_Undefined = New AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
@@ -485,7 +485,7 @@ Partial Friend Class CheckValveForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(697, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -512,7 +512,7 @@ Partial Friend Class CheckValveForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(697, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -528,7 +528,7 @@ Partial Friend Class CheckValveForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(697, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -543,7 +543,7 @@ Partial Friend Class CheckValveForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(697, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -707,7 +707,7 @@ Partial Friend Class CheckValveForm
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(259, 8)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -727,14 +727,14 @@ Partial Friend Class CheckValveForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(295, 26)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(295, 26)
         Me.mClear.Text = "Clear All Data"
@@ -747,7 +747,7 @@ Partial Friend Class CheckValveForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(295, 26)
         Me.mCopy.Text = "C&opy to Clipboard"

@@ -66,7 +66,7 @@ Partial Module Chempak
 
         CpExFmxDefine()
 
-        AFTDimArrays()
+        RENVEVIADimArrays()
 
         FmxMixArrayDef()
 

@@ -1,52 +1,5 @@
 Partial Module Chempak
 
-    Private IR As Short
-    Private TLO, THI As Single
-    Private MW As Single
-    Private TC, PC, OM, ZC As Single
-    Private DTREF As Single
-    Private R, PMIN, PMAX As Single
-    Private TCVMU, PCVMU, ZCVMU As Single
-    Private TCVK, PCVK, VCVK As Single
-
-    Private JPL, ILIQ, JSAT, JINT, JLV, JLH, JLS, JVV, JVH, JVS, JVCP, JLPC, JLMU, JVMU, JLTHRM, JLK, JVK, JCP0 As Short
-    Private JPH, JDBM, JPROPERR, JSATOPT, JMIXUNIT, JMIXERR, JMIXMAX As Short
-    Private IRMIX, IRFMX, IRFMXMAX As Short
-    Private TR, PR, T, P, TSat, PSat, V, Cv0, H0, S0, H0ZERO, S0ZERO, DS As Single
-    Private DH As Double
-    Private DHZERO, DSZERO As Single
-    Private TZERO, PZERO, VMU, VK, GG1, GG2, GG3, GG4, G1, G2, G3, G4 As Single
-    Private IG1, IG2, IG3, IG4, IGG1, IGG2, IGG3, IGG4 As Short
-    Private NLP, NHP, MHP, PHP, QHP As Single
-    Private Ta, DTab, Dum, Dum1, Dum2, Dum3, Dum4, Del, Del2, Del3 As Single
-    Private U0, D12, D13, D14, D23, D24, D34, D1, D2, D3, D4 As Single
-    Private N01, N02, N03, N04, N1, N2, N3, N4, X, N, M, LPVR, L, L1, L2, L3, L4, F, FD, AA, BB, CC, DD As Single
-    Private TrK, PrK, EhV, EhVc, EhCv0 As Single
-    Private Vred, Vplus, Tplus, EhTh, EhPh, EhF, EhH, EhHh As Single
-    Private T0, Rh0, VK2, VK3, Eta0, EtaStar, VkStar As Single
-    Private P1, P2, P3, P4 As Single
-    Private TR1, TR2, TR3, TR4 As Single
-    Private VL1, VL2, VL3, VL4 As Single
-    Private TRMU, PRMU As Single
-    Private K0, FP0, FQ0, FP, FQ As Single
-    Private AHP, BHP, CHP, DHP, EHP, FHP, YHP, Z1, Z2 As Single
-    Private ZV1, ZV2, ZV3, ZV4 As Single
-    Private ITR As Short
-
-    Private FMXPER(,,) As Single
-    Private JFMXIND(,) As Single
-    Private FMXCON(,), FMXCRIT(,), FMXLK(,), FMXLCP(,), FMXLMU(,), FMXPVP(,), FMXCP0(,) As Single
-    Private FMXH0(,), FMXS0(,), FMXLRH(,), FMXSG(,), FMXVMU(,), FMXVK(,) As Single
-    Private FMXNAME() As String
-    Private IRS() As Short
-    Private PER(,) As Single
-    Private PERMIX() As Single
-    Private VKS(), VMUS() As Single
-    Private MaxMixComponents As Single
-    Private PVPS(), EHTHS(), EHPHS(), EHA(), EHB(), EHC() As Single
-    Private ALP(), AHPS(), BHPS(), CHPS(), DHPS(), FHPS() As Single
-    Private TRSAT() As Single
-    Private VLSATS(,), ZVSATS(,) As Single
 
     Private Sub TLiqGrid()
 

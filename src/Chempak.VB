@@ -873,8 +873,8 @@ L13:
         'The temperature is the absolute temperature in Rankine.
         'The pressure is the pressure above the vacuum.
 
-        If ((T1 <= 0) Or (Double.IsNaN(T1))) And SpecialProperties = RENVEVIAConstants.SpecialProperties.Nothing Then T1 = 1
-        If ((P1 <= 0 Or Double.IsNaN(P1))) And SpecialProperties = RENVEVIAConstants.SpecialProperties.Nothing Then P1 = 0.001
+        If ((T1 <= 0) Or (Double.IsNaN(T1))) And SpecialProperties = AFTConstants.SpecialProperties.Nothing Then T1 = 1
+        If ((P1 <= 0 Or Double.IsNaN(P1))) And SpecialProperties = AFTConstants.SpecialProperties.Nothing Then P1 = 0.001
         T = CSng((T1) / 1.8)
         P = CSng((P1 / 14.50377E-05))
         JSAT = 1

@@ -49,7 +49,7 @@ Friend Class TempGroup : Inherits Northwoods.Go.GoTextNode
         RaiseEvent LocationChanged(Me.Location)
     End Sub
     Friend Event LocationChanged(loc As PointF)
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As Northwoods.Go.GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As Northwoods.Go.GoView)
         ' Keeps the label at 8 points on screen at any zoom; at DocScale 0.5 the FontSize becomes
         ' 16.
         If Me.Document IsNot Nothing AndAlso Me.Label.FontSize <> 8 / view.DocScale Then Me.Label.FontSize = 8 / view.DocScale

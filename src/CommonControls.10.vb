@@ -177,15 +177,15 @@ Partial Module CommonControls
         Try
             ' For an AFTGrid, alignment is kept in each cell's data structure rather than in the
             ' grid's own alignment property.
-            If TypeOf SourceGrid Is AFTGrid Then
-                With CType(SourceGrid, AFTGrid)
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
+                With CType(SourceGrid, RENVEVIAGrid)
 
                     'set fixed header cells to align to Center
                     If FixedHeaderAlignment >= 0 Then
                         For i As Integer = 0 To SkipTopNumRows - 1
                             ' The cell data is read, one field is changed, and the whole value is
                             ' written back, so the other fields keep their earlier values.
-                            Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, i, col), AFTGrid.AFTCellDataStruct)
+                            Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, i, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                             cellDataStruct.Alignment = FixedHeaderAlignment
                             .Cell(CellPropertySettings.flexcpData, i, col) = cellDataStruct
                         Next
@@ -193,7 +193,7 @@ Partial Module CommonControls
 
                     'set the data cells in the grid
                     For i As Integer = SkipTopNumRows To .Rows - 1
-                        Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, i, col), AFTGrid.AFTCellDataStruct)
+                        Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, i, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                         cellDataStruct.Alignment = cellalignment
                         .Cell(CellPropertySettings.flexcpData, i, col) = cellDataStruct
                     Next
@@ -217,7 +217,7 @@ Partial Module CommonControls
             With SourceGrid
                 ' Same read, change and write-back pattern as the other setters. A failure leaves
                 ' the cell unchanged and nothing is reported.
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.CellDataString = cellDataString
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -235,7 +235,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 GetGridCellDataString = cellDataStruct.CellDataString
             End With
         Catch ex As Exception
@@ -247,7 +247,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.CellDataInteger = cellDataInteger
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -260,7 +260,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 GetGridCellDataInteger = cellDataStruct.CellDataInteger
             End With
         Catch ex As Exception
@@ -272,7 +272,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.CellDataSingle = cellDataSingle
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -285,7 +285,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 GetGridCellDataSingle = cellDataStruct.CellDataSingle
             End With
         Catch ex As Exception
@@ -297,7 +297,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.RadioButtonState = RadioButtonState
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -310,7 +310,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 GetGridRadioButtonState = cellDataStruct.RadioButtonState
             End With
         Catch ex As Exception
@@ -322,7 +322,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.FontBold = cellBold
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -347,7 +347,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.FontItalic = cellItalic
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -370,7 +370,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.FontUnderline = cellUnderline
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With
@@ -392,7 +392,7 @@ Partial Module CommonControls
 
         Try
             With SourceGrid
-                Dim cellDataStruct As AFTGrid.AFTCellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), AFTGrid.AFTCellDataStruct)
+                Dim cellDataStruct As RENVEVIAGrid.RENVEVIACellDataStruct = CType(.Cell(CellPropertySettings.flexcpData, row, col), RENVEVIAGrid.RENVEVIACellDataStruct)
                 cellDataStruct.FontStrikeout = cellStrikeout
                 .Cell(CellPropertySettings.flexcpData, row, col) = cellDataStruct
             End With

@@ -268,7 +268,7 @@ Partial Module CommonControls
 
     End Function
 
-    Friend Sub CheckboxGrid_SelectAll(GRD As AFTGrid, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_SelectAll(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
         ' Hiding the grid during the loop avoids a repaint for each cell change.
         GRD.Visible = False
 
@@ -292,7 +292,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Sub CheckboxGrid_SelectNone(GRD As AFTGrid, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_SelectNone(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
         GRD.Visible = False
 
         For I As Integer = 0 To GRD.Rows - 1
@@ -307,7 +307,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Sub CheckboxGrid_SelectInvert(GRD As AFTGrid, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_SelectInvert(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
         GRD.Visible = False
 
         Dim LastHeaderRow As Integer = -1
@@ -335,7 +335,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Sub CheckboxGrid_CollapseAll(GRD As AFTGrid, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_CollapseAll(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
         GRD.Visible = False
 
         For I As Integer = 0 To GRD.Rows - 1
@@ -349,7 +349,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Sub CheckboxGrid_ExpandAll(GRD As AFTGrid, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_ExpandAll(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
         GRD.Visible = True
 
         For I As Integer = 0 To GRD.Rows - 1
@@ -362,7 +362,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Sub CheckboxGrid_ExpandSelected(GRD As AFTGrid, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_ExpandSelected(GRD As RENVEVIAGrid, Optional RowHeaderValue As Integer = 0)
         GRD.Visible = False
         'Expand everything first, then hide the unchecked rows
         CheckboxGrid_ExpandAll(GRD)
@@ -379,7 +379,7 @@ Partial Module CommonControls
         GRD.Visible = True
     End Sub
 
-    Friend Function CheckboxGrid_GetGridHeaderRowFromChildRow(GRD As AFTGrid, iChildRow As Integer, Optional RowHeaderValue As Integer = 0) As Object
+    Friend Function CheckboxGrid_GetGridHeaderRowFromChildRow(GRD As RENVEVIAGrid, iChildRow As Integer, Optional RowHeaderValue As Integer = 0) As Object
         GRD.Visible = False
 
         ' The search starts one row above, so passing a header row returns the previous header. A
@@ -393,7 +393,7 @@ Partial Module CommonControls
         Return I
     End Function
 
-    Friend Sub CheckboxGrid_SetHeaderCheckState(GRD As AFTGrid, iHeaderRow As Integer, Optional RowHeaderValue As Integer = 0)
+    Friend Sub CheckboxGrid_SetHeaderCheckState(GRD As RENVEVIAGrid, iHeaderRow As Integer, Optional RowHeaderValue As Integer = 0)
         GRD.Visible = False
 
         Dim AllChecked As Boolean = True

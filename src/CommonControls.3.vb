@@ -244,7 +244,7 @@ Partial Module CommonControls
     ''' Depth-first, so each child is listed before its own children. Indent = NumLeadingSpaces *
     ''' depth, so with 2 spaces children get 2 and grandchildren get 4.
     ''' </summary>
-    Private Sub FillBranch(ByRef LocalTreeNode As System.Windows.Forms.TreeNode, ByRef LocalListBox As RENVEVIAListBox, ByVal TreeLevel As Integer, ByVal NumLeadingSpaces As Integer, ByVal ShowFullPath As Boolean)
+    Private Sub FillBranch(ByRef LocalTreeNode As System.Windows.Forms.TreeNode, ByRef LocalListBox As AFTListBox, ByVal TreeLevel As Integer, ByVal NumLeadingSpaces As Integer, ByVal ShowFullPath As Boolean)
         Dim TNode As New System.Windows.Forms.TreeNode
 
         ' In EXE_Mode a failing add is skipped and the walk continues.
@@ -261,9 +261,9 @@ Partial Module CommonControls
                     If ShowFullPath = True Then
                         ' FullPath includes every ancestor's text, joined by the TreeView's
                         ' PathSeparator.
-                        LocalListBox.RENVEVIAListAdd(LeadingSpaces & LocalTreeNode.Nodes.Item(I).FullPath, -1)
+                        LocalListBox.AFTListAdd(LeadingSpaces & LocalTreeNode.Nodes.Item(I).FullPath, -1)
                     Else
-                        LocalListBox.RENVEVIAListAdd(LeadingSpaces & LocalTreeNode.Nodes.Item(I).Text, -1)
+                        LocalListBox.AFTListAdd(LeadingSpaces & LocalTreeNode.Nodes.Item(I).Text, -1)
                     End If
                     FillBranch(TNode, LocalListBox, TreeLevel, NumLeadingSpaces, ShowFullPath)
                 Next
@@ -274,7 +274,7 @@ Partial Module CommonControls
     ''' Writes one line per tree node, in tree order, to the file chosen in the save dialog.
     ''' </summary>
     Friend Sub SaveTreeToFile(ByRef LocalTVW As System.Windows.Forms.TreeView, ByVal NumLeadingSpaces As Integer, ByVal ShowFullPath As Boolean, ByVal SaveTitle As String)
-        Dim LocalListBox As RENVEVIAListBox
+        Dim LocalListBox As AFTListBox
         Dim tempstr As String
         Dim I, x As Integer
         Dim resp As DialogResult
@@ -295,7 +295,7 @@ Partial Module CommonControls
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        LocalListBox = New RENVEVIAListBox
+        LocalListBox = New AFTListBox
         TransferTreeViewToListBox(LocalTVW, LocalListBox, NumLeadingSpaces, ShowFullPath)
 
         I = FreeFile()
@@ -304,8 +304,8 @@ Partial Module CommonControls
         ' there. Output mode replaces any existing file.
         FileOpen(I, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
         With LocalListBox
-            For x = 0 To .RENVEVIAList.Count - 1
-                PrintLine(I, LocalListBox.RENVEVIAList.Item(x).Name)
+            For x = 0 To .AFTList.Count - 1
+                PrintLine(I, LocalListBox.AFTList.Item(x).Name)
             Next x
         End With
         FileClose(I)
@@ -459,7 +459,7 @@ Partial Module CommonControls
     ''' Returns 0 as soon as a selected item is found. Otherwise it returns -1, which includes a
     ''' list with no items.
     ''' </summary>
-    Public Function IsEmptyListBox(ByRef List1 As RENVEVIAListBox) As Integer
+    Public Function IsEmptyListBox(ByRef List1 As AFTListBox) As Integer
         Dim x As Integer
         If EXE_Mode Then On Error Resume Next
         IsEmptyListBox = -1

@@ -18,9 +18,9 @@ Partial Module CommonControls
             SourceContainer.Controls(i).Enabled = ActionFlag
 
             If TypeOf SourceContainer.Controls(i) Is CheckBox Then
-                ' The group's own checkbox, tagged "AFTCheckedGroupBox", is remembered rather than
+                ' The group's own checkbox, tagged "RENVEVIACheckedGroupBox", is remembered rather than
                 ' cleared. Every other checkbox is unchecked, whether enabling or disabling.
-                If (CType(SourceContainer.Controls(i), CheckBox).Tag IsNot Nothing) AndAlso CType(SourceContainer.Controls(i), CheckBox).Tag.ToString = "AFTCheckedGroupBox" Then
+                If (CType(SourceContainer.Controls(i), CheckBox).Tag IsNot Nothing) AndAlso CType(SourceContainer.Controls(i), CheckBox).Tag.ToString = "RENVEVIACheckedGroupBox" Then
                     chk = CType(SourceContainer.Controls(i), CheckBox)
                 Else
                     SourceContainer.Controls(i).CheckState = CheckState.Unchecked 'Coerce back to unchecked

@@ -25,7 +25,7 @@ Partial Module CommonControls
 		' appear even when the container has no controls.
 		If TypeOf SourceContainer Is GroupBox Then
 			LockFrame(SourceContainer, ActionFlag, DrawLock)
-		ElseIf TypeOf SourceContainer Is AFTCheckedGroupBox Then 
+		ElseIf TypeOf SourceContainer Is RENVEVIACheckedGroupBox Then 
 			LockAFTFrame(SourceContainer, ActionFlag, DrawLock)
 		ElseIf TypeOf SourceContainer Is Panel Then 
 			LockPanel(SourceContainer, ActionFlag, DrawLock)
@@ -46,7 +46,7 @@ Partial Module CommonControls
 				LockControlsInContainer(SourceContainer.Controls(i), ActionFlag, ChangeOnlyIfDifferent, DrawLock)
 			ElseIf TypeOf SourceContainer.Controls(i) Is Panel Then 		 '**then have to recursively call...
 				LockControlsInContainer(SourceContainer.Controls(i), ActionFlag, ChangeOnlyIfDifferent, DrawLock)
-			ElseIf TypeOf SourceContainer.Controls(i) Is AFTCheckedGroupBox Then 		 '**then have to recursively call..
+			ElseIf TypeOf SourceContainer.Controls(i) Is RENVEVIACheckedGroupBox Then 		 '**then have to recursively call..
 				LockControlsInContainer(SourceContainer.Controls(i), ActionFlag, ChangeOnlyIfDifferent, DrawLock)
 			End If
 		Next i
@@ -102,18 +102,18 @@ Partial Module CommonControls
 	Private Sub LockPanel(ByVal panel As Panel, ByVal state As Boolean, ByVal drawlock As Boolean)
 	End Sub
 	
-	Private Sub LockAFTFrame(ByVal AFTFrame As AFTCheckedGroupBox, ByVal state As Boolean, ByVal drawlock As Boolean)
+	Private Sub LockAFTFrame(ByVal AFTFrame As RENVEVIACheckedGroupBox, ByVal state As Boolean, ByVal drawlock As Boolean)
 		If drawlock Then
 			AFTFrame.BackgroundImage = If(state, My.Resources.Sizing_16x16_Locked, Nothing)
 			AFTFrame.BackgroundImageLayout = ImageLayout.None
 			AFTFrame.Text = If(state = True, "   " & AFTFrame.Text.Trim(" "c), If(AFTFrame.Text.StartsWith("   "), AFTFrame.Text.Substring(3, AFTFrame.Text.Length - 3), AFTFrame.Text))
 			' The checkbox move is relative, so lock and unlock calls must alternate, or the 12
 			' and 3 pixel offsets add up.
-			AFTFrame.AFTCheckBox.Left += If(state, 12, -12)
-			AFTFrame.AFTCheckBox.Top += If(state, -3, 3)
+			AFTFrame.RENVEVIACheckBox.Left += If(state, 12, -12)
+			AFTFrame.RENVEVIACheckBox.Top += If(state, -3, 3)
 		End If
 		' The frame's checkbox is enabled or disabled even when no padlock is drawn.
-		AFTFrame.AFTCheckBox.Enabled = Not state
+		AFTFrame.RENVEVIACheckBox.Enabled = Not state
 	End Sub
 	
 	Friend Function GetTreeViewNodeFromKey_DEAD(ByRef LocalTreeView As TreeView, ByRef LocalKey As String) As Integer

@@ -564,7 +564,7 @@ Partial Module CommonControls
     Friend Sub SetFonts(ByVal frm As ContainerControl)
         'small puter must have 100% font defined, and large puters define 125% which throws off the layout which uses anchors.
         If CurrentDPI = 0 Then
-            Dim scaleW As Graphics = frm.CreateGraphics()
+            Dim scaleW As System.Drawing.Graphics = frm.CreateGraphics()
             CurrentDPI = CInt(scaleW.DpiX)
         End If
         If CurrentDPI = 96 Then Return ' no reset needed on small puters

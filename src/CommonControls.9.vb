@@ -21,7 +21,7 @@ Partial Friend Module CommonControls
 
             Select Case True
 
-                Case TypeOf ctrl Is Label, TypeOf ctrl Is Button, TypeOf ctrl Is TextBox, TypeOf ctrl Is AFTListBox, TypeOf ctrl Is AFTCheckedListBox, TypeOf ctrl Is AFTComboBox, TypeOf ctrl Is ListBox, TypeOf ctrl Is CheckedListBox, TypeOf ctrl Is ComboBox, TypeOf ctrl Is RadioButton, TypeOf ctrl Is CheckBox, TypeOf ctrl Is AFTTableLayout, TypeOf ctrl Is GroupBox, TypeOf ctrl Is GraphDatMultiGraph, TypeOf ctrl Is ToolStrip, TypeOf ctrl Is DevExpress.XtraTreeList.TreeList, TypeOf ctrl Is TableLayoutPanel, TypeOf ctrl Is AFTGrid, TypeOf ctrl Is C1FlexGridClassic
+                Case TypeOf ctrl Is Label, TypeOf ctrl Is Button, TypeOf ctrl Is TextBox, TypeOf ctrl Is AFTListBox, TypeOf ctrl Is AFTCheckedListBox, TypeOf ctrl Is AFTComboBox, TypeOf ctrl Is ListBox, TypeOf ctrl Is CheckedListBox, TypeOf ctrl Is ComboBox, TypeOf ctrl Is RadioButton, TypeOf ctrl Is CheckBox, TypeOf ctrl Is AFTTableLayout, TypeOf ctrl Is GroupBox, TypeOf ctrl Is GraphDatMultiGraph, TypeOf ctrl Is ToolStrip, TypeOf ctrl Is DevExpress.XtraTreeList.TreeList, TypeOf ctrl Is TableLayoutPanel, TypeOf ctrl Is RENVEVIAGrid, TypeOf ctrl Is C1FlexGridClassic
                     ' Scales by 96/CurrentDPI, so at 144 DPI a 12 pt font becomes 12 × 96 / 144 =
                     ' 8 pt, and at 96 DPI sizes stay the same. SizeInPoints is used so fonts set
                     ' in other units scale alike. The new font has regular style.
@@ -61,12 +61,12 @@ Partial Friend Module CommonControls
                     DirectCast(SourceControl, C1FlexGridClassic).TabBehavior = C1.Win.C1FlexGrid.Classic.TabBehaviorSettings.flexTabCells
                     DirectCast(SourceControl, C1FlexGridClassic).AllowDragging = AllowDraggingEnum.None
                     DirectCast(SourceControl, C1FlexGridClassic).Font = FORMMDI.Font
-                ElseIf TypeOf SourceControl Is AFTGrid Then
-                    DirectCast(SourceControl, AFTGrid).VisualStyle = FORMMenus.GridStyle
-                    DirectCast(SourceControl, AFTGrid).AllowSorting = AllowSortingEnum.None
-                    DirectCast(SourceControl, AFTGrid).EditOptions = EditFlags.None
-                    DirectCast(SourceControl, AFTGrid).TabBehavior = C1.Win.C1FlexGrid.Classic.TabBehaviorSettings.flexTabCells
-                    DirectCast(SourceControl, AFTGrid).AllowDragging = AllowDraggingEnum.None
+                ElseIf TypeOf SourceControl Is RENVEVIAGrid Then
+                    DirectCast(SourceControl, RENVEVIAGrid).VisualStyle = FORMMenus.GridStyle
+                    DirectCast(SourceControl, RENVEVIAGrid).AllowSorting = AllowSortingEnum.None
+                    DirectCast(SourceControl, RENVEVIAGrid).EditOptions = EditFlags.None
+                    DirectCast(SourceControl, RENVEVIAGrid).TabBehavior = C1.Win.C1FlexGrid.Classic.TabBehaviorSettings.flexTabCells
+                    DirectCast(SourceControl, RENVEVIAGrid).AllowDragging = AllowDraggingEnum.None
                     DirectCast(SourceControl, C1FlexGridClassic).Font = FORMMDI.Font
                 ElseIf TypeOf SourceControl Is Form Then
                     AddOrRemoveControlBox(DirectCast(SourceControl, Form), False)
@@ -129,14 +129,14 @@ Partial Friend Module CommonControls
         '---text color
         Try
 
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
 
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
                     ' AFTGrid keeps all per-cell formatting in one AFTCellDataStruct held as the
                     ' cell's data. An empty cell starts from a new struct. If the cell holds data
                     ' of another type, the cast throws and the catch leaves the cell untouched.
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     cellData.TextColor = cellcolor
                     cellData.TextColorSet = True
                     ' Writing the struct back is what stores the change. For an empty cell the
@@ -161,10 +161,10 @@ Partial Friend Module CommonControls
         Try
             ' An empty AFTGrid cell returns the struct's default TextColor. An exception ends the
             ' function with no value, which gives an empty Color.
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     Return cellData.TextColor
                 End With
             Else
@@ -194,10 +194,10 @@ Partial Friend Module CommonControls
         '---text color
         Try
 
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     ' Black stays in the struct, but setting TextColorSet to False marks the
                     ' colour as not set.
                     cellData.TextColor = Color.Black
@@ -231,10 +231,10 @@ Partial Friend Module CommonControls
     Friend Sub SetGridHatchStyle(ByRef SourceGrid As C1FlexGridClassic, ByRef localstyle As Drawing2D.HatchStyle, ByVal row As Integer, ByVal col As Integer)
         '---Hatch style
         Try
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     cellData.HatchStyle = localstyle
                     cellData.UseHatchStyle = True
                     .Cell(CellPropertySettings.flexcpData, row, col) = cellData
@@ -251,10 +251,10 @@ Partial Friend Module CommonControls
         Try
             ' Only AFTGrid carries hatching. For other grids, or on an exception, the function
             ' returns the enum's zero value.
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     Return cellData.HatchStyle
                 End With
             End If
@@ -281,10 +281,10 @@ Partial Friend Module CommonControls
         '---Hatch foreground color
         Try
 
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     cellData.HatchForeColor = cellcolor
                     ' Setting a hatch colour also turns hatching on, using whatever HatchStyle the
                     ' cell already holds.
@@ -301,10 +301,10 @@ Partial Friend Module CommonControls
     Friend Function GetGridHatchForeColor(ByRef SourceGrid As C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Color
         '---Hatch foreground color
         Try
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     Return cellData.HatchForeColor
                 End With
             End If
@@ -330,10 +330,10 @@ Partial Friend Module CommonControls
         '---Hatching
         Try
 
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
 
                     ' Clearing restores ForwardDiagonal and black as well as turning hatching off.
                     ' A later colour-only or style-only set therefore starts from these values.
@@ -369,10 +369,10 @@ Partial Friend Module CommonControls
 
             ' For AFTGrid the back colour lives only in the struct; the cell's own BackColor is
             ' not set.
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     cellData.BackColor = cellcolor
                     .Cell(CellPropertySettings.flexcpData, row, col) = cellData
                 End With
@@ -387,10 +387,10 @@ Partial Friend Module CommonControls
     Friend Function GetGridCellColor(ByRef SourceGrid As C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Color
         '---Cell color value
         Try
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     Return cellData.BackColor
                 End With
             Else
@@ -418,10 +418,10 @@ Partial Friend Module CommonControls
     Friend Sub SetGridFixedBackColor(ByRef SourceGrid As C1FlexGridClassic, ByRef cellcolor As Color, ByVal row As Integer, ByVal col As Integer)
         '---Cell color value
         Try
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     cellData.FixedBackColor = cellcolor
                     .Cell(CellPropertySettings.flexcpData, row, col) = cellData
                 End With
@@ -439,10 +439,10 @@ Partial Friend Module CommonControls
     Friend Function GetGridFixedBackColor(ByRef SourceGrid As C1FlexGridClassic, ByVal row As Integer, ByVal col As Integer) As Color
         '---Cell color value
         Try
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     Return cellData.FixedBackColor
                 End With
             Else
@@ -460,10 +460,10 @@ Partial Friend Module CommonControls
         Try
 
             ' Inversion exists only in AFTGrid's struct. Other grids are left as they are.
-            If TypeOf SourceGrid Is AFTGrid Then
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
                 With SourceGrid
                     Dim og As Object = .Cell(CellPropertySettings.flexcpData, row, col)
-                    Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+                    Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
                     cellData.InvertColor = LocalInvert
                     .Cell(CellPropertySettings.flexcpData, row, col) = cellData
                 End With
@@ -495,7 +495,7 @@ Partial Friend Module CommonControls
             ' AFTCellDataStruct as its cell data. A cell holding other data makes the cast throw
             ' and is left unchanged.
             Dim og As Object = SourceGrid.Cell(CellPropertySettings.flexcpData, row, col)
-            Dim cellData As AFTGrid.AFTCellDataStruct = If(og Is Nothing, New AFTGrid.AFTCellDataStruct(), CType(og, AFTGrid.AFTCellDataStruct))
+            Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
             cellData.Alignment = cellalignment
             SourceGrid.Cell(CellPropertySettings.flexcpData, row, col) = cellData
         Catch e As Exception

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraCharts
 
 Partial Module CommonControls
-    Friend Sub FormatGraphVisualsBestFit(ByRef GraphObject As AFTGraph,
+    Friend Sub FormatGraphVisualsBestFit(ByRef GraphObject As RENVEVIAGraph,
                                          AlwaysShowZeroLevel As Boolean,
                                          MinXValue As Double,
                                          MaxXValue As Double,

@@ -3,15 +3,38 @@ Option Explicit On
 
 Imports System.Runtime.InteropServices
 Partial Module CommonControls
-    Friend Declare Auto Function GetWindowTextLength Lib "user32.dll" (ByVal hwnd As IntPtr) As Integer
-    <DllImport("user32.dll", EntryPoint:="GetForegroundWindow")>
+    ' The user32 calls of this module, done here over the program's own windows (there is no user32
+    ' under Mono): the length and text of a window's title, the active window of the program
+    ' (IntPtr.Zero when none of its windows is active), and the one message sent, LB_SETTABSTOPS,
+    ' which sets a list box's tab stops (given in dialog units) as custom tab offsets in pixels.
+    Friend Function GetWindowTextLength(ByVal hwnd As IntPtr) As Integer
+        Dim Window As System.Windows.Forms.Control = System.Windows.Forms.Control.FromHandle(hwnd)
+        Return If(Window Is Nothing, 0, Window.Text.Length)
+    End Function
     Friend Function GetForegroundWindow() As System.IntPtr
+        Return If(System.Windows.Forms.Form.ActiveForm Is Nothing, IntPtr.Zero, System.Windows.Forms.Form.ActiveForm.Handle)
     End Function
-    <DllImport("user32.dll", EntryPoint:="GetWindowTextW")>
-    Friend Function GetWindowTextW(<[In]> ByVal hWnd As IntPtr, <Out, MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As System.Text.StringBuilder, ByVal nMaxCount As Integer) As Integer
+    Friend Function GetWindowTextW(ByVal hWnd As IntPtr, ByVal lpString As System.Text.StringBuilder, ByVal nMaxCount As Integer) As Integer
+        Dim Window As System.Windows.Forms.Control = System.Windows.Forms.Control.FromHandle(hWnd)
+        Dim Text As String = If(Window Is Nothing, "", Window.Text)
+        If Text.Length > nMaxCount - 1 Then Text = Text.Substring(0, Math.Max(nMaxCount - 1, 0))
+        lpString.Length = 0
+        lpString.Append(Text)
+        Return Text.Length
     End Function
-    <DllImport("user32.dll", EntryPoint:="SendMessage")>
     Private Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Integer
+        Dim List As System.Windows.Forms.ListBox = TryCast(System.Windows.Forms.Control.FromHandle(hWnd), System.Windows.Forms.ListBox)
+        If wMsg <> &H192 OrElse List Is Nothing Then Return 0
+        Dim Stops(wParam.ToInt32 - 1) As Integer
+        If Stops.Length > 0 Then Marshal.Copy(lParam, Stops, 0, Stops.Length)
+        Dim CharWidth As Double = TextRenderer.MeasureText("ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz", List.Font).Width / 52.0
+        List.UseTabStops = True
+        List.UseCustomTabOffsets = True
+        List.CustomTabOffsets.Clear()
+        For Each TabStop As Integer In Stops
+            List.CustomTabOffsets.Add(CInt(TabStop * CharWidth / 4))
+        Next
+        Return 1
     End Function
     Private MsgHelpID As Integer = -1
     Function SetTabStopsInAFTListBox(ByRef LocalAFTListBox As AFTListBox, ByRef TabStops() As Integer) As Integer
@@ -214,7 +237,7 @@ Partial Module CommonControls
     Sub DisplayMultiQuickGraphsData(ByRef OriginalForm As Form, ByVal LocalRawDataObj As List(Of CRawDataSet), ByRef TabTitleList As List(Of String), Optional ByVal XTitle As List(Of String) = Nothing, Optional ByVal YTitle As List(Of String) = Nothing, Optional ByVal GraphTitle As List(Of String) = Nothing, Optional ByVal OverlayColumn As List(Of Integer) = Nothing, Optional ByVal OverlayTitle As List(Of String) = Nothing, Optional ByVal Legend1 As List(Of String) = Nothing, Optional ByVal Legend2 As List(Of String) = Nothing, Optional ByVal SizeScale As List(Of Single) = Nothing, Optional ByVal MaxXVal As List(Of Single) = Nothing, Optional ByVal MinXVal As List(Of Single) = Nothing, Optional ByVal MajorXTick As List(Of Single) = Nothing, Optional ByVal MinorXTick As List(Of Single) = Nothing)
 
     End Sub
-    Sub FormatGraphVisuals(ByRef GraphObject As AFTGraph, ByVal TopAndBottomVisualBuffer As Boolean, ByVal AlwaysShowZeroLevel As Boolean)
+    Sub FormatGraphVisuals(ByRef GraphObject As RENVEVIAGraph, ByVal TopAndBottomVisualBuffer As Boolean, ByVal AlwaysShowZeroLevel As Boolean)
         Dim SeriesCounter As Integer
         'RESET THE GRAPH COMPLETELY FIRST
         '*********************************
@@ -309,7 +332,7 @@ Partial Module CommonControls
 
         '******************************************
     End Sub
-    Sub FormatGraphVisualsManuallyTickSpacing(ByRef GraphObject As AFTGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MajorXTick As Double, ByVal MinorXTick As Double, ByVal MajorYTick As Double, ByVal MinorYTick As Double, Optional ByVal MajorY2Tick As Double = Double.NaN, Optional ByVal MinorY2Tick As Double = Double.NaN)
+    Sub FormatGraphVisualsManuallyTickSpacing(ByRef GraphObject As RENVEVIAGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MajorXTick As Double, ByVal MinorXTick As Double, ByVal MajorYTick As Double, ByVal MinorYTick As Double, Optional ByVal MajorY2Tick As Double = Double.NaN, Optional ByVal MinorY2Tick As Double = Double.NaN)
         'always in manual spacing- no need to give side margins additional 10% because manual spacing can be used to always ensure peak displayed
         'always top and bottom visual buffer... sometimes not all of plot otherwise shows up
         FormatGraphVisuals(GraphObject, True, AlwaysShowZeroLevel)
@@ -336,7 +359,7 @@ Partial Module CommonControls
 
     End Sub
 
-    Sub FormatGraphVisualsManuallyAxisMaxMin(ByRef GraphObject As AFTGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MinXValue As Double, ByVal MaxXValue As Double, ByVal MinYValue As Double, ByVal MaxYValue As Double, Optional ByVal MinY2Value As Double = Double.NaN, Optional ByVal MaxY2Value As Double = Double.NaN)
+    Sub FormatGraphVisualsManuallyAxisMaxMin(ByRef GraphObject As RENVEVIAGraph, ByVal AlwaysShowZeroLevel As Boolean, ByVal MinXValue As Double, ByVal MaxXValue As Double, ByVal MinYValue As Double, ByVal MaxYValue As Double, Optional ByVal MinY2Value As Double = Double.NaN, Optional ByVal MaxY2Value As Double = Double.NaN)
         FormatGraphVisuals(GraphObject, False, AlwaysShowZeroLevel)
         'make auto = false so that no auto guesses are used like autoside margins of 10% etc
         GraphObject.AxisX.WholeRange.Auto = False

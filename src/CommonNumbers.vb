@@ -563,7 +563,7 @@ End Function
 ''' output flag; that test uses the signed value, so a large negative value is skipped. Zeros never
 ''' become the minimum. With nothing accepted, MaxValue stays 0 and MinValue 1e30.
 ''' </summary>
-Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Double, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Double, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
     If [EXE_Mode] Then On Error Resume Next
     Dim I As Integer
     Dim MinimumFlag As Double = GetSpecialOutputFlags(0, True)
@@ -577,7 +577,7 @@ Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Double, ByRef ArraySi
         End If
     Next I
 End Sub
-Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Single, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+Sub Find_MaxMin_AbsoluteValues_In_Array(ByRef InArray() As Single, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
     If [EXE_Mode] Then On Error Resume Next
     Dim I As Integer
     Dim MinimumFlag As Single = GetSpecialOutputFlags(0, True)
@@ -596,7 +596,7 @@ End Sub
 ''' With nothing accepted MaxValue stays -1e30 and MinValue 1e30, so MaxValue below MinValue marks
 ''' an empty result.
 ''' </summary>
-Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Double, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Double, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
     If [EXE_Mode] Then On Error Resume Next
     Dim I As Integer
     Dim MinimumFlag As Double = GetSpecialOutputFlags(0, True)
@@ -610,7 +610,7 @@ Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Double, ByRef ArraySize, ByRe
         End If
     Next I
 End Sub
-Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Single, ByRef ArraySize, ByRef MaxValue, ByRef MinValue)
+Sub Find_MaxMin_Values_In_Array(ByRef InArray() As Single, ByRef ArraySize As Object, ByRef MaxValue As Object, ByRef MinValue As Object)
     If [EXE_Mode] Then On Error Resume Next
     Dim I As Integer
     Dim MinimumFlag As Single = GetSpecialOutputFlags(0, True)
@@ -791,7 +791,7 @@ Sub PutBit(ByRef Value As Integer, ByRef BitPos As Integer, ByRef DecCode As Int
     DecCode = DecCode - (OldValue * (2 ^ (BitPos - 1)))
     DecCode = DecCode + (Value * (2 ^ (BitPos - 1)))
 End Sub
-Function NearLong(ByVal Var1, Optional ByRef Round As Boolean = True) As Integer
+Function NearLong(ByVal Var1 As Object, Optional ByRef Round As Boolean = True) As Integer
     NearLong = NearInteger(Var1, Round)
 End Function
 Function Interpolate_Y_Variant(ByVal X, ByVal X1, ByVal X2, ByVal Y1, ByVal Y2)
@@ -804,7 +804,7 @@ End Function
 ''' Items are read from index 1 and ties keep the earliest. An empty set returns 0 with MaxMinItem
 ''' 0; a flag other than Min or Max returns the first item.
 ''' </summary>
-Function MaxMinSet(ByRef NumItemsInSet, ByRef ItemsInSet, ByRef maxMinFlag As MaxMinEnum, Optional ByRef MaxMinItem = Nothing)
+Function MaxMinSet(ByRef NumItemsInSet As Object, ByRef ItemsInSet As Object, ByRef maxMinFlag As MaxMinEnum, Optional ByRef MaxMinItem As Object = Nothing)
     Dim I As Integer
     Dim Answer
     MaxMinItem = 0
@@ -1015,7 +1015,7 @@ End Function
 ''' truncates, any other value rounds half up. Non-numeric, zero, infinite and NaN input give 0.
 ''' Example: 1234 with two figures gives 1300 for UpFlag 1, 1200 for -1 and 1200 for nearest.
 ''' </summary>
-Function RoundNumber(ByVal Number, ByVal UpFlag As Integer, Optional ByRef NumSigFigs As Integer = 1)
+Function RoundNumber(ByVal Number As Object, ByVal UpFlag As Integer, Optional ByRef NumSigFigs As Integer = 1)
     Dim PowerofTen As Double, AnswerLocal As Double, Temp As Double
     Dim SignFlag As Boolean
     If Not IsNumeric(Number) Then
@@ -1150,7 +1150,7 @@ End Function
 ''' Clamps out-of-range values to Int32.MaxValue or Int32.MinValue + 1. Any conversion error trapped
 ''' in EXE_Mode gives 0.
 ''' </summary>
-Function NearInteger(ByRef Var1, Optional ByRef Round As Boolean = True) As Integer
+Function NearInteger(ByRef Var1 As Object, Optional ByRef Round As Boolean = True) As Integer
     If [EXE_Mode] Then On Error Resume Next
     Err.Clear() : NearInteger = 0
     If Round Then
@@ -1186,7 +1186,7 @@ End Function
 ''' True when both values have the same sign and the ratio of their magnitudes is within Criteria;
 ''' the default 0.99999 allows about 0.001%. Two zeros match; values that cannot convert give False.
 ''' </summary>
-Function NearRealNumbers(ByRef Var1, ByRef Var2, Optional ByRef Criteria As Double = 0.99999) As Boolean
+Function NearRealNumbers(ByRef Var1 As Object, ByRef Var2 As Object, Optional ByRef Criteria As Double = 0.99999) As Boolean
     Try
         Dim DoubleVar1, DoubleVar2 As Double
         DoubleVar1 = CDbl(Var1) : DoubleVar2 = CDbl(Var2)
@@ -1275,7 +1275,7 @@ End Function
 ''' non-negative results come back. After 501 steps the last estimate is returned whether or not it
 ''' converged.
 ''' </summary>
-Function FindPolynomialRoot(ByRef LocalConstants() As Single, ByRef YValue) As Double
+Function FindPolynomialRoot(ByRef LocalConstants() As Single, ByRef YValue As Object) As Double
     Dim Delta_X As Single, DeltaVal As Double, TempPmpDiam As Double, A As Double, Predecessor As Double, Xnext As Double, XLast As Double
     Dim Epsilon As Single, MaxIterations As Integer, N As Integer
     Dim I, Idx1, Idx2 As Integer, ConstantsExist As Boolean, Iterations As Integer, CD As Double
@@ -1636,7 +1636,7 @@ Sub PolynomialCurveFitD(ByRef XData() As Double, ByRef YData() As Double, ByRef 
         Constants_Renamed(Col_XPwr - 1) = Big_B(Col_XPwr)
     Next Col_XPwr
 End Sub
-Function Sign(ByRef DataValue, Optional ByRef TreatZeroAsPositive As Boolean = True) As Integer
+Function Sign(ByRef DataValue As Object, Optional ByRef TreatZeroAsPositive As Boolean = True) As Integer
     'Returns -1 if value LT 0 or 1 if value EQ or GT 0, with default treating zero as
     'positive. If the last argument is false, then treat zero as a 0, not 1 or -1.
     Select Case DataValue
@@ -1646,7 +1646,7 @@ Function Sign(ByRef DataValue, Optional ByRef TreatZeroAsPositive As Boolean = T
         Case Else : Sign = -1
     End Select
 End Function
-Public Function ScientificNotation(ByVal NumString, ByVal Digits As Integer) As String
+Public Function ScientificNotation(ByVal NumString As Object, ByVal Digits As Integer) As String
     'Returns scientific notation to specified number of digits. Possible problem: throws exception if number too big, i.e., 1.E+310
     If Digits < 0 Then Digits = 0
     If Digits > 10 Then Digits = 10

@@ -46,7 +46,7 @@ Partial Friend Class ControlValveForm
         If NewSame > 0 Then
             ' The parent entry goes at the top, but nothing is selected, so the form keeps its own
             ' data.
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", NewSame)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", NewSame)
             CMB_SameAs.SelectedIndex = -1
         End If
         Call Load_ControlValveData()
@@ -75,7 +75,7 @@ Partial Friend Class ControlValveForm
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' Any selection is cleared straight away, so the list only displays missing data.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
     Private Sub SetConnectedPipeLabels()
@@ -192,7 +192,7 @@ Partial Friend Class ControlValveForm
                 .FailureActionOutlet = GlobalSpecWin.failureactionEnum.failureactionClose
             End If
             If UseControlValveOverrides Then
-                .OverrideFunction = CMB_OverrideFunction.RENVEVIAListSelectedValue
+                .OverrideFunction = CMB_OverrideFunction.AFTListSelectedValue
                 If CHK_OverrideAtSteady.CheckState = CheckState.Checked Then
                     .OverrideAtSteady = 1
                 Else
@@ -264,7 +264,7 @@ Partial Friend Class ControlValveForm
             ' Alerts are cleared and then rebuilt from the checked items, so unchecking an item
             ' removes it. Every alert is stored as a recommendation.
             .ClearAllDesignAlerts()
-            Dim AFTitem As RENVEVIAListItem
+            Dim AFTitem As AFTListItem
             For Each AFTitem In LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(AFTitem.Value, designAlertEnum.designAlertRecommendation, COMPDATA.objtypesEnum.objtypeJct)
             Next
@@ -314,7 +314,7 @@ Partial Friend Class ControlValveForm
             RVList2Index = GetCVListIndex(LST_CVList.Text)
             ' The combo is rebuilt from the entries of the chosen list, which are numbered from 1.
             For i = 1 To CVLists(RVList2Index).NumCVsInList
-                CMB_CustomList.RENVEVIAListAdd(CVLists(RVList2Index).CVName(i), GetCustomCompIndex(CVLists(RVList2Index).CVName(i)))
+                CMB_CustomList.AFTListAdd(CVLists(RVList2Index).CVName(i), GetCustomCompIndex(CVLists(RVList2Index).CVName(i)))
             Next
 
             ' The previous custom selection is kept if it is in the new list. Otherwise the user
@@ -378,11 +378,11 @@ Partial Friend Class ControlValveForm
         With CMB_AutofillGrid
             .BindStart()
             ' These are the row-count choices for autofilling the grid, with 10 as the default.
-            .RENVEVIAListAdd("1", -1)
-            .RENVEVIAListAdd("2", -1)
-            .RENVEVIAListAdd("5", -1)
-            .RENVEVIAListAdd("10", -1)
-            .RENVEVIAListAdd("25", -1)
+            .AFTListAdd("1", -1)
+            .AFTListAdd("2", -1)
+            .AFTListAdd("5", -1)
+            .AFTListAdd("10", -1)
+            .AFTListAdd("25", -1)
             .BindEnd()
             .Text = "10"
         End With
@@ -458,16 +458,16 @@ Partial Friend Class ControlValveForm
                 .BindStart()
                 ' Every valve type offers "No Override Function" at index 0, which is selected by
                 ' default. A PDCV gets no other choice.
-                .RENVEVIAListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
+                .AFTListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
                 If OPT_ValveType_PRV.Checked Then
-                    .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
-                    .RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
+                    .AFTListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
+                    .AFTListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
                 ElseIf OPT_ValveType_PSV.Checked Then
-                    .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
-                    .RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
+                    .AFTListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
+                    .AFTListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
                 ElseIf OPT_ValveType_FCV.Checked Then
-                    .RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
-                    .RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
+                    .AFTListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
+                    .AFTListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
                 ElseIf OPT_ValveType_PDCV.Checked Then
                 End If
                 .BindEnd()
@@ -516,13 +516,13 @@ Partial Friend Class ControlValveForm
     Private Sub CMB_EventParameter_FirstEvent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_FirstEvent.SelectedIndexChanged
         With CMB_EventParameter_FirstEvent
             ' The guard skips the -1 index raised when the list is cleared or reset.
-            If .SelectedIndex >= 0 Then Call LoadFieldsforEvent(CType(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, eventEnum), FRM_EventTab_FirstEvent, Me, 0)
+            If .SelectedIndex >= 0 Then Call LoadFieldsforEvent(CType(CMB_EventParameter_FirstEvent.AFTListSelectedValue, eventEnum), FRM_EventTab_FirstEvent, Me, 0)
         End With
     End Sub
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
             If .SelectedIndex >= 0 Then
-                Call LoadFieldsforEvent(CType(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, eventEnum), FRM_EventTab_SecondEvent, Me, 1)
+                Call LoadFieldsforEvent(CType(CMB_EventParameter_SecondEvent.AFTListSelectedValue, eventEnum), FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
     End Sub

@@ -544,7 +544,7 @@ Partial Friend Class ControlValveForm
 		Me.FRM_FailureTransientTab_ClosingTransient.TabIndex = 0
 		Me.FRM_FailureTransientTab_ClosingTransient.Text = "Frame1"
 		Me.BTN_EditFailureTransGrid_ClosingTransient.ContextMenuStrip = Me.mEditGrid
-		Me.BTN_EditFailureTransGrid_ClosingTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+		Me.BTN_EditFailureTransGrid_ClosingTransient.Image = My.Resources.Resources.aft16_Table_Draw
 		Me.BTN_EditFailureTransGrid_ClosingTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_EditFailureTransGrid_ClosingTransient.Location = New System.Drawing.Point(5, 310)
 		Me.BTN_EditFailureTransGrid_ClosingTransient.Name = "BTN_EditFailureTransGrid_ClosingTransient"
@@ -557,18 +557,18 @@ Partial Friend Class ControlValveForm
 		Me.mEditGrid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mPaste, Me.mClear, Me.mImport, Me.mCopy, Me.ToolStripSeparator1, Me.mAddTime, Me.mCvVsTime, Me.mCvVsOpenPct, Me.ToolStripSeparator2, Me.mChangeMaxDataPoints})
 		Me.mEditGrid.Name = "ContextMenuStrip1"
 		Me.mEditGrid.Size = New System.Drawing.Size(292, 192)
-		Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+		Me.mPaste.Image = My.Resources.Resources.aft16_Paste
 		Me.mPaste.Name = "mPaste"
 		Me.mPaste.Size = New System.Drawing.Size(291, 22)
 		Me.mPaste.Text = "&Paste"
-		Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+		Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
 		Me.mClear.Name = "mClear"
 		Me.mClear.Size = New System.Drawing.Size(291, 22)
 		Me.mClear.Text = "Clear All Data"
 		Me.mImport.Name = "mImport"
 		Me.mImport.Size = New System.Drawing.Size(291, 22)
 		Me.mImport.Text = "Import From File..."
-		Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+		Me.mCopy.Image = My.Resources.Resources.aft16_Copy
 		Me.mCopy.Name = "mCopy"
 		Me.mCopy.Size = New System.Drawing.Size(291, 22)
 		Me.mCopy.Text = "C&opy to Clipboard"
@@ -635,7 +635,7 @@ Partial Friend Class ControlValveForm
 		Me.FRM_FailureTransientTab_OpeningTransient.TabIndex = 0
 		Me.FRM_FailureTransientTab_OpeningTransient.Text = "Frame1"
 		Me.BTN_EditFailureTransGrid_OpeningTransient.ContextMenuStrip = Me.mEditGrid
-		Me.BTN_EditFailureTransGrid_OpeningTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+		Me.BTN_EditFailureTransGrid_OpeningTransient.Image = My.Resources.Resources.aft16_Table_Draw
 		Me.BTN_EditFailureTransGrid_OpeningTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_EditFailureTransGrid_OpeningTransient.Location = New System.Drawing.Point(5, 310)
 		Me.BTN_EditFailureTransGrid_OpeningTransient.Name = "BTN_EditFailureTransGrid_OpeningTransient"

@@ -145,7 +145,7 @@ Partial Class ControlValveForm
         Me.FRM_ControlTransientTab_FirstTransient.TabIndex = 0
         Me.FRM_ControlTransientTab_FirstTransient.Text = "Frame1"
         Me.BTN_EditControlTransGrid_FirstTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditControlTransGrid_FirstTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditControlTransGrid_FirstTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditControlTransGrid_FirstTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditControlTransGrid_FirstTransient.Location = New System.Drawing.Point(5, 208)
         Me.BTN_EditControlTransGrid_FirstTransient.Name = "BTN_EditControlTransGrid_FirstTransient"
@@ -213,7 +213,7 @@ Partial Class ControlValveForm
         Me.FRM_ControlTransientTab_SecondTransient.TabIndex = 0
         Me.FRM_ControlTransientTab_SecondTransient.Text = "Frame1"
         Me.BTN_EditControlTransGrid_SecondTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditControlTransGrid_SecondTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditControlTransGrid_SecondTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditControlTransGrid_SecondTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditControlTransGrid_SecondTransient.Location = New System.Drawing.Point(5, 208)
         Me.BTN_EditControlTransGrid_SecondTransient.Name = "BTN_EditControlTransGrid_SecondTransient"

@@ -148,7 +148,7 @@ Partial Friend Class ControlValveForm
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(324, 44)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"

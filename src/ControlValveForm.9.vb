@@ -360,7 +360,7 @@ Partial Friend Class ControlValveForm
 							' A negative EventParameter means no event is stored, and the
 							' combos are left as just loaded.
 							If .EventParameter(B) >= 0 Then
-								S = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex((.EventParameter(B)))
+								S = CMB_EventParameter_FirstEvent.AFTListGetIndex((.EventParameter(B)))
 								If S >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = S
 								' When the parameter maps to the first list entry, the
 								' operator value is used as the multi-condition ID, padded to
@@ -368,18 +368,18 @@ Partial Friend Class ControlValveForm
 								If S = 0 Then
 									CType(FRM_EventTab_FirstEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format$(.EventOperator(B), "000")
 								End If
-								S = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(B))
+								S = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(B))
 								If S >= 0 Then CMB_EventOperator_FirstEvent.SelectedIndex = S
 								' The event value is shown only when its stored units are
 								' found in the list.
 								If Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(B), False, False, False) Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(B))
-								S = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(B))
+								S = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(B))
 								If S >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = S
-								S = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(B))
+								S = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(B))
 								If S >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = S
-								S = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(B))
+								S = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(B))
 								If S >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = S
-								S = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(B))
+								S = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(B))
 								If S >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = S
 							End If
 						End If
@@ -387,21 +387,21 @@ Partial Friend Class ControlValveForm
 						If B = 0 And .AbsoluteTime >= 1 Or B = 1 And .AbsoluteTime >= 2 Then
 							LoadEventsinCombo(CMB_EventParameter_SecondEvent)
 							If .EventParameter(B) >= 0 Then
-								S = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex((.EventParameter(B)))
+								S = CMB_EventParameter_SecondEvent.AFTListGetIndex((.EventParameter(B)))
 								If S >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = S
 								If S = 0 Then
 									CType(FRM_EventTab_SecondEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format$(.EventOperator(B), "000")
 								End If
-								S = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(B))
+								S = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(B))
 								If S >= 0 Then CMB_EventOperator_SecondEvent.SelectedIndex = S
 								If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(B), False, False, False) Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(B))
-								S = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(B))
+								S = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(B))
 								If S >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = S
-								S = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(B))
+								S = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(B))
 								If S >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = S
-								S = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(B))
+								S = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(B))
 								If S >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = S
-								S = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(B))
+								S = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(B))
 								If S >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = S
 							End If
 						End If

@@ -10,7 +10,7 @@ Partial Friend Class ControlValveForm
     ''' its events; any handler for it must be attached with AddHandler.
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
 #End Region
 #Region "Commons"
     ''' <summary>

@@ -29,13 +29,13 @@ Partial Class ControlValveForm
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -104,25 +104,25 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -166,7 +166,7 @@ Partial Class ControlValveForm
     ''' <summary>
     ''' When the shared code asks for the specs tab, it gets this window's notes tab page.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -277,9 +277,9 @@ Partial Class ControlValveForm
     ''' Like the infinite-pipe option, each base-area member returns a newly built control that is
     ''' not on this form. Values written to it are discarded, and every read sees a fresh control.
     ''' </summary>
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            Return New RENVEVIABase.RENVEVIAComboBox
+            Return New CodeBase.AFTComboBox
         End Get
     End Property
 
@@ -289,9 +289,9 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New RENVEVIABase.RENVEVIAComboBox
+            Return New CodeBase.AFTComboBox
         End Get
     End Property
 
@@ -344,9 +344,9 @@ Partial Class ControlValveForm
     ''' Each read returns a new combo box that is not on this form. A transient model chosen through
     ''' it is neither shown nor kept.
     ''' </summary>
-    Public ReadOnly Property cCMB_TransientModel() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_TransientModel
         Get
-            Return New RENVEVIABase.RENVEVIAComboBox
+            Return New CodeBase.AFTComboBox
         End Get
     End Property
 
@@ -401,7 +401,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
 
             Return TAB_Event_FirstEvent
@@ -444,13 +444,13 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             Return CMB_EventParameter_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             Return CMB_EventOperator_FirstEvent
         End Get
@@ -462,37 +462,37 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             Return CMB_EventValueUnits_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             Return CMB_EventFirstObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             Return CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             Return CMB_EventSecondObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             Return CMB_EventSecondLocation_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -535,13 +535,13 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             Return CMB_EventParameter_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             Return CMB_EventOperator_SecondEvent
         End Get
@@ -553,31 +553,31 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             Return CMB_EventValueUnits_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             Return CMB_EventFirstObject_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
         Get
             Return CMB_EventFirstLocation_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             Return CMB_EventSecondObject_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIABase.RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As CodeBase.AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             Return CMB_EventSecondLocation_SecondEvent
         End Get
@@ -595,7 +595,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_ControlTransientData_FirstTransient
         End Get
@@ -631,7 +631,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_ControlTransientData_SecondTransient
         End Get
@@ -679,7 +679,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
             Return TAB_FailureTransientData_ClosingTransient
         End Get
@@ -709,7 +709,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIABase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
             Return TAB_FailureTransientData_OpeningTransient
         End Get

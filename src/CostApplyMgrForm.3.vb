@@ -70,7 +70,7 @@ Partial Friend Class CostApplyMgrForm
             .OutlineBar = OutlineBarSettings.flexOutlineBarSimple
             .OutlineCol = 0
 
-            .InitAFTGrid(Me.Name, False)
+            .InitRENVEVIAGrid(Me.Name, False)
 
             ' The pipe section is filled only when full cost info is shown; Not
             ' (ShowFullCostInfo() = False) is the same test as ShowFullCostInfo() = True.

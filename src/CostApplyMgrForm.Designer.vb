@@ -27,7 +27,7 @@ Partial Class CostApplyMgrForm
         Me.IMG_OptUnSelected = New System.Windows.Forms.PictureBox()
         Me.IMG_OptSelected = New System.Windows.Forms.PictureBox()
         Me.LBL_ExpandCollapse = New System.Windows.Forms.Label()
-        Me.CMB_ExpandCollapse = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ExpandCollapse = New CodeBase.AFTComboBox()
         Me.GRD_CostApply = New CodeBase.RENVEVIAGrid()
         Me.FRM_DataChange.SuspendLayout()
         Me.FRM_ApplyTo.SuspendLayout()
@@ -266,7 +266,7 @@ Partial Class CostApplyMgrForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(328, 506)
         Me.BTN_OK.Name = "BTN_OK"
@@ -281,7 +281,7 @@ Partial Class CostApplyMgrForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(545, 506)
         Me.BTN_Help.Name = "BTN_Help"
@@ -297,7 +297,7 @@ Partial Class CostApplyMgrForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(433, 506)
         Me.BTN_Cancel.Name = "BTN_Cancel"

@@ -24,7 +24,7 @@ Partial Friend Class CostApplyMgrForm
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-    Public WithEvents GRD_CostApply As AFTGrid
+    Public WithEvents GRD_CostApply As RENVEVIAGrid
     Public WithEvents LBL_ReadOnly As Label
     Public WithEvents IMG_OptUnSelected As PictureBox
     Public WithEvents IMG_OptSelected As PictureBox

@@ -5,12 +5,6 @@ Partial Friend Class CostDatabaseForm
 
   'Local variables
 
-  ''' <summary>
-  ''' The array references are fixed, but the header rows are replaced on every export. Each export
-  ''' therefore carries only the current description and units.
-  ''' </summary>
-  Private ReadOnly MaterialCostHeaders()() As String
-  Private ReadOnly JunctionCostHeaders()() As String
 
 #Region " Materials Stuff "
 

@@ -320,7 +320,7 @@ Partial Friend Class CostDatabaseForm
         Loop
 
         ' The workbook's currency is selected only after all rows have been processed.
-        CMB_MonetaryUnit.RENVEVIAListSetSelectedItem(s2, True)
+        CMB_MonetaryUnit.AFTListSetSelectedItem(s2, True)
 
         xlWB.Close()
 

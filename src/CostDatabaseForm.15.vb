@@ -14,7 +14,6 @@ Partial Friend Class CostDatabaseForm
 #Region " Import Junctions from an Excel Spreadsheet "
 
     'SETUP Junction Import fields in Excel
-    Private ReadOnly JunctionCostHeaders()() As String
 
 
 

@@ -326,8 +326,8 @@ Partial Friend Class CostDatabaseForm
 
         SetFonts(Me)
         SetFormStyles(Me, 0)
-        GRD_MaterialCosts.InitAFTGrid(Name, False)
-        GRD_JctCosts.InitAFTGrid(Name, False)
+        GRD_MaterialCosts.InitRENVEVIAGrid(Name, False)
+        GRD_JctCosts.InitRENVEVIAGrid(Name, False)
 
         SetMaterialIconImages()
         SetSummaryIconImages()

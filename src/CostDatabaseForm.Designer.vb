@@ -25,7 +25,7 @@ Partial Class CostDatabaseForm
     Public WithEvents OPT_Sort_MaterialSizeType As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Sort_MaterialTypeSize As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Sort As System.Windows.Forms.GroupBox
-    Public WithEvents GRD_MaterialCosts As AFTGrid
+    Public WithEvents GRD_MaterialCosts As RENVEVIAGrid
     Public WithEvents BTN_DeleteMaterialCost As System.Windows.Forms.Button
     Public WithEvents BTN_NewMaterialCost As System.Windows.Forms.Button
     Public WithEvents LBL_Diameter As System.Windows.Forms.Label
@@ -39,7 +39,7 @@ Partial Class CostDatabaseForm
     Public WithEvents BTN_JctEngData As System.Windows.Forms.Button
     Public WithEvents BTN_NewJctCost As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteJctCost As System.Windows.Forms.Button
-    Public WithEvents GRD_JctCosts As AFTGrid
+    Public WithEvents GRD_JctCosts As RENVEVIAGrid
     Public WithEvents LBL_CurrentJunction As System.Windows.Forms.Label
     Public WithEvents LBL_JctList As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel

@@ -70,7 +70,7 @@ Partial Friend Class CostDatabaseForm
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents LBL_New As System.Windows.Forms.Label
     Friend WithEvents LBL_Info As System.Windows.Forms.Label
-    Friend WithEvents BTN_EditTableGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTableGrid As AFTButtonSplit
 
     ''' <summary>
     ''' The debugger steps over this constructor. InitializeComponent must come first because every

@@ -45,7 +45,7 @@ Partial Friend Class CurveFitConfigurationForm
         'For each chart on the form,
         For CI As Integer = startI To endI
             Dim NumYDataSetsWithData As Integer = 0 'counter for how many Y axis data sets for this graph have data
-            Dim ThisGraph As AFTGraph
+            Dim ThisGraph As RENVEVIAGraph
             Dim ThisMaxGraphBox As TextBox
             Dim ShowLegend As Boolean = False
             Dim YIndex As Integer
@@ -450,7 +450,7 @@ Partial Friend Class CurveFitConfigurationForm
     ''' The chart is printed as an image placed in a diagram. Its background is switched to the
     ''' window colour for the bitmap and set back afterward.
     ''' </summary>
-    Private Sub BTN_PrintGraph_Click(ByVal gra As AFTGraph)
+    Private Sub BTN_PrintGraph_Click(ByVal gra As RENVEVIAGraph)
 
         Dim nwPrinterForm As New PrinterForm
 

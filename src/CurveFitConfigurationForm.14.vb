@@ -6,10 +6,6 @@ Imports System.Windows.Forms
 Partial Friend Class CurveFitConfigurationForm
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' statusEditing lasts until the curve fit moves it on; statusNONE means nothing is open.
-    ''' </summary>
-    Private Property PumpConfigDataStatus As ConfigStatus
 
     ''' <summary>
     ''' Validates the entry, forces a curve fit if it has not been done, then writes the fitted

@@ -3,7 +3,6 @@ Option Explicit On
 Partial Friend Class CurveFitConfigurationForm
 	Inherits System.Windows.Forms.Form
 	
-	Private Property PumpConfigDataStatus As ConfigStatus
 	
 	''''''''''' Need to know which junction is calling so we can
 	''''''''''' load information into the correct family of junctions
@@ -225,7 +224,7 @@ Partial Friend Class CurveFitConfigurationForm
 				Case refdensityEnum.UserSpecified
 					OPT_UserSpecified.Checked = True
 					TXT_UserRefDensity.Text = .RefDensityUserValue
-					CMB_UserRefDensityUnits.RENVEVIAListSetSelectedItem(.RefDensityUserUnits)
+					CMB_UserRefDensityUnits.AFTListSetSelectedItem(.RefDensityUserUnits)
 			End Select
 		End With
 		With SourceForm.cFormJctObj.SpecificJunctionType
@@ -237,7 +236,7 @@ Partial Friend Class CurveFitConfigurationForm
 				' looks up the type in the reloaded list.
 				LoadCurveFitTypes(LST_CurveFitType, -2, True)
 			End If
-			LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(.CurveFitType)
+			LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.CurveFitType)
 			
 			'''''''''''''''''''''''' Zero out curve fit constants to make sure there is no old crap in there
 			For WhichKey = 0 To 4

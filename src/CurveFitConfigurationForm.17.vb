@@ -21,7 +21,6 @@ Partial Friend Class CurveFitConfigurationForm
 	
 	' DataChart use global variables
 	
-	Private Property PumpConfigDataStatus As ConfigStatus
 	
 	
 	Friend Sub ShowCheckValveDecelData(ByRef SourceDecelData As CRawDataSet, ByVal LocalJctNumber As Integer, ByVal LocalCurveFitType As GlobalMod.curvefittypeEnums, ByVal LocalNumCurveFitConsts As Integer, ByVal LocalCurveFitConstant() As Single, ByVal LocalMaxGraphX As Single)

@@ -15,7 +15,6 @@ Partial Friend Class CurveFitConfigurationForm
 	' The type of configuration for a pump.
 	' May be overrided here
 
-	Private Property PumpConfigDataStatus As ConfigStatus
 
 	''' <summary>
 	''' Picks the graph's X-axis maximum. It starts from mvarMaxGraphX and falls back step by step
@@ -112,7 +111,7 @@ Partial Friend Class CurveFitConfigurationForm
 		With LST_CurveFitComponents
 			.BindStart()
 			For i As Integer = 1 To NumDataCols
-				If ColDependantType(i) = colDependantTypeEnum.colDependantY Then .RENVEVIAListAdd(GetColDataTypeStringForCol(i, False), i)
+				If ColDependantType(i) = colDependantTypeEnum.colDependantY Then .AFTListAdd(GetColDataTypeStringForCol(i, False), i)
 			Next 
 			.BindEnd()
 		End With
@@ -180,7 +179,7 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		Dim ListIndex As Integer
 		
-		ListIndex = LST_CurveFitComponents.RENVEVIAListGetIndex(Parameter)
+		ListIndex = LST_CurveFitComponents.AFTListGetIndex(Parameter)
 		LST_CurveFitComponents.SetItemChecked(ListIndex, True)
 		
 	End Function
@@ -242,7 +241,7 @@ Partial Friend Class CurveFitConfigurationForm
 			' Type 0 needs no selection here because LoadFluidPropertyIndependentTypes already
 			' selected the first entry.
 			If Not mvarFluidObj.IndependentVariableType = 0 Then
-				CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
+				CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
 			End If
 		End If
 		
@@ -309,11 +308,11 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		' Setup the current form lists
 		If LocalEditMode Then
-			CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
+			CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
 			
 			Call LoadEditFluidData()
 		Else
-			CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(0)
+			CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(0)
 			
 			Call SetupPressDensityGrid()
 			Call SetupPressEnthGrid()
@@ -333,9 +332,9 @@ Partial Friend Class CurveFitConfigurationForm
 						Case curvefittypeEnums.curvefittypePolynomialFluid 'cmtCurveFitFluidViscosity
 							' Fluid polynomial fits are shown as list entry 1, not under their own
 							' enum value.
-							LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(1)
+							LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(1)
 						Case Else
-							LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(CInt(ColCurveFitConstants(i).CurveFitType))
+							LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(CInt(ColCurveFitConstants(i).CurveFitType))
 					End Select
 				End If
 				' All five constant slots are zeroed first so that a shorter fit leaves no stale
@@ -565,7 +564,7 @@ Partial Friend Class CurveFitConfigurationForm
 
 	Private Sub CMB_FluidPropertyIndependentVariable_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_FluidPropertyIndependentVariable.SelectedIndexChanged
 		
-		mvarFluidObj.IndependentVariableType = CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue
+		mvarFluidObj.IndependentVariableType = CMB_FluidPropertyIndependentVariable.AFTListSelectedValue
 		' The grid is cleared only outside loading, so data written by ShowFluidPropertyData
 		' survives the index change it triggers.
 		If Not LoadFlag Then GRD_Data.Clear()
@@ -612,7 +611,7 @@ Partial Friend Class CurveFitConfigurationForm
 		On Error Resume Next
 		With CMB_FluidPropertyIndependentVariable
 			.BindStart()
-			.RENVEVIAListAdd(FluidIndVarText(0, True, 0), 0)
+			.AFTListAdd(FluidIndVarText(0, True, 0), 0)
 			.BindEnd()
 			If .SelectedIndex < 0 Then .SelectedIndex = 0
 		End With

@@ -260,7 +260,7 @@ Partial Friend Class CurveFitConfigurationForm
                 ColCurveFitConstants(ColIdx).CurveFitType = .CurveFitType(ColPropertyObjIndex(ColIdx))
                 ' The list selection is overwritten on each pass, so after the loop it reflects
                 ' the last column.
-                LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(ColCurveFitConstants(ColIdx).CurveFitType)
+                LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(ColCurveFitConstants(ColIdx).CurveFitType)
                 ' All five slots are zeroed first so constants from a higher-order fit do not
                 ' survive when the stored fit has fewer constants.
                 For Idx = 0 To 4
@@ -466,21 +466,21 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
             End With
             msg = "That fluid name has already been assigned. Cannot accept duplicates."
-        ElseIf String.IsNullOrEmpty(TXT_MaxTemp.Text) And CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue = 0 Then
+        ElseIf String.IsNullOrEmpty(TXT_MaxTemp.Text) And CMB_FluidPropertyIndependentVariable.AFTListSelectedValue = 0 Then
             With TXT_MaxTemp
                 If .Enabled And .Visible Then
                     .Focus()
                 End If
             End With
             msg = "A maximum temperature has not been specified."
-        ElseIf String.IsNullOrEmpty(TXT_MinTemp.Text) And CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue = 0 Then
+        ElseIf String.IsNullOrEmpty(TXT_MinTemp.Text) And CMB_FluidPropertyIndependentVariable.AFTListSelectedValue = 0 Then
             With TXT_MinTemp
                 If .Enabled And .Visible Then
                     .Focus()
                 End If
             End With
             msg = "A minimum temperature has not been specified."
-        ElseIf CSingle(TXT_MinTemp.Text, False, False) > CSingle(TXT_MaxTemp.Text, False, False) And CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue = 0 Then
+        ElseIf CSingle(TXT_MinTemp.Text, False, False) > CSingle(TXT_MaxTemp.Text, False, False) And CMB_FluidPropertyIndependentVariable.AFTListSelectedValue = 0 Then
             With TXT_MinTemp
                 If .Enabled And .Visible Then
                     .Focus()
@@ -517,7 +517,7 @@ Partial Friend Class CurveFitConfigurationForm
         With Me
             .TXT_Name.Text = mvarFluidObj.FluidName
             EnableTextBox(.TXT_Name, False, False, False)
-            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
+            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
             ' Only a temperature independent variable fills the min and max boxes.
             Select Case mvarFluidObj.IndependentVariableType
                 Case explicitYField.explicitYFieldTemperature
@@ -540,7 +540,7 @@ Partial Friend Class CurveFitConfigurationForm
                 Next Idx
             End If
             If UnitsExist(mvarFluidObj.Pressure_EnthalpyUnits) Then
-                CMB_PressEnthUnits.RENVEVIAListSetSelectedItem(mvarFluidObj.Pressure_EnthalpyUnits, True)
+                CMB_PressEnthUnits.AFTListSetSelectedItem(mvarFluidObj.Pressure_EnthalpyUnits, True)
             End If
             If mvarFluidObj(9) Then
 
@@ -549,7 +549,7 @@ Partial Friend Class CurveFitConfigurationForm
                 Next Idx
             End If
             If UnitsExist(mvarFluidObj.Pressure_DensityUnits) Then
-                CMB_PressDensityUnits.RENVEVIAListSetSelectedItem(mvarFluidObj.Pressure_DensityUnits, True)
+                CMB_PressDensityUnits.AFTListSetSelectedItem(mvarFluidObj.Pressure_DensityUnits, True)
             End If
 
             SetConstantGridHeaders()

@@ -7,8 +7,8 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Friend Class CurveFitConfigurationForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_RefInletStaticTemperatureUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_RefInletStaticPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RefInletStaticTemperatureUnits As CodeBase.AFTComboBox
+    Public WithEvents CMB_RefInletStaticPressureUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_RefInletStaticPressure As System.Windows.Forms.Label
     Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents Label2 As System.Windows.Forms.Label

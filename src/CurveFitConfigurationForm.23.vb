@@ -177,11 +177,6 @@ Partial Friend Class CurveFitConfigurationForm
 
 #End Region
 
-        ''' <summary>
-        ''' Tracks where the configuration is in its edit cycle. The AOR and POR inputs only move it
-        ''' to curve-done when it is not already in editing.
-        ''' </summary>
-        Private PumpConfigDataStatus As CurveFitConfigurationForm.ConfigStatus
 
 
 #Region "AOR - Selection of Reverse Curve Data Points to Calculate VacuumCavitationSpeed"

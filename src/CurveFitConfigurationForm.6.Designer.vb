@@ -60,7 +60,7 @@ Partial Class CurveFitConfigurationForm
         'BTN_EditEnthalpyPressures
         '
         Me.BTN_EditEnthalpyPressures.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditEnthalpyPressures.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+        Me.BTN_EditEnthalpyPressures.Image = My.Resources.Resources.aft16_Datasheet_Edit
         Me.BTN_EditEnthalpyPressures.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditEnthalpyPressures.Location = New System.Drawing.Point(162, 175)
         Me.BTN_EditEnthalpyPressures.Name = "BTN_EditEnthalpyPressures"
@@ -287,7 +287,7 @@ Partial Class CurveFitConfigurationForm
         'BTN_EditDensityPressures
         '
         Me.BTN_EditDensityPressures.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditDensityPressures.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+        Me.BTN_EditDensityPressures.Image = My.Resources.Resources.aft16_Datasheet_Edit
         Me.BTN_EditDensityPressures.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditDensityPressures.Location = New System.Drawing.Point(162, 17)
         Me.BTN_EditDensityPressures.Name = "BTN_EditDensityPressures"

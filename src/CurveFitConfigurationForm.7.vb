@@ -364,7 +364,7 @@ Partial Friend Class CurveFitConfigurationForm
 
                     'Efficiency Curve
                     'Make sure that this changes for pumps and compressors
-                    .AddItem(vbTab & CommonStrings.ToUpperRENVEVIA(JUNCTION.EfficiencyParameterText(PowerType, 0)))
+                    .AddItem(vbTab & CommonStrings.ToUpperAFT(JUNCTION.EfficiencyParameterText(PowerType, 0)))
 
                     tmpColDataType = colDataTypeEnum.colDataEff 'Make sure it is negative so that DependantY is tested against it
                     FC = GetGridColForDataType(tmpColDataType)

@@ -20,7 +20,7 @@ Partial Class CurveFitConfigurationForm
     Public WithEvents CMB_SolidConductivityUnits As AFTComboBox
     Public WithEvents CMB_SolidTemperatureUnits As AFTComboBox
     Friend WithEvents PNL_OKCancelHelp As System.Windows.Forms.Panel
-    Public WithEvents GRA_Curve_0 As AFTGraph
+    Public WithEvents GRA_Curve_0 As RENVEVIAGraph
     Friend WithEvents PNL_Graph_0_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_0 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_0 As System.Windows.Forms.Button
@@ -30,28 +30,28 @@ Partial Class CurveFitConfigurationForm
     Friend WithEvents PNL_CurveFit As System.Windows.Forms.Panel
     Friend WithEvents PNL_RawDataTop As System.Windows.Forms.Panel
     Friend WithEvents PNL_Equation As System.Windows.Forms.Panel
-    Public WithEvents GRA_Curve_1 As AFTGraph
+    Public WithEvents GRA_Curve_1 As RENVEVIAGraph
     Friend WithEvents PNL_Graph_1_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_1 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_1 As System.Windows.Forms.Button
     Friend WithEvents BTN_UpdateGraph_1 As System.Windows.Forms.Button
     Friend WithEvents TXT_MaxX_1 As System.Windows.Forms.TextBox
     Friend WithEvents LBL_MaxX_1 As System.Windows.Forms.Label
-    Public WithEvents GRA_Curve_2 As AFTGraph
+    Public WithEvents GRA_Curve_2 As RENVEVIAGraph
     Friend WithEvents PNL_Graph_2_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_2 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_2 As System.Windows.Forms.Button
     Friend WithEvents BTN_UpdateGraph_2 As System.Windows.Forms.Button
     Friend WithEvents TXT_MaxX_2 As System.Windows.Forms.TextBox
     Friend WithEvents LBL_MaxX_2 As System.Windows.Forms.Label
-    Public WithEvents GRA_Curve_3 As AFTGraph
+    Public WithEvents GRA_Curve_3 As RENVEVIAGraph
     Friend WithEvents PNL_Graph_3_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_3 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_3 As System.Windows.Forms.Button
     Friend WithEvents BTN_UpdateGraph_3 As System.Windows.Forms.Button
     Friend WithEvents TXT_MaxX_3 As System.Windows.Forms.TextBox
     Friend WithEvents LBL_MaxX_3 As System.Windows.Forms.Label
-    Public WithEvents GRA_Curve_4 As AFTGraph
+    Public WithEvents GRA_Curve_4 As RENVEVIAGraph
     Friend WithEvents PNL_Graph_4_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_4 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_4 As System.Windows.Forms.Button

@@ -400,7 +400,7 @@ Partial Friend Class CurveFitConfigurationForm
                     ElseIf OPT_PORAPI610.Checked() Then
                         .PORSourceType = 610
                     Else
-                        .PORSourceType = CMB_HIStandard.RENVEVIAListSelectedValue
+                        .PORSourceType = CMB_HIStandard.AFTListSelectedValue
                     End If
                     ' TryParse only decides whether the entry is a positive number; the stored
                     ' value comes from a second parse by CommonNumbers.CSingle.

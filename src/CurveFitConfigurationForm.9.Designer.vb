@@ -14,7 +14,7 @@ Partial Class CurveFitConfigurationForm
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents LBL_MinTempUnits As System.Windows.Forms.Label
     Public WithEvents LBL_MaxTempUnits As System.Windows.Forms.Label
-    Public WithEvents CMB_UserRefDensityUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserRefDensityUnits As CodeBase.AFTComboBox
     Friend WithEvents TXT_UserRefDensity As System.Windows.Forms.TextBox
     Friend WithEvents OPT_UserSpecified As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_NoDensityCorrection As System.Windows.Forms.RadioButton
@@ -24,7 +24,7 @@ Partial Class CurveFitConfigurationForm
     Friend WithEvents FRM_ReferenceDensity As System.Windows.Forms.GroupBox
     Public WithEvents BTN_RefDesnityInfo As System.Windows.Forms.Button
     Public WithEvents TXT_SolidBulkMod As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SolidBulkModUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SolidBulkModUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_SolidBulkMod As System.Windows.Forms.Label
     Friend WithEvents TAB_Graph_5 As CodeBase.WeltaRenPage
     Friend WithEvents PNL_Graph_5_Controls As System.Windows.Forms.Panel
@@ -51,7 +51,7 @@ Partial Class CurveFitConfigurationForm
     Friend WithEvents LBL_AORFullSpeed As System.Windows.Forms.Label
     Friend WithEvents LBL_AORHighFlow As System.Windows.Forms.Label
     Friend WithEvents LBL_SpecificSpeed As System.Windows.Forms.Label
-    Public WithEvents CMB_HIStandard As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_HIStandard As CodeBase.AFTComboBox
     Friend WithEvents OPT_PORNone As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_AORUserSpec As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_AORNone As System.Windows.Forms.RadioButton

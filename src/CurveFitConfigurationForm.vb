@@ -16,9 +16,9 @@ Partial Friend Class CurveFitConfigurationForm
     ''' is no more visible outside the assembly than the others.
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents BTN_EditGrid As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditDensityPressures As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditEnthalpyPressures As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditGrid As AFTButtonSplit
+    Friend WithEvents BTN_EditDensityPressures As AFTButtonSplit
+    Friend WithEvents BTN_EditEnthalpyPressures As AFTButtonSplit
     Friend WithEvents PNL_CompressionRatioReference As Panel
     Friend WithEvents OPT_ISOConditions As RadioButton
     Friend WithEvents TXT_RefInletStaticTemperature As TextBox

@@ -17,7 +17,7 @@
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents CMB_DataBase As RENVEVIAComboBox
+    Public WithEvents CMB_DataBase As AFTComboBox
     Public WithEvents TXT_Name As System.Windows.Forms.TextBox
     Public WithEvents LBL_JctName As System.Windows.Forms.Label
     Public WithEvents LBL_NameHeader As System.Windows.Forms.Label
@@ -26,7 +26,7 @@
     Public WithEvents LBL_JctType As System.Windows.Forms.Label
     Public WithEvents LBL_TypeHeader As System.Windows.Forms.Label
     Public WithEvents FRM_Reference As System.Windows.Forms.GroupBox
-    Public WithEvents LST_ExistingComponents As RENVEVIAListBox
+    Public WithEvents LST_ExistingComponents As AFTListBox
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
@@ -53,8 +53,8 @@
         Me.LBL_DataBaseHdr = New System.Windows.Forms.Label()
         Me.LBL_Name = New System.Windows.Forms.Label()
         Me.LBL_ExistingComponents = New System.Windows.Forms.Label()
-        Me.CMB_DataBase = New CodeBase.RENVEVIAComboBox()
-        Me.LST_ExistingComponents = New CodeBase.RENVEVIAListBox()
+        Me.CMB_DataBase = New CodeBase.AFTComboBox()
+        Me.LST_ExistingComponents = New CodeBase.AFTListBox()
         Me.FRM_Reference.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -173,7 +173,7 @@
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(290, 95)
         Me.BTN_Help.Name = "BTN_Help"
@@ -189,7 +189,7 @@
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(290, 56)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -204,7 +204,7 @@
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(290, 27)
         Me.BTN_OK.Name = "BTN_OK"

@@ -1,4 +1,4 @@
-Friend Class DataAddForm
+Partial Friend Class DataAddForm
 	Inherits System.Windows.Forms.Form
     ' COMMENTS: Add a new component to the component database.  The component
     '           information is entered by selecting an existing junction to 
@@ -108,7 +108,7 @@ Friend Class DataAddForm
 	'----------------------------------------------------------------------------
 	Private Function CurrentDBIndex() As Integer
 
-		CurrentDBIndex = CMB_DataBase.RENVEVIAListSelectedValue()
+		CurrentDBIndex = CMB_DataBase.AFTListSelectedValue()
 
 		Return CurrentDBIndex
 	End Function
@@ -212,7 +212,7 @@ Friend Class DataAddForm
 
     Private Sub LST_ExistingComponents_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_ExistingComponents.SelectedIndexChanged
         ' Picking an existing entry overwrites whatever name was typed.
-        TXT_Name.Text = LST_ExistingComponents.RENVEVIAListSelectedNameText()
+        TXT_Name.Text = LST_ExistingComponents.AFTListSelectedNameText()
     End Sub
 
 End Class

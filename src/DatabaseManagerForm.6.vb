@@ -56,10 +56,10 @@ Partial Friend Class DatabaseManagerForm
             ' Images are only added while the list is empty, so calling this on every load does
             ' not grow the list.
             If .Images.Count = 0 Then
-                .Images.Add(My.Resources.DB_Eng_RENVEVIA)
+                .Images.Add(My.Resources.DB_Eng_AFT)
                 .Images.Add(My.Resources.DB_Eng_Network)
                 .Images.Add(My.Resources.DB_Eng_User)
-                .Images.Add(My.Resources.DB_Cost_RENVEVIA)
+                .Images.Add(My.Resources.DB_Cost_AFT)
                 .Images.Add(My.Resources.DB_Cost_Network)
                 .Images.Add(My.Resources.DB_Cost_User)
                 ' The position of every image is a hard-coded index used by both trees: 0–2
@@ -67,11 +67,11 @@ Partial Friend Class DatabaseManagerForm
                 ' Index 6 repeats the network cost image so that index stays filled. Inserting or
                 ' removing an image shifts every later index.
                 .Images.Add(My.Resources.DB_Cost_Network) 'Add again to keep the same index for Internal and network DB
-                .Images.Add(My.Resources.DB_Energy_RENVEVIA)
+                .Images.Add(My.Resources.DB_Energy_AFT)
                 .Images.Add(My.Resources.DB_Energy_Network)
                 .Images.Add(My.Resources.DB_Energy_User)
                 .Images.Add(My.Resources.DB_PipeMatHeader)
-                .Images.Add(My.Resources.DB_PipeMat_RENVEVIA)
+                .Images.Add(My.Resources.DB_PipeMat_AFT)
 
             End If
         End With
@@ -243,7 +243,7 @@ Partial Friend Class DatabaseManagerForm
         DBIndex = CInteger(TVW_ConnectedDB.SelectedNode.Tag)
 
 		'Get the field index for this field
-		EngFieldIndex = LST_ConnectedDB.RENVEVIAListSelectedValue()
+		EngFieldIndex = LST_ConnectedDB.AFTListSelectedValue()
 
 		If LST_ConnectedDB.GetItemChecked(LST_ConnectedDB.SelectedIndex) Then
 			localdbfieldstatusEnum = CDatabaseObject.dbFieldStatusEnum.dbFieldConnected
@@ -453,7 +453,7 @@ Partial Friend Class DatabaseManagerForm
 						If Not TVWNode Is Nothing Then		'needed to handle internal DB link issues
 							TVWNode.Tag = CommonStrings.ToSTR(DBNumber)
 							Call .InitTempFields()
-							LST_CostDatabases.RENVEVIAListAdd(.Description, DBNumber)
+							LST_CostDatabases.AFTListAdd(.Description, DBNumber)
 						End If
 					End If
 
@@ -801,7 +801,7 @@ Partial Friend Class DatabaseManagerForm
 
 		' Only a saved, named model can be a copy source, because the sections are read from its
 		' saved file.
-		If ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput Or ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired Or ToUpperRENVEVIA(ProjectName) = "UNTITLED" Then
+		If ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedDoNotEraseOutput Or ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired Or ToUpperAFT(ProjectName) = "UNTITLED" Then
             result = ShowMessage("The current model has changes that have not been saved. Only saved model sections can be added. Do you want to save your model now?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 			If result = System.Windows.Forms.DialogResult.Yes Then
                 Call SaveProjectDialog(SaveFlag, True)
@@ -810,7 +810,7 @@ Partial Friend Class DatabaseManagerForm
 			' If the user declined, or the save left the project untitled, the option falls back
 			' to external databases. Checking that option runs its own handler, which clears the
 			' source information.
-			If result = System.Windows.Forms.DialogResult.No Or ToUpperRENVEVIA(ProjectName) = "UNTITLED" Then
+			If result = System.Windows.Forms.DialogResult.No Or ToUpperAFT(ProjectName) = "UNTITLED" Then
 				OPT_SourceDBType_AvailableExt.Checked = True
 				Exit Sub
 			End If

@@ -186,11 +186,11 @@ Partial Friend Class DatabaseManagerForm
             On Error Resume Next
         End If
         Dim TargetFilePath As String = LBL_TargetDBFileName.Text
-        Dim SourceTableKey As Integer = CMB_SourceSection.RENVEVIAListSelectedValue
+        Dim SourceTableKey As Integer = CMB_SourceSection.AFTListSelectedValue
 
         ' Paths are compared ignoring case, so the same file reached with different casing counts
         ' as the same database.
-        If ToUpperRENVEVIA(LBL_SourceDBFileName.Text) = ToUpperRENVEVIA(LBL_TargetDBFileName.Text) Then
+        If ToUpperAFT(LBL_SourceDBFileName.Text) = ToUpperAFT(LBL_TargetDBFileName.Text) Then
             ShowMessage("The source and target databases are the same.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
@@ -206,9 +206,9 @@ Partial Friend Class DatabaseManagerForm
             On Error Resume Next
         End If
         Dim TargetFilePath As String = LBL_TargetDBFileName.Text
-        Dim SourceTableKey As Integer = CMB_SourceSection.RENVEVIAListSelectedValue()
+        Dim SourceTableKey As Integer = CMB_SourceSection.AFTListSelectedValue()
 
-        If ToUpperRENVEVIA(LBL_SourceDBFileName.Text) = ToUpperRENVEVIA(LBL_TargetDBFileName.Text) Then
+        If ToUpperAFT(LBL_SourceDBFileName.Text) = ToUpperAFT(LBL_TargetDBFileName.Text) Then
             ShowMessage("The source and target databases are the same.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
@@ -230,13 +230,13 @@ Partial Friend Class DatabaseManagerForm
         SwitchFlag = False
         'try to reselect the section if it still exists
 
-        Index = CMB_SourceSection.RENVEVIAListGetIndex(SourceTableKey)
+        Index = CMB_SourceSection.AFTListGetIndex(SourceTableKey)
         ' If the section still exists it is reselected. If it was emptied by the move, the first
         ' remaining section is chosen. With no sections left, an empty bind clears the item list.
         If Index >= 0 Then
             Me.CMB_SourceSection.SelectedIndex = Index
         Else
-            If CMB_SourceSection.RENVEVIAList.Count > 0 Then
+            If CMB_SourceSection.AFTList.Count > 0 Then
                 CMB_SourceSection.SelectedIndex = 0
             Else
                 LST_SourceDBItems.BindStart()

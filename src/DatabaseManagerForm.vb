@@ -26,7 +26,7 @@ Partial Friend Class DatabaseManagerForm
     Public WithEvents BTN_Content As System.Windows.Forms.Button
     Public WithEvents BTN_UserDefaults As System.Windows.Forms.Button
     Public WithEvents BTN_SetDefaults As System.Windows.Forms.Button
-    Public WithEvents LST_ConnectedDB As RENVEVIACheckedListBox
+    Public WithEvents LST_ConnectedDB As AFTCheckedListBox
     Public WithEvents LBL_DBInternalColor As System.Windows.Forms.Label
     Public WithEvents LBL_DBExternalColor As System.Windows.Forms.Label
     Public WithEvents LBL_DBLocalUserColor As System.Windows.Forms.Label
@@ -52,8 +52,8 @@ Partial Friend Class DatabaseManagerForm
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_AddRemove As RENVEVIAButtonSplit
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_AddRemove As AFTButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
     Friend WithEvents mSeparator As System.Windows.Forms.ToolStripSeparator
 
     'Internal Engineering Database variables

@@ -8,7 +8,7 @@ Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
 Imports DevExpress.XtraTreeList.Columns
 
-Friend Class DatabaseSelectionForm
+Partial Friend Class DatabaseSelectionForm
 	Inherits System.Windows.Forms.Form
 	
 	

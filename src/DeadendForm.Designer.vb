@@ -24,10 +24,10 @@ Partial Class DeadendForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
-    Public WithEvents CMB_CustomList As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents CMB_CustomList As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As RENVEVIAComboBox
+    Public WithEvents CMB_Name As AFTComboBox
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
@@ -37,30 +37,30 @@ Partial Class DeadendForm
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As AFTComboBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_InitialTemperatureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_Optional As WeltaRenPage
-    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
@@ -73,7 +73,7 @@ Partial Class DeadendForm
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As WeltaRenPage
-    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
@@ -90,10 +90,10 @@ Partial Class DeadendForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-        Me.CMB_SameAs = New RENVEVIAComboBox
-        Me.CMB_CustomList = New RENVEVIAComboBox
+        Me.CMB_SameAs = New AFTComboBox
+        Me.CMB_CustomList = New AFTComboBox
         Me.BTN_Jump = New System.Windows.Forms.Button
-        Me.CMB_Name = New RENVEVIAComboBox
+        Me.CMB_Name = New AFTComboBox
         Me.FRM_Pipes = New System.Windows.Forms.GroupBox
         Me.LBL_UpstreamPipe = New System.Windows.Forms.Label
         Me.LBL_DownstreamPipe = New System.Windows.Forms.Label
@@ -104,7 +104,7 @@ Partial Class DeadendForm
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox
-        Me.CMB_ElevationUnits = New RENVEVIAComboBox
+        Me.CMB_ElevationUnits = New AFTComboBox
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
         Me.TAB_Specs = New WeltaRen
         Me.TAB_Optional = New WeltaRenPage
@@ -114,16 +114,16 @@ Partial Class DeadendForm
         Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-        Me.CMB_InitialPressureUnits = New RENVEVIAComboBox
+        Me.CMB_InitialPressureUnits = New AFTComboBox
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
-        Me.CMB_InitialTemperatureUnits = New RENVEVIAComboBox
+        Me.CMB_InitialTemperatureUnits = New AFTComboBox
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
         Me.LBL_InitialPressure = New System.Windows.Forms.Label
         Me.LBL_InitialTemperature = New System.Windows.Forms.Label
         Me.FRM_Icon = New System.Windows.Forms.GroupBox
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox
-        Me.CMB_IconSize = New RENVEVIAComboBox
+        Me.CMB_IconSize = New AFTComboBox
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button
         Me.LBL_IconSize = New System.Windows.Forms.Label
         Me.IMG_Icon = New System.Windows.Forms.PictureBox
@@ -134,10 +134,10 @@ Partial Class DeadendForm
         Me.BTN_DAAll = New System.Windows.Forms.Button
         Me.BTN_DANone = New System.Windows.Forms.Button
         Me.BTN_DAManager = New System.Windows.Forms.Button
-        Me.LST_DesignAlerts = New RENVEVIACheckedListBox
+        Me.LST_DesignAlerts = New AFTCheckedListBox
         Me.TAB_Sizing = New WeltaRenPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
-        Me.LST_CostsInfo = New RENVEVIAListBox
+        Me.LST_CostsInfo = New AFTListBox
         Me.BTN_SetJctCost = New System.Windows.Forms.Button
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton
@@ -150,7 +150,7 @@ Partial Class DeadendForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox
         Me.TAB_Status = New WeltaRenPage
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
-        Me.LST_Undefined = New RENVEVIAListBox
+        Me.LST_Undefined = New AFTListBox
         Me.LBL_Undefined = New System.Windows.Forms.Label
         Me.LBL_SameAs = New System.Windows.Forms.Label
         Me.LBL_CustomList = New System.Windows.Forms.Label
@@ -208,7 +208,7 @@ Partial Class DeadendForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(536, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -303,7 +303,7 @@ Partial Class DeadendForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(536, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -319,7 +319,7 @@ Partial Class DeadendForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(536, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -334,7 +334,7 @@ Partial Class DeadendForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(536, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -1160,7 +1160,7 @@ Partial Class DeadendForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 #End Region
 
 End Class

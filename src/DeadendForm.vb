@@ -4,7 +4,7 @@ Imports VB = Microsoft.VisualBasic
 ''' Edits one dead-end junction through the temporary copy FormJctObj. Data reaches
 ''' JctObj(CurrentJctIndex) only in UnloadJctData, which runs on OK or on a jump.
 ''' </summary>
-Friend Class DeadendForm
+Partial Friend Class DeadendForm
     Inherits System.Windows.Forms.Form
     Implements iCommonJunctionForm
 
@@ -79,13 +79,13 @@ Friend Class DeadendForm
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -159,25 +159,25 @@ Friend Class DeadendForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -304,9 +304,9 @@ Friend Class DeadendForm
     End Property
 
 
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            cCMB_BaseAreaType = New RENVEVIAComboBox
+            cCMB_BaseAreaType = New AFTComboBox
         End Get
     End Property
 
@@ -315,9 +315,9 @@ Friend Class DeadendForm
             cTXT_UserBaseArea = New TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            cCMB_UserBaseAreaUnits = New RENVEVIAComboBox
+            cCMB_UserBaseAreaUnits = New AFTComboBox
         End Get
     End Property
 
@@ -389,7 +389,7 @@ Friend Class DeadendForm
             TAB_Sizing.TabVisible = False
         End If
 
-        Dim ColumnCount As Integer = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        Dim ColumnCount As Integer = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
         'set size of dialog if in ComplexityLimited mode
         If ComplexityLevel >= 100 Then
@@ -903,7 +903,7 @@ Friend Class DeadendForm
         ' left unselected, and LoadFlag keeps the insert from starting a copy.
         Dim BaseParentIndex As Integer = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If BaseParentIndex > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", BaseParentIndex)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", BaseParentIndex)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -995,7 +995,7 @@ Friend Class DeadendForm
 
     Private Sub Transfer_DeadEnd_Data(ByVal ChangeTag As Boolean)
         If EXE_Mode Then On Error Resume Next
-        Dim AlertItem As RENVEVIAListItem
+        Dim AlertItem As AFTListItem
         'transfer data from boxes/frames to object
 
         If GeneralDebugFlag = gendebugEnum.gendebugSpecWinClose Then
@@ -1219,12 +1219,12 @@ Friend Class DeadendForm
 
         'find selected junction
         If ErrorMsg = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then 'want to copy in base parent data
-            DataIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            DataIndex = CMB_SameAs.AFTListSelectedValue
             CopyOtherJct(DataIndex, 0, True)
         Else
 
 
-            DataIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            DataIndex = CMB_SameAs.AFTListSelectedValue
             DataTag = JctObj(DataIndex).Number
 
             ' Copying a junction onto itself is skipped.
@@ -1493,7 +1493,7 @@ Friend Class DeadendForm
     Private Sub LST_DesignAlerts_ItemCheck(sender As Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         If e.Index < 0 Then Exit Sub
 
-        Dim DAID As Integer = CType(Me.LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim DAID As Integer = CType(Me.LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         'do not show that it is turned off until it gets turned off
         Dim TrueFalse As Boolean = CBool(e.NewValue)
         Dim DAIndex As Integer = DesignAlertMgr.GetDAIndexFromSetID(DAID)

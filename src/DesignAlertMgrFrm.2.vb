@@ -157,25 +157,25 @@ Partial Friend Class DesignAlertMgrFrm
         LoadFlag = True
         With CMB_DAObjectType
             .BindStart()
-            .RENVEVIAListAdd("Pipes", 2)
-            .RENVEVIAListAdd("General Junctions", 1)
-            .RENVEVIAListAdd("Compressors/Fans", 21)
-            .RENVEVIAListAdd("Valves", 23)
-            .RENVEVIAListAdd("Heat Exchangers", 22)
-            .RENVEVIAListAdd("Tanks", 26)
+            .AFTListAdd("Pipes", 2)
+            .AFTListAdd("General Junctions", 1)
+            .AFTListAdd("Compressors/Fans", 21)
+            .AFTListAdd("Valves", 23)
+            .AFTListAdd("Heat Exchangers", 22)
+            .AFTListAdd("Tanks", 26)
             .BindEnd()
         End With
         LoadFlag = False
 
         If LocalDASetIndex = 0 Then
-            CMB_DAObjectType.RENVEVIAListSetSelectedItem(2, True)
+            CMB_DAObjectType.AFTListSetSelectedItem(2, True)
             ' Calling the handler directly refills the parameter list and object list and sets
             ' DASetObjType, even if the selection did not change.
             CMB_DAObjectType_SelectedIndexChanged(CMB_DAObjectType, New System.EventArgs())
             OPT_AnyParam.Checked = True
         Else
             TXT_DAName.Text = FormDesignAlertSet.DASetName
-            CMB_DAObjectType.RENVEVIAListSetSelectedItem(FormDesignAlertSet.DASetObjType, True)
+            CMB_DAObjectType.AFTListSetSelectedItem(FormDesignAlertSet.DASetObjType, True)
             CMB_DAObjectType_SelectedIndexChanged(CMB_DAObjectType, New System.EventArgs())
             If FormDesignAlertSet.ActionType = CDesignAlertSet.actiontypeEnum.actiontypeAll_AND Then
                 OPT_AllParams.Checked = True
@@ -209,7 +209,7 @@ Partial Friend Class DesignAlertMgrFrm
                     ' For an existing set, each item's value is an object index. Items already
                     ' used by the set are ticked, and a new set starts with none ticked.
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        LocalDAParamIndex = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        LocalDAParamIndex = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(LocalDAParamIndex) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -218,7 +218,7 @@ Partial Friend Class DesignAlertMgrFrm
             Case objtypesEnum.objtypeJct
                 If LocalDASetIndex > 0 Then
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        tmpInt = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        tmpInt = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(tmpInt) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -227,7 +227,7 @@ Partial Friend Class DesignAlertMgrFrm
             Case objtypesEnum.objtypePumpSummary
                 If LocalDASetIndex > 0 Then
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        tmpInt = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        tmpInt = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(tmpInt) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -236,7 +236,7 @@ Partial Friend Class DesignAlertMgrFrm
             Case objtypesEnum.objtypeValveSummary
                 If LocalDASetIndex > 0 Then
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        tmpInt = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        tmpInt = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(tmpInt) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -245,7 +245,7 @@ Partial Friend Class DesignAlertMgrFrm
             Case objtypesEnum.objtypeHexSummary
                 If LocalDASetIndex > 0 Then
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        tmpInt = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        tmpInt = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(tmpInt) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -254,7 +254,7 @@ Partial Friend Class DesignAlertMgrFrm
             Case objtypesEnum.objtypeTankSummary
                 If LocalDASetIndex > 0 Then
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        tmpInt = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        tmpInt = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(tmpInt) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -265,7 +265,7 @@ Partial Friend Class DesignAlertMgrFrm
             Case objtypesEnum.objtypeForceSet
                 If LocalDASetIndex > 0 Then
                     For I = 0 To LST_ShowPipesJcts.Items.Count - 1
-                        tmpLong = CType(LST_ShowPipesJcts.Items(I), RENVEVIAListItem).Value
+                        tmpLong = CType(LST_ShowPipesJcts.Items(I), AFTListItem).Value
                         If FormDesignAlertSet.IsObjectIndexUsed(tmpLong) Then
                             LST_ShowPipesJcts.SetItemChecked(I, True)
                         End If
@@ -289,11 +289,11 @@ Partial Friend Class DesignAlertMgrFrm
         ' raises an error.
         If EXE_Mode Then On Error Resume Next
 
-        LocalDAObjType = CMB_DAObjectType.RENVEVIAListSelectedValue()
+        LocalDAObjType = CMB_DAObjectType.AFTListSelectedValue()
         ' This guards against an empty or cleared parameter list. The object type is read first,
         ' but nothing else runs without a selection.
         If CMB_AvailableDA.SelectedIndex < 0 Then Exit Sub
-        LocalDAParamIndex = CMB_AvailableDA.RENVEVIAListSelectedValue()
+        LocalDAParamIndex = CMB_AvailableDA.AFTListSelectedValue()
 
         OPT_MinMaxDA_Maximum.Visible = True
         OPT_MinMaxDA_Minimum.Visible = True
@@ -417,7 +417,7 @@ Partial Friend Class DesignAlertMgrFrm
         If ObjTypeChangeCancel = True Then Exit Sub
 
         Dim LocalDAObjType As objtypesEnum
-        LocalDAObjType = CMB_DAObjectType.RENVEVIAListSelectedValue()
+        LocalDAObjType = CMB_DAObjectType.AFTListSelectedValue()
 
         ' The prompt appears only when the set already has parameters and both the old and new
         ' types are valid (zero or more). A change from a negative type, or on an empty set, goes
@@ -431,7 +431,7 @@ Partial Friend Class DesignAlertMgrFrm
                     ObjTypeChangeCancel = True
                     ' This puts the previous type back in the combo. DASetObjType, the defined
                     ' parameters and the parameter list are left unchanged.
-                    CMB_DAObjectType.RENVEVIAListSetSelectedItem(FormDesignAlertSet.DASetObjType, True)
+                    CMB_DAObjectType.AFTListSetSelectedItem(FormDesignAlertSet.DASetObjType, True)
                     ObjTypeChangeCancel = False
                     Exit Sub
                 Else
@@ -454,67 +454,67 @@ Partial Friend Class DesignAlertMgrFrm
                 ' display order, not index order. For example, pump entries run 3, 2, 9, 7, 6.
                 With CMB_AvailableDA
                     .BindStart()
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(3).OutputCtrlName), 3)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(4).OutputCtrlName), 4)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(7).OutputCtrlName), 7)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(10).OutputCtrlName), 10)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(13).OutputCtrlName), 13)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(23).OutputCtrlName), 23)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(34).OutputCtrlName), 34)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(37).OutputCtrlName), 37)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(41).OutputCtrlName), 41)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(44).OutputCtrlName), 44)
-                    .RENVEVIAListAdd(StripAvg(PipeOutputParams(85).OutputCtrlName), 85)
+                    .AFTListAdd(StripAvg(PipeOutputParams(3).OutputCtrlName), 3)
+                    .AFTListAdd(StripAvg(PipeOutputParams(4).OutputCtrlName), 4)
+                    .AFTListAdd(StripAvg(PipeOutputParams(7).OutputCtrlName), 7)
+                    .AFTListAdd(StripAvg(PipeOutputParams(10).OutputCtrlName), 10)
+                    .AFTListAdd(StripAvg(PipeOutputParams(13).OutputCtrlName), 13)
+                    .AFTListAdd(StripAvg(PipeOutputParams(23).OutputCtrlName), 23)
+                    .AFTListAdd(StripAvg(PipeOutputParams(34).OutputCtrlName), 34)
+                    .AFTListAdd(StripAvg(PipeOutputParams(37).OutputCtrlName), 37)
+                    .AFTListAdd(StripAvg(PipeOutputParams(41).OutputCtrlName), 41)
+                    .AFTListAdd(StripAvg(PipeOutputParams(44).OutputCtrlName), 44)
+                    .AFTListAdd(StripAvg(PipeOutputParams(85).OutputCtrlName), 85)
                     .BindEnd()
                 End With
             Case objtypesEnum.objtypeJct
                 With CMB_AvailableDA
                     .BindStart()
-                    .RENVEVIAListAdd(StripAvg(JctOutputParams(1).OutputCtrlName), 1)
-                    .RENVEVIAListAdd(StripAvg(JctOutputParams(2).OutputCtrlName), 2)
-                    .RENVEVIAListAdd(StripAvg(JctOutputParams(3).OutputCtrlName), 3)
-                    .RENVEVIAListAdd(StripAvg(JctOutputParams(4).OutputCtrlName), 4)
-                    .RENVEVIAListAdd(StripAvg(JctOutputParams(5).OutputCtrlName), 5)
-                    .RENVEVIAListAdd(StripAvg(JctOutputParams(6).OutputCtrlName), 6)
+                    .AFTListAdd(StripAvg(JctOutputParams(1).OutputCtrlName), 1)
+                    .AFTListAdd(StripAvg(JctOutputParams(2).OutputCtrlName), 2)
+                    .AFTListAdd(StripAvg(JctOutputParams(3).OutputCtrlName), 3)
+                    .AFTListAdd(StripAvg(JctOutputParams(4).OutputCtrlName), 4)
+                    .AFTListAdd(StripAvg(JctOutputParams(5).OutputCtrlName), 5)
+                    .AFTListAdd(StripAvg(JctOutputParams(6).OutputCtrlName), 6)
                     .BindEnd()
                 End With
             Case objtypesEnum.objtypePumpSummary
                 With CMB_AvailableDA
                     .BindStart()
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(3).OutputCtrlName), 3)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(2).OutputCtrlName), 2)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(9).OutputCtrlName), 9)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(7).OutputCtrlName), 7)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(6).OutputCtrlName), 6)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(42).OutputCtrlName), 42)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(43).OutputCtrlName), 43)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(44).OutputCtrlName), 44)
-                    .RENVEVIAListAdd(StripAvg(PumpSumOutputParams(45).OutputCtrlName), 45)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(3).OutputCtrlName), 3)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(2).OutputCtrlName), 2)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(9).OutputCtrlName), 9)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(7).OutputCtrlName), 7)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(6).OutputCtrlName), 6)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(42).OutputCtrlName), 42)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(43).OutputCtrlName), 43)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(44).OutputCtrlName), 44)
+                    .AFTListAdd(StripAvg(PumpSumOutputParams(45).OutputCtrlName), 45)
                     .BindEnd()
                 End With
             Case objtypesEnum.objtypeValveSummary
                 With CMB_AvailableDA
                     .BindStart()
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(4).OutputCtrlName), 4)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(7).OutputCtrlName), 7)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(8).OutputCtrlName), 8)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(23).OutputCtrlName), 23)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(9).OutputCtrlName), 9)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(10).OutputCtrlName), 10)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(3).OutputCtrlName), 3)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(6).OutputCtrlName), 6)
-                    .RENVEVIAListAdd(StripAvg(ValveSumOutputParams(17).OutputCtrlName), 17)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(4).OutputCtrlName), 4)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(7).OutputCtrlName), 7)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(8).OutputCtrlName), 8)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(23).OutputCtrlName), 23)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(9).OutputCtrlName), 9)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(10).OutputCtrlName), 10)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(3).OutputCtrlName), 3)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(6).OutputCtrlName), 6)
+                    .AFTListAdd(StripAvg(ValveSumOutputParams(17).OutputCtrlName), 17)
                     .BindEnd()
                 End With
             Case objtypesEnum.objtypeHexSummary
                 With CMB_AvailableDA
                     .BindStart()
-                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(7).OutputCtrlName), 7)
-                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(17).OutputCtrlName), 17)
-                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(14).OutputCtrlName), 14)
-                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(6).OutputCtrlName), 6)
-                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(2).OutputCtrlName), 2)
-                    .RENVEVIAListAdd(StripAvg(HexSumOutputParams(3).OutputCtrlName), 3)
+                    .AFTListAdd(StripAvg(HexSumOutputParams(7).OutputCtrlName), 7)
+                    .AFTListAdd(StripAvg(HexSumOutputParams(17).OutputCtrlName), 17)
+                    .AFTListAdd(StripAvg(HexSumOutputParams(14).OutputCtrlName), 14)
+                    .AFTListAdd(StripAvg(HexSumOutputParams(6).OutputCtrlName), 6)
+                    .AFTListAdd(StripAvg(HexSumOutputParams(2).OutputCtrlName), 2)
+                    .AFTListAdd(StripAvg(HexSumOutputParams(3).OutputCtrlName), 3)
                     .BindEnd()
                 End With
             ' Tanks and force sets get an empty parameter list.

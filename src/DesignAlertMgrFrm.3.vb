@@ -16,7 +16,7 @@ Partial Friend Class DesignAlertMgrFrm
         Dim SelValue As Integer
 
         If CMB_AvailableDA.SelectedIndex < 0 Then Return    'No parameter is selected
-        SelValue = CMB_AvailableDA.RENVEVIAListSelectedValue
+        SelValue = CMB_AvailableDA.AFTListSelectedValue
 
         'get the current value
         If String.IsNullOrEmpty(TXT_DAValue.Text.Trim) Then Return
@@ -81,7 +81,7 @@ Partial Friend Class DesignAlertMgrFrm
     Private Sub BTN_RemoveDA_Click(sender As System.Object, e As System.EventArgs) Handles BTN_RemoveDA.Click
         Try
             If LST_DefinedDA.SelectedItems.Count = 0 Then Exit Sub
-            Dim DAIndex As Integer = LST_DefinedDA.RENVEVIAListSelectedValue
+            Dim DAIndex As Integer = LST_DefinedDA.AFTListSelectedValue
             If DAIndex <= 0 Then Exit Sub
             FormDesignAlertSet.RemoveDAParameter(DAIndex)
             FormDesignAlertSet.FillDAParamListBox(LST_DefinedDA, 0)
@@ -392,10 +392,10 @@ Partial Friend Class DesignAlertMgrFrm
     Private Sub LoadPipesIntoListAndSelect()
         If EXE_Mode Then On Error Resume Next
         LoadFlag = True
-        Dim TotalItems As Integer = LST_ShowPipesJcts.RENVEVIAList.Count
+        Dim TotalItems As Integer = LST_ShowPipesJcts.AFTList.Count
         ' Checked items are saved before the list is rebuilt so the same objects can be checked
         ' again afterwards.
-        Dim OldList As List(Of RENVEVIAListItem) = SaveCheckedItemsInList(LST_ShowPipesJcts)
+        Dim OldList As List(Of AFTListItem) = SaveCheckedItemsInList(LST_ShowPipesJcts)
         LoadPipesIntoList(LST_ShowPipesJcts, False, False, False)
         SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, OldList)
         LST_ShowPipesJcts.SelectedIndex = -1
@@ -409,8 +409,8 @@ Partial Friend Class DesignAlertMgrFrm
         If EXE_Mode Then On Error Resume Next
         If LoadFlag = True Or MaxJctIndex = 0 Then Exit Sub
 
-        Dim TotalItems As Integer = LST_ShowPipesJcts.RENVEVIAList.Count
-        Dim OldList As List(Of RENVEVIAListItem) = SaveCheckedItemsInList(LST_ShowPipesJcts)
+        Dim TotalItems As Integer = LST_ShowPipesJcts.AFTList.Count
+        Dim OldList As List(Of AFTListItem) = SaveCheckedItemsInList(LST_ShowPipesJcts)
         LoadJctsIntoList(LST_ShowPipesJcts, JType, False, 0, False, False, True, False)
         SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, OldList)
         LST_ShowPipesJcts.SelectedIndex = -1
@@ -465,12 +465,12 @@ Partial Friend Class DesignAlertMgrFrm
         If CHK_ShowMore.Checked Then
             Me.Height = 672
             CHK_ShowMore.Text = "Hide Details"
-            CHK_ShowMore.Image = My.Resources.renvevia16_Details_Hide
+            CHK_ShowMore.Image = My.Resources.aft16_Details_Hide
             FRM_EditDA.Visible = True
         Else
             Me.Height = 345
             CHK_ShowMore.Text = "Show Details"
-            CHK_ShowMore.Image = My.Resources.renvevia16_Details_Show
+            CHK_ShowMore.Image = My.Resources.aft16_Details_Show
             FRM_EditDA.Visible = False
         End If
     End Sub
@@ -493,13 +493,13 @@ Partial Friend Class DesignAlertMgrFrm
             .Visible = False
 
             SelState = True   'check them all
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 ' Only items not already in the target state are set.
                 If SelState <> .GetItemChecked(Index) Then .SetItemChecked(Index, SelState)
             Next
 
             ' Scrolls back to the first row after the bulk change.
-            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
+            If .AFTList.Count > 0 Then .TopIndex = 0
             .Visible = True
 
         End With
@@ -522,10 +522,10 @@ Partial Friend Class DesignAlertMgrFrm
             .Visible = False
 
             ' Every item is flipped, so an empty check set becomes a full one and the reverse.
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 .SetItemChecked(Index, Not .GetItemChecked(Index))
             Next
-            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
+            If .AFTList.Count > 0 Then .TopIndex = 0
             .Visible = True
 
         End With
@@ -547,10 +547,10 @@ Partial Friend Class DesignAlertMgrFrm
             .Visible = False
 
             SelState = False  'make sure they are all unchecked
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 If SelState <> .GetItemChecked(Index) Then .SetItemChecked(Index, SelState)
             Next
-            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
+            If .AFTList.Count > 0 Then .TopIndex = 0
             .Visible = True
 
         End With
@@ -572,16 +572,16 @@ Partial Friend Class DesignAlertMgrFrm
 
             .Visible = False
 
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 SelState = False
                 Select Case ListObjType
                     Case objtypesEnum.objtypePipe
                         ' The item's Value indexes PipeObj. Junction-based types index JctObj
                         ' instead.
-                        If PipeObj(.RENVEVIAList(Index).Value).Selected Then SelState = True
+                        If PipeObj(.AFTList(Index).Value).Selected Then SelState = True
                     Case objtypesEnum.objtypeJct, objtypesEnum.objtypePumpSummary, objtypesEnum.objtypeHexSummary,
                       objtypesEnum.objtypeValveSummary, objtypesEnum.objtypeTankSummary
-                        If JctObj(.RENVEVIAList(Index).Value).Selected Then SelState = True
+                        If JctObj(.AFTList(Index).Value).Selected Then SelState = True
                     Case objtypesEnum.objtypeForceSet
                         Exit Sub
                 End Select
@@ -589,7 +589,7 @@ Partial Friend Class DesignAlertMgrFrm
                 ' Only rows whose state differs from the workspace selection are changed.
                 If SelState <> .GetItemChecked(Index) Then .SetItemChecked(Index, SelState)
             Next
-            If .RENVEVIAList.Count > 0 Then .TopIndex = 0
+            If .AFTList.Count > 0 Then .TopIndex = 0
             .Visible = True
 
         End With
@@ -607,7 +607,7 @@ Partial Friend Class DesignAlertMgrFrm
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Dim SelectSpecialForm As New SelectSpecialForm
         With SelectSpecialForm
-            Dim ListBox1 As RENVEVIACheckedListBox
+            Dim ListBox1 As AFTCheckedListBox
             ' Only pipe and junction lists go through the select special dialog. The other types
             ' return before it is shown.
             Select Case ListObjType
@@ -625,9 +625,9 @@ Partial Friend Class DesignAlertMgrFrm
             Dim i, index, PipeJctIndex As Integer
 
             'Fill the select list with the same stuff from the checked list upstream of here
-            For i = 0 To ListBox1.RENVEVIAList.Count - 1
-                PipeJctIndex = ListBox1.RENVEVIAList(i).Value
-                index = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeJctIndex)
+            For i = 0 To ListBox1.AFTList.Count - 1
+                PipeJctIndex = ListBox1.AFTList(i).Value
+                index = LST_ShowPipesJcts.AFTListGetIndex(PipeJctIndex)
                 If LST_ShowPipesJcts.GetItemChecked(i) = True Then  'select it on the other list, if its not already selected
                     ListBox1.SetItemChecked(index, True)
                 Else
@@ -642,9 +642,9 @@ Partial Friend Class DesignAlertMgrFrm
 
             LST_ShowPipesJcts.Visible = False
 
-            For i = 0 To ListBox1.RENVEVIAList.Count - 1
-                PipeJctIndex = ListBox1.RENVEVIAList(i).Value
-                index = LST_ShowPipesJcts.RENVEVIAListGetIndex(PipeJctIndex)
+            For i = 0 To ListBox1.AFTList.Count - 1
+                PipeJctIndex = ListBox1.AFTList(i).Value
+                index = LST_ShowPipesJcts.AFTListGetIndex(PipeJctIndex)
                 If ListBox1.GetItemChecked(i) = True Then
                     LST_ShowPipesJcts.SetItemChecked(index, True)
                 Else
@@ -705,7 +705,7 @@ Partial Friend Class DesignAlertMgrFrm
 
             ' The item's Value is the object's index into PipeObj or JctObj, not its displayed
             ' number.
-            ReferIndex = CType(LST_ShowPipesJcts.Items.Item(CurrIndex), RENVEVIAListItem).Value
+            ReferIndex = CType(LST_ShowPipesJcts.Items.Item(CurrIndex), AFTListItem).Value
             '==========================================================================
             'Put the tag in or out of the current DASet or the temp DASet if there is no current set (this is the "make sure alert isn't triggered" case)
             '==========================================================================

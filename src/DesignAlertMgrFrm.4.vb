@@ -16,7 +16,7 @@ Partial Friend Class DesignAlertMgrFrm
         Dim CurJct As Int32 = -1
         ' A list index is passed on only for a saved set; otherwise -1 goes through and just the
         ' count label is refreshed.
-        If LoadFlag = False And CurrentDASetIndex > 0 Then CurJct = DirectCast(sender, RENVEVIACheckedListBox).SelectedIndex
+        If LoadFlag = False And CurrentDASetIndex > 0 Then CurJct = DirectCast(sender, AFTCheckedListBox).SelectedIndex
         If LoadFlag = False Then Me.UpdateControlsOnSelection(CurJct)
     End Sub
 
@@ -172,7 +172,7 @@ Partial Friend Class DesignAlertMgrFrm
             If FormUsage = DAFormUsageEnum.formusageFromOutputWindow Then
                 UpdateObjTotalLabel()
             Else
-                Select Case CMB_DAObjectType.RENVEVIAListSelectedValue
+                Select Case CMB_DAObjectType.AFTListSelectedValue
                     Case COMPDATA.objtypesEnum.objtypePipe
                         LBL_PipeCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_ShowPipesJcts, GlobalMod.MaxPipeIndex, "Selected:")
                     Case COMPDATA.objtypesEnum.objtypeJct
@@ -404,11 +404,4 @@ Partial Friend Class DesignAlertMgrFrm
         COMPDATA.DesignAlertMgr.FillDesignAlertTreeView(Me.TVW_ExistingDAs, -1)
     End Sub
 
-    ''' <summary>
-    ''' Picks how the count label is worked out when no saved set is selected.
-    ''' </summary>
-    Private Enum DAFormUsageEnum As Int32
-        formusageNormal = 0
-        formusageFromOutputWindow = 1
-    End Enum
 End Class

@@ -571,7 +571,7 @@ Partial Class DesignAlertMgrFrm
         Me.BTN_AddDA.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_AddDA.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_AddDA.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_AddDA.Image = Global.CodeBase.My.Resources.Resources.aft16_Arrow_Blue_Right_2
+        Me.BTN_AddDA.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Arrow_Blue_Right_2
         Me.BTN_AddDA.Location = New System.Drawing.Point(8, 106)
         Me.BTN_AddDA.Name = "BTN_AddDA"
         Me.BTN_AddDA.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -38,7 +38,7 @@ Partial Friend Class DesignAlertMgrFrm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents LBL_OutputDAName As System.Windows.Forms.Label
-    Friend WithEvents BTN_OtherActions As RENVEVIAButtonSplit
+    Friend WithEvents BTN_OtherActions As AFTButtonSplit
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
 
     ''' <summary>
@@ -51,11 +51,12 @@ Partial Friend Class DesignAlertMgrFrm
     Friend HideObjectList As Boolean
 
     ''' <summary>
-    ''' The enum members start at 1, so 0 is not a valid value. That is why FormUsage needs the
-    ''' explicit initializer.
+    ''' Picks how the count label is worked out when no saved set is selected. Only
+    ''' formusageFromOutputWindow is tested; ShowDAFromOutputWindow sets it.
     ''' </summary>
     Private Enum DAFormUsageEnum As Integer
-        formusageNormal = 1
+        formusageNormal = 0
+        formusageFromOutputWindow = 1
         formusageEditCurrent = 2
         formusageSaveLoad = 3
     End Enum
@@ -65,8 +66,7 @@ Partial Friend Class DesignAlertMgrFrm
     Private ListObjType As COMPDATA.objtypesEnum
     Private SaveDAManager As CDesignAlertManager
     ''' <summary>
-    ''' Without this initializer the field would default to 0, which matches no DAFormUsageEnum
-    ''' member.
+    ''' Starts as formusageNormal; ShowDAFromOutputWindow switches it to formusageFromOutputWindow.
     ''' </summary>
     Private FormUsage As DAFormUsageEnum = DAFormUsageEnum.formusageNormal
 

@@ -44,7 +44,7 @@ Imports Northwoods.Go.Layout
     ''' Draws a silver outline over the base drawing around both the header band and the whole node,
     ''' using a 2-wide line in the view's selection colour when selected.
     ''' </summary>
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         MyBase.Paint(g, view)
 
         g.CompositingQuality = CompositingQuality.HighQuality
@@ -241,7 +241,7 @@ Imports Northwoods.Go.Layout
 
         ' Types not listed above, such as TreenodeTypeNone, get the blue arrow.
         If Image.Image Is Nothing Then
-            Image.Image = My.Resources.aft16_Arrow_Blue_Right_2
+            Image.Image = My.Resources.renvevia16_Arrow_Blue_Right_2
         End If
 
         Me.Add(mImage)

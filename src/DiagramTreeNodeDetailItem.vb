@@ -307,7 +307,7 @@ Friend Class DiagramTreeNodeDetailItem
     Public Sub DispGenOptInfo(ByRef List1 As ListBox)
         ' Items cannot be changed while a ListBox has a DataSource, so a bound list is unbound
         ' first.
-        If TypeOf List1 Is RENVEVIAListBox Then
+        If TypeOf List1 Is AFTListBox Then
             List1.DataSource = Nothing
         End If
         Dim summaryStr As String
@@ -363,7 +363,7 @@ Friend Class DiagramTreeNodeDetailItem
     ''' junction cost items. Does nothing when neither costing nor sizing is active.
     ''' </summary>
     Public Sub DispGenCostInfo(ByRef List1 As ListBox)
-        If TypeOf List1 Is RENVEVIAListBox Then
+        If TypeOf List1 Is AFTListBox Then
             List1.DataSource = Nothing
         End If
 
@@ -825,7 +825,7 @@ Friend Class DiagramTreeNodeDetailItem
     End Function
 
 
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         g.SmoothingMode = SmoothingMode.HighQuality
         g.CompositingQuality = CompositingQuality.HighQuality
 
@@ -841,7 +841,7 @@ Friend Class DiagramTreeNodeDetailItem
 
     End Sub
 
-    Public Sub DrawLinkText(ByRef g As Graphics)
+    Public Sub DrawLinkText(ByRef g As System.Drawing.Graphics)
         ' draw text on the right side of the link
         Dim GoLink As String = GetTreeNodeTypeEnumNameString(ParentDiagramTreeNode.TreeNodeType) & ": "
         Dim strTreeNodeText As String = ""
@@ -868,7 +868,7 @@ Friend Class DiagramTreeNodeDetailItem
     ''' share one column. Both passes must skip the same rows and advance by the same label height,
     ''' or values land beside the wrong label.
     ''' </summary>
-    Public Sub DrawDetailText(ByRef g As Graphics, ByVal startY As Single)
+    Public Sub DrawDetailText(ByRef g As System.Drawing.Graphics, ByVal startY As Single)
         Dim strDetailString As String
         Dim stBoldFont As Font
         Dim sf As StringFormat

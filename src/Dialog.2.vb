@@ -378,10 +378,10 @@ Jump:
 
         If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.MODEL_DATA_WINDOW Then
             DialogTitleString = "Save Model Data As"
-            FilterString = RENVEVIAAppName & " Input (*." & FormatExtensionString & ")|*." & FormatExtensionString
+            FilterString = AFTAppName & " Input (*." & FormatExtensionString & ")|*." & FormatExtensionString
         Else
             DialogTitleString = "Save Output As"
-            FilterString = RENVEVIAAppName & " Output (*." & FormatExtensionString & ")|*." & FormatExtensionString
+            FilterString = AFTAppName & " Output (*." & FormatExtensionString & ")|*." & FormatExtensionString
         End If
 
         DefaultExtString = "." & FormatExtensionString

@@ -104,7 +104,7 @@ Partial Module Dialog
 
         ' Trimmed, upper-cased comparison, so any casing of "Untitled" goes through Save As
         ' instead of overwriting.
-        If CommonStrings.ToUpperRENVEVIA(ProjectName).Trim <> "UNTITLED" Then
+        If CommonStrings.ToUpperAFT(ProjectName).Trim <> "UNTITLED" Then
             ' Cancel_Op is reset here only on the direct-save path. On the Save As path it is set
             ' by SaveProjectAsDialog.
             Cancel_Op = False
@@ -168,7 +168,7 @@ Partial Module Dialog
 
             'write superfile header line
             FileNum = FreeFile()
-            PrintLine(FileNum, CommonStrings.ToUpperRENVEVIA(VERSION.GetAppVersionString(6)) & " SUPERFILE")
+            PrintLine(FileNum, CommonStrings.ToUpperAFT(VERSION.GetAppVersionString(6)) & " SUPERFILE")
 
         End If
 

@@ -114,15 +114,15 @@ Partial Module Dialog
         End With
     End Sub
 
-    Friend Sub SaveOutputList(ByVal FileNum As Integer, ByVal List1 As RENVEVIAListBox)
+    Friend Sub SaveOutputList(ByVal FileNum As Integer, ByVal List1 As AFTListBox)
 
         '   Save output listbox
 
         Dim I As Long
 
         With List1
-            For I = 0 To .RENVEVIAList.Count
-                Print(FileNum, .RENVEVIAList.Item(I))
+            For I = 0 To .AFTList.Count
+                Print(FileNum, .AFTList.Item(I))
             Next I
             Print(FileNum, "")
         End With
@@ -185,7 +185,7 @@ Partial Module Dialog
         End If
 
         ShortFileAppName = "Checking " & AppName & " Version"
-        headerFirstLine = CommonStrings.ToUpperRENVEVIA(RENVEVIAFiles(FileNum).Lines(0).Trim)
+        headerFirstLine = CommonStrings.ToUpperAFT(AFTFiles(FileNum).Lines(0).Trim)
         ' The Superfile test matches anywhere in the first line and runs before the product
         ' checks, so a Superfile header is never read as a product version.
         If headerFirstLine.IndexOf("SUPERFILE") >= 0 Then
@@ -221,7 +221,7 @@ Partial Module Dialog
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberPSIM
             Else
                 Cursor.Current = Cursors.Default
-                RetMessage = "Input file is not an " & RENVEVIAAppName & " input file."
+                RetMessage = "Input file is not an " & AFTAppName & " input file."
                 Call ShowMessage(RetMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 FileClose(FileNum)
                 ErrorFlag = -1
@@ -251,14 +251,14 @@ Partial Module Dialog
             Cursor.Current = Cursors.Default
             RetMessage = "Arrow Version 1 input files must be converted before they can be used."
             RetMessage = RetMessage & vbCrLf & vbCrLf
-            RetMessage = RetMessage & "Please run the RENVEVIA File Conversion application located in the same folder as " & RENVEVIAAppName & ". Click Help for additional infomation."
+            RetMessage = RetMessage & "Please run the RENVEVIA File Conversion application located in the same folder as " & AFTAppName & ". Click Help for additional infomation."
             Call ShowMessage(RetMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, , 560)
             ErrorFlag = -1
             Return False
         ElseIf RetVal > GetAppVersion() And FileFromOtherApp = False Then
             Cursor.Current = Cursors.Default
-            RetMessage = "Input file is from a later version of " & RENVEVIAAppName & " than " & Format(GetAppVersion(), "#.0") & ", which you are currently running."
-            RetMessage = RetMessage & " Thus the file format may not be consistent with " & RENVEVIAAppName & " " & Format(GetAppVersion(), "#.0") & ". Do you want to try to open the file anyway?"
+            RetMessage = "Input file is from a later version of " & AFTAppName & " than " & Format(GetAppVersion(), "#.0") & ", which you are currently running."
+            RetMessage = RetMessage & " Thus the file format may not be consistent with " & AFTAppName & " " & Format(GetAppVersion(), "#.0") & ". Do you want to try to open the file anyway?"
             ' No is the default button, so pressing Enter declines to open a file from a later
             ' version.
             MsgBoxResponse = ShowMessage(RetMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, , , MessageBoxDefaultButton.Button2)

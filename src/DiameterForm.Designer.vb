@@ -22,16 +22,16 @@ Partial Class DiameterForm
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents CMB_InnerDiameterUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InnerDiameterUnits As AFTComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Geometry As RENVEVIAComboBox
-    Public WithEvents CMB_Type As RENVEVIAComboBox
-    Public WithEvents CMB_Size As RENVEVIAComboBox
+    Public WithEvents CMB_Geometry As AFTComboBox
+    Public WithEvents CMB_Type As AFTComboBox
+    Public WithEvents CMB_Size As AFTComboBox
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder2Units As RENVEVIAComboBox
+    Public WithEvents CMB_NonCylinder2Units As AFTComboBox
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder1Units As RENVEVIAComboBox
-    Public WithEvents CMB_Material As RENVEVIAComboBox
+    Public WithEvents CMB_NonCylinder1Units As AFTComboBox
+    Public WithEvents CMB_Material As AFTComboBox
     Public WithEvents LBL_Flange As System.Windows.Forms.Label
     Public WithEvents LBL_InnerDiameter As System.Windows.Forms.Label
     Public WithEvents LBL_Geometry As System.Windows.Forms.Label
@@ -50,16 +50,16 @@ Partial Class DiameterForm
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
-        Me.CMB_InnerDiameterUnits = New RENVEVIAComboBox()
+        Me.CMB_InnerDiameterUnits = New AFTComboBox()
         Me.TXT_InnerDiameter = New System.Windows.Forms.TextBox()
-        Me.CMB_Geometry = New RENVEVIAComboBox()
-        Me.CMB_Type = New RENVEVIAComboBox()
-        Me.CMB_Size = New RENVEVIAComboBox()
+        Me.CMB_Geometry = New AFTComboBox()
+        Me.CMB_Type = New AFTComboBox()
+        Me.CMB_Size = New AFTComboBox()
         Me.TXT_NonCylinder2 = New System.Windows.Forms.TextBox()
-        Me.CMB_NonCylinder2Units = New RENVEVIAComboBox()
+        Me.CMB_NonCylinder2Units = New AFTComboBox()
         Me.TXT_NonCylinder1 = New System.Windows.Forms.TextBox()
-        Me.CMB_NonCylinder1Units = New RENVEVIAComboBox()
-        Me.CMB_Material = New RENVEVIAComboBox()
+        Me.CMB_NonCylinder1Units = New AFTComboBox()
+        Me.CMB_Material = New AFTComboBox()
         Me.LBL_Flange = New System.Windows.Forms.Label()
         Me.LBL_InnerDiameter = New System.Windows.Forms.Label()
         Me.LBL_Geometry = New System.Windows.Forms.Label()
@@ -88,7 +88,7 @@ Partial Class DiameterForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(320, 19)
         Me.BTN_OK.Name = "BTN_OK"
@@ -104,7 +104,7 @@ Partial Class DiameterForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(320, 49)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -119,7 +119,7 @@ Partial Class DiameterForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(320, 90)
         Me.BTN_Help.Name = "BTN_Help"

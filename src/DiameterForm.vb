@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Friend Class DiameterForm
+Partial Friend Class DiameterForm
     Inherits System.Windows.Forms.Form
     Private Enum formusageEnum
         formusageDiameter
@@ -98,11 +98,11 @@ Friend Class DiameterForm
         ' is no stored entry to read.
         If (intGeoIndex > 0) Then
             Call CMB_Geometry.BindStart()
-            Call CMB_Geometry.RENVEVIAListAdd(GeometryText(PipeMaterialList(intGeoIndex).Geometry), PipeMaterialList(intGeoIndex).Geometry)
+            Call CMB_Geometry.AFTListAdd(GeometryText(PipeMaterialList(intGeoIndex).Geometry), PipeMaterialList(intGeoIndex).Geometry)
             Call CMB_Geometry.BindEnd()
             ' The geometry list holds only this material's own geometry. Selecting it raises
             ' CMB_Geometry_SelectedIndexChanged, which clears and sets up the non-cylinder fields.
-            Me.CMB_Geometry.SelectedItem = Me.CMB_Geometry.RENVEVIAList(0)
+            Me.CMB_Geometry.SelectedItem = Me.CMB_Geometry.AFTList(0)
         End If
         If mvarFormUsageType = formusageEnum.formusageDiameter Then
             LBL_Size.Enabled = True
@@ -117,14 +117,14 @@ Friend Class DiameterForm
                 
             Load_User_PipeSizes()
             Dim errors As Integer = 0
-            If CMB_Size.RENVEVIAList.Count > 0 Then
+            If CMB_Size.AFTList.Count > 0 Then
                 ' Selecting a size raises CMB_Size_SelectedIndexChanged, which loads the types for
                 ' that size and picks a default.
-                CMB_Size.SelectedItem = CMB_Size.RENVEVIAList(0)
+                CMB_Size.SelectedItem = CMB_Size.AFTList(0)
             Else
                 errors = -1
             End If
-            If CMB_Type.RENVEVIAList.Count > 0 Then
+            If CMB_Type.AFTList.Count > 0 Then
                 ' This is called directly so the diameter fields fill even when setting the size
                 ' left the type selection unchanged. It must follow the size selection, because it
                 ' reads CMB_Size.SelectedItem.
@@ -151,7 +151,7 @@ Friend Class DiameterForm
                 ' Sizes are numbered from 1 to NumSizes, and each item keeps its size number as
                 ' its value.
                 For intSize = 1 To .NumSizes
-                    Call CMB_Size.RENVEVIAListAdd(.PipeSize(intSize).Name, intSize)
+                    Call CMB_Size.AFTListAdd(.PipeSize(intSize).Name, intSize)
                 Next intSize
             End With
         End If
@@ -252,11 +252,11 @@ Friend Class DiameterForm
             If .SelectedItem Is Nothing And CMB_Material.Text = "Steel - ANSI" Then
                 intType = Find_ComboBox_ListIndex(CMB_Type, "STD", True, False)
                 If (intType >= 0) Then
-                    .SelectedItem = .RENVEVIAList(intType)
+                    .SelectedItem = .AFTList(intType)
                 End If
             End If
-            If .SelectedItem Is Nothing And .RENVEVIAList.Count > 0 Then
-                .SelectedItem = .RENVEVIAList(0)
+            If .SelectedItem Is Nothing And .AFTList.Count > 0 Then
+                .SelectedItem = .AFTList(0)
             End If
         End With
     End Sub
@@ -292,7 +292,7 @@ Friend Class DiameterForm
                 ' then selected.
                 blnInListExisting = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, PipeType.IDUnits, False, False, False)
                 If (blnInListExisting = False) Then
-                    Call Me.CMB_InnerDiameterUnits.RENVEVIAListAdd(PipeType.IDUnits, -1)
+                    Call Me.CMB_InnerDiameterUnits.AFTListAdd(PipeType.IDUnits, -1)
                     blnInListExisting = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, PipeType.IDUnits, False, False, False)
                     ' Rewriting the text after the unit is selected puts back the stored value, in
                     ' case the unit-change handler converted or cleared the box when the selection
@@ -307,7 +307,7 @@ Friend Class DiameterForm
                         Load_Diameter_Units(CMB_NonCylinder1Units)
                         blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, PipeType.NonCylinder1Units, False, False, False)
                         If (blnInListExisting = False) Then
-                            Call Me.CMB_NonCylinder1Units.RENVEVIAListAdd(PipeType.NonCylinder1Units, -1)
+                            Call Me.CMB_NonCylinder1Units.AFTListAdd(PipeType.NonCylinder1Units, -1)
                             blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, PipeType.NonCylinder1Units, False, False, False)
                             TXT_NonCylinder1.Text = ToSTR(PipeType.NonCylinder1)
                         End If
@@ -315,7 +315,7 @@ Friend Class DiameterForm
                         Load_Diameter_Units(CMB_NonCylinder2Units)
                         blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, PipeType.NonCylinder2Units, False, False, False)
                         If (blnInListExisting = False) Then
-                            Call Me.CMB_NonCylinder2Units.RENVEVIAListAdd(PipeType.NonCylinder2Units, -1)
+                            Call Me.CMB_NonCylinder2Units.AFTListAdd(PipeType.NonCylinder2Units, -1)
                             blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, PipeType.NonCylinder2Units, False, False, False)
                             TXT_NonCylinder2.Text = ToSTR(PipeType.NonCylinder2)
                         End If
@@ -327,7 +327,7 @@ Friend Class DiameterForm
                         Load_Area_Units(CMB_NonCylinder1Units)
                         blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, PipeType.NonCylinder1Units, False, False, False)
                         If (blnInListExisting = False) Then
-                            Call Me.CMB_NonCylinder1Units.RENVEVIAListAdd(PipeType.NonCylinder1Units, -1)
+                            Call Me.CMB_NonCylinder1Units.AFTListAdd(PipeType.NonCylinder1Units, -1)
                             blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, PipeType.NonCylinder1Units, False, False, False)
                             TXT_NonCylinder1.Text = ToSTR(PipeType.NonCylinder1)
                         End If
@@ -335,7 +335,7 @@ Friend Class DiameterForm
                         Load_Diameter_Units(CMB_NonCylinder2Units)
                         blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, PipeType.NonCylinder2Units, False, False, False)
                         If (blnInListExisting = False) Then
-                            Call Me.CMB_NonCylinder2Units.RENVEVIAListAdd(PipeType.NonCylinder2Units, -1)
+                            Call Me.CMB_NonCylinder2Units.AFTListAdd(PipeType.NonCylinder2Units, -1)
                             blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, PipeType.NonCylinder2Units, False, False, False)
                             TXT_NonCylinder2.Text = ToSTR(PipeType.NonCylinder2)
                         End If
@@ -345,7 +345,7 @@ Friend Class DiameterForm
                         Load_Diameter_Units(CMB_NonCylinder1Units)
                         blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, PipeType.NonCylinder1Units, False, False, False)
                         If (blnInListExisting = False) Then
-                            Call Me.CMB_NonCylinder1Units.RENVEVIAListAdd(PipeType.NonCylinder1Units, -1)
+                            Call Me.CMB_NonCylinder1Units.AFTListAdd(PipeType.NonCylinder1Units, -1)
                             blnInListExisting = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, PipeType.NonCylinder1Units, False, False, False)
                             TXT_NonCylinder1.Text = ToSTR(PipeType.NonCylinder1)
                         End If
@@ -447,13 +447,13 @@ Friend Class DiameterForm
                     ' Types are numbered from 1 to NumTypes, and each item keeps its type number
                     ' as its value.
                     For intType = 1 To .NumTypes
-                        Call CMB_Type.RENVEVIAListAdd(.PipeType(intType).Name, intType)
+                        Call CMB_Type.AFTListAdd(.PipeType(intType).Name, intType)
                     Next intType
                 End With
             End If
             Call CMB_Type.BindEnd()
             ' An empty type list means the user data has no types for this material and size.
-            If CMB_Type.RENVEVIAList.Count = 0 Then
+            If CMB_Type.AFTList.Count = 0 Then
                 strMsg = "Could not find specified custom pipe material size and type in user data file."
                 ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             End If

@@ -1,6 +1,6 @@
 Imports System.Text
 
-Friend Class DuctSizeForm
+Partial Friend Class DuctSizeForm
     Public Sub New()
 
         ' This call is required by the Windows Form Designer.

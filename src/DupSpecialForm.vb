@@ -8,7 +8,7 @@ Imports System.Windows.Forms
 ''' One form serves two modes: duplicating the selection with options, and renumbering the selection
 ''' in place.
 ''' </summary>
-Friend Class DupSpecialForm
+Partial Friend Class DupSpecialForm
     Inherits System.Windows.Forms.Form
 
     Private MaxIncrement As Integer

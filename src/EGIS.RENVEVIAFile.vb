@@ -76,7 +76,7 @@ Friend Class RENVEVIAFile
                         ' third line read maps to 2. Only lines whose first character is "["
                         ' count. A header repeated after upper-casing and trimming throws here and
                         ' ends the load through the Catch.
-                        Headers.Add(ToUpperRENVEVIA(strLine).Trim, tempBuffer.Count - 1)
+                        Headers.Add(ToUpperAFT(strLine).Trim, tempBuffer.Count - 1)
                     End If
                 End If
             End While
@@ -124,7 +124,7 @@ Friend Class RENVEVIAFile
     Friend Function Find(ByVal s As String, ByVal part As Boolean) As Integer
         If part Then
             For Each key As String In Headers.Keys
-                If ToUpperRENVEVIA(key).StartsWith(ToUpperRENVEVIA(key)) Then
+                If ToUpperAFT(key).StartsWith(ToUpperAFT(key)) Then
                     s = key
                     Exit For
                 End If
@@ -133,8 +133,8 @@ Friend Class RENVEVIAFile
         Else
             ' The key is built the same way as at load (ToUpperRENVEVIA, then Trim), so s needs no
             ' prior normalising.
-            If Headers.ContainsKey(ToUpperRENVEVIA(s).Trim) Then
-                mCurrentLine = Headers(ToUpperRENVEVIA(s).Trim)
+            If Headers.ContainsKey(ToUpperAFT(s).Trim) Then
+                mCurrentLine = Headers(ToUpperAFT(s).Trim)
                 ' The current line is the header itself, so the next Readline returns the header
                 ' line.
                 Return mCurrentLine

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Friend Class EditComponentForm
+Partial Friend Class EditComponentForm
 	Inherits System.Windows.Forms.Form
 	Dim LoadFlag As Boolean
 	

@@ -3,7 +3,7 @@ Partial Class ElbowForm
     Implements JUNCTION.iCommonJunctionForm, JUNCTION.iSpecWinOptimization
 
     Public WithEvents LBL_1K As System.Windows.Forms.Label
-    Public WithEvents CMB_AltLossSelections As RENVEVIAComboBox
+    Public WithEvents CMB_AltLossSelections As AFTComboBox
     Public WithEvents OPT_Type_3K As System.Windows.Forms.RadioButton
     Public WithEvents LBL_AlternateLoss As System.Windows.Forms.Label
     Public WithEvents TXT_Loss3 As System.Windows.Forms.TextBox
@@ -21,7 +21,7 @@ Partial Class ElbowForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     ''' <summary>
     ''' Lays out the elbow variant of the shared junction dialog by hiding controls it does not use
@@ -103,7 +103,7 @@ Partial Class ElbowForm
         End If
 
         ' Sets one tab stop at 50 in the cost list so its tab-separated columns line up.
-        tabResult = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, {50})
+        tabResult = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, {50})
 
         TAB_Specs.SelectedIndex = 0
 
@@ -258,12 +258,12 @@ Partial Class ElbowForm
             JumpToJctIndex = Value
         End Set
     End Property
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -323,22 +323,22 @@ Partial Class ElbowForm
             Return CHK_ElevationSame
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -450,7 +450,7 @@ Partial Class ElbowForm
             Return New RadioButton
         End Get
     End Property
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -460,7 +460,7 @@ Partial Class ElbowForm
             Return TXT_UserBaseArea
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -507,11 +507,11 @@ Partial Class ElbowForm
             Return GRD_LossMultiplier
         End Get
     End Property
-    Public Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As AFTComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal Value As RENVEVIAComboBox)
+        Set(ByVal Value As AFTComboBox)
             CMB_MultiplierDiameterUnits = Value
         End Set
     End Property

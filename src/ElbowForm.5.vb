@@ -2,7 +2,7 @@ Option Compare Text
 
 #Region " Imports "
 
-Imports RENVEVIACollections
+Imports AFTCollections
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraTab
 Imports DevExpress.XtraEditors.Repository
@@ -369,7 +369,7 @@ Partial Friend Class ElbowForm
         ' of the newly checked type.
         If OPT_Type_Mitre.Checked = True Then
             If LoadFlag = False Then Call ChkCustomVal(CMB_CustomList)
-            CMB_AltLossSelections.RENVEVIAList.Clear()
+            CMB_AltLossSelections.AFTList.Clear()
             If OPT_Angle_Non90.Checked = True Then
                 Call EnableTextBox(TXT_Angle, True, False, False)
             End If
@@ -470,7 +470,7 @@ Partial Friend Class ElbowForm
             If LoadFlag = False Then Call ChkCustomVal(CMB_CustomList)
             ' The alternate loss list is cleared because only 3-K and Equivalent Length use it,
             ' and both of those refill it.
-            CMB_AltLossSelections.RENVEVIAList.Clear()
+            CMB_AltLossSelections.AFTList.Clear()
             If OPT_Angle_Non90.Checked = True Then
                 Call EnableTextBox(TXT_Angle, True, False, False)
             End If
@@ -565,7 +565,7 @@ Partial Friend Class ElbowForm
 
         If OPT_Type_Standard.Checked = True Then
             If LoadFlag = False Then Call ChkCustomVal(CMB_CustomList)
-            CMB_AltLossSelections.RENVEVIAList.Clear()
+            CMB_AltLossSelections.AFTList.Clear()
             ' The angle box is first enabled for a non-90 angle. For the standard type it is
             ' disabled again further down, with the angle fixed at 45.
             If OPT_Angle_Non90.Checked = True Then
@@ -661,7 +661,7 @@ Partial Friend Class ElbowForm
             If LoadFlag = False Then Call ChkCustomVal(CMB_CustomList)
             ' A user-defined K is typed in, so any loss value left from another type is cleared.
             TXT_Loss.Text = ""
-            CMB_AltLossSelections.RENVEVIAList.Clear()
+            CMB_AltLossSelections.AFTList.Clear()
             If OPT_Angle_Non90.Checked = True Then
                 Call EnableTextBox(TXT_Angle, True, False, False)
             End If
@@ -877,7 +877,7 @@ Partial Friend Class ElbowForm
             Call LoadEquivLengthLossTypeText_Elbows(CMB_AltLossSelections)
             'Prevents out-of-bounds loss coeff selection from being computed the first time
             'Otherwise the app crashes because of the out-of-bounds loss coeff selection in the macro table
-            CMB_AltLossSelections.RENVEVIAListSetSelectedItem(1, True)
+            CMB_AltLossSelections.AFTListSetSelectedItem(1, True)
             LBL_EquivLength_Note.Visible = True
             Call ChangeGraphic()
             'No need to retoggle highlight because highlight stays on same selection when changing the angle;

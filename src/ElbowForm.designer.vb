@@ -10,7 +10,7 @@ Partial Class ElbowForm
         ToolTip1 = New System.Windows.Forms.ToolTip(components)
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
-        Me.CMB_ElevationUnits = New RENVEVIAComboBox
+        Me.CMB_ElevationUnits = New AFTComboBox
         Me.TXT_ElevationOut = New System.Windows.Forms.TextBox
         Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox
         Me.LBL_ElevationIn = New System.Windows.Forms.Label
@@ -35,16 +35,16 @@ Partial Class ElbowForm
         Me.TXT_Loss2 = New System.Windows.Forms.TextBox
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox
-        Me.CMB_RestrictedAreaUnits = New RENVEVIAComboBox
+        Me.CMB_RestrictedAreaUnits = New AFTComboBox
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox
         Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox
-        Me.CMB_UserBaseAreaUnits = New RENVEVIAComboBox
+        Me.CMB_UserBaseAreaUnits = New AFTComboBox
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox
-        Me.CMB_BaseAreaType = New RENVEVIAComboBox
+        Me.CMB_BaseAreaType = New AFTComboBox
         Me.FRM_Type = New System.Windows.Forms.GroupBox
         Me.OPT_Type_EquivLength = New System.Windows.Forms.RadioButton
         Me.BTN_AltLossInfo = New System.Windows.Forms.Button
-        Me.CMB_AltLossSelections = New RENVEVIAComboBox
+        Me.CMB_AltLossSelections = New AFTComboBox
         Me.OPT_Type_3K = New System.Windows.Forms.RadioButton
         Me.LBL_AlternateLoss = New System.Windows.Forms.Label
         Me.LBL_1K = New System.Windows.Forms.Label
@@ -67,7 +67,7 @@ Partial Class ElbowForm
         Me.IMG_Smooth90 = New System.Windows.Forms.PictureBox
         Me.TAB_Curve = New WeltaRen
         Me.TAB_CurveTab = New WeltaRenPage
-        Me.BTN_EditLossGrid = New RENVEVIAButtonSplit
+        Me.BTN_EditLossGrid = New AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -77,7 +77,7 @@ Partial Class ElbowForm
         Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label
         Me.LBL_OptionalColor = New System.Windows.Forms.Label
         Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-        Me.CMB_MultiplierDiameterUnits = New RENVEVIAComboBox
+        Me.CMB_MultiplierDiameterUnits = New AFTComboBox
         Me.TXT_Check = New System.Windows.Forms.TextBox
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
         Me.BTN_GetNominalID = New System.Windows.Forms.Button
@@ -95,10 +95,10 @@ Partial Class ElbowForm
         Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-        Me.CMB_InitialPressureUnits = New RENVEVIAComboBox
+        Me.CMB_InitialPressureUnits = New AFTComboBox
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
-        Me.CMB_InitialTemperatureUnits = New RENVEVIAComboBox
+        Me.CMB_InitialTemperatureUnits = New AFTComboBox
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
         Me.LBL_InitialPressure = New System.Windows.Forms.Label
         Me.LBL_InitialTemperature = New System.Windows.Forms.Label
@@ -107,7 +107,7 @@ Partial Class ElbowForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label
         Me.FRM_Icon = New System.Windows.Forms.GroupBox
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox
-        Me.CMB_IconSize = New RENVEVIAComboBox
+        Me.CMB_IconSize = New AFTComboBox
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button
         Me.LBL_IconSize = New System.Windows.Forms.Label
         Me.IMG_Icon = New System.Windows.Forms.PictureBox
@@ -118,7 +118,7 @@ Partial Class ElbowForm
         Me.BTN_DAAll = New System.Windows.Forms.Button
         Me.BTN_DANone = New System.Windows.Forms.Button
         Me.BTN_DAManager = New System.Windows.Forms.Button
-        Me.LST_DesignAlerts = New RENVEVIACheckedListBox
+        Me.LST_DesignAlerts = New AFTCheckedListBox
         Me.TAB_Sizing = New WeltaRenPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.BTN_Constraints = New System.Windows.Forms.Button
@@ -126,9 +126,9 @@ Partial Class ElbowForm
         Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button
         Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button
         Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button
-        Me.LST_Constraints = New RENVEVIACheckedListBox
+        Me.LST_Constraints = New AFTCheckedListBox
         Me.BTN_SetJctCost = New System.Windows.Forms.Button
-        Me.LST_CostsInfo = New RENVEVIAListBox
+        Me.LST_CostsInfo = New AFTListBox
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox
         Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton
@@ -141,16 +141,16 @@ Partial Class ElbowForm
         Me.BTN_ClearText = New System.Windows.Forms.Button
         Me.TAB_Status = New WeltaRenPage
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
-        Me.LST_Undefined = New RENVEVIAListBox
+        Me.LST_Undefined = New AFTListBox
         Me.LBL_Undefined = New System.Windows.Forms.Label
         Me.LBL_ReadOnly = New System.Windows.Forms.Label
         Me.LBL_JctNumber = New System.Windows.Forms.Label
         Me.LBL_SameAs = New System.Windows.Forms.Label
         Me.LBL_Name = New System.Windows.Forms.Label
         Me.LBL_CustomList = New System.Windows.Forms.Label
-        Me.CMB_SameAs = New RENVEVIAComboBox
-        Me.CMB_Name = New RENVEVIAComboBox
-        Me.CMB_CustomList = New RENVEVIAComboBox
+        Me.CMB_SameAs = New AFTComboBox
+        Me.CMB_Name = New AFTComboBox
+        Me.CMB_CustomList = New AFTComboBox
         Me.FRM_Elevation.SuspendLayout()
         Me.FRM_Pipes.SuspendLayout()
         CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -358,7 +358,7 @@ Partial Class ElbowForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(633, 65)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -373,7 +373,7 @@ Partial Class ElbowForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(633, 9)
         Me.BTN_OK.Name = "BTN_OK"
@@ -389,7 +389,7 @@ Partial Class ElbowForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(633, 37)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -404,7 +404,7 @@ Partial Class ElbowForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(633, 93)
         Me.BTN_Help.Name = "BTN_Help"
@@ -1029,7 +1029,7 @@ Partial Class ElbowForm
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Datasheet_Edit
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(172, 183)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -1048,14 +1048,14 @@ Partial Class ElbowForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(171, 22)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(171, 22)
         Me.mClear.Text = "Clear All Data"
@@ -1068,7 +1068,7 @@ Partial Class ElbowForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(171, 22)
         Me.mCopy.Text = "C&opy to Clipboard"

@@ -103,7 +103,7 @@ Partial Friend Class ElbowForm
     ''' them.
     ''' </summary>
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -124,7 +124,7 @@ Partial Friend Class ElbowForm
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Friend WithEvents IMG_3KEquation As System.Windows.Forms.PictureBox
     Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
-    Friend WithEvents BTN_EditLossGrid As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As CodeBase.AFTButtonSplit
 
 #End Region 'Properties
 End Class

@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 ''' A dialog for one energy cost database. The grid and scale table list are the editing copy, and
 ''' CostDB holds what is written to the file.
 ''' </summary>
-Friend Class EnergyCostForm
+Partial Friend Class EnergyCostForm
 	Inherits System.Windows.Forms.Form
 	''' <summary>
 	''' False while there are changes not yet written to the file. Open, New, Close and Save all

@@ -1,6 +1,6 @@
 Imports DevExpress.XtraTreeList.Nodes
 
-Friend Class EventManagerForm
+Partial Friend Class EventManagerForm
 
     Private CurrentSimpleEventIndex As String = ""
     Private CurrentMultiConditionEventIndex As String = ""
@@ -137,7 +137,7 @@ Friend Class EventManagerForm
                     ' the same key.
                     TransientEventSimpleListLocal(CurrentSimpleEventIndex) = New TransientEventSimple(CurrentSimpleEventIndex, New TransientEventData(EventControls), EventControls.TXT_EventName.Text)
                     ' The list item is found by the numeric part of the key, e.g. "S012" gives 12.
-                    LST_SimpleEvents.RENVEVIAListChangeNameText(LST_SimpleEvents.RENVEVIAListGetIndex(CInt(CurrentSimpleEventIndex.Substring(1))), TransientEventSimpleListLocal(CurrentSimpleEventIndex).Name)
+                    LST_SimpleEvents.AFTListChangeNameText(LST_SimpleEvents.AFTListGetIndex(CInt(CurrentSimpleEventIndex.Substring(1))), TransientEventSimpleListLocal(CurrentSimpleEventIndex).Name)
                 End If
             End If
 
@@ -151,7 +151,7 @@ Friend Class EventManagerForm
     Private Sub LST_SimpleEvents_DrawItem(sender As Object, e As DrawItemEventArgs) Handles LST_SimpleEvents.DrawItem
         If e.Index <= -1 Then Exit Sub 'This has to come first or else the Change Events goes crazy
 
-        Dim ListItem As RENVEVIAListItem = CType(LST_SimpleEvents.Items(e.Index), RENVEVIAListItem)
+        Dim ListItem As AFTListItem = CType(LST_SimpleEvents.Items(e.Index), AFTListItem)
         ' Text starts 18 pixels in, past the 16-pixel flag icon.
         Dim stringrect As New System.Drawing.RectangleF(e.Bounds.X + 18, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
 
@@ -160,9 +160,9 @@ Friend Class EventManagerForm
         ' Rebuilds the dictionary key from the item value, e.g. value 7 gives "S007"; every list
         ' item must have a matching entry.
         If TransientEventSimpleListLocal("S" + Format(ListItem.Value, "000")).IsValid = True Then
-            e.Graphics.DrawImage(My.Resources.renvevia16_Flag_Blue, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
+            e.Graphics.DrawImage(My.Resources.aft16_Flag_Blue, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
         Else
-            e.Graphics.DrawImage(My.Resources.renvevia16_Flag_BlueIncomplete, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
+            e.Graphics.DrawImage(My.Resources.aft16_Flag_BlueIncomplete, e.Bounds.Location.X, e.Bounds.Location.Y, 16, 16)
         End If
 
         If e.State.HasFlag(DrawItemState.Selected) = True Then
@@ -182,10 +182,10 @@ Friend Class EventManagerForm
 
         ' Skips reloading when the selection already matches the current event, so the editor is
         ' not rebuilt from the stored event and edits not yet applied with Update survive.
-        If CurrentSimpleEventIndex <> "" AndAlso LST_SimpleEvents.RENVEVIAListSelectedValue() = CInt(CurrentSimpleEventIndex.Substring(1)) Then Exit Sub
+        If CurrentSimpleEventIndex <> "" AndAlso LST_SimpleEvents.AFTListSelectedValue() = CInt(CurrentSimpleEventIndex.Substring(1)) Then Exit Sub
 
         If LST_SimpleEvents.SelectedIndex >= 0 Then
-            CurrentSimpleEventIndex = "S" & Format(LST_SimpleEvents.RENVEVIAListSelectedValue(), "000")
+            CurrentSimpleEventIndex = "S" & Format(LST_SimpleEvents.AFTListSelectedValue(), "000")
             Call LoadSelectedSimpleEvent(TransientEventSimpleListLocal(CurrentSimpleEventIndex))
             BTN_DeleteSimpleEvent.Enabled = True
         Else
@@ -206,15 +206,15 @@ Friend Class EventManagerForm
 
 #Region " Functions/Routines "
 
-    Private Function GetEventFromMultiConditionEventCombo(ByVal Combo As RENVEVIAComboBox) As ITransientEvent
+    Private Function GetEventFromMultiConditionEventCombo(ByVal Combo As AFTComboBox) As ITransientEvent
         Dim retval As ITransientEvent
         Dim EventLetter As String
         Dim EventIndex As Integer
 
         ' The first character of the selected entry's text picks the collection; any other letter
         ' returns Nothing.
-        EventLetter = CStr(Combo.RENVEVIAListSelectedNameText()(0))
-        EventIndex = Combo.RENVEVIAListSelectedValue()
+        EventLetter = CStr(Combo.AFTListSelectedNameText()(0))
+        EventIndex = Combo.AFTListSelectedValue()
 
         Select Case EventLetter
             Case "S"
@@ -242,12 +242,12 @@ Friend Class EventManagerForm
         LST_SimpleEvents.BindStart()
 
         For Each Index In TransientEventSimpleListLocal.Keys
-            LST_SimpleEvents.RENVEVIAListAdd(TransientEventSimpleListLocal(Index).Name, CInt(Index.Substring(1)))
+            LST_SimpleEvents.AFTListAdd(TransientEventSimpleListLocal(Index).Name, CInt(Index.Substring(1)))
         Next
 
         LST_SimpleEvents.BindEnd()
         If EventToSelect <> "" Then
-            LST_SimpleEvents.RENVEVIAListSetSelectedItem(CInt(EventToSelect.Substring(1)), True)
+            LST_SimpleEvents.AFTListSetSelectedItem(CInt(EventToSelect.Substring(1)), True)
             LoadSelectedSimpleEvent(TransientEventSimpleListLocal(EventToSelect))
         Else
             ' An empty EventToSelect clears the selection and removes the editor.
@@ -485,7 +485,7 @@ Friend Class EventManagerForm
 
                 ' The lookup key is the trimmed name passed through ToUpperRENVEVIA, followed by
                 ' one space.
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperRENVEVIA(FormValues.TXT_Name.Text.Trim) & " ") = True Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim) & " ") = True Then
 
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
@@ -627,7 +627,7 @@ Friend Class EventManagerForm
         Do Until Complete
 
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperRENVEVIA(FormValues.TXT_Name.Text.Trim) & " ") = True Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim) & " ") = True Then
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
                 Else
@@ -660,7 +660,7 @@ Friend Class EventManagerForm
 
         Do Until Complete
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperRENVEVIA(FormValues.TXT_Name.Text.Trim) & " ") = True Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim) & " ") = True Then
                     ShowMessage("Choose a Unique Multi-Condition Event Name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
                 Else

@@ -7,7 +7,7 @@ Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
 
 
-Friend Class EventMultiCondition_UC
+Partial Friend Class EventMultiCondition_UC
 
 
     ''' <summary>
@@ -561,30 +561,30 @@ Friend Class EventMultiCondition_UC
             Case DrawItemState.HotLight, DrawItemState.Selected
                 Select Case e.Item.ToString
                     Case "AND"
-                        img = My.Resources.AFT_OPAND
+                        img = My.Resources.RENVEVIA_OPAND
                         e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                     Case "OR"
-                        img = My.Resources.AFT_OPOR
+                        img = My.Resources.RENVEVIA_OPOR
                         e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                     Case "NOT"
-                        img = My.Resources.AFT_OPNOT
+                        img = My.Resources.RENVEVIA_OPNOT
                         e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                 End Select
             Case Else
                 Select Case e.Item.ToString
                     Case "AND"
-                        img = My.Resources.AFT_OPAND
+                        img = My.Resources.RENVEVIA_OPAND
                         e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                     Case "OR"
-                        img = My.Resources.AFT_OPOR
+                        img = My.Resources.RENVEVIA_OPOR
                         e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                     Case "NOT"
-                        img = My.Resources.AFT_OPNOT
+                        img = My.Resources.RENVEVIA_OPNOT
                         e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                 End Select
@@ -605,15 +605,15 @@ Friend Class EventMultiCondition_UC
         If e.Node.Level = 1 Then
             Select Case e.CellText
                 Case "AND"
-                    img = My.Resources.AFT_OPAND
+                    img = My.Resources.RENVEVIA_OPAND
                     e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                     e.Graphics.DrawImage(img, e.Bounds.Location)
                 Case "OR"
-                    img = My.Resources.AFT_OPOR
+                    img = My.Resources.RENVEVIA_OPOR
                     e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                     e.Graphics.DrawImage(img, e.Bounds.Location)
                 Case "NOT"
-                    img = My.Resources.AFT_OPNOT
+                    img = My.Resources.RENVEVIA_OPNOT
                     e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                     e.Graphics.DrawImage(img, e.Bounds.Location)
             End Select

@@ -1,7 +1,7 @@
 Imports WindowsApplication3.TransientEventMod
 
 
-Friend Class EventPanel_UC
+Partial Friend Class EventPanel_UC
 
     Private Sub btn_OpenEvents_Click(sender As Object, e As EventArgs) Handles btn_OpenEvents.Click
 

@@ -594,7 +594,7 @@ Partial Friend Class ExcelExportManagerForm
                     If CMB_ExistingInstance.Items.Count = 0 Then
                         LBL_WorkbookPath.Text = CommonFiles.TrimFileName(ExcelExportMgr.WorkBookPathName, 58)
                     Else
-                        For Each Item As RENVEVIAListItem In CMB_ExistingInstance.Items
+                        For Each Item As AFTListItem In CMB_ExistingInstance.Items
                             If Item.Name = GlobalMod.ExcelExportMgr.WorkBookPathName Then
                                 LBL_WorkbookPath.Text = "No Workbook Selected"
                             Else
@@ -631,7 +631,7 @@ Partial Friend Class ExcelExportManagerForm
                 ' reference looks at the Name of the workbook instead of the full path,
                 ' as the full path cannot be accessed for newly created, but unsaved
                 ' workbooks.
-                Me.CMB_ExistingInstance.RENVEVIAListAdd(Workbook.Name, WorkBookCount)
+                Me.CMB_ExistingInstance.AFTListAdd(Workbook.Name, WorkBookCount)
 
                 WorkBookCount = WorkBookCount + 1
             Next

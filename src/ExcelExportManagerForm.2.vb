@@ -30,7 +30,6 @@ Partial Friend Class ExcelExportManagerForm
 
 #End Region
 
-    Private Property SplitterRatio As Double
 
     Friend Sub SetInitialInfo()
         ' LoadFlag stays True for the whole setup and is cleared only before
@@ -113,7 +112,7 @@ Partial Friend Class ExcelExportManagerForm
         CheckFileAndDisplayPath()
     End Sub
 
-    Friend Sub SetInitialInfo(ByRef QuickGrid As AFTGrid)
+    Friend Sub SetInitialInfo(ByRef QuickGrid As RENVEVIAGrid)
         SetInitialInfo()
 
         ' The base overload ends by clearing LoadFlag, so it is raised again for the extra work

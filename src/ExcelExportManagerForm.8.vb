@@ -21,7 +21,7 @@ Partial Class ExcelExportManagerForm
     ''' <param name="QuickGrid">  Grid containing the right clicked cell </param>
     ''' <param name="ObjectType">  Object Data type </param>
     ''' -------------------------------------------------------------------------------
-    Private Sub SetParamAndUnitsFromOutput(ByRef QuickGrid As CodeBase.AFTGrid, ByVal ObjectType As COMPDATA.objtypesEnum)
+    Private Sub SetParamAndUnitsFromOutput(ByRef QuickGrid As CodeBase.RENVEVIAGrid, ByVal ObjectType As COMPDATA.objtypesEnum)
         Dim DisplayOrder() As COMPDATA.OutputDisplayStruct
         Dim List As List(Of ExcelExportParameterInformation)
         Dim VariableType As Integer

@@ -40,7 +40,7 @@ Partial Friend Class ExcelExportManagerForm
     Friend WithEvents OPT_PreviouslySaved As System.Windows.Forms.RadioButton
     Friend WithEvents FRM_BottomButtons As System.Windows.Forms.Panel
     Friend WithEvents OPT_CurrentlyOpen As System.Windows.Forms.RadioButton
-    Friend WithEvents CMB_ExistingInstance As CodeBase.RENVEVIAComboBox
+    Friend WithEvents CMB_ExistingInstance As CodeBase.AFTComboBox
     Friend WithEvents LBL_ClearSheetData As System.Windows.Forms.Label
     Friend WithEvents CHK_ClearSheetData As System.Windows.Forms.CheckBox
     Friend WithEvents CHK_AutoExportAfterRun As System.Windows.Forms.CheckBox

@@ -1,6 +1,6 @@
 Option Explicit On
 
-Friend Class ExcelExportManagerOptions
+Partial Friend Class ExcelExportManagerOptions
     ''' <summary>
     ''' Snapshot of the manager's settings, taken when this form is constructed rather than when it
     ''' loads; Revert restores these values.

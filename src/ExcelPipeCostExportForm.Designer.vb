@@ -23,7 +23,7 @@ Partial Class ExcelPipeCostExportForm
         Me.BTN_Export = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.MNU_GridContextMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.GRD_DisplayOrder = New CodeBase.AFTGrid()
+        Me.GRD_DisplayOrder = New CodeBase.RENVEVIAGrid()
         Me.pnlButtons = New System.Windows.Forms.Panel()
         CType(Me.GRD_DisplayOrder, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlButtons.SuspendLayout()
@@ -125,6 +125,6 @@ Partial Class ExcelPipeCostExportForm
     Friend WithEvents BTN_Export As Button
     Friend WithEvents BTN_Cancel As Button
     Friend WithEvents MNU_GridContextMenu As ContextMenuStrip
-    Friend WithEvents GRD_DisplayOrder As AFTGrid
+    Friend WithEvents GRD_DisplayOrder As RENVEVIAGrid
     Friend WithEvents pnlButtons As Panel
 End Class

@@ -4,7 +4,7 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' Dialog that lists the export categories as grid columns and writes the visible ones, in grid
 ''' order, to the first sheet of a workbook.
 ''' </summary>
-Friend Class ExcelPipeCostExportForm
+Partial Friend Class ExcelPipeCostExportForm
     Private ExportData As ExcelExportData
     ''' <summary>
     ''' Item1 is an index into ExportData.Categories and Item2 says whether that category is

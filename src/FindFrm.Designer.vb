@@ -86,7 +86,7 @@
         Me.BTN_ClearBookmarks.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_ClearBookmarks.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ClearBookmarks.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ClearBookmarks.Image = My.Resources.Resources.aft16_cancel
+        Me.BTN_ClearBookmarks.Image = My.Resources.Resources.renvevia16_cancel
         Me.BTN_ClearBookmarks.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ClearBookmarks.Location = New System.Drawing.Point(435, 80)
         Me.BTN_ClearBookmarks.Name = "BTN_ClearBookmarks"

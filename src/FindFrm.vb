@@ -6,7 +6,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Text
 
-Friend Class FindFrm
+Partial Friend Class FindFrm
     Inherits System.Windows.Forms.Form
 
 

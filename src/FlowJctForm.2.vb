@@ -29,14 +29,14 @@ Partial Friend Class FlowJctForm
     ''' Each first-event control has a twin with the _SecondEvent suffix, so a change to one event
     ''' tab needs the matching change on the other.
     ''' </summary>
-    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
@@ -46,17 +46,17 @@ Partial Friend Class FlowJctForm
     Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
 
     '2nd EventTab
-    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
     ''' <summary>
     ''' Same set of controls as the first event tab, declared in a different order.
     ''' </summary>
-    Public WithEvents CMB_EventValueUnits_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
@@ -78,7 +78,7 @@ Partial Friend Class FlowJctForm
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
 
     Public WithEvents CHK_Periodic As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_AmplitudeUnits As RENVEVIAComboBox
+    Public WithEvents CMB_AmplitudeUnits As AFTComboBox
     Public WithEvents TXT_Amplitude As System.Windows.Forms.TextBox
     Public WithEvents TXT_Frequency As System.Windows.Forms.TextBox
     Public WithEvents CHK_ChoppedSine As System.Windows.Forms.CheckBox
@@ -91,7 +91,7 @@ Partial Friend Class FlowJctForm
 
     Public WithEvents CHK_ReferencePressure As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ReferencePressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ReferencePressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ReferencePressureUnits As AFTComboBox
     ''' <summary>
     ''' A RadioButton with AutoCheck on cannot be cleared by clicking it again; it clears only when
     ''' another in the same container is checked or code sets Checked.

@@ -16,20 +16,20 @@ Partial Class FlowJctForm
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
-        Me.CMB_ElevationUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New CodeBase.AFTComboBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
         Me.TAB_Specs = New CodeBase.WeltaRen()
         Me.TAB_FlowModel = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.FRM_Flow = New System.Windows.Forms.GroupBox()
-        Me.CMB_TemperatureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_TemperatureUnits = New CodeBase.AFTComboBox()
         Me.TXT_Temperature = New System.Windows.Forms.TextBox()
-        Me.CMB_FlowTypeSlurry = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_FlowTypeSlurry = New CodeBase.AFTComboBox()
         Me.LBL_Temperature = New System.Windows.Forms.Label()
-        Me.CMB_Fluid = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Fluid = New CodeBase.AFTComboBox()
         Me.LBL_Static = New System.Windows.Forms.Label()
         Me.TXT_Flow = New System.Windows.Forms.TextBox()
-        Me.CMB_FlowUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_FlowUnits = New CodeBase.AFTComboBox()
         Me.OPT_Flow_Mass = New System.Windows.Forms.RadioButton()
         Me.OPT_Flow_Volumetric = New System.Windows.Forms.RadioButton()
         Me.LBL_Fluid = New System.Windows.Forms.Label()
@@ -45,7 +45,7 @@ Partial Class FlowJctForm
         Me.TAB_TransientData = New CodeBase.WeltaRen()
         Me.TAB_TransientData_FirstTransient = New CodeBase.WeltaRenPage()
         Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditTransGrid_FirstTransient = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_EditTransGrid_FirstTransient = New CodeBase.AFTButtonSplit()
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -60,7 +60,7 @@ Partial Class FlowJctForm
         Me.GRD_TransientData_FirstTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.TAB_TransientData_SecondTransient = New CodeBase.WeltaRenPage()
         Me.FRM_TransientTab_SecondTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditTransGrid_SecondTransient = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTN_EditTransGrid_SecondTransient = New CodeBase.AFTButtonSplit()
         Me.BTN_ShowGraph_SecondTransient = New System.Windows.Forms.Button()
         Me.CHK_RepeatTransient_SecondTransient = New System.Windows.Forms.CheckBox()
         Me.GRD_TransientData_SecondTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
@@ -72,14 +72,14 @@ Partial Class FlowJctForm
         Me.TAB_Event = New CodeBase.WeltaRen()
         Me.TAB_Event_FirstEvent = New CodeBase.WeltaRenPage()
         Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel()
-        Me.CMB_EventOperator_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondObject_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondLocation_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventFirstObject_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventFirstLocation_FirstEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventOperator_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondObject_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondLocation_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventFirstObject_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventFirstLocation_FirstEvent = New CodeBase.AFTComboBox()
         Me.TXT_EventValue_FirstEvent = New System.Windows.Forms.TextBox()
-        Me.CMB_EventValueUnits_FirstEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventParameter_FirstEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventValueUnits_FirstEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventParameter_FirstEvent = New CodeBase.AFTComboBox()
         Me.LBL_Operator_FirstEvent = New System.Windows.Forms.Label()
         Me.LBL_EventSecondObject_FirstEvent = New System.Windows.Forms.Label()
         Me.LBL_EventFirstObject_FirstEvent = New System.Windows.Forms.Label()
@@ -87,14 +87,14 @@ Partial Class FlowJctForm
         Me.LBL_EventParameter_FirstEvent = New System.Windows.Forms.Label()
         Me.TAB_Event_SecondEvent = New CodeBase.WeltaRenPage()
         Me.FRM_EventTab_SecondEvent = New System.Windows.Forms.Panel()
-        Me.CMB_EventParameter_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventValueUnits_SecondEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventParameter_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventValueUnits_SecondEvent = New CodeBase.AFTComboBox()
         Me.TXT_EventValue_SecondEvent = New System.Windows.Forms.TextBox()
-        Me.CMB_EventFirstLocation_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventFirstObject_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondLocation_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventSecondObject_SecondEvent = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_EventOperator_SecondEvent = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_EventFirstLocation_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventFirstObject_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondLocation_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventSecondObject_SecondEvent = New CodeBase.AFTComboBox()
+        Me.CMB_EventOperator_SecondEvent = New CodeBase.AFTComboBox()
         Me.LBL_EventParameter_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventValue_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventFirstObject_SecondEvent = New System.Windows.Forms.Label()
@@ -107,7 +107,7 @@ Partial Class FlowJctForm
         Me.LBL_InfinitePipe = New System.Windows.Forms.Label()
         Me.CHK_Periodic = New System.Windows.Forms.CheckBox()
         Me.FRM_Periodic = New System.Windows.Forms.GroupBox()
-        Me.CMB_AmplitudeUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_AmplitudeUnits = New CodeBase.AFTComboBox()
         Me.TXT_Amplitude = New System.Windows.Forms.TextBox()
         Me.TXT_Frequency = New System.Windows.Forms.TextBox()
         Me.CHK_ChoppedSine = New System.Windows.Forms.CheckBox()
@@ -118,12 +118,12 @@ Partial Class FlowJctForm
         Me.CHK_ReferencePressure = New System.Windows.Forms.CheckBox()
         Me.FRM_ReferencePressure = New System.Windows.Forms.GroupBox()
         Me.TXT_ReferencePressure = New System.Windows.Forms.TextBox()
-        Me.CMB_ReferencePressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ReferencePressureUnits = New CodeBase.AFTComboBox()
         Me.OPT_ReferencePressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_ReferencePressure_Head = New System.Windows.Forms.RadioButton()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
-        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_IconSize = New CodeBase.AFTComboBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
@@ -131,9 +131,9 @@ Partial Class FlowJctForm
         Me.TXT_DesignFactorJct = New System.Windows.Forms.TextBox()
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label()
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox()
-        Me.CMB_InitialTemperatureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialTemperatureUnits = New CodeBase.AFTComboBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialPressureUnits = New CodeBase.AFTComboBox()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
@@ -155,10 +155,10 @@ Partial Class FlowJctForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox()
         Me.TAB_Sizing = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
-        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox()
+        Me.LST_CostsInfo = New CodeBase.AFTListBox()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton()
@@ -171,16 +171,16 @@ Partial Class FlowJctForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox()
         Me.TAB_Status = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New CodeBase.RENVEVIAListBox()
+        Me.LST_Undefined = New CodeBase.AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
         Me.LBL_SameAs = New System.Windows.Forms.Label()
         Me.LBL_Name = New System.Windows.Forms.Label()
         Me.LBL_CustomList = New System.Windows.Forms.Label()
-        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Name = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_SameAs = New CodeBase.AFTComboBox()
+        Me.CMB_Name = New CodeBase.AFTComboBox()
+        Me.CMB_CustomList = New CodeBase.AFTComboBox()
         Me.OPT_HeatType_Enthalpy = New System.Windows.Forms.RadioButton()
         Me.OPT_HeatType_Temperature = New System.Windows.Forms.RadioButton()
         Me.FRM_Pipes.SuspendLayout()
@@ -239,7 +239,7 @@ Partial Class FlowJctForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(566, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -323,7 +323,7 @@ Partial Class FlowJctForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(566, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -340,7 +340,7 @@ Partial Class FlowJctForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(566, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -356,7 +356,7 @@ Partial Class FlowJctForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(566, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -818,7 +818,7 @@ Partial Class FlowJctForm
         'BTN_EditTransGrid_FirstTransient
         '
         Me.BTN_EditTransGrid_FirstTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTransGrid_FirstTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTransGrid_FirstTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditTransGrid_FirstTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTransGrid_FirstTransient.Location = New System.Drawing.Point(5, 279)
         Me.BTN_EditTransGrid_FirstTransient.Name = "BTN_EditTransGrid_FirstTransient"
@@ -837,14 +837,14 @@ Partial Class FlowJctForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(291, 22)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(291, 22)
         Me.mClear.Text = "Clear All Data"
@@ -857,7 +857,7 @@ Partial Class FlowJctForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(291, 22)
         Me.mCopy.Text = "C&opy to Clipboard"
@@ -964,7 +964,7 @@ Partial Class FlowJctForm
         'BTN_EditTransGrid_SecondTransient
         '
         Me.BTN_EditTransGrid_SecondTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTransGrid_SecondTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTransGrid_SecondTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditTransGrid_SecondTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTransGrid_SecondTransient.Location = New System.Drawing.Point(5, 279)
         Me.BTN_EditTransGrid_SecondTransient.Name = "BTN_EditTransGrid_SecondTransient"

@@ -88,7 +88,7 @@ Partial Friend Class FlowJctForm
         If CMB_EventParameter_FirstEvent.SelectedIndex >= 0 Then
             ' SelectedIndex is -1 while the combo is cleared or reloaded, and then no fields are
             ' loaded. The last argument 0 picks the first event.
-            LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
+            LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
         End If
     End Sub
 
@@ -96,7 +96,7 @@ Partial Friend Class FlowJctForm
 
         If CMB_EventParameter_SecondEvent.SelectedIndex >= 0 Then
             ' The last argument 1 picks the second event.
-            LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
+            LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
         End If
     End Sub
 
@@ -609,7 +609,7 @@ Partial Friend Class FlowJctForm
     Private Sub LST_DesignAlerts_ItemCheck(sender As System.Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         If e.Index < 0 Then Exit Sub ' Ignore item add
 
-        Dim globalId As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim globalId As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         Dim SetID As Integer
         ' e.NewValue is a CheckState (Unchecked 0, Checked 1, Indeterminate 2), so CBool gives
         ' False only for Unchecked.

@@ -38,9 +38,9 @@ Partial Friend Class FlowJctForm
     MyBase.Dispose(Disposing)
   End Sub
 
-  Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
   Public WithEvents BTN_Jump As System.Windows.Forms.Button
-  Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_Name As CodeBase.AFTComboBox
   Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
   Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
   Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
@@ -50,18 +50,18 @@ Partial Friend Class FlowJctForm
   Public WithEvents BTN_Cancel As System.Windows.Forms.Button
   Public WithEvents BTN_Help As System.Windows.Forms.Button
   Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-  Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-  Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
+  Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
   Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
   Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
-  Public WithEvents CMB_FlowTypeSlurry As CodeBase.RENVEVIAComboBox
-  Public WithEvents CMB_Fluid As CodeBase.RENVEVIAComboBox
-  Public WithEvents CMB_TemperatureUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_FlowTypeSlurry As CodeBase.AFTComboBox
+  Public WithEvents CMB_Fluid As CodeBase.AFTComboBox
+  Public WithEvents CMB_TemperatureUnits As CodeBase.AFTComboBox
   Public WithEvents TXT_Temperature As System.Windows.Forms.TextBox
   Public WithEvents LBL_Temperature As System.Windows.Forms.Label
   Public WithEvents LBL_Static As System.Windows.Forms.Label
   Public WithEvents TXT_Flow As System.Windows.Forms.TextBox
-  Public WithEvents CMB_FlowUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_FlowUnits As CodeBase.AFTComboBox
   Public WithEvents OPT_Flow_Mass As System.Windows.Forms.RadioButton
   Public WithEvents OPT_Flow_Volumetric As System.Windows.Forms.RadioButton
   Public WithEvents LBL_Fluid As System.Windows.Forms.Label

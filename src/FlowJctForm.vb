@@ -31,12 +31,12 @@ Partial Friend Class FlowJctForm
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem
-    Friend WithEvents BTN_EditTransGrid_FirstTransient As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid_FirstTransient As CodeBase.AFTButtonSplit
     ''' <summary>
     ''' Inside Namespace CodeBase, the unqualified name resolves to the same type as the fully
     ''' qualified declaration above.
     ''' </summary>
-    Friend WithEvents BTN_EditTransGrid_SecondTransient As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     ''' <summary>
     ''' This pair follows the same parent-container rule for mutual exclusion.
     ''' </summary>

@@ -92,7 +92,7 @@ Partial Friend Class FluidEditListForm
 		Me.BTN_Graph.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Graph.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Graph.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Graph.Image = My.Resources.Resources.aft16_chart_curve
+		Me.BTN_Graph.Image = My.Resources.Resources.renvevia16_chart_curve
 		Me.BTN_Graph.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Graph.Location = New System.Drawing.Point(17, 49)
 		Me.BTN_Graph.Name = "BTN_Graph"

@@ -8,7 +8,7 @@ Imports DevExpress.XtraCharts
 ''' property against the independent variable. The rename and graph handlers reload CurrentFluidObj
 ''' through LST_Fluid_SelectedIndexChanged before reading it.
 ''' </summary>
-Friend Class FluidEditListForm
+Partial Friend Class FluidEditListForm
 
     '--------------------------------------------------------------------------
     ' Private class variables

@@ -47,10 +47,10 @@ Partial Class GISFileScalingUserControl
         Me.LabelCurrentShape = New System.Windows.Forms.Label()
         Me.LabelCurrentShapeText = New System.Windows.Forms.Label()
         Me.Commit = New System.Windows.Forms.Button()
-        Me.RENVEVIAComboBoxCurrentPart = New CodeBase.RENVEVIAComboBox()
-        Me.RENVEVIAComboBoxCurrentPoint = New CodeBase.RENVEVIAComboBox()
-        Me.RENVEVIAComboBoxCurrentShape = New CodeBase.RENVEVIAComboBox()
-        Me.RENVEVIAComboBoxSelectedUnits = New CodeBase.RENVEVIAComboBox()
+        Me.RENVEVIAComboBoxCurrentPart = New CodeBase.AFTComboBox()
+        Me.RENVEVIAComboBoxCurrentPoint = New CodeBase.AFTComboBox()
+        Me.RENVEVIAComboBoxCurrentShape = New CodeBase.AFTComboBox()
+        Me.RENVEVIAComboBoxSelectedUnits = New CodeBase.AFTComboBox()
         Me.CancelButton = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
@@ -387,10 +387,10 @@ Partial Class GISFileScalingUserControl
     Friend WithEvents LabelCurrentPartText As System.Windows.Forms.Label
     Friend WithEvents LabelCurrentShape As System.Windows.Forms.Label
     Friend WithEvents LabelCurrentShapeText As System.Windows.Forms.Label
-    Friend WithEvents RENVEVIAComboBoxCurrentShape As CodeBase.RENVEVIAComboBox
-    Friend WithEvents RENVEVIAComboBoxCurrentPoint As CodeBase.RENVEVIAComboBox
-    Friend WithEvents RENVEVIAComboBoxCurrentPart As CodeBase.RENVEVIAComboBox
-    Friend WithEvents RENVEVIAComboBoxSelectedUnits As RENVEVIAComboBox
+    Friend WithEvents RENVEVIAComboBoxCurrentShape As CodeBase.AFTComboBox
+    Friend WithEvents RENVEVIAComboBoxCurrentPoint As CodeBase.AFTComboBox
+    Friend WithEvents RENVEVIAComboBoxCurrentPart As CodeBase.AFTComboBox
+    Friend WithEvents RENVEVIAComboBoxSelectedUnits As AFTComboBox
     Friend WithEvents Commit As System.Windows.Forms.Button
     Friend WithEvents CancelButton As System.Windows.Forms.Button
 

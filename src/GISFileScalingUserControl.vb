@@ -7,7 +7,7 @@ Imports System.ComponentModel
 ''' 
 ''' </summary>
 ''' <remarks></remarks>
-Friend Class GISFileScalingUserControl
+Partial Friend Class GISFileScalingUserControl
 #Region " Local Variables"
     Private _EGISWrapper As EGISWrapper
     Private _ShapeIndex As Integer = 0
@@ -100,7 +100,7 @@ Friend Class GISFileScalingUserControl
                 DisplayLabel = Mshape.GetShapeIndex()
             End If
             ShapeLabelDictionary.Add(Mshape.GetShapeIndex, DisplayLabel)
-            Me.RENVEVIAComboBoxCurrentShape.RENVEVIAListAdd(DisplayLabel, Mshape.GetShapeIndex)
+            Me.RENVEVIAComboBoxCurrentShape.AFTListAdd(DisplayLabel, Mshape.GetShapeIndex)
         Next
         ' Turned on before the shape selection below, so that setting shape 0 runs the chain:
         ' shape fills parts and selects part 0, part fills points and selects point 0, point
@@ -124,7 +124,7 @@ Friend Class GISFileScalingUserControl
             For Each KVP As KeyValuePair(Of Integer, List(Of PointData)) In _ShapeData(RENVEVIAComboBoxCurrentShape.SelectedValue).GetParts
                 PartNumber = KVP.Key
                 PointList = KVP.Value
-                Me.RENVEVIAComboBoxCurrentPart.RENVEVIAListAdd(PartNumber, PartNumber)
+                Me.RENVEVIAComboBoxCurrentPart.AFTListAdd(PartNumber, PartNumber)
             Next
             Me.RENVEVIAComboBoxCurrentPart.BindEnd()
             Me.RENVEVIAComboBoxCurrentPart.SelectedValue = 0
@@ -136,7 +136,7 @@ Friend Class GISFileScalingUserControl
             Me.RENVEVIAComboBoxCurrentPoint.BindStart()
             Dim PointList As List(Of PointData) = _ShapeData(RENVEVIAComboBoxCurrentShape.SelectedIndex).GetParts(RENVEVIAComboBoxCurrentPart.SelectedValue)
             For Each PointData As PointData In PointList
-                Me.RENVEVIAComboBoxCurrentPoint.RENVEVIAListAdd(PointData.GetpointNumber, PointData.GetpointNumber)
+                Me.RENVEVIAComboBoxCurrentPoint.AFTListAdd(PointData.GetpointNumber, PointData.GetpointNumber)
             Next
             Me.RENVEVIAComboBoxCurrentPoint.BindEnd()
             Me.RENVEVIAComboBoxCurrentPoint.SelectedValue = 0

@@ -1,4 +1,4 @@
-Friend Class GISLabelsUserControl
+Partial Friend Class GISLabelsUserControl
     Dim _SenderString           As String = Nothing
     Dim _EGISWrapper            As EGISWrapper = Nothing
 

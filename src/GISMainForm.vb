@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports C1.Win.C1FlexGrid
 
-Friend Class GISMainForm
+Partial Friend Class GISMainForm
 
     Public Sub New()
 

@@ -2,7 +2,7 @@ Imports GeneralLibV8
 ''' <summary>
 ''' Hosts the shapefile import and scaling control as a fixed dialog.
 ''' </summary>
-Friend Class GISScalingForm
+Partial Friend Class GISScalingForm
 
 
     Public Sub New()

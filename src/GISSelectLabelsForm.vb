@@ -1,5 +1,5 @@
 Imports GeneralLibV8
-Friend Class GISSelectLabelsForm
+Partial Friend Class GISSelectLabelsForm
  
 
     Public Sub New()

@@ -550,7 +550,7 @@ Partial Module GRAPHICS
 
     End Function
 
-    Public Sub CopyGraph(LocalGraph As AFTGraph)
+    Public Sub CopyGraph(LocalGraph As RENVEVIAGraph)
 
         Dim guySRAM As System.IO.MemoryStream
 

@@ -130,7 +130,7 @@ Partial Module GRAPHICS
         Dim SelectedDiagramItems() As Northwoods.Go.GoObject
         Dim TmpColor As Color, VROverrideColor As Color
         Dim TmpLink As AFTDiagramPipe
-        Dim TmpAnnotation As AFTDiagramAnnotation
+        Dim TmpAnnotation As RENVEVIADiagramAnnotation
         Dim TmpAnnotationLine As AFTDiagramAnnotationLine
         Dim TmpHex As AFTDiagramHexLink, TmpSelection As GoObject
         Dim UseLinkAutoColormap As Boolean, ShowLinkedPipes As Boolean
@@ -370,9 +370,9 @@ Partial Module GRAPHICS
             '------------
             'Annotation
             '------------
-            If (TypeOf e.Current Is AFTDiagramAnnotation) Then
-                TmpAnnotation = CType(CType(e.Current, AFTDiagramAnnotation).Copy(), AFTDiagramAnnotation)
-                TmpAnnotation.AFTAnnotation = CType(e.Current, AFTDiagramAnnotation).AFTAnnotation
+            If (TypeOf e.Current Is RENVEVIADiagramAnnotation) Then
+                TmpAnnotation = CType(CType(e.Current, RENVEVIADiagramAnnotation).Copy(), RENVEVIADiagramAnnotation)
+                TmpAnnotation.RENVEVIAAnnotation = CType(e.Current, RENVEVIADiagramAnnotation).RENVEVIAAnnotation
                 ' The annotation line is a separate diagram object, so it is copied, attached to
                 ' the copy and added to the document as well.
                 TmpAnnotationLine = CType(TmpAnnotation.Line.Copy(), AFTDiagramAnnotationLine)
@@ -382,7 +382,7 @@ Partial Module GRAPHICS
                 TmpAnnotation.Selectable = True
                 TmpAnnotation.Line.Selectable = True
 
-                CType(e.Current, AFTDiagramAnnotation).AFTAnnotation.VRObject = CType(TmpAnnotation, AFTDiagramAnnotation)
+                CType(e.Current, RENVEVIADiagramAnnotation).RENVEVIAAnnotation.VRObject = CType(TmpAnnotation, RENVEVIADiagramAnnotation)
                 FORMVisual.DiagramVR.Document.Add(TmpAnnotation)
                 FORMVisual.DiagramVR.Document.Add(TmpAnnotationLine)
 

@@ -337,7 +337,7 @@ Partial Module GRAPHICS
     ''' <param name="LocalGraph">Name to represent the instance of the graph active on the visual window.</param>
     ''' <param name="ParentForm">Name of the Form that parents the graph.</param>
     ''' <remarks>This procedure will copy the data from the desired graph onto the windows clipboard for pasting in other formats.</remarks>
-    Public Sub CopyGraphData(ByVal LocalGraph As AFTGraph, Optional ByVal ParentForm As System.Windows.Forms.Form = Nothing)
+    Public Sub CopyGraphData(ByVal LocalGraph As RENVEVIAGraph, Optional ByVal ParentForm As System.Windows.Forms.Form = Nothing)
         ' Clipboard.SetText throws if the string is null or empty.
         System.Windows.Forms.Clipboard.SetText(LocalGraph.GetDataString(ParentForm))
     End Sub

@@ -21,7 +21,7 @@ Partial Class GSCForm
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_Goals As CodeBase.WeltaRenPage
     Public WithEvents BTN_AddScaleTable As System.Windows.Forms.Button
-    Public WithEvents CMB_ScaleTableUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ScaleTableUnits As CodeBase.AFTComboBox
     Public WithEvents BTN_DeleteScaleTable As System.Windows.Forms.Button
     Public WithEvents BTN_RenameScaleTable As System.Windows.Forms.Button
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
@@ -45,8 +45,8 @@ Partial Class GSCForm
     Public WithEvents LBL_ObjScaledValue As System.Windows.Forms.Label
     Public WithEvents FRM_Scaling As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Defaults As System.Windows.Forms.Button
-    Public WithEvents CMB_IPRINT As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_DebugSeparator As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_IPRINT As CodeBase.AFTComboBox
+    Public WithEvents CMB_DebugSeparator As CodeBase.AFTComboBox
     Public WithEvents CHK_IPRINT As System.Windows.Forms.CheckBox
     Public WithEvents CHK_TextDebug As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Print As System.Windows.Forms.GroupBox

@@ -10,9 +10,9 @@ Partial Friend Class GSCForm
     Public WithEvents BTN_MoveGoal_Down As System.Windows.Forms.Button
     Public WithEvents BTN_MoveGoal_Up As System.Windows.Forms.Button
     Public WithEvents LBL_BetaInitial As System.Windows.Forms.Label
-    Public WithEvents CMB_GoalSeekingMethod As RENVEVIAComboBox
+    Public WithEvents CMB_GoalSeekingMethod As AFTComboBox
     Public WithEvents LBL_GoalSeekingMethod As System.Windows.Forms.Label
-    Public WithEvents CMB_SearchMethod As RENVEVIAComboBox
+    Public WithEvents CMB_SearchMethod As AFTComboBox
     Public WithEvents LBL_SearchMethod As System.Windows.Forms.Label
     Public WithEvents TXT_BetaInitial As System.Windows.Forms.TextBox
 
@@ -212,7 +212,7 @@ Partial Friend Class GSCForm
 
             ' The method resets on every click, even when the user answers No or the grid was
             ' already empty.
-            CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(0, True)
+            CMB_GoalSeekingMethod.AFTListSetSelectedItem(0, True)
 
         End With
     End Sub
@@ -276,7 +276,7 @@ Partial Friend Class GSCForm
 
             ' If fewer than two rows are checked in column 1, the goal seeking method goes back to
             ' the first list entry.
-            If CommonControls.NumberOfSelectedItemsInGrid(GRD_Variables, 1) < 2 Then CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(0, True)
+            If CommonControls.NumberOfSelectedItemsInGrid(GRD_Variables, 1) < 2 Then CMB_GoalSeekingMethod.AFTListSetSelectedItem(0, True)
 
         End With
 

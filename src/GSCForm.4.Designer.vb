@@ -43,14 +43,14 @@ Partial Class GSCForm
 		Me.LBL_Goals = New System.Windows.Forms.Label
 		Me.TAB_TransientTables = New WeltaRenPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
-		Me.BTN_EditScaleGrid = New RENVEVIAButtonSplit
+		Me.BTN_EditScaleGrid = New AFTButtonSplit
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
 		Me.mVariables = New System.Windows.Forms.ToolStripMenuItem
 		Me.mGoals = New System.Windows.Forms.ToolStripMenuItem
 		Me.mNumericalControl = New System.Windows.Forms.ToolStripMenuItem
 		Me.mAllParameters = New System.Windows.Forms.ToolStripMenuItem
 		Me.BTN_AddScaleTable = New System.Windows.Forms.Button
-		Me.CMB_ScaleTableUnits = New RENVEVIAComboBox
+		Me.CMB_ScaleTableUnits = New AFTComboBox
 		Me.BTN_DeleteScaleTable = New System.Windows.Forms.Button
 		Me.BTN_RenameScaleTable = New System.Windows.Forms.Button
 		Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
@@ -67,9 +67,9 @@ Partial Class GSCForm
 		Me.OPT_BetaUser = New System.Windows.Forms.RadioButton
 		Me.OPT_BetaAuto = New System.Windows.Forms.RadioButton
 		Me.LBL_BetaInitial = New System.Windows.Forms.Label
-		Me.CMB_GoalSeekingMethod = New RENVEVIAComboBox
+		Me.CMB_GoalSeekingMethod = New AFTComboBox
 		Me.LBL_GoalSeekingMethod = New System.Windows.Forms.Label
-		Me.CMB_SearchMethod = New RENVEVIAComboBox
+		Me.CMB_SearchMethod = New AFTComboBox
 		Me.LBL_SearchMethod = New System.Windows.Forms.Label
 		Me.FRM_GoalWeighting = New System.Windows.Forms.GroupBox
 		Me.CHK_UseWeightFactorsOnGoals = New System.Windows.Forms.CheckBox
@@ -85,8 +85,8 @@ Partial Class GSCForm
 		Me.LBL_ObjScaledValue = New System.Windows.Forms.Label
 		Me.BTN_Defaults = New System.Windows.Forms.Button
 		Me.FRM_Print = New System.Windows.Forms.GroupBox
-		Me.CMB_IPRINT = New RENVEVIAComboBox
-		Me.CMB_DebugSeparator = New RENVEVIAComboBox
+		Me.CMB_IPRINT = New AFTComboBox
+		Me.CMB_DebugSeparator = New AFTComboBox
 		Me.CHK_IPRINT = New System.Windows.Forms.CheckBox
 		Me.CHK_TextDebug = New System.Windows.Forms.CheckBox
 		Me.FRM_Iterations = New System.Windows.Forms.GroupBox
@@ -104,7 +104,7 @@ Partial Class GSCForm
 		Me.LBL_AbsoluteObjConvergence = New System.Windows.Forms.Label
 		Me.LBL_RelativeObjConvergence = New System.Windows.Forms.Label
 		Me.FRM_Gradient = New System.Windows.Forms.GroupBox
-		Me.CMB_GradientMethod = New RENVEVIAComboBox
+		Me.CMB_GradientMethod = New AFTComboBox
 		Me.TXT_AbsoluteFiniteDifference = New System.Windows.Forms.TextBox
 		Me.TXT_RelativeFiniteDifference = New System.Windows.Forms.TextBox
 		Me.LBL_GradientMethod = New System.Windows.Forms.Label
@@ -115,7 +115,7 @@ Partial Class GSCForm
 		Me.LBL_ReadOnly = New System.Windows.Forms.Label
 		Me.CMB_VariableEditor = New System.Windows.Forms.ComboBox
 		Me.CMB_GoalEditor = New System.Windows.Forms.ComboBox
-		Me.BTN_SameAsParent = New RENVEVIAButtonSplit
+		Me.BTN_SameAsParent = New AFTButtonSplit
 		CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.TAB_Specs.SuspendLayout()
 		Me.TAB_Variables.SuspendLayout()
@@ -289,7 +289,7 @@ Partial Class GSCForm
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(724, 483)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -304,7 +304,7 @@ Partial Class GSCForm
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(836, 483)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -319,7 +319,7 @@ Partial Class GSCForm
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(619, 483)
 		Me.BTN_OK.Name = "BTN_OK"
@@ -787,7 +787,7 @@ Partial Class GSCForm
 		'BTN_EditScaleGrid
 		'
 		Me.BTN_EditScaleGrid.ContextMenuStrip = Me.mEditGrid
-		Me.BTN_EditScaleGrid.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+		Me.BTN_EditScaleGrid.Image = My.Resources.Resources.aft16_Datasheet_Edit
 		Me.BTN_EditScaleGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_EditScaleGrid.Location = New System.Drawing.Point(650, 14)
 		Me.BTN_EditScaleGrid.Name = "BTN_EditScaleGrid"
@@ -806,14 +806,14 @@ Partial Class GSCForm
 		'
 		'mVariables
 		'
-		Me.mVariables.Image = My.Resources.Resources.renvevia16_Paste
+		Me.mVariables.Image = My.Resources.Resources.aft16_Paste
 		Me.mVariables.Name = "mVariables"
 		Me.mVariables.Size = New System.Drawing.Size(172, 22)
 		Me.mVariables.Text = "Variables"
 		'
 		'mGoals
 		'
-		Me.mGoals.Image = My.Resources.Resources.renvevia16_Eraser_2
+		Me.mGoals.Image = My.Resources.Resources.aft16_Eraser_2
 		Me.mGoals.Name = "mGoals"
 		Me.mGoals.Size = New System.Drawing.Size(172, 22)
 		Me.mGoals.Text = "Goals"
@@ -826,7 +826,7 @@ Partial Class GSCForm
 		'
 		'mAllParameters
 		'
-		Me.mAllParameters.Image = My.Resources.Resources.renvevia16_Copy
+		Me.mAllParameters.Image = My.Resources.Resources.aft16_Copy
 		Me.mAllParameters.Name = "mAllParameters"
 		Me.mAllParameters.Size = New System.Drawing.Size(172, 22)
 		Me.mAllParameters.Text = "All Parameters"
@@ -1716,7 +1716,7 @@ Partial Class GSCForm
 		'BTN_SameAsParent
 		'
 		Me.BTN_SameAsParent.ContextMenuStrip = Me.mEditGrid
-		Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+		Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
 		Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_SameAsParent.Location = New System.Drawing.Point(9, 485)
 		Me.BTN_SameAsParent.Name = "BTN_SameAsParent"

@@ -173,7 +173,7 @@ Partial Friend Class GSCForm
             .BindEnd()
 
             For I = 1 To 3
-                .RENVEVIAListAdd(GetGSCSearchMethodText(I, 0), I)
+                .AFTListAdd(GetGSCSearchMethodText(I, 0), I)
             Next I
             .SelectedIndex = 0
         End With
@@ -185,10 +185,10 @@ Partial Friend Class GSCForm
             ' above only method 0 is offered.
             If ComplexityLevel < 100 Then
                 For I = 0 To 1
-                    .RENVEVIAListAdd(GetGSCGoalSeekMethodText(I, 0), I)
+                    .AFTListAdd(GetGSCGoalSeekMethodText(I, 0), I)
                 Next I
             Else
-                .RENVEVIAListAdd(GetGSCGoalSeekMethodText(0, 0), 0)
+                .AFTListAdd(GetGSCGoalSeekMethodText(0, 0), 0)
             End If
             .SelectedIndex = 0
         End With
@@ -196,15 +196,15 @@ Partial Friend Class GSCForm
             .BindStart()
             .BindEnd()
             For I = -1 To 0
-                .RENVEVIAListAdd(GetDerivativeMethodText(I, False), I)
+                .AFTListAdd(GetDerivativeMethodText(I, False), I)
             Next I
 
             ' Only a stored 0 selects the 0 entry. Any other value selects the -1 entry, so saving
             ' writes it back as -1.
             If NearLong(GSCData.DOTCtrlData(20).ParamVal, True) = 0 Then
-                .SelectedIndex = CMB_GradientMethod.RENVEVIAListGetIndex(0)
+                .SelectedIndex = CMB_GradientMethod.AFTListGetIndex(0)
             Else
-                .SelectedIndex = CMB_GradientMethod.RENVEVIAListGetIndex(-1)
+                .SelectedIndex = CMB_GradientMethod.AFTListGetIndex(-1)
             End If
 
             ' Each control's Tag holds its parameter enum. UpdateDescription uses the enum's type
@@ -278,10 +278,10 @@ Partial Friend Class GSCForm
         With CMB_DebugSeparator
             .BindStart()
             .BindEnd()
-            .RENVEVIAListAdd("Tab Separated", 2)
-            .RENVEVIAListAdd("Comma Separated", 0)
+            .AFTListAdd("Tab Separated", 2)
+            .AFTListAdd("Comma Separated", 0)
             ' Tab is the default entry, and the first entry is used if tab is not in the list.
-            .SelectedIndex = CMB_DebugSeparator.RENVEVIAListGetIndex(2)
+            .SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(2)
             If .SelectedIndex < 0 Then .SelectedIndex = 0
         End With
 
@@ -289,24 +289,24 @@ Partial Friend Class GSCForm
             CHK_TextDebug.CheckState = System.Windows.Forms.CheckState.Checked
             ' This reverses the plus one written on save, so a stored 3 selects list value 2, the
             ' tab entry.
-            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.RENVEVIAListGetIndex(NearLong(GSCData.DOTCtrlData(19).ParamVal, True) - 1)
+            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearLong(GSCData.DOTCtrlData(19).ParamVal, True) - 1)
         Else
             CHK_TextDebug.CheckState = System.Windows.Forms.CheckState.Unchecked
         End If
         CHK_TextDebug.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
         CMB_DebugSeparator.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
 
-        CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(NearLong(GSCData.DOTCtrlData(26).ParamVal, True), True)
+        CMB_GoalSeekingMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(26).ParamVal, True), True)
         If (CMB_GoalSeekingMethod.SelectedIndex < 0) Then
             CMB_GoalSeekingMethod.SelectedItem = 0
         End If
 
-        CMB_SearchMethod.RENVEVIAListSetSelectedItem(NearLong(GSCData.DOTCtrlData(25).ParamVal, True), True)
+        CMB_SearchMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(25).ParamVal, True), True)
         If (CMB_SearchMethod.SelectedIndex < 0) Then
             CMB_SearchMethod.SelectedIndex = 0
         End If
 
-        If CMB_GoalSeekingMethod.RENVEVIAListSelectedValue = 1 Then
+        If CMB_GoalSeekingMethod.AFTListSelectedValue = 1 Then
             OPT_BetaAuto.Checked = False
             OPT_BetaUser.Checked = False
             ' A negative stored beta means automatic, and zero or more is a user value shown in
@@ -392,7 +392,7 @@ Partial Friend Class GSCForm
         GSCData.DOTCtrlData(3).ParamVal = CLong(TXT_MaxSubIterations.Text, False)
         GSCData.DOTCtrlData(4).ParamVal = CLong(TXT_ConsecutiveSubIterations.Text, False)
 
-        GSCData.DOTCtrlData(20).ParamVal = CMB_GradientMethod.RENVEVIAListSelectedValue
+        GSCData.DOTCtrlData(20).ParamVal = CMB_GradientMethod.AFTListSelectedValue
 
         GSCData.DOTCtrlData(17).ParamVal = CDouble(TXT_ObjScaledValue.Text, False, False)
         GSCData.DOTCtrlData(21).ParamVal = CDouble(TXT_DVScaledValue.Text, False, False)
@@ -410,13 +410,13 @@ Partial Friend Class GSCForm
             GSCData.DOTCtrlData(24).ParamVal = GSCData.DOTCtrlData(24).ParamVal + 2
         End If
 
-        GSCData.DOTCtrlData(26).ParamVal = CMB_GoalSeekingMethod.RENVEVIAListSelectedValue
-        GSCData.DOTCtrlData(25).ParamVal = CMB_SearchMethod.RENVEVIAListSelectedValue
+        GSCData.DOTCtrlData(26).ParamVal = CMB_GoalSeekingMethod.AFTListSelectedValue
+        GSCData.DOTCtrlData(25).ParamVal = CMB_SearchMethod.AFTListSelectedValue
 
         ' -1 means automatic initial beta. It is written whenever the goal-seeking method is not
         ' 1, so a user beta is kept only for method 1.
         GSCData.DOTCtrlData(27).ParamVal = -1
-        If CMB_GoalSeekingMethod.RENVEVIAListSelectedValue = 1 Then
+        If CMB_GoalSeekingMethod.AFTListSelectedValue = 1 Then
             If OPT_BetaUser.Checked Then
                 GSCData.DOTCtrlData(27).ParamVal = CDouble(TXT_BetaInitial.Text, False, False)
             End If
@@ -435,7 +435,7 @@ Partial Friend Class GSCForm
         ' Zero means text debug is off, so the separator's list value is stored plus one. Tab (2)
         ' is saved as 3 and comma (0) as 1.
         If CHK_TextDebug.CheckState = System.Windows.Forms.CheckState.Checked Then
-            GSCData.DOTCtrlData(19).ParamVal = CMB_DebugSeparator.RENVEVIAListSelectedValue + 1
+            GSCData.DOTCtrlData(19).ParamVal = CMB_DebugSeparator.AFTListSelectedValue + 1
         Else
             GSCData.DOTCtrlData(19).ParamVal = 0
         End If

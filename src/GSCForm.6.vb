@@ -87,7 +87,7 @@ Partial Friend Class GSCForm
             'If the Beta Method is used then goal seeking tolerances will equal numerical control,
             'if GoalSeek Method is used then goal tolerances will be used for the solution.
             'A warning is appropriate, just as we have for the prediction of the thermal conditions and heat pass for a description of numerical control tolerances.
-            If CMB_GoalSeekingMethod.RENVEVIAListSelectedValue <> 1 Then
+            If CMB_GoalSeekingMethod.AFTListSelectedValue <> 1 Then
                 MsgString.Append("Number of applied unlinked variables = ").AppendLine(CommonStrings.ToSTR(numAppliedVariables))
                 MsgString.Append("Number of applied goals = ").AppendLine(CommonStrings.ToSTR(numAppliedGoals))
                 MsgString.AppendLine()
@@ -106,7 +106,7 @@ Partial Friend Class GSCForm
             End If
         Else
             'If the Beta Method (New Method) is not selected and there are two or more variables then pose this possibility.
-            If numAppliedVariables > 1 And CMB_GoalSeekingMethod.RENVEVIAListSelectedValue <> 1 Then
+            If numAppliedVariables > 1 And CMB_GoalSeekingMethod.AFTListSelectedValue <> 1 Then
                 MsgString.AppendLine("The Beta Method, selected on the Numerical Control tab, is recommended when there are two or more variables.")
                 MsgString.AppendLine()
                 MsgString.AppendLine("Would you like to change to the Beta Method now?")
@@ -115,7 +115,7 @@ Partial Friend Class GSCForm
                 If result = DialogResult.Yes Then
                     ' Switching the method here does not make DataOK False, so the form can still
                     ' close with method 1 now selected.
-                    CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(1, True)
+                    CMB_GoalSeekingMethod.AFTListSetSelectedItem(1, True)
                 End If
             End If
         End If
@@ -199,7 +199,7 @@ ExitSub:
         ' -1 means nothing is selected. In that case the item whose list value is 2 is picked,
         ' using its index rather than its position.
         If CHK_TextDebug.CheckState = System.Windows.Forms.CheckState.Checked And CMB_DebugSeparator.SelectedIndex = -1 Then
-            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.RENVEVIAListGetIndex(2)
+            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(2)
         End If
 
     End Sub

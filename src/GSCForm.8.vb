@@ -318,7 +318,7 @@ Partial Friend Class GSCForm
             ' Method 0 turns off every starting-factor control. Method 1 turns them on and selects
             ' Auto, whose handler then disables the text box. Any other value leaves the controls
             ' as they were.
-            Select Case CInt(.RENVEVIAListSelectedValue)
+            Select Case CInt(.AFTListSelectedValue)
                 Case 0
                     EnableTextBox(TXT_BetaInitial, False, True, True)
                     LBL_BetaInitial.Enabled = False

@@ -1,4 +1,4 @@
-Imports RENVEVIA
+Imports AFT
 Imports DevExpress.XtraTab
 
 Partial Friend Class GeneralComponentForm
@@ -8,7 +8,7 @@ Partial Friend Class GeneralComponentForm
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As CheckBox
-    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents BTN_ChangeIcon As Button
     Public WithEvents LBL_IconSize As Label
     Public WithEvents IMG_Icon As PictureBox
@@ -20,9 +20,9 @@ Partial Friend Class GeneralComponentForm
     Public WithEvents BTN_SelectConstraint_None As Button
     Public WithEvents BTN_SelectConstraint_All As Button
     Public WithEvents BTN_SelectConstraint_Invert As Button
-    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
+    Public WithEvents LST_Constraints As AFTCheckedListBox
     Public WithEvents BTN_SetJctCost As Button
-    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents OPT_IncludeCost_All As RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As RadioButton
@@ -35,7 +35,7 @@ Partial Friend Class GeneralComponentForm
     Public WithEvents TXT_Notes As TextBox
     Public WithEvents _FRM_TabFolder_3 As Panel
     Public WithEvents TAB_Notes As WeltaRenPage
-    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As Label
     Public WithEvents _FRM_TabFolder_4 As Panel
     Public WithEvents TAB_Status As WeltaRenPage

@@ -10,7 +10,7 @@ Partial Class GeneralComponentForm
         Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(Me.components)
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
-        Me.CMB_ElevationUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_ElevationUnits = New CodeBase.AFTComboBox
         Me.TXT_ElevationOut = New System.Windows.Forms.TextBox
         Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox
         Me.LBL_ElevationIn = New System.Windows.Forms.Label
@@ -30,20 +30,20 @@ Partial Class GeneralComponentForm
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox
-        Me.CMB_RestrictedAreaUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_RestrictedAreaUnits = New CodeBase.AFTComboBox
         Me.FRM_LossModel = New System.Windows.Forms.GroupBox
         Me.BTN_Constants = New System.Windows.Forms.Button
         Me.OPT_Loss_KConstant = New System.Windows.Forms.RadioButton
         Me.OPT_Loss_ResistanceCurve = New System.Windows.Forms.RadioButton
         Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox
-        Me.CMB_BaseAreaType = New CodeBase.RENVEVIAComboBox
+        Me.CMB_BaseAreaType = New CodeBase.AFTComboBox
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox
-        Me.CMB_UserBaseAreaUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_UserBaseAreaUnits = New CodeBase.AFTComboBox
         Me.TXT_Loss = New System.Windows.Forms.TextBox
         Me.TAB_Curve = New CodeBase.WeltaRen
         Me.TAB_LossMultipliers = New CodeBase.WeltaRenPage
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.BTN_EditLossGrid = New CodeBase.RENVEVIAButtonSplit
+        Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem
@@ -56,7 +56,7 @@ Partial Class GeneralComponentForm
         Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.LBL_OptionalColor = New System.Windows.Forms.Label
         Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label
-        Me.CMB_MultiplierDiameterUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_MultiplierDiameterUnits = New CodeBase.AFTComboBox
         Me.BTN_GetNominalID = New System.Windows.Forms.Button
         Me.TXT_Check = New System.Windows.Forms.TextBox
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
@@ -82,8 +82,8 @@ Partial Class GeneralComponentForm
         Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-        Me.CMB_InitialPressureUnits = New CodeBase.RENVEVIAComboBox
-        Me.CMB_InitialTemperatureUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_InitialPressureUnits = New CodeBase.AFTComboBox
+        Me.CMB_InitialTemperatureUnits = New CodeBase.AFTComboBox
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton
@@ -94,7 +94,7 @@ Partial Class GeneralComponentForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label
         Me.FRM_Icon = New System.Windows.Forms.GroupBox
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox
-        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox
+        Me.CMB_IconSize = New CodeBase.AFTComboBox
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button
         Me.LBL_IconSize = New System.Windows.Forms.Label
         Me.IMG_Icon = New System.Windows.Forms.PictureBox
@@ -105,7 +105,7 @@ Partial Class GeneralComponentForm
         Me.BTN_DAAll = New System.Windows.Forms.Button
         Me.BTN_DANone = New System.Windows.Forms.Button
         Me.BTN_DAManager = New System.Windows.Forms.Button
-        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox
+        Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox
         Me.TAB_Sizing = New CodeBase.WeltaRenPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.BTN_Constraints = New System.Windows.Forms.Button
@@ -113,9 +113,9 @@ Partial Class GeneralComponentForm
         Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button
         Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button
         Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button
-        Me.LST_Constraints = New CodeBase.RENVEVIACheckedListBox
+        Me.LST_Constraints = New CodeBase.AFTCheckedListBox
         Me.BTN_SetJctCost = New System.Windows.Forms.Button
-        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox
+        Me.LST_CostsInfo = New CodeBase.AFTListBox
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton
@@ -128,16 +128,16 @@ Partial Class GeneralComponentForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox
         Me.TAB_Status = New CodeBase.WeltaRenPage
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
-        Me.LST_Undefined = New CodeBase.RENVEVIAListBox
+        Me.LST_Undefined = New CodeBase.AFTListBox
         Me.LBL_Undefined = New System.Windows.Forms.Label
         Me.LBL_ReadOnly = New System.Windows.Forms.Label
         Me.LBL_JctNumber = New System.Windows.Forms.Label
         Me.LBL_SameAs = New System.Windows.Forms.Label
         Me.LBL_Name = New System.Windows.Forms.Label
         Me.LBL_CustomList = New System.Windows.Forms.Label
-        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox
-        Me.CMB_Name = New CodeBase.RENVEVIAComboBox
-        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox
+        Me.CMB_SameAs = New CodeBase.AFTComboBox
+        Me.CMB_Name = New CodeBase.AFTComboBox
+        Me.CMB_CustomList = New CodeBase.AFTComboBox
         Me.FRM_Elevation.SuspendLayout()
         Me.FRM_Pipes.SuspendLayout()
         CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -350,7 +350,7 @@ Partial Class GeneralComponentForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(696, 63)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -365,7 +365,7 @@ Partial Class GeneralComponentForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(696, 7)
         Me.BTN_OK.Name = "BTN_OK"
@@ -381,7 +381,7 @@ Partial Class GeneralComponentForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(696, 35)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -396,7 +396,7 @@ Partial Class GeneralComponentForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(696, 91)
         Me.BTN_Help.Name = "BTN_Help"
@@ -688,7 +688,7 @@ Partial Class GeneralComponentForm
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(255, 184)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -707,14 +707,14 @@ Partial Class GeneralComponentForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(291, 22)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(291, 22)
         Me.mClear.Text = "Clear All Data"
@@ -727,7 +727,7 @@ Partial Class GeneralComponentForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(291, 22)
         Me.mCopy.Text = "C&opy to Clipboard"

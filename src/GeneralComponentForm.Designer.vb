@@ -2,24 +2,24 @@ Partial Class GeneralComponentForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Constants As System.Windows.Forms.Button
     Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
@@ -28,7 +28,7 @@ Partial Class GeneralComponentForm
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
-    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.AFTComboBox
     Public WithEvents TAB_LossMultipliers As CodeBase.WeltaRenPage
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
@@ -48,8 +48,8 @@ Partial Class GeneralComponentForm
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As CodeBase.AFTComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton

@@ -117,7 +117,7 @@ Partial Friend Class GeneralComponentForm
     Friend WithEvents mImport As ToolStripMenuItem
     Friend WithEvents mCopy As ToolStripMenuItem
     Friend WithEvents mAddTime As ToolStripMenuItem
-    Friend WithEvents GRA_Curve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents TXT_BaseArea As TextBox
     Friend WithEvents TAB_DesignAlerts As WeltaRenPage
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator

@@ -33,7 +33,7 @@ Partial Class GeneralTableForm
         Me.mCopy = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem
-        Me.BTN_EditTransGrid = New CodeBase.RENVEVIAButtonSplit
+        Me.BTN_EditTransGrid = New CodeBase.AFTButtonSplit
         Me.TAB_Specs = New WeltaRen
         Me.TAB_Chart = New WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
@@ -75,7 +75,7 @@ Partial Class GeneralTableForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(287, 65)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -91,7 +91,7 @@ Partial Class GeneralTableForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(287, 35)
         Me.BTN_OK.Name = "BTN_OK"
@@ -131,14 +131,14 @@ Partial Class GeneralTableForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(291, 22)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(291, 22)
         Me.mClear.Text = "Clear All Data"
@@ -151,7 +151,7 @@ Partial Class GeneralTableForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(291, 22)
         Me.mCopy.Text = "C&opy to Clipboard"
@@ -172,7 +172,7 @@ Partial Class GeneralTableForm
         Me.BTN_EditTransGrid.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.BTN_EditTransGrid.AutoSize = True
         Me.BTN_EditTransGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTransGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTransGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditTransGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTransGrid.Location = New System.Drawing.Point(7, 201)
         Me.BTN_EditTransGrid.Name = "BTN_EditTransGrid"
@@ -468,7 +468,7 @@ Partial Class GeneralTableForm
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_EditTransGrid As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid As CodeBase.AFTButtonSplit
     Public WithEvents TAB_Specs As WeltaRen
     Public WithEvents TAB_Chart As WeltaRenPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel

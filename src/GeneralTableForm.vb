@@ -6,7 +6,7 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' ColUnitFamily before any rows are loaded, and every other routine reads those fields, so a Show*
 ''' call must come first.
 ''' </summary>
-Friend Class GeneralTableForm    
+Partial Friend Class GeneralTableForm    
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Windows.Forms
-Friend Class GlobalJctCommonForm
+Partial Friend Class GlobalJctCommonForm
 	Inherits Form
     Friend Cancelled As Boolean
     Private CloseFormFlag As Boolean

@@ -393,7 +393,7 @@ Partial Class GlobalJctForm
         Me.BTN_ApplyChanges.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_ApplyChanges.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ApplyChanges.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ApplyChanges.Image = My.Resources.Resources.aft16_Arrow_Blue_Right_2
+        Me.BTN_ApplyChanges.Image = My.Resources.Resources.renvevia16_Arrow_Blue_Right_2
         Me.BTN_ApplyChanges.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ApplyChanges.Location = New System.Drawing.Point(287, 535)
         Me.BTN_ApplyChanges.Name = "BTN_ApplyChanges"

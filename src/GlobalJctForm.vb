@@ -28,7 +28,7 @@ Partial Friend Class GlobalJctForm
 	Friend WithEvents PIC_4 As System.Windows.Forms.PictureBox
 	Friend WithEvents PIC_5 As System.Windows.Forms.PictureBox
 	Friend WithEvents TIM_DirectionsFlash As System.Windows.Forms.Timer
-	Public WithEvents CMB_ExistingJunctions As RENVEVIAComboBox
+	Public WithEvents CMB_ExistingJunctions As AFTComboBox
 	Public WithEvents OPT_JunctionTypes_Existing As System.Windows.Forms.RadioButton
 	Friend WithEvents Panel2 As System.Windows.Forms.Panel
 	Friend WithEvents Panel7 As System.Windows.Forms.Panel
@@ -85,9 +85,9 @@ Partial Friend Class GlobalJctForm
         ' the SortedList order.
         With CMB_JunctionTypes
             .BindStart()
-            .RENVEVIAListAdd("Common", 0)
+            .AFTListAdd("Common", 0)
             For Each KV As KeyValuePair(Of String, Integer) In JctTypeList
-                .RENVEVIAListAdd(KV.Key, KV.Value)
+                .AFTListAdd(KV.Key, KV.Value)
             Next
             .BindEnd()
         End With
@@ -116,7 +116,7 @@ Partial Friend Class GlobalJctForm
                 'No Index given - startup default
                 If SelectedObjs.NumSelectedJcts = 0 Then
                     OPT_JunctionTypes_Specific.Checked = True
-                    CMB_JunctionTypes.RENVEVIAListSetSelectedItem(0, True)
+                    CMB_JunctionTypes.AFTListSetSelectedItem(0, True)
                     Call Directions_SetupForNextStep(2)
 
 
@@ -130,10 +130,10 @@ Partial Friend Class GlobalJctForm
 
                     'Set the specific junction type
                     Call Directions_SetupForNextStep(3)
-                    CMB_JunctionTypes.SelectedIndex = CMB_JunctionTypes.RENVEVIAListGetIndex(JctTypeForSpecWin)
+                    CMB_JunctionTypes.SelectedIndex = CMB_JunctionTypes.AFTListGetIndex(JctTypeForSpecWin)
 
                     OPT_JunctionTypes_Existing.Checked = True
-                    CMB_ExistingJunctions.RENVEVIAListSetSelectedItem(CurrentJctIndex, True)
+                    CMB_ExistingJunctions.AFTListSetSelectedItem(CurrentJctIndex, True)
 
                 Else
                     'More than one junction selected.
@@ -162,11 +162,11 @@ Partial Friend Class GlobalJctForm
                     '   (B) for the no junctions selected case
                     If JctTypeForSpecWin <= 0 Then
                         OPT_JunctionTypes_Specific.Checked = True
-                        CMB_JunctionTypes.RENVEVIAListSetSelectedItem(0, True)
+                        CMB_JunctionTypes.AFTListSetSelectedItem(0, True)
                     Else
                         OPT_JunctionTypes_Specific.Checked = True
 
-                        CMB_JunctionTypes.SelectedIndex = CMB_JunctionTypes.RENVEVIAListGetIndex(JctTypeForSpecWin)
+                        CMB_JunctionTypes.SelectedIndex = CMB_JunctionTypes.AFTListGetIndex(JctTypeForSpecWin)
 
                         ' Falls back to the first entry, Common, when no entry was selected.
                         If CMB_JunctionTypes.SelectedIndex < 0 Then CMB_JunctionTypes.SelectedIndex = 0
@@ -177,12 +177,12 @@ Partial Friend Class GlobalJctForm
             Case 0
                 'Starting up for no junctions selected
                 OPT_JunctionTypes_Specific.Checked = True
-                CMB_JunctionTypes.RENVEVIAListSetSelectedItem(0, True)
+                CMB_JunctionTypes.AFTListSetSelectedItem(0, True)
                 Call Directions_SetupForNextStep(2)
 
             Case Else
                 OPT_JunctionTypes_Specific.Checked = True
-                CMB_JunctionTypes.RENVEVIAListSetSelectedItem(Index, True)
+                CMB_JunctionTypes.AFTListSetSelectedItem(Index, True)
                 Call Directions_SetupForNextStep(2)
 
         End Select
@@ -340,11 +340,11 @@ Partial Friend Class GlobalJctForm
         ' After this, Cancel can no longer restore the original junctions.
         ObjectBackup.ReleaseObjects(backupEnum.backupJunctions)
 
-        For J = 0 To LST_Junctions.RENVEVIAList.Count - 1
+        For J = 0 To LST_Junctions.AFTList.Count - 1
             If LST_Junctions.GetItemChecked(J) Then
                 ' List position differs from junction index; the item Value holds the index into
                 ' JctObj.
-                JctIndex = LST_Junctions.RENVEVIAList(J).Value
+                JctIndex = LST_Junctions.AFTList(J).Value
                 '------------------------------------
                 'Change the image for a jct
                 '------------------------------------
@@ -375,10 +375,10 @@ Partial Friend Class GlobalJctForm
 
         ' For Common the count is against all junctions; for a single type, against the number of
         ' junctions of that type.
-        If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.RENVEVIAListSelectedValue = 0 Then
+        If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.AFTListSelectedValue = 0 Then
             LBL_JctCount.Text = BuildSelectedItemCountDescription(LST_Junctions, MaxJctIndex, "Selected:")
         Else
-            LBL_JctCount.Text = BuildSelectedItemCountDescription(LST_Junctions, NumberOfComponentTypes(CMB_JunctionTypes.RENVEVIAListSelectedValue), "Selected:")
+            LBL_JctCount.Text = BuildSelectedItemCountDescription(LST_Junctions, NumberOfComponentTypes(CMB_JunctionTypes.AFTListSelectedValue), "Selected:")
         End If
 
     End Sub
@@ -392,7 +392,7 @@ Partial Friend Class GlobalJctForm
         Comptype = CMB_JunctionTypes.SelectedItem.value
 
         ' With no junctions in the list there is nothing to take a template from.
-        If LST_Junctions.RENVEVIAList.Count = 0 Then
+        If LST_Junctions.AFTList.Count = 0 Then
             Cursor.Current = Cursors.Default
 
 
@@ -414,7 +414,7 @@ Partial Friend Class GlobalJctForm
             FORMWorkspace.WorkspaceJctIndex = 0
             JustCancel = False
 
-            If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.RENVEVIAListSelectedValue = 0 Then
+            If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.AFTListSelectedValue = 0 Then
                 ' Common (value 0) edits only the parameters shared across types, in
                 ' GlobalJctCommonForm.
                 Dim JLC As New GlobalJctCommonForm
@@ -476,7 +476,7 @@ Partial Friend Class GlobalJctForm
 
         Dim HasChangedItem As Boolean
 
-        If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.RENVEVIAListSelectedValue = 0 Then
+        If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.AFTListSelectedValue = 0 Then
             '------------------------------------
             'Displaying common parameters for multiple jct types in this model
             '------------------------------------
@@ -495,9 +495,9 @@ Partial Friend Class GlobalJctForm
             ' chosen junction when one is chosen (value above 0).
             If JctObj(0) Is Nothing Then
                 Call DestroyJctObject(0, False, 0, True)
-                Call CreateJctObject("", 0, CMB_JunctionTypes.RENVEVIAListSelectedValue, False, 0)
-                If CMB_ExistingJunctions.RENVEVIAListSelectedValue > 0 Then
-                    JctObj(0).CopyMeFrom(JctObj(CMB_ExistingJunctions.RENVEVIAListSelectedValue), 2)
+                Call CreateJctObject("", 0, CMB_JunctionTypes.AFTListSelectedValue, False, 0)
+                If CMB_ExistingJunctions.AFTListSelectedValue > 0 Then
+                    JctObj(0).CopyMeFrom(JctObj(CMB_ExistingJunctions.AFTListSelectedValue), 2)
                 End If
             End If
 

@@ -67,18 +67,18 @@ Partial Class GlobalPipeForm
     ''' </summary>
     Private Sub MakeNumberImageLists()
         'Make the enabled and disabled number image lists
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_1)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_2)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_3a)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_3b)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_4)
-        EnabledNumberImages.Add(My.Resources.renvevia16_Number_5)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_1_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_2_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_3a_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_3b_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_4_Disabled)
-        DisabledNumberImages.Add(My.Resources.renvevia16_Number_5_Disabled)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_1)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_2)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_3a)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_3b)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_4)
+        EnabledNumberImages.Add(My.Resources.aft16_Number_5)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_1_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_2_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_3a_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_3b_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_4_Disabled)
+        DisabledNumberImages.Add(My.Resources.aft16_Number_5_Disabled)
     End Sub
 
 #Region " Flash Current Step "
@@ -141,7 +141,7 @@ Partial Class GlobalPipeForm
         With CMB_ExistingPipes
             .BindStart()
             For Each item In temp
-                .RENVEVIAListAdd(item.Value.Item2, item.Value.Item1)
+                .AFTListAdd(item.Value.Item2, item.Value.Item1)
             Next
             .BindEnd()
         End With
@@ -152,9 +152,9 @@ Partial Class GlobalPipeForm
             UpdateAppliedPipes()
             ' The value is a PipeObj index; for example, a value of 7 fills the grid from
             ' PipeObj(7).
-            If CMB_ExistingPipes.RENVEVIAListSelectedValue > 0 Then 'Same as not SelIndex=0
+            If CMB_ExistingPipes.AFTListSelectedValue > 0 Then 'Same as not SelIndex=0
                 'Fill Grid
-                Dim retVal As Boolean = PipeObj(CMB_ExistingPipes.RENVEVIAListSelectedValue()).FillEditGrid(GRD_SpecificPipeChanges)
+                Dim retVal As Boolean = PipeObj(CMB_ExistingPipes.AFTListSelectedValue()).FillEditGrid(GRD_SpecificPipeChanges)
                 SetupEditGrid()
                 Directions_SetupForNextStep(3)
                 LBL_GridHidden_Existing.Visible = False
@@ -211,8 +211,8 @@ Partial Class GlobalPipeForm
         If OPT_PipeTypes_Existing.Checked Then
             CMB_ExistingPipes.Enabled = True
             UpdateAppliedPipes()
-            If CMB_ExistingPipes.RENVEVIAListSelectedValue > 0 Then
-                Dim retVal As Boolean = PipeObj(CMB_ExistingPipes.RENVEVIAListSelectedValue()).FillEditGrid(GRD_SpecificPipeChanges)
+            If CMB_ExistingPipes.AFTListSelectedValue > 0 Then
+                Dim retVal As Boolean = PipeObj(CMB_ExistingPipes.AFTListSelectedValue()).FillEditGrid(GRD_SpecificPipeChanges)
                 SetupEditGrid()
                 Directions_SetupForNextStep(3)
             Else

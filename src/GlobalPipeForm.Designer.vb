@@ -65,8 +65,8 @@ Partial Class GlobalPipeForm
         Me.FlyoutPanelControl2 = New DevExpress.Utils.FlyoutPanelControl()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.LBL_ChangesApplied = New System.Windows.Forms.Label()
-        Me.CMB_ExistingPipes = New CodeBase.RENVEVIAComboBox()
-        Me.LST_Pipes = New CodeBase.RENVEVIACheckedListBox()
+        Me.CMB_ExistingPipes = New CodeBase.AFTComboBox()
+        Me.LST_Pipes = New CodeBase.AFTCheckedListBox()
         CType(Me.GRD_SpecificPipeChanges, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FRM_ShowGEParams.SuspendLayout()
         CType(Me.PIC_5, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -231,7 +231,7 @@ Partial Class GlobalPipeForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(527, 526)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -247,7 +247,7 @@ Partial Class GlobalPipeForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(631, 526)
         Me.BTN_Help.Name = "BTN_Help"
@@ -277,7 +277,7 @@ Partial Class GlobalPipeForm
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.Enabled = False
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(431, 526)
         Me.BTN_OK.Name = "BTN_OK"
@@ -466,7 +466,7 @@ Partial Class GlobalPipeForm
         'PIC_5
         '
         Me.PIC_5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.PIC_5.Image = My.Resources.Resources.renvevia16_Number_5
+        Me.PIC_5.Image = My.Resources.Resources.aft16_Number_5
         Me.PIC_5.Location = New System.Drawing.Point(409, 526)
         Me.PIC_5.Name = "PIC_5"
         Me.PIC_5.Size = New System.Drawing.Size(16, 16)
@@ -476,7 +476,7 @@ Partial Class GlobalPipeForm
         'PIC_4
         '
         Me.PIC_4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.PIC_4.Image = My.Resources.Resources.renvevia16_Number_4
+        Me.PIC_4.Image = My.Resources.Resources.aft16_Number_4
         Me.PIC_4.Location = New System.Drawing.Point(243, 526)
         Me.PIC_4.Name = "PIC_4"
         Me.PIC_4.Size = New System.Drawing.Size(16, 16)
@@ -485,7 +485,7 @@ Partial Class GlobalPipeForm
         '
         'PIC_3b
         '
-        Me.PIC_3b.Image = My.Resources.Resources.renvevia16_Number_3b
+        Me.PIC_3b.Image = My.Resources.Resources.aft16_Number_3b
         Me.PIC_3b.Location = New System.Drawing.Point(262, 108)
         Me.PIC_3b.Name = "PIC_3b"
         Me.PIC_3b.Size = New System.Drawing.Size(16, 16)
@@ -494,7 +494,7 @@ Partial Class GlobalPipeForm
         '
         'PIC_1
         '
-        Me.PIC_1.Image = My.Resources.Resources.renvevia16_Number_1
+        Me.PIC_1.Image = My.Resources.Resources.aft16_Number_1
         Me.PIC_1.Location = New System.Drawing.Point(20, 9)
         Me.PIC_1.Name = "PIC_1"
         Me.PIC_1.Size = New System.Drawing.Size(16, 16)
@@ -503,7 +503,7 @@ Partial Class GlobalPipeForm
         '
         'PIC_3a
         '
-        Me.PIC_3a.Image = My.Resources.Resources.renvevia16_Number_3a
+        Me.PIC_3a.Image = My.Resources.Resources.aft16_Number_3a
         Me.PIC_3a.Location = New System.Drawing.Point(20, 108)
         Me.PIC_3a.Name = "PIC_3a"
         Me.PIC_3a.Size = New System.Drawing.Size(16, 16)
@@ -512,7 +512,7 @@ Partial Class GlobalPipeForm
         '
         'PIC_2
         '
-        Me.PIC_2.Image = My.Resources.Resources.renvevia16_Number_2
+        Me.PIC_2.Image = My.Resources.Resources.aft16_Number_2
         Me.PIC_2.Location = New System.Drawing.Point(141, 9)
         Me.PIC_2.Name = "PIC_2"
         Me.PIC_2.Size = New System.Drawing.Size(16, 16)

@@ -215,46 +215,46 @@ Partial Class GraphDataForm
         Me.tab_PFA.Size = New System.Drawing.Size(451, 584)
         Me.tab_PFA.Text = "Frequency"
         Me.Panel9.AutoSize = True
-        Me.Panel9.Controls.Add(Me.AftTableLayout4)
+        Me.Panel9.Controls.Add(Me.RenveviaTableLayout4)
         Me.Panel9.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel9.Location = New System.Drawing.Point(5, 5)
         Me.Panel9.Name = "Panel9"
         Me.Panel9.Padding = New System.Windows.Forms.Padding(3)
         Me.Panel9.Size = New System.Drawing.Size(441, 7)
         Me.Panel9.TabIndex = 0
-        Me.AftTableLayout4.AFTCellHeight = 20
-        Me.AftTableLayout4.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.AftTableLayout4.AFTColorRight = System.Drawing.Color.White
-        Me.AftTableLayout4.AFTControlborder = 1
-        Me.AftTableLayout4.AFTControlPadding = 4
-        Me.AftTableLayout4.AFTHeightAdjust = 1
-        Me.AftTableLayout4.AFTPerformLayout = True
-        Me.AftTableLayout4.BackColor = System.Drawing.Color.DarkGray
-        Me.AftTableLayout4.ColumnCount = 2
-        Me.AftTableLayout4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
-        Me.AftTableLayout4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 232.0!))
-        Me.AftTableLayout4.Controls.Add(Me.cmb_PFAFlowUnits, 1, 4)
-        Me.AftTableLayout4.Controls.Add(Me.cmb_PFAPressureUnits, 1, 3)
-        Me.AftTableLayout4.Controls.Add(Me.lbl_PFAPipeStationSelect, 0, 0)
-        Me.AftTableLayout4.Controls.Add(Me.pnl_PFAPipeStationSelected, 1, 1)
-        Me.AftTableLayout4.Controls.Add(Me.lbl_PFAPressureUnits, 0, 3)
-        Me.AftTableLayout4.Controls.Add(Me.lbl_PFAPipeStationExisting, 0, 1)
-        Me.AftTableLayout4.Controls.Add(Me.lbl_PFAPipeStationSelected, 1, 0)
-        Me.AftTableLayout4.Controls.Add(Me.pnl_PFAPipeStationSelect, 0, 2)
-        Me.AftTableLayout4.Controls.Add(Me.pnl_PFAPipeStationSelectedList, 1, 2)
-        Me.AftTableLayout4.Controls.Add(Me.lbl_PFAFlowUnits, 0, 4)
-        Me.AftTableLayout4.Dock = System.Windows.Forms.DockStyle.Top
-        Me.AftTableLayout4.Location = New System.Drawing.Point(3, 3)
-        Me.AftTableLayout4.Name = "AftTableLayout4"
-        Me.AftTableLayout4.RowCount = 5
-        Me.AftTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.AftTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.AftTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.AftTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.AftTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.AftTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.AftTableLayout4.Size = New System.Drawing.Size(435, 1)
-        Me.AftTableLayout4.TabIndex = 3
+        Me.RenveviaTableLayout4.AFTCellHeight = 20
+        Me.RenveviaTableLayout4.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.RenveviaTableLayout4.AFTColorRight = System.Drawing.Color.White
+        Me.RenveviaTableLayout4.AFTControlborder = 1
+        Me.RenveviaTableLayout4.AFTControlPadding = 4
+        Me.RenveviaTableLayout4.AFTHeightAdjust = 1
+        Me.RenveviaTableLayout4.AFTPerformLayout = True
+        Me.RenveviaTableLayout4.BackColor = System.Drawing.Color.DarkGray
+        Me.RenveviaTableLayout4.ColumnCount = 2
+        Me.RenveviaTableLayout4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
+        Me.RenveviaTableLayout4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 232.0!))
+        Me.RenveviaTableLayout4.Controls.Add(Me.cmb_PFAFlowUnits, 1, 4)
+        Me.RenveviaTableLayout4.Controls.Add(Me.cmb_PFAPressureUnits, 1, 3)
+        Me.RenveviaTableLayout4.Controls.Add(Me.lbl_PFAPipeStationSelect, 0, 0)
+        Me.RenveviaTableLayout4.Controls.Add(Me.pnl_PFAPipeStationSelected, 1, 1)
+        Me.RenveviaTableLayout4.Controls.Add(Me.lbl_PFAPressureUnits, 0, 3)
+        Me.RenveviaTableLayout4.Controls.Add(Me.lbl_PFAPipeStationExisting, 0, 1)
+        Me.RenveviaTableLayout4.Controls.Add(Me.lbl_PFAPipeStationSelected, 1, 0)
+        Me.RenveviaTableLayout4.Controls.Add(Me.pnl_PFAPipeStationSelect, 0, 2)
+        Me.RenveviaTableLayout4.Controls.Add(Me.pnl_PFAPipeStationSelectedList, 1, 2)
+        Me.RenveviaTableLayout4.Controls.Add(Me.lbl_PFAFlowUnits, 0, 4)
+        Me.RenveviaTableLayout4.Dock = System.Windows.Forms.DockStyle.Top
+        Me.RenveviaTableLayout4.Location = New System.Drawing.Point(3, 3)
+        Me.RenveviaTableLayout4.Name = "AftTableLayout4"
+        Me.RenveviaTableLayout4.RowCount = 5
+        Me.RenveviaTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.RenveviaTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.RenveviaTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.RenveviaTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.RenveviaTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.RenveviaTableLayout4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.RenveviaTableLayout4.Size = New System.Drawing.Size(435, 1)
+        Me.RenveviaTableLayout4.TabIndex = 3
         Me.cmb_PFAFlowUnits.BackColor = System.Drawing.SystemColors.Window
         Me.cmb_PFAFlowUnits.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmb_PFAFlowUnits.Dock = System.Windows.Forms.DockStyle.Fill

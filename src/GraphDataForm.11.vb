@@ -85,7 +85,7 @@ Partial Friend Class GraphDataForm
                 ' NeedsChecks is turned on only when "no animation" is chosen under an XTS
                 ' transient analysis. Any other combination turns it off before the tree
                 ' validates.
-                If opt_ProfileAnimateNone.Checked And (FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) Then tvw_ProfileParameters.RENVEVIANeedsChecks = True Else tvw_ProfileParameters.RENVEVIANeedsChecks = False
+                If opt_ProfileAnimateNone.Checked And (FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) Then tvw_ProfileParameters.AFTNeedsChecks = True Else tvw_ProfileParameters.AFTNeedsChecks = False
 
                 ' ProfileParamsValid is read again below to decide whether the animation choice is
                 ' missing.
@@ -170,7 +170,7 @@ Partial Friend Class GraphDataForm
                         ' tree are copied into it before counting. Validation can therefore change
                         ' what the list shows.
                         For Each pmp As GraphMultiPump In tvw_PVSMultiPump.GetPumps(GraphDatMultiPump.GetPumpsEnum.Checked, False)
-                            chklst_PvSMultiplePumps.RENVEVIAListSetCheckedItem(pmp.Tag)
+                            chklst_PvSMultiplePumps.AFTListSetCheckedItem(pmp.Tag)
                         Next
                     End If
                     If chklst_PvSMultiplePumps.CheckedItems.Count = 0 Then
@@ -479,12 +479,12 @@ Partial Friend Class GraphDataForm
         chklst_ProfilePipes.DrawMode = DrawMode.OwnerDrawVariable
 
 
-        opt_DisplayPairs_ShowApplied.Image = My.Resources.renvevia16_showSelected
-        opt_DisplayPairs_ShowAll.Image = My.Resources.renvevia16_showAll
+        opt_DisplayPairs_ShowApplied.Image = My.Resources.aft16_showSelected
+        opt_DisplayPairs_ShowAll.Image = My.Resources.aft16_showAll
 
-        btn_Apply.Image = My.Resources.renvevia16_Check_Blue
+        btn_Apply.Image = My.Resources.aft16_Check_Blue
 
-        lbl_ProfileParameter.RENVEVIACollapseButton.Visible = False
+        lbl_ProfileParameter.AFTCollapseButton.Visible = False
         lbl_ProfileParameter.SuppressButtonClick = True
 
         ' Click handlers are wired only when the form is not shown modally.
@@ -525,8 +525,8 @@ Partial Friend Class GraphDataForm
         Me.lbl_Directions.Visible = True
         Me.lbl_Directions.Dock = DockStyle.Fill
 
-        btn_Apply.Image = My.Resources.renvevia16_Check_Blue
-        mnuGenerate.Image = My.Resources.renvevia16_Check_Blue
+        btn_Apply.Image = My.Resources.aft16_Check_Blue
+        mnuGenerate.Image = My.Resources.aft16_Check_Blue
 
         ''handle events
 

@@ -20,13 +20,13 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_PvSPumpsDDRight As System.Windows.Forms.Panel
     Friend WithEvents pnl_PVSPumpsListCommands As System.Windows.Forms.Panel
     Friend WithEvents cmb_PvSGenerationMethod As System.Windows.Forms.ComboBox
-    Friend WithEvents btn_Apply As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents btn_Apply As CodeBase.AFTButtonSplit
     Friend WithEvents lbl_ProfileParameter As CodeBase.RENVEVIATableLayoutLabelWithButton
     Friend WithEvents lbl_ProfilePipes As System.Windows.Forms.Label
-    Public WithEvents cmb_ProfileParameters As RENVEVIAComboBox
+    Public WithEvents cmb_ProfileParameters As AFTComboBox
     Friend WithEvents lbl_ProfilePathType As System.Windows.Forms.Label
     Friend WithEvents pnl_ProfilePipesDDRight As System.Windows.Forms.Panel
-    Public WithEvents chklst_ProfilePipes As RENVEVIACheckedListBox
+    Public WithEvents chklst_ProfilePipes As AFTCheckedListBox
     Public WithEvents GRD_ProfilePipes As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents pnl_ProfilePipeListCommands As System.Windows.Forms.Panel
     Friend WithEvents lbl_ProfileMaxMin As System.Windows.Forms.Label
@@ -36,7 +36,7 @@ Partial Class GraphDataForm
     Friend WithEvents cmb_ProfileMaxMin As System.Windows.Forms.ComboBox
     Friend WithEvents lbl_GradelinePathType As System.Windows.Forms.Label
     Friend WithEvents pnl_GradelinePipesDDRight As System.Windows.Forms.Panel
-    Public WithEvents chklst_GradelinePipes As RENVEVIACheckedListBox
+    Public WithEvents chklst_GradelinePipes As AFTCheckedListBox
     Public WithEvents GRD_GradelinePipes As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents pnl_GradelinePipesCommands As System.Windows.Forms.Panel
     Friend WithEvents lbl_GradelineMaxMin As System.Windows.Forms.Label
@@ -45,12 +45,12 @@ Partial Class GraphDataForm
     Friend WithEvents cmb_GradelinePathType As System.Windows.Forms.ComboBox
     Friend WithEvents lbl_GradelineParametersDDLeft As System.Windows.Forms.Label
     Friend WithEvents pnl_SolutionsParametersSelectedDDRight As System.Windows.Forms.Panel
-    Public WithEvents chklst_SolutionsParameters As RENVEVIACheckedListBox
+    Public WithEvents chklst_SolutionsParameters As AFTCheckedListBox
     Friend WithEvents lbl_SolutionsParameterFilter As System.Windows.Forms.Label
     Friend WithEvents lbl_SolutionsComponents As System.Windows.Forms.Label
     Friend WithEvents lbl_SolutionsPipesOrJunctions As System.Windows.Forms.Label
     Friend WithEvents pnl_SolutionsComponentsDDRight As System.Windows.Forms.Panel
-    Public WithEvents chklst_SolutionsComponents As RENVEVIACheckedListBox
+    Public WithEvents chklst_SolutionsComponents As AFTCheckedListBox
     Public WithEvents grd_SolutionsComponents As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents pnl_SolutionsComponentsCommands As System.Windows.Forms.Panel
     Friend WithEvents cmb_SolutionsComponentsFilter As System.Windows.Forms.ComboBox

@@ -5,10 +5,10 @@ Partial Class GraphDataForm
     Public WithEvents txt_SystemFlowStart As TextBox
     Public WithEvents txt_SystemFlowEnd As TextBox
     Public WithEvents LBL_SystemFlowUnits As Label
-    Public WithEvents cmb_SystemYUnits As RENVEVIAComboBox
-    Public WithEvents cmb_SystemXUnits As RENVEVIAComboBox
+    Public WithEvents cmb_SystemYUnits As AFTComboBox
+    Public WithEvents cmb_SystemXUnits As AFTComboBox
     Public WithEvents chk_SystemValveStateChanges As CheckBox
-    Public WithEvents cmb_SystemDataPoints As RENVEVIAComboBox
+    Public WithEvents cmb_SystemDataPoints As AFTComboBox
     Public WithEvents lbl_SystemDataPoints As Label
     Public WithEvents lbl_SystemValveStateChanges As Label
     Public WithEvents lbl_SystemJunctions As Label
@@ -20,12 +20,12 @@ Partial Class GraphDataForm
     Friend WithEvents cmb_SystemFlowType As ComboBox
     Friend WithEvents cmb_SystemPressureType As ComboBox
     Friend WithEvents cmb_SystemSearchMethod As ComboBox
-    Friend WithEvents cmb_SystemJunctions As RENVEVIAComboBox
+    Friend WithEvents cmb_SystemJunctions As AFTComboBox
     Public WithEvents lbl_SlurryDataPoints As Label
     Public WithEvents lbl_SlurryPumpCurve As Label
     Public WithEvents lbl_SlurryWaterSystemCurve As Label
     Friend WithEvents lbl_XTSParameters As RENVEVIATableLayoutLabelWithButton
-    Public WithEvents cmb_XTSTypes As RENVEVIAComboBox
+    Public WithEvents cmb_XTSTypes As AFTComboBox
     Friend WithEvents lbl_XTSTypes As Label
     Friend WithEvents pnl_XTSObjectsRight As Panel
     Friend WithEvents pnl_XTSObjectsCommands As Panel
@@ -35,7 +35,7 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_XTSTimeRangeOption As Panel
     Friend WithEvents lbl_XTSParameterFilter As Label
     Public WithEvents lbl_XTSTimeRange As Label
-    Public WithEvents cmb_XTSParameterY As RENVEVIAComboBox
+    Public WithEvents cmb_XTSParameterY As AFTComboBox
     Friend WithEvents cmb_XTSParameterFilter As ComboBox
     Friend WithEvents pnl_ProfilePipes As Panel
     Friend WithEvents pnl_GradelinePipes As Panel
@@ -44,13 +44,13 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_PVSControlValves As Panel
     Friend WithEvents pnl_Apply As TableLayoutPanel
     Friend WithEvents lbl_Error As Label
-    Friend WithEvents tl_Profile As RENVEVIATableLayout
-    Friend WithEvents tl_Gradeline As RENVEVIATableLayout
-    Friend WithEvents tl_PvS As RENVEVIATableLayout
-    Friend WithEvents tl_XTS As RENVEVIATableLayout
-    Friend WithEvents tl_System As RENVEVIATableLayout
-    Friend WithEvents tl_Slurry As RENVEVIATableLayout
-    Friend WithEvents tl_Solutions As RENVEVIATableLayout
+    Friend WithEvents tl_Profile As AFTTableLayout
+    Friend WithEvents tl_Gradeline As AFTTableLayout
+    Friend WithEvents tl_PvS As AFTTableLayout
+    Friend WithEvents tl_XTS As AFTTableLayout
+    Friend WithEvents tl_System As AFTTableLayout
+    Friend WithEvents tl_Slurry As AFTTableLayout
+    Friend WithEvents tl_Solutions As AFTTableLayout
     Friend WithEvents pnl_PVS As Panel
     Friend WithEvents pnl_SystemCurve As Panel
     Friend WithEvents pnl_Profile As Panel
@@ -60,7 +60,7 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_Slurry As Panel
     Friend WithEvents Panel5 As Panel
     Friend WithEvents pnl_TransientPipe As Panel
-    Friend WithEvents tl_TransientPipe As RENVEVIATableLayout
+    Friend WithEvents tl_TransientPipe As AFTTableLayout
     Public WithEvents lbl_TransientPipeDesignAlerts As Label
-    Public WithEvents cmb_TransientPipeParameters As RENVEVIAComboBox
+    Public WithEvents cmb_TransientPipeParameters As AFTComboBox
 End Class

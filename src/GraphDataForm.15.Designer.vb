@@ -11,9 +11,9 @@ Partial Class GraphDataForm
     Public WithEvents lbl_TransientPipeTimeFrame As System.Windows.Forms.Label
     Public WithEvents pnl_TransientPipeTimes As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientJunction As System.Windows.Forms.Panel
-    Friend WithEvents tl_TransientJunctions As CodeBase.RENVEVIATableLayout
+    Friend WithEvents tl_TransientJunctions As CodeBase.AFTTableLayout
     Public WithEvents lbl_TransientJunctionsDesignAlerts As System.Windows.Forms.Label
-    Public WithEvents cmb_TransientJunctionsParameter As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_TransientJunctionsParameter As CodeBase.AFTComboBox
     Public WithEvents lbl_TransientJunctionsParameterY1 As CodeBase.RENVEVIATableLayoutLabelWithButton
     Public WithEvents lbl_TransientJunctionsTimeFrame As System.Windows.Forms.Label
     Public WithEvents chk_TransientJunctionsDesignAlerts As System.Windows.Forms.CheckBox
@@ -22,11 +22,11 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_TransientJunctionsSelected As System.Windows.Forms.Panel
     Public WithEvents pnl_TransientJunctionsTimeAuto As System.Windows.Forms.Panel
     Friend WithEvents pnl_ForcesAll As System.Windows.Forms.Panel
-    Friend WithEvents tl_Forces As CodeBase.RENVEVIATableLayout
+    Friend WithEvents tl_Forces As CodeBase.AFTTableLayout
     Public WithEvents lbl_ForcesTimeFrame As System.Windows.Forms.Label
     Friend WithEvents Panel28 As System.Windows.Forms.Panel
     Friend WithEvents pnl_ForceSelected As System.Windows.Forms.Panel
-    Public WithEvents chklst_Forces As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents chklst_Forces As CodeBase.AFTCheckedListBox
     Public WithEvents pnl_Forces As System.Windows.Forms.Panel
     Public WithEvents lbl_ForcesSets As System.Windows.Forms.Label
     Friend WithEvents pnl_ForcesBtns As System.Windows.Forms.Panel
@@ -43,24 +43,24 @@ Partial Class GraphDataForm
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents pnl_TransientPipeY1 As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipeY2 As System.Windows.Forms.Panel
-    Public WithEvents cmb_TransientPipeParametersY2 As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_TransientPipeYUnitsY2 As CodeBase.RENVEVIAComboBox
-    Friend WithEvents RenveviaTableLayout1 As CodeBase.RENVEVIATableLayout
+    Public WithEvents cmb_TransientPipeParametersY2 As CodeBase.AFTComboBox
+    Public WithEvents cmb_TransientPipeYUnitsY2 As CodeBase.AFTComboBox
+    Friend WithEvents RenveviaTableLayout1 As CodeBase.AFTTableLayout
     Friend WithEvents pnl_TransientJctY2 As System.Windows.Forms.Panel
-    Public WithEvents cmb_TransientJunctionsParameterY2 As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_TransientJunctionsY2Units As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_TransientJunctionsParameterY2 As CodeBase.AFTComboBox
+    Public WithEvents cmb_TransientJunctionsY2Units As CodeBase.AFTComboBox
     Friend WithEvents pnl_TransientJctY1 As System.Windows.Forms.Panel
-    Friend WithEvents tl_TransientJctTop As CodeBase.RENVEVIATableLayout
+    Friend WithEvents tl_TransientJctTop As CodeBase.AFTTableLayout
     Public WithEvents Panel11 As System.Windows.Forms.Panel
     Public WithEvents lbl_TransientJunctions As System.Windows.Forms.Label
     Public WithEvents lbl_TransientJunctionsSelect As System.Windows.Forms.Label
     Friend WithEvents pnl_ProfileParameterY2 As System.Windows.Forms.Panel
-    Public WithEvents cmb_ProfileParametersY2 As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_ProfileY2Units As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_ProfileParametersY2 As CodeBase.AFTComboBox
+    Public WithEvents cmb_ProfileY2Units As CodeBase.AFTComboBox
     Friend WithEvents pnl_ProfileParameterY1 As System.Windows.Forms.Panel
     Friend WithEvents pnl_XTSParameterY2 As System.Windows.Forms.Panel
-    Public WithEvents cmb_XTSParameterY2 As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_XTSY2Units As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_XTSParameterY2 As CodeBase.AFTComboBox
+    Public WithEvents cmb_XTSY2Units As CodeBase.AFTComboBox
     Friend WithEvents pnl_XTSParameterY As System.Windows.Forms.Panel
     Friend WithEvents tvw_TransientPipeParameters As CodeBase.GraphDatMultiGraph
     Friend WithEvents tvw_TransientJunctionParameters As CodeBase.GraphDatMultiGraph

@@ -4,7 +4,7 @@ Partial Class GraphDataForm
     Friend WithEvents Opt_ProfileAnimateOutput As System.Windows.Forms.RadioButton
     Friend WithEvents opt_ProfileAnimateNone As System.Windows.Forms.RadioButton
     Public WithEvents lbl_ProfileAnimationTimeUnits As System.Windows.Forms.Label
-    Friend WithEvents cmb_ProfileAnimationTimeUnits As RENVEVIAComboBox
+    Friend WithEvents cmb_ProfileAnimationTimeUnits As AFTComboBox
     Friend WithEvents pnl_GradelineAnimate As System.Windows.Forms.Panel
     Friend WithEvents OPT_GradelineAnimateSolver As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_GradelineAnimateOutput As System.Windows.Forms.RadioButton
@@ -12,7 +12,7 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_GradelineMaxMin As System.Windows.Forms.Panel
     Public WithEvents chk_GradelineMin As System.Windows.Forms.CheckBox
     Public WithEvents chk_GradelineMax As System.Windows.Forms.CheckBox
-    Friend WithEvents cmb_GradelineAnimationTimeUnits As RENVEVIAComboBox
+    Friend WithEvents cmb_GradelineAnimationTimeUnits As AFTComboBox
     Public WithEvents lbl_GradelineAnimationTimeUnits As System.Windows.Forms.Label
     Public WithEvents lbl_TransientPipeSelectPipeStationsHeader As System.Windows.Forms.Label
     Friend WithEvents tl_TransientPipeTimes As System.Windows.Forms.TableLayoutPanel
@@ -24,7 +24,7 @@ Partial Class GraphDataForm
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Public WithEvents TextBox1 As System.Windows.Forms.TextBox
     Public WithEvents TextBox2 As System.Windows.Forms.TextBox
-    Public WithEvents cmb_YUnits_ForcesY2 As RENVEVIAComboBox
+    Public WithEvents cmb_YUnits_ForcesY2 As AFTComboBox
     Public WithEvents lbl_ForcesYUnitsY2 As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Public WithEvents Button1 As System.Windows.Forms.Button
@@ -50,8 +50,8 @@ Partial Class GraphDataForm
     Friend WithEvents lbl_Stacked As System.Windows.Forms.Label
     Friend WithEvents tab_PFA As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents Panel9 As System.Windows.Forms.Panel
-    Friend WithEvents RenveviaTableLayout4 As CodeBase.RENVEVIATableLayout
-    Public WithEvents cmb_PFAPressureUnits As CodeBase.RENVEVIAComboBox
+    Friend WithEvents RenveviaTableLayout4 As CodeBase.AFTTableLayout
+    Public WithEvents cmb_PFAPressureUnits As CodeBase.AFTComboBox
     Public WithEvents lbl_PFAPipeStationSelect As System.Windows.Forms.Label
     Public WithEvents pnl_PFAPipeStationSelected As System.Windows.Forms.Panel
     Public WithEvents lbl_PFAPipeStationSelectedStationHeader As System.Windows.Forms.Label

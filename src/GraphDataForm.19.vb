@@ -479,7 +479,7 @@ overload1Error:
         Return IndividualCurveList
 
         ErrorFlag = True
-        Call MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        Call MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
         Resume overload1Error
     End Function
 

@@ -3,7 +3,7 @@ Partial Class GraphDataForm
 
     Public WithEvents txt_XTSTimeRangeStop As System.Windows.Forms.TextBox
     Public WithEvents txt_XTSTimeRangeStart As System.Windows.Forms.TextBox
-    Public WithEvents chklst_XTSObjects As RENVEVIACheckedListBox
+    Public WithEvents chklst_XTSObjects As AFTCheckedListBox
     Public WithEvents btn_XTSObjects_Special As System.Windows.Forms.Button
     Public WithEvents btn_XTSObjects_All As System.Windows.Forms.Button
     Public WithEvents btn_XTSObjects_None As System.Windows.Forms.Button
@@ -15,13 +15,13 @@ Partial Class GraphDataForm
     Public WithEvents lbl_XTSXUnits As System.Windows.Forms.Label
     Public WithEvents tab_XTS As DevExpress.XtraTab.XtraTabPage
     Public WithEvents chk_SlurryShowWaterCurve As System.Windows.Forms.CheckBox
-    Public WithEvents cmb_SlurryXUnits As RENVEVIAComboBox
-    Public WithEvents cmb_SlurryYUnits As RENVEVIAComboBox
-    Public WithEvents cmb_SlurryFlowParameter As RENVEVIAComboBox
-    Public WithEvents cmb_SlurryPressureParameter As RENVEVIAComboBox
+    Public WithEvents cmb_SlurryXUnits As AFTComboBox
+    Public WithEvents cmb_SlurryYUnits As AFTComboBox
+    Public WithEvents cmb_SlurryFlowParameter As AFTComboBox
+    Public WithEvents cmb_SlurryPressureParameter As AFTComboBox
     Public WithEvents txt_SlurryStart As System.Windows.Forms.TextBox
     Public WithEvents txt_SlurryEnd As System.Windows.Forms.TextBox
-    Public WithEvents cmb_SlurryDataPoints As RENVEVIAComboBox
+    Public WithEvents cmb_SlurryDataPoints As AFTComboBox
     Public WithEvents lbl_SlurryStartSystemCurve As System.Windows.Forms.Label
     Public WithEvents lbl_SlurryOperatingPointHeader As System.Windows.Forms.Label
     Public WithEvents lbl_SlurryVsmHeader As System.Windows.Forms.Label
@@ -39,8 +39,8 @@ Partial Class GraphDataForm
     Public WithEvents opt_StartStoptimeForce_AllTimes As System.Windows.Forms.RadioButton
     Public WithEvents opt_StartStoptimeForce_UserSpecified As System.Windows.Forms.RadioButton
     Public WithEvents frm_TimeFrameForce As System.Windows.Forms.Panel
-    Public WithEvents cmb_XUnits_Forces As RENVEVIAComboBox
-    Public WithEvents cmb_YUnits_Forces As RENVEVIAComboBox
+    Public WithEvents cmb_XUnits_Forces As AFTComboBox
+    Public WithEvents cmb_YUnits_Forces As AFTComboBox
     Public WithEvents opt_DisplayPairs_ShowApplied As System.Windows.Forms.RadioButton
     Public WithEvents opt_DisplayPairs_ShowAll As System.Windows.Forms.RadioButton
     Public WithEvents btn_SelectGridPair_Invert As System.Windows.Forms.Button
@@ -50,6 +50,6 @@ Partial Class GraphDataForm
     Public WithEvents chk_ForcesComponentsFriction As System.Windows.Forms.CheckBox
     Public WithEvents btn_ForcesComponentsDefault As System.Windows.Forms.Button
     Public WithEvents btn_ForcesComponentsIncludeFrictionHelp As System.Windows.Forms.Button
-    Public WithEvents lst_ForceWarnings As RENVEVIAListBox
+    Public WithEvents lst_ForceWarnings As AFTListBox
     Public WithEvents btn_ForcesWarningHelp As System.Windows.Forms.Button
 End Class

@@ -11,7 +11,6 @@ Imports DevExpress.XtraEditors
 Partial Friend Class GraphDataForm
     Inherits System.Windows.Forms.Form
 
-    Public GraphDataLoaded As Boolean = False
     Friend AORPORProc As New Graph.AORPORProcessor
     Friend skipdata As Integer = 1 'Which is is the starting point for graph generation
     Private tip As New AFTTooltipHTML2

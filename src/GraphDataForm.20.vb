@@ -71,7 +71,7 @@ Partial Friend Class GraphDataForm
 
         If Not String.IsNullOrEmpty(Message) Then
             ErrorFlag = True
-            MsgBoxtoErrorMsg(Message, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBoxtoErrorMsg(Message, MsgBoxStyle.Information, AFTAppName)
             ' Validation returns before the relaxation or junction data change, so nothing needs
             ' restoring and ExitLoc is skipped.
             Exit Sub
@@ -382,7 +382,7 @@ Partial Friend Class GraphDataForm
                                                & " you can create the system curve using the Compressor/Fan vs. System Curve tools."
 
                             ErrorFlag = True
-                            MsgBoxtoErrorMsg(Message, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                            MsgBoxtoErrorMsg(Message, MsgBoxStyle.Exclamation, AFTAppName)
                             GoTo ExitLoc
                         End If
 
@@ -421,7 +421,7 @@ Partial Friend Class GraphDataForm
                             Case 2
                                 Message = "Could not bound high flow case for system curve."
                         End Select
-                        MsgBoxtoErrorMsg(Message, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBoxtoErrorMsg(Message, MsgBoxStyle.Exclamation, AFTAppName)
                         GoTo ExitLoc
                     End If
 
@@ -525,7 +525,7 @@ Partial Friend Class GraphDataForm
                             Case 2
                                 Message = "Could not converge on high flow case for system curve."
                         End Select
-                        MsgBoxtoErrorMsg(Message, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBoxtoErrorMsg(Message, MsgBoxStyle.Exclamation, AFTAppName)
                         GoTo ExitLoc
                     End If
 
@@ -624,7 +624,7 @@ ExitLoc:
         Exit Sub
 CatchLoc:
         ErrorFlag = True
-        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
         Resume ExitLoc
     End Sub
 
@@ -645,7 +645,7 @@ CatchLoc:
                     Name = SystemJctData(JctCounter).ListString
                 End If
 
-                .RENVEVIAListAdd(Name, SystemJctData(JctCounter).Number)
+                .AFTListAdd(Name, SystemJctData(JctCounter).Number)
             Next JctCounter
             .BindEnd()
         End With
@@ -658,7 +658,7 @@ CatchLoc:
     ''' type from JctObj(JctIndex). Numbers that do not resolve are skipped, and an empty list
     ''' returns False.
     ''' </summary>
-    Private Function ListHasDifferentJctType(ByRef List1 As RENVEVIAListBox, ByRef JctIndex As Integer) As Boolean
+    Private Function ListHasDifferentJctType(ByRef List1 As AFTListBox, ByRef JctIndex As Integer) As Boolean
         Dim I As Integer
         Dim JctNumber As Integer
         Dim TempJctIndex As Integer

@@ -58,7 +58,7 @@ Partial Friend Class GraphDataForm
                         ' the type selectors. The other curves always use flow parameter 1 and
                         ' pressure parameter 1.
                         If cmb_PvSCurveType.SelectedIndex = 3 Then 'interstage bleed pump curve against flow
-                            TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Interstage Bleed Pump Curve vs. Flow - " + lst_PvSSinglePumps.RENVEVIAListSelectedNameText)
+                            TempGraphTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Interstage Bleed Pump Curve vs. Flow - " + lst_PvSSinglePumps.AFTListSelectedNameText)
                             TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(cmb_PVSFlowType.SelectedIndex, 0)) + " (" + cmb_PvSXUnits.Text + ")"
                             TempLeftTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(cmb_PvSPressureType.SelectedIndex, 2, 0, False)) + " (" + cmb_PvSYUnits.Text + ")"
 
@@ -146,7 +146,7 @@ Partial Friend Class GraphDataForm
                     With cmb_TransientJunctionsParameter
                         ' Output control names are used as they are and are not passed through
                         ' LanguageObj.
-                        sText = COMPDATA.JctTransGraphOutputParams(CInt(cmb_TransientJunctionsParameter.RENVEVIAListSelectedValue)).OutputCtrlName
+                        sText = COMPDATA.JctTransGraphOutputParams(CInt(cmb_TransientJunctionsParameter.AFTListSelectedValue)).OutputCtrlName
                     End With
 
 
@@ -173,11 +173,11 @@ Partial Friend Class GraphDataForm
 
                     ' A value of -1 means no second parameter is chosen. In that case
                     ' TempRightTitle is not assigned and keeps any earlier value.
-                    If cmb_ProfileParametersY2.RENVEVIAListSelectedValue > -1 Then
-                        sText = PipeProfileParameters(cmb_ProfileParametersY2.RENVEVIAListSelectedValue).Description
+                    If cmb_ProfileParametersY2.AFTListSelectedValue > -1 Then
+                        sText = PipeProfileParameters(cmb_ProfileParametersY2.AFTListSelectedValue).Description
                         sText = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, sText)
                         TempRightTitle = sText
-                        If UnitsExist(cmb_ProfileY2Units.RENVEVIAListSelectedNameText()) Then TempRightTitle += " " & AddParen(cmb_ProfileY2Units.RENVEVIAListSelectedNameText())
+                        If UnitsExist(cmb_ProfileY2Units.AFTListSelectedNameText()) Then TempRightTitle += " " & AddParen(cmb_ProfileY2Units.AFTListSelectedNameText())
                     End If
 
 
@@ -265,7 +265,7 @@ Partial Friend Class GraphDataForm
                     If UnitsExist(cmb_XTSYUnits.Text) Then TempLeftTitle += " " + AddParen(cmb_XTSYUnits.Text)
 
 
-                    If cmb_XTSParameterY2.RENVEVIAListSelectedValue <> -1 Then
+                    If cmb_XTSParameterY2.AFTListSelectedValue <> -1 Then
                         With cmb_XTSParameterY2
                             nPC = CInt(cmb_XTSParameterY2.Items(.SelectedIndex).Value)
                             nObjType = CType(CInt(cmb_XTSTypes.Items(cmb_XTSTypes.SelectedIndex).Value), COMPDATA.objtypesEnum)

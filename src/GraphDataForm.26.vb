@@ -296,7 +296,7 @@ Partial Friend Class GraphDataForm
 
 
         ' With this feature enabled, the curves are never reported as identical.
-        If EnableBrownGarnerelFeatures Then Return False
+        If EnableMisaVoFeatures Then Return False
 
         'Check if all pump curves identical
         NumPumps = chklst_PvSMultiplePumps.CheckedItems.Count
@@ -411,7 +411,7 @@ Partial Friend Class GraphDataForm
             Case 1, 2
                 NumChecked = chklst_PvSMultiplePumps.CheckedItems.Count
 
-                If EnableBrownGarnerelFeatures Then
+                If EnableMisaVoFeatures Then
                     'rev8.0.1 
                     'Plot pump efficiencies for multiple pumps scenarios even though the data is not identical as required for the single non-modified pump curve
                     'The returned value from this section should be true if there is at least one pump with an efficiency curve, but that is OK - the other code will protect from
@@ -532,7 +532,7 @@ Partial Friend Class GraphDataForm
             CurveExplanationString = CurveExplanationString & vbCrLf
         End If
 
-        If EnableBrownGarnerelFeatures And ShowCorrectedCurves Then
+        If EnableMisaVoFeatures And ShowCorrectedCurves Then
             For j = 1 To NumPumpsInCurve
                 PumpStationIndex(j) = GetPumpStationIndex(PumpJctIndex(j))
             Next

@@ -222,7 +222,7 @@ Partial Friend Class GraphDataForm
                         If PipeSelected(i) Then
                             ' A pipe that is not in the reloaded list returns a negative index.
                             ' Its earlier check is dropped.
-                            j = chklst_GradelinePipes.RENVEVIAListGetIndex(i)
+                            j = chklst_GradelinePipes.AFTListGetIndex(i)
                             If j >= 0 Then .SetItemChecked(j, True)
                         End If
                     Next
@@ -298,7 +298,7 @@ Partial Friend Class GraphDataForm
                 With chklst_GradelinePipes
                     For i = 1 To MaxPipeIndex
                         If PipeSelected(i) Then
-                            j = chklst_GradelinePipes.RENVEVIAListGetIndex(i)
+                            j = chklst_GradelinePipes.AFTListGetIndex(i)
                             If j >= 0 Then .SetItemChecked(j, True)
                         End If
                     Next

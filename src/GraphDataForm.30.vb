@@ -83,7 +83,7 @@ Partial Friend Class GraphDataForm
                 ' negative index and is skipped, so its check is lost.
                 For i = 1 To MaxPipeIndex
                     If BoolSelected(i) Then
-                        g = chklst_GradelinePipes.RENVEVIAListGetIndex(i)
+                        g = chklst_GradelinePipes.AFTListGetIndex(i)
                         If g >= 0 Then .SetItemChecked(g, True)
                     End If
                 Next i
@@ -158,7 +158,7 @@ OtherStuff:
             With chklst_GradelinePipes
                 For i = 1 To MaxPipeIndex
                     If BoolSelected(i) Then
-                        g = chklst_GradelinePipes.RENVEVIAListGetIndex(i)
+                        g = chklst_GradelinePipes.AFTListGetIndex(i)
                         If g >= 0 Then .SetItemChecked(g, True)
                     End If
                 Next i
@@ -231,7 +231,7 @@ OtherStuff2:
             With chklst_GradelinePipes
                 For i = 1 To MaxPipeIndex
                     If BoolSelected(i) Then
-                        g = chklst_GradelinePipes.RENVEVIAListGetIndex(i)
+                        g = chklst_GradelinePipes.AFTListGetIndex(i)
                         If g >= 0 Then .SetItemChecked(g, True)
                     End If
                 Next i
@@ -318,7 +318,7 @@ OtherStuff3:
             With chklst_GradelinePipes
                 For i = 1 To MaxPipeIndex
                     If BoolSelected(i) Then
-                        g = chklst_GradelinePipes.RENVEVIAListGetIndex(i)
+                        g = chklst_GradelinePipes.AFTListGetIndex(i)
                         If g >= 0 Then .SetItemChecked(g, True)
 
                     End If

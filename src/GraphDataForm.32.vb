@@ -4,7 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports DevExpress.XtraCharts
 Imports DevExpress.XtraEditors
-Imports RENVEVIA
+Imports AFT
 
 Partial Friend Class GraphDataForm
     Inherits System.Windows.Forms.Form
@@ -30,13 +30,13 @@ Partial Friend Class GraphDataForm
     ''' handler runs before its units are selected, so keep the order parameter, handler, units.
     ''' </summary>
     Public Sub SetComboBoxesProfile(param As GraphMultiParms)
-        cmb_ProfileParameters.RENVEVIAListSetSelectedItem(param.Y1, True)
+        cmb_ProfileParameters.AFTListSetSelectedItem(param.Y1, True)
         cmb_ProfileParameters_SelectedIndexChanged(cmb_ProfileParameters, Nothing)
-        cmb_ProfileYUnits.RENVEVIAListSetSelectedItem(param.Y1Units, True)
+        cmb_ProfileYUnits.AFTListSetSelectedItem(param.Y1Units, True)
 
-        cmb_ProfileParametersY2.RENVEVIAListSetSelectedItem(param.Y2, True)
+        cmb_ProfileParametersY2.AFTListSetSelectedItem(param.Y2, True)
         cmb_ProfileParameters_SelectedIndexChanged(cmb_ProfileParametersY2, Nothing)
-        cmb_ProfileY2Units.RENVEVIAListSetSelectedItem(param.Y2Units, True)
+        cmb_ProfileY2Units.AFTListSetSelectedItem(param.Y2Units, True)
         ' With Y2 = -1 only the Y1 flags count. Otherwise each flag is the Or of its Y1 and Y2
         ' values.
         If param.Y2 = -1 Then
@@ -97,25 +97,25 @@ Partial Friend Class GraphDataForm
         End If
     End Sub
     Public Sub SetComboBoxesTransientJct(param As GraphMultiParms)
-        cmb_TransientJunctionsParameter.RENVEVIAListSetSelectedItem(param.Y1, True)
+        cmb_TransientJunctionsParameter.AFTListSetSelectedItem(param.Y1, True)
         cmb_TransientJunctionsParameter_SelectedIndexChanged(cmb_TransientJunctionsParameter, Nothing)
-        cmb_TransientJunctionsYUnits.RENVEVIAListSetSelectedItem(param.Y1Units, True)
+        cmb_TransientJunctionsYUnits.AFTListSetSelectedItem(param.Y1Units, True)
 
-        cmb_TransientJunctionsParameterY2.RENVEVIAListSetSelectedItem(param.Y2, True)
+        cmb_TransientJunctionsParameterY2.AFTListSetSelectedItem(param.Y2, True)
         cmb_TransientJunctionsParameter_SelectedIndexChanged(cmb_TransientJunctionsParameterY2, Nothing)
-        cmb_TransientJunctionsY2Units.RENVEVIAListSetSelectedItem(param.Y2Units, True)
+        cmb_TransientJunctionsY2Units.AFTListSetSelectedItem(param.Y2Units, True)
 
         chk_TransientJunctionsDesignAlerts.Checked = param.Y1DesignAlerts Or param.Y2DesignAlerts
         CHK_TransientPipeDesignAlerts.Tag = {param.Y1DesignAlerts, param.Y2DesignAlerts}
     End Sub
     Public Sub SetComboBoxesTransientPipe(param As GraphMultiParms)
-        cmb_TransientPipeParameters.RENVEVIAListSetSelectedItem(param.Y1, True)
+        cmb_TransientPipeParameters.AFTListSetSelectedItem(param.Y1, True)
         cmb_TransientPipeParameters_SelectedIndexChanged(cmb_TransientPipeParameters, Nothing)
-        cmb_TransientPipeYUnits.RENVEVIAListSetSelectedItem(param.Y1Units, True)
+        cmb_TransientPipeYUnits.AFTListSetSelectedItem(param.Y1Units, True)
 
-        cmb_TransientPipeParametersY2.RENVEVIAListSetSelectedItem(param.Y2, True)
+        cmb_TransientPipeParametersY2.AFTListSetSelectedItem(param.Y2, True)
         cmb_TransientPipeParameters_SelectedIndexChanged(cmb_TransientPipeParametersY2, Nothing)
-        cmb_TransientPipeYUnitsY2.RENVEVIAListSetSelectedItem(param.Y2Units, True)
+        cmb_TransientPipeYUnitsY2.AFTListSetSelectedItem(param.Y2Units, True)
 
         CHK_TransientPipeDesignAlerts.Checked = param.Y1DesignAlerts Or param.Y2DesignAlerts
         ' The checkbox shows the Or of both axes. The Tag keeps the two separate flags, e.g.
@@ -123,15 +123,15 @@ Partial Friend Class GraphDataForm
         CHK_TransientPipeDesignAlerts.Tag = {param.Y1DesignAlerts, param.Y2DesignAlerts}
     End Sub
     Public Sub SetComboBoxesTransientXTS(param As GraphMultiParms)
-        cmb_XTSParameterY.RENVEVIAListSetSelectedItem(param.Y1, True)
+        cmb_XTSParameterY.AFTListSetSelectedItem(param.Y1, True)
         cmb_XTSParameterY_SelectedIndexChanged(cmb_XTSParameterY, Nothing)
-        cmb_XTSYUnits.RENVEVIAListSetSelectedItem(param.Y1Units, True)
+        cmb_XTSYUnits.AFTListSetSelectedItem(param.Y1Units, True)
 
-        cmb_XTSParameterY2.RENVEVIAListSetSelectedItem(param.Y2, True)
+        cmb_XTSParameterY2.AFTListSetSelectedItem(param.Y2, True)
         ' The Y1 handler serves both XTS selectors and is told which one changed through the
         ' sender.
         cmb_XTSParameterY_SelectedIndexChanged(cmb_XTSParameterY2, Nothing)
-        cmb_XTSY2Units.RENVEVIAListSetSelectedItem(param.Y2Units, True)
+        cmb_XTSY2Units.AFTListSetSelectedItem(param.Y2Units, True)
 
         ' Only the Y1 flag sets the XTS checkbox. The Tag still holds both axes.
         chk_XTSDesignAlerts.Checked = param.Y1DesignAlerts

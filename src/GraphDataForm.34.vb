@@ -128,7 +128,7 @@ Partial Class GraphDataForm
 
 #Region "Transient Variable Combo Box"
 
-    Sub LoadPipeTransientGraphComboBox(ByRef Combo As RENVEVIAComboBox, ByVal Index As Integer, Optional ByVal Units As String = "")
+    Sub LoadPipeTransientGraphComboBox(ByRef Combo As AFTComboBox, ByVal Index As Integer, Optional ByVal Units As String = "")
         'This subroutine loads the cmbBox with the list of varibale
         Dim UpdateFlag As Boolean
         Try
@@ -151,7 +151,7 @@ Partial Class GraphDataForm
         End Try
     End Sub 'END LoadComboBox
 
-    Friend Sub LoadJctTransientComboBox(ByRef Combo As RENVEVIAComboBox, ByVal Index As Integer, Optional ByVal Units As String = "")
+    Friend Sub LoadJctTransientComboBox(ByRef Combo As AFTComboBox, ByVal Index As Integer, Optional ByVal Units As String = "")
         Dim Params As COutputParam
         Dim UpdateFlag As Boolean
         ' In EXE_Mode each failing statement is skipped and the rest still run. Otherwise

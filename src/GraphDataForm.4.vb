@@ -19,13 +19,9 @@ Partial Friend Class GraphDataForm
     Public WithEvents chk_PVSPOR As CheckBox
 
     Friend Property GraphDataLoaded As Boolean
-    Enum formusageEnum
-        Arrow
-        DOMino
-    End Enum
     ''' <summary>
-    ''' The setter stores any enum value without checking it, including integers outside Arrow and
-    ''' DOMino.
+    ''' The setter stores any enum value without checking it, including integers outside the
+    ''' formusageEnum items.
     ''' </summary>
     Public Property FormUsageType() As formusageEnum
         Get
@@ -35,7 +31,6 @@ Partial Friend Class GraphDataForm
             mFormUsageType = value
         End Set
     End Property
-    Friend Property DataGraphSet As CGraphSet
 
 
     ''' <summary>

@@ -399,7 +399,7 @@ Partial Class GraphDataForm
         'pnl_TransientPipe
         '
         Me.pnl_TransientPipe.AutoSize = True
-        Me.pnl_TransientPipe.Controls.Add(Me.AftTableLayout1)
+        Me.pnl_TransientPipe.Controls.Add(Me.RenveviaTableLayout1)
         Me.pnl_TransientPipe.Controls.Add(Me.tvw_TransientPipeParameters)
         Me.pnl_TransientPipe.Controls.Add(Me.tl_TransientPipe)
         Me.pnl_TransientPipe.Dock = System.Windows.Forms.DockStyle.Top
@@ -411,37 +411,37 @@ Partial Class GraphDataForm
         '
         'AftTableLayout1
         '
-        Me.AftTableLayout1.AFTCellHeight = 20
-        Me.AftTableLayout1.AFTColorLeft = System.Drawing.SystemColors.Control
-        Me.AftTableLayout1.AFTColorRight = System.Drawing.Color.White
-        Me.AftTableLayout1.AFTControlborder = 1
-        Me.AftTableLayout1.AFTControlPadding = 4
-        Me.AftTableLayout1.AFTHeightAdjust = -1
-        Me.AftTableLayout1.AFTPerformLayout = True
-        Me.AftTableLayout1.BackColor = System.Drawing.Color.DarkGray
-        Me.AftTableLayout1.ColumnCount = 2
-        Me.AftTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
-        Me.AftTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 232.0!))
-        Me.AftTableLayout1.Controls.Add(Me.lbl_TransientPipeDesignAlerts, 0, 2)
-        Me.AftTableLayout1.Controls.Add(Me.CHK_TransientPipeDesignAlerts, 1, 2)
-        Me.AftTableLayout1.Controls.Add(Me.pnl_TransientPipeY2, 1, 1)
-        Me.AftTableLayout1.Controls.Add(Me.lbl_TransientPipeParameterY1, 0, 0)
-        Me.AftTableLayout1.Controls.Add(Me.pnl_TransientPipeY1, 1, 0)
-        Me.AftTableLayout1.Controls.Add(Me.lbl_TransientPipeParameterY2, 0, 1)
-        Me.AftTableLayout1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.AftTableLayout1.Location = New System.Drawing.Point(3, 68)
-        Me.AftTableLayout1.Name = "AftTableLayout1"
-        Me.AftTableLayout1.RowCount = 3
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle())
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle())
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle())
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.AftTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.AftTableLayout1.Size = New System.Drawing.Size(435, 0)
-        Me.AftTableLayout1.TabIndex = 4
-        Me.AftTableLayout1.Visible = False
+        Me.RenveviaTableLayout1.AFTCellHeight = 20
+        Me.RenveviaTableLayout1.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.RenveviaTableLayout1.AFTColorRight = System.Drawing.Color.White
+        Me.RenveviaTableLayout1.AFTControlborder = 1
+        Me.RenveviaTableLayout1.AFTControlPadding = 4
+        Me.RenveviaTableLayout1.AFTHeightAdjust = -1
+        Me.RenveviaTableLayout1.AFTPerformLayout = True
+        Me.RenveviaTableLayout1.BackColor = System.Drawing.Color.DarkGray
+        Me.RenveviaTableLayout1.ColumnCount = 2
+        Me.RenveviaTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 203.0!))
+        Me.RenveviaTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 232.0!))
+        Me.RenveviaTableLayout1.Controls.Add(Me.lbl_TransientPipeDesignAlerts, 0, 2)
+        Me.RenveviaTableLayout1.Controls.Add(Me.CHK_TransientPipeDesignAlerts, 1, 2)
+        Me.RenveviaTableLayout1.Controls.Add(Me.pnl_TransientPipeY2, 1, 1)
+        Me.RenveviaTableLayout1.Controls.Add(Me.lbl_TransientPipeParameterY1, 0, 0)
+        Me.RenveviaTableLayout1.Controls.Add(Me.pnl_TransientPipeY1, 1, 0)
+        Me.RenveviaTableLayout1.Controls.Add(Me.lbl_TransientPipeParameterY2, 0, 1)
+        Me.RenveviaTableLayout1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.RenveviaTableLayout1.Location = New System.Drawing.Point(3, 68)
+        Me.RenveviaTableLayout1.Name = "AftTableLayout1"
+        Me.RenveviaTableLayout1.RowCount = 3
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle())
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle())
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle())
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.RenveviaTableLayout1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.RenveviaTableLayout1.Size = New System.Drawing.Size(435, 0)
+        Me.RenveviaTableLayout1.TabIndex = 4
+        Me.RenveviaTableLayout1.Visible = False
         '
         'lbl_TransientPipeDesignAlerts
         '

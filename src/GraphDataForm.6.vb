@@ -35,9 +35,9 @@ Partial Friend Class GraphDataForm
 
         Select Case mFormUsageType
             Case formusageEnum.formusageGraphProfile
-                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.RENVEVIAListSelectedNameText()
+                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.AFTListSelectedNameText()
             Case formusageEnum.formusageGraphGradeline
-                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.RENVEVIAListSelectedNameText()
+                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.AFTListSelectedNameText()
         End Select
 
         ' Every label flag is forced to True so ApplyLabelsToGraph rewrites all titles, the legend
@@ -79,7 +79,7 @@ Partial Friend Class GraphDataForm
                 For Each idx As Integer In ScenarioIDXsExisting
                     Show_TransientPipeData(ErrorFound, False, idx, IsFirstCall)
                     IsFirstCall = False
-                    If ErrorFound = False And cmb_TransientPipeParametersY2.RENVEVIAListSelectedValue >= 0 Then
+                    If ErrorFound = False And cmb_TransientPipeParametersY2.AFTListSelectedValue >= 0 Then
                         Show_TransientPipeData(ErrorFound, True, idx, IsFirstCall)
                     End If
                     If ErrorFound Then
@@ -127,7 +127,7 @@ Partial Friend Class GraphDataForm
                 Show_TransientXTSData(ErrorFound, False)
                 ' The Y2 pass runs only when both the selected value and the selected index differ
                 ' from -1.
-                If (Not ErrorFound) AndAlso (Not (cmb_XTSParameterY2.RENVEVIAListSelectedValue = -1) And Not cmb_XTSParameterY2.SelectedIndex = -1) Then
+                If (Not ErrorFound) AndAlso (Not (cmb_XTSParameterY2.AFTListSelectedValue = -1) And Not cmb_XTSParameterY2.SelectedIndex = -1) Then
                     Show_TransientXTSData(ErrorFound, True)
                 End If
                 If Not ErrorFound Then
@@ -138,7 +138,7 @@ Partial Friend Class GraphDataForm
             Case formusageEnum.formusageTransientWHForceData
                 Show_TransientForceData(ErrorFound, False)
                 If (Not ErrorFound) Then
-                    If cmb_YUnits_ForcesY2.RENVEVIAListSelectedValue() <> -1 Then
+                    If cmb_YUnits_ForcesY2.AFTListSelectedValue() <> -1 Then
                         Show_TransientForceData(ErrorFound, True)
                     End If
                 End If
@@ -181,7 +181,7 @@ Partial Friend Class GraphDataForm
                     GlobalMod.FORMGraph.AnimationMode = GlobalMod.AnimationModeEnum.AnimationModeNotUsed
                     GlobalMod.FORMGraph.AnimationType = GlobalMod.paramValEnum.paramValTime
                 End If
-                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.RENVEVIAListSelectedNameText
+                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_ProfileAnimationTimeUnits.AFTListSelectedNameText
 
             Case formusageEnum.formusageGraphGradeline
                 If (GlobalMod.FORMMDI.AnalysisType = GlobalMod.analysisTypeEnum.analysisTypeTransientWH Or GlobalMod.FORMMDI.AnalysisType = GlobalMod.analysisTypeEnum.analysisTypeTransientXTS) And Not OPT_GradelineAnimateNone.Checked Then
@@ -193,7 +193,7 @@ Partial Friend Class GraphDataForm
                     GlobalMod.FORMGraph.AnimationMode = GlobalMod.AnimationModeEnum.AnimationModeNotUsed
                     GlobalMod.FORMGraph.AnimationType = GlobalMod.paramValEnum.paramValTime
                 End If
-                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.RENVEVIAListSelectedNameText
+                GlobalMod.FORMGraph.AnimtaionTimeUnits = cmb_GradelineAnimationTimeUnits.AFTListSelectedNameText
 
             Case Else
                 GlobalMod.FORMGraph.AnimationMode = GlobalMod.AnimationModeEnum.AnimationModeNotUsed
@@ -244,7 +244,7 @@ Partial Friend Class GraphDataForm
             End If
 
 
-            MsgBoxtoErrorMsg(MsgBoxString, MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBoxtoErrorMsg(MsgBoxString, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
 
         End If
 AlreadyDecidedNotToShowWarningMessage:

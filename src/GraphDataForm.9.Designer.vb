@@ -367,13 +367,13 @@ Partial Class GraphDataForm
         '
         'tl_Gradeline
         '
-        Me.tl_Gradeline.RENVEVIACellHeight = 20
-        Me.tl_Gradeline.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_Gradeline.RENVEVIAColorRight = System.Drawing.Color.White
-        Me.tl_Gradeline.RENVEVIAControlborder = 1
-        Me.tl_Gradeline.RENVEVIAControlPadding = 4
-        Me.tl_Gradeline.RENVEVIAHeightAdjust = 1
-        Me.tl_Gradeline.RENVEVIAPerformLayout = True
+        Me.tl_Gradeline.AFTCellHeight = 20
+        Me.tl_Gradeline.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_Gradeline.AFTColorRight = System.Drawing.Color.White
+        Me.tl_Gradeline.AFTControlborder = 1
+        Me.tl_Gradeline.AFTControlPadding = 4
+        Me.tl_Gradeline.AFTHeightAdjust = 1
+        Me.tl_Gradeline.AFTPerformLayout = True
         Me.tl_Gradeline.BackColor = System.Drawing.Color.DarkGray
         Me.tl_Gradeline.ColumnCount = 2
         Me.tl_Gradeline.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 152.0!))

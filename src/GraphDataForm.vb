@@ -39,7 +39,7 @@ Partial Friend Class GraphDataForm
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents tvw_PVSMultiPump As GraphDatMultiPump
-    Friend WithEvents tl_PVSTop As RENVEVIATableLayout
+    Friend WithEvents tl_PVSTop As AFTTableLayout
     Friend WithEvents pnl_PvSXUnits As System.Windows.Forms.Panel
     Friend WithEvents cmb_PVSFlowType As System.Windows.Forms.ComboBox
     Friend WithEvents pnl_PvSYUnits As System.Windows.Forms.Panel
@@ -49,24 +49,24 @@ Partial Friend Class GraphDataForm
     Friend WithEvents cmb_PvSCurveType As System.Windows.Forms.ComboBox
     Friend WithEvents lbl_PVSCurveType As System.Windows.Forms.Label
     Friend WithEvents pnl_PVSPORAORChecks As System.Windows.Forms.Panel
-    Friend WithEvents btn_ProfileScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_ProfileScenario As AFTButtonSplit
     Friend WithEvents pnl_TransientPipeScenarios As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipeScenario As System.Windows.Forms.Panel
     Friend WithEvents lbl_TransientPipeScenarios As System.Windows.Forms.Label
     Friend WithEvents lbl_ProfileScenario As System.Windows.Forms.Label
     Friend WithEvents pnl_TransientJunctionsScenarios As System.Windows.Forms.Panel
-    Friend WithEvents btn_TransientJunctionsScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_TransientJunctionsScenario As AFTButtonSplit
     Friend WithEvents pnl_TransientJctScenario As System.Windows.Forms.Panel
     Friend WithEvents lbl_TransientJunctionsScenario As System.Windows.Forms.Label
     Friend WithEvents pnl_ForcesScenarios As System.Windows.Forms.Panel
-    Friend WithEvents btn_ForcesScenario As RENVEVIAButtonSplit
+    Friend WithEvents btn_ForcesScenario As AFTButtonSplit
     Friend WithEvents pnl_ForcesScenario As System.Windows.Forms.Panel
     Friend WithEvents lbl_ForcesScenario As System.Windows.Forms.Label
     Friend WithEvents pnl_ProfileScenarios As System.Windows.Forms.Panel
     Friend WithEvents pnl_ProfileScenario As System.Windows.Forms.Panel
     Friend WithEvents lbl_SlurryError As System.Windows.Forms.Label
     Friend WithEvents tl_SlurryRange As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btn_TransientPipeScenarios As RENVEVIAButtonSplit
+    Friend WithEvents btn_TransientPipeScenarios As AFTButtonSplit
     Friend WithEvents mnuMultiScenario As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mSelectScenario As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCurrentScenarioOnly As System.Windows.Forms.ToolStripMenuItem

@@ -52,7 +52,7 @@ Partial Friend Class GraphForm
     With GRA_Data
       .SetBounds(16, 24, 0, 0, BoundsSpecified.X + BoundsSpecified.Y)
       .Series.Clear()
-      .Text = RENVEVIAAppName & " Graph"
+      .Text = AFTAppName & " Graph"
       .Dock = DockStyle.Fill
       .BringToFront()
     End With
@@ -111,7 +111,7 @@ Partial Friend Class GraphForm
 
     ' Setup error icons
     ilErrors.Images.Add(My.Resources.Small_Dot_Grey_fwdw_09)
-    ilErrors.Images.Add(My.Resources.renvevia16_Help)
+    ilErrors.Images.Add(My.Resources.aft16_Help)
 
     tb_gr_Save.Visible = False
     tb_gr_SaveAs.Visible = False

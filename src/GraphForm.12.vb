@@ -234,7 +234,7 @@ Partial Friend Class GraphForm
         ' The width is the widest image and the height is the sum of the heights; for example,
         ' 800x300 and 600x200 give 800x500. A narrower image leaves white to its right.
         Dim destImage As Bitmap = New Bitmap(imgWidth, totalHeight)
-        Dim destGraphics As Graphics = Graphics.FromImage(destImage)
+        Dim destGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(destImage)
         Dim whiteBrush As New SolidBrush(Color.White)
         destGraphics.FillRectangle(whiteBrush, 0, 0, imgWidth, totalHeight)
 

@@ -293,7 +293,7 @@ Partial Friend Class GraphForm
         ' The menu is built only once; the empty check keeps items and handlers from being added
         ' twice.
         If tb_gr_timeUnits.Links.Count = 0 Then
-            For Each i As RENVEVIAListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
+            For Each i As AFTListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
                 Dim lnk As New DevExpress.XtraBars.BarButtonItem
                 lnk.Caption = i.Name
                 lnk.ButtonStyle = BarButtonStyle.Check

@@ -17,7 +17,7 @@ Partial Class GraphForm
     Friend WithEvents tb_GR_SelectGraphData As CodeBase.SolvaDex
     Friend WithEvents tb_GR_Copy As CodeBase.SolvaDex
     Friend WithEvents tb_GR_CopyData As CodeBase.SolvaDex
-    Friend WithEvents cmCopyData As CodeBase.AFTBarSubItem
+    Friend WithEvents cmCopyData As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_CopyDataMenu As CodeBase.SolvaDex
     Friend WithEvents tb_gr_CopyDataandHeaders As CodeBase.SolvaDex
     Friend WithEvents tb_gr_ShowData As CodeBase.SolvaDex
@@ -29,7 +29,7 @@ Partial Class GraphForm
     Friend WithEvents tb_gr_ShowRangeFinder As CodeBase.SolvaDex
     Friend WithEvents tb_Gr_ShowJctOverlay As CodeBase.SolvaDex
     Friend WithEvents tb_gr_Zoom100 As CodeBase.SolvaDex
-    Friend WithEvents cmFormat As CodeBase.AFTBarSubItem
+    Friend WithEvents cmFormat As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_FormatQuick As CodeBase.SolvaDex
     Friend WithEvents tb_Gr_FmtTitle As CodeBase.SolvaDex
     Friend WithEvents tb_Gr_FmtAxisX As CodeBase.SolvaDex
@@ -50,27 +50,27 @@ Partial Class GraphForm
     Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
-    Friend WithEvents cmGraph As CodeBase.AFTBarSubItem
+    Friend WithEvents cmGraph As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_ManageJunctionLabels As CodeBase.SolvaDex
-    Friend WithEvents cmGraphObject As CodeBase.AFTBarSubItem
+    Friend WithEvents cmGraphObject As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_Text As CodeBase.SolvaDex
     Friend WithEvents tb_gr_Font As CodeBase.SolvaDex
     Friend WithEvents tb_gr_Scale As CodeBase.SolvaDex
     Friend WithEvents tb_gr_LegendAlign As CodeBase.SolvaDex
     Friend WithEvents tb_gr_LegendDirection As CodeBase.SolvaDex
-    Friend WithEvents cmAnnot As CodeBase.AFTBarSubItem
+    Friend WithEvents cmAnnot As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_DeleteAnnot As CodeBase.SolvaDex
     Friend WithEvents tb_gr_CreateAnnotationforPoint As CodeBase.SolvaDex
     Friend WithEvents tb_gr_AddToPFATable As CodeBase.SolvaDex
     Friend WithEvents tb_gr_RemoveFromPFATable As CodeBase.SolvaDex
-    Friend WithEvents cmData As CodeBase.AFTBarSubItem
+    Friend WithEvents cmData As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_FindMaximum As CodeBase.SolvaDex
     Friend WithEvents tb_gr_FindMinimum As CodeBase.SolvaDex
     Friend WithEvents tb_gr_CopyPoint As CodeBase.SolvaDex
     Friend WithEvents tb_gr_CopySeries As CodeBase.SolvaDex
-    Friend WithEvents cmTimeLabel As CodeBase.AFTBarSubItem
-    Friend WithEvents cmPFA As CodeBase.AFTBarSubItem
-    Friend WithEvents cmJunction As CodeBase.AFTBarSubItem
+    Friend WithEvents cmTimeLabel As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents cmPFA As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents cmJunction As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_gr_RemoveJunctionLabel As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_timeUnits As CodeBase.AFTBarSubItem
+    Friend WithEvents tb_gr_timeUnits As CodeBase.RENVEVIABarSubItem
 End Class

@@ -179,7 +179,7 @@ Partial Friend Class GraphForm
     Private MaxSelectedSeriesIndex As Integer
     Private doTextchange As Boolean
     Private _Generated As Boolean
-    Private recorder As RENVEVIAScreenRecorder
+    Private recorder As AFTScreenRecorder
     ''' <summary>
     ''' The outer and inner lists use the default string comparer, which is culture-sensitive and
     ''' case-sensitive. Keys differing only in case are separate entries.

@@ -2,7 +2,7 @@ Imports AFTBar81BarManager
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraCharts
 Imports DevExpress.XtraEditors
-Friend Class GraphListUC
+Partial Friend Class GraphListUC
 
     Friend Property BatchMultiScenarioGraphName As String = ""
 
@@ -1818,8 +1818,8 @@ Friend Class GraphListUC
 
 
         FORMMDIControls.Enabled = False
-        AFTBarModule.AFTBarEnable(FORMMDI.ts_Main, False)
-        AFTBarModule.AFTBarEnable(FORMMDI.tsb_Common, False)
+        RENVEVIABarModule.RENVEVIABarEnable(FORMMDI.ts_Main, False)
+        RENVEVIABarModule.RENVEVIABarEnable(FORMMDI.tsb_Common, False)
 
         FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.False
         FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.False
@@ -1839,8 +1839,8 @@ Friend Class GraphListUC
 
 
         FORMMDIControls.Enabled = True
-        AFTBarModule.AFTBarEnable(FORMMDI.ts_Main, True)
-        AFTBarModule.AFTBarEnable(FORMMDI.tsb_Common, True)
+        RENVEVIABarModule.RENVEVIABarEnable(FORMMDI.ts_Main, True)
+        RENVEVIABarModule.RENVEVIABarEnable(FORMMDI.tsb_Common, True)
 
         FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
         FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True

@@ -1,4 +1,4 @@
-Friend Class GraphMultiScenario
+Partial Friend Class GraphMultiScenario
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         DialogResult = Windows.Forms.DialogResult.OK
         Close()
@@ -290,7 +290,7 @@ Friend Class GraphMultiScenario
     Friend Function CreatePlotTypeImage(PlotType As CGraphDataSeries.PlotTypeEnum, Caption As String) As Bitmap
 
         Dim BMP As Bitmap
-        Dim g As Graphics
+        Dim g As System.Drawing.Graphics
         Dim iWidth As Integer = 1
         Dim iBetweenSpace = 6
 

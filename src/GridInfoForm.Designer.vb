@@ -30,7 +30,7 @@ Partial Class GridInfoForm
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mCopy = New System.Windows.Forms.ToolStripMenuItem()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
-        Me.GRD_Info = New CodeBase.AFTGrid()
+        Me.GRD_Info = New CodeBase.RENVEVIAGrid()
         Me.PNL_AllNoneInvert = New CodeBase.AFTPanel()
         Me.BTN_EditInfoGrid = New CodeBase.AFTButtonSplit()
         Me.LBL_Info = New System.Windows.Forms.Label()
@@ -330,7 +330,7 @@ Partial Class GridInfoForm
     Friend WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents IMG_Question As System.Windows.Forms.PictureBox
     Public WithEvents LBL_Question As System.Windows.Forms.Label
-    Friend WithEvents GRD_Info As CodeBase.AFTGrid
+    Friend WithEvents GRD_Info As CodeBase.RENVEVIAGrid
     Friend WithEvents PNL_AllNoneInvert As CodeBase.AFTPanel
     Friend WithEvents BTN_SelectNone As System.Windows.Forms.Button
     Friend WithEvents BTN_SelectAll As System.Windows.Forms.Button

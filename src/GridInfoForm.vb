@@ -6,7 +6,7 @@ Option Compare Text
 ''' so list index equals grid row. With 4 segments the lists have 5 entries (0 to 4) and the grid
 ''' shows rows 1 to 3.
 ''' </summary>
-Public Class GridInfoForm
+Partial Public Class GridInfoForm
 
 #Region " Variables "
 
@@ -219,7 +219,7 @@ Public Class GridInfoForm
             .MergeCells = 1
             .AllowSorting = 0
             .AllowResizing = 0
-            .InitAFTGrid(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .InitCellDataStructForRow(0)
 
             .RowHeight(0) = 40
@@ -556,7 +556,7 @@ Public Class GridInfoForm
                         .MergeCells = 1
                         .AllowSorting = 0
                         .AllowResizing = 0
-                        .InitAFTGrid(Me.Name, True)
+                        .InitRENVEVIAGrid(Me.Name, True)
                         .InitCellDataStructForRow(0)
 
                         .RowHeight(0) = 40

@@ -1,4 +1,4 @@
-Friend Class GroupSelectForm
+Partial Friend Class GroupSelectForm
 	Inherits System.Windows.Forms.Form
 	
 	Private Sub BTN_CollapseTree_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_CollapseTree.Click

@@ -1,4 +1,4 @@
-Friend Class GuideConfigForm
+Partial Friend Class GuideConfigForm
     Inherits System.Windows.Forms.Form
     Dim SaveGuideSettings As GuideSettingsStruct
 

@@ -6,7 +6,7 @@ Imports DevExpress.XtraCharts
 Imports DevExpress.XtraTreeList
 Imports C1.Win.C1FlexGrid
 Imports DevExpress.XtraPrinting
-Imports RENVEVIA
+Imports AFT
 Imports DevExpress.XtraBars
 Imports ARROW.AppContainer
 Imports System.ComponentModel
@@ -53,7 +53,7 @@ Partial Friend Class HexForm
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -64,31 +64,31 @@ Partial Friend Class HexForm
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As RENVEVIAComboBox
+    Public WithEvents CMB_Name As AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
 
-    Public WithEvents CMB_CustomList As RENVEVIAComboBox
-    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_BaseAreaType As AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Constants As System.Windows.Forms.Button
     Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Loss_TubeConfiguration As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_Material As RENVEVIAComboBox
-    Public WithEvents CMB_Size As RENVEVIAComboBox
-    Public WithEvents CMB_Type As RENVEVIAComboBox
+    Public WithEvents CMB_Material As AFTComboBox
+    Public WithEvents CMB_Size As AFTComboBox
+    Public WithEvents CMB_Type As AFTComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InnerDiameterUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InnerDiameterUnits As AFTComboBox
     Public WithEvents TXT_Length As System.Windows.Forms.TextBox
-    Public WithEvents CMB_LengthUnits As RENVEVIAComboBox
+    Public WithEvents CMB_LengthUnits As AFTComboBox
     Public WithEvents TXT_NumTubes As System.Windows.Forms.TextBox
     Public WithEvents TXT_NumPasses As System.Windows.Forms.TextBox
     Public WithEvents TXT_PctBlocked As System.Windows.Forms.TextBox
@@ -109,5 +109,5 @@ Partial Friend Class HexForm
     Public WithEvents LBL_Percent As System.Windows.Forms.Label
     Public WithEvents FRM_TubeMaterial As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FrictionDatabase_Unspecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_FrictionDatabase As RENVEVIAComboBox
+    Public WithEvents CMB_FrictionDatabase As AFTComboBox
 End Class

@@ -105,21 +105,21 @@ ErrHandler:
                             ' Temperature and enthalpy rise use their own preferred units,
                             ' separate from absolute temperature.
                             Changed = Change_ComboBox_ListIndex(CMB_ThermalUnits_ControlledOutletTemperature, ParameterData.PreferredUnits(UnitsEnum.UnitsTemperature), False, False, False)
-                            If Changed = False And CMB_ThermalUnits_ControlledOutletTemperature.RENVEVIAList.Count > 0 Then CMB_ThermalUnits_ControlledOutletTemperature.SelectedIndex = 0
+                            If Changed = False And CMB_ThermalUnits_ControlledOutletTemperature.AFTList.Count > 0 Then CMB_ThermalUnits_ControlledOutletTemperature.SelectedIndex = 0
                         End If
                     Case HexEnum.HexTemperatureStagRise
                         Load_Temperature_Units(CMB_ThermalUnits_ControlledOutletTemperature)
                         Changed = Change_ComboBox_ListIndex(CMB_ThermalUnits_ControlledOutletTemperature, TempStr, False, False, False)
                         If Changed = False Then
                             Changed = Change_ComboBox_ListIndex(CMB_ThermalUnits_ControlledOutletTemperature, ParameterData.PreferredUnits(UnitsEnum.UnitsTemperatureRise), False, False, False)
-                            If Changed = False And CMB_ThermalUnits_ControlledOutletTemperature.RENVEVIAList.Count > 0 Then CMB_ThermalUnits_ControlledOutletTemperature.SelectedIndex = 0
+                            If Changed = False And CMB_ThermalUnits_ControlledOutletTemperature.AFTList.Count > 0 Then CMB_ThermalUnits_ControlledOutletTemperature.SelectedIndex = 0
                         End If
                     Case HexEnum.HexEnthalpyStagRise
                         Load_Enthalpy_Units(CMB_ThermalUnits_ControlledOutletTemperature)
                         Changed = Change_ComboBox_ListIndex(CMB_ThermalUnits_ControlledOutletTemperature, TempStr, False, False, False)
                         If Changed = False Then
                             Changed = Change_ComboBox_ListIndex(CMB_ThermalUnits_ControlledOutletTemperature, ParameterData.PreferredUnits(UnitsEnum.UnitsEnthalpyRise), False, False, False)
-                            If Changed = False And CMB_ThermalUnits_ControlledOutletTemperature.RENVEVIAList.Count > 0 Then CMB_ThermalUnits_ControlledOutletTemperature.SelectedIndex = 0
+                            If Changed = False And CMB_ThermalUnits_ControlledOutletTemperature.AFTList.Count > 0 Then CMB_ThermalUnits_ControlledOutletTemperature.SelectedIndex = 0
                         End If
                 End Select
                 EnableTextBox(TXT_Thermal_HeatFlowIn, False, True, True)
@@ -301,11 +301,11 @@ ErrHandler:
         ' The parent entry must match both by text and by position 0. A junction whose label reads
         ' the same elsewhere in the list goes down the normal path.
         If X = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then 'Removed zlist
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue() 'Removed zlist
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue() 'Removed zlist
             ' Tag 0 with CopyParentData set sends the dialog to the parent-copy mode.
             CopyOtherJct(OtherJctIndex, 0, True) 'copies parent data into object 0
         Else
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue() 'Removed zlist
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue() 'Removed zlist
             OtherJctTag = JctObj(OtherJctIndex).Number
             ' Choosing the junction that is already open does nothing.
             If OtherJctIndex = CurrentJctIndex Then Exit Sub

@@ -1,7 +1,7 @@
 Partial Friend Class HexForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     Private Sub Load_HexData()
         ' Errors are suppressed only in EXE mode. Otherwise they propagate to the caller.
@@ -57,7 +57,7 @@ Partial Friend Class HexForm
             End Select
 
             If IsHeatTransferModeled() Then
-                CMB_HeatExchangerType.RENVEVIAListSetSelectedItem(.HexType, True)
+                CMB_HeatExchangerType.AFTListSetSelectedItem(.HexType, True)
                 Select Case .HexType
                     Case 0
                         ' A value is shown only when its stored units are found in the combo, so a
@@ -78,7 +78,7 @@ Partial Friend Class HexForm
                             ' If the link tag no longer resolves to a junction, the checkbox is
                             ' cleared and the secondary fluid fields stay blank.
                             If TempF > 0 Then
-                                Me.CMB_HeatTransferSecondary.SelectedIndex = Me.CMB_HeatTransferSecondary.RENVEVIAListGetIndex(ToSTR(TempF))
+                                Me.CMB_HeatTransferSecondary.SelectedIndex = Me.CMB_HeatTransferSecondary.AFTListGetIndex(ToSTR(TempF))
                             Else
                                 Me.CHK_HeatTransferSecondary.CheckState = System.Windows.Forms.CheckState.Unchecked
                             End If
@@ -99,7 +99,7 @@ Partial Friend Class HexForm
                 TXT_DesignFactorHeatTransfer.Text = ToSTR(.DesignFactorHeatTransfer)
             End If
 
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
             ' User base area values are loaded only for types 2 and up, and the value only when
             ' its units are found.
             If .BaseAreaType >= 2 Then
@@ -219,12 +219,12 @@ Partial Friend Class HexForm
             ' number, so the list can be selected by HexType.
             For ListIndex = 0 To 12
                 If HeatExchTypeUsed(ListIndex) Then
-                    .RENVEVIAListAdd(HeatExchTypeText(ListIndex), ListIndex)
+                    .AFTListAdd(HeatExchTypeText(ListIndex), ListIndex)
                 End If
             Next
             .BindEnd()
             ' Type 0 is selected by default, and only when that type is in the list.
-            .SelectedIndex = CMB_HeatExchangerType.RENVEVIAListGetIndex(0)
+            .SelectedIndex = CMB_HeatExchangerType.AFTListGetIndex(0)
         End With
 
     End Sub
@@ -289,7 +289,7 @@ Partial Friend Class HexForm
         ' junction.
         Dim ParentIndex As Integer = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If ParentIndex > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentIndex)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentIndex)
             ' Inserting the parent entry must not select it, so the selection is cleared.
             Me.CMB_SameAs.SelectedIndex = -1
         End If

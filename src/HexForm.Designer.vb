@@ -3,16 +3,16 @@ Partial Class HexForm
 
     Public WithEvents OPT_FrictionDatabase_Database As System.Windows.Forms.RadioButton
     Public WithEvents FRM_FrictionDatabase As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_FrictionType As RENVEVIAComboBox
+    Public WithEvents CMB_FrictionType As AFTComboBox
     Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FrictionUnits As RENVEVIAComboBox
+    Public WithEvents CMB_FrictionUnits As AFTComboBox
     Public WithEvents BTN_LoadDefaultFrictionDataSet As System.Windows.Forms.Button
     Public WithEvents FRM_Friction As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As RENVEVIAComboBox
+    Public WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
@@ -29,22 +29,22 @@ Partial Class HexForm
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_LossModel As WeltaRenPage
     Public WithEvents CHK_HeatTransferSecondary As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_HeatTransferSecondary As RENVEVIAComboBox
+    Public WithEvents CMB_HeatTransferSecondary As AFTComboBox
     Public WithEvents TXT_Thermal_FlowRate As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_FlowRate As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalUnits_FlowRate As AFTComboBox
     Public WithEvents TXT_Thermal_SpecificHeat As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_SpecificHeat As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalUnits_SpecificHeat As AFTComboBox
     Public WithEvents TXT_Thermal_InletTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_InletTemperature As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalUnits_InletTemperature As AFTComboBox
     Public WithEvents TXT_Thermal_ControlledOutletTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As RENVEVIAComboBox
-    Public WithEvents CMB_ThermalUnits_OverallHeatTransfer As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As AFTComboBox
+    Public WithEvents CMB_ThermalUnits_OverallHeatTransfer As AFTComboBox
     Public WithEvents TXT_Thermal_OverallHeatTransfer As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_HeatTransferArea As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalUnits_HeatTransferArea As AFTComboBox
     Public WithEvents TXT_Thermal_HeatTransferArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ThermalUnits_HeatFlowIn As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalUnits_HeatFlowIn As AFTComboBox
     Public WithEvents TXT_Thermal_HeatFlowIn As System.Windows.Forms.TextBox
-    Public WithEvents CMB_HeatExchangerType As RENVEVIAComboBox
+    Public WithEvents CMB_HeatExchangerType As AFTComboBox
     Public WithEvents LBL_Secondary As System.Windows.Forms.Label
     Public WithEvents LBL_SecondFlowRate As System.Windows.Forms.Label
     Public WithEvents LBL_SecondSpecificHeat As System.Windows.Forms.Label

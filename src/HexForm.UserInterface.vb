@@ -689,7 +689,7 @@ Partial Friend Class HexForm
   ''' Members from here on give shared curve and optimization code direct access to this form's
   ''' controls and junction object.
   ''' </summary>
-  Public ReadOnly Property cGRA_Curve() As AFTGraph Implements JUNCTION.iSpecWinCurveData.cGRA_Curve
+  Public ReadOnly Property cGRA_Curve() As RENVEVIAGraph Implements JUNCTION.iSpecWinCurveData.cGRA_Curve
     Get
 
       Return Me.GRA_Curve

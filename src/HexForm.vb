@@ -34,7 +34,7 @@ Partial Friend Class HexForm
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
 
 	Private mvarFormUsage As GlobalMod.specwinUsageEnum
 	Friend FormJctObj As CJctCommon

@@ -10,7 +10,7 @@ Imports C1.Win.C1FlexGrid
 
 Partial Module INPUTMOD
 
-    Private Sub FillMDGridForType(ByRef JctType As Integer, ByRef LocalGrid As AFTGrid, ByVal RowFill As Integer)
+    Private Sub FillMDGridForType(ByRef JctType As Integer, ByRef LocalGrid As RENVEVIAGrid, ByVal RowFill As Integer)
 
         ' Only in EXE_Mode are errors skipped statement by statement; elsewhere they reach the
         ' caller. A skipped failure leaves earlier values in the variables, so later steps run on
@@ -18,7 +18,7 @@ Partial Module INPUTMOD
         If EXE_Mode Then On Error Resume Next
         LocalGrid.Clear()
 
-        LocalGrid.InitAFTGrid(FORMInput.Name, True)
+        LocalGrid.InitRENVEVIAGrid(FORMInput.Name, True)
 
         ' This leaves before the grid is sized, so it keeps only what Clear and InitAFTGrid left
         ' in it.
@@ -356,7 +356,7 @@ LBL_ADDLOSSCHANGE:
 
         FORMInput.GRD_PipeInput.Clear()
 
-        FORMInput.GRD_PipeInput.InitAFTGrid(FORMInput.Name, True)
+        FORMInput.GRD_PipeInput.InitRENVEVIAGrid(FORMInput.Name, True)
 
         CurScenarioNum = COMPDATA.ScenarioMgr.Generation
 
@@ -368,7 +368,7 @@ LBL_ADDLOSSCHANGE:
             .Cols = GeneralPipeDataObj.NumMDParams + 1
 
             'Initialize the grid and hide the second column
-            .InitAFTGrid(FORMInput.Name, True)
+            .InitRENVEVIAGrid(FORMInput.Name, True)
         End With
 
         'Set up add loss columns first
@@ -378,7 +378,7 @@ LBL_ADDLOSSCHANGE:
             .Clear()
             .Rows = 1
             .Cols = NumUniqueAddLoses
-            .InitAFTGrid(FORMInput.Name, True)
+            .InitRENVEVIAGrid(FORMInput.Name, True)
         End With
 
         'Read in all data into the appropriate grid

@@ -528,7 +528,7 @@ Partial Module INPUTMOD
                             ' A blank line goes between junction blocks but not before the first
                             ' one.
                             If FORMInput.LST_JunctionTransientInput.Items.Count > 0 Then FORMInput.LST_JunctionTransientInput.Items.Add("") 'add an inter junction blank
-                            AddStringArrayToListBox_NotRENVEVIA(FORMInput.LST_JunctionTransientInput, sa, True, False)
+                            AddStringArrayToListBox_NotAFT(FORMInput.LST_JunctionTransientInput, sa, True, False)
                         End If
                     End If
                 End With

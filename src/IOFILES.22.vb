@@ -351,7 +351,7 @@ Partial Module IOFILES
                     PathObj(9).FullPathString = ChempakLocation
 
                     Dim result As Integer = PathObj(9).FindPathToFile(1, False)
-                    Dim PathResult = UpdateControlRENVEVIA(9)
+                    Dim PathResult = UpdateControlAFT(9)
 
                     ' The result is what UpdateControlRENVEVIA reports, so a folder that passed the
                     ' checks above can still give a False result.

@@ -215,7 +215,7 @@ Not_Found:
         Call READMOD.GetInputLine(CmdLine, Ref_First_Line, Msg, CmdData)
         If Ref_First_Line = 0 And State Then GoTo Not_Found
         If Ref_First_Line > 0 Then
-            If ToUpperRENVEVIA(Msg) = "TRUE" Then
+            If ToUpperAFT(Msg) = "TRUE" Then
                 FORMMenus.TB_ARRANGE_PRIMARY_SAVEWINDOWPOSITIONSONEXIT.Checked = True
             Else
                 FORMMenus.TB_ARRANGE_PRIMARY_SAVEWINDOWPOSITIONSONEXIT.Checked = False

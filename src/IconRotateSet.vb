@@ -1,4 +1,4 @@
-Friend Class IconRotateSet
+Partial Friend Class IconRotateSet
     Friend Property LoadOld As Boolean
     Private Sub IconRotateSet_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CommonControls.SetFonts(Me)

@@ -15,7 +15,7 @@ Imports AFT
 ''' Imports one pipe material per data row of a delimited file and stores each, plus one friction
 ''' data set built from the form's friction inputs.
 ''' </summary>
-Friend Class ImportMaterialForm
+Partial Friend Class ImportMaterialForm
 	Inherits System.Windows.Forms.Form
 
 

@@ -128,7 +128,7 @@ Partial Module ImpulseImport
             .MaterialType = tempString
             ' Runs only after material, size and material type have all been read, because it
             ' takes all three.
-            ConvertOldRENVEVIAMaterial(.Material, .Size, .MaterialType)
+            ConvertOldAFTMaterial(.Material, .Size, .MaterialType)
 
             'LOSSES
             GetSingleData(DataString, Ipos, SepType, tempSingle, ErrFlag)

@@ -29,7 +29,7 @@ Partial Class InfoForm
     Public WithEvents IMG_Msgbox As System.Windows.Forms.PictureBox
     Public WithEvents FRM_QuestionControls As System.Windows.Forms.Panel
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents LST_Info As RENVEVIAListBox
+    Public WithEvents LST_Info As AFTListBox
     Public WithEvents BTN_Close As System.Windows.Forms.Button
     Public WithEvents BTN_Copy As System.Windows.Forms.Button
     Public WithEvents BTN_File As System.Windows.Forms.Button
@@ -49,13 +49,13 @@ Partial Class InfoForm
         Me.LSV_Info = New System.Windows.Forms.ListView()
         Me.LBL_Header = New System.Windows.Forms.Label()
         Me.BTN_No = New System.Windows.Forms.Button()
-        Me.LST_Info = New RENVEVIAListBox()
-        Me.PNL_SecondayButtons = New RENVEVIAPanel()
+        Me.LST_Info = New AFTListBox()
+        Me.PNL_SecondayButtons = New AFTPanel()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.BTN_File = New System.Windows.Forms.Button()
         Me.BTN_Copy = New System.Windows.Forms.Button()
         Me.BTN_Close = New System.Windows.Forms.Button()
-        Me.PNL_YesNoOkCancel = New RENVEVIAPanel()
+        Me.PNL_YesNoOkCancel = New AFTPanel()
         Me.BTN_Yes = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
@@ -203,7 +203,7 @@ Partial Class InfoForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(274, 10)
         Me.BTN_Help.Name = "BTN_Help"
@@ -233,7 +233,7 @@ Partial Class InfoForm
         Me.BTN_Copy.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Copy.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Copy.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Copy.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Copy
+        Me.BTN_Copy.Image = Global.CodeBase.My.Resources.Resources.aft16_Copy
         Me.BTN_Copy.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Copy.Location = New System.Drawing.Point(53, 10)
         Me.BTN_Copy.Name = "BTN_Copy"
@@ -248,7 +248,7 @@ Partial Class InfoForm
         Me.BTN_Close.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = Global.CodeBase.My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = Global.CodeBase.My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(377, 10)
         Me.BTN_Close.Name = "BTN_Close"
@@ -289,7 +289,7 @@ Partial Class InfoForm
         Me.BTN_Yes.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Yes.Enabled = False
         Me.BTN_Yes.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Yes.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.BTN_Yes.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.BTN_Yes.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Yes.Location = New System.Drawing.Point(51, 13)
         Me.BTN_Yes.Name = "BTN_Yes"
@@ -305,7 +305,7 @@ Partial Class InfoForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(154, 13)
         Me.BTN_OK.Name = "BTN_OK"
@@ -320,7 +320,7 @@ Partial Class InfoForm
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = Global.CodeBase.My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(256, 13)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -360,8 +360,8 @@ Partial Class InfoForm
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents PNL_SecondayButtons As RENVEVIAPanel
-    Friend WithEvents PNL_YesNoOkCancel As RENVEVIAPanel
+    Friend WithEvents PNL_SecondayButtons As AFTPanel
+    Friend WithEvents PNL_YesNoOkCancel As AFTPanel
     Friend WithEvents LSV_Info As System.Windows.Forms.ListView
 #End Region
 End Class

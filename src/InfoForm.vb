@@ -1,6 +1,6 @@
 Imports RENVEVIAHelper
 
-Friend Class InfoForm
+Partial Friend Class InfoForm
 
     Friend Cancelled As Boolean
     Friend ResponseYesorNo As System.Windows.Forms.DialogResult
@@ -27,10 +27,10 @@ Friend Class InfoForm
 
         With LST_Info
             SolveMod.BatchErrorArrayString = Tabs & LBL_Header.Text : Call Solver3.AddStringToBatchErrorArray(SolveMod.BatchErrorArrayString)
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 ' Each line passes through the shared SolveMod.BatchErrorArrayString, which is
                 ' left holding the last line.
-                SolveMod.BatchErrorArrayString = Tabs & LST_Info.RENVEVIAList(i).Name : Call Solver3.AddStringToBatchErrorArray(SolveMod.BatchErrorArrayString)
+                SolveMod.BatchErrorArrayString = Tabs & LST_Info.AFTList(i).Name : Call Solver3.AddStringToBatchErrorArray(SolveMod.BatchErrorArrayString)
             Next i
         End With
 
@@ -142,14 +142,14 @@ Exception:
 
         With LST_Info
             ' With an empty list the clipboard is left unchanged.
-            If .RENVEVIAList.Count = 0 Then
+            If .AFTList.Count = 0 Then
                 Exit Sub
             End If
 
-            s = .RENVEVIAList(0).Name
-            For I As Integer = 1 To .RENVEVIAList.Count - 1
+            s = .AFTList(0).Name
+            For I As Integer = 1 To .AFTList.Count - 1
                 ' Lines are joined with CR LF and have no trailing line break.
-                s = s & Chr(13) & Chr(10) & LST_Info.RENVEVIAList(I).Name
+                s = s & Chr(13) & Chr(10) & LST_Info.AFTList(I).Name
             Next I
         End With
 
@@ -179,8 +179,8 @@ Exception:
             ' The file layout is the header, one blank line, then one line per item.
             PrintLine(lFileNumber, LBL_Header.Text)
             PrintLine(lFileNumber, "")
-            For I As Integer = 0 To .RENVEVIAList.Count - 1
-                PrintLine(lFileNumber, LST_Info.RENVEVIAList(I).Name)
+            For I As Integer = 0 To .AFTList.Count - 1
+                PrintLine(lFileNumber, LST_Info.AFTList(I).Name)
             Next I
         End With
 
@@ -397,7 +397,7 @@ Exception:
             ' DataString is read as 1-based, so element 0 is ignored. NumLines must not exceed the
             ' upper bound.
             For I = 1 To NumLines
-                .RENVEVIAListAdd(DataString(I), -1)
+                .AFTListAdd(DataString(I), -1)
             Next I
             .BindEnd()
         End With
@@ -461,7 +461,7 @@ Exception:
             ' Unlike the Show*WithArray methods, this reads from index 0 through the last element.
             ' An empty array gives -1 here and adds nothing.
             For I = 0 To lNumLines
-                .RENVEVIAListAdd(DataString(I), -1)
+                .AFTListAdd(DataString(I), -1)
             Next I
             .BindEnd()
         End With
@@ -492,7 +492,7 @@ Exception:
             ' With ZeroIndexArray, NumLines is the last index read, not the count. For three items
             ' at 0 to 2, pass 2.
             For I = If(ZeroIndexArray, 0, 1) To NumLines
-                .RENVEVIAListAdd(DataString(I), -1)
+                .AFTListAdd(DataString(I), -1)
             Next I
             .BindEnd()
 
@@ -507,7 +507,7 @@ Exception:
         With LST_Info
             If ClearList Then .BindStart()
             For I = 1 To NumLines
-                .RENVEVIAListAdd(DataString(I), -1)
+                .AFTListAdd(DataString(I), -1)
             Next I
             .BindEnd()
 

@@ -56,7 +56,7 @@ Partial Class InputPreferenceForm
 		Me.OPT_GridHeaderColor = New System.Windows.Forms.RadioButton
 		Me.OPT_GridHeaderBW = New System.Windows.Forms.RadioButton
 		Me.FRM_DataChange = New System.Windows.Forms.GroupBox
-		Me.GRD_DataChangeFormat = New AFTGrid
+		Me.GRD_DataChangeFormat = New RENVEVIAGrid
 		Me.BTN_SelectHighlightColor = New System.Windows.Forms.Button
 		Me.CMB_DataChangeType = New AFTComboBox
 		Me.LBL_DataChangeType = New System.Windows.Forms.Label

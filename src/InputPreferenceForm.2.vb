@@ -129,7 +129,7 @@ Partial Friend Class InputPreferenceForm
 
     With GRD_DataChangeFormat
       .Clear()
-      .InitAFTGrid(Me.Name, True)
+      .InitRENVEVIAGrid(Me.Name, True)
 
       For J = 0 To 2
         .set_TextMatrix(0, J, "Param #" & ToSTR(J + 1))

@@ -117,7 +117,7 @@ Partial Friend Class InputPreferenceForm
         FN = FreeFile()
         FileOpen(FN, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
         ' Order matters: title line, then the section header, then the preference body.
-        PrintLine(FN, RENVEVIAAppNameVer & " Model Data Preferences")
+        PrintLine(FN, AFTAppNameVer & " Model Data Preferences")
         PrintLine(FN, COMPDATA.DatabaseObj(1).GetDBSectionHeader(9, False))
         Call SaveMDPref(FN)
         FileClose(FN)

@@ -3,7 +3,7 @@ Partial Class InputPreferenceForm
 
     Public WithEvents BTN_SelectJcts_None As System.Windows.Forms.Button
     Public WithEvents FRA_ShowJcts As System.Windows.Forms.GroupBox
-    Public WithEvents LST_ShowPipes As RENVEVIAListBox
+    Public WithEvents LST_ShowPipes As AFTListBox
     Public WithEvents BTN_SelectPipes_Workspace As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectSpecialPipes As System.Windows.Forms.Button
@@ -14,7 +14,7 @@ Partial Class InputPreferenceForm
     Public WithEvents TAB_ShowSelected As WeltaRenPage
     Public WithEvents GRD_DataChangeFormat As RENVEVIAGrid
     Public WithEvents BTN_SelectHighlightColor As System.Windows.Forms.Button
-    Public WithEvents CMB_DataChangeType As RENVEVIAComboBox
+    Public WithEvents CMB_DataChangeType As AFTComboBox
     Public WithEvents LBL_DataChangeType As System.Windows.Forms.Label
     Public WithEvents FRM_DataChange As System.Windows.Forms.GroupBox
     Public WithEvents BTN_ChangeColor As System.Windows.Forms.Button

@@ -18,16 +18,16 @@
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents BTN_Graph As System.Windows.Forms.Button
-	Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
+	Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
 	Public WithEvents FRA_Graph As System.Windows.Forms.GroupBox
-	Public WithEvents LST_Properties As RENVEVIAListBox
+	Public WithEvents LST_Properties As AFTListBox
 	Public WithEvents BTN_Close As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_ChangeInsulationName As System.Windows.Forms.Button
 	Public WithEvents BTN_AddInsulation As System.Windows.Forms.Button
 	Public WithEvents BTN_DeleteInsulation As System.Windows.Forms.Button
 	Public WithEvents BTN_ChangeInsulationConstants As System.Windows.Forms.Button
-	Public WithEvents LST_Insulation As RENVEVIAListBox
+	Public WithEvents LST_Insulation As AFTListBox
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 	Public WithEvents LBL_Properties As System.Windows.Forms.Label
 	Public WithEvents LBL_Fluid As System.Windows.Forms.Label
@@ -39,15 +39,15 @@
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.FRA_Graph = New System.Windows.Forms.GroupBox()
         Me.BTN_Graph = New System.Windows.Forms.Button()
-        Me.CMB_GraphPropertyTypes = New RENVEVIAComboBox()
-        Me.LST_Properties = New RENVEVIAListBox()
+        Me.CMB_GraphPropertyTypes = New AFTComboBox()
+        Me.LST_Properties = New AFTListBox()
         Me.BTN_Close = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.BTN_ChangeInsulationName = New System.Windows.Forms.Button()
         Me.BTN_AddInsulation = New System.Windows.Forms.Button()
         Me.BTN_DeleteInsulation = New System.Windows.Forms.Button()
         Me.BTN_ChangeInsulationConstants = New System.Windows.Forms.Button()
-        Me.LST_Insulation = New RENVEVIAListBox()
+        Me.LST_Insulation = New AFTListBox()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_Properties = New System.Windows.Forms.Label()
         Me.LBL_Fluid = New System.Windows.Forms.Label()
@@ -115,7 +115,7 @@
         Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Close.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_Close.Image = My.Resources.Resources.aft16_close
         Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Close.Location = New System.Drawing.Point(355, 29)
         Me.BTN_Close.Name = "BTN_Close"
@@ -130,7 +130,7 @@
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(437, 29)
         Me.BTN_Help.Name = "BTN_Help"
@@ -160,7 +160,7 @@
         Me.BTN_AddInsulation.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_AddInsulation.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_AddInsulation.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_AddInsulation.Image = My.Resources.Resources.renvevia16_Database_New1
+        Me.BTN_AddInsulation.Image = My.Resources.Resources.aft16_Database_New1
         Me.BTN_AddInsulation.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_AddInsulation.Location = New System.Drawing.Point(355, 61)
         Me.BTN_AddInsulation.Name = "BTN_AddInsulation"
@@ -175,7 +175,7 @@
         Me.BTN_DeleteInsulation.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_DeleteInsulation.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_DeleteInsulation.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_DeleteInsulation.Image = My.Resources.Resources.renvevia16_Delete
+        Me.BTN_DeleteInsulation.Image = My.Resources.Resources.aft16_Delete
         Me.BTN_DeleteInsulation.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_DeleteInsulation.Location = New System.Drawing.Point(355, 150)
         Me.BTN_DeleteInsulation.Name = "BTN_DeleteInsulation"
@@ -190,7 +190,7 @@
         Me.BTN_ChangeInsulationConstants.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_ChangeInsulationConstants.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ChangeInsulationConstants.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ChangeInsulationConstants.Image = My.Resources.Resources.renvevia16_database_edit2
+        Me.BTN_ChangeInsulationConstants.Image = My.Resources.Resources.aft16_database_edit2
         Me.BTN_ChangeInsulationConstants.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ChangeInsulationConstants.Location = New System.Drawing.Point(355, 91)
         Me.BTN_ChangeInsulationConstants.Name = "BTN_ChangeInsulationConstants"

@@ -6,7 +6,7 @@ Imports VB = Microsoft.VisualBasic
 ''' This dialog lists the custom insulations and shows or graphs their properties.
 ''' CurrentInsulationObj is the form's shared working copy and is replaced on each selection.
 ''' </summary>
-Friend Class InsulationEditListForm
+Partial Friend Class InsulationEditListForm
 	Inherits System.Windows.Forms.Form
 
 
@@ -48,7 +48,7 @@ Friend Class InsulationEditListForm
 		'Add new insulation to user database
 		Call CUSTOM.AddCustomInsulation(CurrentInsulationObj)
 		'Add insulation to list
-		Call LST_Insulation.RENVEVIAListAdd(CurrentInsulationObj.Name, COMPDATA.NumCustomInsulations)
+		Call LST_Insulation.AFTListAdd(CurrentInsulationObj.Name, COMPDATA.NumCustomInsulations)
 		' The list is sorted, so the new entry is located by name rather than by its position.
 		LST_Insulation.SelectedIndex = CommonControls.Find_ListBox_ListIndex(LST_Insulation, CurrentInsulationObj.Name, False, False)
 
@@ -67,7 +67,7 @@ Friend Class InsulationEditListForm
 
 		Dim PhysicalPropertyIndex As Integer
 		Dim tmpIn As CInsulation
-		Dim WithCombo As RENVEVIAComboBox
+		Dim WithCombo As AFTComboBox
 
 
 		' A fresh object is queried, so the choices do not depend on the selected insulation.
@@ -82,7 +82,7 @@ Friend Class InsulationEditListForm
 		For PhysicalPropertyIndex = 0 To 2
 
 			If tmpIn.PhysicalPropertyIsPolynomial(PhysicalPropertyIndex) Then
-				WithCombo.RENVEVIAListAdd(PIPEMod.GetInsulationPropertyText(PhysicalPropertyIndex, False), PhysicalPropertyIndex)
+				WithCombo.AFTListAdd(PIPEMod.GetInsulationPropertyText(PhysicalPropertyIndex, False), PhysicalPropertyIndex)
 			End If
 
 		Next PhysicalPropertyIndex
@@ -90,7 +90,7 @@ Friend Class InsulationEditListForm
 		WithCombo.BindEnd()
 
 		' The first property is preselected so that BTN_Graph always has an index to read.
-		If WithCombo.RENVEVIAList.Count > 0 And WithCombo.SelectedIndex < 0 Then
+		If WithCombo.AFTList.Count > 0 And WithCombo.SelectedIndex < 0 Then
 			WithCombo.SelectedIndex = 0
 		End If
 
@@ -285,7 +285,7 @@ Exit_Button:
         End If
 
         ' This is the 0 to 2 property index stored as the item value in LoadPhysicalPropertyTypes.
-        PropertyIndex = CMB_GraphPropertyTypes.RENVEVIAListSelectedValue()
+        PropertyIndex = CMB_GraphPropertyTypes.AFTListSelectedValue()
 
 		WithForm = New QuickGraphForm
 
@@ -433,7 +433,7 @@ Exit_Button:
 		Call LoadPhysicalPropertyTypes()
 		Call Load_User_Insulations()
 
-		Call CommonControls.SetTabStopsInRENVEVIAListBox(LST_Insulation, New Integer() {80})
+		Call CommonControls.SetTabStopsInAFTListBox(LST_Insulation, New Integer() {80})
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -463,7 +463,7 @@ Exit_Button:
 			If Not (DatabaseObj(CustomInsulationObj(Cnt).DBSourceNum).DBSourceType = DatabaseTypes.DBSourceBuiltIn) Or mask Then
 				' The item value is Cnt, the index into CustomInsulationObj. The other handlers
 				' read SelectedItem.Value to reach the selected entry, so it must stay that index.
-				Call LST_Insulation.RENVEVIAListAdd(CustomInsulationObj(Cnt).Name, Cnt)
+				Call LST_Insulation.AFTListAdd(CustomInsulationObj(Cnt).Name, Cnt)
 			End If
 		Next Cnt
 
@@ -519,31 +519,31 @@ Exit_Button:
             DataString = FluidIndVarText(0, True, 0) & " (" & .TemperatureUnits & ")"
             DataString2 = "T"
 
-            Call LST_Properties.RENVEVIAListAdd("Max Temperature= " & CommonStrings.ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")")
-            Call LST_Properties.RENVEVIAListAdd("Min Temperature= " & CommonStrings.ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")")
+            Call LST_Properties.AFTListAdd("Max Temperature= " & CommonStrings.ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")")
+            Call LST_Properties.AFTListAdd("Min Temperature= " & CommonStrings.ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")")
 
             ' Properties with polynomial support list their fit details. Other used properties
             ' list only a constant, and only property 0 prints one.
             For J = 0 To 2
 
                 If .PhysicalPropertyIsPolynomial(J) Then
-                    LST_Properties.RENVEVIAListAdd("================================")
-                    LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(J, False) & ":")
+                    LST_Properties.AFTListAdd("================================")
+                    LST_Properties.AFTListAdd(GetInsulationPropertyText(J, False) & ":")
 
                     Select Case .CurveFitType(J)
                         Case CurveFitTypes.fitPolynomial
 
                             ' A polynomial with no constants is shown as "Not defined".
                             If .NumCurveFitConsts(J) = 0 Then
-                                Call LST_Properties.RENVEVIAListAdd("Not defined")
+                                Call LST_Properties.AFTListAdd("Not defined")
                             Else
-                                Call LST_Properties.RENVEVIAListAdd("Polynomial")
-                                Call LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(J, True) & " (" & .PropertyUnits(J) & ") vs. " & DataString)
-                                Call LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(J, True) & "(" & DataString2 & ") = a + b" & DataString2 & " + c" & DataString2 & "^2 + d" & DataString2 & "^3 + e" & DataString2 & "^4")
+                                Call LST_Properties.AFTListAdd("Polynomial")
+                                Call LST_Properties.AFTListAdd(GetInsulationPropertyText(J, True) & " (" & .PropertyUnits(J) & ") vs. " & DataString)
+                                Call LST_Properties.AFTListAdd(GetInsulationPropertyText(J, True) & "(" & DataString2 & ") = a + b" & DataString2 & " + c" & DataString2 & "^2 + d" & DataString2 & "^3 + e" & DataString2 & "^4")
                                 For K = 0 To .NumCurveFitConsts(J) - 1
                                     ' 97 + K gives the coefficient letter, for example K = 2 gives
                                     ' 'c'.
-                                    Call LST_Properties.RENVEVIAListAdd(Convert.ToChar(97 + K) & "= " & vbTab & CommonStrings.ToSTR(.Constants(J, K)))
+                                    Call LST_Properties.AFTListAdd(Convert.ToChar(97 + K) & "= " & vbTab & CommonStrings.ToSTR(.Constants(J, K)))
                                 Next K
                             End If
 
@@ -551,13 +551,13 @@ Exit_Button:
 
                             ' Interpolated data with no points is shown as "Not defined".
                             If .RawDataSet.NumDataPoints = 0 Then
-                                Call LST_Properties.RENVEVIAListAdd("Not defined")
+                                Call LST_Properties.AFTListAdd("Not defined")
                             Else
                                 I = .InterpolatedColumn(J)
-                                Call LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data")
-                                Call LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(J, True) & " (" & .PropertyUnits(J) & ") vs. " & DataString)
+                                Call LST_Properties.AFTListAdd("X-Y Interpolated Data")
+                                Call LST_Properties.AFTListAdd(GetInsulationPropertyText(J, True) & " (" & .PropertyUnits(J) & ") vs. " & DataString)
 
-                                Call LST_Properties.RENVEVIAListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data")
+                                Call LST_Properties.AFTListAdd("Num" & vbTab & "X Data" & vbTab & "Y Data")
                                 tmpStr = .RawDataSet.DataList(I, True, GlobalMod.sepTypeEnum.sepTypeTab, True, False, False)
                                 Call AddStringArrayToListBox(LST_Properties, tmpStr, True)
 							End If
@@ -565,12 +565,12 @@ Exit_Button:
 
 				ElseIf .PhysicalPropertyIsUsed(J) Then
 
-                    LST_Properties.RENVEVIAListAdd("================================")
-                    LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(J, False) & ":")
+                    LST_Properties.AFTListAdd("================================")
+                    LST_Properties.AFTListAdd(GetInsulationPropertyText(J, False) & ":")
 
                     Select Case J
                         Case 0
-                            LST_Properties.RENVEVIAListAdd(GetInsulationPropertyText(J, True) & " = " & CommonStrings.ToSTR(.Constants(J, 0)) & " (" & .PropertyUnits(J) & ")")
+                            LST_Properties.AFTListAdd(GetInsulationPropertyText(J, True) & " = " & CommonStrings.ToSTR(.Constants(J, 0)) & " (" & .PropertyUnits(J) & ")")
                     End Select
                 End If
             Next J

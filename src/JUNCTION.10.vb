@@ -234,7 +234,7 @@ Partial Module JUNCTION
     ''' <param name="LocalRawDataObj">The data object</param>
     ''' <param name="MaxGraphX">The maximum point to plot along the x-axis</param>
     ''' <remarks></remarks>
-    Public Sub DisplayCurveAFTGraph(ByRef SpecForm As iSpecWinCurveData, ByRef LocalJctObj As CJctCommon, ByVal GR As AFTGraph, _
+    Public Sub DisplayCurveAFTGraph(ByRef SpecForm As iSpecWinCurveData, ByRef LocalJctObj As CJctCommon, ByVal GR As RENVEVIAGraph, _
                                     ByVal PressureUnits As String, ByVal PressureType As Integer, ByVal FlowType As Integer, _
                                     ByVal FlowUnits As String, ByVal curvetype As Integer, ByVal DataExists As Boolean, _
                                     ByVal NumConstants As Integer, ByVal LocalConstants() As Single, _

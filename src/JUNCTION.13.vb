@@ -17,14 +17,14 @@ Partial Module JUNCTION
         ''' in a different control.
         ''' </summary>
         ReadOnly Property cTXT_Elevation() As TextBox
-        ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_ElevationUnits() As AFTComboBox
         ReadOnly Property cCHK_ElevationSame() As CheckBox
         ReadOnly Property cTXT_InitialPressure() As TextBox
-        ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox
         ReadOnly Property cTXT_InitialTemperature() As TextBox
-        ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox
         ReadOnly Property cTXT_ElevationOut() As TextBox
-        ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox
+        ReadOnly Property cCMB_IconSize() As AFTComboBox
         ReadOnly Property cTXT_Notes() As TextBox
         ReadOnly Property cTab_Specs() As WeltaRenPage
         ReadOnly Property cLBL_InitialTemperature() As Label
@@ -54,13 +54,13 @@ Partial Module JUNCTION
 
         ReadOnly Property cTXT_JctNumber() As TextBox
         Property cCurrentJctIndex() As Integer
-        ReadOnly Property cCMB_Name() As RENVEVIAComboBox
+        ReadOnly Property cCMB_Name() As AFTComboBox
         Property cFormUsage() As GlobalMod.specwinUsageEnum
         Property cRawDataFileName() As String
-        ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox
-        ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox
+        ReadOnly Property cCMB_CustomList() As AFTComboBox
+        ReadOnly Property cCMB_BaseAreaType() As AFTComboBox
         ReadOnly Property cTXT_UserBaseArea() As TextBox
-        ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox
         ReadOnly Property cTXT_BaseArea() As TextBox
 
         ReadOnly Property cLBL_ConnectedPipe_Downstream() As Label
@@ -75,7 +75,7 @@ Partial Module JUNCTION
     ''' optimization, and the reverse.
     ''' </summary>
     Friend Interface iSpecWinCurveData
-        ReadOnly Property cGRA_Curve() As Northwoods.Go.RENVEVIAGraph
+        ReadOnly Property cGRA_Curve() As RENVEVIAGraph
         ''' <summary>
         ''' Writable, so callers can swap the whole data set object and not just edit it.
         ''' </summary>
@@ -89,6 +89,84 @@ Partial Module JUNCTION
         ReadOnly Property cGRD_Constants() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 
     End Interface
+    ''' <summary>
+    ''' Exposes a junction window's transient and event controls so shared transient setup and editing
+    ''' code can work with any junction form that has them.
+    ''' </summary>
+    Friend Interface iCommonJunctionTransientform
+        ReadOnly Property cBTN_EditFailureTransGrid_ClosingTransient() As Button
+        ReadOnly Property cBTN_EditFailureTransGrid_OpeningTransient() As Button
+        ReadOnly Property cBTN_EditTransGrid_FirstTransient() As Button
+        ReadOnly Property cBTN_EditTransGrid_SecondTransient() As Button
+        ReadOnly Property cBTN_ShowFailureGraph_ClosingTransient() As Button
+        ReadOnly Property cBTN_ShowFailureGraph_OpeningTransient() As Button
+        ReadOnly Property cBTN_ShowGraph_FirstTransient() As Button
+        ReadOnly Property cBTN_ShowGraph_SecondTransient() As Button
+        ReadOnly Property cCHK_RepeatTransient_FirstTransient() As CheckBox
+        ReadOnly Property cCHK_RepeatTransient_SecondTransient() As CheckBox
+        ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventValueUnits_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventValueUnits_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_TransientModel() As AFTComboBox
+        Property cCurrentJctIndex() As Integer
+        ReadOnly Property cFormJCTObj() As CJctCommon
+        Property cFormUsage() As GlobalMod.specwinUsageEnum
+        ReadOnly Property cFRM_EventTab_First() As Panel
+        ReadOnly Property cFRM_EventTab_Second() As Panel
+        ReadOnly Property cFRM_FailureTransientTab_ClosingTransient() As Panel
+        ReadOnly Property cFRM_FailureTransientTab_OpeningTransient() As Panel
+        ReadOnly Property cFRM_TransientTab_FirstTransient() As Panel
+        ReadOnly Property cFRM_TransientTab_SecondTransient() As Panel
+        ReadOnly Property cGRA_Curve() As RENVEVIAGraph
+        ReadOnly Property cGRD_FailureTransientData_ClosingTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        ReadOnly Property cGRD_FailureTransientData_OpeningTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        ReadOnly Property cGRD_TransientData_FirstTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        ReadOnly Property cGRD_TransientData_SecondTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Property cJumpToJctIndex() As Integer
+        ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label
+        ReadOnly Property cLBL_EventFirstObject_FirstEvent() As Label
+        ReadOnly Property cLBL_EventFirstObject_SecondEvent() As Label
+        ReadOnly Property cLBL_EventParameter_FirstEvent() As Label
+        ReadOnly Property cLBL_EventParameter_SecondEvent() As Label
+        ReadOnly Property cLBL_EventSecondObject_FirstEvent() As Label
+        ReadOnly Property cLBL_EventSecondObject_SecondEvent() As Label
+        ReadOnly Property cLBL_EventValue_FirstEvent() As Label
+        ReadOnly Property cLBL_EventValue_SecondEvent() As Label
+        ReadOnly Property cLBL_Operator_FirstEvent() As Label
+        ReadOnly Property cLBL_Operator_SecondEvent() As Label
+        ReadOnly Property cOPT_AbsoluteTransient_Absolute() As RadioButton
+        ReadOnly Property cOPT_AbsoluteTransient_Relative() As RadioButton
+        ReadOnly Property cOPT_AbsoluteTransientFailure_Absolute() As RadioButton
+        ReadOnly Property cOPT_AbsoluteTransientFailure_Relative() As RadioButton
+        ReadOnly Property cOPT_ApplyTransient_Ignore() As RadioButton
+        ReadOnly Property cOPT_ApplyTransient_None() As RadioButton
+        ReadOnly Property cOPT_ApplyTransient_NoReflections() As RadioButton
+        ReadOnly Property cOPT_StartTransient_DualCyclic() As RadioButton
+        ReadOnly Property cOPT_StartTransient_DualSequential() As RadioButton
+        ReadOnly Property cOPT_StartTransient_Single() As RadioButton
+        ReadOnly Property cOPT_StartTransient_Time() As RadioButton
+        Property cRawDataFileName() As String
+        Sub cSetupFormBeforeLoad()
+        ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage
+        ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage
+        ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage
+        ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As WeltaRenPage
+        ReadOnly Property cTAB_TransientData_FirstTransient() As WeltaRenPage
+        ReadOnly Property cTAB_TransientData_SecondTransient() As WeltaRenPage
+        ReadOnly Property cTXT_EventValue_FirstEvent() As TextBox
+        ReadOnly Property cTXT_EventValue_SecondEvent() As TextBox
+    End Interface
     Friend Interface iSpecWinOptimization
         ReadOnly Property cGRD_LossMultiplier() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         ''' <summary>
@@ -96,7 +174,7 @@ Partial Module JUNCTION
         ''' the control reference itself.
         ''' </summary>
         Property cLBL_OptionalColor() As Label
-        Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox
+        Property cCMB_MultiplierDiameterUnits() As AFTComboBox
         Property cLBL_ConnectedPipe_Upstream() As Label
     End Interface
 

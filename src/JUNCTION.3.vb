@@ -71,7 +71,7 @@ Partial Module JUNCTION
 	''' Fills LocalList with the cost summary for one junction, between BindStart and BindEnd. Each
 	''' section starts with a "===" heading, and later sections are preceded by a blank row.
 	''' </summary>
-	Friend Sub FillJctCostInfo(ByRef LocalList As RENVEVIAListBox, ByRef LocalJctObj As CJctCommon)
+	Friend Sub FillJctCostInfo(ByRef LocalList As AFTListBox, ByRef LocalJctObj As CJctCommon)
 		
 		Dim DBIndex As Integer
 		Dim CostUnits As String
@@ -88,10 +88,10 @@ Partial Module JUNCTION
 			
             If ShowFullCostInfo() Then
 				
-				LocalList.RENVEVIAListAdd("=== COST DATABASES USED ===", LIST_NOITEMDATA)
+				LocalList.AFTListAdd("=== COST DATABASES USED ===", LIST_NOITEMDATA)
 				
                 If .IsAllCostDBsSelected Then
-                    LocalList.RENVEVIAListAdd("All connected cost databases", LIST_NOITEMDATA)
+                    LocalList.AFTListAdd("All connected cost databases", LIST_NOITEMDATA)
                 Else
                     For DBIndex0 = 1 To .NumCostDBsUsed
                         DBIndex = GetDBIndex(.CostDBDesc(DBIndex0))
@@ -103,12 +103,12 @@ Partial Module JUNCTION
                             If DatabaseObj(DBIndex).IsDBFieldConnected(DATABASE_FLDCostImport) Then
                                 ' The number shown is the position in the junction's own list
                                 ' (DBIndex0), not the index that GetDBIndex returns.
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(DBIndex0) & " - " & .CostDBDesc(DBIndex0), LIST_NOITEMDATA)
+                                LocalList.AFTListAdd("#" & ToSTR(DBIndex0) & " - " & .CostDBDesc(DBIndex0), LIST_NOITEMDATA)
                             Else
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(DBIndex0) & " - " & .CostDBDesc(DBIndex0) & " (field disconnected)", LIST_NOITEMDATA)
+                                LocalList.AFTListAdd("#" & ToSTR(DBIndex0) & " - " & .CostDBDesc(DBIndex0) & " (field disconnected)", LIST_NOITEMDATA)
                             End If
                         Else
-                            LocalList.RENVEVIAListAdd("#" & ToSTR(DBIndex0) & " - " & .CostDBDesc(DBIndex0) & " (disconnected)", LIST_NOITEMDATA)
+                            LocalList.AFTListAdd("#" & ToSTR(DBIndex0) & " - " & .CostDBDesc(DBIndex0) & " (disconnected)", LIST_NOITEMDATA)
                         End If
                     Next DBIndex0
                 End If
@@ -121,24 +121,24 @@ Partial Module JUNCTION
 				
                 ' The blank separator is needed only when the general sections above were written.
                 If ShowFullCostInfo() Then
-                    LocalList.RENVEVIAListAdd("", LIST_NOITEMDATA)
+                    LocalList.AFTListAdd("", LIST_NOITEMDATA)
                 End If
 				
-                LocalList.RENVEVIAListAdd("=== ENERGY COST DATABASES USED ===", LIST_NOITEMDATA)
+                LocalList.AFTListAdd("=== ENERGY COST DATABASES USED ===", LIST_NOITEMDATA)
 				
                 If .IsAllCostDBsSelected(True) Then
-                    LocalList.RENVEVIAListAdd("All connected energy cost databases", LIST_NOITEMDATA)
+                    LocalList.AFTListAdd("All connected energy cost databases", LIST_NOITEMDATA)
                 Else
                     For DBIndex0 = 1 To .NumEnergyCostDBsUsed
                         DBIndex = GetDBIndex(.EnergyCostDBDesc(DBIndex0))
                         If DBIndex > 0 Then
                             If DatabaseObj(DBIndex).IsDBFieldConnected(DATABASE_FLDEnergyCostImport) Then
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(DBIndex0) & " - " & .EnergyCostDBDesc(DBIndex0), LIST_NOITEMDATA)
+                                LocalList.AFTListAdd("#" & ToSTR(DBIndex0) & " - " & .EnergyCostDBDesc(DBIndex0), LIST_NOITEMDATA)
                             Else
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(DBIndex0) & " - " & .EnergyCostDBDesc(DBIndex0) & " (field disconnected)", LIST_NOITEMDATA)
+                                LocalList.AFTListAdd("#" & ToSTR(DBIndex0) & " - " & .EnergyCostDBDesc(DBIndex0) & " (field disconnected)", LIST_NOITEMDATA)
                             End If
                         Else
-                            LocalList.RENVEVIAListAdd("#" & ToSTR(DBIndex0) & " - " & .EnergyCostDBDesc(DBIndex0) & " (disconnected)", LIST_NOITEMDATA)
+                            LocalList.AFTListAdd("#" & ToSTR(DBIndex0) & " - " & .EnergyCostDBDesc(DBIndex0) & " (disconnected)", LIST_NOITEMDATA)
                         End If
                     Next DBIndex0
                 End If
@@ -156,14 +156,14 @@ Partial Module JUNCTION
                     CostUnits = ""
                 End If
 
-                LocalList.RENVEVIAListAdd("", LIST_NOITEMDATA)
-                LocalList.RENVEVIAListAdd("=== COST MULTIPLIERS APPLIED ===", LIST_NOITEMDATA)
-                LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaterial), CostFmt) & CostUnits, LIST_NOITEMDATA)
-                LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeInstallation), CostFmt) & CostUnits, LIST_NOITEMDATA)
-                LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaintenance), CostFmt) & CostUnits, LIST_NOITEMDATA)
+                LocalList.AFTListAdd("", LIST_NOITEMDATA)
+                LocalList.AFTListAdd("=== COST MULTIPLIERS APPLIED ===", LIST_NOITEMDATA)
+                LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaterial), CostFmt) & CostUnits, LIST_NOITEMDATA)
+                LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeInstallation), CostFmt) & CostUnits, LIST_NOITEMDATA)
+                LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaintenance), CostFmt) & CostUnits, LIST_NOITEMDATA)
                 ' Only energy junctions carry an operation cost multiplier.
                 If .JctType = COMPTYPE_ENERGYJUNCTION Then
-                    LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeOperation), CostFmt) & CostUnits, LIST_NOITEMDATA)
+                    LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation) & vbTab & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeOperation), CostFmt) & CostUnits, LIST_NOITEMDATA)
                 End If
             End If
 			
@@ -171,28 +171,28 @@ Partial Module JUNCTION
 				' Maximum cost groups list material, installation and maintenance only. There is
 				' no operation row, even for energy junctions.
 				If .JctType = COMPTYPE_ENERGYJUNCTION Or .JctType = COMPTYPE_COSTJUNCTION Then
-					LocalList.RENVEVIAListAdd("", LIST_NOITEMDATA)
-					LocalList.RENVEVIAListAdd("=== MAXIMUM COST GROUPS ===", LIST_NOITEMDATA)
-					LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & vbTab & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), LIST_NOITEMDATA)
-					LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & vbTab & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation), LIST_NOITEMDATA)
-					LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & vbTab & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance), LIST_NOITEMDATA)
+					LocalList.AFTListAdd("", LIST_NOITEMDATA)
+					LocalList.AFTListAdd("=== MAXIMUM COST GROUPS ===", LIST_NOITEMDATA)
+					LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & vbTab & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), LIST_NOITEMDATA)
+					LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & vbTab & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation), LIST_NOITEMDATA)
+					LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & vbTab & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance), LIST_NOITEMDATA)
 				End If
 			End If
 			
 			If ShowFullCostInfo() Then
-				LocalList.RENVEVIAListAdd("", LIST_NOITEMDATA)
-				LocalList.RENVEVIAListAdd("=== SERVICE DURATION ===", LIST_NOITEMDATA)
+				LocalList.AFTListAdd("", LIST_NOITEMDATA)
+				LocalList.AFTListAdd("=== SERVICE DURATION ===", LIST_NOITEMDATA)
 				' SERVDUR_UNDEFINEDVALUE marks an unset bound, which is shown as "None". Start and
 				' end are checked separately and share ServiceUnits.
 				If .ServiceStart <> SERVDUR_UNDEFINEDVALUE Then
-					LocalList.RENVEVIAListAdd("Start" & vbTab & ToSTR(.ServiceStart) & " " & .ServiceUnits, LIST_NOITEMDATA)
+					LocalList.AFTListAdd("Start" & vbTab & ToSTR(.ServiceStart) & " " & .ServiceUnits, LIST_NOITEMDATA)
 				Else
-					LocalList.RENVEVIAListAdd("Start" & vbTab & "None", LIST_NOITEMDATA)
+					LocalList.AFTListAdd("Start" & vbTab & "None", LIST_NOITEMDATA)
 				End If
 				If .ServiceEnd <> SERVDUR_UNDEFINEDVALUE Then
-					LocalList.RENVEVIAListAdd("End" & vbTab & ToSTR(.ServiceEnd) & " " & .ServiceUnits, LIST_NOITEMDATA)
+					LocalList.AFTListAdd("End" & vbTab & ToSTR(.ServiceEnd) & " " & .ServiceUnits, LIST_NOITEMDATA)
 				Else
-					LocalList.RENVEVIAListAdd("End" & vbTab & "None", LIST_NOITEMDATA)
+					LocalList.AFTListAdd("End" & vbTab & "None", LIST_NOITEMDATA)
 				End If
 			End If
 		End With
@@ -532,7 +532,7 @@ Partial Module JUNCTION
 
     End Function
 	
-	Friend Sub LoadEventsinCombo(ByRef LocalCombo As RENVEVIAComboBox)
+	Friend Sub LoadEventsinCombo(ByRef LocalCombo As AFTComboBox)
 
         With LocalCombo
             .BindStart()
@@ -548,7 +548,7 @@ Partial Module JUNCTION
                     ' shown.
                     LocalText = GetEventText(LoopEvent, True)
                     If Not String.IsNullOrEmpty(LocalText) Then
-                        .RENVEVIAListAdd(GetEventText(LoopEvent, False), LoopEvent)
+                        .AFTListAdd(GetEventText(LoopEvent, False), LoopEvent)
                     End If
                 End If
             Next
@@ -556,7 +556,7 @@ Partial Module JUNCTION
             .BindEnd()
             ' The item is selected by matching display text, using the qualified text of event
             ' code 1.
-            .RENVEVIAListSetSelectedItem(GetEventText(1, True), True)
+            .AFTListSetSelectedItem(GetEventText(1, True), True)
         End With
 
 	End Sub

@@ -70,17 +70,17 @@ Partial Module JUNCTION
 
             ' The size entries must be added before the stored ImageSize is looked up further
             ' down. 100% is the default choice.
-            Dim JctIconSizeCombo As RENVEVIAComboBox = CurrentForm.cCMB_IconSize
+            Dim JctIconSizeCombo As AFTComboBox = CurrentForm.cCMB_IconSize
             With JctIconSizeCombo
                 .BindStart()
-                .RENVEVIAListAdd("200" & "%", 200)
-                .RENVEVIAListAdd("150" & "%", 150)
-                .RENVEVIAListAdd("100" & "%", 100)
-                .RENVEVIAListAdd("75" & "%", 75)
-                .RENVEVIAListAdd("50" & "%", 50)
-                .RENVEVIAListAdd("25" & "%", 25)
+                .AFTListAdd("200" & "%", 200)
+                .AFTListAdd("150" & "%", 150)
+                .AFTListAdd("100" & "%", 100)
+                .AFTListAdd("75" & "%", 75)
+                .AFTListAdd("50" & "%", 50)
+                .AFTListAdd("25" & "%", 25)
                 .BindEnd()
-                .RENVEVIAListSetSelectedItem("100" & "%", True)
+                .AFTListSetSelectedItem("100" & "%", True)
             End With
             JctIconSizeCombo = Nothing
 
@@ -188,7 +188,7 @@ Partial Module JUNCTION
                     CurrentForm.cCHK_DefaultIconSize.CheckState = System.Windows.Forms.CheckState.Unchecked
                     CurrentForm.cLBL_IconSize.Enabled = True
                     CurrentForm.cCMB_IconSize.Enabled = True
-                    CurrentForm.cCMB_IconSize.SelectedIndex = CurrentForm.cCMB_IconSize.RENVEVIAListGetIndex(CType(.ImageSize, Integer))
+                    CurrentForm.cCMB_IconSize.SelectedIndex = CurrentForm.cCMB_IconSize.AFTListGetIndex(CType(.ImageSize, Integer))
                 End If
                 If JctUsesDesignFactor(CommonJct.JctType) Then
                     CurrentForm.cTXT_DesignFactorJct.Text = ToSTR(.DesignFactor)
@@ -209,7 +209,7 @@ Partial Module JUNCTION
             CodeBase.WriteLog(ex)
         End Try
     End Sub
-    Public Sub LoadCustomData(ByRef Combo As RENVEVIAComboBox, ByVal JctType As Integer)
+    Public Sub LoadCustomData(ByRef Combo As AFTComboBox, ByVal JctType As Integer)
         If EXE_Mode Then
             On Error Resume Next
         End If
@@ -219,15 +219,15 @@ Partial Module JUNCTION
         With Combo
             .BindStart()
             ' "(None)" is always the first entry, with value -1.
-            .RENVEVIAListAdd("(None)", -1)
+            .AFTListAdd("(None)", -1)
             For Index = 1 To COMPDATA.NumCustomJcts
                 If COMPDATA.CustomJctObj(Index).JctType = JctType Then
                     ' Only type 8 stores the CustomJctObj index as the item value. For every other
                     ' type all entries carry -1, so the value does not identify the item.
                     If JctType <> 8 Then
-                        .RENVEVIAListAdd(COMPDATA.CustomJctObj(Index).CustomName, -1)
+                        .AFTListAdd(COMPDATA.CustomJctObj(Index).CustomName, -1)
                     Else 'SHX COMPATIBILITY to check for custom modules
-                        .RENVEVIAListAdd(COMPDATA.CustomJctObj(Index).CustomName, Index)
+                        .AFTListAdd(COMPDATA.CustomJctObj(Index).CustomName, Index)
                     End If
                 End If
             Next Index
@@ -236,7 +236,7 @@ Partial Module JUNCTION
             .SelectedIndex = -1
         End With
     End Sub
-    Public Sub LoadElevationData(ByRef Elev_Text As TextBox, ByRef Elev_Units As RENVEVIAComboBox, ByRef JctElv As Single, ByRef JctElvUnits As String)
+    Public Sub LoadElevationData(ByRef Elev_Text As TextBox, ByRef Elev_Units As AFTComboBox, ByRef JctElv As Single, ByRef JctElvUnits As String)
         'load initial values for elevation and units
         If EXE_Mode Then
             On Error Resume Next
@@ -245,13 +245,13 @@ Partial Module JUNCTION
         ' The text is cleared first, so the elevation appears only when the stored units exist in
         ' the length units list.
         Elev_Text.Text = ""
-        Dim Index As Integer = Elev_Units.RENVEVIAListGetIndex(JctElvUnits)
+        Dim Index As Integer = Elev_Units.AFTListGetIndex(JctElvUnits)
         If Index >= 0 Then
-            Elev_Units.RENVEVIAListSetSelectedItem(JctElvUnits, True)
+            Elev_Units.AFTListSetSelectedItem(JctElvUnits, True)
             Elev_Text.Text = ToSTR(JctElv)
         End If
     End Sub
-    Public Sub LoadFlowRateUnits(ByVal Index As Integer, ByRef CMB_FlowUnits As RENVEVIAComboBox)
+    Public Sub LoadFlowRateUnits(ByVal Index As Integer, ByRef CMB_FlowUnits As AFTComboBox)
         If EXE_Mode Then
             On Error Resume Next
         End If
@@ -266,7 +266,7 @@ Partial Module JUNCTION
             UNITS.Load_MassFlowRate_Units(CMB_FlowUnits)
             UnitsName = COMPDATA.ParameterData.PreferredUnits(5)
         End If
-        UnitsIndex = CMB_FlowUnits.RENVEVIAListGetIndex(UnitsName)
+        UnitsIndex = CMB_FlowUnits.AFTListGetIndex(UnitsName)
         If UnitsIndex >= 0 Then CMB_FlowUnits.SelectedIndex = UnitsIndex
     End Sub
     Public Sub LoadInitialPressureUnits(ByVal Index As Integer, ByRef CMB_InitialPressureUnits As Control, Optional ByRef OnlyAbsolute As Boolean = False)
@@ -290,7 +290,7 @@ Partial Module JUNCTION
         End If
         Change_ComboBox_ListIndex(CMB_InitialPressureUnits, UnitsName, False, False, False)
     End Sub
-    Public Sub LoadJctsIntoCombo(ByRef CMB_Junctions As RENVEVIAComboBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
+    Public Sub LoadJctsIntoCombo(ByRef CMB_Junctions As AFTComboBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
 
         If EXE_Mode Then
             On Error Resume Next
@@ -354,9 +354,9 @@ Partial Module JUNCTION
                         ' ItemDataTag stores the junction number as the item value. Otherwise the
                         ' value is the index into GlobalMod.JctObj.
                         If ItemDataTag Then
-                            .RENVEVIAListAdd(Name, TagArray(i))
+                            .AFTListAdd(Name, TagArray(i))
                         Else
-                            .RENVEVIAListAdd(Name, IT)
+                            .AFTListAdd(Name, IT)
                         End If
                     End If
                 End If
@@ -364,8 +364,8 @@ Partial Module JUNCTION
             .BindEnd()
             ' PreSelect picks the first item. Otherwise nothing is selected.
             If PreSelect Then
-                If .RENVEVIAList.Count > 0 Then
-                    .SelectedItem = .RENVEVIAList.Item(0)
+                If .AFTList.Count > 0 Then
+                    .SelectedItem = .AFTList.Item(0)
                 Else
                     .SelectedIndex = -1
                 End If
@@ -377,7 +377,7 @@ Partial Module JUNCTION
         Stop
         Resume Next
     End Sub
-    Public Sub LoadJctsIntoList(ByRef LST_Junctions As RENVEVIAListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
+    Public Sub LoadJctsIntoList(ByRef LST_Junctions As AFTListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
 
         If EXE_Mode Then
             On Error Resume Next
@@ -429,9 +429,9 @@ Partial Module JUNCTION
                         End If
 
                         If ItemDataTag Then
-                            .RENVEVIAListAdd(str, TagArray(i))
+                            .AFTListAdd(str, TagArray(i))
                         Else
-                            .RENVEVIAListAdd(str, IT)
+                            .AFTListAdd(str, IT)
                         End If
 
                         If NumSelect > 0 And PreSelect Then
@@ -440,7 +440,7 @@ Partial Module JUNCTION
                             ' selected junction.
                             .BindEnd()
                             If JctSelected(IT) = -1 Then
-                                .SelectedItem = .RENVEVIAList.Item(.RENVEVIAList.Count - 1)
+                                .SelectedItem = .AFTList.Item(.AFTList.Count - 1)
                                 NumSelect -= 1
                             End If
                         End If
@@ -449,8 +449,8 @@ Partial Module JUNCTION
             Next i
             .BindEnd()
             If PreSelect Then
-                If .RENVEVIAList.Count > 0 Then
-                    .SelectedItem = .RENVEVIAList.Item(0)
+                If .AFTList.Count > 0 Then
+                    .SelectedItem = .AFTList.Item(0)
                 Else
                     .SelectedIndex = -1
                 End If
@@ -459,7 +459,7 @@ Partial Module JUNCTION
             End If
         End With
     End Sub
-    Public Sub LoadJctsIntoList(ByRef LST_Junctions As RENVEVIACheckedListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
+    Public Sub LoadJctsIntoList(ByRef LST_Junctions As AFTCheckedListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
 
         If EXE_Mode Then
             On Error Resume Next
@@ -512,9 +512,9 @@ Partial Module JUNCTION
                         End If
 
                         If ItemDataTag Then
-                            .RENVEVIAListAdd(str, TagArray(i))
+                            .AFTListAdd(str, TagArray(i))
                         Else
-                            .RENVEVIAListAdd(str, IT)
+                            .AFTListAdd(str, IT)
                         End If
                     End If
                 End If
@@ -523,11 +523,11 @@ Partial Module JUNCTION
             If PreSelect Then
                 ' Items are checked for each selected junction. Checking stops once NumSelect
                 ' selected junctions have been found.
-                For i As Integer = 1 To .RENVEVIAList.Count
+                For i As Integer = 1 To .AFTList.Count
                     If NumSelect > 0 Then
-                        IT = .RENVEVIAList.Item(i - 1).Value
+                        IT = .AFTList.Item(i - 1).Value
                         If JctSelected(IT) = -1 Then
-                            .SetItemChecked(.RENVEVIAListGetIndex(IT), True)
+                            .SetItemChecked(.AFTListGetIndex(IT), True)
                             NumSelect -= 1
                         End If
                     End If
@@ -538,17 +538,17 @@ Partial Module JUNCTION
         ' Nothing is highlighted afterwards. Checked items stay checked.
         LST_Junctions.SelectedIndex = -1
     End Sub
-    Friend Sub LoadJctTypes(ByRef Combo As RENVEVIAComboBox, Optional ByRef AddAll As Boolean = True)
+    Friend Sub LoadJctTypes(ByRef Combo As AFTComboBox, Optional ByRef AddAll As Boolean = True)
         Dim JctTypeIndex As Integer
         With Combo
             .BindStart()
-            If AddAll Then .RENVEVIAListAdd("All Junctions", 0)
+            If AddAll Then .AFTListAdd("All Junctions", 0)
             ' Only types 1 to 29 that are valid for this application and have at least one
             ' junction are listed.
             For JctTypeIndex = 1 To 29
                 If IsJctTypeValidForApp(JctTypeIndex) Then
                     If COMPDATA.NumberOfComponentTypes(JctTypeIndex) > 0 Then
-                        .RENVEVIAListAdd(COMPDATA.JunctionTypeText(JctTypeIndex), JctTypeIndex)
+                        .AFTListAdd(COMPDATA.JunctionTypeText(JctTypeIndex), JctTypeIndex)
                     End If
                 End If
             Next JctTypeIndex
@@ -621,7 +621,7 @@ Partial Module JUNCTION
         End If
         PopupCommonString = JctPopup
     End Function
-    Friend Sub ReloadAllJctIcons(ByVal wrkspace As RENVEVIADiagram)
+    Friend Sub ReloadAllJctIcons(ByVal wrkspace As AFTDiagram)
         'Update the junction icons on the workspace
         If EXE_Mode Then
             On Error Resume Next

@@ -85,7 +85,7 @@ Partial Friend Class ElbowForm
         Dim PipeIndex As Integer
         Dim lElbowEquivLCSelection As equivLengthLossTypeElbowEnum
 
-        LossSelection = CMB_AltLossSelections.RENVEVIAListSelectedValue
+        LossSelection = CMB_AltLossSelections.AFTListSelectedValue
 
         Select Case SystemData.AltLossFactorMethod
 
@@ -195,7 +195,7 @@ Partial Friend Class ElbowForm
 
         If e.Index < 0 Then Exit Sub
 
-        DesignAlertID = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        DesignAlertID = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
 
         ' ItemCheck fires before the check state changes, so the new state must come from
         ' e.NewValue rather than from the list itself.

@@ -10,7 +10,7 @@ Imports DevExpress.XtraBars.Docking2010.Customization
 Imports DevExpress.XtraBars.Customization
 Imports DevExpress.XtraBars.Customization.UserInterfaces
 
-Friend Class MDIFormDockLayer
+Partial Friend Class MDIFormDockLayer
     Private _ActiveMDIChild As System.Windows.Forms.Form
     ''' <summary>
     ''' Primary window that was active when the scenario panel was last pressed or dragged.
@@ -228,7 +228,7 @@ Friend Class MDIFormDockLayer
     End Sub
     Private Sub TabbedView1_BeginFloating(ByVal sender As Object, ByVal e As DevExpress.XtraBars.Docking2010.Views.DocumentCancelEventArgs) Handles TabbedView1.BeginFloating
         ' Floating is refused while the main toolbar is disabled.
-        If AFTBarEnabled(FORMMDI.ts_Main) = False Then
+        If RENVEVIABarEnabled(FORMMDI.ts_Main) = False Then
             e.Cancel = True
             Exit Sub
         End If
@@ -286,7 +286,7 @@ Friend Class MDIFormDockLayer
 
             ' Undoes the activation lock set in DockManager1_StartDocking, but only while the
             ' workspace toolbar button is enabled.
-            If AFTBarEnabled(FORMMDI.tsb_Workspace) = True Then
+            If RENVEVIABarEnabled(FORMMDI.tsb_Workspace) = True Then
 
                 FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
                 FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
@@ -401,7 +401,7 @@ Friend Class MDIFormDockLayer
 
         ' Lifts the drag-time activation lock once docking ends, under the same toolbar condition
         ' as SetTabStyles.
-        If AFTBarEnabled(FORMMDI.tsb_Workspace) = True Then
+        If RENVEVIABarEnabled(FORMMDI.tsb_Workspace) = True Then
 
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True

@@ -450,7 +450,7 @@ Exit_OnlyObjectsIncomplete:
                 jctsSelected += 1
             ElseIf TypeOf oEnumerator.Current Is AFTDiagramImage Then
                 jctsSelected += 1
-            ElseIf TypeOf oEnumerator.Current Is AFTDiagramAnnotation Then
+            ElseIf TypeOf oEnumerator.Current Is RENVEVIADiagramAnnotation Then
                 objectsSelected += 1
             End If
             Go = oEnumerator.Current

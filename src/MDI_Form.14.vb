@@ -80,7 +80,7 @@ Partial Friend Class MDI_Form
 
         End If
 
-        Using g As Object = Graphics.FromImage(bm)
+        Using g As Object = System.Drawing.Graphics.FromImage(bm)
 
             With g
 
@@ -607,6 +607,9 @@ CleanUp:
     End Sub
 
 
+    ''' <summary>
+    ''' Used to look up each primary document by PrimaryWindowEnum when setting AllowActivate.
+    ''' </summary>
     Friend Property DockLayer As MDIFormDockLayer
         Get
             DockLayer = _DockLayer

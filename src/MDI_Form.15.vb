@@ -18,7 +18,6 @@ Imports DevExpress.Utils.Win 'this is for borderstyle
 Partial Friend Class MDI_Form
     Inherits Form
 
-    Friend Property DockLayer As MDIFormDockLayer
 
 
     Friend Sub DisplayAlerts()

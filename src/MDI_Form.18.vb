@@ -80,7 +80,7 @@ Partial Class MDI_Form
     End Function
 
 
-    Friend Sub DoZoom(ByVal Zoom As String, ByVal vw As RENVEVIADiagram)
+    Friend Sub DoZoom(ByVal Zoom As String, ByVal vw As AFTDiagram)
         Try
 
             ' Option Compare Text makes these string cases case-insensitive, so "fit" or "normal
@@ -138,7 +138,7 @@ Partial Class MDI_Form
                 ' Recentres on the selection after every zoom except Fit, which has already placed
                 ' the content.
                 If vw.Selection.Count > 0 And Zoom <> "Fit" Then
-                    vw.RENVEVIASetCenter(RENVEVIADiagram.RENVEVIASetCenterEnum.oncenter, New Point(0, 0))
+                    vw.AFTSetCenter(AFTDiagram.AFTSetCenterEnum.oncenter, New Point(0, 0))
                 End If
             Catch ex As System.Exception
 
@@ -151,7 +151,7 @@ Partial Class MDI_Form
 
     End Sub
 
-    Friend Sub DoZoom(ByVal direction As Integer, ByVal vw As RENVEVIADiagram)
+    Friend Sub DoZoom(ByVal direction As Integer, ByVal vw As AFTDiagram)
 
         If Zoomvalues.Count = 0 Then
             Zoomvalues.Add(-26, 1)
@@ -262,7 +262,7 @@ Partial Class MDI_Form
         Try
             If vw.Selection.Count > 0 Then
 
-                vw.RENVEVIASetCenter(RENVEVIADiagram.RENVEVIASetCenterEnum.oncenter, New Point(0, 0))
+                vw.AFTSetCenter(AFTDiagram.AFTSetCenterEnum.oncenter, New Point(0, 0))
             End If
         Catch ex As System.Exception
 

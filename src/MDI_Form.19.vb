@@ -585,7 +585,7 @@ Partial Class MDI_Form
         ' is told why and the type stays steady (index 1). Index 2 is transient.
         If IsAutomatedSizingUsedAny() Then
           MsgBox("Set 'Automated Sizing' to 'Not Used' to enable " & _
-              "Transient Analysis.", MsgBoxStyle.OkOnly, RENVEVIAAppName)
+              "Transient Analysis.", MsgBoxStyle.OkOnly, AFTAppName)
           FORMMDI.MNU_AnalysisTypeIndex(1)
         Else
           FORMMDI.MNU_AnalysisTypeIndex(2)
@@ -1388,10 +1388,10 @@ Partial Class MDI_Form
         FORMWorkspace.mnu_AlternateIconsToolStripMenuItem()
 
       Case c Is tb_ExpandAllInput
-        RENVEVIAPanelXpand.ExpandOrCollpase(FORMInput.pnlTabs)
+        AFTPanelXpand.ExpandOrCollpase(FORMInput.pnlTabs)
 
       Case c Is tb_ExpandAllOutput
-        RENVEVIAPanelXpand.ExpandOrCollpase(FORMOutput.pnlTabs)
+        AFTPanelXpand.ExpandOrCollpase(FORMOutput.pnlTabs)
 
 
       Case c Is tb_tabH
@@ -1422,7 +1422,7 @@ Partial Class MDI_Form
         ' magnifier.
         FormMagnifier.MagnifierVisible = False
         FormMagnifier.Hide()
-        FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.RENVEVIA16_Fisheye
+        FORMMDI.tb_Workspace_Magnifier.ImageOptions.Image = My.Resources.AFT16_Fisheye
 
         FORMWorkspace.setWorkspaceMode(workspaceModeEnum.workspaceModePan)
 
@@ -1432,7 +1432,7 @@ Partial Class MDI_Form
       Case c Is tsbPanVR
         FormMagnifierVR.MagnifierVisible = False
         FormMagnifierVR.Hide()
-        FORMMDI.tsbMagnifierVR.ImageOptions.Image = My.Resources.RENVEVIA16_Fisheye
+        FORMMDI.tsbMagnifierVR.ImageOptions.Image = My.Resources.AFT16_Fisheye
 
         FORMVisual.VisualReportMode = visualReportModeEnum.visualreportModePan
 

@@ -1,47 +1,47 @@
 Partial Class MDI_Form
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents tb_Developer As AFTBarSubItem
-    Friend WithEvents tb_Optimization As AFTBarSubItem
-    Friend WithEvents tb_File As AFTBarSubItem
-    Friend WithEvents tb_Analysis As AFTBarSubItem
-    Friend WithEvents tb_Edit As AFTBarSubItem
-    Friend WithEvents tb_View As AFTBarSubItem
-    Friend WithEvents tb_gr_MovetoGroup As AFTBarSubItem
+    Friend WithEvents tb_Developer As RENVEVIABarSubItem
+    Friend WithEvents tb_Optimization As RENVEVIABarSubItem
+    Friend WithEvents tb_File As RENVEVIABarSubItem
+    Friend WithEvents tb_Analysis As RENVEVIABarSubItem
+    Friend WithEvents tb_Edit As RENVEVIABarSubItem
+    Friend WithEvents tb_View As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_MovetoGroup As RENVEVIABarSubItem
     Friend WithEvents ts_GraphListsi As DevExpress.XtraBars.PopupMenu
-    Friend WithEvents ts_GraphList As AFTBarSubItem
-    Friend WithEvents mnuCustomizeLink As AFTBarSubItem
-    Friend WithEvents tb_ As AFTBarSubItem
-    Friend WithEvents cmIcon As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Analysis_AnalysisType As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Analysis_GoalSeekControl As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Analysis_Slurry As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_GE_GlobalJunctionEditGEM As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Arrange_PrimaryWindows As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Arrange_Align As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Arrange_Nudge As CodeBase.AFTBarSubItem
-    Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADDREMOVE As CodeBase.AFTBarSubItem
-    Friend WithEvents TB_ARRANGE_ALIGN_BOTH As CodeBase.AFTBarSubItem
-    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS As CodeBase.AFTBarSubItem
-    Friend WithEvents TB_ARRANGE_ALIGN_PIPES As CodeBase.AFTBarSubItem
-    Friend WithEvents ts_sm_User_Guides As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Help_UserGuides_Standard As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Help_UserGuides_Modules As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Help_UserGuides_SlurryModules As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_Database_KBase As CodeBase.AFTBarSubItem
-    Friend WithEvents ts_sm_View_Show As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_View_Zoom As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_View_ShowData As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_View_Bookmark As CodeBase.AFTBarSubItem
-    Friend WithEvents ts_sm_Analysis_AutoSize As CodeBase.AFTBarSubItem
-    Friend WithEvents ts_sm_Analysis_NFPAConfig As CodeBase.AFTBarSubItem
-    Friend WithEvents ts_sm_Analysis_PFA As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_File_ExportToExcel As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_P_Sizing_AddPipesToCSG As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_P_Sizing_AddDesignReqToPipes As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_P_SetSizingLevelOnPipes As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_sm_OptionsSizing As CodeBase.AFTBarSubItem
-    Friend WithEvents tb_UserGuides_ANSQuickStart_Menu As CodeBase.AFTBarSubItem
+    Friend WithEvents ts_GraphList As RENVEVIABarSubItem
+    Friend WithEvents mnuCustomizeLink As RENVEVIABarSubItem
+    Friend WithEvents tb_ As RENVEVIABarSubItem
+    Friend WithEvents cmIcon As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Analysis_AnalysisType As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Analysis_GoalSeekControl As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Analysis_Slurry As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_GE_GlobalJunctionEditGEM As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Arrange_PrimaryWindows As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Arrange_Align As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Arrange_Nudge As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADDREMOVE As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents TB_ARRANGE_ALIGN_PIPES As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents ts_sm_User_Guides As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Help_UserGuides_Standard As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Help_UserGuides_Modules As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Help_UserGuides_SlurryModules As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_Database_KBase As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents ts_sm_View_Show As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_View_Zoom As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_View_ShowData As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_View_Bookmark As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents ts_sm_Analysis_AutoSize As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents ts_sm_Analysis_NFPAConfig As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents ts_sm_Analysis_PFA As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_File_ExportToExcel As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_P_Sizing_AddPipesToCSG As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_P_Sizing_AddDesignReqToPipes As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_P_SetSizingLevelOnPipes As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_sm_OptionsSizing As CodeBase.RENVEVIABarSubItem
+    Friend WithEvents tb_UserGuides_ANSQuickStart_Menu As CodeBase.RENVEVIABarSubItem
     Friend WithEvents tb_GE_GlobalPipeEdit As CodeBase.SolvaDex
     Friend WithEvents TB_EDIT_GLOBALJUNCTIONEDIT_CURRENT As CodeBase.SolvaDex
     Friend WithEvents TB_EDIT_GLOBALJCTAREA_CHANGE As CodeBase.SolvaDex
@@ -77,6 +77,6 @@ Partial Class MDI_Form
     Friend WithEvents tb_Edit_SFP_JunctionsOnly As SolvaDex
     Friend WithEvents tb_Edit_SFP_AllObjectsExcluding As SolvaDex
     Friend WithEvents tb_Edit_SFP_AllObjectsIncluding As SolvaDex
-    Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADD_MULTI As CodeBase.AFTBarSubItem
+    Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADD_MULTI As CodeBase.RENVEVIABarSubItem
     Friend WithEvents TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL As CodeBase.SolvaDex
 End Class

@@ -66,7 +66,6 @@ Partial Friend Class MDI_Form
 
     End Sub
 
-    Friend Property Loaded As Boolean
     Private Sub MDI_Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Loaded = True
 

@@ -2,18 +2,18 @@ Partial Class MDI_Form
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents tb_gr_GraphFromWorkspace As SolvaDex
-    Friend WithEvents tb_gr_GFWProfile As AFTBarSubItem
+    Friend WithEvents tb_gr_GFWProfile As RENVEVIABarSubItem
     Friend WithEvents tb_gr_GFWXTS As SolvaDex
-    Friend WithEvents tb_gr_GFWTransientPipe As AFTBarSubItem
-    Friend WithEvents tb_gr_GFWTransientJunction As AFTBarSubItem
-    Friend WithEvents tb_gr_FolderLoad As AFTBarSubItem
-    Friend WithEvents tb_gr_FolderLoadMenu As AFTBarSubItem
-    Friend WithEvents tb_File_ImportModel As AFTBarSubItem
-    Friend WithEvents tb_File_ExportModel As AFTBarSubItem
-    Friend WithEvents tb_Arrange_WorkspaceDrawMode As AFTBarSubItem
+    Friend WithEvents tb_gr_GFWTransientPipe As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_GFWTransientJunction As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_FolderLoad As RENVEVIABarSubItem
+    Friend WithEvents tb_gr_FolderLoadMenu As RENVEVIABarSubItem
+    Friend WithEvents tb_File_ImportModel As RENVEVIABarSubItem
+    Friend WithEvents tb_File_ExportModel As RENVEVIABarSubItem
+    Friend WithEvents tb_Arrange_WorkspaceDrawMode As RENVEVIABarSubItem
     Friend WithEvents tb_Arrange_2DOrOrtho As SolvaDex
-    Friend WithEvents tb_View_ColorDRs As AFTBarSubItem
-    Friend WithEvents tb_P_Sizing_SelectCSG As AFTBarSubItem
+    Friend WithEvents tb_View_ColorDRs As RENVEVIABarSubItem
+    Friend WithEvents tb_P_Sizing_SelectCSG As RENVEVIABarSubItem
     Friend WithEvents tb_Workspace_Paste As SolvaDex
     Friend WithEvents tb_GR_SelectGraphData As SolvaDex
     Friend WithEvents tb_gr_FormatQuick As SolvaDex

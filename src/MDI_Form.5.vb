@@ -380,7 +380,7 @@ Partial Friend Class MDI_Form
             mvarModelReady = Value
 
             If Value = True Then
-                FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.aft16_Button_Green_Circular
+                FORMMDIControls.rbCheckList.ImageOptions.Image = My.Resources.renvevia16_Button_Green_Circular
                 FORMMenus.tb_Common_Run.Image = My.Resources.aft16_mm_Play_Green
 
             Else

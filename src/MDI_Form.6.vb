@@ -345,8 +345,8 @@ Partial Friend Class MDI_Form
     ''' </summary>
     Public Sub SetAppEnabled(ByVal allow As Boolean)
 
-        AFTBarModule.AFTBarEnable(FORMMDI.ts_Main, allow)
-        AFTBarModule.AFTBarEnable(FORMMDI.tsb_Common, allow)
+        RENVEVIABarModule.RENVEVIABarEnable(FORMMDI.ts_Main, allow)
+        RENVEVIABarModule.RENVEVIABarEnable(FORMMDI.tsb_Common, allow)
 
         If allow Then
             FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.True
@@ -366,9 +366,5 @@ Partial Friend Class MDI_Form
     End Sub
 #End Region
 
-    ''' <summary>
-    ''' Used to look up each primary document by PrimaryWindowEnum when setting AllowActivate.
-    ''' </summary>
-    Friend Property DockLayer As MDIFormDockLayer
 
 End Class

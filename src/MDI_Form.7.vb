@@ -158,7 +158,7 @@ Partial Friend Class MDI_Form
                 ' The check is made against the diagram's actual style, not the menu state. If the
                 ' style already matches, only the menu check is set, with no warning and no other
                 ' checks cleared.
-                If (FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Orthogonal) Then
+                If (FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Orthogonal) Then
                     FORMMenus.tb_Arrange_Orthogonal.Checked = True
                 Else
                     If PipeDrawModeWarning() Then
@@ -178,7 +178,7 @@ Partial Friend Class MDI_Form
                     End If
                 End If
             Case PipeDrawModeEnum.Isometric
-                If (FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric) Then
+                If (FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric) Then
 
                     FORMMenus.tb_Arrange_Isometric.Checked = True
                 Else
@@ -194,7 +194,7 @@ Partial Friend Class MDI_Form
                     End If
                 End If
             Case PipeDrawModeEnum.Line
-                If (FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line) Then
+                If (FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line) Then
 
                     FORMMenus.tb_Arrange_2D.Checked = True
                 Else
@@ -472,12 +472,12 @@ Partial Friend Class MDI_Form
         Dim rec As Rectangle
         Dim ret As DialogResult
         Dim options As GeneralOptionsForm
-        Dim g As Graphics
+        Dim g As System.Drawing.Graphics
         Dim pf As PointF
         Dim bmpMulti As Bitmap
         Dim bmpMulti2 As Bitmap
         Dim p As Point
-        Dim labls As List(Of RENVEVIADiagramLabel)
+        Dim labls As List(Of AFTDiagramLabel)
         Dim boundsRV As RENVEVIABounds
         Dim boundsGO As RectangleF
 
@@ -487,45 +487,45 @@ Partial Friend Class MDI_Form
 
             Case PrimaryWindowEnum.WORKSPACE_WINDOW
 
-                FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(True)
-                boundsRV = FORMWorkspace.DiagramWS.RENVEVIABoundsSelectedAll
+                FORMWorkspace.DiagramWS.AFTBoundsCompute(True)
+                boundsRV = FORMWorkspace.DiagramWS.AFTBoundsSelectedAll
                 boundsGO = New RectangleF(boundsRV.Left, boundsRV.Top, boundsRV.Right - boundsRV.Left, boundsRV.bottom - boundsRV.Top)
 
-                FORMWorkspace.DiagramWS.RENVEVIASaveSelection()
+                FORMWorkspace.DiagramWS.AFTSaveSelection()
                 FORMWorkspace.DiagramWS.Selection.Clear()
-                labls = New List(Of RENVEVIADiagramLabel)()
+                labls = New List(Of AFTDiagramLabel)()
 
                 ' Labels are gathered into a separate list and added after the loop, because the
                 ' collection being enumerated is the one they are added to. The cast assumes every
                 ' RENVEVIADiagramImage has an RENVEVIADiagramJunction as its ParentNode.
-                For Each obj As Northwoods.Go.GoObject In FORMWorkspace.DiagramWS.RENVEVIALastSelection
-                    If TypeOf obj Is RENVEVIADiagramImage Then
-                        labls.Add(CType(CType(obj, RENVEVIADiagramImage).ParentNode, RENVEVIADiagramJunction).RENVEVIALabel)
+                For Each obj As Northwoods.Go.GoObject In FORMWorkspace.DiagramWS.AFTLastSelection
+                    If TypeOf obj Is AFTDiagramImage Then
+                        labls.Add(CType(CType(obj, AFTDiagramImage).ParentNode, AFTDiagramJunction).AFTLabel)
                     End If
 
                 Next
 
-                For Each lab As RENVEVIADiagramLabel In labls
+                For Each lab As AFTDiagramLabel In labls
 
-                    FORMWorkspace.DiagramWS.RENVEVIALastSelection.Add(lab)
+                    FORMWorkspace.DiagramWS.AFTLastSelection.Add(lab)
 
                 Next
                 ' The bitmap holds the saved selection plus the labels of its junctions. The live
                 ' selection stays empty while the bitmap is built.
-                My.Computer.Clipboard.SetImage(FORMWorkspace.DiagramWS.GetBitmapFromCollection(FORMWorkspace.DiagramWS.RENVEVIALastSelection))
+                My.Computer.Clipboard.SetImage(FORMWorkspace.DiagramWS.GetBitmapFromCollection(FORMWorkspace.DiagramWS.AFTLastSelection))
 
                 ' The labels were added to the saved collection, so they are selected too when the
                 ' selection is restored.
-                FORMWorkspace.DiagramWS.Selection.AddRange(FORMWorkspace.DiagramWS.RENVEVIALastSelection)
-                FORMWorkspace.DiagramWS.RENVEVIARemoveSelectionHandles()
+                FORMWorkspace.DiagramWS.Selection.AddRange(FORMWorkspace.DiagramWS.AFTLastSelection)
+                FORMWorkspace.DiagramWS.AFTRemoveSelectionHandles()
 
             Case PrimaryWindowEnum.VISUAL_REPORT_WINDOW
 
-                FORMVisual.DiagramVR.RENVEVIABoundsCompute(True)
+                FORMVisual.DiagramVR.AFTBoundsCompute(True)
 
                 ' The visual report copies the whole document using RENVEVIABoundsAll, not just the
                 ' selection.
-                My.Computer.Clipboard.SetImage(FORMVisual.DiagramVR.GetBitmapFromCollection(FORMVisual.DiagramVR.Document, FORMVisual.DiagramVR.RENVEVIABoundsAll, 1, True))
+                My.Computer.Clipboard.SetImage(FORMVisual.DiagramVR.GetBitmapFromCollection(FORMVisual.DiagramVR.Document, FORMVisual.DiagramVR.AFTBoundsAll, 1, True))
 
 
             Case PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
@@ -563,7 +563,7 @@ Partial Friend Class MDI_Form
 
                     System.Windows.Forms.Application.DoEvents()
                     bmpMulti = New Bitmap(rec.Width, rec.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
-                    g = Graphics.FromImage(bmpMulti)
+                    g = System.Drawing.Graphics.FromImage(bmpMulti)
                     g.CopyFromScreen(CInt(pf.X), CInt(pf.Y), 0, 0, rec.Size, CopyPixelOperation.SourceCopy)
 
                     System.Windows.Forms.Application.DoEvents()

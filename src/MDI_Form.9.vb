@@ -31,7 +31,7 @@ Partial Friend Class MDI_Form
             DockLayer.GetDocument(PrimaryWindowEnum.WORKSPACE_WINDOW).Image = My.Resources.aft16_hammer
             DockLayer.GetDocument(PrimaryWindowEnum.MODEL_DATA_WINDOW).Image = My.Resources.aft16_Notebook_Blue_Details
             DockLayer.GetDocument(PrimaryWindowEnum.OUTPUT_WINDOW).Image = My.Resources.aft16_Datasheet_View
-            DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Image = My.Resources.aft16_chart_curve
+            DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Image = My.Resources.renvevia16_chart_curve
             DockLayer.GetDocument(PrimaryWindowEnum.VISUAL_REPORT_WINDOW).Image = My.Resources.aft16_eye
             DockLayer.GetDocument(PrimaryWindowEnum.SIZING_WINDOW).Image = My.Resources.aft16_Ruler
 

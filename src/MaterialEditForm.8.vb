@@ -92,41 +92,41 @@ Partial Friend Class MaterialEditForm
 
                 'Add Diameter, Geometry and Wall Thickness to the list box
                 'Diameter
-                .RENVEVIAListAdd("Diameter= " & ToSTR(MatObject.ID) & " " & MatObject.IDUnits, -1)
+                .AFTListAdd("Diameter= " & ToSTR(MatObject.ID) & " " & MatObject.IDUnits, -1)
 
                 'Geometry is only shown for other than Default cylinder
                 If (MatObject.MaterialGeometry > PipeGeomEnum.pipeGeomCylindrical) Then
-                    .RENVEVIAListAdd("Geometry= " + PIPEMod.GeometryText(MatObject.MaterialGeometry), -1)
+                    .AFTListAdd("Geometry= " + PIPEMod.GeometryText(MatObject.MaterialGeometry), -1)
 
                     Select Case MatObject.MaterialGeometry
                         Case PipeGeomEnum.pipeGeomAnnulus
-                            .RENVEVIAListAdd("Outer ID= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
-                            .RENVEVIAListAdd("Inner ID= " & ToSTR(MatObject.NonCylinder2) & " " & MatObject.NonCylinder2Units, -1)
+                            .AFTListAdd("Outer ID= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
+                            .AFTListAdd("Inner ID= " & ToSTR(MatObject.NonCylinder2) & " " & MatObject.NonCylinder2Units, -1)
 
                         Case PipeGeomEnum.pipeGeomRectangular
-                            .RENVEVIAListAdd("Duct Width= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
-                            .RENVEVIAListAdd("Duct Height= " & ToSTR(MatObject.NonCylinder2) & " " & MatObject.NonCylinder2Units, -1)
+                            .AFTListAdd("Duct Width= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
+                            .AFTListAdd("Duct Height= " & ToSTR(MatObject.NonCylinder2) & " " & MatObject.NonCylinder2Units, -1)
 
                         Case PipeGeomEnum.pipeGeomNonCylinder
-                            .RENVEVIAListAdd("Flow Area= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
-                            .RENVEVIAListAdd("Wetter Perimeter= " & ToSTR(MatObject.NonCylinder2) & " " & MatObject.NonCylinder2Units, -1)
+                            .AFTListAdd("Flow Area= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
+                            .AFTListAdd("Wetter Perimeter= " & ToSTR(MatObject.NonCylinder2) & " " & MatObject.NonCylinder2Units, -1)
 
                         Case PipeGeomEnum.pipeGeomHelical
-                            .RENVEVIAListAdd("Coil Diameter= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
+                            .AFTListAdd("Coil Diameter= " & ToSTR(MatObject.NonCylinder1) & " " & MatObject.NonCylinder1Units, -1)
                     End Select
 
                 End If
 
                 'Wall Thickness
                 If UnitsExist(MatObject.WallThicknessUnits) Then
-                    .RENVEVIAListAdd("Wall Thickness= " & ToSTR(MatObject.WallThickness) & " " & MatObject.WallThicknessUnits, -1)
+                    .AFTListAdd("Wall Thickness= " & ToSTR(MatObject.WallThickness) & " " & MatObject.WallThicknessUnits, -1)
                 End If
 
                 'Material Database and Name
-                .RENVEVIAListAdd("Material= " & MatObject.MaterialName, -1)
+                .AFTListAdd("Material= " & MatObject.MaterialName, -1)
                 ' The padding lines up the values with the "Material=" line.
-                .RENVEVIAListAdd("Size=     " & MatObject.SizeName, -1)
-                .RENVEVIAListAdd("Type=     " & MatObject.Name, -1)
+                .AFTListAdd("Size=     " & MatObject.SizeName, -1)
+                .AFTListAdd("Type=     " & MatObject.Name, -1)
 
                 'Check if Database is Writeable
                 BTN_New.Enabled = False
@@ -163,8 +163,8 @@ Partial Friend Class MaterialEditForm
 
                 'Material Database and Name
                 TempStr = "Material= " & MatObject.MaterialName
-                .RENVEVIAListAdd("Size=     " & MatObject.Name, -1)
-                .RENVEVIAListAdd("All Types", -1)
+                .AFTListAdd("Size=     " & MatObject.Name, -1)
+                .AFTListAdd("All Types", -1)
 
                 'Check if Database is Writeable
                 BTN_New.Enabled = True
@@ -200,8 +200,8 @@ Partial Friend Class MaterialEditForm
                 ' these two extra are here to provide a 3-item listbox to the user so that the
                 ' listbox resizes the same, which prevents the listbox from flashing. This is because
                 ' of the page scroll bar actions without this resizing.
-                .RENVEVIAListAdd("All Sizes", -1)
-                .RENVEVIAListAdd("All Types", -1)
+                .AFTListAdd("All Sizes", -1)
+                .AFTListAdd("All Types", -1)
 
                 'Check if Database is Writeable
                 BTN_New.Enabled = True
@@ -231,8 +231,8 @@ Partial Friend Class MaterialEditForm
                 ' The root "All Materials" node returns here. The data set lists stay empty,
                 ' and the Graph, grid and data set buttons keep the disabled state set above.
                 TempStr = "All Materials"
-                .RENVEVIAListAdd("All Sizes", -1)
-                .RENVEVIAListAdd("All Types", -1)
+                .AFTListAdd("All Sizes", -1)
+                .AFTListAdd("All Types", -1)
 
                 BTN_New.Enabled = True
                 BTN_Edit.Enabled = False
@@ -255,7 +255,7 @@ Partial Friend Class MaterialEditForm
             End If
 
             ' This summary line is added after BindEnd, so it follows the bound block.
-            .RENVEVIAListAdd("Number of Friction Data Sets= " & CommonStrings.ToSTR(MatObject.NumFrictionDataSets), -1)
+            .AFTListAdd("Number of Friction Data Sets= " & CommonStrings.ToSTR(MatObject.NumFrictionDataSets), -1)
 
             With MatObject
                 ' Data set arrays are 1-based. A count of zero adds no rows.
@@ -287,7 +287,7 @@ Partial Friend Class MaterialEditForm
                     RC = 3 * .FrictionDataStructureOrigin(i)
 
                     Select Case COMPDATA.GetMatDBSourceType(.FrictionSourceDBIndex(i))
-                        Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, CDatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                        Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, CDatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                             ImageIndex = RC + 1
 
                         Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
@@ -306,7 +306,7 @@ Partial Friend Class MaterialEditForm
 
             LVW_FrictionDataSets.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
 
-            .RENVEVIAListAdd("Number of Insulation Data Sets= " & CommonStrings.ToSTR(MatObject.NumInsulationDataSets), -1)
+            .AFTListAdd("Number of Insulation Data Sets= " & CommonStrings.ToSTR(MatObject.NumInsulationDataSets), -1)
 
             With MatObject
                 For i = 1 To .NumInsulationDataSets
@@ -332,7 +332,7 @@ Partial Friend Class MaterialEditForm
                     RC = 3 * .InsulationDataStructureOrigin(i)
 
                     Select Case COMPDATA.GetMatDBSourceType(.InsulationSourceDBIndex(i))
-                        Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, CDatabaseObject.dbsourcetypeEnum.dbsourcetypeRENVEVIAPipeMat
+                        Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, CDatabaseObject.dbsourcetypeEnum.dbsourcetypeAFTPipeMat
                             ImageIndex = RC + 1
 
                         Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser

@@ -13,7 +13,7 @@ Imports VB = Microsoft.VisualBasic
 ''' This dialog is shown either at startup or from the menu. FormUsageType decides whether Cancel
 ''' quits the program or restores the module globals, and whether OK updates the main window.
 ''' </summary>
-Friend Class ModuleSelectForm
+Partial Friend Class ModuleSelectForm
 
 	Inherits System.Windows.Forms.Form
 	
@@ -175,12 +175,12 @@ Friend Class ModuleSelectForm
                         ' token or network-key mode. Other protection modes show nothing.
                         If (ProtectionMode = protectmodeEnum.protectmodeToken) Then
                             InactiveModsText.Clear()
-                            InactiveModsText.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module tokens cannot be released until you exit")).Append(" ").Append(RENVEVIAAppName).Append(".")
+                            InactiveModsText.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module tokens cannot be released until you exit")).Append(" ").Append(AFTAppName).Append(".")
                             Call ShowMessage(InactiveModsText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 
                         ElseIf (ProtectionMode = protectmodeEnum.protectmodeNetworkKey) Then
                             InactiveModsText.Clear()
-                            InactiveModsText.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module licenses cannot be released until you exit")).Append(" ").Append(RENVEVIAAppName).Append(".")
+                            InactiveModsText.Append(LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module licenses cannot be released until you exit")).Append(" ").Append(AFTAppName).Append(".")
                             Call ShowMessage(InactiveModsText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                         End If
 
@@ -501,7 +501,7 @@ Exit_and_Cleanup:
         LoadFlag = True
 
         'CAPTION
-        FRM_Modules.Text = RENVEVIAAppName + " Modules"
+        FRM_Modules.Text = AFTAppName + " Modules"
 
         'LABELS
         LBL_GSC.Visible = FALSE
@@ -575,7 +575,7 @@ Exit_and_Cleanup:
         FormUsageType = formusageEnum.formusageShowFromStart
 
         'SET CAPTION
-        Me.Text = Me.Text + " - " + RENVEVIAAppName
+        Me.Text = Me.Text + " - " + AFTAppName
         Call LoadModuleStartData()
         ' The original is taken after the box is loaded, so OK writes the INI only when the user
         ' changes it.

@@ -1,4 +1,4 @@
-Friend Class NameForm
+Partial Friend Class NameForm
 
     Friend CharsNotAllowed As String = ""
     Friend DontAllowOnlyNumericNames As Boolean = False

@@ -21,7 +21,7 @@ Partial Module OUTPUT
 
     End Function
 
-    Public Sub LoadPipeTransientOutputComboBox(ByRef Combo As RENVEVIAComboBox, ByVal Index As Integer, ByVal Units As String)
+    Public Sub LoadPipeTransientOutputComboBox(ByRef Combo As AFTComboBox, ByVal Index As Integer, ByVal Units As String)
 
         'DESC: Load combo box with pipe transient unit options
 
@@ -44,7 +44,7 @@ Partial Module OUTPUT
 
     End Sub
 
-    Public Sub LoadJctComboBox(ByRef Combo As RENVEVIAComboBox, ByVal Index As Integer, ByVal Units As String)
+    Public Sub LoadJctComboBox(ByRef Combo As AFTComboBox, ByVal Index As Integer, ByVal Units As String)
 
         'DESC: Load combo box with junction unit options
 

@@ -183,7 +183,7 @@ Partial Module OUTPUT
     ''' Fills a list box with the output parameters that can be picked for an object type. The combo
     ''' box overload below applies the same filters and must be kept in step with this one.
     ''' </summary>
-    Friend Sub LoadOutputParametersIntoList(ByRef List1 As RENVEVIAListBox, ByRef ObjType As objtypesEnum,
+    Friend Sub LoadOutputParametersIntoList(ByRef List1 As AFTListBox, ByRef ObjType As objtypesEnum,
                                             Optional ByRef AllParameters As Boolean = False,
                                             Optional ByRef ShowTextParameters As Boolean = False)
         ' In EXE mode, run-time errors in this routine are passed over and the next statement
@@ -300,7 +300,7 @@ Partial Module OUTPUT
                             If ShowTextParameters Or NewOutputCtrl.TextOnlyOutput = False Then
                                 ' The parameter index is stored with each item, so a selection
                                 ' maps back to its parameter ID even when filtering leaves gaps.
-                                .RENVEVIAListAdd(NewOutputCtrl.OutputCtrlName, ParamIndex)
+                                .AFTListAdd(NewOutputCtrl.OutputCtrlName, ParamIndex)
                             End If
                         End If
                     End If
@@ -317,7 +317,7 @@ Partial Module OUTPUT
     ''' <summary>
     ''' Same filters and type selection as the list box overload above.
     ''' </summary>
-    Friend Sub LoadOutputParametersIntoList(ByRef List1 As RENVEVIAComboBox, ByRef ObjType As objtypesEnum,
+    Friend Sub LoadOutputParametersIntoList(ByRef List1 As AFTComboBox, ByRef ObjType As objtypesEnum,
                                             Optional ByRef AllParameters As Boolean = False,
                                             Optional ByRef ShowTextParameters As Boolean = False)
         If EXE_Mode Then On Error Resume Next
@@ -422,7 +422,7 @@ Partial Module OUTPUT
                     If AllParameters Or NewOutputCtrl.DisplayStatus > enumDisplayStatus.ALWAYS_SHOW_NOT Then
                         If Transient = False Or NewOutputCtrl.ArchiveTransient <> archivelevelEnum.archivelevelNever Then
                             If ShowTextParameters Or NewOutputCtrl.TextOnlyOutput = False Then
-                                .RENVEVIAListAdd(NewOutputCtrl.OutputCtrlName, ParamIndex)
+                                .AFTListAdd(NewOutputCtrl.OutputCtrlName, ParamIndex)
                             End If
                         End If
                     End If

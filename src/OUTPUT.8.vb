@@ -91,7 +91,7 @@ Partial Module OUTPUT
                                    ' In change mode only unit types ticked in the form are
                                    ' touched, and unticked types keep their current units. In
                                    ' check mode the ticks are ignored for this table.
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            ' A column still on the default for UnitSystemToCheck
                                            ' and CheckMetric is moved to the preferred units.
@@ -141,7 +141,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderPipeHT(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderPipeHT(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -180,7 +180,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderPipeInternal(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderPipeInternal(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -219,7 +219,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderJct(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderJct(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -258,7 +258,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderPumpSum(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderPumpSum(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -297,7 +297,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderValveSum(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderValveSum(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -337,7 +337,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderHexSum(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderHexSum(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -376,7 +376,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderTankSum(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderTankSum(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)
@@ -408,7 +408,7 @@ Partial Module OUTPUT
                                    ' Here the tick test wraps check mode as well. In check-only
                                    ' mode only ticked unit types count toward CheckResult, unlike
                                    ' in the other tables.
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If CheckUnitsOnly Then
                                            ' Same check rules as the pipe table: a match skips
                                            ' the slot, an available mismatch gives at least 1,
@@ -468,7 +468,7 @@ Partial Module OUTPUT
                                        End If
                                    End If
                                Else
-                                   If frmModifyUnits.LST_Units.RENVEVIAListItemDataIsChecked(POP.UnitType) Then
+                                   If frmModifyUnits.LST_Units.AFTListItemDataIsChecked(POP.UnitType) Then
                                        If TryToKeepCurrentUnits Then
                                            If OutputData.DisplayOrderCostReport(a).OutputDisplayUnits = UNITS.GetDefaultUnits(POP.UnitType, UnitSystemToCheck, CheckMetric) Then
                                                OutputData.DisplayOrderCostReport(a).OutputDisplayUnits = ParameterData.PreferredUnits(POP.UnitType)

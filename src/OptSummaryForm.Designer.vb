@@ -44,7 +44,7 @@ Partial Class OptSummaryForm
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
 	Public WithEvents SSTab_CostDatabases As CodeBase.WeltaRenPage
 	Public WithEvents SSTab As CodeBase.WeltaRen
-	Friend WithEvents LST_Summary As CodeBase.RENVEVIAListBox
+	Friend WithEvents LST_Summary As CodeBase.AFTListBox
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
@@ -81,7 +81,7 @@ Partial Class OptSummaryForm
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
 		Me.TVW_CostDBs = New System.Windows.Forms.TreeView()
 		Me.LBL_CostDB = New System.Windows.Forms.Label()
-		Me.LST_Summary = New CodeBase.RENVEVIAListBox()
+		Me.LST_Summary = New CodeBase.AFTListBox()
 		CType(Me.SSTab, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.SSTab.SuspendLayout()
 		Me.SSTab_ConstraintSets.SuspendLayout()
@@ -144,7 +144,7 @@ Partial Class OptSummaryForm
 		Me.BTN_File.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_File.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_File.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_File.Image = My.Resources.renvevia16_Save_Tick
+		Me.BTN_File.Image = My.Resources.aft16_Save_Tick
 		Me.BTN_File.Location = New System.Drawing.Point(465, 54)
 		Me.BTN_File.Name = "BTN_File"
 		Me.BTN_File.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -159,7 +159,7 @@ Partial Class OptSummaryForm
 		Me.BTN_Copy.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Copy.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Copy.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Copy.Image = My.Resources.renvevia16_Copy
+		Me.BTN_Copy.Image = My.Resources.aft16_Copy
 		Me.BTN_Copy.Location = New System.Drawing.Point(441, 54)
 		Me.BTN_Copy.Name = "BTN_Copy"
 		Me.BTN_Copy.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -174,7 +174,7 @@ Partial Class OptSummaryForm
 		Me.BTN_Close.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Close.Image = My.Resources.renvevia16_close
+		Me.BTN_Close.Image = My.Resources.aft16_close
 		Me.BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Close.Location = New System.Drawing.Point(595, 34)
 		Me.BTN_Close.Name = "BTN_Close"
@@ -189,7 +189,7 @@ Partial Class OptSummaryForm
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(595, 67)
 		Me.BTN_Help.Name = "BTN_Help"

@@ -574,17 +574,17 @@ Partial Class OptSummaryForm
 			'Copy the listbox contents to the string for the clipboard
 			With LST_Summary
 				' Nothing is copied when the list is empty, and the clipboard is left as it was.
-				If .RENVEVIAList.Count = 0 Then
+				If .AFTList.Count = 0 Then
 					' Put mouse icon back to normal
 					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 					Exit Sub
 				End If
 				' Lines are joined with CR LF and no trailing line break, so three items "a", "b",
 				' "c" become "a", CR LF, "b", CR LF, "c".
-				TextToCopy = LST_Summary.RENVEVIAList.Item(0).Name
+				TextToCopy = LST_Summary.AFTList.Item(0).Name
 				''
-				For Index = 1 To .RENVEVIAList.Count - 1
-					TextToCopy = TextToCopy & Chr(13) & Chr(10) & LST_Summary.RENVEVIAList.Item(Index).Name
+				For Index = 1 To .AFTList.Count - 1
+					TextToCopy = TextToCopy & Chr(13) & Chr(10) & LST_Summary.AFTList.Item(Index).Name
 				Next Index
 			End With
 			''
@@ -641,8 +641,8 @@ Partial Class OptSummaryForm
 				' ends with a line break. The path is read from FORMMDI.CMDialogSave after the
 				' dialog returns OK.
 				With LST_Summary
-					For Index = 0 To .RENVEVIAList.Count - 1
-						PrintLine(StreamID, LST_Summary.RENVEVIAList.Item(Index).Name)
+					For Index = 0 To .AFTList.Count - 1
+						PrintLine(StreamID, LST_Summary.AFTList.Item(Index).Name)
 					Next Index
 				End With
 				FileClose(StreamID)

@@ -14,16 +14,6 @@ Partial Module Optimization
 
     '// Subroutine for DOT Setup with Pipe Sizing
     '// Main Optimization Requirements
-    <DllImport("visualdoc.dll", EntryPoint:="DOTSTR", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub DOTSTR(ByRef NDV As Integer, ByRef NCON As Integer, ByRef Method1 As Integer, ByRef NRWK As Integer, ByRef NRWKMN As Integer, ByRef NRWKD As Integer, ByRef NRWMX As Integer, ByRef NRIWK As Integer, ByRef NSTORE As Integer, ByRef NGMAX As Integer, ByRef XL As Double, ByRef XU As Double, ByRef MAXINT As Integer, ByRef IERR As Integer, ByRef JPENLT As Integer)
-    End Sub
-
-    <DllImport("visualdoc.dll", EntryPoint:="RedirectDOTOut", CallingConvention:=CallingConvention.Cdecl)>
-    Friend Sub RedirectDOTOut(ByVal mystring As String)
-    End Sub
-
-    Private Declare Sub OPTIM Lib "opt.dll" Alias "_OPTIM@44" (ByRef pnInfo As Integer, ByRef pnIntParam As Integer, ByRef pdDV As Double, ByRef pdLB As Double, ByRef pdUB As Double, ByRef pdCons As Double, ByRef pdRPRM As Double, ByRef pnIPRM As Integer, ByRef pdWork As Double, ByRef pnIWork As Integer, ByRef pdObj As Double)
-    Private Declare Sub DOT510 Lib "opt.dll" Alias "_DOT510@56" (ByRef NDV As Integer, ByRef NCON As Integer, ByRef Method1 As Integer, ByRef NRWK As Integer, ByRef NRWKMN As Integer, ByRef NRWKD As Integer, ByRef NRWMX As Integer, ByRef NRIWK As Integer, ByRef NSTORE As Integer, ByRef NGMAX As Integer, ByRef XL As Double, ByRef XU As Double, ByRef MAXINT As Integer, ByRef IERR As Integer)
 
     ''' <summary>
     ''' Restores default solver settings for the group picked by DefaultButtonFlag. None resets the

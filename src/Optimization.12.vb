@@ -261,7 +261,7 @@ Partial Module Optimization
 
     End Sub
 	
-	Friend Sub LoadPipeSizeRangeList(ByRef SourceControl As RENVEVIAListBox)
+	Friend Sub LoadPipeSizeRangeList(ByRef SourceControl As AFTListBox)
 		
 		' ***************************************************************
 		' .Purpose       Loads the pipe size range list
@@ -275,7 +275,7 @@ Partial Module Optimization
         For i = 1 To NumberOfProjectPipeSizeRanges
             ' The item value is the 1-based range index, the same number GetPipeSizeRangeNumber
             ' returns.
-            SourceControl.RENVEVIAListAdd(PipeSizeRange(i).Name, i)
+            SourceControl.AFTListAdd(PipeSizeRange(i).Name, i)
         Next i
         SourceControl.BindEnd()
         ' No entry is selected after loading.
@@ -283,7 +283,7 @@ Partial Module Optimization
 		
 	End Sub
 	
-	Friend Sub LoadPumpList(ByRef SourceControl As RENVEVIAListBox)
+	Friend Sub LoadPumpList(ByRef SourceControl As AFTListBox)
 		
 		' ***************************************************************
 		' .Purpose       Loads the pump list list
@@ -295,14 +295,14 @@ Partial Module Optimization
 		
         SourceControl.BindStart()
         For i = 1 To NumberOfProjectPumpLists
-            SourceControl.RENVEVIAListAdd(PumpLists(i).ListName, i)
+            SourceControl.AFTListAdd(PumpLists(i).ListName, i)
         Next i
         SourceControl.BindEnd()
         SourceControl.SelectedIndex = -1
 		
 	End Sub
 	
-	Friend Sub LoadCVList(ByRef SourceControl As RENVEVIAListBox)
+	Friend Sub LoadCVList(ByRef SourceControl As AFTListBox)
 		
 		' ***************************************************************
 		' .Purpose       Loads the control valve list list
@@ -314,14 +314,14 @@ Partial Module Optimization
 		
         SourceControl.BindStart()
         For i = 1 To NumberOfProjectCVLists
-            SourceControl.RENVEVIAListAdd(CVLists(i).ListName, i)
+            SourceControl.AFTListAdd(CVLists(i).ListName, i)
         Next i
         SourceControl.BindEnd()
         SourceControl.SelectedIndex = -1
 		
 	End Sub
 	
-	Friend Sub LoadPipeLinkList(ByRef SourceControl As RENVEVIAComboBox)
+	Friend Sub LoadPipeLinkList(ByRef SourceControl As AFTComboBox)
 		
 		' ***************************************************************
 		' .Purpose       Loads the pipe link list
@@ -367,12 +367,12 @@ Partial Module Optimization
 			Index = PipeIndexFromTag(TextBuffer(i))
             ' The item value is the tag number, so callers must map it back to an index
             ' themselves.
-            SourceControl.RENVEVIAListAdd(PipeObj(Index).NumberAndName(False, 1, False), TextBuffer(i))
+            SourceControl.AFTListAdd(PipeObj(Index).NumberAndName(False, 1, False), TextBuffer(i))
 		Next i
 		
 	End Sub
 	
-	Friend Sub LoadPumpLinkList(ByRef SourceControl As RENVEVIAComboBox)
+	Friend Sub LoadPumpLinkList(ByRef SourceControl As AFTComboBox)
 		
 		' ***************************************************************
 		' .Purpose       Loads the pump link list
@@ -410,12 +410,12 @@ Partial Module Optimization
 
 		For i = 1 To NumPickIndex
 			Index = JctIndexFromTag(TextBuffer(i))
-            SourceControl.RENVEVIAListAdd(JctObj(Index).NumberAndName(False, 1, False), TextBuffer(i))
+            SourceControl.AFTListAdd(JctObj(Index).NumberAndName(False, 1, False), TextBuffer(i))
 		Next i
 		
 	End Sub
 	
-	Friend Sub LoadCVLinkList(ByRef SourceControl As RENVEVIAComboBox)
+	Friend Sub LoadCVLinkList(ByRef SourceControl As AFTComboBox)
 		
 		' ***************************************************************
 		' .Purpose       Loads the pressure control valve link list
@@ -456,7 +456,7 @@ Partial Module Optimization
 
         For i = 1 To NumPickIndex
             Index = JctIndexFromTag(TextBuffer(i))
-            SourceControl.RENVEVIAListAdd(JctObj(Index).NumberAndName(False, 1, False), TextBuffer(i))
+            SourceControl.AFTListAdd(JctObj(Index).NumberAndName(False, 1, False), TextBuffer(i))
         Next i
 		
 	End Sub

@@ -592,12 +592,12 @@ Partial Module Optimization
                 With ErrInfo
                     If .LST_Info.Items.Count > 0 Then
                         For c = 1 To 3
-                            .LST_Info.RENVEVIAListAdd("")
+                            .LST_Info.AFTListAdd("")
                         Next c
                     End If
 
                     For n = 1 To NumBadNames
-                        .LST_Info.RENVEVIAListAdd(BadNames(n))
+                        .LST_Info.AFTListAdd(BadNames(n))
                     Next n
 
                 End With

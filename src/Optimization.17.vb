@@ -402,7 +402,7 @@ Partial Module Optimization
 
     ' Create a sub that fills the pipe ID combo box with pipe numbers which have optimization flag greater than 3
     ' The SelfPipeNumber is used to prevent the pipe from listing itself
-    Friend Sub LoadPipeOptList(ByRef SourceControl As RENVEVIAComboBox, Optional ByRef SelfPipeNumber As Integer = -1)
+    Friend Sub LoadPipeOptList(ByRef SourceControl As AFTComboBox, Optional ByRef SelfPipeNumber As Integer = -1)
         Dim i As Integer
         Dim NumPipesOptimized As Integer
         Dim idxPipe As Integer
@@ -443,7 +443,7 @@ Partial Module Optimization
                     ' The sorted array holds pipe numbers, so each number is mapped back to a
                     ' PipeObj index.
                     idxPipe = PipeIndexFromTag(ComponentNumbers(i))
-                    SourceControl.RENVEVIAListAdd(PipeObj(idxPipe).NumberAndName(False, 1, False), ComponentNumbers(i))
+                    SourceControl.AFTListAdd(PipeObj(idxPipe).NumberAndName(False, 1, False), ComponentNumbers(i))
                 End If
             Next
         End With

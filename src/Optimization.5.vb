@@ -1,5 +1,5 @@
 Imports System.Collections.Generic
-Imports RENVEVIA
+Imports AFT
 Imports MatLibArrow8V
 
 Partial Module Optimization
@@ -121,22 +121,22 @@ Partial Module Optimization
                             ' listed.
                             If .LST_Info.Items.Count > 0 Then
                                 For errs = 1 To 3
-                                    .LST_Info.RENVEVIAListAdd("")
+                                    .LST_Info.AFTListAdd("")
                                 Next
                             End If
                             ' This is the first section, so it sets HelpTopic directly. Later
                             ' sections set it only while it is still 0, so the first problem found
                             ' decides the help topic.
                             .HelpTopic = 12008
-                            .LST_Info.RENVEVIAListAdd("There is an issue with the Common Size Groups for the following pipes.")
-                            .LST_Info.RENVEVIAListAdd("Please check the Common Size Group assignments in the Sizing Window.")
-                            .LST_Info.RENVEVIAListAdd(" ")
+                            .LST_Info.AFTListAdd("There is an issue with the Common Size Groups for the following pipes.")
+                            .LST_Info.AFTListAdd("Please check the Common Size Group assignments in the Sizing Window.")
+                            .LST_Info.AFTListAdd(" ")
                             For Count = 1 To GlobalMod.MaxPipeIndex
                                 ' Rows are listed in display order through PipeIndexFromRow, while
                                 ' codes are stored by pipe index. PipeIndexFromRow must cover rows
                                 ' 1 to MaxPipeIndex.
                                 If RangeGroups(PipeIndexFromRow(Count)) > 0 Then
-                                    .LST_Info.RENVEVIAListAdd(GlobalMod.PipeObj(PipeIndexFromRow(Count)).NumberAndName(True, 1, False))
+                                    .LST_Info.AFTListAdd(GlobalMod.PipeObj(PipeIndexFromRow(Count)).NumberAndName(True, 1, False))
                                 End If
                             Next
                         End With
@@ -172,20 +172,20 @@ Partial Module Optimization
                         With ChildForm
                             If .LST_Info.Items.Count > 0 Then
                                 For errs = 1 To 3
-                                    .LST_Info.RENVEVIAListAdd("")
+                                    .LST_Info.AFTListAdd("")
                                 Next
                             End If
                             'Add the help topic if not set
                             If .HelpTopic = 0 Then
                                 .HelpTopic = 2515
                             End If
-                            .LST_Info.RENVEVIAListAdd("These pipes do not have a candidate set assigned.")
-                            .LST_Info.RENVEVIAListAdd("The candidate set may have been renamed.")
-                            .LST_Info.RENVEVIAListAdd("Please assign each pipe to a new or existing candidate set.")
-                            .LST_Info.RENVEVIAListAdd(" ")
+                            .LST_Info.AFTListAdd("These pipes do not have a candidate set assigned.")
+                            .LST_Info.AFTListAdd("The candidate set may have been renamed.")
+                            .LST_Info.AFTListAdd("Please assign each pipe to a new or existing candidate set.")
+                            .LST_Info.AFTListAdd(" ")
                             For Count = 1 To GlobalMod.MaxPipeIndex
                                 If RangeGroups(PipeIndexFromRow(Count)) > 0 Then
-                                    .LST_Info.RENVEVIAListAdd(GlobalMod.PipeObj(PipeIndexFromRow(Count)).NumberAndName(True, 1, False))
+                                    .LST_Info.AFTListAdd(GlobalMod.PipeObj(PipeIndexFromRow(Count)).NumberAndName(True, 1, False))
                                 End If
                             Next
                         End With
@@ -268,10 +268,10 @@ Partial Module Optimization
                                 End If
                             Next
                             If (MultipleCodes) Or SameCode = 1 Then
-                                .LST_Info.RENVEVIAListAdd("These pipes have a different material than" + _
+                                .LST_Info.AFTListAdd("These pipes have a different material than" + _
                                                     " their assigned candidate set:")
                             ElseIf SameCode = 2 Then
-                                .LST_Info.RENVEVIAListAdd("These pipes have a size and type that is not" + _
+                                .LST_Info.AFTListAdd("These pipes have a size and type that is not" + _
                                                     " within their candidate set's" + _
                                                     " range:")
                             End If
@@ -281,20 +281,20 @@ Partial Module Optimization
                                 ' before the first code-2 entry.
                                 If MultipleCodes AndAlso RangeKVP.Value = 2 AndAlso Not PrintedHeader Then
                                     PrintedHeader = True
-                                    .LST_Info.RENVEVIAListAdd("")
-                                    .LST_Info.RENVEVIAListAdd(("These pipes have a size and type that is not" + _
+                                    .LST_Info.AFTListAdd("")
+                                    .LST_Info.AFTListAdd(("These pipes have a size and type that is not" + _
                                                     " within their candidate set's" + _
                                                     " range:"))
                                 End If
-                                .LST_Info.RENVEVIAListAdd(GlobalMod.PipeObj(RangeKVP.Key).NumberAndName(True, 1, False))
+                                .LST_Info.AFTListAdd(GlobalMod.PipeObj(RangeKVP.Key).NumberAndName(True, 1, False))
                             Next
                             ' When ShowInfoForm is False, the pipes found by the material, size
                             ' and type check are neither offered for correction nor counted in the
                             ' returned value.
                             If ShowInfoForm Then
-                                .LST_Info.RENVEVIAListAdd("")
-                                .LST_Info.RENVEVIAListAdd("Would you like " & RENVEVIAAppName & " to automatically change the invalid material, size, and types to the closest")
-                                .LST_Info.RENVEVIAListAdd(" equivalent candidate set material, size, and type?")
+                                .LST_Info.AFTListAdd("")
+                                .LST_Info.AFTListAdd("Would you like " & AFTAppName & " to automatically change the invalid material, size, and types to the closest")
+                                .LST_Info.AFTListAdd(" equivalent candidate set material, size, and type?")
                                 ' The wait cursor is cleared before the modal prompt.
                                 Cursor.Current = Cursors.Default
                                 .Text = "Model Diagnostics"
@@ -356,23 +356,23 @@ Partial Module Optimization
             With ChildForm
                 If .LST_Info.Items.Count > 0 Then
                     For errs = 1 To 3
-                        .LST_Info.RENVEVIAListAdd("")
+                        .LST_Info.AFTListAdd("")
                     Next
                 End If
                 'Add the help topic if not set
                 If .HelpTopic = 0 Then
                     .HelpTopic = 3007
                 End If
-                .LST_Info.RENVEVIAListAdd("These junctions are set to have their cost calculated")
-                .LST_Info.RENVEVIAListAdd("but are not part of the Custom Component Database.")
-                .LST_Info.RENVEVIAListAdd("Only items in the Custom Component Database can have")
-                .LST_Info.RENVEVIAListAdd("costs calculated. Please choose an item from the")
-                .LST_Info.RENVEVIAListAdd("Custom Component Database or choose Do Not Calculate")
-                .LST_Info.RENVEVIAListAdd("Costs for each of these junctions.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("These junctions are set to have their cost calculated")
+                .LST_Info.AFTListAdd("but are not part of the Custom Component Database.")
+                .LST_Info.AFTListAdd("Only items in the Custom Component Database can have")
+                .LST_Info.AFTListAdd("costs calculated. Please choose an item from the")
+                .LST_Info.AFTListAdd("Custom Component Database or choose Do Not Calculate")
+                .LST_Info.AFTListAdd("Costs for each of these junctions.")
+                .LST_Info.AFTListAdd(" ")
                 For Count = 1 To GlobalMod.MaxJctIndex
                     If RangeGroups(JctIndexFromRow(Count)) > 0 Then
-                        .LST_Info.RENVEVIAListAdd(GlobalMod.JctObj(JctIndexFromRow(Count)).NumberAndName(True, 1, False))
+                        .LST_Info.AFTListAdd(GlobalMod.JctObj(JctIndexFromRow(Count)).NumberAndName(True, 1, False))
                     End If
                 Next
             End With
@@ -443,19 +443,19 @@ Partial Module Optimization
                     With ChildForm
                         If .LST_Info.Items.Count > 0 Then
                             For errs = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next
                         End If
                         'Add the help topic if not set
                         If .HelpTopic = 0 Then
                             .HelpTopic = 3008
                         End If
-                        .LST_Info.RENVEVIAListAdd("There is no cost data for energy available. The optimization")
-                        .LST_Info.RENVEVIAListAdd("costs include operation, however there is no data to calculate")
-                        .LST_Info.RENVEVIAListAdd("the cost of power of the pumps. Please add energy costs to a")
-                        .LST_Info.RENVEVIAListAdd("cost database and then select the Energy Cost item for that")
-                        .LST_Info.RENVEVIAListAdd("database in the Database Manager.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("There is no cost data for energy available. The optimization")
+                        .LST_Info.AFTListAdd("costs include operation, however there is no data to calculate")
+                        .LST_Info.AFTListAdd("the cost of power of the pumps. Please add energy costs to a")
+                        .LST_Info.AFTListAdd("cost database and then select the Energy Cost item for that")
+                        .LST_Info.AFTListAdd("database in the Database Manager.")
+                        .LST_Info.AFTListAdd(" ")
                     End With
                     'SOC Date 10/26/2012 Dtd 11/01/2012 CC-28
                     Diagnostics += CommonDatasets.OptOptionFlags.NoEnergyCostsForPumpOperationCosts
@@ -500,17 +500,17 @@ Partial Module Optimization
                     With ChildForm
                         If .LST_Info.Items.Count > 0 Then
                             For errs = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next
                         End If
-                        .LST_Info.RENVEVIAListAdd("These pipes are linked as a dependent design case, however,")
-                        .LST_Info.RENVEVIAListAdd("the pipe to which they are linked does not have the same data.")
-                        .LST_Info.RENVEVIAListAdd("Please examine the data and ensure the pipes are")
-                        .LST_Info.RENVEVIAListAdd("the same.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("These pipes are linked as a dependent design case, however,")
+                        .LST_Info.AFTListAdd("the pipe to which they are linked does not have the same data.")
+                        .LST_Info.AFTListAdd("Please examine the data and ensure the pipes are")
+                        .LST_Info.AFTListAdd("the same.")
+                        .LST_Info.AFTListAdd(" ")
                         For Count = 1 To GlobalMod.MaxPipeIndex
                             If RangeGroups(PipeIndexFromRow(Count)) > 0 Then
-                                .LST_Info.RENVEVIAListAdd(GlobalMod.PipeObj(PipeIndexFromRow(Count)).NumberAndName(True, 1, False))
+                                .LST_Info.AFTListAdd(GlobalMod.PipeObj(PipeIndexFromRow(Count)).NumberAndName(True, 1, False))
                             End If
                         Next
                     End With
@@ -571,24 +571,24 @@ Partial Module Optimization
                     With ChildForm
                         If .LST_Info.Items.Count > 0 Then
                             For errs = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next
                         End If
                         'SOC Date 10/16/13 DV 10600
                         'This message is displayed for *usage frac >1 both on pumps* and 
                         '* usage frac info found in both the primary and dep design cases(already before 10600)*
-                        .LST_Info.RENVEVIAListAdd("These junctions are in a dependent design case, however,")
-                        .LST_Info.RENVEVIAListAdd("one of the following problems exists: 1) The junction types")
-                        .LST_Info.RENVEVIAListAdd("are not the same, 2) The usage fraction for pumps is greater")
-                        .LST_Info.RENVEVIAListAdd("than one, or 3) Cost information is requested for the")
-                        .LST_Info.RENVEVIAListAdd("junctions in both the Dependent Design Case and the Primary")
-                        .LST_Info.RENVEVIAListAdd("Design Case.")
-                        .LST_Info.RENVEVIAListAdd(" ")
-                        .LST_Info.RENVEVIAListAdd("Please examine the data and correct the problems.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("These junctions are in a dependent design case, however,")
+                        .LST_Info.AFTListAdd("one of the following problems exists: 1) The junction types")
+                        .LST_Info.AFTListAdd("are not the same, 2) The usage fraction for pumps is greater")
+                        .LST_Info.AFTListAdd("than one, or 3) Cost information is requested for the")
+                        .LST_Info.AFTListAdd("junctions in both the Dependent Design Case and the Primary")
+                        .LST_Info.AFTListAdd("Design Case.")
+                        .LST_Info.AFTListAdd(" ")
+                        .LST_Info.AFTListAdd("Please examine the data and correct the problems.")
+                        .LST_Info.AFTListAdd(" ")
                         For Count = 1 To GlobalMod.MaxJctIndex
                             If RangeGroups(JctIndexFromRow(Count)) > 0 Then
-                                .LST_Info.RENVEVIAListAdd(GlobalMod.JctObj(JctIndexFromRow(Count)).NumberAndName(True, 1, False))
+                                .LST_Info.AFTListAdd(GlobalMod.JctObj(JctIndexFromRow(Count)).NumberAndName(True, 1, False))
                             End If
                         Next
                     End With
@@ -661,23 +661,23 @@ Partial Module Optimization
             With ChildForm
                 If .LST_Info.Items.Count > 0 Then
                     For errs = 1 To 3
-                        .LST_Info.RENVEVIAListAdd("")
+                        .LST_Info.AFTListAdd("")
                     Next
                 End If
                 'Add the help topic if not set
                 If .HelpTopic = 0 Then
                     .HelpTopic = 3009
                 End If
-                .LST_Info.RENVEVIAListAdd("These junctions are set to have their cost calculated")
-                .LST_Info.RENVEVIAListAdd("based on a group. However, the group specified does not")
-                .LST_Info.RENVEVIAListAdd("exist or is not valid or the junction is not a member")
-                .LST_Info.RENVEVIAListAdd("of the group. Please choose a valid group")
-                .LST_Info.RENVEVIAListAdd("on the Size/Cost Assignments panel in the Sizing Window")
-                .LST_Info.RENVEVIAListAdd("for each of these junctions.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("These junctions are set to have their cost calculated")
+                .LST_Info.AFTListAdd("based on a group. However, the group specified does not")
+                .LST_Info.AFTListAdd("exist or is not valid or the junction is not a member")
+                .LST_Info.AFTListAdd("of the group. Please choose a valid group")
+                .LST_Info.AFTListAdd("on the Size/Cost Assignments panel in the Sizing Window")
+                .LST_Info.AFTListAdd("for each of these junctions.")
+                .LST_Info.AFTListAdd(" ")
                 For Count = 1 To GlobalMod.MaxJctIndex
                     If RangeGroups(JctIndexFromRow(Count)) > 0 Then
-                        .LST_Info.RENVEVIAListAdd(GlobalMod.JctObj(JctIndexFromRow(Count)).NumberAndName(True, 1, False))
+                        .LST_Info.AFTListAdd(GlobalMod.JctObj(JctIndexFromRow(Count)).NumberAndName(True, 1, False))
                     End If
                 Next
             End With
@@ -760,21 +760,21 @@ Partial Module Optimization
             With ChildForm
                 If .LST_Info.Items.Count > 0 Then
                     For errs = 1 To 3
-                        .LST_Info.RENVEVIAListAdd("")
+                        .LST_Info.AFTListAdd("")
                     Next
                 End If
                 'Add the help topic if not set
                 If .HelpTopic = 0 Then
                     .HelpTopic = 3009
                 End If
-                .LST_Info.RENVEVIAListAdd("The junctions in these groups do not all specify the")
-                .LST_Info.RENVEVIAListAdd("same cost group dependency. Please choose the same")
-                .LST_Info.RENVEVIAListAdd("group on the Size/Cost Assignments panel on the Sizing")
-                .LST_Info.RENVEVIAListAdd("Window for each of the junctions in the group.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("The junctions in these groups do not all specify the")
+                .LST_Info.AFTListAdd("same cost group dependency. Please choose the same")
+                .LST_Info.AFTListAdd("group on the Size/Cost Assignments panel on the Sizing")
+                .LST_Info.AFTListAdd("Window for each of the junctions in the group.")
+                .LST_Info.AFTListAdd(" ")
                 For GrpIdx As Integer = 1 To WkspGroups.NumGroups
                     If GroupsNotConsistent(GrpIdx) > 0 Then
-                        .LST_Info.RENVEVIAListAdd(WkspGroups.Group(GrpIdx).GroupName)
+                        .LST_Info.AFTListAdd(WkspGroups.Group(GrpIdx).GroupName)
                     End If
                 Next
             End With

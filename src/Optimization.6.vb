@@ -386,7 +386,7 @@ Partial Module Optimization
             .OutlineCol = 0
             .Visible = False
             .Clear()
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
             .Rows = 1
             ' In LowDetail mode there is no marker column, so parameters start at column 0 and
             ' only subtotal rows are written. Parameter L always goes to column L + FirstParamCol

@@ -109,7 +109,7 @@ Partial Module Optimization
         'Initialize the grid
         With FORMOutput.GRD_PipeDBSource
             .Dock = DockStyle.Fill
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
         End With
 
         'Add the text for each pipe
@@ -233,7 +233,7 @@ Partial Module Optimization
         'Initialize the grid
         With FORMOutput.GRD_JunctionDBSource
             .Dock = DockStyle.Fill
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
         End With
 
         'Add the text for each Jct

@@ -9,7 +9,7 @@ Imports CodeBase.GlobalMod.optobjCostTypeEnum
 ''' Dialog for automated sizing settings or, through ShowCST, for cost-only settings; FormUsage
 ''' selects which data OK commits.
 ''' </summary>
-Friend Class OptimizationControlForm
+Partial Friend Class OptimizationControlForm
     Inherits System.Windows.Forms.Form
 
 

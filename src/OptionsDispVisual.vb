@@ -4,7 +4,7 @@
 ''' </summary>
 ''' <remarks></remarks>
 ''' --------------------------------------------------------------------------------------------------
-Friend Class OptionsDispVisual
+Partial Friend Class OptionsDispVisual
 
 
     Private LoadFlag               As Boolean

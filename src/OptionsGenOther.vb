@@ -1,4 +1,4 @@
-Friend Class OptionsGenOther
+Partial Friend Class OptionsGenOther
 #Region "Form Load"
     Private Sub OptionGenOther_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         SetFonts(Me)

@@ -1,4 +1,4 @@
-Friend Class OptionsGenShow
+Partial Friend Class OptionsGenShow
     Inherits System.Windows.Forms.UserControl
 
     Private Sub OptionGenShow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -1,4 +1,4 @@
-Friend Class OptionsParamPipeJct
+Partial Friend Class OptionsParamPipeJct
 
 	Private Sub OptionsParamPipeJct_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -41,7 +41,7 @@ Friend Class OptionsParamPipeJct
 
         'roughness identifier
         Load_Roughness_Text(CMB_RoughnessType)
-        CMB_RoughnessType.SelectedIndex = CMB_RoughnessType.RENVEVIAListGetIndex(ParameterData.LossType)
+        CMB_RoughnessType.SelectedIndex = CMB_RoughnessType.AFTListGetIndex(ParameterData.LossType)
 
         'junction elevation
         Call Load_Length_Units(CMB_DefaultElevationUnits)
@@ -96,7 +96,7 @@ Friend Class OptionsParamPipeJct
 
 		EnableTextBox(TXT_DefaultElevation, False, True, True)
 		CMB_DefaultElevationUnits.Enabled = False
-		If CMB_DefaultElevationUnits.RENVEVIAList IsNot Nothing Then
+		If CMB_DefaultElevationUnits.AFTList IsNot Nothing Then
 			CMB_DefaultElevationUnits.BindStart()
 			CMB_DefaultElevationUnits.BindEnd()
 		End If
@@ -105,7 +105,7 @@ Friend Class OptionsParamPipeJct
 	Private Sub OPT_ElevationSpecified_Unspecified_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ElevationSpecified_Unspecified.CheckedChanged
 		EnableTextBox(TXT_DefaultElevation, False, True, True)
 		CMB_DefaultElevationUnits.Enabled = False
-		If CMB_DefaultElevationUnits.RENVEVIAList IsNot Nothing Then
+		If CMB_DefaultElevationUnits.AFTList IsNot Nothing Then
 			CMB_DefaultElevationUnits.BindStart()
 			CMB_DefaultElevationUnits.BindEnd()
 		End If

@@ -1,4 +1,4 @@
-Friend Class OptionsParamTypes
+Partial Friend Class OptionsParamTypes
 
     ''' <summary>
     ''' Stored settings replace the designer's default checks of Volumetric, Head and Efficiency

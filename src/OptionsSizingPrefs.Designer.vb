@@ -24,7 +24,7 @@ Partial Class OptionsSizingPrefs
     Private Sub InitializeComponent()
         Me.GRD_SizingColors = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.FRM_SNPPrefs = New System.Windows.Forms.GroupBox()
-        Me.CMB_SNaP_Pos = New RENVEVIAComboBox()
+        Me.CMB_SNaP_Pos = New AFTComboBox()
         Me.LBL_SNaP_Pos = New System.Windows.Forms.Label()
         Me.CHK_CandSetContinuityCol = New System.Windows.Forms.CheckBox()
         Me.BTN_SetColors = New System.Windows.Forms.Button()
@@ -150,7 +150,7 @@ Partial Class OptionsSizingPrefs
     Public WithEvents GRD_SizingColors As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents FRM_SNPPrefs As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_CandSetContinuityCol As System.Windows.Forms.CheckBox
-    Friend WithEvents CMB_SNaP_Pos As RENVEVIAComboBox
+    Friend WithEvents CMB_SNaP_Pos As AFTComboBox
     Friend WithEvents LBL_SNaP_Pos As System.Windows.Forms.Label
     Public WithEvents BTN_SetColors As System.Windows.Forms.Button
     Friend WithEvents FRM_PanelPrefs As System.Windows.Forms.GroupBox

@@ -7,7 +7,7 @@ Imports C1.Win.C1FlexGrid
 ''' Options page for sizing colours, the sizing navigation panel position and the candidate sets
 ''' column; colour picks go to SelectedColors and the grid, while Revert writes COMPDATA directly.
 ''' </summary>
-Friend Class OptionsSizingPrefs
+Partial Friend Class OptionsSizingPrefs
     ''' <summary>
     ''' Holds one colour per grid data row: index = grid row - 1, so rows 1 to 5 map to entries 0 to
     ''' 4.
@@ -17,10 +17,10 @@ Friend Class OptionsSizingPrefs
     Private Sub OptionsSizingPrefs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         With Me.CMB_SNaP_Pos
             .BindStart()
-            .RENVEVIAList.Clear()
+            .AFTList.Clear()
             ' Item values 0 and 1 are what SNPOrientation is matched against when prefs load.
-            .RENVEVIAList.Add(New RENVEVIAListItem("Bottom", 0))
-            .RENVEVIAList.Add(New RENVEVIAListItem("Top", 1))
+            .AFTList.Add(New AFTListItem("Bottom", 0))
+            .AFTList.Add(New AFTListItem("Top", 1))
             .BindEnd()
         End With
 
@@ -39,7 +39,7 @@ Friend Class OptionsSizingPrefs
     Private Sub Load_Sizing_Prefs()
         Call LoadColorsFromPrefs()
         With Me
-            .CMB_SNaP_Pos.RENVEVIAListSetSelectedItem(COMPDATA.SizingPrefs.SNPOrientation, True)
+            .CMB_SNaP_Pos.AFTListSetSelectedItem(COMPDATA.SizingPrefs.SNPOrientation, True)
             .CHK_CandSetContinuityCol.Checked = COMPDATA.SizingPrefs.ShowCandSetContDiscCol
         End With
     End Sub

@@ -5,7 +5,7 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' Edits write straight into ParameterData as they happen. There is no separate apply or cancel
 ''' step in this control.
 ''' </summary>
-Friend Class OptionsUnitSystem
+Partial Friend Class OptionsUnitSystem
     Inherits System.Windows.Forms.UserControl
     Private Sub OptionsUnitSystem_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call SetFonts(Me)

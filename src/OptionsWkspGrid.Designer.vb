@@ -32,7 +32,7 @@ Partial Class OptionsWkspGrid
         Me.OPT_Grid_Coarse = New System.Windows.Forms.RadioButton
         Me.OPT_Grid_Fine = New System.Windows.Forms.RadioButton
         Me.FRM_ShowGrid = New System.Windows.Forms.GroupBox
-        Me.CMB_GridStyle = New CodeBase.RENVEVIAComboBox
+        Me.CMB_GridStyle = New CodeBase.AFTComboBox
         Me.LBL_GridStyle = New System.Windows.Forms.Label
         Me.OPT_DrawMode2DOrtho = New System.Windows.Forms.RadioButton
         Me.FRM_PipeDrawingMode.SuspendLayout()
@@ -244,7 +244,7 @@ Partial Class OptionsWkspGrid
     Public WithEvents OPT_Grid_Coarse As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Grid_Fine As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ShowGrid As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_GridStyle As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_GridStyle As CodeBase.AFTComboBox
     Public WithEvents CHK_ShowGrid As System.Windows.Forms.CheckBox
     Public WithEvents LBL_GridStyle As System.Windows.Forms.Label
     Friend WithEvents FRM_PipeDrawingMode As System.Windows.Forms.GroupBox

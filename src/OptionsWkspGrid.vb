@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Public Class OptionsWkspGrid
+Partial Public Class OptionsWkspGrid
 
     Dim LoadFlag As Boolean 'used to indicate that this form is being loaded
 
@@ -27,11 +27,11 @@ Public Class OptionsWkspGrid
 
         With CMB_GridStyle
             .BindStart()
-            .RENVEVIAListAdd("Solid", 0)
-            .RENVEVIAListAdd("Dash", 1)
-            .RENVEVIAListAdd("Dot", 2)
-            .RENVEVIAListAdd("Dash-Dot", 3)
-            .RENVEVIAListAdd("Dash-Dot-Dot", 4)
+            .AFTListAdd("Solid", 0)
+            .AFTListAdd("Dash", 1)
+            .AFTListAdd("Dot", 2)
+            .AFTListAdd("Dash-Dot", 3)
+            .AFTListAdd("Dash-Dot-Dot", 4)
             .BindEnd()
         End With
 
@@ -93,10 +93,10 @@ Public Class OptionsWkspGrid
 
         If WorkspacePref.ShowGrid Then
             CHK_ShowGrid.CheckState = System.Windows.Forms.CheckState.Checked
-            CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(WorkspacePref.GridLineStyle)
+            CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(WorkspacePref.GridLineStyle)
         Else
             ' With the grid hidden, the style list shows Solid rather than the stored style.
-            CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(0) '(Solid)
+            CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(0) '(Solid)
             CHK_ShowGrid.CheckState = System.Windows.Forms.CheckState.Unchecked
         End If
 

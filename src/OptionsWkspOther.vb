@@ -7,7 +7,7 @@ Imports VB = Microsoft.VisualBasic
 ''' <summary>
 ''' Options page for workspace marker symbols and the background picture scale multiplier.
 ''' </summary>
-Friend Class OptionsWkspOther
+Partial Friend Class OptionsWkspOther
     Inherits System.Windows.Forms.UserControl
 
     ''' <summary>

@@ -276,7 +276,7 @@ Partial Friend Class OrificeForm
 		End Get
 	End Property
 
-	Public ReadOnly Property cGRA_Curve As CodeBase.AFTGraph Implements iSpecWinCurveData.cGRA_Curve
+	Public ReadOnly Property cGRA_Curve As CodeBase.RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
 		Get
 			Return GRA_Curve
 		End Get

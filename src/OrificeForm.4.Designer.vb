@@ -15,14 +15,14 @@ Partial Friend Class OrificeForm
 
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
     Public WithEvents LBL_ElevationOut As System.Windows.Forms.Label
     Public WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Public WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
     Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
     Public WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
@@ -40,7 +40,7 @@ Partial Friend Class OrificeForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
     'NOTE: The following declaration is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.
@@ -55,7 +55,7 @@ Partial Friend Class OrificeForm
         Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(Me.components)
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
-        Me.CMB_ElevationUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New CodeBase.AFTComboBox()
         Me.TXT_ElevationOut = New System.Windows.Forms.TextBox()
         Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox()
         Me.LBL_ElevationIn = New System.Windows.Forms.Label()
@@ -76,17 +76,17 @@ Partial Friend Class OrificeForm
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox()
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox()
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox()
-        Me.CMB_RestrictedAreaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_RestrictedAreaUnits = New CodeBase.AFTComboBox()
         Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox()
-        Me.CMB_UserBaseAreaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_UserBaseAreaUnits = New CodeBase.AFTComboBox()
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox()
-        Me.CMB_BaseAreaType = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BaseAreaType = New CodeBase.AFTComboBox()
         Me.CHK_ExitOrifice = New System.Windows.Forms.CheckBox()
         Me.FRM_OrificeDimensions = New System.Windows.Forms.GroupBox()
         Me.OPT_FlowAreaType_Diameter = New System.Windows.Forms.RadioButton()
         Me.OPT_FlowAreaType_Area = New System.Windows.Forms.RadioButton()
         Me.TXT_FlowArea = New System.Windows.Forms.TextBox()
-        Me.CMB_FlowAreaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_FlowAreaUnits = New CodeBase.AFTComboBox()
         Me.TXT_R_D = New System.Windows.Forms.TextBox()
         Me.LBL_AreaRatioDownstream = New System.Windows.Forms.Label()
         Me.LBL_AreaRatioUpstream = New System.Windows.Forms.Label()
@@ -109,7 +109,7 @@ Partial Friend Class OrificeForm
         Me.TAB_Curve_LossMultipliers = New CodeBase.WeltaRenPage()
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.BTN_EditLossGrid = New RENVEVIAButtonSplit()
+        Me.BTN_EditLossGrid = New AFTButtonSplit()
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -120,7 +120,7 @@ Partial Friend Class OrificeForm
         Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label()
         Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.LBL_OptionalColor = New System.Windows.Forms.Label()
-        Me.CMB_MultiplierDiameterUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_MultiplierDiameterUnits = New CodeBase.AFTComboBox()
         Me.TXT_Check = New System.Windows.Forms.TextBox()
         Me.BTN_GetNominalID = New System.Windows.Forms.Button()
         Me.TAB_Curve_Graph = New CodeBase.WeltaRenPage()
@@ -136,9 +136,9 @@ Partial Friend Class OrificeForm
         Me.LBL_Loss = New System.Windows.Forms.Label()
         Me.FRM_ExitOrifice = New System.Windows.Forms.GroupBox()
         Me.TXT_BackPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_BackPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BackPressureUnits = New CodeBase.AFTComboBox()
         Me.OPT_BackPressureType_Pressure = New System.Windows.Forms.RadioButton()
-        Me.CMB_BackTemperatureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BackTemperatureUnits = New CodeBase.AFTComboBox()
         Me.TXT_BackTemperature = New System.Windows.Forms.TextBox()
         Me.LBL_BackPressure = New System.Windows.Forms.Label()
         Me.LBL_BackTemperature = New System.Windows.Forms.Label()
@@ -150,10 +150,10 @@ Partial Friend Class OrificeForm
         Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox()
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialPressureUnits = New CodeBase.AFTComboBox()
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
-        Me.CMB_InitialTemperatureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialTemperatureUnits = New CodeBase.AFTComboBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
         Me.LBL_InitialPressure = New System.Windows.Forms.Label()
         Me.LBL_InitialTemperature = New System.Windows.Forms.Label()
@@ -162,7 +162,7 @@ Partial Friend Class OrificeForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
-        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_IconSize = New CodeBase.AFTComboBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
@@ -173,7 +173,7 @@ Partial Friend Class OrificeForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox()
         Me.TAB_Sizing = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
         Me.BTN_Constraints = New System.Windows.Forms.Button()
@@ -181,9 +181,9 @@ Partial Friend Class OrificeForm
         Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button()
         Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button()
         Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button()
-        Me.LST_Constraints = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_Constraints = New CodeBase.AFTCheckedListBox()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
-        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox()
+        Me.LST_CostsInfo = New CodeBase.AFTListBox()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton()
@@ -196,16 +196,16 @@ Partial Friend Class OrificeForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox()
         Me.TAB_Status = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New CodeBase.RENVEVIAListBox()
+        Me.LST_Undefined = New CodeBase.AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
         Me.LBL_SameAs = New System.Windows.Forms.Label()
         Me.LBL_Name = New System.Windows.Forms.Label()
         Me.LBL_CustomList = New System.Windows.Forms.Label()
-        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Name = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_SameAs = New CodeBase.AFTComboBox()
+        Me.CMB_Name = New CodeBase.AFTComboBox()
+        Me.CMB_CustomList = New CodeBase.AFTComboBox()
         Me.FRM_Elevation.SuspendLayout()
         Me.FRM_Pipes.SuspendLayout()
         CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -420,7 +420,7 @@ Partial Friend Class OrificeForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(698, 63)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -435,7 +435,7 @@ Partial Friend Class OrificeForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(698, 7)
         Me.BTN_OK.Name = "BTN_OK"
@@ -451,7 +451,7 @@ Partial Friend Class OrificeForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(698, 35)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -466,7 +466,7 @@ Partial Friend Class OrificeForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(698, 91)
         Me.BTN_Help.Name = "BTN_Help"
@@ -1059,7 +1059,7 @@ Partial Friend Class OrificeForm
         'BTN_EditLossGrid
         '
         Me.BTN_EditLossGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditLossGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditLossGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditLossGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditLossGrid.Location = New System.Drawing.Point(254, 180)
         Me.BTN_EditLossGrid.Name = "BTN_EditLossGrid"
@@ -1078,14 +1078,14 @@ Partial Friend Class OrificeForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(291, 22)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(291, 22)
         Me.mClear.Text = "Clear All Data"
@@ -1098,7 +1098,7 @@ Partial Friend Class OrificeForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(291, 22)
         Me.mCopy.Text = "C&opy to Clipboard"

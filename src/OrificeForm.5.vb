@@ -24,7 +24,7 @@ Partial Friend Class OrificeForm
         Dim LossArray(5) As Single
         Dim CustomString As String
         Dim CustomLabel As String
-        Dim aItem As RENVEVIAListItem
+        Dim aItem As AFTListItem
 
         'do not suppress any errors - take this out when RELEASING
         If EXE_Mode = True Then On Error Resume Next
@@ -124,7 +124,7 @@ Partial Friend Class OrificeForm
             End If
 
             .BaseAreaUnits = "None"
-            .BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue
+            .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
             ' A negative selected value is clamped to 0.
             If .BaseAreaType < 0 Then .BaseAreaType = 0
             ' Only types at or above sw_USERBASEAREA read the user base area box. All others store

@@ -13,7 +13,7 @@ Partial Friend Class OrificeForm
         OrificeArea = UNITS.Convert_To_Feet_Squared(CMB_FlowAreaUnits.Text) _
         * CommonNumbers.CSingle(TXT_FlowArea.Text, False, False)
 
-        BaseType = CType(CMB_BaseAreaType.RENVEVIAListSelectedValue, BaseAreaTypeEnum)
+        BaseType = CType(CMB_BaseAreaType.AFTListSelectedValue, BaseAreaTypeEnum)
         ' Stays 0 when the units are not recognised or the type matches no case, which makes the
         ' check fail.
         BaseArea = 0

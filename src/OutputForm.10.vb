@@ -313,8 +313,8 @@ Partial Friend Class OutputForm
     Private Sub mFindOnWorkspace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mFindOnWorkspace.Click
         'find the object and zoom to it in the workspace
 
-        If TypeOf ActiveControl Is AFTGrid Then
-            Dim grid As AFTGrid = CType(ActiveControl, AFTGrid)
+        If TypeOf ActiveControl Is RENVEVIAGrid Then
+            Dim grid As RENVEVIAGrid = CType(ActiveControl, RENVEVIAGrid)
             Dim objInfo As Tuple(Of COMPDATA.objtypesEnum, Integer)
             objInfo = grid.GetObjectTypeAndTag(grid.Row, grid.Col)
             ' A -1 in either item means the cell is not tied to a model object, so nothing is
@@ -354,7 +354,7 @@ Partial Friend Class OutputForm
 
     End Sub
     '-------------------------------------------------------------------------------------------
-    Public Sub ShowQuickGraph(ByVal grd As AFTGrid, ByVal ObjType As objtypesEnum, ByVal x As Integer, ByVal y As Integer)
+    Public Sub ShowQuickGraph(ByVal grd As RENVEVIAGrid, ByVal ObjType As objtypesEnum, ByVal x As Integer, ByVal y As Integer)
 
         ' The current column is used, not the selection, so a multi-column selection graphs only
         ' the focused column.

@@ -27,7 +27,7 @@ Partial Friend Class OutputForm
     ''' the end. A sender that is not an AFTGrid, and every Exit Function path (Popup of -1, a
     ''' non-summary grid on P1, a column with no output parameter), returns Nothing.
     ''' </summary>
-    Private Function Global_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) As AFTGrid
+    Private Function Global_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) As RENVEVIAGrid
         'Global MouseDown Sub for all Output Grids
         'This procedure deals with displaying any right-click menus
         '
@@ -39,8 +39,8 @@ Partial Friend Class OutputForm
         Dim Unit As ToolStripItem, add As Boolean, ExcelWorksheet As String
         Dim GridFound As Boolean, GridNumber As Integer, row As Integer, col As Integer, GridTopRow As Integer
         Dim SumGrid As SummaryGrid
-        If TypeOf sender Is AFTGrid Then
-            Dim Grid As AFTGrid = CType(sender, AFTGrid)
+        If TypeOf sender Is RENVEVIAGrid Then
+            Dim Grid As RENVEVIAGrid = CType(sender, RENVEVIAGrid)
             With Grid
                 GraphLocation = New Point(e.X + .Left, e.Y + .Top)
                 .Focus()        'removed placing focus on mdi form
@@ -506,7 +506,7 @@ Partial Friend Class OutputForm
         Dim GridTopRow As Integer, GridTopCol As Integer, i As Integer, j As Integer
 
         Dim GraphLocation As Point
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
         ' A Popup of -1 ends the handler after the shared routine has already run.
         If Popup = -1 Then Exit Sub
 
@@ -540,7 +540,7 @@ Partial Friend Class OutputForm
         Dim SlurryPipeNumber As Integer
         Dim JunctionNumber As Integer
         Dim GraphLocation As Point
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If Popup = -1 Then Exit Sub
 
         'process for right click popup
@@ -562,14 +562,14 @@ Partial Friend Class OutputForm
     Private Sub GRD_JunctionTransient_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_JunctionTransient.MouseDown
         'process for right click popup
         Dim GraphLocation As Point
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If Popup = -1 Then Exit Sub
 
     End Sub
     Private Sub GRD_PipeHeatTransfer_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeHeatTransfer.MouseDown
         'process for right click popup
         Dim GraphLocation As Point
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
         Dim ShowResultsDiagCol As Integer = OutputData.ShowResultsDiagCol
         If Popup = -1 Then Exit Sub
 
@@ -645,7 +645,7 @@ Partial Friend Class OutputForm
     Private Sub GRD_TransientPipeMaxMin_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_TransientPipeMaxMin.MouseDown
         If Popup = -1 Then Exit Sub
         Dim JunctionNumber As Integer
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' Only a row-header click on a data row shows the select-data tooltip for the pipe in
             ' that row.
@@ -660,7 +660,7 @@ Partial Friend Class OutputForm
     Private Sub GRD_TransientPipeOutput_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_TransientPipeOutput.MouseDown
         'process for right click popup
         Dim GraphLocation As Point
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
         If Popup = -1 Then Exit Sub
     End Sub
     ''' <summary>

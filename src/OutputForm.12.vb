@@ -350,7 +350,7 @@ Partial Friend Class OutputForm
 
 #End Region
 
-    Private Sub RenveviaLabelPoweredBy1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles RenveviaLabelPoweredBy1.ItemClick
+    Private Sub RenveviaLabelPoweredBy1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles AftLabelPoweredBy1.ItemClick
         ' On .NET Framework, Process.Start opens a URL in the default browser through the shell.
         Process.Start("https://www.vendor.example/PSIM")
     End Sub

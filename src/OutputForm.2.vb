@@ -476,7 +476,7 @@ Partial Friend Class OutputForm
 
 	End Sub
 
-	Private Sub CreateRightClickMenu(ByVal CellType As String, ByVal GridType As String, ByRef grd As AFTGrid, ByVal MouseLocation As System.Drawing.Point)
+	Private Sub CreateRightClickMenu(ByVal CellType As String, ByVal GridType As String, ByRef grd As RENVEVIAGrid, ByVal MouseLocation As System.Drawing.Point)
 
 		Dim ObjParamIndex As Integer
 		Dim ObjType As objtypesEnum

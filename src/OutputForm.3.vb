@@ -3,12 +3,12 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Class OutputForm
     Inherits System.Windows.Forms.Form
 
-    Public Sub SetNoteMenu(ByVal grd As AFTGrid, ByVal MouseLocation As Point)
+    Public Sub SetNoteMenu(ByVal grd As RENVEVIAGrid, ByVal MouseLocation As Point)
         'Function to set the visible or invisible status of the note
         'context menu options depending on the active cell
         'of the active grid. Checks for content and character.
         Dim bl_CrStaNumeric As Boolean = IsNumeric(grd.Cell(CellPropertySettings.flexcpText, grd.Row, 0).ToString.Replace("x", ""))
-        Dim Cell As AFTGrid.AFTCellDataStruct
+        Dim Cell As RENVEVIAGrid.RENVEVIACellDataStruct
         If grd.Name = GRD_TransientPipeMaxMin.Name Or
             grd.Name = GRD_TransientPipeOutput.Name Or
             bl_CrStaNumeric = False Then
@@ -39,9 +39,9 @@ Partial Class OutputForm
     'Context menu for Notes
     Private Sub mAddNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteAdd.Click
         ' Tag holds the grid that SetNoteMenu last enabled the menu for.
-        If TypeOf sender.tag Is AFTGrid Then
-            Dim grd As AFTGrid = sender.tag
-            Dim Cell As AFTGrid.AFTCellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            Dim grd As RENVEVIAGrid = sender.tag
+            Dim Cell As RENVEVIAGrid.RENVEVIACellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
             NoteForm.LoadNote(grd)
             NoteForm.ActiveControl = NoteForm.txtNote
             Cell.NoteId = NoteForm.Note.NoteUniqueID
@@ -63,18 +63,18 @@ Partial Class OutputForm
     End Sub
 
     Private Sub mNoteCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteCopy.Click
-        If TypeOf sender.tag Is AFTGrid Then
-            Dim grd As AFTGrid = sender.tag
-            Dim Cell As AFTGrid.AFTCellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            Dim grd As RENVEVIAGrid = sender.tag
+            Dim Cell As RENVEVIAGrid.RENVEVIACellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
             NoteForm.LoadNote(Cell.NoteId)
             Clipboard.SetText(OutputNotesMgr.NoteSelect(Cell.NoteId).NoteText)
         End If
     End Sub
 
     Private Sub mNoteEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteEdit.Click
-        If TypeOf sender.tag Is AFTGrid Then
-            Dim grd As AFTGrid = sender.tag
-            Dim Cell As AFTGrid.AFTCellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            Dim grd As RENVEVIAGrid = sender.tag
+            Dim Cell As RENVEVIAGrid.RENVEVIACellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
             NoteForm.LoadNote(Cell.NoteId)
             grd.Invalidate()
             Dim CellRight As Single = grd.Cell(CellPropertySettings.flexcpLeft, grd.Row, grd.Col)
@@ -97,9 +97,9 @@ Partial Class OutputForm
 
     Private Sub mNoteDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteDelete.Click
         'Remove the cell.Note = nothing so that we can add a note to this same cell again
-        If TypeOf sender.tag Is AFTGrid Then
-            Dim grd As AFTGrid = sender.tag
-            Dim Cell As AFTGrid.AFTCellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            Dim grd As RENVEVIAGrid = sender.tag
+            Dim Cell As RENVEVIAGrid.RENVEVIACellDataStruct = grd.Cell(CellPropertySettings.flexcpData, grd.Row, grd.Col)
 
             ' Delete the note through the manager while the cell still holds its ID. The ID is
             ' cleared after this.

@@ -203,7 +203,7 @@ Partial Friend Class OutputForm
     Private Sub GRD_PipeSlurry_AfterDragColumn(ByVal eventSender As System.Object, ByVal EventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeSlurry.AfterDragColumn
         Dim ColFrom As Integer
         Dim ColTo As Integer
-        Dim Grid As AFTGrid
+        Dim Grid As RENVEVIAGrid
         Dim NumParams As Integer
         Dim DisplayOrder() As OutputDisplayStruct
 
@@ -213,7 +213,7 @@ Partial Friend Class OutputForm
 
         'note that eventsender holds a pointer which is inteperted to access the calling grid
         '  this is done by storing the value in the grid varaible
-        Grid = CType(eventSender, AFTGrid)
+        Grid = CType(eventSender, RENVEVIAGrid)
 
         NumParams = COMPDATA.OutputData.NumSlurryParamsUsed
         ReDim DisplayOrder(NumParams)
@@ -287,14 +287,14 @@ Partial Friend Class OutputForm
     Private Sub GRD_PipeSlurryTransient_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeSlurryTransient.AfterDragColumn
         Dim ColFrom As Integer
         Dim ColTo As Integer
-        Dim Grid As AFTGrid
+        Dim Grid As RENVEVIAGrid
         Dim NumParams As Integer
         Dim DisplayOrder() As OutputDisplayStruct
 
         ColFrom = eventArgs.Col
         ColTo = eventArgs.Position
 
-        Grid = CType(eventSender, AFTGrid)
+        Grid = CType(eventSender, RENVEVIAGrid)
 
         NumParams = COMPDATA.OutputData.NumSlurryTransParamsUsed
         ReDim DisplayOrder(NumParams)

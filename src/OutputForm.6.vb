@@ -291,7 +291,7 @@ Partial Friend Class OutputForm
 
         Dim intNewCol As Int32 = eventArgs.Col
         Dim intNewColPosition As Int32 = eventArgs.Position
-        Dim localGrid As AFTGrid = eventSender
+        Dim localGrid As RENVEVIAGrid = eventSender
 
         Dim OutputCount As Int32 = OutputData.NumJctTransParamsUsed
         Dim LocalOutputOrder(OutputCount) As OutputDisplayStruct
@@ -306,7 +306,7 @@ Partial Friend Class OutputForm
 
         Dim intNewCol As Int32 = eventArgs.Col
         Dim intNewColPosition As Int32 = eventArgs.Position
-        Dim localGrid As AFTGrid = eventSender
+        Dim localGrid As RENVEVIAGrid = eventSender
 
         Dim OutputCount As Int32
         Dim LocalOutputOrder() As OutputDisplayStruct
@@ -347,7 +347,7 @@ Partial Friend Class OutputForm
     End Sub
 
     Private Sub SummaryGrid_BeforeDragColumn(ByVal eventSender As System.Object, ByVal e As C1.Win.C1FlexGrid.DragRowColEventArgs)
-        Dim LocalGrid As AFTGrid = eventSender
+        Dim LocalGrid As RENVEVIAGrid = eventSender
 
         Select Case LocalGrid.Tag
             Case FORMOutput.GridTagSummary(1)
@@ -363,7 +363,7 @@ Partial Friend Class OutputForm
 
         Dim intNewCol As Int32 = eventArgs.Col
         Dim intNewColPosition As Int32 = eventArgs.Position
-        Dim localGrid As AFTGrid = eventSender
+        Dim localGrid As RENVEVIAGrid = eventSender
         Dim OutputCount As Int32
         Dim LocalOutputOrder() As OutputDisplayStruct
         Dim ResultsDiagShown As Boolean = False
@@ -427,7 +427,7 @@ Partial Friend Class OutputForm
     ''' slot 3 and becomes column 3, entry 1 moves to slot 2 and becomes column 2, then the saved
     ''' entry goes into slot 1 as column 1.
     ''' </summary>
-    Private Sub ReorderOutputColumns(ByRef LocalGrid As AFTGrid, ByRef OldCol As Int32, ByVal NewCol As Int32, ByVal LocalNumParams As Int32, ByRef LocalDisplayOrderStruct() As OutputDisplayStruct, Optional ByVal IsResultsDiagShown As Boolean = False)
+    Private Sub ReorderOutputColumns(ByRef LocalGrid As RENVEVIAGrid, ByRef OldCol As Int32, ByVal NewCol As Int32, ByVal LocalNumParams As Int32, ByRef LocalDisplayOrderStruct() As OutputDisplayStruct, Optional ByVal IsResultsDiagShown As Boolean = False)
 
         Dim Col As Int32
         Dim NewVisibleColNumber As Int32
@@ -579,7 +579,7 @@ Partial Friend Class OutputForm
 
         Dim intNewCol As Int32 = e.Col
         Dim intNewColPosition As Int32 = e.Position
-        Dim localGrid As AFTGrid = eventSender
+        Dim localGrid As RENVEVIAGrid = eventSender
         Dim OutputCount As Int32
         Dim LocalOutputOrder() As OutputDisplayStruct
         Dim ResultsDiagShown As Boolean = False

@@ -156,7 +156,7 @@ Partial Friend Class OutputForm
 		Dim Col As Integer = eventArgs.Col
 		Dim Position As Integer = eventArgs.Position
 		
-		Dim GRD As AFTGrid = eventSender
+		Dim GRD As RENVEVIAGrid = eventSender
 		
 		Dim NumColHold As Integer = COMPDATA.OutputData.NumPipeOptParamsUsed
 		Dim DisplayOrderHold(NumColHold) As COMPDATA.OutputDisplayStruct
@@ -235,7 +235,7 @@ Partial Friend Class OutputForm
 		Dim Col As Integer = eventArgs.Col
 		Dim Position As Integer = eventArgs.Position
 		
-		Dim GRD As AFTGrid = eventSender
+		Dim GRD As RENVEVIAGrid = eventSender
 		
 		Dim NumColHold As Integer = COMPDATA.OutputData.NumPipeParamsUsed
 		Dim DisplayOrderHold(NumColHold) As COMPDATA.OutputDisplayStruct
@@ -394,7 +394,7 @@ Partial Friend Class OutputForm
 		Dim Col As Integer = EventArgs.Col
 		Dim Position As Integer = EventArgs.Position
 		
-		Dim GRD As AFTGrid = eventSender
+		Dim GRD As RENVEVIAGrid = eventSender
 		
 		Dim NumColHold As Integer = COMPDATA.OutputData.NumPipeTransParamsUsed
 		Dim DisplayOrderHold(NumColHold) As COMPDATA.OutputDisplayStruct

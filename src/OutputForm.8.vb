@@ -150,7 +150,7 @@ Partial Friend Class OutputForm
 	''' Returns True only when the clicked cell lies in a block of at least two rows. On success it
 	''' sets QuickRowStart/End, QuickColumnX/Y and ObjectText for the graph.
 	''' </summary>
-	Private Function SetupQuickGraph(ByRef Grid1 As AFTGrid, ByRef ObjType As COMPDATA.objtypesEnum, ByRef ObjIndex As Integer) As Boolean
+	Private Function SetupQuickGraph(ByRef Grid1 As RENVEVIAGrid, ByRef ObjType As COMPDATA.objtypesEnum, ByRef ObjIndex As Integer) As Boolean
 		Dim GridRow As Integer
 		Dim GridCol As Integer
 		Dim GridRowCount As Integer
@@ -488,7 +488,7 @@ Partial Friend Class OutputForm
 	Private Sub GRD_CostReport_AfterDragColumn(ByVal eventSender As Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_CostReport.AfterDragColumn
         Dim GridCol As Integer = eventArgs.Col
 		Dim Position As Integer = eventArgs.Position
-		Dim GRD_CostReport As AFTGrid = eventSender
+		Dim GRD_CostReport As RENVEVIAGrid = eventSender
         Dim NumCostReportParamsUsed As Integer = OutputData.NumCostReportParamsUsed
         Dim DisplayOrder(NumCostReportParamsUsed) As OutputDisplayStruct
         ' Arrays are reference types, so DisplayOrder now refers to

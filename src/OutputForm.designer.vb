@@ -31,8 +31,8 @@ Partial Class OutputForm
     Public WithEvents BTN_TimeStep_BackOne As System.Windows.Forms.Button
     Public WithEvents LBL_TimeStep As System.Windows.Forms.Label
     Public WithEvents PIC_TimeStep As System.Windows.Forms.Panel
-    Public WithEvents GRD_PipeOutput As AFTGrid
-    Public WithEvents GRD_JunctionLoss As AFTGrid
+    Public WithEvents GRD_PipeOutput As RENVEVIAGrid
+    Public WithEvents GRD_JunctionLoss As RENVEVIAGrid
     Public WithEvents LST_GeneralWarnings As System.Windows.Forms.ListBox
     Public WithEvents LST_GeneralOutput As System.Windows.Forms.ListBox
     Friend WithEvents TAB_GeneralOutput As WeltaRen

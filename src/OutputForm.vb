@@ -40,7 +40,7 @@ Partial Friend Class OutputForm
     ''' the constructor body, so the form's controls may not exist yet when PrintFormatProps
     ''' receives Me.
     ''' </summary>
-    Friend Property PrintFormat As PrintFormatProps = New PrintFormatProps(Me)
+    Private _PrintFormat As PrintFormatProps = New PrintFormatProps(Me)
 
     Private JctTopShow As Single
     Private PipeTopShow As Single
@@ -62,7 +62,7 @@ Partial Friend Class OutputForm
     Private QuickColumnX As Integer
     Private QuickColumnY As Integer
     Private ObjectText As String
-    Private QuickGrid As AFTGrid
+    Private QuickGrid As RENVEVIAGrid
 
     Dim mvarGridTagPipe As String
     Dim mvarGridTagPipeTransient As String

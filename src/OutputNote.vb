@@ -2,7 +2,7 @@
 ''' Sticky note for one results-grid row; each format, text or size change is written back through
 ''' OutputNotesMgr.
 ''' </summary>
-Public Class OutputNote
+Partial Public Class OutputNote
     Friend Property Editing As Boolean
     Friend Property Note As COutputNote
     Dim loading As Boolean
@@ -171,7 +171,7 @@ Public Class OutputNote
     End Sub
 
     Private Sub pnlNote_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlNote.Paint
-        e.Graphics.DrawImage(My.Resources.RENVEVIA16_SizingGrip, New System.Drawing.Point(e.ClipRectangle.Width - 16, e.ClipRectangle.Height - 16))
+        e.Graphics.DrawImage(My.Resources.AFT16_SizingGrip, New System.Drawing.Point(e.ClipRectangle.Width - 16, e.ClipRectangle.Height - 16))
     End Sub
 
     ' FORMAT NOTES

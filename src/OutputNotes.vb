@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid
 
-Public Class OutputNotes
+Partial Public Class OutputNotes
 
     ''' <summary>
     ''' inc rises by one per added note, so the second add gives NoteParameterID 9 and the text

@@ -56,10 +56,10 @@ Partial Friend Class OutputPreferenceForm
         End If
 
         ' Display option for Unit Style
-        Dim UnitStyleIndex As Integer = CMB_UnitStyle.RENVEVIAListGetIndex(COMPDATA.OutputData.UnitStyle)
+        Dim UnitStyleIndex As Integer = CMB_UnitStyle.AFTListGetIndex(COMPDATA.OutputData.UnitStyle)
         ' If the stored unit style is not in the list, the first entry is used. An empty list
         ' keeps -1.
-        If UnitStyleIndex < 0 And CMB_UnitStyle.RENVEVIAList.Count > 0 Then
+        If UnitStyleIndex < 0 And CMB_UnitStyle.AFTList.Count > 0 Then
             UnitStyleIndex = 0
         End If
         CMB_UnitStyle.SelectedIndex = UnitStyleIndex
@@ -145,9 +145,9 @@ Partial Friend Class OutputPreferenceForm
             ' otherwise preferred unit 24.
             If EmptyString(COMPDATA.OutputData.TimeFormat) Then
                 If (UnitsExist(COMPDATA.TransientControl.TimeStepUnits)) Then
-                    CMB_TimeFormat.RENVEVIAListSetSelectedItem(COMPDATA.TransientControl.TimeStepUnits, True)
+                    CMB_TimeFormat.AFTListSetSelectedItem(COMPDATA.TransientControl.TimeStepUnits, True)
                 Else
-                    CMB_TimeFormat.RENVEVIAListSetSelectedItem(COMPDATA.ParameterData.PreferredUnits(24), True)
+                    CMB_TimeFormat.AFTListSetSelectedItem(COMPDATA.ParameterData.PreferredUnits(24), True)
                 End If
             Else
                 ' This clears the selection so that the -1 test below shows whether the loop or
@@ -158,18 +158,18 @@ Partial Friend Class OutputPreferenceForm
                 'check for unit independent number format options 1-3
                 For K = 1 To 3
                     If COMPDATA.OutputData.TimeFormat = ToSTR(K) Then
-                        CMB_TimeFormat.RENVEVIAListSetSelectedItem(GetNumberFormatTextFromIndex(K), True)
+                        CMB_TimeFormat.AFTListSetSelectedItem(GetNumberFormatTextFromIndex(K), True)
                         Exit For
                     End If
                 Next
                 If (CMB_TimeFormat.SelectedIndex = -1) Then
                     'time format is a unit-dependent time unit
-                    CMB_TimeFormat.RENVEVIAListSetSelectedItem(COMPDATA.OutputData.TimeFormat, True)
+                    CMB_TimeFormat.AFTListSetSelectedItem(COMPDATA.OutputData.TimeFormat, True)
                 End If
             End If
             ' If nothing matched, the first entry is used.
             If (CMB_TimeFormat.SelectedIndex < 0) Then
-                CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList(0)
+                CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList(0)
             End If
         End If
 
@@ -185,13 +185,13 @@ Partial Friend Class OutputPreferenceForm
             TempDelta(J).JctDeltaUnits = COMPDATA.JctDeltas(J).JctDeltaUnits
             TempDelta(J).UpJct = COMPDATA.JctDeltas(J).UpJct
             TempDelta(J).DownJct = COMPDATA.JctDeltas(J).DownJct
-            Call LST_Deltas.RENVEVIAListAdd(BuildDeltaString(J), TempDelta(J).DeltaType)
+            Call LST_Deltas.AFTListAdd(BuildDeltaString(J), TempDelta(J).DeltaType)
         Next J
 
         ' The scroll bar's highest reachable Value is Maximum - LargeChange + 1, so this makes the
         ' last list index reachable. For example, 5 entries with LargeChange 3 give Maximum 6, and
         ' the top Value is 4.
-        VSC_DeltaList.Maximum = LST_Deltas.RENVEVIAList.Count - 1 + VSC_DeltaList.LargeChange - 1
+        VSC_DeltaList.Maximum = LST_Deltas.AFTList.Count - 1 + VSC_DeltaList.LargeChange - 1
 
         Call SetupScenarioColorGrid()
         Call COMPDATA.ScenarioMgr.UpdateScenarioOutputOrder()
@@ -307,8 +307,8 @@ Partial Friend Class OutputPreferenceForm
 
         ' Each row's Value is the junction index, not the row position, so list order does not
         ' matter.
-        For JctRowIndex = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
-            JctIndex = LST_ShowJcts.RENVEVIAList(JctRowIndex).Value
+        For JctRowIndex = 0 To LST_ShowJcts.AFTList.Count - 1
+            JctIndex = LST_ShowJcts.AFTList(JctRowIndex).Value
             LST_ShowJcts.SetItemChecked(JctRowIndex, (JctObj(JctIndex).ShowInOutput <> 0))
         Next
 
@@ -324,8 +324,8 @@ Partial Friend Class OutputPreferenceForm
         Dim PipeIndex As Integer
 
         ' Each row's Value is the pipe index, so the list may be sorted freely.
-        For PipeRowIndex = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
-            PipeIndex = LST_ShowPipes.RENVEVIAList(PipeRowIndex).Value
+        For PipeRowIndex = 0 To LST_ShowPipes.AFTList.Count - 1
+            PipeIndex = LST_ShowPipes.AFTList(PipeRowIndex).Value
             LST_ShowPipes.SetItemChecked(PipeRowIndex, (PipeObj(PipeIndex).ShowInOutput <> 0))
         Next
 
@@ -409,7 +409,7 @@ Partial Friend Class OutputPreferenceForm
         If CHK_ShowSubtotals.CheckState = CheckState.Checked Then
             COMPDATA.OutputData.ShowSubTotalsOnly = CInt(True)
         End If
-        COMPDATA.OutputData.UnitStyle = CMB_UnitStyle.RENVEVIAListSelectedValue()
+        COMPDATA.OutputData.UnitStyle = CMB_UnitStyle.AFTListSelectedValue()
         ' The decimal places are saved as the combo index but loaded by matching text, so the
         ' entry at index n must read n.
         COMPDATA.OutputData.SubtotalNumDecimal = CMB_NumDecPlaces_Subtotals.SelectedIndex
@@ -445,15 +445,15 @@ Partial Friend Class OutputPreferenceForm
         COMPDATA.OutputData.ShowThreeWayValves = True
 
         Dim RowIndex As Integer
-        For RowIndex = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
-            i = LST_ShowPipes.RENVEVIAList(RowIndex).Value
+        For RowIndex = 0 To LST_ShowPipes.AFTList.Count - 1
+            i = LST_ShowPipes.AFTList(RowIndex).Value
             ' CInt of a Boolean gives -1 for checked and 0 for unchecked. Loading treats any
             ' nonzero value as shown.
             PipeObj(i).ShowInOutput = CInt(LST_ShowPipes.GetItemChecked(RowIndex))
         Next
 
-        For RowIndex = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
-            i = LST_ShowJcts.RENVEVIAList(RowIndex).Value
+        For RowIndex = 0 To LST_ShowJcts.AFTList.Count - 1
+            i = LST_ShowJcts.AFTList(RowIndex).Value
             JctObj(i).ShowInOutput = CInt(LST_ShowJcts.GetItemChecked(RowIndex))
         Next
 

@@ -328,12 +328,12 @@ Partial Friend Class OutputPreferenceForm
     Private Sub Load_MaxMessage_Box()
         With CMB_MaxMessages
             .BindStart()
-            .RENVEVIAListAdd("1", 1)
-            .RENVEVIAListAdd("10", 10)
-            .RENVEVIAListAdd("25", 25)
-            .RENVEVIAListAdd("50", 50)
-            .RENVEVIAListAdd("100", 100)
-            .RENVEVIAListAdd("1000", 1000)
+            .AFTListAdd("1", 1)
+            .AFTListAdd("10", 10)
+            .AFTListAdd("25", 25)
+            .AFTListAdd("50", 50)
+            .AFTListAdd("100", 100)
+            .AFTListAdd("1000", 1000)
             .BindEnd()
             ' Index 1 is the "10" entry (index 0 is "1"), so 10 messages is the default.
             .SelectedIndex = 1

@@ -57,7 +57,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents CHK_OutputFilter_Outlet As System.Windows.Forms.CheckBox
     Public WithEvents CHK_OutputFilter_Average As System.Windows.Forms.CheckBox
     Public WithEvents CHK_OutputFilter_Other As System.Windows.Forms.CheckBox
-    Public WithEvents LST_OutputTypeParameters As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_OutputTypeParameters As CodeBase.AFTListBox
     Public WithEvents TAB_OutputTypeParameters_Alphabetical As CodeBase.WeltaRenPage
     Public WithEvents TAB_OutputTypeParameters_Categorized As CodeBase.WeltaRenPage
     Public WithEvents TAB_OutputTypeParameters As CodeBase.WeltaRen
@@ -75,15 +75,15 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_General As CodeBase.WeltaRenPage
     Public WithEvents CHK_LimitMessages As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_MaxMessages As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_MaxMessages As CodeBase.AFTComboBox
     Public WithEvents LBL_MaxMessage As System.Windows.Forms.Label
     Public WithEvents FRM_MaxMessage As System.Windows.Forms.GroupBox
     Public WithEvents OPT_MaxMin_Summary As System.Windows.Forms.RadioButton
     Public WithEvents OPT_MaxMin_Detailed As System.Windows.Forms.RadioButton
     Public WithEvents FRM_MaxMinTable As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_UnitStyle As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_NumDecPlaces_Items As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_NumDecPlaces_Subtotals As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UnitStyle As CodeBase.AFTComboBox
+    Public WithEvents CMB_NumDecPlaces_Items As CodeBase.AFTComboBox
+    Public WithEvents CMB_NumDecPlaces_Subtotals As CodeBase.AFTComboBox
     Public WithEvents LBL_NumDecItem As System.Windows.Forms.Label
     Public WithEvents LBL_NumDecSubtotal As System.Windows.Forms.Label
     Public WithEvents FRM_NumDecimal As System.Windows.Forms.GroupBox
@@ -101,7 +101,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents CHK_OutputToFile As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Actions As System.Windows.Forms.GroupBox
     Public WithEvents CHK_WrapHeaders As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Digits As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Limit As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Digits As CodeBase.AFTComboBox
+    Public WithEvents CMB_Limit As CodeBase.AFTComboBox
 #End Region
 End Class

@@ -10,23 +10,6 @@ Imports C1.Win.C1FlexGrid
 
 Partial Friend Class OutputPreferenceForm
 	Inherits System.Windows.Forms.Form
-    ''' <summary>
-    ''' Working copy of the junction deltas edited in this dialog, used 1-based up to TempNumDeltas.
-    ''' </summary>
-    Private TempDelta() As COMPDATA.JctDeltaType
-    Private TempNumDeltas As Integer
-    ''' <summary>
-    ''' Selects which OutputData DisplayOrder array mirrors GRD_OutputTypeParamsShown.
-    ''' </summary>
-    Private WorkingOutputType As COMPDATA.objtypesEnum
-    Private WorkingShownParamRow As Integer
-	Public WithEvents GRD_OutputTypeParamsShown As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-	Public WithEvents TXT_Title As System.Windows.Forms.TextBox
-	Public WithEvents LST_ShowJcts As AFTCheckedListBox
-	Public WithEvents LBL_JctCount As System.Windows.Forms.Label
-	Public WithEvents LST_Deltas As AFTListBox
-	Public WithEvents VSC_DeltaList As System.Windows.Forms.VScrollBar
-	Public WithEvents CHK_DB As System.Windows.Forms.CheckBox
 
     Private Sub BTN_OK_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_OK.Click
 

@@ -2,11 +2,11 @@ Partial Friend Class OutputPreferenceForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents CHK_UseExponent As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_AlignmentOptions As RENVEVIAComboBox
+    Public WithEvents CMB_AlignmentOptions As AFTComboBox
     Public WithEvents LBL_Digits As System.Windows.Forms.Label
     Public WithEvents LBL_Limit As System.Windows.Forms.Label
     Public WithEvents FRM_Formatting As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_TimeFormat As RENVEVIAComboBox
+    Public WithEvents CMB_TimeFormat As AFTComboBox
     Public WithEvents FRM_TimeFormat As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_FormatAndAction As WeltaRenPage
@@ -15,7 +15,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Workspace As System.Windows.Forms.Button
-    Public WithEvents LST_ShowPipes As RENVEVIACheckedListBox
+    Public WithEvents LST_ShowPipes As AFTCheckedListBox
     Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
     Public WithEvents LBL_PipeCount As System.Windows.Forms.Label
@@ -25,7 +25,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents BTN_SelectSpecialJcts As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Workspace As System.Windows.Forms.Button
-    Public WithEvents LST_ShowJcts As RENVEVIACheckedListBox
+    Public WithEvents LST_ShowJcts As AFTCheckedListBox
     Public WithEvents OPT_DisplayJcts_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayJcts_Selected As System.Windows.Forms.RadioButton
     Public WithEvents LBL_JctCount As System.Windows.Forms.Label
@@ -33,15 +33,15 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_ShowPipeJcts As WeltaRenPage
     Public WithEvents BTN_ClearAllDeltas As System.Windows.Forms.Button
-    Public WithEvents LST_Deltas As RENVEVIAListBox
+    Public WithEvents LST_Deltas As AFTListBox
     Public WithEvents VSC_DeltaList As System.Windows.Forms.VScrollBar
-    Public WithEvents CMB_Units As RENVEVIAComboBox
-    Public WithEvents CMB_Parameters As RENVEVIAComboBox
+    Public WithEvents CMB_Units As AFTComboBox
+    Public WithEvents CMB_Parameters As AFTComboBox
     Public WithEvents OPT_Inlet_Upstream As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Outlet_Upstream As System.Windows.Forms.RadioButton
-    Public WithEvents LST_JctList_Upstream As RENVEVIAListBox
+    Public WithEvents LST_JctList_Upstream As AFTListBox
     Public WithEvents FRM_SelectJct_Upstream As System.Windows.Forms.GroupBox
-    Public WithEvents LST_JctList_Downstream As RENVEVIAListBox
+    Public WithEvents LST_JctList_Downstream As AFTListBox
     Public WithEvents OPT_Outlet_Downstream As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Inlet_Downstream As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SelectJct_Downstream As System.Windows.Forms.GroupBox

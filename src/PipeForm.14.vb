@@ -138,7 +138,7 @@ Partial Class PipeForm
 
         With GRD_HeatTransfer
 
-            .InitAFTGrid(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .WordWrap = False
             .Cols = 7
             ' Rows 2 to 7 hold fluid, wall, three insulation layers and the outside row; only

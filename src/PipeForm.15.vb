@@ -16,10 +16,10 @@ Partial Friend Class PipeForm
 	Private Sub SetGridBackColors()
 		' Shading applies only to heat-transfer models 2, 5, 6 and 7. Any other model leaves the
 		' grid colors as they are.
-		If Not ((CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2) _
-		   Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5) _
-		   Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6) _
-		   Or (CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7)) Then Return
+		If Not ((CMB_HeatTransferModel.AFTListSelectedValue = 2) _
+		   Or (CMB_HeatTransferModel.AFTListSelectedValue = 5) _
+		   Or (CMB_HeatTransferModel.AFTListSelectedValue = 6) _
+		   Or (CMB_HeatTransferModel.AFTListSelectedValue = 7)) Then Return
 
 		Dim I, Col As Integer
 
@@ -65,7 +65,7 @@ Partial Friend Class PipeForm
 			Next
 
 			' Row 7 of column 3 is shaded only under model 7, and its editability is not checked.
-			If (CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7) Then
+			If (CMB_HeatTransferModel.AFTListSelectedValue = 7) Then
 				Col = 3
 				I = 7
 				If CBool(HighlightOn And _
@@ -103,7 +103,7 @@ Partial Friend Class PipeForm
 			I = 7
 			' Under model 7, the row 7 column 6 cell is always black, whatever the highlight
 			' state.
-			If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7 Then
+			If CMB_HeatTransferModel.AFTListSelectedValue = 7 Then
 				SetGridCellColor(GRD_HeatTransfer, System.Drawing.Color.Black, I, Col)
 			ElseIf CBool(HighlightOn And _
 							 (.Cell(CellPropertySettings.flexcpChecked, I, 1) = CellCheckedSettings.flexChecked) And _
@@ -143,37 +143,37 @@ Partial Friend Class PipeForm
 		' 0 gives 7, and any other combination gives plain 2.
 		Select Case NumAppliedInsulations()
 			Case 0
-				If (CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(0)) Then
+				If (CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(0)) Then
 					' Setting SelectedIndex to the value it already holds raises no
 					' SelectedIndexChanged, so the handler is called directly to make sure the
 					' zero-insulation layout is still applied.
 					CMB_NumInsulations_SelectedIndexChanged(CMB_NumInsulations, New System.EventArgs())
 				Else
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(0)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(0)
 				End If
 			Case 1
 				If (GRD_HeatTransfer.RowData(4) = -1) Then
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(4)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(4)
 				Else
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(1)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(1)
 				End If
 			Case 2
 				If ((GRD_HeatTransfer.RowData(4) = -1) And (GRD_HeatTransfer.RowData(5) = -1)) Then
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(5)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(5)
 				ElseIf ((GRD_HeatTransfer.RowData(4) = -1) And (GRD_HeatTransfer.RowData(5) = 0)) Then
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(7)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(7)
 				Else
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(2)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(2)
 				End If
 			Case 3
 				If ((GRD_HeatTransfer.RowData(4) = -1) And (GRD_HeatTransfer.RowData(5) = -1) And (GRD_HeatTransfer.RowData(6) = -1)) Then
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(6)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(6)
 				ElseIf ((GRD_HeatTransfer.RowData(4) = -1) And (GRD_HeatTransfer.RowData(5) = -1) And (GRD_HeatTransfer.RowData(6) = 0)) Then
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(8)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(8)
 				ElseIf ((GRD_HeatTransfer.RowData(4) = -1) And (GRD_HeatTransfer.RowData(5) = 0) And (GRD_HeatTransfer.RowData(6) = 0)) Then
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(9)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(9)
 				Else
-					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.RENVEVIAListGetIndex(3)
+					CMB_NumInsulations.SelectedIndex = CMB_NumInsulations.AFTListGetIndex(3)
 				End If
 		End Select
 	End Sub
@@ -285,7 +285,7 @@ Partial Friend Class PipeForm
 			End If
 
 			.RoughnessUnits = "None"
-			.RoughnessType = CMB_FrictionType.RENVEVIAListSelectedValue
+			.RoughnessType = CMB_FrictionType.AFTListSelectedValue
 			.Roughness = CommonNumbers.CSingle(TXT_Friction.Text)
 			.RoughnessUnits = CMB_FrictionUnits.Text.Trim
 

@@ -4,7 +4,7 @@ Partial Class PipeForm
     Public WithEvents TAB_PipeModel As WeltaRenPage
     Public WithEvents TXT_TotalLosses As System.Windows.Forms.TextBox
     Public WithEvents BTN_Losses As System.Windows.Forms.Button
-    Public WithEvents LST_Summary As RENVEVIAListBox
+    Public WithEvents LST_Summary As AFTListBox
     Public WithEvents LBL_TotalHeader As System.Windows.Forms.Label
     Public WithEvents LBL_QuantityTitle As System.Windows.Forms.Label
     Public WithEvents LBL_KTitle As System.Windows.Forms.Label
@@ -18,21 +18,21 @@ Partial Class PipeForm
     Public WithEvents LBL_Abbreviations_Crane_Idelchik_Miller As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_FittingsAndLosses As WeltaRenPage
-    Public WithEvents CMB_InsulationType As RENVEVIAComboBox
-    Public WithEvents CMB_InsulationDataName As RENVEVIAComboBox
-    Public WithEvents CMB_InsulationDataSource As RENVEVIAComboBox
-    Public WithEvents CMB_InsulationThicknessUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InsulationType As AFTComboBox
+    Public WithEvents CMB_InsulationDataName As AFTComboBox
+    Public WithEvents CMB_InsulationDataSource As AFTComboBox
+    Public WithEvents CMB_InsulationThicknessUnits As AFTComboBox
     Public WithEvents TXT_InsulationThickness As System.Windows.Forms.TextBox
     Public WithEvents LBL_InsulationThickness As System.Windows.Forms.Label
     Public WithEvents LBL_InsulationDataName As System.Windows.Forms.Label
     Public WithEvents LBL_InsulationDataSource As System.Windows.Forms.Label
     Public WithEvents LBL_InsulationType As System.Windows.Forms.Label
     Public WithEvents FRM_Insulation As System.Windows.Forms.Panel
-    Public WithEvents CMB_HeatTransferModel As RENVEVIAComboBox
+    Public WithEvents CMB_HeatTransferModel As AFTComboBox
     Public WithEvents TXT_TAmb As System.Windows.Forms.TextBox
-    Public WithEvents CMB_TAmbUnits As RENVEVIAComboBox
-    Public WithEvents CMB_ResistanceGeometry As RENVEVIAComboBox
-    Public WithEvents CMB_NumInsulations As RENVEVIAComboBox
+    Public WithEvents CMB_TAmbUnits As AFTComboBox
+    Public WithEvents CMB_ResistanceGeometry As AFTComboBox
+    Public WithEvents CMB_NumInsulations As AFTComboBox
     Public WithEvents BTN_LoadDefaultheatTransferData As System.Windows.Forms.Button
     Public WithEvents LBL_InternalInsulation As System.Windows.Forms.Label
     Public WithEvents LBL_AmbientTemperature As System.Windows.Forms.Label

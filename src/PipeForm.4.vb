@@ -9,7 +9,7 @@ Partial Friend Class PipeForm
 
     ' In external-convection-only mode the shared velocity field holds the buried pipe depth.
     ' The ambient fluid frame is hidden, so the conditions frame shrinks from 125 to 81.
-    If CMB_HeatTransferModel.RENVEVIAListSelectedValue = EXTERNAL_CONVECTION_ONLY Then
+    If CMB_HeatTransferModel.AFTListSelectedValue = EXTERNAL_CONVECTION_ONLY Then
       FRM_AmbientFluid.Visible = False
       LBL_FluidVelocity_PipeDepth.Enabled = True
       LBL_FluidVelocity_PipeDepth.Text = "Buried Pipe Depth:"
@@ -264,14 +264,14 @@ Partial Friend Class PipeForm
     With TAB_HeatTransfer
       ' The listed models always mark the tab. Any other model falls back to marking it only for
       ' full coverage or traced line insulation.
-      Select Case CMB_HeatTransferModel.RENVEVIAListSelectedValue
+      Select Case CMB_HeatTransferModel.AFTListSelectedValue
         Case FORCED_CONVECTION_NO_WIND, FORCED_CONVECTION_WIND, FREE_CONVECTION, STILL_AIR, MODIFIED_MURPHREE, EXTERNAL_CONVECTION_ONLY,
           NO_BUCKLE_MURPHREE
           .ImageIndex = USER_INPUT_ON_TAB
           .Text = TAB_HeatTransfer.Text.Trim()
         Case Else
           .Text = TAB_HeatTransfer.Text.Trim()
-          Select Case CMB_InsulationType.RENVEVIAListSelectedValue
+          Select Case CMB_InsulationType.AFTListSelectedValue
             Case INSULATION_FULL_COVERAGE_INDEX, INSULATION_TRACED_LINE_INDEX
               .ImageIndex = USER_INPUT_ON_TAB
             Case Else
@@ -305,10 +305,10 @@ Partial Friend Class PipeForm
     Dim PipeType As CPipeType
     Dim Thickness As Single
 
-    MaterialIndex = CMB_Material.RENVEVIAListSelectedValue
+    MaterialIndex = CMB_Material.AFTListSelectedValue
     ' An empty combo becomes NONE_SELECTED instead of being read.
-    SizeIndex = If(CMB_Size.SelectedItem Is Nothing, NONE_SELECTED, CMB_Size.RENVEVIAListSelectedValue)
-    TypeIndex = If(CMB_Type.SelectedItem Is Nothing, NONE_SELECTED, CMB_Type.RENVEVIAListSelectedValue)
+    SizeIndex = If(CMB_Size.SelectedItem Is Nothing, NONE_SELECTED, CMB_Size.AFTListSelectedValue)
+    TypeIndex = If(CMB_Type.SelectedItem Is Nothing, NONE_SELECTED, CMB_Type.AFTListSelectedValue)
 
     With GRD_HeatTransfer
       Select Case Row
@@ -443,7 +443,7 @@ Partial Friend Class PipeForm
       End If
     End With
     Frm.ShowDialog(Me)
-    NameTextSel = LST_SizeRanges.RENVEVIAListSelectedNameText()
+    NameTextSel = LST_SizeRanges.AFTListSelectedNameText()
     ' The dialog can change or delete size groups, so the list is reloaded and the old choice
     ' found again by name. If it is gone and other groups remain, the user is told. With exactly
     ' one group and no prior choice, that group is selected.
@@ -465,7 +465,7 @@ Partial Friend Class PipeForm
         If .GetItemChecked(i) Then
           NumChecked = NumChecked + 1
           ReDim Preserve checkedItems(NumChecked)
-          checkedItems(NumChecked) = LST_Constraints.RENVEVIAList(i).Name
+          checkedItems(NumChecked) = LST_Constraints.AFTList(i).Name
         End If
       Next
     End With
@@ -477,7 +477,7 @@ Partial Friend Class PipeForm
     If NumChecked > 0 Then
       For i As Integer = 1 To NumChecked
         If ItemIsInList(LST_Constraints, checkedItems(i)) Then
-          LST_Constraints.SetItemChecked(LST_Constraints.RENVEVIAListGetIndex(checkedItems(i)), True)
+          LST_Constraints.SetItemChecked(LST_Constraints.AFTListGetIndex(checkedItems(i)), True)
         End If
       Next
     End If
@@ -537,13 +537,13 @@ Partial Friend Class PipeForm
     End If
 
     'Modified below to transact pipe Exterior convection message
-    If CMB_HeatTransferModel.RENVEVIAListSelectedValue = EXTERNAL_CONVECTION_ONLY Then
+    If CMB_HeatTransferModel.AFTListSelectedValue = EXTERNAL_CONVECTION_ONLY Then
       ' This snapshot is taken before TransferPipeData(True) overwrites FormPipeObj, so a failed
       ' buried-depth check below can restore it.
       TempPipe.CopyMeFrom(FormPipeObj, pipeAll)
     End If
     TransferPipeData(True)
-    If CMB_HeatTransferModel.RENVEVIAListSelectedValue = EXTERNAL_CONVECTION_ONLY Then
+    If CMB_HeatTransferModel.AFTListSelectedValue = EXTERNAL_CONVECTION_ONLY Then
       ODAmb = Calc_ODAmb(FormPipeObj)
       With FormPipeObj
         ' The depth is compared with half of ODAmb, the outer radius. With ODAmb 0.7 ft the

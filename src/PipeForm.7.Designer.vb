@@ -743,7 +743,7 @@ Partial Class PipeForm
         'BTN_EditElevGrid
         '
         Me.BTN_EditElevGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditElevGrid.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditElevGrid.Image = Global.CodeBase.My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditElevGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditElevGrid.Location = New System.Drawing.Point(17, 208)
         Me.BTN_EditElevGrid.Name = "BTN_EditElevGrid"

@@ -223,7 +223,7 @@ Partial Class PipeForm
 		Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+		Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
 		Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Jump.Location = New System.Drawing.Point(773, 61)
 		Me.BTN_Jump.Name = "BTN_Jump"
@@ -286,7 +286,7 @@ Partial Class PipeForm
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(773, 89)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -309,7 +309,7 @@ Partial Class PipeForm
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(773, 33)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -321,7 +321,7 @@ Partial Class PipeForm
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(773, 5)
 		Me.BTN_OK.Name = "BTN_OK"

@@ -219,11 +219,11 @@ Partial Friend Class PipeForm
 			
 			' InsulLossError only marks that internal insulation is in use. It triggers the fit
 			' check and the scaling conflict check below but is not itself an error.
-			If ((CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7) And CMB_NumInsulations.RENVEVIAListSelectedValue > 3) Then
+			If ((CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5 Or CMB_HeatTransferModel.AFTListSelectedValue = 6 Or CMB_HeatTransferModel.AFTListSelectedValue = 7) And CMB_NumInsulations.AFTListSelectedValue > 3) Then
 				InsulLossError = True
 			Else
 				If Not CMB_InsulationType.SelectedItem Is Nothing Then
-					If CMB_InsulationType.RENVEVIAListSelectedValue = 2 Then
+					If CMB_InsulationType.AFTListSelectedValue = 2 Then
 						InsulLossError = True
 					End If
 				End If
@@ -257,18 +257,18 @@ Partial Friend Class PipeForm
 		'XXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXX
 		'Check Spec Win Error
 		'XXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXX
-		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 3 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 4 Or Not CloseFormFlag Or SpecWinError Then
+		If CMB_HeatTransferModel.AFTListSelectedValue = 3 Or CMB_HeatTransferModel.AFTListSelectedValue = 4 Or Not CloseFormFlag Or SpecWinError Then
 		Else
 			' This is reached only for models other than 3 and 4 and when no earlier check failed.
 			' Model 1 checks the heat flux field and the others check the ambient temperature.
-			If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 1 Then 'Heat Flux
+			If CMB_HeatTransferModel.AFTListSelectedValue = 1 Then 'Heat Flux
 				CheckSpecWinTemperature(TXT_HeatFlux, CMB_HeatFluxUnits, SpecWinError)
 			Else
 				CheckSpecWinTemperature(TXT_TAmb, CMB_TAmbUnits, SpecWinError)
 			End If
 		End If
 		
-		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6 Then
+		If CMB_HeatTransferModel.AFTListSelectedValue = 6 Then
 			If OPT_TracingPowerTurns.Checked Then
 				' Zero turns is accepted, but power must be above zero.
 				CheckParameterMagnitude(TXT_TracingFluxTurns, "Turns", 0, magnitudeValueTypeEnum.GTE_Value, 0, magnitudeValueTypeEnum.None, SpecWinError, False)
@@ -343,7 +343,7 @@ Partial Friend Class PipeForm
 		IntLossesFt = 0
 		
 		'Compute total internal insulation losses in feet
-		If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 6 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 7 Then
+		If CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5 Or CMB_HeatTransferModel.AFTListSelectedValue = 6 Or CMB_HeatTransferModel.AFTListSelectedValue = 7 Then
 			' Grid rows 3 to 5 are summed only when their RowData is -1. Thicknesses are in column
 			' 4 and all share the unit text in row 1 of that column.
 			For I = 3 To 5
@@ -354,7 +354,7 @@ Partial Friend Class PipeForm
 				End With
 			Next I
 		Else
-			If CMB_InsulationType.RENVEVIAListSelectedValue = 2 Then
+			If CMB_InsulationType.AFTListSelectedValue = 2 Then
 				IntLossesFt = CSingle(ToSTR(CSingle(TXT_InsulationThickness.Text, False, False)), False, False) * Convert_To_Feet(CMB_InsulationThicknessUnits.Text.Trim)
 			End If
 		End If

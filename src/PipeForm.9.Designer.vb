@@ -11,12 +11,12 @@ Partial Class PipeForm
     Friend WithEvents FRM_Abbreviations As System.Windows.Forms.Panel
     Friend WithEvents Lin_Sample As System.Windows.Forms.Label
     Public WithEvents TXT_HeatFlux As System.Windows.Forms.TextBox
-    Public WithEvents CMB_HeatFluxUnits As RENVEVIAComboBox
+    Public WithEvents CMB_HeatFluxUnits As AFTComboBox
     Public WithEvents LBL_HeatFlux As System.Windows.Forms.Label
     Friend WithEvents FRM_RefPressure As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_RefPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_RefPressureUnits As AFTComboBox
     Public WithEvents TXT_RefPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RefPressureUpDown As RENVEVIAComboBox
+    Public WithEvents CMB_RefPressureUpDown As AFTComboBox
     Public WithEvents OPT_RefPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_RefPressure_Head As System.Windows.Forms.RadioButton
     Private WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
@@ -26,7 +26,7 @@ Partial Class PipeForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents LBL_PlusDynamicLosses As System.Windows.Forms.Label
     Public WithEvents GRD_Equivalent_Lengths As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -38,9 +38,9 @@ Partial Class PipeForm
     Public WithEvents LBL_TotalEquivLength_Units As System.Windows.Forms.Label
     Public WithEvents LBL_AdditionalEquivLength_Units As System.Windows.Forms.Label
     Public WithEvents BTN_ClearAllEquivLength As System.Windows.Forms.Button
-    Friend WithEvents PNL_SizeLineGraphic As RENVEVIAPanel
+    Friend WithEvents PNL_SizeLineGraphic As AFTPanel
     Public WithEvents GRD_HeatTransfer As RENVEVIAGrid
-    Public WithEvents CMB_FluidVelocity_PipeDepthUnits As RENVEVIAComboBox
+    Public WithEvents CMB_FluidVelocity_PipeDepthUnits As AFTComboBox
     Public WithEvents TXT_FluidVelocity_PipeDepth As TextBox
     Public WithEvents LBL_FluidVelocity_PipeDepth As Label
     Friend WithEvents FRM_AmbientConditions As GroupBox
@@ -54,10 +54,10 @@ Partial Class PipeForm
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem
     Public WithEvents TXT_RockSoilModRigidity As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RockSoilModRigidityUnits As RENVEVIAComboBox
+    Public WithEvents CMB_RockSoilModRigidityUnits As AFTComboBox
     Public WithEvents LBL_RockSoilModRigidity As System.Windows.Forms.Label
-    Friend WithEvents BTN_EditElevGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditElevGrid As AFTButtonSplit
     Friend WithEvents FRM_Tracing As GroupBox
-    Friend WithEvents CMB_TracingPower As RENVEVIAComboBox
+    Friend WithEvents CMB_TracingPower As AFTComboBox
     Friend WithEvents LBL_TracingTurnsPer As Label
 End Class

@@ -17,7 +17,7 @@ Partial Friend Class PipeForm
 #End Region
 
 #Region "Windows Form Designer generated code "
-    Friend WithEvents CMB_TracingFluxTurns As RENVEVIAComboBox
+    Friend WithEvents CMB_TracingFluxTurns As AFTComboBox
     Friend WithEvents LBL_TracingPower As System.Windows.Forms.Label
     Friend WithEvents LBL_TracingFluxTurns As System.Windows.Forms.Label
     Friend WithEvents OPT_TracingPowerTurns As System.Windows.Forms.RadioButton

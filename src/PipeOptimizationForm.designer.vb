@@ -29,22 +29,22 @@ Partial Class PipeOptimizationForm
         Me.FRM_DiscreteDiameter = New System.Windows.Forms.GroupBox()
         Me.OPT_RangeSet_Continuous = New System.Windows.Forms.RadioButton()
         Me.OPT_RangeSet_Discrete = New System.Windows.Forms.RadioButton()
-        Me.CMB_PipeMaterials = New RENVEVIAComboBox()
+        Me.CMB_PipeMaterials = New AFTComboBox()
         Me.BTN_SetPipeCost = New System.Windows.Forms.Button()
         Me.BTN_SelectPipes = New System.Windows.Forms.Button()
         Me.LBL_CostDBDesc = New System.Windows.Forms.Label()
-        Me.LST_CostsInfo = New RENVEVIAListBox()
-        Me.LST_PipeSizes = New RENVEVIAListBox()
+        Me.LST_CostsInfo = New AFTListBox()
+        Me.LST_PipeSizes = New AFTListBox()
         Me.LBL_SizeRanges = New System.Windows.Forms.Label()
         Me.BTN_EditRangeSet = New System.Windows.Forms.Button()
-        Me.LST_PipeSizeRangeDataSets = New RENVEVIAListBox()
+        Me.LST_PipeSizeRangeDataSets = New AFTListBox()
         Me.BTN_CreatePipeSizeRangeDataSet = New System.Windows.Forms.Button()
         Me.TAB_ConstraintSets = New WeltaRenPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.OPT_ShowConstraintParams_Selected = New System.Windows.Forms.RadioButton()
         Me.LBL_ConstraintSets = New System.Windows.Forms.Label()
         Me.OPT_ShowConstraintParams_All = New System.Windows.Forms.RadioButton()
-        Me.LST_ConstraintDataSets = New RENVEVIAListBox()
+        Me.LST_ConstraintDataSets = New AFTListBox()
         Me.BTN_EditConstraintSet = New System.Windows.Forms.Button()
         Me.GRD_ConstraintParams = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.BTN_CreateConstraintSet = New System.Windows.Forms.Button()
@@ -487,14 +487,14 @@ Partial Class PipeOptimizationForm
     Friend WithEvents BTN_EditRangeSet As System.Windows.Forms.Button
     Friend WithEvents BTN_CreatePipeSizeRangeDataSet As System.Windows.Forms.Button
     Friend WithEvents LBL_SizeRanges As System.Windows.Forms.Label
-    Friend WithEvents LST_PipeSizeRangeDataSets As RENVEVIAListBox
+    Friend WithEvents LST_PipeSizeRangeDataSets As AFTListBox
     Friend WithEvents FRM_DiscreteDiameter As System.Windows.Forms.GroupBox
     Friend WithEvents BTN_SetPipeCost As System.Windows.Forms.Button
     Friend WithEvents BTN_SelectPipes As System.Windows.Forms.Button
     Friend WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
-    Friend WithEvents LST_CostsInfo As RENVEVIAListBox
-    Friend WithEvents LST_PipeSizes As RENVEVIAListBox
-    Friend WithEvents CMB_PipeMaterials As RENVEVIAComboBox
+    Friend WithEvents LST_CostsInfo As AFTListBox
+    Friend WithEvents LST_PipeSizes As AFTListBox
+    Friend WithEvents CMB_PipeMaterials As AFTComboBox
     Friend WithEvents OPT_RangeSet_Continuous As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_RangeSet_Discrete As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowConstraintParams_Selected As System.Windows.Forms.RadioButton
@@ -503,7 +503,7 @@ Partial Class PipeOptimizationForm
     Friend WithEvents BTN_CreateConstraintSet As System.Windows.Forms.Button
     Public WithEvents GRD_ConstraintParams As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents LBL_ConstraintSets As System.Windows.Forms.Label
-    Friend WithEvents LST_ConstraintDataSets As RENVEVIAListBox
+    Friend WithEvents LST_ConstraintDataSets As AFTListBox
     Friend WithEvents BTN_Help As System.Windows.Forms.Button
     Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
     Friend WithEvents BTN_OK As System.Windows.Forms.Button

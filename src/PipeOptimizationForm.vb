@@ -1,6 +1,6 @@
 Imports System.Text
 
-Friend Class PipeOptimizationForm
+Partial Friend Class PipeOptimizationForm
 
     Private Enum ActionEnum
         ActionDelete = 1
@@ -52,7 +52,7 @@ Friend Class PipeOptimizationForm
         Dim pStr() As String
         For p = 1 To MaxPipeIndex
             For i = 1 To PipeObj(p).NumConstraints
-                If (PipeObj(p).ConstraintName(i) = LST_ConstraintDataSets.RENVEVIAListSelectedNameText) Then
+                If (PipeObj(p).ConstraintName(i) = LST_ConstraintDataSets.AFTListSelectedNameText) Then
                     'This constraint is being used
                     UsageCount = UsageCount + 1
                     ' pStr is 1-based to match ShowOKCancelWithArray. For example, 3 using pipes
@@ -69,17 +69,17 @@ Friend Class PipeOptimizationForm
                 If .HelpTopic = 0 Then .HelpTopic = 2521
                 .Text = "Delete Pipe Design Requirement"
                 .LBL_Header.Text = "Pipe Design Requirement Info:"
-                .LBL_Question.Text = "Are you sure you want to delete the pipe design requirement: " & LST_ConstraintDataSets.RENVEVIAListSelectedNameText & "?"
+                .LBL_Question.Text = "Are you sure you want to delete the pipe design requirement: " & LST_ConstraintDataSets.AFTListSelectedNameText & "?"
                 If UsageCount > 0 Then
-                    Dim infList As RENVEVIAListBox = Dlg.LST_Info
+                    Dim infList As AFTListBox = Dlg.LST_Info
                     If UsageCount = 1 Then
                         confMsg = "This pipe design requirement is being used by 1 pipe."
                     Else
                         confMsg = "This pipe design requirement is being used by " & UsageCount & " pipes."
                     End If
-                    infList.RENVEVIAListAdd(confMsg)
-                    infList.RENVEVIAListAdd("If you delete this pipe design requirement, the pipes listed below will lose their constraint data.")
-                    infList.RENVEVIAListAdd("")
+                    infList.AFTListAdd(confMsg)
+                    infList.AFTListAdd("If you delete this pipe design requirement, the pipes listed below will lose their constraint data.")
+                    infList.AFTListAdd("")
                     infList = Nothing
                     .ShowOKCancelWithArray(pStr, UsageCount, False, False)
                 Else
@@ -97,7 +97,7 @@ Friend Class PipeOptimizationForm
                 'Flag all pipes that used this constraint for reset and reset the constraint to none
                 For p = 1 To MaxPipeIndex
                     For i = 1 To PipeObj(p).NumConstraints
-                        If (PipeObj(p).ConstraintName(i) = LST_ConstraintDataSets.RENVEVIAListSelectedNameText) Then
+                        If (PipeObj(p).ConstraintName(i) = LST_ConstraintDataSets.AFTListSelectedNameText) Then
                             PipeObj(p).DeleteConstraint(i)
                             PipeObj(p).IsPipeDefined(-1)
                         End If
@@ -109,7 +109,7 @@ Friend Class PipeOptimizationForm
 
         Dim Index As Integer
         ' The item value is the set's index in PipeConstraints, not its position in the list.
-        Index = LST_ConstraintDataSets.RENVEVIAListSelectedValue
+        Index = LST_ConstraintDataSets.AFTListSelectedValue
 
         Dim BC As CConstraintManager = PipeConstraints
         BC.DeleteConstraintSet(Index)
@@ -142,7 +142,7 @@ Friend Class PipeOptimizationForm
         If LST_PipeSizeRangeDataSets.SelectedIndex < 0 Then Exit Sub
 
         For i = 1 To MaxPipeIndex
-            If PipeObj(i).PipeSizeRangeName = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedNameText Then
+            If PipeObj(i).PipeSizeRangeName = LST_PipeSizeRangeDataSets.AFTListSelectedNameText Then
                 'This pipe used this range set
                 UsageCount = UsageCount + 1
                 ReDim Preserve pStr(UsageCount)
@@ -156,17 +156,17 @@ Friend Class PipeOptimizationForm
                 .Text = "Delete Common Size Group"
                 .LBL_Header.Text = "Common Size Group Info:"
 
-                .LBL_Question.Text = "Are you sure you want to delete the common size group: " & LST_PipeSizeRangeDataSets.RENVEVIAListSelectedNameText & "?"
+                .LBL_Question.Text = "Are you sure you want to delete the common size group: " & LST_PipeSizeRangeDataSets.AFTListSelectedNameText & "?"
                 If UsageCount > 0 Then
-                    Dim infList As RENVEVIAListBox = Dlg.LST_Info
+                    Dim infList As AFTListBox = Dlg.LST_Info
                     If UsageCount = 1 Then
                         confMsg = "This common size group is being used by 1 pipe."
                     Else
                         confMsg = "This common size group is being used by " & UsageCount & " pipes."
                     End If
-                    infList.RENVEVIAListAdd(confMsg)
-                    infList.RENVEVIAListAdd("If you delete this common size group, the pipes listed below will lose their common size data.")
-                    infList.RENVEVIAListAdd("")
+                    infList.AFTListAdd(confMsg)
+                    infList.AFTListAdd("If you delete this common size group, the pipes listed below will lose their common size data.")
+                    infList.AFTListAdd("")
                     infList = Nothing
                     .ShowOKCancelWithArray(pStr, UsageCount, False, False)
                 Else
@@ -182,7 +182,7 @@ Friend Class PipeOptimizationForm
 
                 'Flag all pipes that used this range set for reset and reset pipe size range to none
                 For i = 1 To MaxPipeIndex
-                    If PipeObj(i).PipeSizeRangeName = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedNameText Then
+                    If PipeObj(i).PipeSizeRangeName = LST_PipeSizeRangeDataSets.AFTListSelectedNameText Then
                         ' "None" is the name this form gives to a pipe that has no common size
                         ' group.
                         PipeObj(i).PipeSizeRangeName = "None"
@@ -192,7 +192,7 @@ Friend Class PipeOptimizationForm
             End With
         End If
 
-        Index = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedValue
+        Index = LST_PipeSizeRangeDataSets.AFTListSelectedValue
         With PipeSizeRange(Index)
             ' The last set is copied into the freed slot so the array stays packed from 1 to the
             ' count. For example, with 5 sets and set 2 deleted, slot 2 receives set 5 and the
@@ -201,12 +201,12 @@ Friend Class PipeOptimizationForm
             ' The selected item is removed before the lookup below. When the deleted set is itself
             ' the last one, its own list item is already gone, the lookup returns -1, and nothing
             ' is repointed.
-            LST_PipeSizeRangeDataSets.RENVEVIAList.Remove(LST_PipeSizeRangeDataSets.SelectedItem)
+            LST_PipeSizeRangeDataSets.AFTList.Remove(LST_PipeSizeRangeDataSets.SelectedItem)
             Dim L As Long
             ' The lookup uses the count before it is decremented, because that is the old index of
             ' the moved set. Its list entry is then repointed to the slot it now occupies.
             L = Find_ListBox_ItemData_ListIndex(LST_PipeSizeRangeDataSets, NumberOfProjectPipeSizeRanges)
-            If L >= 0 Then LST_PipeSizeRangeDataSets.RENVEVIAList.Item(L).Value = Index
+            If L >= 0 Then LST_PipeSizeRangeDataSets.AFTList.Item(L).Value = Index
             NumberOfProjectPipeSizeRanges = NumberOfProjectPipeSizeRanges - 1
             If NumberOfProjectPipeSizeRanges > 0 Then
                 ' The arrays here are 1-based with slot 0 unused, so resizing to the new count
@@ -223,7 +223,7 @@ Friend Class PipeOptimizationForm
 
         ' An empty list cannot take a selection, so the handler is called directly to clear the
         ' sizes and disable the definition frame.
-        If LST_PipeSizeRangeDataSets.RENVEVIAList.Count > 0 Then
+        If LST_PipeSizeRangeDataSets.AFTList.Count > 0 Then
             LST_PipeSizeRangeDataSets.SelectedIndex = 0
         Else
             LST_PipeSizes.BindStart()
@@ -236,21 +236,21 @@ Friend Class PipeOptimizationForm
     ''' <summary>
     ''' An empty BindStart and BindEnd pair clears the list before it is refilled.
     ''' </summary>
-    Private Sub FillPipeRangeSetCostInfo(LocalList As RENVEVIAListBox, rangeSetIndex As Integer)
+    Private Sub FillPipeRangeSetCostInfo(LocalList As AFTListBox, rangeSetIndex As Integer)
         If EXE_Mode Then On Error Resume Next
         LocalList.BindStart()
         LocalList.BindEnd()
         If OptimizationData.ObjectiveCategory <> optobjCategoryEnum.optobjCatMonetary Then
-            LST_CostsInfo.RENVEVIAListAdd("***** Engineering Parameters Calculated Internally *****")
+            LST_CostsInfo.AFTListAdd("***** Engineering Parameters Calculated Internally *****")
         Else
             With PipeSizeRange(rangeSetIndex)
-                LocalList.RENVEVIAListAdd("=== COST DATABASES USED ===")
+                LocalList.AFTListAdd("=== COST DATABASES USED ===")
                 Dim i As Integer
                 If IsRangeSetAllCostDBsSelected(rangeSetIndex) Then
-                    LocalList.RENVEVIAListAdd("All connected cost databases")
+                    LocalList.AFTListAdd("All connected cost databases")
                 Else
                     For i = 1 To .NumCostDBsUsed
-                        LocalList.RENVEVIAListAdd("#" & i & " - " & .CostDBDesc(i))
+                        LocalList.AFTListAdd("#" & i & " - " & .CostDBDesc(i))
                     Next
                 End If
             End With
@@ -420,22 +420,22 @@ Friend Class PipeOptimizationForm
     Private Function RangeSetChanged(rsIndex As Long) As Boolean
         RangeSetChanged = False
         With LST_PipeSizeRangeDataSets
-            If .RENVEVIAList.Count = 0 Or .SelectedIndex = -1 Then
+            If .AFTList.Count = 0 Or .SelectedIndex = -1 Then
             Else
-                If PipeSizeRange(rsIndex).NumDiscreteSizes <> LST_PipeSizes.RENVEVIAList.Count Then
+                If PipeSizeRange(rsIndex).NumDiscreteSizes <> LST_PipeSizes.AFTList.Count Then
                     RangeSetChanged = True
                 Else
                     Dim n, j As Integer
                     With LST_PipeSizes
-                        For n = 1 To .RENVEVIAList.Count
+                        For n = 1 To .AFTList.Count
                             ' The size part ends at the first comma, so a size name must not
                             ' contain a comma.
-                            j = .RENVEVIAList.Item(n - 1).Name.IndexOf(",")
-                            If (PipeSizeRange(rsIndex).DiscreteSizeList(n).MSize <> .RENVEVIAList.Item(n - 1).Name.Substring(0, j)) Then
+                            j = .AFTList.Item(n - 1).Name.IndexOf(",")
+                            If (PipeSizeRange(rsIndex).DiscreteSizeList(n).MSize <> .AFTList.Item(n - 1).Name.Substring(0, j)) Then
                                 RangeSetChanged = True
                                 Exit For
                             End If
-                            If (PipeSizeRange(rsIndex).DiscreteSizeList(n).MType <> .RENVEVIAList.Item(n - 1).Name.Substring(j + 1).Trim) Then
+                            If (PipeSizeRange(rsIndex).DiscreteSizeList(n).MType <> .AFTList.Item(n - 1).Name.Substring(j + 1).Trim) Then
                                 RangeSetChanged = True
                                 Exit For
                             End If
@@ -460,7 +460,7 @@ Friend Class PipeOptimizationForm
         Dim MatName As String = CMB_PipeMaterials.Text
         Shape = PipeMaterialList(GetMatNameIndex(MatName)).Geometry
         If (Shape <> 4) Then Exit Sub
-        If (LST_PipeSizes.RENVEVIAList.Count = 0) Then Exit Sub
+        If (LST_PipeSizes.AFTList.Count = 0) Then Exit Sub
 
         Dim Msg As String
         Dim IndexSize1 As String
@@ -477,15 +477,15 @@ Friend Class PipeOptimizationForm
         With LST_PipeSizes
             Do While Changed
                 Changed = False
-                For dim1Index = 1 To .RENVEVIAList.Count
-                    CommaPos = .RENVEVIAList.Item(dim1Index - 1).Name.IndexOf(",")
-                    IndexSize1 = .RENVEVIAList.Item(dim1Index - 1).Name.Substring(0, CommaPos)
-                    IndexType1 = .RENVEVIAList.Item(dim1Index - 1).Name.Substring(CommaPos + 1).Trim
+                For dim1Index = 1 To .AFTList.Count
+                    CommaPos = .AFTList.Item(dim1Index - 1).Name.IndexOf(",")
+                    IndexSize1 = .AFTList.Item(dim1Index - 1).Name.Substring(0, CommaPos)
+                    IndexType1 = .AFTList.Item(dim1Index - 1).Name.Substring(CommaPos + 1).Trim
                     Call GetPipeMST(MatName, IndexSize1, IndexType1, PipeSizeIndex, PipeTypeIndex1, PipeIDIndex1)
-                    For dim2Index = .RENVEVIAList.Count To dim1Index + 1 Step -1
-                        CommaPos = .RENVEVIAList.Item(dim2Index - 1).Name.IndexOf(",")
-                        IndexSize2 = .RENVEVIAList.Item(dim2Index - 1).Name.Substring(0, CommaPos)
-                        IndexType2 = .RENVEVIAList.Item(dim2Index - 1).Name.Substring(CommaPos + 1).Trim
+                    For dim2Index = .AFTList.Count To dim1Index + 1 Step -1
+                        CommaPos = .AFTList.Item(dim2Index - 1).Name.IndexOf(",")
+                        IndexSize2 = .AFTList.Item(dim2Index - 1).Name.Substring(0, CommaPos)
+                        IndexType2 = .AFTList.Item(dim2Index - 1).Name.Substring(CommaPos + 1).Trim
                         Call GetPipeMST(MatName, IndexSize2, IndexType2, PipeSizeIndex, PipeTypeIndex2, PipeIDIndex2)
                         With PipeMaterialList(PipeSizeIndex).PipeSize(PipeTypeIndex1).PipeType(PipeIDIndex1)
                             If (NearRealNumbers(PipeMaterialList(PipeSizeIndex).PipeSize(PipeTypeIndex2).PipeType(PipeIDIndex2).ID, .ID, 0.99999)) Then
@@ -497,10 +497,10 @@ Friend Class PipeOptimizationForm
                                         'Deal with this dup rectangle
                                         If (PipeMaterialList(PipeSizeIndex).PipeSize(PipeTypeIndex2).PipeType(PipeIDIndex2).NonCylinder2 > .NonCylinder2) Then
                                             'remove the width
-                                            LST_PipeSizes.RENVEVIAList.Remove(LST_PipeSizes.RENVEVIAList.Item(dim2Index - 1))
+                                            LST_PipeSizes.AFTList.Remove(LST_PipeSizes.AFTList.Item(dim2Index - 1))
                                         Else
                                             'remove the height
-                                            LST_PipeSizes.RENVEVIAList.Remove(LST_PipeSizes.RENVEVIAList.Item(dim1Index - 1))
+                                            LST_PipeSizes.AFTList.Remove(LST_PipeSizes.AFTList.Item(dim1Index - 1))
                                         End If
                                         ' Removing an item shifts the indices, so both loops stop
                                         ' and the whole scan restarts until a pass finds nothing.
@@ -551,16 +551,16 @@ Friend Class PipeOptimizationForm
             .Text = "Rename Design Requirement"
             .LBL_Header.Text = "Design Requirement Name:"
             With .TXT_Name
-                .Text = LST_ConstraintDataSets.RENVEVIAListSelectedNameText
+                .Text = LST_ConstraintDataSets.AFTListSelectedNameText
                 .Select(0, .Text.Length)
             End With
             If (.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Or String.IsNullOrWhiteSpace(Dlg.TXT_Name.Text)) Then Exit Sub
             ' The old name is read before the list text changes, since pipes are matched on it.
-            ConstraintSetName = LST_ConstraintDataSets.RENVEVIAListSelectedNameText
+            ConstraintSetName = LST_ConstraintDataSets.AFTListSelectedNameText
             NewNameConstraintSet = Dlg.TXT_Name.Text.Trim
         End With
 
-        Index = LST_ConstraintDataSets.RENVEVIAListSelectedValue
+        Index = LST_ConstraintDataSets.AFTListSelectedValue
 
         PipeConstraints.ConstraintSet(Index).SetName = NewNameConstraintSet
         'Rename any pipes using that set
@@ -573,7 +573,7 @@ Friend Class PipeOptimizationForm
             End With
         Next
 
-        LST_ConstraintDataSets.RENVEVIAListChangeNameText(LST_ConstraintDataSets.SelectedIndex, NewNameConstraintSet)
+        LST_ConstraintDataSets.AFTListChangeNameText(LST_ConstraintDataSets.SelectedIndex, NewNameConstraintSet)
 
     End Sub
 
@@ -591,15 +591,15 @@ Friend Class PipeOptimizationForm
             .Text = "Rename Common Size Group"
             .LBL_Header.Text = "Common Size Grpup Name:"
             With .TXT_Name
-                .Text = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedNameText
+                .Text = LST_PipeSizeRangeDataSets.AFTListSelectedNameText
                 .Select(0, .Text.Length)
             End With
             If (.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Or String.IsNullOrWhiteSpace(Dlg.TXT_Name.Text)) Then Exit Sub
-            PipeRangeName = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedNameText
+            PipeRangeName = LST_PipeSizeRangeDataSets.AFTListSelectedNameText
             NewNamePipeRangeSet = Dlg.TXT_Name.Text.Trim
         End With
 
-        Index = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedValue
+        Index = LST_PipeSizeRangeDataSets.AFTListSelectedValue
         PipeSizeRange(Index).Name = NewNamePipeRangeSet
         'Rename any pipes using that set
         For PipeIndex = 1 To MaxPipeIndex
@@ -608,7 +608,7 @@ Friend Class PipeOptimizationForm
             End If
         Next
 
-        LST_PipeSizeRangeDataSets.RENVEVIAListChangeNameText(LST_PipeSizeRangeDataSets.SelectedIndex, NewNamePipeRangeSet)
+        LST_PipeSizeRangeDataSets.AFTListChangeNameText(LST_PipeSizeRangeDataSets.SelectedIndex, NewNamePipeRangeSet)
 
     End Sub
 
@@ -660,7 +660,7 @@ Friend Class PipeOptimizationForm
 
         fName = FORMMDI.CMDialogSave.FileName
         If Index = 0 Then
-            FirstIndex = LST_ConstraintDataSets.RENVEVIAListSelectedValue
+            FirstIndex = LST_ConstraintDataSets.AFTListSelectedValue
             LastIndex = FirstIndex
         Else
             FirstIndex = 1
@@ -669,7 +669,7 @@ Friend Class PipeOptimizationForm
 
         FileIndex = FreeFile()
         FileOpen(FileIndex, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
-        PrintLine(FileIndex, RENVEVIAAppNameVer & " Design Requirements")
+        PrintLine(FileIndex, AFTAppNameVer & " Design Requirements")
         ' This heading is the one LoadConstraintSet looks for to accept a file.
         PrintLine(FileIndex, "[PIPE CONSTRAINT SETS]")
         ' The count covers only the sets written, and they are renumbered from 1. For example,
@@ -729,7 +729,7 @@ Friend Class PipeOptimizationForm
 
         fName = FORMMDI.CMDialogSave.FileName
         If Index = 0 Then
-            FirstIndex = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedValue
+            FirstIndex = LST_PipeSizeRangeDataSets.AFTListSelectedValue
             LastIndex = FirstIndex
         Else
             FirstIndex = 1
@@ -741,7 +741,7 @@ Friend Class PipeOptimizationForm
 
         FileOpen(FileIndex, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
 
-        PrintLine(FileIndex, RENVEVIAAppNameVer & " Pipe Size Range Set")
+        PrintLine(FileIndex, AFTAppNameVer & " Pipe Size Range Set")
         Call SavePipeOptParameters(FileIndex, FirstIndex, LastIndex, 0, 0)
 
         FileClose(FileIndex)
@@ -840,7 +840,7 @@ Friend Class PipeOptimizationForm
         Dim j As Integer
         Dim rangeSetIndex As Long
 
-        If LST_PipeSizeRangeDataSets.RENVEVIAList.Count < 1 Then Exit Sub
+        If LST_PipeSizeRangeDataSets.AFTList.Count < 1 Then Exit Sub
 
         rangeSetIndex = CLong(CStr(LST_PipeSizeRangeDataSets.Tag), False)
         If Not RangeSetChanged(rangeSetIndex) Then Exit Sub
@@ -872,16 +872,16 @@ Friend Class PipeOptimizationForm
                 ValidDuctSizeRange()
 
             End If
-            .NumDiscreteSizes = LST_PipeSizes.RENVEVIAList.Count
+            .NumDiscreteSizes = LST_PipeSizes.AFTList.Count
             If .NumDiscreteSizes > 0 Then
                 ' DiscreteSizeList is 1-based and matches list position i - 1.
                 ReDim .DiscreteSizeList(.NumDiscreteSizes)
                 For i = 1 To .NumDiscreteSizes
                     .Geometry = ESG
                     With .DiscreteSizeList(i)
-                        j = LST_PipeSizes.RENVEVIAList.Item(i - 1).Name.IndexOf(",")
-                        .MSize = LST_PipeSizes.RENVEVIAList.Item(i - 1).Name.Substring(0, j)
-                        .MType = LST_PipeSizes.RENVEVIAList.Item(i - 1).Name.Substring(j + 1).Trim
+                        j = LST_PipeSizes.AFTList.Item(i - 1).Name.IndexOf(",")
+                        .MSize = LST_PipeSizes.AFTList.Item(i - 1).Name.Substring(0, j)
+                        .MType = LST_PipeSizes.AFTList.Item(i - 1).Name.Substring(j + 1).Trim
                         .TrueDiameter = GetMaterialID_Feet(PipeSizeRange(rangeSetIndex).Material, .MSize, .MType)
                         If (ESG = 4) Then
                             'duct width
@@ -936,21 +936,21 @@ Friend Class PipeOptimizationForm
         PipeMaterial = CMB_PipeMaterials.Text
         ESG = PipeMaterialList(GetMatNameIndex(PipeMaterial)).Geometry
         If (ESG <> 4) Then Exit Sub
-        If LST_PipeSizes.RENVEVIAList.Count = 0 Then Exit Sub
+        If LST_PipeSizes.AFTList.Count = 0 Then Exit Sub
 
         curCursor = System.Windows.Forms.Cursor.Current()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         nDim1 = 0
         nDim2 = 0
-        ReDim dim1List(LST_PipeSizes.RENVEVIAList.Count)
-        ReDim dim2List(LST_PipeSizes.RENVEVIAList.Count)
+        ReDim dim1List(LST_PipeSizes.AFTList.Count)
+        ReDim dim2List(LST_PipeSizes.AFTList.Count)
 
-        For dim1Index = 1 To LST_PipeSizes.RENVEVIAList.Count
+        For dim1Index = 1 To LST_PipeSizes.AFTList.Count
             With LST_PipeSizes
-                i = .RENVEVIAList.Item(dim1Index - 1).Name.IndexOf(",")
-                dim1String = .RENVEVIAList.Item(dim1Index - 1).Name.Substring(0, i)
-                dim2String = .RENVEVIAList.Item(dim1Index - 1).Name.Substring(i + 1).Trim
+                i = .AFTList.Item(dim1Index - 1).Name.IndexOf(",")
+                dim1String = .AFTList.Item(dim1Index - 1).Name.Substring(0, i)
+                dim2String = .AFTList.Item(dim1Index - 1).Name.Substring(i + 1).Trim
             End With
             Call GetPipeMST(PipeMaterial, dim1String, dim2String, PipeSizeIndexI, PipeTypeIndexI, PipeIDIndexJ)
             ' Entries that GetPipeMST cannot resolve add no dimension, and they keep 0 in dim1List
@@ -1010,7 +1010,7 @@ Friend Class PipeOptimizationForm
                 ' This matches the orientation kept by RemoveDuplicateRectangles.
                 If (dim1Used(i) >= dim2Used(j)) Then
                     dimUsed = False
-                    For dim1Index = 1 To LST_PipeSizes.RENVEVIAList.Count
+                    For dim1Index = 1 To LST_PipeSizes.AFTList.Count
                         If (NearRealNumbers(dim1List(dim1Index), dim1Used(i), 0.99999) And NearRealNumbers(dim2List(dim1Index), dim2Used(j), 0.99999)) Then
                             dimUsed = True
                             Exit For
@@ -1038,14 +1038,14 @@ Friend Class PipeOptimizationForm
                 .Text = "Missing Required Duct Sizes"
                 .LBL_Header.Text = "Missing Duct Size Combinations That Must Be Added"
                 With .LST_Info
-                    .RENVEVIAListAdd("The duct size combinations shown below do not exist in the current")
-                    .RENVEVIAListAdd("common size group '" & LST_PipeSizeRangeDataSets.RENVEVIAListSelectedNameText & "'.")
-                    .RENVEVIAListAdd("These duct sizes must be added before you can use this common size group in")
-                    .RENVEVIAListAdd("an actual sizing run.")
-                    .RENVEVIAListAdd("")
+                    .AFTListAdd("The duct size combinations shown below do not exist in the current")
+                    .AFTListAdd("common size group '" & LST_PipeSizeRangeDataSets.AFTListSelectedNameText & "'.")
+                    .AFTListAdd("These duct sizes must be added before you can use this common size group in")
+                    .AFTListAdd("an actual sizing run.")
+                    .AFTListAdd("")
                 End With
                 For dim1Index = 1 To n
-                    .LST_Info.RENVEVIAListAdd(invSizes(dim1Index))
+                    .LST_Info.AFTListAdd(invSizes(dim1Index))
                 Next
                 .ShowDialog(Me)
             End With
@@ -1075,11 +1075,11 @@ Friend Class PipeOptimizationForm
     Private Sub PipeOptimizationForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Cursor.Current = Cursors.WaitCursor
         SetFonts(Me)
-        mDeleteSet.Image = My.Resources.renvevia16_Delete
-        mRenameSet.Image = My.Resources.renvevia16_Label_Rename
+        mDeleteSet.Image = My.Resources.aft16_Delete
+        mRenameSet.Image = My.Resources.aft16_Label_Rename
         mSaveSet.Image = My.Resources.tl_Common_1004_save
         mSaveAllSets.Image = My.Resources.SaveAs
-        mLoadSets.Image = My.Resources.renvevia16_load2
+        mLoadSets.Image = My.Resources.aft16_load2
         Dim bmp As Bitmap = My.Resources.ArrowDown
         bmp.MakeTransparent(Color.FromArgb(212, 208, 200))
         BTN_EditConstraintSet.Image = bmp
@@ -1110,7 +1110,7 @@ Friend Class PipeOptimizationForm
                     Case Else
                         Continue For
                 End Select
-                .RENVEVIAListAdd(PipeMaterialList(idx).Name, idx)
+                .AFTListAdd(PipeMaterialList(idx).Name, idx)
             Next
             .BindEnd()
         End With
@@ -1182,10 +1182,10 @@ Friend Class PipeOptimizationForm
         cm = PipeConstraints
         With cm
             idx = .CreateConstraintSet(Dlg.TXT_Name.Text.Trim)
-            LST_ConstraintDataSets.RENVEVIAListAdd(.ConstraintSet(idx).SetName, idx)
+            LST_ConstraintDataSets.AFTListAdd(.ConstraintSet(idx).SetName, idx)
         End With
         cm = Nothing
-        LST_ConstraintDataSets.RENVEVIAListSetSelectedItem(idx, True)
+        LST_ConstraintDataSets.AFTListSetSelectedItem(idx, True)
         mvarCurrentConstraintSet = idx
     End Sub
 
@@ -1211,7 +1211,7 @@ Friend Class PipeOptimizationForm
             ReDim Preserve PipeSizeRange(NumberOfProjectPipeSizeRanges)
 
             PipeSizeRange(NumberOfProjectPipeSizeRanges).Name = Dlg.TXT_Name.Text.Trim
-            LST_PipeSizeRangeDataSets.RENVEVIAListAdd(PipeSizeRange(NumberOfProjectPipeSizeRanges).Name, NumberOfProjectPipeSizeRanges)
+            LST_PipeSizeRangeDataSets.AFTListAdd(PipeSizeRange(NumberOfProjectPipeSizeRanges).Name, NumberOfProjectPipeSizeRanges)
         End With
 
         With PipeSizeRange(NumberOfProjectPipeSizeRanges)
@@ -1235,7 +1235,7 @@ Friend Class PipeOptimizationForm
             idx = Find_ListBox_ListIndex(LST_PipeSizeRangeDataSets, .Name, False, False)
         End With
 
-        LST_PipeSizeRangeDataSets.RENVEVIAListSetSelectedItem(idx, True)
+        LST_PipeSizeRangeDataSets.AFTListSetSelectedItem(idx, True)
         LST_PipeSizeRangeDataSets_SelectedIndexChanged(LST_PipeSizeRangeDataSets, New EventArgs())
         Call FillPipeRangeSetCostInfo(LST_CostsInfo, NumberOfProjectPipeSizeRanges)
 
@@ -1385,12 +1385,12 @@ Friend Class PipeOptimizationForm
             .LBL_MaterialName.Text = MatName
 
             .LST_PipeDataSet.BindStart()
-            For j = 1 To LST_PipeSizes.RENVEVIAList.Count
-                i = LST_PipeSizes.RENVEVIAList.Item(j - 1).Name.IndexOf(",")
-                materialSizeName = LST_PipeSizes.RENVEVIAList.Item(j - 1).Name.Substring(0, i)
-                materialTypeName = LST_PipeSizes.RENVEVIAList.Item(j - 1).Name.Substring(i + 1).Trim
+            For j = 1 To LST_PipeSizes.AFTList.Count
+                i = LST_PipeSizes.AFTList.Item(j - 1).Name.IndexOf(",")
+                materialSizeName = LST_PipeSizes.AFTList.Item(j - 1).Name.Substring(0, i)
+                materialTypeName = LST_PipeSizes.AFTList.Item(j - 1).Name.Substring(i + 1).Trim
                 DiaFt = GetMaterialID_Feet(MatName, materialSizeName, materialTypeName)
-                .LST_PipeDataSet.RENVEVIAListAdd(LST_PipeSizes.RENVEVIAList.Item(j - 1).Name, CInt(DiaFt * sf))
+                .LST_PipeDataSet.AFTListAdd(LST_PipeSizes.AFTList.Item(j - 1).Name, CInt(DiaFt * sf))
             Next
             .LST_PipeDataSet.BindEnd()
 
@@ -1401,7 +1401,7 @@ Friend Class PipeOptimizationForm
             With LST_PipeSizes
                 .BindStart()
                 For j = 0 To Dlg.LST_PipeDataSet.Items.Count - 1
-                    .RENVEVIAListAdd(Dlg.LST_PipeDataSet.Items.Item(j).name, Dlg.LST_PipeDataSet.Items.Item(j).value)
+                    .AFTListAdd(Dlg.LST_PipeDataSet.Items.Item(j).name, Dlg.LST_PipeDataSet.Items.Item(j).value)
                 Next
                 .BindEnd()
             End With
@@ -1437,7 +1437,7 @@ Friend Class PipeOptimizationForm
         If (Not GRD_ConstraintParams.Enabled) And (TAB_ConstraintSets.IsSelected) Then
             If (e.X >= GRD_ConstraintParams.Left And e.X <= GRD_ConstraintParams.Left + GRD_ConstraintParams.Width) Then
                 If (e.Y >= GRD_ConstraintParams.Top And e.Y <= GRD_ConstraintParams.Top + GRD_ConstraintParams.Height) Then
-                    If (LST_ConstraintDataSets.RENVEVIAList.Count = 0) Then
+                    If (LST_ConstraintDataSets.AFTList.Count = 0) Then
                         Dim T As String
                         Dim Response As System.Windows.Forms.DialogResult
                         T = "You must first create a constraint set. Do you want to create one now?"
@@ -1617,7 +1617,7 @@ Friend Class PipeOptimizationForm
         Else
             EnableGrid(GRD_ConstraintParams, True, False)
 
-            mvarCurrentConstraintSet = LST_ConstraintDataSets.RENVEVIAListSelectedValue()
+            mvarCurrentConstraintSet = LST_ConstraintDataSets.AFTListSelectedValue()
 
             LoadContraintSetInfo()
             EnableOptions(OPT_ShowConstraintParams_All, True)
@@ -1668,7 +1668,7 @@ Friend Class PipeOptimizationForm
             FRM_DiscreteDiameter.Enabled = True
             EnableControlsInContainer(Me, FRM_DiscreteDiameter, True, False, True)
 
-            rangeSetIndex = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedValue()
+            rangeSetIndex = LST_PipeSizeRangeDataSets.AFTListSelectedValue()
 
             Select Case PipeSizeRange(rangeSetIndex).DiameterVariation
                 Case 0
@@ -1700,7 +1700,7 @@ Friend Class PipeOptimizationForm
                 ' The list is filled only after the material combo has been set, since a material
                 ' change empties LST_PipeSizes.
                 For j = 1 To .NumDiscreteSizes
-                    LST_PipeSizes.RENVEVIAListAdd(.DiscreteSizeList(j).MSize & ", " & .DiscreteSizeList(j).MType)
+                    LST_PipeSizes.AFTListAdd(.DiscreteSizeList(j).MSize & ", " & .DiscreteSizeList(j).MType)
                 Next
             End With
             LST_PipeSizes.BindEnd()
@@ -1717,7 +1717,7 @@ Friend Class PipeOptimizationForm
 
             ' Tag records the group now shown. The next selection change, tab change or OK writes
             ' the list back into this index.
-            LST_PipeSizeRangeDataSets.Tag = LST_PipeSizeRangeDataSets.RENVEVIAListSelectedValue()
+            LST_PipeSizeRangeDataSets.Tag = LST_PipeSizeRangeDataSets.AFTListSelectedValue()
 
         End If
     End Sub

@@ -8,7 +8,7 @@ Imports VB = Microsoft.VisualBasic
 ''' Dialog that builds a candidate set of sizes for one material. MaterialName must be set before
 ''' Load. CurrentCandidateSetIndex selects the PipeSizeRange entry that OK writes to.
 ''' </summary>
-Friend Class PipeSizeSelectionForm
+Partial Friend Class PipeSizeSelectionForm
     Friend MaterialName As String
     Friend CurrentCandidateSetIndex As Integer
 

@@ -1,5 +1,5 @@
 Option Strict On
-Friend Class PipeSplit
+Partial Friend Class PipeSplit
     Private pipeLengthTotal As Single
     Private lengthUnits As String
 

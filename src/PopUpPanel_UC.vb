@@ -2,7 +2,7 @@
 ''' Shows either a message or a picture with an X button; closing only hides the panel, so it can be
 ''' shown again.
 ''' </summary>
-Public Class PopUpPanel_UC
+Partial Public Class PopUpPanel_UC
     Private _hasLabel = False           'a label is present- set pic box to not present
     Private _hasPictureBox As Boolean = False      'pic box is present- set label to not present
     Private _ClickToClose As Boolean = True    'Click the pic/label to close it - TRUE

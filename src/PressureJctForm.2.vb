@@ -139,12 +139,12 @@ Partial Friend Class PressureJctForm
       TAB_Sizing.TabVisible = False
     End If
 
-    SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+    SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
-    TAB_Event_FirstEvent.Image = My.Resources.renvevia16_Flag_Blue
-    TAB_Event_SecondEvent.Image = My.Resources.renvevia16_Flag_Green
-    TAB_TransientData_FirstTransient.Image = My.Resources.renvevia16_Flag_Blue
-    TAB_TransientData_SecondTransient.Image = My.Resources.renvevia16_Flag_Green
+    TAB_Event_FirstEvent.Image = My.Resources.aft16_Flag_Blue
+    TAB_Event_SecondEvent.Image = My.Resources.aft16_Flag_Green
+    TAB_TransientData_FirstTransient.Image = My.Resources.aft16_Flag_Blue
+    TAB_TransientData_SecondTransient.Image = My.Resources.aft16_Flag_Green
 
     If XTSEnabled = False Then TAB_Transient.TabVisible = False
 

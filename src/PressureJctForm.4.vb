@@ -198,7 +198,7 @@ Partial Friend Class PressureJctForm
                             ' A negative event parameter leaves the event combos as
                             ' LoadEventsinCombo left them.
                             If .EventParameter(I) >= 0 Then
-                                Ti = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(I))
+                                Ti = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(I))
                                 If (Ti >= 0) Then CMB_EventParameter_FirstEvent.SelectedIndex = Ti
                                 ' When the parameter matches list index 0, the event operator
                                 ' holds a multi-condition number rather than an operator. It is
@@ -206,20 +206,20 @@ Partial Friend Class PressureJctForm
                                 ' passed to the event tab's user control.
                                 If Ti = 0 Then _
                                     CType(FRM_EventTab_FirstEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID = "M" & VB.Format(.EventOperator(I), "000")
-                                Ti = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(I))
+                                Ti = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(I))
                                 If (Ti >= 0) Then CMB_EventOperator_FirstEvent.SelectedIndex = Ti
                                 ' The event value is filled only if its units were found in the
                                 ' units combo.
                                 Ival = CommonControls.Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(I), False, False, False)
                                 If (Ival) Then TXT_EventValue_FirstEvent.Text = CommonStrings.ToSTR(.EventValue(I))
 
-                                Ti = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(I))
+                                Ti = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(I))
                                 If (Ti >= 0) Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = Ti
-                                Ti = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(I))
+                                Ti = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(I))
                                 If (Ti >= 0) Then CMB_EventFirstObject_FirstEvent.SelectedIndex = Ti
-                                Ti = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(I))
+                                Ti = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(I))
                                 If (Ti >= 0) Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = Ti
-                                Ti = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(I))
+                                Ti = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(I))
                                 If (Ti >= 0) Then CMB_EventSecondObject_FirstEvent.SelectedIndex = Ti
                             End If
                         End If
@@ -229,22 +229,22 @@ Partial Friend Class PressureJctForm
                             'Load in the event parameters
                             Call LoadEventsinCombo(CMB_EventParameter_SecondEvent)
                             If (.EventParameter(I) >= 0) Then
-                                Ti = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(I))
+                                Ti = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(I))
                                 If (Ti >= 0) Then CMB_EventParameter_SecondEvent.SelectedIndex = Ti
                                 If Ti = 0 Then _
                                     CType(FRM_EventTab_SecondEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID = "M" & VB.Format(.EventOperator(I), "000")
-                                Ti = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(I))
+                                Ti = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(I))
                                 If (Ti >= 0) Then CMB_EventOperator_SecondEvent.SelectedIndex = Ti
                                 Ival = CommonControls.Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(I), False, False, False)
                                 If (Ival) Then TXT_EventValue_SecondEvent.Text = CommonStrings.ToSTR(.EventValue(I))
 
-                                Ti = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(I))
+                                Ti = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(I))
                                 If (Ti >= 0) Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = Ti
-                                Ti = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(I))
+                                Ti = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(I))
                                 If (Ti >= 0) Then CMB_EventFirstObject_SecondEvent.SelectedIndex = Ti
-                                Ti = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(I))
+                                Ti = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(I))
                                 If (Ti >= 0) Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = Ti
-                                Ti = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(I))
+                                Ti = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(I))
                                 If (Ti >= 0) Then CMB_EventSecondObject_SecondEvent.SelectedIndex = Ti
 
                             End If
@@ -434,7 +434,7 @@ Partial Friend Class PressureJctForm
         ' carrying the parent index as item data. Nothing is preselected.
         Ti = COMPDATA.ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If (Ti > 0) Then
-            Me.CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", Ti)
+            Me.CMB_SameAs.AFTListInsert(0, "Parent Junction Data", Ti)
             Me.CMB_SameAs.SelectedIndex = -1
         End If
 

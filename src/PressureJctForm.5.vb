@@ -22,7 +22,7 @@ Partial Friend Class PressureJctForm
         Dim DataSource As GlobalMod.datasourceEnum
         Dim Index As Integer
         Dim ScenarioBuildString As String
-        Dim xListItem As RENVEVIAListItem
+        Dim xListItem As AFTListItem
 
 
         ' When EXE_Mode is set, a failed conversion does not stop the transfer: the failing
@@ -179,7 +179,7 @@ Partial Friend Class PressureJctForm
         With LST_Undefined
             ' Any selection is undone at once, so the list never keeps a highlighted item while it
             ' has entries.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
 
@@ -209,7 +209,7 @@ Partial Friend Class PressureJctForm
             ' A combo cleared to -1 raises this event too, and that case must not load fields.
             If (.SelectedIndex >= 0) Then
                 ' point to associated data
-                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
+                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
 
             End If
         End With
@@ -226,7 +226,7 @@ Partial Friend Class PressureJctForm
         With CMB_EventParameter_SecondEvent
             If (.SelectedIndex >= 0) Then
                 ' point to associated data
-                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
+                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
 
@@ -619,13 +619,13 @@ Partial Friend Class PressureJctForm
     '----------------------------------------------------------------
     Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
 
-        Dim xListItem As RENVEVIAListItem
+        Dim xListItem As AFTListItem
         Dim AlertSetID As Integer
         Dim DAIndex As Integer
 
         ' A negative index carries no list item to read.
         If e.Index < 0 Then Exit Sub
-        xListItem = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem)
+        xListItem = CType(LST_DesignAlerts.Items(e.Index), AFTListItem)
         AlertSetID = xListItem.Value
 
         DAIndex = DesignAlertMgr.GetDAIndexFromSetID(AlertSetID)

@@ -12,7 +12,7 @@ Partial Friend Class PressureJctForm
     ''' WithEvents lets Handles clauses bind to these fields. Assigning a different control to one
     ''' of them moves its handlers off the old control and onto the new one.
     ''' </summary>
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
@@ -24,8 +24,8 @@ Partial Friend Class PressureJctForm
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_EditTransGrid_FirstTransient As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditTransGrid_SecondTransient As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditTransGrid_FirstTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     Friend WithEvents FRM_PressureType As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_HeatType As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_HeatType_Enthalpy As System.Windows.Forms.RadioButton

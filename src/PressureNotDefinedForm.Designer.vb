@@ -46,7 +46,7 @@ Partial Class PressureNotDefinedForm
         Me.BTN_Copy.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Copy.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Copy.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Copy.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Copy
+        Me.BTN_Copy.Image = Global.CodeBase.My.Resources.Resources.aft16_Copy
         Me.BTN_Copy.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Copy.Location = New System.Drawing.Point(254, 198)
         Me.BTN_Copy.Name = "BTN_Copy"
@@ -61,7 +61,7 @@ Partial Class PressureNotDefinedForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = Global.CodeBase.My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(254, 258)
         Me.BTN_Help.Name = "BTN_Help"
@@ -76,7 +76,7 @@ Partial Class PressureNotDefinedForm
         Me.BTN_Print.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Print.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Print.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Print.Image = Global.CodeBase.My.Resources.Resources.renvevia16_Print
+        Me.BTN_Print.Image = Global.CodeBase.My.Resources.Resources.aft16_Print
         Me.BTN_Print.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Print.Location = New System.Drawing.Point(254, 228)
         Me.BTN_Print.Name = "BTN_Print"
@@ -92,7 +92,7 @@ Partial Class PressureNotDefinedForm
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = Global.CodeBase.My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(254, 168)
         Me.BTN_OK.Name = "BTN_OK"

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
-Imports RENVEVIA.FormMisc
-Imports RENVEVIA.BatchIO
+Imports AFT.FormMisc
+Imports AFT.BatchIO
 Partial Friend Class PressureNotDefinedForm
     Inherits System.Windows.Forms.Form
     Private Sub BTN_Copy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Copy.Click
@@ -42,7 +42,7 @@ Partial Friend Class PressureNotDefinedForm
         ' IsAfterSpecialJctChange before the form loads is replaced by the general message.
         IsSystemCurve = False
 
-        LBL_Message.Text = RENVEVIAAppName & " requires a pressure to be defined somewhere in the network to be used as a reference point.  Additional reference pressures must also be supplied in certain cases, such as upstream of a PRV.  Below is a list of the junctions that do not have a reference pressure defined on the upstream side, downstream side or both.  Please click on OK and correct the problems.  Click the Help button for additional information."
+        LBL_Message.Text = AFTAppName & " requires a pressure to be defined somewhere in the network to be used as a reference point.  Additional reference pressures must also be supplied in certain cases, such as upstream of a PRV.  Below is a list of the junctions that do not have a reference pressure defined on the upstream side, downstream side or both.  Please click on OK and correct the problems.  Click the Help button for additional information."
         SizeGridGeneric(GRD_PressuresNotDefined, 10, 0, False, False)
     End Sub
 
@@ -70,7 +70,7 @@ Partial Friend Class PressureNotDefinedForm
         Set(ByVal Value As Boolean)
             mvarIsSystemCurve = Value
             If Value Then
-                Dim message As String = "The process of making a pump/system curve requires " & RENVEVIAAppName
+                Dim message As String = "The process of making a pump/system curve requires " & AFTAppName
                 message &= " to change pumps with curves to pumps with assigned flows. Click the Graph Data window Information button."
                 message &= " The system curve cannot be created because this mode configuration lacks a reference pressure."
                 message &= " Click the Help button for additional information."
@@ -90,7 +90,7 @@ Partial Friend Class PressureNotDefinedForm
         Set(ByVal Value As Boolean)
             mvarIsSystemCurve = Value
             If Value Then
-                Dim message As String = RENVEVIAAppName & " has changed a junction state that has isolated part of the system."
+                Dim message As String = AFTAppName & " has changed a junction state that has isolated part of the system."
                 message &= " This can happen, for example, when a valve closes or a pump starts operating in a controlled manner."
                 message &= " This new model configuration now is NOT defined beacuse there is one or more areas that do not have a reference pressure defined."
                 message &= " Below is a list of the junctions that do not have a reference pressure, defined on the upstream side, downstream side or both."

@@ -35,11 +35,11 @@ Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
     Public WithEvents BTN_SelectGeneral_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectGeneral_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectGeneral_All As System.Windows.Forms.Button
-    Public WithEvents LST_Special As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_Special As CodeBase.AFTCheckedListBox
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-    Public WithEvents LST_Junctions As CodeBase.RENVEVIACheckedListBox
-    Public WithEvents LST_Pipes As CodeBase.RENVEVIACheckedListBox
-    Public WithEvents LST_General As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_Junctions As CodeBase.AFTCheckedListBox
+    Public WithEvents LST_Pipes As CodeBase.AFTCheckedListBox
+    Public WithEvents LST_General As CodeBase.AFTCheckedListBox
     Public WithEvents BTN_Font As System.Windows.Forms.Button
     Public WithEvents LBL_Font As System.Windows.Forms.Label
     Public WithEvents FRA_Font As System.Windows.Forms.GroupBox
@@ -99,10 +99,10 @@ Private Sub InitializeComponent()
 		Me.lblSep2 = New System.Windows.Forms.Label()
 		Me.lblSep1 = New System.Windows.Forms.Label()
 		Me.lblstatus = New System.Windows.Forms.Label()
-		Me.LST_Special = New CodeBase.RENVEVIACheckedListBox()
-		Me.LST_Junctions = New CodeBase.RENVEVIACheckedListBox()
-		Me.LST_Pipes = New CodeBase.RENVEVIACheckedListBox()
-		Me.LST_General = New CodeBase.RENVEVIACheckedListBox()
+		Me.LST_Special = New CodeBase.AFTCheckedListBox()
+		Me.LST_Junctions = New CodeBase.AFTCheckedListBox()
+		Me.LST_Pipes = New CodeBase.AFTCheckedListBox()
+		Me.LST_General = New CodeBase.AFTCheckedListBox()
 		Me.FRM_GeneralOptions.SuspendLayout()
 		Me.FRA_Font.SuspendLayout()
 		Me.FRA_Format.SuspendLayout()
@@ -305,7 +305,7 @@ Private Sub InitializeComponent()
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(406, 542)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -392,7 +392,7 @@ Private Sub InitializeComponent()
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(502, 542)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -407,7 +407,7 @@ Private Sub InitializeComponent()
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(310, 542)
 		Me.BTN_OK.Name = "BTN_OK"

@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid.Classic
 
-Friend Class PrintFormatForm
+Partial Friend Class PrintFormatForm
     Inherits System.Windows.Forms.Form
     Friend Cancelled As Boolean
     Private mvarFormatType As FormatOutputEnum
@@ -259,10 +259,10 @@ Friend Class PrintFormatForm
         End If
 
         With LST_General
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
 
                 For Each Key In pf.General.Keys
-                    If pf.General.Item(Key).Text = LST_General.RENVEVIAList(i).Name Then
+                    If pf.General.Item(Key).Text = LST_General.AFTList(i).Name Then
                         pf.General.Item(Key).Selected = .GetItemChecked(i)
                     End If
                 Next
@@ -271,9 +271,9 @@ Friend Class PrintFormatForm
         End With
 
         With LST_Pipes
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 For Each Type In pf.Pipe.Keys
-                    If pf.Pipe.Item(Type).Text = LST_Pipes.RENVEVIAList(i).Name Then
+                    If pf.Pipe.Item(Type).Text = LST_Pipes.AFTList(i).Name Then
                         pf.Pipe.Item(Type).Selected = .GetItemChecked(i)
                     End If
                 Next
@@ -281,9 +281,9 @@ Friend Class PrintFormatForm
         End With
 
         With LST_Junctions
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 For Each Type In pf.Junction.Keys
-                    If pf.Junction.Item(Type).Text = LST_Junctions.RENVEVIAList(i).Name Then
+                    If pf.Junction.Item(Type).Text = LST_Junctions.AFTList(i).Name Then
                         pf.Junction.Item(Type).Selected = .GetItemChecked(i)
                         ' Only the junction loop stops at the first entry with matching Text. The
                         ' General, Pipe and Special loops update every entry that shares the Text.
@@ -294,10 +294,10 @@ Friend Class PrintFormatForm
         End With
 
         With LST_Special
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
 
                 For Each Type In pf.Special.Keys
-                    If pf.Special.Item(Type).Text = LST_Special.RENVEVIAList(i).Name Then
+                    If pf.Special.Item(Type).Text = LST_Special.AFTList(i).Name Then
                         pf.Special.Item(Type).Selected = .GetItemChecked(i)
                     End If
                 Next
@@ -405,7 +405,7 @@ Friend Class PrintFormatForm
         ' the list.
         For Each Key In pf.General.Keys
             If pf.General.Item(Key).Show = True Then
-                Me.LST_General.RENVEVIAListAdd(pf.General.Item(Key).Text, k)
+                Me.LST_General.AFTListAdd(pf.General.Item(Key).Text, k)
                 If pf.General.Item(Key).Selected Then
                     SelectedList.Add(k)
                 End If
@@ -429,7 +429,7 @@ Friend Class PrintFormatForm
 
         For Each Type In pf.Pipe.Keys
             If pf.Pipe.Item(Type).Show = True Then
-                Me.LST_Pipes.RENVEVIAListAdd(pf.Pipe.Item((Type)).Text, k)
+                Me.LST_Pipes.AFTListAdd(pf.Pipe.Item((Type)).Text, k)
                 If pf.Pipe.Item(Type).Selected Then
                     SelectedList.Add(k)
                 End If
@@ -448,7 +448,7 @@ Friend Class PrintFormatForm
 
         For Each Type In pf.Junction.Keys
             If pf.Junction.Item(Type).Show = True Then
-                Me.LST_Junctions.RENVEVIAListAdd(pf.Junction.Item((Type)).Text, k)
+                Me.LST_Junctions.AFTListAdd(pf.Junction.Item((Type)).Text, k)
                 If pf.Junction.Item(Type).Selected Then
                     SelectedList.Add(k)
                 End If
@@ -472,7 +472,7 @@ Friend Class PrintFormatForm
         If IsAutomatedSizingUsedAny() Then
             For Each Type In pf.Special.Keys
                 If pf.Special.Item(Type).Show = True Then
-                    Me.LST_Special.RENVEVIAListAdd(pf.Special.Item((Type)).Text, k)
+                    Me.LST_Special.AFTListAdd(pf.Special.Item((Type)).Text, k)
                     If pf.Special.Item(Type).Selected Then
                         SelectedList.Add(k)
                     End If
@@ -502,13 +502,13 @@ Friend Class PrintFormatForm
                     If .GetItemChecked(.SelectedIndex) Then
                         ' The entries whose list value is 1 and 2 are mutually exclusive. Checking
                         ' one unchecks the other, but only in the output window or in batch mode.
-                        Dim thisIndex As Integer = LST_Pipes.RENVEVIAListSelectedValue
+                        Dim thisIndex As Integer = LST_Pipes.AFTListSelectedValue
                         Dim Idx As Integer = -1
                         Select Case thisIndex
                             Case 1
-                                Idx = LST_Pipes.RENVEVIAListGetIndex(2)
+                                Idx = LST_Pipes.AFTListGetIndex(2)
                             Case 2
-                                Idx = LST_Pipes.RENVEVIAListGetIndex(1)
+                                Idx = LST_Pipes.AFTListGetIndex(1)
                         End Select
                         If Idx >= 0 Then
                             .SetItemChecked(Idx, False)

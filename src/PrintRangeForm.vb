@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Friend Class PrintRangeForm
+Partial Friend Class PrintRangeForm
 	Inherits System.Windows.Forms.Form
 
     Friend Property Cancelled() As Boolean

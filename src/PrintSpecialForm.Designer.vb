@@ -24,7 +24,7 @@
 	Public WithEvents IMG_imgOrient_Landscape As System.Windows.Forms.PictureBox
 	Public WithEvents IMG_imgOrient_Portrait As System.Windows.Forms.PictureBox
 	Public WithEvents FRM_Orientation As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_Pages As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_Pages As CodeBase.AFTComboBox
 	Public WithEvents OPT_Type_FitToMultiple As System.Windows.Forms.RadioButton
 	Public WithEvents CHK_Vertical As System.Windows.Forms.CheckBox
 	Public WithEvents CHK_Horizontal As System.Windows.Forms.CheckBox
@@ -59,7 +59,7 @@
         Me.IMG_imgOrient_Landscape = New System.Windows.Forms.PictureBox()
         Me.IMG_imgOrient_Portrait = New System.Windows.Forms.PictureBox()
         Me.FRM_Options = New System.Windows.Forms.GroupBox()
-        Me.CMB_Pages = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Pages = New CodeBase.AFTComboBox()
         Me.OPT_Type_FitToMultiple = New System.Windows.Forms.RadioButton()
         Me.CHK_Vertical = New System.Windows.Forms.CheckBox()
         Me.CHK_Horizontal = New System.Windows.Forms.CheckBox()
@@ -385,7 +385,7 @@
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(117, 231)
         Me.BTN_Help.Name = "BTN_Help"
@@ -401,7 +401,7 @@
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(390, 231)
         Me.BTN_Cancel.Name = "BTN_Cancel"

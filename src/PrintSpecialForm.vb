@@ -25,7 +25,7 @@ Imports CodeBase.VS
 ''' ShowFile. Losing focus cancels and closes it, except while the print-format child dialog is
 ''' open.
 ''' </summary>
-Friend Class PrintSpecialForm
+Partial Friend Class PrintSpecialForm
 	Inherits System.Windows.Forms.Form
 	
     ''' <summary>

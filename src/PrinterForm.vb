@@ -2,7 +2,7 @@
 ''' Print preview for the current diagram or report. It also exports straight to PDF when the page
 ''' configuration asks for it.
 ''' </summary>
-Friend Class PrinterForm
+Partial Friend Class PrinterForm
     ''' <summary>
     ''' Values are stored in the diagram's AFTPageConfiguration.
     ''' </summary>

@@ -1,4 +1,4 @@
-Friend Class ProgressBarForm
+Partial Friend Class ProgressBarForm
 
     Friend Property Cancelled As Boolean = False
 

@@ -83,7 +83,7 @@ Partial Class PumpForm
         OPT_Stagnation_Stagnation.Checked = True
         LoadCMB_AccHead_C()
         LoadCMB_AccHead_K()
-        FRM_InterstageBleedFlow.AFTChecked = False
+        FRM_InterstageBleedFlow.RENVEVIAChecked = False
         FRM_PumpSizing.Text = "Positive Displacement Pump"
         CommonControls.ClearOptions(FRM_Type)
         CommonControls.ClearOptions(FRM_FixedCondition)
@@ -126,10 +126,10 @@ Partial Class PumpForm
         ' An empty box is filled with "0" when the frame is checked. That makes
         ' ConfigurationAllowsBackflow see a non-negative value, so checking the frame alone
         ' reports no back rotation until a negative value is typed.
-        If FRM_CloseVelocity.AFTCheckBox.Checked And String.IsNullOrEmpty(TXT_CloseVelocity.Text) = True Then
+        If FRM_CloseVelocity.RENVEVIACheckBox.Checked And String.IsNullOrEmpty(TXT_CloseVelocity.Text) = True Then
             TXT_CloseVelocity.Text = "0"
         End If
-        If FRM_CloseVelocity.AFTCheckBox.Checked And String.IsNullOrEmpty(TXT_DeltaPressure.Text) = True Then
+        If FRM_CloseVelocity.RENVEVIACheckBox.Checked And String.IsNullOrEmpty(TXT_DeltaPressure.Text) = True Then
             TXT_DeltaPressure.Text = "0"
         End If
 
@@ -140,7 +140,7 @@ Partial Class PumpForm
         ' Errors are only suppressed in EXE_Mode; elsewhere they surface.
         If EXE_Mode Then On Error Resume Next
 
-        If FRM_SubmergedPump.AFTCheckBox.CheckState = CheckState.Checked Then
+        If FRM_SubmergedPump.RENVEVIACheckBox.CheckState = CheckState.Checked Then
             ' A PressureType of 0 selects head, any other value selects pressure.
             If COMPDATA.ParameterData.PressureType = 0 Then
                 OPT_SubmergedPressureType_Head.Checked = True
@@ -276,7 +276,7 @@ Partial Class PumpForm
             CHK_PreventBackRotation.Checked = False
             CHK_PreventBackRotation.Enabled = False
 
-            FRM_CloseVelocity.AFTChecked = False
+            FRM_CloseVelocity.RENVEVIAChecked = False
             FRM_CloseVelocity.Enabled = False
 
             LoadMultistagePumpList(CMB_SelectDownstreamJct)
@@ -398,7 +398,7 @@ Partial Class PumpForm
             OPT_Type_FixedCompressionRatio.Visible = False
 
             FRM_PDAccHead.Visible = True
-            FRM_CloseVelocity.AFTChecked = False
+            FRM_CloseVelocity.RENVEVIAChecked = False
             FRM_CloseVelocity.Visible = False
             CHK_PreventBackRotation.Visible = False
             FRM_SubmergedPump.Enabled = True
@@ -519,7 +519,7 @@ Partial Class PumpForm
     Private Sub FRM_InterstageBleedFlow_CheckedChanged() Handles FRM_InterstageBleedFlow.CheckedChanged
         ' pump
         ArrangePumpModelTab()
-        If FRM_InterstageBleedFlow.AFTChecked Then
+        If FRM_InterstageBleedFlow.RENVEVIAChecked Then
 
             ' An interstage bleed pump starts on the suction side, with the same elevation, no
             ' viscosity correction and a single pump. Those controls are locked while the frame
@@ -619,7 +619,7 @@ Partial Class PumpForm
     Private Sub FRM_PDAccHead_CheckedChanged() Handles FRM_PDAccHead.CheckedChanged
         ' Unchecking clears all acceleration-head inputs and returns both combos to their
         ' user-entered entry, tag 0.
-        If FRM_PDAccHead.AFTChecked = 0 Then
+        If FRM_PDAccHead.RENVEVIAChecked = 0 Then
             TXT_AccHead_C.Text = ""
             TXT_AccHead_K.Text = ""
             TXT_AccHead_SpeedRPM.Text = ""
@@ -672,7 +672,7 @@ Partial Class PumpForm
         ' Only a numeric, negative Closing Velocity in a checked frame counts as back rotation.
         ' For example "-0.5" gives True, while "0" or "abc" gives False. With the frame unchecked
         ' the result is True, because nothing rules back rotation out.
-        If FRM_CloseVelocity.AFTChecked = True Then
+        If FRM_CloseVelocity.RENVEVIAChecked = True Then
             ' IsNumeric is tested first so that CDbl is only reached with convertible text and
             ' cannot throw on user input.
             If IsNumeric(TXT_CloseVelocity.Text) = True Then

@@ -61,9 +61,9 @@ Partial Friend Class PumpForm
             If .PumpCategory = pumpcategoryPD Then
                 If FRM_PDAccHead.RENVEVIAChecked Then
                     .CalcPDAccHead = True
-                    .PDAccHead_PumpType = CMB_AccHead_PumpType.RENVEVIAListSelectedValue
+                    .PDAccHead_PumpType = CMB_AccHead_PumpType.AFTListSelectedValue
                     .PDAccHead_C = CSingle(TXT_AccHead_C.Text)
-                    .PDAccHead_FluidType = CMB_AccHead_FluidType.RENVEVIAListSelectedValue
+                    .PDAccHead_FluidType = CMB_AccHead_FluidType.AFTListSelectedValue
                     .PDAccHead_K = CSingle(TXT_AccHead_K.Text)
                     .PDAccHead_SpeedRPM = CSingle(TXT_AccHead_SpeedRPM.Text)
                 Else
@@ -83,9 +83,9 @@ Partial Friend Class PumpForm
                 Case pumpcategoryISBF
                     If OPT_UpstreamJct.Checked Then
                         .UpstreamJctForTakeoffCalcs = -1
-                        .DownstreamJctForTakeoffCalcs = Me.CMB_SelectDownstreamJct.RENVEVIAListSelectedValue
+                        .DownstreamJctForTakeoffCalcs = Me.CMB_SelectDownstreamJct.AFTListSelectedValue
                     Else
-                        .UpstreamJctForTakeoffCalcs = Me.CMB_SelectUpstreamJct.RENVEVIAListSelectedValue
+                        .UpstreamJctForTakeoffCalcs = Me.CMB_SelectUpstreamJct.AFTListSelectedValue
                         .DownstreamJctForTakeoffCalcs = -1
                     End If
                 Case Else
@@ -148,10 +148,10 @@ Partial Friend Class PumpForm
                     If EnableMisaVoFeatures Then
                         ' "(none)" is the combo's display text. The model stores "None" for the
                         ' same meaning.
-                        If CMB_PipingGroup.RENVEVIAListSelectedNameText = "(none)" Then
+                        If CMB_PipingGroup.AFTListSelectedNameText = "(none)" Then
                             .PipingGroup = "None"
                         Else
-                            .PipingGroup = CMB_PipingGroup.RENVEVIAListSelectedNameText
+                            .PipingGroup = CMB_PipingGroup.AFTListSelectedNameText
                         End If
                     Else
                         .PipingGroup = "None"
@@ -456,7 +456,7 @@ Partial Friend Class PumpForm
             ' Alerts are cleared and then rebuilt from the checked items only, so unchecking an
             ' item on the form removes that alert.
             .ClearAllDesignAlerts()
-            Dim ControlListItem As RENVEVIAListItem
+            Dim ControlListItem As AFTListItem
             For Each ControlListItem In Me.LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(ControlListItem.Value, AlertCategoryEnum.AlertCategoryDataEntry, objtypeJct)
             Next

@@ -215,7 +215,7 @@ Partial Class PumpForm
                 ' A SelectedIndex of -1 means nothing is selected, so the event fields are
                 ' left untouched. The last argument of LoadFieldsforEvent picks the event
                 ' slot: 0 for the first event and 1 for the second.
-                Dim EventType As Integer = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
+                Dim EventType As Integer = CMB_EventParameter_FirstEvent.AFTListSelectedValue
                 LoadFieldsforEvent(EventType, FRM_EventTab_FirstEvent, Me, 0)
             End If
         End With
@@ -225,7 +225,7 @@ Partial Class PumpForm
         With CMB_EventParameter_SecondEvent
             'THERE IS NO NONE HERE
             If .SelectedIndex >= 0 Then
-                Dim EventType As Integer = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
+                Dim EventType As Integer = CMB_EventParameter_SecondEvent.AFTListSelectedValue
                 LoadFieldsforEvent(EventType, FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
@@ -267,8 +267,8 @@ Partial Class PumpForm
         With CMB_PumpConfig_Impeller
             ' Only a positive configuration number is applied. Zero or negative leaves the
             ' current configuration and the loaded curve unchanged.
-            If .RENVEVIAListSelectedValue > 0 Then
-                FormJctObj.JPump.CurrentConfig = .RENVEVIAListSelectedValue
+            If .AFTListSelectedValue > 0 Then
+                FormJctObj.JPump.CurrentConfig = .AFTListSelectedValue
                 LoadCurrentConfig()
             End If
         End With
@@ -282,7 +282,7 @@ Partial Class PumpForm
 
         ' An empty impeller list is left with no selection, so CurrentConfig keeps its
         ' previous value.
-        If CMB_PumpConfig_Impeller.RENVEVIAList.Count > 0 Then
+        If CMB_PumpConfig_Impeller.AFTList.Count > 0 Then
             CMB_PumpConfig_Impeller.SelectedIndex = 0
         End If
     End Sub
@@ -468,7 +468,7 @@ Partial Class PumpForm
                 ' now load up the combo box with only the system choice
                 With CMB_MaxEffFlowRateUnits
                     .BindStart()
-                    .RENVEVIAListAdd(sUnits)
+                    .AFTListAdd(sUnits)
                     .BindEnd()
                     .SelectedIndex = 0
                 End With

@@ -29,7 +29,7 @@ Partial Friend Class PumpForm
     Friend WithEvents mEfficiencyVsFlow As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mPowerVsFlow As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents TXT_SubmergedTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SubmergedTemperatureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SubmergedTemperatureUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_SubmergedTemperature As System.Windows.Forms.Label
     Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
@@ -38,12 +38,12 @@ Partial Friend Class PumpForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
     Public WithEvents OPT_Type_FixedCompressionRatio As System.Windows.Forms.RadioButton
     Public WithEvents LBL_MinSpeed As System.Windows.Forms.Label
     Public WithEvents TXT_MinSpeed As System.Windows.Forms.TextBox
     Public WithEvents FRM_PipingGroup As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_PipingGroup As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_PipingGroup As CodeBase.AFTComboBox
     Friend WithEvents FRM_PumpCurve As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_PumpSizing As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Category_PD As System.Windows.Forms.RadioButton
@@ -53,11 +53,11 @@ Partial Friend Class PumpForm
     Friend WithEvents LBL_PD As System.Windows.Forms.Label
     Friend WithEvents FRM_FixedCondition As System.Windows.Forms.GroupBox
     Friend WithEvents FRM_PDAccHead As CodeBase.RENVEVIACheckedGroupBox
-    Public WithEvents CMB_AccHead_PumpType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_AccHead_PumpType As CodeBase.AFTComboBox
     Public WithEvents LBL_AccHead_C As System.Windows.Forms.Label
     Friend WithEvents FRM_InterstageBleedFlow As CodeBase.RENVEVIACheckedGroupBox
     Public WithEvents BTN_JumpToSuction As System.Windows.Forms.Button
-    Public WithEvents CMB_SelectUpstreamJct As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SelectUpstreamJct As CodeBase.AFTComboBox
     Public WithEvents OPT_DownstreamJct As System.Windows.Forms.RadioButton
     Public WithEvents OPT_UpstreamJct As System.Windows.Forms.RadioButton
 End Class

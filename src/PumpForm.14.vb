@@ -5,9 +5,9 @@ Imports Arrow.Utilities.Utils
 Imports EGIS.ShapeFileLib
 Imports DevExpress.XtraEditors
 Imports C1.Win.C1FlexGrid
-Imports RENVEVIA.UnitsChart
+Imports AFT.UnitsChart
 Imports DevExpress.XtraCharts
-Imports RENVEVIA.Units
+Imports AFT.Units
 
 Partial Friend Class PumpForm
     Inherits System.Windows.Forms.Form
@@ -400,7 +400,7 @@ Partial Friend Class PumpForm
     Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         ' A negative index has no list item behind it.
         If e.Index < 0 Then Exit Sub
-        Dim setID As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim setID As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         ' NewValue is a CheckState, so Unchecked gives False and both Checked and Indeterminate
         ' give True.
         Dim NewState = CBool(e.NewValue)

@@ -1,7 +1,7 @@
 Partial Class PumpForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_SelectDownstreamJct As RENVEVIAComboBox
+    Public WithEvents CMB_SelectDownstreamJct As AFTComboBox
     Public WithEvents BTN_JumpToDischarge As System.Windows.Forms.Button
     Public WithEvents BTN_Help_TakeoffFlow As System.Windows.Forms.Button
     Friend WithEvents PIC_MultiStagePump As System.Windows.Forms.PictureBox
@@ -13,7 +13,7 @@ Partial Class PumpForm
     Friend WithEvents LBL_ImpellerNotAvailable As System.Windows.Forms.Label
     Friend WithEvents LBL_CheckValveNotAvaiable As System.Windows.Forms.Label
     Public WithEvents BTN_PDAccHead_Help As System.Windows.Forms.Button
-    Public WithEvents CMB_AccHead_FluidType As RENVEVIAComboBox
+    Public WithEvents CMB_AccHead_FluidType As AFTComboBox
     Public WithEvents TXT_AccHead_SpeedRPM As System.Windows.Forms.TextBox
     Public WithEvents LBL_AccHead_PDSpeed As System.Windows.Forms.Label
     Public WithEvents LBL_AccHead_K As System.Windows.Forms.Label
@@ -63,5 +63,5 @@ Partial Class PumpForm
     Friend WithEvents TIM_AnimDiag As System.Windows.Forms.Timer
     Friend WithEvents LBL_PAT As Label
     Public WithEvents OPT_Category_PAT As RadioButton
-    Friend WithEvents CMB_InertRotUnits As RENVEVIAComboBox
+    Friend WithEvents CMB_InertRotUnits As AFTComboBox
 End Class

@@ -28,10 +28,10 @@ Partial Friend Class PumpForm
             ElseIf OPT_Type_Sizing.Checked Then
                 sbText.Append("\par " & " " & " " & " Compressor performance will be simulated by using the entered fixed flow data.")
             End If
-            If FRM_CloseVelocity.AFTChecked Then
+            If FRM_CloseVelocity.RENVEVIAChecked Then
                 sbText.Append("\par " & " " & " " & " The check valve modeled within the compressor junction will prevent all reverse flow.")
             End If
-            If FRM_SubmergedPump.AFTChecked Then
+            If FRM_SubmergedPump.RENVEVIAChecked Then
                 sbText.Append("\par " & " " & " " & " The compressor junction will be modeled as a submerged centrifugal compressor.")
             End If
         ElseIf OPT_Category_Fan.Checked Then
@@ -43,7 +43,7 @@ Partial Friend Class PumpForm
         ElseIf OPT_Category_PD.Checked Then
             sbText.Append("\par " & " " & " " & " The compressor will operate with a fixed flow of " & GetTextBoxParameterTextForPumpDataList(TXT_AssignedFlowPressure) &
                           " " & CMB_FlowPressureUnits.SelectedItem.ToString & ".")
-            If FRM_SubmergedPump.AFTChecked Then
+            If FRM_SubmergedPump.RENVEVIAChecked Then
                 sbText.Append("\par " & " " & " " & " The compressor junction will be modeled as a submerged positive displacement compressor.")
             End If
         End If
@@ -309,7 +309,7 @@ Partial Friend Class PumpForm
             If animDurRotShowHide <> 0 Then animDurRotShowHide -= 1
 
             'animate itemss submerged -  shaft rotate, letters fade
-            If FRM_SubmergedPump.AFTChecked Or hoverTank Then
+            If FRM_SubmergedPump.RENVEVIAChecked Or hoverTank Then
                 If animStepRotTranslate > 28 Then
                     animStepRotTranslate = 0
                 Else
@@ -374,26 +374,26 @@ Partial Friend Class PumpForm
         If OPT_Category_Centrifugal.Checked Then
             If TAB_Specs.SelectedIndex <> 0 Then Exit Sub
         Else
-            If Not FRM_SubmergedPump.AFTChecked And Not hoverTank Then Exit Sub
+            If Not FRM_SubmergedPump.RENVEVIAChecked And Not hoverTank Then Exit Sub
         End If
 
-        Dim checkSubmerged As Object = FRM_SubmergedPump.AFTCheckBox.Checked
+        Dim checkSubmerged As Object = FRM_SubmergedPump.RENVEVIACheckBox.Checked
 
         'need to do all calcs before images show otherwise they glitch -  grr.
         Dim newMain As Bitmap
 
-        Dim g As Graphics
-        Dim g1 As Graphics
-        Dim g2 As Graphics
-        Dim g3 As Graphics
+        Dim g As System.Drawing.Graphics
+        Dim g1 As System.Drawing.Graphics
+        Dim g2 As System.Drawing.Graphics
+        Dim g3 As System.Drawing.Graphics
         ' Each call starts from a fresh copy of the blank and reference images so layers from the
         ' previous frame do not pile up.
         newMain = New Bitmap(My.Resources.pmpfrm_diagramBlank_306x123)
-        g1 = Graphics.FromImage(newMain)
+        g1 = System.Drawing.Graphics.FromImage(newMain)
 
         Dim newRef As Bitmap
         newRef = New Bitmap(reference)
-        g2 = Graphics.FromImage(newRef)
+        g2 = System.Drawing.Graphics.FromImage(newRef)
 
         Dim q1_2 As Boolean
         Dim q1_4 As Boolean
@@ -408,7 +408,7 @@ Partial Friend Class PumpForm
 
             Dim oldGraph As Bitmap
             oldGraph = New Bitmap(My.Resources.pmpfrm_graph4Q)
-            g = Graphics.FromImage(oldGraph)
+            g = System.Drawing.Graphics.FromImage(oldGraph)
             ' Quadrant cells are 38x35: Q1 at (53,10), Q2 at (14,10), lower Q3 at (14,46), lower
             ' Q4 at (53,46); the upper strips are 10 px wide at x=43.
             Dim quadSize As New Size(38, 35)
@@ -525,8 +525,8 @@ Partial Friend Class PumpForm
         If OPT_Category_PAT.Checked = False Then
             ' The impeller is drawn only for a plain centrifugal unit, not when submerged or
             ' hovering the tank.
-            If OPT_Category_Centrifugal.Checked = True AndAlso (Not hoverTank And Not FRM_SubmergedPump.AFTChecked) Then
-                Dim pumpImpeller As Graphics = Graphics.FromImage(newMain)
+            If OPT_Category_Centrifugal.Checked = True AndAlso (Not hoverTank And Not FRM_SubmergedPump.RENVEVIAChecked) Then
+                Dim pumpImpeller As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(newMain)
                 DrawPumpDiagramComponent(pumpImpeller, PumpForm.pumpDiagramItem.pumpDiagramImpeller, checkSubmerged, False)
                 DrawPumpDiagramComponent(g1, PumpForm.pumpDiagramItem.pumpDiagramImpellerCover, checkSubmerged, False)
             End If
@@ -572,7 +572,7 @@ Partial Friend Class PumpForm
             DrawPumpDiagramComponent(g1, PumpForm.pumpDiagramItem.pumpDiagramRotBack, False, False)
         End If
 
-        g3 = Graphics.FromImage(newMain)
+        g3 = System.Drawing.Graphics.FromImage(newMain)
 
         'add pump cover
         If checkSubmerged Or hoverTank Then
@@ -635,7 +635,7 @@ Partial Friend Class PumpForm
             End If
         End If
 
-        If FRM_CloseVelocity.AFTChecked Or hoverValve Then DrawPumpDiagramComponent(g3, PumpForm.pumpDiagramItem.pumpDiagramValve, checkSubmerged, False)
+        If FRM_CloseVelocity.RENVEVIAChecked Or hoverValve Then DrawPumpDiagramComponent(g3, PumpForm.pumpDiagramItem.pumpDiagramValve, checkSubmerged, False)
 
         'Apply changes to image
         IMG_Diagram.Image = newMain

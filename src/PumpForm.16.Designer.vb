@@ -11,11 +11,11 @@ Partial Class PumpForm
     Friend WithEvents TXT_FixedCond_NumHeads As System.Windows.Forms.TextBox
     Friend WithEvents TXT_FixedCond_PeriodicRPM As System.Windows.Forms.TextBox
     Friend WithEvents PNL_FixedCond_PeriodicControls As System.Windows.Forms.Panel
-    Friend WithEvents CMB_FixedCond_NomFlowSlurry As CodeBase.RENVEVIAComboBox
-    Friend WithEvents CMB_FixedCond_NomFlowUnits As CodeBase.RENVEVIAComboBox
+    Friend WithEvents CMB_FixedCond_NomFlowSlurry As CodeBase.AFTComboBox
+    Friend WithEvents CMB_FixedCond_NomFlowUnits As CodeBase.AFTComboBox
     Friend WithEvents FRM_PeriodicGraph As System.Windows.Forms.GroupBox
     Friend WithEvents GRA_Periodic As CodeBase.RENVEVIAGraph
-    Friend WithEvents TRK_4QOP As CodeBase.RENVEVIATrackBar
+    Friend WithEvents TRK_4QOP As CodeBase.AFTTrackBar
     Friend WithEvents TXT_4QOP_OP As System.Windows.Forms.TextBox
     Public WithEvents BTN_Help_TransData As System.Windows.Forms.Button
     Public WithEvents LBL_Status_ConsolData As System.Windows.Forms.Label
@@ -27,7 +27,7 @@ Partial Class PumpForm
     Public WithEvents BTN_CopySet As System.Windows.Forms.Button
     Public WithEvents BTN_CopyImage As System.Windows.Forms.Button
     Friend WithEvents LBL_EstDisableInfo As System.Windows.Forms.Label
-    Friend WithEvents TT_PmpfrmImages As CodeBase.RENVEVIAToolTip
+    Friend WithEvents TT_PmpfrmImages As CodeBase.AFTToolTip
     Friend WithEvents LBL_4QDataSet As System.Windows.Forms.Label
     Friend WithEvents LBL_4QDisableInfo As System.Windows.Forms.Label
     Friend WithEvents IMG_DiagramReference As System.Windows.Forms.PictureBox
@@ -43,13 +43,13 @@ Partial Class PumpForm
     Friend WithEvents LBL_FixedCond_PeriodicRPMUnits As System.Windows.Forms.Label
     Friend WithEvents LBL_Trans_Startup_RatedSpeed As System.Windows.Forms.Label
     Friend WithEvents OPT_FixedCond_Periodic_Detailed As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_RodLengthUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RodLengthUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_RodLength As System.Windows.Forms.TextBox
     Public WithEvents LBL_RodLength As System.Windows.Forms.Label
-    Public WithEvents CMB_StrokeUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_StrokeUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_Stroke As System.Windows.Forms.TextBox
     Public WithEvents LBL_Stroke As System.Windows.Forms.Label
-    Public WithEvents CMB_BoreUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BoreUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_Bore As System.Windows.Forms.TextBox
     Public WithEvents LBL_Bore As System.Windows.Forms.Label
     Friend WithEvents BTN_Category_PAT_Temp As System.Windows.Forms.Button

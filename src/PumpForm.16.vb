@@ -7,7 +7,7 @@ Partial Friend Class PumpForm
     ''' <summary>
     ''' Draws a pump diagram item (used for animations) to the provided graphic object.
     ''' </summary>
-    Private Sub DrawPumpDiagramComponent(ByVal g As Graphics, ByVal component As pumpDiagramItem, ByVal Submerged As Boolean, ByVal Fade As Boolean)
+    Private Sub DrawPumpDiagramComponent(ByVal g As System.Drawing.Graphics, ByVal component As pumpDiagramItem, ByVal Submerged As Boolean, ByVal Fade As Boolean)
         'find appropriate items
 
         Dim ad As Integer = 255
@@ -506,7 +506,7 @@ Partial Friend Class PumpForm
 
 #Region "Transient"
     Private Sub LBL_MCDisableInfo_Click(sender As Object, e As EventArgs) Handles LBL_MCDisableInfo.Click
-        MsgBox("In order to use the Standard Pump Curve on a trip or startup event, reverse flow must be prevented. This can be accomplished by selecting 'Model Combined Check Valve and Pump' and ensuring close velocity >= 0." & vbNewLine & vbNewLine & "Alternatively, a trip or startup event with a Standard Pump Curve Hydraulic Model and without a Combined Check Valve may be simulated (without inertial data) by using the 'Speed vs. Time' event.", MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox("In order to use the Standard Pump Curve on a trip or startup event, reverse flow must be prevented. This can be accomplished by selecting 'Model Combined Check Valve and Pump' and ensuring close velocity >= 0." & vbNewLine & vbNewLine & "Alternatively, a trip or startup event with a Standard Pump Curve Hydraulic Model and without a Combined Check Valve may be simulated (without inertial data) by using the 'Speed vs. Time' event.", MsgBoxStyle.Information, AFTAppName)
     End Sub
 
     Private Sub BTN_CopySet_Click(sender As Object, e As EventArgs) Handles BTN_CopySet.Click

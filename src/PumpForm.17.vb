@@ -370,7 +370,7 @@ Partial Class PumpForm
         Dim rc As New Rectangle(0, 0, 20, 3)
 
         myImg = New Bitmap(20, 3)
-        Using g As Graphics = Graphics.FromImage(myImg)
+        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(myImg)
             Dim myFillColor As Brush = New SolidBrush(e.LegendDrawOptions.Color)
             g.FillRectangle(myFillColor, rc)
         End Using
@@ -390,13 +390,6 @@ Partial Class PumpForm
         dataTypePerformance
         dataTypeNPSH
         dataTypeEfficiency
-    End Enum
-
-    Private Enum pumpformTransientTypeEnum
-        transientTypeNone
-        transientTypevTime
-        transientTypeTrip
-        transientTypeStartup
     End Enum
 
     Private Enum pumpDiagramItem
@@ -484,7 +477,7 @@ Partial Class PumpForm
         Public Sub SetArrowType(ByVal arrTypeIn As ArrowTypeEnum)
             arrowType = arrTypeIn
         End Sub
-        Public Sub DrawArrow(ByVal graphicsObj As Graphics, Optional ByVal Dashed As Boolean = False, Optional ByVal numArrowTails As Integer = -1, Optional ByVal DashSpacing As Integer = -1, Optional ByVal rotationDegree As Integer = 1)
+        Public Sub DrawArrow(ByVal graphicsObj As System.Drawing.Graphics, Optional ByVal Dashed As Boolean = False, Optional ByVal numArrowTails As Integer = -1, Optional ByVal DashSpacing As Integer = -1, Optional ByVal rotationDegree As Integer = 1)
             Dim i As Integer
             'Draw Straight arrow
             If arrowType = ArrowTypeEnum.arrowTypeStraight Then

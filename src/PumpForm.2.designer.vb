@@ -12,7 +12,7 @@ Partial Class PumpForm
     Public WithEvents OPT_StagnationControl_Static As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StagnationControl_Stagnation As System.Windows.Forms.RadioButton
     Public WithEvents FRM_StagnationControl As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_ControlSetpointUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ControlSetpointUnits As AFTComboBox
     Public WithEvents TXT_ControlSetpoint As System.Windows.Forms.TextBox
     Public WithEvents OPT_ControlType_DischargeHead As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ControlType_MassFlow As System.Windows.Forms.RadioButton
@@ -29,7 +29,7 @@ Partial Class PumpForm
     Public WithEvents OPT_HeatAddedType_PercentOfInefficiency As System.Windows.Forms.RadioButton
     Public WithEvents OPT_HeatAddedType_PercentOfIdeal As System.Windows.Forms.RadioButton
     Public WithEvents OPT_HeatAddedType_UserSpecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_ThermalPercentageUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ThermalPercentageUnits As AFTComboBox
     Public WithEvents FRM_Thermal As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Thermal As WeltaRenPage
@@ -40,7 +40,7 @@ Partial Class PumpForm
     Public WithEvents OPT_DeratingMethod_HIStandard As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DeratingMethod_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_DeratingMethod As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_DerateImpellerSizeUnits As RENVEVIAComboBox
+    Public WithEvents CMB_DerateImpellerSizeUnits As AFTComboBox
     Public WithEvents TXT_DerateImpellerSize As System.Windows.Forms.TextBox
     Public WithEvents TXT_DeratePercentFines As System.Windows.Forms.TextBox
     Public WithEvents OPT_DeratingImpellerLink_LinkToPumpCurve As System.Windows.Forms.RadioButton
@@ -51,7 +51,7 @@ Partial Class PumpForm
     Public WithEvents FRM_DeratingData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_DeRating As WeltaRenPage
-    Public WithEvents CMB_TorqueUnits As RENVEVIAComboBox
+    Public WithEvents CMB_TorqueUnits As AFTComboBox
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox

@@ -40,6 +40,9 @@ Partial Class PumpForm
         transientTypePumpinertia = 2
         transientTypeRPMOreDirStart = 3
         TransientTypeRPMOreStarted = 4
+        transientTypevTime
+        transientTypeTrip
+        transientTypeStartup
     End Enum
     ''' <summary>
     ''' The form starts with no transient type selected.
@@ -217,7 +220,7 @@ Partial Class PumpForm
     Public WithEvents OPT_SubmergedPressureType_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SubmergedPressureType_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents LBL_SubmergedPressure As System.Windows.Forms.Label
-    Public WithEvents FRM_SubmergedPump As AFTCheckedGroupBox
+    Public WithEvents FRM_SubmergedPump As RENVEVIACheckedGroupBox
     Public WithEvents OPT_Stagnation_Stagnation As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Stagnation_Static As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Stagnation As System.Windows.Forms.GroupBox

@@ -329,7 +329,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cGRA_Curve() As AFTGraph Implements JUNCTION.iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve() As RENVEVIAGraph Implements JUNCTION.iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get

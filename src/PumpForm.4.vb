@@ -72,7 +72,7 @@ Partial Friend Class PumpForm
         OPT_Type_PumpCurve.Image = My.Resources.CurveGraph_16x16_blue
         OPT_Type_PumpCurve.ImageAlign = Drawing.ContentAlignment.MiddleLeft
         OPT_Type_PumpCurve.Text = "     Pump Curve"
-        OPT_Type_Sizing.Image = My.Resources.renvevia16_Ruler
+        OPT_Type_Sizing.Image = My.Resources.aft16_Ruler
         OPT_Type_Sizing.ImageAlign = Drawing.ContentAlignment.MiddleLeft
         OPT_Type_Sizing.Text = "     Sizing"
         LBL_Centrifugal.Text = "Centrifugal Compressor"
@@ -215,11 +215,11 @@ Partial Friend Class PumpForm
         OPT_RatedConditions_BEP.Visible = False
 		
 		'Add Icons To Transient tabs
-		TAB_Event_FirstEvent.Image = My.Resources.renvevia16_Flag_Blue
-		TAB_Event_SecondEvent.Image = My.Resources.renvevia16_Flag_Green
-		TAB_Event_InertialData.Image = My.Resources.renvevia16_Flag_Yellow
-		TAB_TransientData_FirstTransient.Image = My.Resources.renvevia16_Flag_Blue
-		TAB_TransientData_SecondTransient.Image = My.Resources.renvevia16_Flag_Green
+		TAB_Event_FirstEvent.Image = My.Resources.aft16_Flag_Blue
+		TAB_Event_SecondEvent.Image = My.Resources.aft16_Flag_Green
+		TAB_Event_InertialData.Image = My.Resources.aft16_Flag_Yellow
+		TAB_TransientData_FirstTransient.Image = My.Resources.aft16_Flag_Blue
+		TAB_TransientData_SecondTransient.Image = My.Resources.aft16_Flag_Green
 		
         'transient mode disabled
         If (XTSEnabled = False) Then
@@ -277,7 +277,7 @@ Partial Friend Class PumpForm
         End If
 
 		'Sizing Tab List Box Tab Stops Should be 65
-        SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {65})
+        SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {65})
 
 		'INITIALIZE DISPLAY
 

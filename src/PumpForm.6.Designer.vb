@@ -30,7 +30,7 @@ Partial Class PumpForm
 		Me.LBL_PAT = New System.Windows.Forms.Label
 		Me.OPT_Category_PAT = New System.Windows.Forms.RadioButton
 		Me.FRM_PumpSizing = New System.Windows.Forms.GroupBox
-		Me.FRM_PDAccHead = New AFTCheckedGroupBox
+		Me.FRM_PDAccHead = New RENVEVIACheckedGroupBox
 		Me.LBL_PDSpeedUnits = New System.Windows.Forms.Label
 		Me.TXT_AccHead_C = New System.Windows.Forms.TextBox
 		Me.TXT_AccHead_K = New System.Windows.Forms.TextBox
@@ -64,7 +64,7 @@ Partial Class PumpForm
 		Me.LBL_NominalEfficiency = New System.Windows.Forms.Label
 		Me.LBL_AssignedFlowPressure = New System.Windows.Forms.Label
 		Me.LBL_Fan = New System.Windows.Forms.Label
-		Me.FRM_InterstageBleedFlow = New AFTCheckedGroupBox
+		Me.FRM_InterstageBleedFlow = New RENVEVIACheckedGroupBox
 		Me.BTN_Help_TakeoffFlow = New System.Windows.Forms.Button
 		Me.Label4 = New System.Windows.Forms.Label
 		Me.Label2 = New System.Windows.Forms.Label
@@ -77,7 +77,7 @@ Partial Class PumpForm
 		Me.Label1 = New System.Windows.Forms.Label
 		Me.PIC_MultiStagePump = New System.Windows.Forms.PictureBox
 		Me.OPT_Category_Fan = New System.Windows.Forms.RadioButton
-		Me.FRM_SubmergedPump = New AFTCheckedGroupBox
+		Me.FRM_SubmergedPump = New RENVEVIACheckedGroupBox
 		Me.LBL_SubmergedNotAvailable = New System.Windows.Forms.Label
 		Me.TXT_SubmergedTemperature = New System.Windows.Forms.TextBox
 		Me.CMB_SubmergedTemperatureUnits = New AFTComboBox
@@ -100,7 +100,7 @@ Partial Class PumpForm
 		Me.LBL_ThermalComment = New System.Windows.Forms.Label
 		Me.FRM_PipingGroup = New System.Windows.Forms.GroupBox
 		Me.CMB_PipingGroup = New AFTComboBox
-		Me.FRM_ImpellerRatio = New AFTCheckedGroupBox
+		Me.FRM_ImpellerRatio = New RENVEVIACheckedGroupBox
 		Me.LBL_ImpellerNotAvailable = New System.Windows.Forms.Label
 		Me.TXT_ImpellerTrim = New System.Windows.Forms.TextBox
 		Me.OPT_ImpellerRatio_RatioAsPercent = New System.Windows.Forms.RadioButton
@@ -114,7 +114,7 @@ Partial Class PumpForm
 		Me.FRM_Type = New System.Windows.Forms.GroupBox
 		Me.OPT_Type_Sizing = New System.Windows.Forms.RadioButton
 		Me.OPT_Type_PumpCurve = New System.Windows.Forms.RadioButton
-		Me.FRM_CloseVelocity = New AFTCheckedGroupBox
+		Me.FRM_CloseVelocity = New RENVEVIACheckedGroupBox
 		Me.LBL_CheckValveNotAvaiable = New System.Windows.Forms.Label
 		Me.OPT_DeltaPressureType_Head = New System.Windows.Forms.RadioButton
 		Me.OPT_DeltaPressureType_Pressure = New System.Windows.Forms.RadioButton
@@ -133,19 +133,19 @@ Partial Class PumpForm
 		Me.TRK_4QOP = New AFTTrackBar
 		Me.LBL_MaxAxis_Pump = New System.Windows.Forms.Label
 		Me.BTN_UpdateGraph_Pump = New System.Windows.Forms.Button
-		Me.GRA_Curve = New AFTGraph
+		Me.GRA_Curve = New RENVEVIAGraph
 		Me.TXT_MaxAxisValue_Pump = New System.Windows.Forms.TextBox
 		Me.TAB_Curve_NPSHRGraph = New WeltaRenPage
 		Me.pnl_TAB_Curve_NPSHRGraph = New System.Windows.Forms.Panel
 		Me.LBL_MaxAxis_NPSHR = New System.Windows.Forms.Label
 		Me.TXT_MaxAxisValue_NPSHR = New System.Windows.Forms.TextBox
-		Me.GRA_NPSHR = New AFTGraph
+		Me.GRA_NPSHR = New RENVEVIAGraph
 		Me.BTN_UpdateGraph_NPSHR = New System.Windows.Forms.Button
 		Me.TAB_Curve_EfficiencyGraph = New WeltaRenPage
 		Me.pnl_TAB_Curve_EfficiencyGraph = New System.Windows.Forms.Panel
 		Me.LBL_MaxAxis_Efficiency = New System.Windows.Forms.Label
 		Me.BTN_UpdateGraph_Efficiency = New System.Windows.Forms.Button
-		Me.GRA_Efficiency = New AFTGraph
+		Me.GRA_Efficiency = New RENVEVIAGraph
 		Me.TXT_MaxAxisValue_Efficiency = New System.Windows.Forms.TextBox
 		Me.TAB_Curve_ParametersAndConstants = New WeltaRenPage
 		Me.pnl_TAB_Curve_ParametersAndConstants = New System.Windows.Forms.Panel
@@ -502,7 +502,7 @@ Partial Class PumpForm
 		Me.FRM_PeriodicGraph = New System.Windows.Forms.GroupBox
 		Me.BTN_CopySet = New System.Windows.Forms.Button
 		Me.BTN_CopyImage = New System.Windows.Forms.Button
-		Me.GRA_Periodic = New AFTGraph
+		Me.GRA_Periodic = New RENVEVIAGraph
 		Me.TXT_4QOP_OP = New System.Windows.Forms.TextBox
 		Me.LBL_4QOP_Sample = New System.Windows.Forms.Label
 		Me.CMB_FixedCond_NomFlowSlurry = New AFTComboBox

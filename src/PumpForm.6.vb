@@ -472,7 +472,7 @@ Partial Friend Class PumpForm
 
         i = GetOption(FRM_Control, -1) 'List Control Options
         ' Control options 5 and 6 cannot be used when the pump is submerged.
-        If (i = 5 Or i = 6) And FRM_SubmergedPump.AFTCheckBox.CheckState = CheckState.Checked Then
+        If (i = 5 Or i = 6) And FRM_SubmergedPump.RENVEVIACheckBox.CheckState = CheckState.Checked Then
             ErrMsg = "Cannot have a controlled suction pressure or head on a submerged pump."
             Cursor.Current = Cursors.Default
             ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)

@@ -94,8 +94,8 @@ Partial Class PumpForm
         '
         'FRM_PDAccHead
         '
-        Me.FRM_PDAccHead.AFTLineColor = System.Drawing.Color.LightGray
-        Me.FRM_PDAccHead.AFTText = "Acceleration Head/Pressure Parameters"
+        Me.FRM_PDAccHead.RENVEVIALineColor = System.Drawing.Color.LightGray
+        Me.FRM_PDAccHead.RENVEVIAText = "Acceleration Head/Pressure Parameters"
         Me.FRM_PDAccHead.Controls.Add(Me.LBL_PDSpeedUnits)
         Me.FRM_PDAccHead.Controls.Add(Me.TXT_AccHead_C)
         Me.FRM_PDAccHead.Controls.Add(Me.TXT_AccHead_K)
@@ -558,8 +558,8 @@ Partial Class PumpForm
         '
         'FRM_InterstageBleedFlow
         '
-        Me.FRM_InterstageBleedFlow.AFTLineColor = System.Drawing.Color.LightGray
-        Me.FRM_InterstageBleedFlow.AFTText = "Interstage Bleed/Takeoff Flow"
+        Me.FRM_InterstageBleedFlow.RENVEVIALineColor = System.Drawing.Color.LightGray
+        Me.FRM_InterstageBleedFlow.RENVEVIAText = "Interstage Bleed/Takeoff Flow"
         Me.FRM_InterstageBleedFlow.Controls.Add(Me.BTN_Help_TakeoffFlow)
         Me.FRM_InterstageBleedFlow.Controls.Add(Me.Label4)
         Me.FRM_InterstageBleedFlow.Controls.Add(Me.Label2)
@@ -742,8 +742,8 @@ Partial Class PumpForm
         '
         'FRM_SubmergedPump
         '
-        Me.FRM_SubmergedPump.AFTLineColor = System.Drawing.Color.LightGray
-        Me.FRM_SubmergedPump.AFTText = "Submerged Pump"
+        Me.FRM_SubmergedPump.RENVEVIALineColor = System.Drawing.Color.LightGray
+        Me.FRM_SubmergedPump.RENVEVIAText = "Submerged Pump"
         Me.FRM_SubmergedPump.BackColor = System.Drawing.SystemColors.Control
         Me.FRM_SubmergedPump.Controls.Add(Me.LBL_SubmergedNotAvailable)
         Me.FRM_SubmergedPump.Controls.Add(Me.TXT_SubmergedTemperature)

@@ -163,12 +163,12 @@ Partial Friend Class PumpForm
                 If FRM_PDAccHead.RENVEVIAChecked = True Then
                     ' C is highlighted only for list value 0 of the pump type, and K only for list
                     ' value 0 of the fluid type; otherwise they are shown gray.
-                    If CMB_AccHead_PumpType.RENVEVIAListSelectedValue = 0 Then
+                    If CMB_AccHead_PumpType.AFTListSelectedValue = 0 Then
                         Me.TXT_AccHead_C.BackColor = OrigBackColor
                     Else
                         Me.TXT_AccHead_C.BackColor = System.Drawing.SystemColors.Control
                     End If
-                    If CMB_AccHead_FluidType.RENVEVIAListSelectedValue = 0 Then
+                    If CMB_AccHead_FluidType.AFTListSelectedValue = 0 Then
                         Me.TXT_AccHead_K.BackColor = OrigBackColor
                     Else
                         Me.TXT_AccHead_K.BackColor = System.Drawing.SystemColors.Control

@@ -491,7 +491,7 @@ Partial Class PumpForm
         TRK_4QOP.ColorBarPen = System.Drawing.SystemColors.ControlDark
         TRK_4QOP.ColorElapsedInner = System.Drawing.Color.LawnGreen
         TRK_4QOP.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        TRK_4QOP.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        TRK_4QOP.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         TRK_4QOP.ColorThumbInner = System.Drawing.SystemColors.Control
         TRK_4QOP.ColorThumbOuter = System.Drawing.SystemColors.Control
         TRK_4QOP.ColorThumbPen = System.Drawing.SystemColors.ControlDark

@@ -43,7 +43,7 @@ Partial Friend Class PumpForm
         TXT_Speed.Text = ""
         TXT_ControlSetpoint.Text = ""
         OPT_ControlExceed_Always.Checked = True
-        FRM_CloseVelocity.AFTCheckBox.Checked = False
+        FRM_CloseVelocity.RENVEVIACheckBox.Checked = False
         TXT_NominalEfficiency.Text = ""
         OriginalCustomData = ""
 
@@ -96,7 +96,7 @@ Partial Friend Class PumpForm
                     UpstreamJctForTakeoff = .UpstreamJctForTakeoffCalcs
                     DownstreamJctForTakeoff = .DownstreamJctForTakeoffCalcs
                     OPT_Category_Centrifugal.Checked = True
-                    FRM_InterstageBleedFlow.AFTChecked = True
+                    FRM_InterstageBleedFlow.RENVEVIAChecked = True
                     If UpstreamJctForTakeoff > 0 Then
                         OPT_DownstreamJct.Checked = True
                         LoadMultistagePumpList(CMB_SelectUpstreamJct, UpstreamJctForTakeoff)
@@ -119,13 +119,13 @@ Partial Friend Class PumpForm
             ' Setting True before False means the last assignment always changes the value,
             ' whatever the box held before. The box is checked again below only for category 1
             ' with CalcPDAccHead set.
-            FRM_PDAccHead.AFTChecked = True
-            FRM_PDAccHead.AFTChecked = False
+            FRM_PDAccHead.RENVEVIAChecked = True
+            FRM_PDAccHead.RENVEVIAChecked = False
             ' The C and K boxes are filled only when their type index is 0. Otherwise they keep
             ' whatever text they already held.
             If .PumpCategory = 1 Then
                 If .CalcPDAccHead Then
-                    FRM_PDAccHead.AFTChecked = True
+                    FRM_PDAccHead.RENVEVIAChecked = True
                     CMB_AccHead_PumpType.AFTListSetSelectedItem(.PDAccHead_PumpType, True)
                     If .PDAccHead_PumpType = 0 Then TXT_AccHead_C.Text = .PDAccHead_C
                     CMB_AccHead_FluidType.AFTListSetSelectedItem(.PDAccHead_FluidType, True)
@@ -183,10 +183,10 @@ Partial Friend Class PumpForm
 
             Select Case .IntegralCheckValve
                 Case False
-                    FRM_CloseVelocity.AFTCheckBox.Checked = False
+                    FRM_CloseVelocity.RENVEVIACheckBox.Checked = False
 
                 Case True
-                    FRM_CloseVelocity.AFTCheckBox.Checked = True
+                    FRM_CloseVelocity.RENVEVIACheckBox.Checked = True
 
             End Select
 

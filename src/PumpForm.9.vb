@@ -205,7 +205,7 @@ Partial Friend Class PumpForm
 
 
         ' A submerged pump always shows no upstream pipe, even when one is connected.
-        If FRM_SubmergedPump.AFTCheckBox.CheckState = System.Windows.Forms.CheckState.Checked Then
+        If FRM_SubmergedPump.RENVEVIACheckBox.CheckState = System.Windows.Forms.CheckState.Checked Then
             LBL_ConnectedPipe_Upstream.Text = "None"
             LBL_ConnectedPipe_Upstream.Enabled = False
             LBL_UpstreamPipe.Enabled = False

@@ -36,19 +36,19 @@ Partial Class PumpForm
     Public WithEvents FRM_CompressionThermodynamics As System.Windows.Forms.GroupBox
     Public WithEvents OPT_DeltaPressureType_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DeltaPressureType_Pressure As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_CloseVelocityUnits As RENVEVIAComboBox
+    Public WithEvents CMB_CloseVelocityUnits As AFTComboBox
     Public WithEvents TXT_CloseVelocity As System.Windows.Forms.TextBox
     Public WithEvents TXT_DeltaPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DeltaPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_DeltaPressureUnits As AFTComboBox
     Public WithEvents LBL_CloseVelocity As System.Windows.Forms.Label
     Public WithEvents LBL_DeltaPressure As System.Windows.Forms.Label
     Public WithEvents FRM_CloseVelocity As RENVEVIACheckedGroupBox
-    Public WithEvents CMB_FlowTypeSlurry As RENVEVIAComboBox
+    Public WithEvents CMB_FlowTypeSlurry As AFTComboBox
     Public WithEvents TXT_NominalNPSH As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NominalNPSHUnits As RENVEVIAComboBox
+    Public WithEvents CMB_NominalNPSHUnits As AFTComboBox
     Public WithEvents TXT_NominalEfficiency As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NominalEfficiencyUnits As RENVEVIAComboBox
-    Public WithEvents CMB_FlowPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_NominalEfficiencyUnits As AFTComboBox
+    Public WithEvents CMB_FlowPressureUnits As AFTComboBox
     Public WithEvents TXT_AssignedFlowPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_NominalNPSHOption As System.Windows.Forms.Label
     Public WithEvents LBL_NominalEfficiencyOption As System.Windows.Forms.Label
@@ -60,5 +60,5 @@ Partial Class PumpForm
     Public WithEvents TAB_PumpModel As WeltaRenPage
     Public WithEvents OPT_Speed_Variable As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Speed_Fixed As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_ControlFlowTypeSlurry As RENVEVIAComboBox
+    Public WithEvents CMB_ControlFlowTypeSlurry As AFTComboBox
 End Class

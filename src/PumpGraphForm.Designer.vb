@@ -33,7 +33,7 @@
 		Me.BTN_PrintGraph = New System.Windows.Forms.Button()
 		Me.BTN_Copy = New System.Windows.Forms.Button()
 		Me.BTN_Close = New System.Windows.Forms.Button()
-		Me.GRA_Curve = New AFTGraph()
+		Me.GRA_Curve = New RENVEVIAGraph()
 		CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.SuspendLayout()
 		Me.BTN_CustomGraph.BackColor = System.Drawing.SystemColors.Control
@@ -118,6 +118,6 @@
 		Me.ResumeLayout(False)
 
 	End Sub
-	Friend WithEvents GRA_Curve As AFTGraph
+	Friend WithEvents GRA_Curve As RENVEVIAGraph
 #End Region 
 End Class

@@ -4,7 +4,7 @@ Option Explicit On
 
 #End Region 'Option Statement
 
-Friend Class PumpGraphForm
+Partial Friend Class PumpGraphForm
 
 #Region " Member Variable Declarations "
 

@@ -62,8 +62,8 @@ Partial Class PumpSuggestForm
         mVolFlow = New System.Windows.Forms.ToolStripMenuItem()
         mMassFlow = New System.Windows.Forms.ToolStripMenuItem()
         mInUnits = New System.Windows.Forms.ToolStripMenuItem()
-        CMB_BasisPump = New RENVEVIAComboBox
-        CMB_InternetDatabase = New RENVEVIAComboBox
+        CMB_BasisPump = New AFTComboBox
+        CMB_InternetDatabase = New AFTComboBox
         FRM_Pump.SuspendLayout()
         FRM_Criteria.SuspendLayout()
         FRM_NPSH.SuspendLayout()
@@ -85,7 +85,7 @@ Partial Class PumpSuggestForm
         BTN_ApplyPumpData.Cursor = System.Windows.Forms.Cursors.Default
         BTN_ApplyPumpData.Enabled = False
         BTN_ApplyPumpData.ForeColor = System.Drawing.SystemColors.ControlText
-        BTN_ApplyPumpData.Image = My.Resources.renvevia16_pump_apply
+        BTN_ApplyPumpData.Image = My.Resources.aft16_pump_apply
         BTN_ApplyPumpData.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_ApplyPumpData.Location = New System.Drawing.Point(542, 304)
         BTN_ApplyPumpData.Name = "BTN_ApplyPumpData"
@@ -131,7 +131,7 @@ Partial Class PumpSuggestForm
         BTN_Copy.BackColor = System.Drawing.SystemColors.Control
         BTN_Copy.Cursor = System.Windows.Forms.Cursors.Default
         BTN_Copy.ForeColor = System.Drawing.SystemColors.ControlText
-        BTN_Copy.Image = My.Resources.renvevia16_Copy
+        BTN_Copy.Image = My.Resources.aft16_Copy
         BTN_Copy.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_Copy.Location = New System.Drawing.Point(134, 305)
         BTN_Copy.Name = "BTN_Copy"
@@ -235,7 +235,7 @@ Partial Class PumpSuggestForm
         BTN_Search.BackColor = System.Drawing.SystemColors.Control
         BTN_Search.Cursor = System.Windows.Forms.Cursors.Default
         BTN_Search.ForeColor = System.Drawing.SystemColors.ControlText
-        BTN_Search.Image = My.Resources.renvevia16_Search
+        BTN_Search.Image = My.Resources.aft16_Search
         BTN_Search.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_Search.Location = New System.Drawing.Point(15, 305)
         BTN_Search.Name = "BTN_Search"
@@ -480,7 +480,7 @@ Partial Class PumpSuggestForm
         BTN_Help.BackColor = System.Drawing.SystemColors.Control
         BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        BTN_Help.Image = My.Resources.renvevia16_Help
+        BTN_Help.Image = My.Resources.aft16_Help
         BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_Help.Location = New System.Drawing.Point(717, 42)
         BTN_Help.Name = "BTN_Help"
@@ -496,7 +496,7 @@ Partial Class PumpSuggestForm
         BTN_Close.Cursor = System.Windows.Forms.Cursors.Default
         BTN_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
         BTN_Close.ForeColor = System.Drawing.SystemColors.ControlText
-        BTN_Close.Image = My.Resources.renvevia16_close
+        BTN_Close.Image = My.Resources.aft16_close
         BTN_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_Close.Location = New System.Drawing.Point(717, 12)
         BTN_Close.Name = "BTN_Close"

@@ -25,10 +25,10 @@ Partial Friend Class QuickGraphForm
         ' Images are added in the order that the indices below read them. Reorder both together.
         If ImageList.Images.Count = 0 Then
             Call ImageList.Images.Add(My.Resources.renvevia16_chart_line_edit)
-            Call ImageList.Images.Add(My.Resources.renvevia16_database_copy)
-            Call ImageList.Images.Add(My.Resources.renvevia16_Copy)
-            Call ImageList.Images.Add(My.Resources.renvevia16_Print)
-            Call ImageList.Images.Add(My.Resources.renvevia16_close)
+            Call ImageList.Images.Add(My.Resources.aft16_database_copy)
+            Call ImageList.Images.Add(My.Resources.aft16_Copy)
+            Call ImageList.Images.Add(My.Resources.aft16_Print)
+            Call ImageList.Images.Add(My.Resources.aft16_close)
         End If
         Me.BTN_CustomGraph.Image = ImageList.Images(0)
         Me.BTN_CopyData.Image = ImageList.Images(1)

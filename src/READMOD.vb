@@ -11,7 +11,7 @@ Module READMOD
     ''' <summary>
     ''' Files opened through NewFileOpen, keyed by their file number.
     ''' </summary>
-    Friend AFTFiles As New SortedList(Of Integer, AFTFile)
+    Friend AFTFiles As New SortedList(Of Integer, RENVEVIAFile)
 
     ''' <summary>
     ''' Reads exactly one line. The text before the first '=' is trimmed and must equal
@@ -1211,7 +1211,7 @@ Module READMOD
     Public Function NewFileOpen(ByVal FileNum As Integer, ByVal ProjectPathName As String, Optional m As Object = Nothing, Optional n As Object = Nothing, Optional o As Object = Nothing, Optional p As Object = Nothing) As String
         Try
             Dim zError As String = ""
-            Dim aftfile As AFTFile = New AFTFile(FileNum, ProjectPathName, zError)
+            Dim aftfile As RENVEVIAFile = New RENVEVIAFile(FileNum, ProjectPathName, zError)
             ' Add throws when FileNum is already a key, so a number cannot be opened twice.
             ' That failure and any constructor failure come back as the exception message.
             ' Otherwise the zError text from the AFTFile constructor is returned, and the

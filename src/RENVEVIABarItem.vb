@@ -6,9 +6,9 @@ Imports DevExpress.XtraBars
 ''' </summary>
 Public Class SolvaDex
     Inherits BarButtonItem
-    Implements RENVEVIABarItem
+    Implements AFTBarItem
 
-    Friend Property Enabled As Boolean Implements RENVEVIABarItem.Enabled
+    Friend Property Enabled As Boolean Implements AFTBarItem.Enabled
         Get
             Return MyBase.Enabled
         End Get
@@ -17,7 +17,7 @@ Public Class SolvaDex
         End Set
     End Property
 
-    Friend Property Visible As Boolean Implements RENVEVIABarItem.Visible
+    Friend Property Visible As Boolean Implements AFTBarItem.Visible
         Get
             ' Only Never reads as hidden; every other visibility mode reports True.
             Select Case MyBase.Visibility
@@ -82,7 +82,7 @@ Public Class SolvaDex
         End Set
     End Property
 
-    Public Property Text As String Implements RENVEVIABarItem.Text
+    Public Property Text As String Implements AFTBarItem.Text
         Get
             Return Caption
         End Get
@@ -100,7 +100,7 @@ Public Class SolvaDex
         End Set
     End Property
 
-    Public Property UserData As Object Implements RENVEVIABarItem.UserData
+    Public Property UserData As Object Implements AFTBarItem.UserData
         Get
             Return Me.Tag
         End Get
@@ -118,7 +118,7 @@ Public Class SolvaDex
         End Set
     End Property
 
-    Public Property Delimiter As Boolean Implements RENVEVIABarItem.Delimiter
+    Public Property Delimiter As Boolean Implements AFTBarItem.Delimiter
         Get
 
         End Get
@@ -138,9 +138,9 @@ End Class
 ''' </summary>
 Public Class RENVEVIABarSubItem
     Inherits BarSubItem
-    Implements RENVEVIABarItem
+    Implements AFTBarItem
 
-    Friend Property Enabled As Boolean Implements RENVEVIABarItem.Enabled
+    Friend Property Enabled As Boolean Implements AFTBarItem.Enabled
         Get
             Return MyBase.Enabled
         End Get
@@ -149,7 +149,7 @@ Public Class RENVEVIABarSubItem
         End Set
     End Property
 
-    Friend Property Visible As Boolean Implements RENVEVIABarItem.Visible
+    Friend Property Visible As Boolean Implements AFTBarItem.Visible
         Get
             Select Case MyBase.Visibility
                 Case BarItemVisibility.Always
@@ -213,7 +213,7 @@ Public Class RENVEVIABarSubItem
         End Set
     End Property
 
-    Public Property Text As String Implements RENVEVIABarItem.Text
+    Public Property Text As String Implements AFTBarItem.Text
         Get
             Return Caption
         End Get
@@ -231,7 +231,7 @@ Public Class RENVEVIABarSubItem
         End Set
     End Property
 
-    Public Property UserData As Object Implements RENVEVIABarItem.UserData
+    Public Property UserData As Object Implements AFTBarItem.UserData
         Get
             Return Me.Tag
         End Get
@@ -249,7 +249,7 @@ Public Class RENVEVIABarSubItem
         End Set
     End Property
 
-    Public Property Delimiter As Boolean Implements RENVEVIABarItem.Delimiter
+    Public Property Delimiter As Boolean Implements AFTBarItem.Delimiter
         Get
 
         End Get

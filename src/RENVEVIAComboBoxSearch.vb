@@ -1,4 +1,4 @@
-Public Class RENVEVIAComboBoxSearch
+Partial Public Class RENVEVIAComboBoxSearch
 
     Friend Event RENVEVIASearchTextChanged(textSearch As String)
     Friend RENVEVIATextBoxSearch1 As New RENVEVIATextBoxSearch

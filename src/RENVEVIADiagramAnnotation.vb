@@ -9,7 +9,7 @@ Friend Class RENVEVIADiagramAnnotation
     Inherits GoNode
 
     Private mAnnotation As CAnnotation
-    Private mLine As RENVEVIADiagramAnnotationLine
+    Private mLine As AFTDiagramAnnotationLine
     Private mBorderStyle As System.Drawing.Drawing2D.DashStyle
     Private mfont As Font
     Private mImagePath As String
@@ -27,11 +27,11 @@ Friend Class RENVEVIADiagramAnnotation
 
     Private mtext As String
 
-    Friend Property Line() As RENVEVIADiagramAnnotationLine
+    Friend Property Line() As AFTDiagramAnnotationLine
         Get
             Line = mLine
         End Get
-        Set(value As RENVEVIADiagramAnnotationLine)
+        Set(value As AFTDiagramAnnotationLine)
             mLine = value
         End Set
     End Property
@@ -320,7 +320,7 @@ Friend Class RENVEVIADiagramAnnotation
     ''' Draws in one of three modes: fit keeping aspect, stretch to fill, or native size clipped
     ''' to imgrect. Exceptions are ignored so the rest of the node still paints.
     ''' </summary>
-    Public Sub DrawBitmap(ByVal g As Graphics, ByVal imgrect As RectangleF)
+    Public Sub DrawBitmap(ByVal g As System.Drawing.Graphics, ByVal imgrect As RectangleF)
         Try
             If Not Img Is Nothing Then
                 If RENVEVIAAnnotation.ImageStretch Then

@@ -11,7 +11,7 @@ Module RENVEVIADiagramGlobal
     ''' x and y are screen coordinates; they are converted to client coordinates, then to document
     ''' coordinates.
     ''' </summary>
-    Friend Function TranslateDiagramPoint(ByVal x As Integer, ByVal y As Integer, ByVal GoView As RENVEVIADiagram) As PointF
+    Friend Function TranslateDiagramPoint(ByVal x As Integer, ByVal y As Integer, ByVal GoView As AFTDiagram) As PointF
         Dim pt1 As New Point(x, y)
         Dim ptdoc As PointF
         Dim pt As Point

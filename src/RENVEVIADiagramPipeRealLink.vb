@@ -1,4 +1,4 @@
-Imports RENVEVIA
+Imports AFT
 Imports System.Drawing.Drawing2D
 Imports Northwoods.Go
 
@@ -22,7 +22,7 @@ Friend Sub StepPaint()
   mydist += 3f   ' move a little bit on this step
   MyBase.InvalidateViews()   ' we want to force a redraw of this object
 End Sub
-Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
 
   Dim n As Integer = MyBase.PointsCount
   ' With fewer than two points there is no segment to draw.
@@ -31,7 +31,7 @@ Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
   ' An empty rectangle draws nothing. The dashed corner guide shows only with Shift held and a
   ' non-isometric style.
   If RENVEVIACornerRectangle.IsEmpty = True Then
-  ElseIf My.Computer.Keyboard.ShiftKeyDown = True And FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle <> RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+  ElseIf My.Computer.Keyboard.ShiftKeyDown = True And FORMWorkspace.DiagramWS.AFTPipeDrawStyle <> AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
     Dim pen As Pen = New Pen(Brushes.Red)
     pen.Width = 1.0F
     pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
@@ -41,8 +41,8 @@ Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
 
   ' Iso guides show only while this link was under the mouse-down, the view is not scrolling, the
   ' left button is held, and a drag, resize or relink tool or a pipe-draw mode is active.
-  If FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric AndAlso TypeOf view Is RENVEVIADiagram AndAlso CType(view, RENVEVIADiagram).RENVEVIAMouseDownRENVEVIADiagramPipeRealLinks.Contains(Me) AndAlso
- (CType(view, RENVEVIADiagram).Scrolling = False And Control.MouseButtons = MouseButtons.Left And
+  If FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric AndAlso TypeOf view Is AFTDiagram AndAlso CType(view, AFTDiagram).AFTMouseDownAFTDiagramPipeRealLinks.Contains(Me) AndAlso
+ (CType(view, AFTDiagram).Scrolling = False And Control.MouseButtons = MouseButtons.Left And
  (TypeOf view.Tool Is GoToolDragging Or TypeOf view.Tool Is GoToolResizing Or TypeOf view.Tool Is GoToolRelinking Or FORMWorkspace.WorkspaceMode = workspaceModeEnum.workspaceModeDrawSinglePipe Or FORMWorkspace.WorkspaceMode = workspaceModeEnum.workspaceModeDrawMultiplePipe)) Then
     If FORMWorkspace.WorkspaceMode = workspaceModeEnum.workspaceModeDrawSinglePipe OrElse FORMWorkspace.WorkspaceMode = workspaceModeEnum.workspaceModeDrawMultiplePipe Then
       ' In draw mode only a two-point link gets guides.
@@ -80,8 +80,8 @@ Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
   End While
 
 
-  If TypeOf view Is RENVEVIADiagram Then
-    If CType(view, RENVEVIADiagram).TimerAnimate.Enabled = True Then
+  If TypeOf view Is AFTDiagram Then
+    If CType(view, AFTDiagram).TimerAnimate.Enabled = True Then
       Animate(g)
     End If
   End If
@@ -207,7 +207,7 @@ TypeOf FORMWorkspace.DiagramWS.Tool Is GoToolRelinking)) Then
 
 End Sub
 
-Public Sub PaintISOLines(ByVal g As Graphics, pt1 As PointF, pt2 As PointF, isopoints As List(Of PointF), prefPt As PointF)
+Public Sub PaintISOLines(ByVal g As System.Drawing.Graphics, pt1 As PointF, pt2 As PointF, isopoints As List(Of PointF), prefPt As PointF)
   Dim p As New Pen(Brushes.LightPink)
   p.Width = 2.0F
   p.DashStyle = Drawing2D.DashStyle.Dash
@@ -345,7 +345,7 @@ Public Overrides Sub SetPoint(i As Integer, p As PointF)
 
 
   Dim ptorg As PointF = GetPoint(i)
-  Dim aftpipe As RENVEVIADiagramPipe = Me.Parent
+  Dim aftpipe As AFTDiagramPipe = Me.Parent
   ' Without a document or pipe parent the point is set plainly, and any exception is ignored.
   If Me.Document Is Nothing Or aftpipe Is Nothing Then
     Try
@@ -361,7 +361,7 @@ Public Overrides Sub SetPoint(i As Integer, p As PointF)
     Return
   Else
 
-    If aftpipe.RENVEVIAPipe.NoSnap Then
+    If aftpipe.AFTPipe.NoSnap Then
       MyBase.SetPoint(i, p)
       Return
 
@@ -371,7 +371,7 @@ Public Overrides Sub SetPoint(i As Integer, p As PointF)
   Dim p1 As PointF
   Dim p2 As PointF
 
-  If My.Computer.Keyboard.ShiftKeyDown = True And FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle <> RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+  If My.Computer.Keyboard.ShiftKeyDown = True And FORMWorkspace.DiagramWS.AFTPipeDrawStyle <> AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
     ' Selecting the parent lets the single-selection check below pass.
     If TypeOf FORMWorkspace.DiagramWS.Tool Is GoToolResizing And FORMWorkspace.DiagramWS.Selection.Count = 0 Then
       FORMWorkspace.DiagramWS.Selection.Add(Me.Parent)
@@ -383,7 +383,7 @@ Public Overrides Sub SetPoint(i As Integer, p As PointF)
             p1 = GetPoint(i - 1)
             p2 = GetPoint(i + 1)
 
-            RENVEVIACornerRectangle = RENVEVIADiagram.RENVEVIAGetRectangleFrom2Points(p1, p2)
+            RENVEVIACornerRectangle = AFTDiagram.AFTGetRectangleFrom2Points(p1, p2)
             ' Snaps the bend to the nearer corner of the box spanned by its neighbours, so both
             ' segments stay axis-aligned. For example, p1=(0,0), p2=(10,20), p=(2,18) gives
             ' (0,20).
@@ -502,7 +502,7 @@ End Sub
 ''' mouse when resizing, otherwise the one with the smallest summed distance to both ends. Ties go
 ''' to the later candidate, and ptClosest is unchanged when there are none.
 ''' </summary>
-Friend Shared Function GetIsoPoints(PointStart As PointF, PointEnd As PointF, PointMiddle As PointF, ByRef ptClosest As PointF, Optional ByVal g As Graphics = Nothing, Optional ByVal HORZandVERT As Boolean = False) As List(Of PointF)
+Friend Shared Function GetIsoPoints(PointStart As PointF, PointEnd As PointF, PointMiddle As PointF, ByRef ptClosest As PointF, Optional ByVal g As System.Drawing.Graphics = Nothing, Optional ByVal HORZandVERT As Boolean = False) As List(Of PointF)
   Dim myviewgrid As RENVEVIAViewGrid = CType(FORMWorkspace.DiagramWS.Grid, RENVEVIAViewGrid)
 
   Dim i As Integer

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports DevExpress.XtraCharts
 
-Class RENVEVIAGraph
+Partial Class RENVEVIAGraph
 
     Private dummyY2 As SecondaryAxisY = New SecondaryAxisY
 

@@ -602,11 +602,11 @@ Public Class RENVEVIAGrid
             Select Case localCellDataStruct.RadioButtonState
                 Case C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
                     e.Style.ImageAlign = C1.Win.C1FlexGrid.ImageAlignEnum.CenterCenter
-                    e.Image = My.Resources.renvevia16_GridImageRadioTrue
+                    e.Image = My.Resources.aft16_GridImageRadioTrue
                     e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Content)
                 Case C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexUnchecked
                     e.Style.ImageAlign = C1.Win.C1FlexGrid.ImageAlignEnum.CenterCenter
-                    e.Image = My.Resources.renvevia16_GridImageRadioFalse
+                    e.Image = My.Resources.aft16_GridImageRadioFalse
                     e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Content)
             End Select
 

@@ -20,7 +20,7 @@ Friend Class RENVEVIATextBoxSearch
         End Set
     End Property
 
-    Private mRENVEVIASearchIcon As System.Drawing.Image = My.Resources.RENVEVIA16_Find
+    Private mRENVEVIASearchIcon As System.Drawing.Image = My.Resources.AFT16_Find
     Friend Event RENVEVIASeachTextChanged(ByVal textSearch As String)
 
     Friend mButton As System.Windows.Forms.Button
@@ -78,7 +78,7 @@ Friend Class RENVEVIATextBoxSearch
             .BackColor = System.Drawing.Color.Transparent
             .FlatStyle = System.Windows.Forms.FlatStyle.Flat
             .TextAlign = ContentAlignment.TopLeft
-            .Image = My.Resources.RENVEVIA16_Find
+            .Image = My.Resources.AFT16_Find
             .Cursor = Cursors.Hand
         End With
 
@@ -126,9 +126,9 @@ Friend Class RENVEVIATextBoxSearch
         ' Only a truly empty text restores the find icon. Whitespace-only text keeps the cancel
         ' icon.
         If Me.Text = "" Then
-            mButton.Image = My.Resources.RENVEVIA16_Find
+            mButton.Image = My.Resources.AFT16_Find
         Else
-            mButton.Image = My.Resources.RENVEVIA16_FindCancel
+            mButton.Image = My.Resources.AFT16_FindCancel
         End If
         mButton.Invalidate()
 

@@ -31,11 +31,11 @@ Option Strict Off
             MyBase.Undo()
             For Each GOOBJ As Northwoods.Go.GoObject In HashJuncts.Values
                 Select Case True
-                    Case TypeOf GOOBJ Is RENVEVIADiagramPipe
-                        Dim CPipe As CPipe = CType(GOOBJ, RENVEVIADiagramPipe).RENVEVIAPipe
+                    Case TypeOf GOOBJ Is AFTDiagramPipe
+                        Dim CPipe As CPipe = CType(GOOBJ, AFTDiagramPipe).AFTPipe
                         CPipe.SetConnectedJcts(True)
-                    Case TypeOf GOOBJ Is RENVEVIADiagramJunction
-                        Dim CJct As CJctCommon = CType(GOOBJ, RENVEVIADiagramJunction).RENVEVIAJunction
+                    Case TypeOf GOOBJ Is AFTDiagramJunction
+                        Dim CJct As CJctCommon = CType(GOOBJ, AFTDiagramJunction).AFTJunction
                         CJct.SetConnectedPipes(True)
                     Case TypeOf GOOBJ Is RENVEVIADiagramAnnotation
 

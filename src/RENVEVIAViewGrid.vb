@@ -28,7 +28,7 @@ Imports Northwoods.Go
             If TypeOf obj Is GoRectangle Then
                 Return False
             Else
-                If TypeOf obj Is RENVEVIADiagramAnnotationLine Then
+                If TypeOf obj Is AFTDiagramAnnotationLine Then
                     Return False
                 Else
                     If TypeOf obj Is RENVEVIADiagramAnnotation Then
@@ -36,9 +36,9 @@ Imports Northwoods.Go
                     Else
                         If TypeOf (obj) Is RENVEVIADiagramPipeRealLink Then
 
-                            Dim REALLINK As RENVEVIADiagramPipe = CType(CType(obj, RENVEVIADiagramPipeRealLink).Parent, RENVEVIADiagramPipe)
-                            If REALLINK.RENVEVIAPipe IsNot Nothing Then
-                                If REALLINK.RENVEVIAPipe.NoSnap Then
+                            Dim REALLINK As AFTDiagramPipe = CType(CType(obj, RENVEVIADiagramPipeRealLink).Parent, AFTDiagramPipe)
+                            If REALLINK.AFTPipe IsNot Nothing Then
+                                If REALLINK.AFTPipe.NoSnap Then
                                     Return False
                                 End If
                             End If
@@ -76,7 +76,7 @@ Imports Northwoods.Go
     Public Overrides Function SnapPoint(p As PointF, obj As GoObject, view As GoView) As PointF
         ' The isometric snap ignores obj and goes to the nearest line intersection. DirectCast
         ' throws if the view is not an RENVEVIADiagram.
-        If DirectCast(view, RENVEVIADiagram).RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+        If DirectCast(view, AFTDiagram).AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
             Return GetIsoGridPoint(p)
 
         Else
@@ -325,7 +325,7 @@ ByVal p2 As System.Drawing.PointF) As Double
     End Sub
     Friend Sub InitializeIsoGridPoints()
         ' GridSpacing must be non-zero, or CInt overflows on the division below.
-        Dim GridSpacing As Integer = CInt(CType(Me.View, RENVEVIADiagram).GridCellSize.Width)
+        Dim GridSpacing As Integer = CInt(CType(Me.View, AFTDiagram).GridCellSize.Width)
         Dim Corner1 As Point = New Point(-20000, 10000)
         Dim Corner2 As Point = New Point(20000, 30000)
         Dim Corner3 As Point = New Point(20000, -10000)
@@ -347,10 +347,10 @@ ByVal p2 As System.Drawing.PointF) As Double
 
 
     End Sub
-    Protected Overrides Sub DrawGridLines(g As Graphics, view As GoView, clipRect As RectangleF)
+    Protected Overrides Sub DrawGridLines(g As System.Drawing.Graphics, view As GoView, clipRect As RectangleF)
 
-        If CType(Me.View, RENVEVIADiagram).RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
-            DrawIsoGrid(g, CType(view, RENVEVIADiagram).GridLineColor, CType(view, RENVEVIADiagram).GridLineDashStyle)
+        If CType(Me.View, AFTDiagram).AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
+            DrawIsoGrid(g, CType(view, AFTDiagram).GridLineColor, CType(view, AFTDiagram).GridLineDashStyle)
 
         Else
             MyBase.DrawGridLines(g, view, clipRect)

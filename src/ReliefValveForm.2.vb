@@ -12,7 +12,7 @@ Partial Friend Class ReliefValveForm
         ' Both flags are reset before InitializeComponent, so any code that runs while the
         ' controls are being created reads False.
         RENVEVIAComboBoxesInitialized = False
-        RENVEVIAListBoxesInitialized = False
+        AFTListBoxesInitialized = False
         ' Captured once at construction, before any edits in this dialog, so this keeps the
         ' model's saved flag as it was when the form opened.
         ModelSavedStateAfterClose = GlobalMod.ModelSavedFlag
@@ -48,7 +48,7 @@ Partial Friend Class ReliefValveForm
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -59,20 +59,20 @@ Partial Friend Class ReliefValveForm
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As RENVEVIAComboBox
+    Public WithEvents CMB_Name As AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As AFTComboBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents TXT_xt As System.Windows.Forms.TextBox
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IDUnits As RENVEVIAComboBox
+    Public WithEvents CMB_IDUnits As AFTComboBox
     Public WithEvents BTN_FLInfo As System.Windows.Forms.Button
     Public WithEvents BTN_FDInfo As System.Windows.Forms.Button
     Public WithEvents BTN_IDInfo As System.Windows.Forms.Button
@@ -86,16 +86,16 @@ Partial Friend Class ReliefValveForm
     Public WithEvents LBL_FDOptional As System.Windows.Forms.Label
     Public WithEvents LBL_IDOptional As System.Windows.Forms.Label
     Public WithEvents FRM_Loss As System.Windows.Forms.Panel
-    Public WithEvents CMB_RestrictedAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_RestrictedAreaUnits As AFTComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BackPressureUnits As RENVEVIAComboBox
-    Public WithEvents CMB_PressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_BackPressureUnits As AFTComboBox
+    Public WithEvents CMB_PressureUnits As AFTComboBox
     Public WithEvents TXT_Pressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_BackPressure As System.Windows.Forms.Label
     Public WithEvents LBL_PressureControl As System.Windows.Forms.Label

@@ -113,7 +113,7 @@ Partial Class ReliefValveForm
 		Me.TAB_Curve_Graph = New CodeBase.WeltaRenPage
 		Me.Panel2 = New System.Windows.Forms.Panel
 		Me.LBL_MaxXValue = New System.Windows.Forms.Label
-		Me.GRA_Curve = New CodeBase.AFTGraph
+		Me.GRA_Curve = New CodeBase.RENVEVIAGraph
 		Me.BTN_UpdateGraph = New System.Windows.Forms.Button
 		Me.TXT_MaxAxisValue = New System.Windows.Forms.TextBox
 		Me.TAB_Curve_ParametersAndConstants = New CodeBase.WeltaRenPage

@@ -12,81 +12,8 @@ Partial Friend Class ReliefValveForm
     Implements JUNCTION.iSpecWinCurveData
     Implements JUNCTION.iSpecWinOptimization
 
-    Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
-    Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As AFTComboBox
-    Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
-    Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
-    Public WithEvents LBL_ConnectedPipe_Downstream As System.Windows.Forms.Label
-    Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
-    Public WithEvents CMB_SameAs As AFTComboBox
-    Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As AFTComboBox
-    Public WithEvents BTN_OK As System.Windows.Forms.Button
-    Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-    Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As AFTComboBox
-    Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
-    Public WithEvents LBL_Loss As System.Windows.Forms.Label
-    Public WithEvents CMB_BaseAreaType As AFTComboBox
-    Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
-    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
-    Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
-    Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
-    Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
-    Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
-    Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
-    Public WithEvents OPT_SpecialCondition_Ignore As System.Windows.Forms.RadioButton
-    Public WithEvents OPT_SpecialCondition_FailedOpen As System.Windows.Forms.RadioButton
-    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
-    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
-    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
-    Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-    Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
-    Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As AFTComboBox
-    Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
-    Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
-    Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
-    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As AFTComboBox
-    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
-    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
-    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
-    Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
-    Public WithEvents TAB_Notes As WeltaRenPage
-    Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
-    Public WithEvents LBL_SameAs As System.Windows.Forms.Label
-    Public WithEvents LBL_CustomList As System.Windows.Forms.Label
-    Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
-    Friend WithEvents GRA_Curve As AFTGraph
-    Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
-    Public WithEvents BTN_Constants As System.Windows.Forms.Button
-    Public WithEvents BTN_ConstantsArrow As System.Windows.Forms.Button
-    Public WithEvents LBL_OpenPctOptionalData As System.Windows.Forms.Label
-    Friend WithEvents Panel4 As System.Windows.Forms.Panel
-    Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
-    Friend WithEvents BTN_EditTransGrid_OpeningTransient As AFTButtonSplit
-    Friend WithEvents BTN_EditTransGrid_ClosingTransient As AFTButtonSplit
-    Friend WithEvents BTN_EditPctOpenGrid As AFTButtonSplit
-    Friend WithEvents LBL_DisableInfo_RemoteSensing As Label
-    Friend WithEvents LBL_DisableInfo_RemoteSensing_NoPipes As Label
 
 #Region "Specwin Common Data"
-    ''' <summary>
-    ''' Backing field for FormUsage. Set it through the property so the global edit tab rule
-    ''' applies.
-    ''' </summary>
-    Dim mvarFormUsage As GlobalMod.specwinUsageEnum
     Public Property FormUsage As GlobalMod.specwinUsageEnum
         Get
             Return mvarFormUsage
@@ -100,23 +27,10 @@ Partial Friend Class ReliefValveForm
             End If
         End Set
     End Property
-    Friend FormJctObj As CJctCommon
 
-    ''' <summary>
-    ''' Tested only for being nonzero before the highlight is redone after a custom load.
-    ''' </summary>
-    Private HighlightOn As Integer
-    Dim LoadFlag As Boolean
-    Friend JumpToJctIndex As Integer
-    Friend JumpToPipeIndex As Integer
-    Friend CurrentJctIndex As Integer
-    Friend TempRawDataObj As CRawDataSet
-    Friend RawDataFileName As String
-    Dim ButtonFlashCount As Integer
 #End Region
 
 #Region "Plot Grid"
-    Public WithEvents GRD_Cv_Xt As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 #End Region
 
     Public Sub cSetupFormBeforeLoad() Implements JUNCTION.iCommonJunctionForm.cSetupFormBeforeLoad
@@ -388,7 +302,7 @@ Partial Friend Class ReliefValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cGRA_Curve As AFTGraph Implements JUNCTION.iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements JUNCTION.iSpecWinCurveData.cGRA_Curve
         Get
             Return GRA_Curve
         End Get

@@ -81,7 +81,7 @@ Partial Friend Class ReliefValveForm
                     OPT_CloseType_Never.Checked = True
             End Select
 
-            LST_Profiles.RENVEVIAListSetSelectedItem(.PresetProfileType, True)
+            LST_Profiles.AFTListSetSelectedItem(.PresetProfileType, True)
 
             ' Head-based crack pressure uses length units. If the type is neither head nor
             ' pressure, the unit lists are left as they were.
@@ -147,7 +147,7 @@ Partial Friend Class ReliefValveForm
             If j = 0 Then 'this'll handle NoRemotePipe as well
                 CHK_RemoteSensing.Checked = False
             Else
-                CMB_RemotePipe.RENVEVIAListSetSelectedItem(PipeIndexFromTag(.RemotePipeNumber), True)
+                CMB_RemotePipe.AFTListSetSelectedItem(PipeIndexFromTag(.RemotePipeNumber), True)
             End If
 
             Select Case .RemoteLocationType
@@ -205,14 +205,14 @@ Partial Friend Class ReliefValveForm
 
                         Case effectiveorfareaSourceEnum.API526
                             OPT_AreaSource_API526.Checked = True
-                            CMB_API526Designation.RENVEVIAListSetSelectedItem(.API526Designation, True)
+                            CMB_API526Designation.AFTListSetSelectedItem(.API526Designation, True)
                             Call UpdateCdAValue()
 
                         Case effectiveorfareaSourceEnum.UserSpecified
                             OPT_AreaSource_User.Checked = True
                             If UnitsExist(.FlowAreaUnits) Then
                                 TXT_OrificeEffArea.Text = ToSTR(.FlowArea)
-                                CMB_OrificeEffArea_Units.RENVEVIAListSetSelectedItem(.FlowAreaUnits, True)
+                                CMB_OrificeEffArea_Units.AFTListSetSelectedItem(.FlowAreaUnits, True)
                             End If
                     End Select
             End Select
@@ -313,7 +313,7 @@ Partial Friend Class ReliefValveForm
                 Changed = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
             End With
 
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
             'Set the base area value--only for user specified base area or X=Q/A
             If .BaseAreaType >= CJunction.BaseAreaTypeConstant.BaseAreaTypeEnum.X_Q_A Then
                 If UnitsExist(.BaseAreaUnits) Then

@@ -28,7 +28,7 @@ Partial Class ReliefValveForm
         Me.FRM_TransientTab_ClosingTransient.TabIndex = 0
         Me.FRM_TransientTab_ClosingTransient.Text = "Frame1"
         Me.BTN_EditTransGrid_ClosingTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTransGrid_ClosingTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTransGrid_ClosingTransient.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditTransGrid_ClosingTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTransGrid_ClosingTransient.Location = New System.Drawing.Point(5, 176)
         Me.BTN_EditTransGrid_ClosingTransient.Name = "BTN_EditTransGrid_ClosingTransient"
@@ -103,7 +103,7 @@ Partial Class ReliefValveForm
         Me.FRM_Cv_Xt.TabStop = False
         Me.FRM_Cv_Xt.Text = "Valve Cv/Xt Data"
         Me.BTN_EditPctOpenGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditPctOpenGrid.Image = My.Resources.Resources.renvevia16_Datasheet_Edit
+        Me.BTN_EditPctOpenGrid.Image = My.Resources.Resources.aft16_Datasheet_Edit
         Me.BTN_EditPctOpenGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditPctOpenGrid.Location = New System.Drawing.Point(254, 16)
         Me.BTN_EditPctOpenGrid.Name = "BTN_EditPctOpenGrid"

@@ -8,7 +8,7 @@ Partial Class ReliefValveForm
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
-    Friend WithEvents GRA_Curve As AFTGraph
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Friend WithEvents TAB_LossModel As WeltaRenPage
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox

@@ -5,7 +5,7 @@ Partial Class ReliefValveForm
 
 
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents CMB_MultiplierDiameterUnits As RENVEVIAComboBox
+    Public WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
     Public WithEvents TXT_Check As TextBox
     Public WithEvents BTN_ScaleMultiplier As Button
     Public WithEvents BTN_GetNominalID As Button

@@ -11,7 +11,7 @@ Partial Friend Class ReliefValveForm
     ''' clause.
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents LST_Profiles As RENVEVIAListBox
+    Friend WithEvents LST_Profiles As AFTListBox
     Friend WithEvents FRM_RateLimits As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_ApplyClosingRate As System.Windows.Forms.CheckBox
     Friend WithEvents CHK_ApplyOpeningRate As System.Windows.Forms.CheckBox
@@ -34,10 +34,10 @@ Partial Friend Class ReliefValveForm
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_EditLossGrid As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditTransGrid_OpeningTransient As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditTransGrid_ClosingTransient As RENVEVIAButtonSplit
-    Friend WithEvents BTN_EditPctOpenGrid As RENVEVIAButtonSplit
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_OpeningTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_ClosingTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditPctOpenGrid As AFTButtonSplit
     Friend WithEvents LBL_DisableInfo_RemoteSensing As System.Windows.Forms.Label
     Friend WithEvents LBL_DisableInfo_RemoteSensing_NoPipes As System.Windows.Forms.Label
 

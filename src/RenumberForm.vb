@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports System.Collections.Generic
 
-Friend Class RenumberForm
+Partial Friend Class RenumberForm
 	Inherits System.Windows.Forms.Form
 	
 	''' <summary>

@@ -369,7 +369,7 @@ EndOfLoop:
                     If (CompData.SystemData.DatabaseSource = DatabaseSources.Chempak) Then
                         ' This is evaluated at the fixed AveragePressure and
                         ' AveragePipeTemperature, not at the pipe's own state.
-                        gascon = 1.9858532979618 / Chempak.AFTGetChempakPropertyPT(Chempak.PROPFLAG.MOLECULAR_WEIGHT, AveragePressure, AveragePipeTemperature, 0, ChempakErrorFlag, 0, True, 1)
+                        gascon = 1.9858532979618 / Chempak.RENVEVIAGetChempakPropertyPT(Chempak.PROPFLAG.MOLECULAR_WEIGHT, AveragePressure, AveragePipeTemperature, 0, ChempakErrorFlag, 0, True, 1)
                     ElseIf (CompData.SystemData.DatabaseSource = DatabaseSources.Thermo6) Then
                         gascon = RefProp.GetR_FromComposition(PipeObj(PipeObjIndex).FluidComposition)
 

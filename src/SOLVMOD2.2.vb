@@ -50,7 +50,7 @@ Partial Module SOLVMOD2
                 End Select
                 If Z_Approx <= 0.0# Then Z_Approx = 1.0#
             Case EFluidDatabase.eChempak
-                Z_Approx = Chempak.AFTGetChempakPropertyPT(8, P1, T1, 0, VApresp, 0, True, 1)
+                Z_Approx = Chempak.RENVEVIAGetChempakPropertyPT(8, P1, T1, 0, VApresp, 0, True, 1)
                 ' A positive VApresp from Chempak makes Z fall back to 1.
                 If (VApresp > 0) Then Z_Approx = 1.0#
                 If Z_Approx <= 0.0# Then Z_Approx = 1.0#

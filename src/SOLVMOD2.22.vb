@@ -611,7 +611,7 @@ LOCAL_EXIT:
                 p = PressureLimit(p)
 
                 ' Concentrations must be set for this pipe before the property call reads them.
-                RENVEVIASetConcentrations(NumberOfPureFluids, Pipe, _
+                AFTSetConcentrations(NumberOfPureFluids, Pipe, _
                                      COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
 
                 mu = RENVEVIAGetChempakPropertyPT(6, p, T, 0, ChempakError, 0, True, 1)

@@ -466,7 +466,7 @@ Partial Module SOLVMOD2
                     Else
                         AFTSetConcentrations(NumberOfPureFluids, Math.Abs(Pipe), objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
                     End If
-                    PCalc = AFTGetChempakPropertyPT(2, P1, T1, 0, ChempakStatus, 0, True, 1)
+                    PCalc = RENVEVIAGetChempakPropertyPT(2, P1, T1, 0, ChempakStatus, 0, True, 1)
                 Case 4
                     PCalc = SteamCalcProp(FLUID.stmcalcPropEnum.stmcalcPressure, FLUID.stmcalcPropEnum.stmcalcTemperature, FLUID.stmcalcPropEnum.stmcalcDensity, P1, T1)
                 Case 6
@@ -694,7 +694,7 @@ OnErrorHandler:
                     Gamma = CP1 / (CP1 - Rg)
                 Case 2
                     Call AFTSetConcentrations(NumberOfPureFluids, Pipe, objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
-                    Gamma = AFTGetChempakPropertyPT(11, p, T, 0, ChempakStatus, 0, True, 1)
+                    Gamma = RENVEVIAGetChempakPropertyPT(11, p, T, 0, ChempakStatus, 0, True, 1)
                 Case 4
                     Gamma = SteamCalcProp(FLUID.stmcalcPropEnum.stmcalcPressure, FLUID.stmcalcPropEnum.stmcalcTemperature, FLUID.stmcalcPropEnum.stmcalcGamma, p, T)
                 Case 6

@@ -315,8 +315,8 @@ Partial Module SOLVMOD2
 
             ' The concentrations are set for this pipe just above, so every property call below
             ' uses that pipe's mixture.
-            CP1 = Chempak.AFTGetChempakPropertyPT(5, p, T, 0, calltype, 0, True, 1)
-            ZValue = Chempak.AFTGetChempakPropertyPT(8, p, T, 0, calltype, 0, True, 1)
+            CP1 = Chempak.RENVEVIAGetChempakPropertyPT(5, p, T, 0, calltype, 0, True, 1)
+            ZValue = Chempak.RENVEVIAGetChempakPropertyPT(8, p, T, 0, calltype, 0, True, 1)
             If calltype > 0 Then
                 ' Neither Z nor Cp exists as function of T, so set Z to 1
                 ZValue = 1.0#
@@ -330,7 +330,7 @@ Partial Module SOLVMOD2
             If COMPDATA.SystemData.GammaSource = GammaEnum.gammaUSER And COMPDATA.SystemData.GammaUser > 1 Then
                 GAMMA = COMPDATA.SystemData.GammaUser
             Else
-                Dim GammaNum As Double = Chempak.AFTGetChempakPropertyPT(11, p, T, 0, calltype, 0, True, 1)
+                Dim GammaNum As Double = Chempak.RENVEVIAGetChempakPropertyPT(11, p, T, 0, calltype, 0, True, 1)
                 If GammaNum < 1 Then GammaNum = 1.0001
                 If GammaNum > 3 Then GammaNum = 3
                 GAMMA = GammaCorrection(Pipe, p, T, Rg1) * GammaNum
@@ -338,10 +338,10 @@ Partial Module SOLVMOD2
             ASonic = a_sonic(Pipe, T, p, ZValue, GAMMA, Rg1)
 
             If ExtendedProps = True Then
-                Mu1 = Chempak.AFTGetChempakPropertyPT(6, p, T, 0, calltype, 0, True, 1)
-                kt1 = Chempak.AFTGetChempakPropertyPT(7, p, T, 0, calltype, 0, True, 1)
+                Mu1 = Chempak.RENVEVIAGetChempakPropertyPT(6, p, T, 0, calltype, 0, True, 1)
+                kt1 = Chempak.RENVEVIAGetChempakPropertyPT(7, p, T, 0, calltype, 0, True, 1)
                 Dim Density As Double
-                Density = Chempak.AFTGetChempakPropertyPT(2, p, T, 0, calltype, 0, True, 1)
+                Density = Chempak.RENVEVIAGetChempakPropertyPT(2, p, T, 0, calltype, 0, True, 1)
                 ReNum = Re_Arrow(Pipe, mdot, T, p, TMeanSupplied, False, Density, GAMMA, ASonic, Mu1)
             End If
 

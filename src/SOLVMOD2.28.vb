@@ -393,7 +393,7 @@ Partial Module SOLVMOD2
 
             p = PressureLimit(p)
             AFTSetConcentrations(NumberOfPureFluids, Pipe, objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
-            CpResult = AFTGetChempakPropertyPT(5, p, T, 0, ErrorCode, 0, True, 1)
+            CpResult = RENVEVIAGetChempakPropertyPT(5, p, T, 0, ErrorCode, 0, True, 1)
             CP_Arrow = CpResult
 
         ElseIf SystemData.DatabaseSource = DatabaseSourceEnum.REFPROP Then

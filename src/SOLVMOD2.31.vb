@@ -136,7 +136,7 @@ Partial Module SOLVMOD2
                 .Visible = False		'We hide the grid because otherwise VB takes forever to do anything
                 .Rows = 1		    'Remove most of the rows to avoid unecessary scrolling
                 .Tag = FORMOutput.GridTagPipeInternal  'This allows for an independent col sizing from the main grid
-                .InitAFTGrid(FORMOutput.Name, True)		'This sets up the Col sizes and name
+                .InitRENVEVIAGrid(FORMOutput.Name, True)		'This sets up the Col sizes and name
                 .Enabled = True
                 .Rows = ActualSegmentsTotal + 1
                 .Cols = OutputData.NumPipeInternalParamsUsed + 1

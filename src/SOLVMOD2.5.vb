@@ -118,7 +118,7 @@ Partial Module SOLVMOD2
 
                             Else
                                 ' AFT Chempak version
-                                MaxSatTemp = CommonNumbers.Maximum(MaxSatTemp, AFTGetChempakPropertyPT(HorizontalPropertiesEnum.Temperature, Partial_Pressure, 0, -1, FluidNumber2, 0, True, 1))
+                                MaxSatTemp = CommonNumbers.Maximum(MaxSatTemp, RENVEVIAGetChempakPropertyPT(HorizontalPropertiesEnum.Temperature, Partial_Pressure, 0, -1, FluidNumber2, 0, True, 1))
                             End If
                         End If
                     End With
@@ -229,7 +229,7 @@ Partial Module SOLVMOD2
 				Else
 					Call AFTSetConcentrations(NumberOfPureFluids, JctIndex, objtypesEnum.objtypeJct, COMPDATA.SolutionData.ConcentrationBalance)
 				End If
-				H_From_T = AFTGetChempakPropertyPT(HorizontalPropertiesEnum.Enthalpy, P1, T1, 0, junk2, 0, True, 1)
+				H_From_T = RENVEVIAGetChempakPropertyPT(HorizontalPropertiesEnum.Enthalpy, P1, T1, 0, junk2, 0, True, 1)
 			' No value is set for this source, so 0 is returned.
 			Case 3 ' NIST software
 			Case 4 ' Arrow Steam Function call

@@ -656,7 +656,7 @@ Partial Module SOLVMOD2
 
         Call AFTSetConcentrations(NumberOfPureFluids, JctIndex, objtypesEnum.objtypeJct, SolutionData.ConcentrationBalance)
 
-        Constant = AFTGetChempakPropertyPT(ChempakPropertiesEnum.chempakDensity, HighPressure, _
+        Constant = RENVEVIAGetChempakPropertyPT(ChempakPropertiesEnum.chempakDensity, HighPressure, _
                 LowPressure, 0, Phase, 0, True, 1)
 
         If Constant > 0 Then GasConstant = 1.9858532979618 / Constant
@@ -677,7 +677,7 @@ Partial Module SOLVMOD2
                     HighPressure = LowPressure * 0.9
                 End If
 
-                Constant = AFTGetChempakPropertyPT(ChempakPropertiesEnum.chempakDensity, HighPressure, _
+                Constant = RENVEVIAGetChempakPropertyPT(ChempakPropertiesEnum.chempakDensity, HighPressure, _
                    LowPressure, 0, Phase, 0, True, 1)
 
                 Loop1 += 1
@@ -851,7 +851,7 @@ Partial Module SOLVMOD2
             ' This is a central difference over P1 ± 0.01. Both lookups take SONIC_OLD, the
             ' enthalpy at (P1, T1). If Hhig equals Hlow the quotient is infinite.
             dh = 0.01
-            SONIC_OLD = AFTGetChempakPropertyPT(ChempakPropertiesEnum.chempakH_PT, P1, T1, 0, CPHASE, 0, True, 1)
+            SONIC_OLD = RENVEVIAGetChempakPropertyPT(ChempakPropertiesEnum.chempakH_PT, P1, T1, 0, CPHASE, 0, True, 1)
             P2L = P1 - dh
             P2H = P1 + dh
 

@@ -401,9 +401,9 @@ CancelExit:
                                     warningmsg = vbTab + LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe") + " " + PipeNumber
                                     Select Case EndA
                                         Case 1
-                                            warningmsg = warningmsg + " " + CommonStrings.ToLowerRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Inlet")) + ","
+                                            warningmsg = warningmsg + " " + CommonStrings.ToLowerAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Inlet")) + ","
                                         Case 2
-                                            warningmsg = warningmsg + " " + CommonStrings.ToLowerRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Outlet")) + ","
+                                            warningmsg = warningmsg + " " + CommonStrings.ToLowerAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Outlet")) + ","
                                     End Select
                                     ' The fluid is named by its alias so the message matches the
                                     ' names shown elsewhere.
@@ -450,9 +450,9 @@ CancelExit:
                             warningmsg = vbTab + LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe") + " " + PipeNumber
                             Select Case EndA
                                 Case 1
-                                    warningmsg = warningmsg + " " + CommonStrings.ToLowerRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Inlet")) + ","
+                                    warningmsg = warningmsg + " " + CommonStrings.ToLowerAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Inlet")) + ","
                                 Case 2
-                                    warningmsg = warningmsg + " " + CommonStrings.ToLowerRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Outlet")) + ","
+                                    warningmsg = warningmsg + " " + CommonStrings.ToLowerAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Outlet")) + ","
                             End Select
 
                             DisplayUnits = COMPDATA.ParameterData.PreferredUnits(ParameterDisplayEnum.paramdisplayStaticTemperature)

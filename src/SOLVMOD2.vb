@@ -770,7 +770,7 @@ Partial Module SOLVMOD2
                 Chempak.AFTSetConcentrations(SolveMod.NumberOfPureFluids, Pipe, objtypesEnum.objtypePipe,
                                        COMPDATA.SolutionData.ConcentrationBalance)
                 ' A positive i after the call is treated as a failed lookup and gives Z = 1.
-                result = Chempak.AFTGetChempakPropertyPT(8, P1, T1, 0, i, 0, True, 1)
+                result = Chempak.RENVEVIAGetChempakPropertyPT(8, P1, T1, 0, i, 0, True, 1)
                 If i > 0 Then
                     result = 1
                 Else

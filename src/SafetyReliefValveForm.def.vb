@@ -10,9 +10,9 @@ Partial Class ReliefValveForm
     Public WithEvents BTN_DAAll As Button
     Public WithEvents BTN_DANone As Button
     Public WithEvents BTN_DAManager As Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
-    Public WithEvents CMB_RemoteSetpointUnits_Low As RENVEVIAComboBox
-    Public WithEvents CMB_RemoteSetpointUnits_High As RENVEVIAComboBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Public WithEvents CMB_RemoteSetpointUnits_Low As AFTComboBox
+    Public WithEvents CMB_RemoteSetpointUnits_High As AFTComboBox
     Public WithEvents LBL_CdA As Label
     Public WithEvents LBL_OrificeCd As Label
     Public WithEvents LBL_OrificeEffArea As Label

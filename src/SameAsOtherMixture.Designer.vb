@@ -17,10 +17,10 @@
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents LST_LoadMixures As RENVEVIACheckedListBox
+	Public WithEvents LST_LoadMixures As AFTCheckedListBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
-	Public WithEvents LST_Mixtures As RENVEVIAListBox
+	Public WithEvents LST_Mixtures As AFTListBox
 	Public WithEvents LBL_Heading As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
@@ -31,8 +31,8 @@
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.LBL_Heading = New System.Windows.Forms.Label()
-        Me.LST_LoadMixures = New CodeBase.RENVEVIACheckedListBox()
-        Me.LST_Mixtures = New CodeBase.RENVEVIAListBox()
+        Me.LST_LoadMixures = New CodeBase.AFTCheckedListBox()
+        Me.LST_Mixtures = New CodeBase.AFTListBox()
         Me.SuspendLayout()
         '
         'BTN_Cancel
@@ -42,7 +42,7 @@
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(236, 135)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -58,7 +58,7 @@
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(161, 135)
         Me.BTN_OK.Name = "BTN_OK"

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Friend Class SameAsOtherMixture
+Partial Friend Class SameAsOtherMixture
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' The values start at 1, so a mvarFormUsageType of 0 means no mode was chosen.

@@ -1,4 +1,4 @@
-Friend Class ScaleTableForm
+Partial Friend Class ScaleTableForm
     Inherits System.Windows.Forms.Form
     Friend Cancelled As Boolean
 

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
 
-Friend Class ScaleWSForm
+Partial Friend Class ScaleWSForm
 
 	Private mvarCancelled As Boolean
 	Private AllObjMovements As New SelectedObjsCls

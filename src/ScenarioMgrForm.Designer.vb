@@ -163,7 +163,7 @@
         Me.BTN_ClearNotes.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_ClearNotes.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_ClearNotes.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_ClearNotes.Image = My.Resources.Resources.aft16_cancel
+        Me.BTN_ClearNotes.Image = My.Resources.Resources.renvevia16_cancel
         Me.BTN_ClearNotes.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_ClearNotes.Location = New System.Drawing.Point(584, 281)
         Me.BTN_ClearNotes.Name = "BTN_ClearNotes"
@@ -207,7 +207,7 @@
         Me.BTN_NewScenario.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_NewScenario.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_NewScenario.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_NewScenario.Image = My.Resources.Resources.aft16_chart_organisation_add3
+        Me.BTN_NewScenario.Image = My.Resources.Resources.renvevia16_chart_organisation_add3
         Me.BTN_NewScenario.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_NewScenario.Location = New System.Drawing.Point(10, 470)
         Me.BTN_NewScenario.Name = "BTN_NewScenario"

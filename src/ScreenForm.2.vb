@@ -9,7 +9,7 @@ Partial Friend Class ScreenForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     ''' <summary>
     ''' The c-prefixed members below pass this form's own controls and state through to the shared
@@ -36,13 +36,13 @@ Partial Friend Class ScreenForm
             JumpToJctIndex = Value
         End Set
     End Property
-    ReadOnly Property cCMB_CustomList As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    ReadOnly Property cCMB_CustomList As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
 
-    ReadOnly Property cCMB_Name As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    ReadOnly Property cCMB_Name As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -99,22 +99,22 @@ Partial Friend Class ScreenForm
             cCHK_ElevationSame = CHK_ElevationSame
         End Get
     End Property
-    ReadOnly Property cCMB_ElevationUnits As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    ReadOnly Property cCMB_ElevationUnits As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
-    ReadOnly Property cCMB_IconSize As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    ReadOnly Property cCMB_IconSize As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
-    ReadOnly Property cCMB_InitialPressureUnits As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    ReadOnly Property cCMB_InitialPressureUnits As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
-    ReadOnly Property cCMB_InitialTemperatureUnits As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    ReadOnly Property cCMB_InitialTemperatureUnits As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -219,7 +219,7 @@ Partial Friend Class ScreenForm
             cOPT_SpecialCondition_Alt2 = New RadioButton()
         End Get
     End Property
-    ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             cCMB_BaseAreaType = CMB_BaseAreaType
         End Get
@@ -229,7 +229,7 @@ Partial Friend Class ScreenForm
             cTXT_UserBaseArea = TXT_UserBaseArea
         End Get
     End Property
-    ReadOnly Property cCMB_UserBaseAreaUnits As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    ReadOnly Property cCMB_UserBaseAreaUnits As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             cCMB_UserBaseAreaUnits = CMB_UserBaseAreaUnits
         End Get
@@ -322,11 +322,11 @@ Partial Friend Class ScreenForm
             cGRD_LossMultiplier = GRD_LossMultiplier
         End Get
     End Property
-    Public Property cCMB_MultiplierDiameterUnits As RENVEVIAComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As AFTComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
         End Get
-        Set(value As RENVEVIAComboBox)
+        Set(value As AFTComboBox)
             CMB_MultiplierDiameterUnits = value
         End Set
     End Property
@@ -415,7 +415,7 @@ Partial Friend Class ScreenForm
         End If
 
 
-        i = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        i = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
         ' At complexity 100 or more, this hides the design alert and sizing tabs whatever the
         ' branch above set.
         If ComplexityLevel >= 100 Then
@@ -572,13 +572,13 @@ Partial Friend Class ScreenForm
 
         TempCount = 0
         With LST_Constraints
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 If .GetItemChecked(i) Then
                     TempCount = TempCount + 1
                     ' TempStr is 1-based and grows by one per checked item. Index 0 is never used.
                     ' For example, with 3 checked items the bounds become 0 to 3.
                     ReDim Preserve TempStr(TempCount)
-                    TempStr(TempCount) = LST_Constraints.RENVEVIAList(i).Name
+                    TempStr(TempCount) = LST_Constraints.AFTList(i).Name
                 End If
             Next i
         End With
@@ -587,9 +587,9 @@ Partial Friend Class ScreenForm
         Optimization.JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
         ' The select-all, select-none and invert buttons are enabled only when the reloaded list
         ' has at least one item.
-        BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-        BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-        BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+        BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
+        BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
+        BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
 
         If TempCount > 0 Then
             ' A saved name that is no longer in the list is skipped without notice.

@@ -76,7 +76,7 @@ Partial Class ScreenForm
         Me.LBL_MultiplierDiameterUnits = New System.Windows.Forms.Label
         Me.TAB_Curve_Graph = New WeltaRenPage
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.GRA_Curve = New AFTGraph
+        Me.GRA_Curve = New RENVEVIAGraph
         Me.LBL_MaxAxis = New System.Windows.Forms.Label
         Me.BTN_UpdateGraph = New System.Windows.Forms.Button
         Me.TXT_MaxAxisValue = New System.Windows.Forms.TextBox

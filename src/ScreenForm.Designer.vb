@@ -6,24 +6,24 @@ Partial Class ScreenForm
 
   Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
   Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-  Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
   Public WithEvents BTN_Jump As System.Windows.Forms.Button
-  Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_Name As CodeBase.AFTComboBox
   Public WithEvents BTN_OK As System.Windows.Forms.Button
   Public WithEvents BTN_Cancel As System.Windows.Forms.Button
   Public WithEvents BTN_Help As System.Windows.Forms.Button
   Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-  Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
   Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-  Public WithEvents CMB_RestrictedAreaUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
   Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
-  Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
   Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-  Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
   Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
   Public WithEvents OPT_ScreenType_User As System.Windows.Forms.RadioButton
   Public WithEvents OPT_ScreenType_Standard As System.Windows.Forms.RadioButton
-  Public WithEvents CMB_StandardTypeScreens As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_StandardTypeScreens As CodeBase.AFTComboBox
   Public WithEvents FRM_ScreenType As System.Windows.Forms.GroupBox
   Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
   Public WithEvents BTN_Constants As System.Windows.Forms.Button
@@ -31,14 +31,14 @@ Partial Class ScreenForm
   Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
   Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
   Public WithEvents TXT_R_D As System.Windows.Forms.TextBox
-  Public WithEvents CMB_FlowAreaUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_FlowAreaUnits As CodeBase.AFTComboBox
   Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
   Public WithEvents LBL_R_D As System.Windows.Forms.Label
   Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
   Public WithEvents LBL_AreaRatioUpstreamHeader As System.Windows.Forms.Label
   Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
   Public WithEvents FRM_ScreenDimensions As System.Windows.Forms.GroupBox
-  Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.AFTComboBox
   Public WithEvents TXT_Check As System.Windows.Forms.TextBox
   Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
   Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button

@@ -60,7 +60,7 @@ Partial Friend Class ScreenForm
 	''' </summary>
 	Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
 	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
 	Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
 	Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -82,7 +82,7 @@ Partial Friend Class ScreenForm
 	Friend WithEvents Panel2 As System.Windows.Forms.Panel
 	Friend WithEvents Panel1 As System.Windows.Forms.Panel
 	Friend WithEvents Panel3 As System.Windows.Forms.Panel
-	Friend WithEvents BTN_EditLossGrid As CodeBase.RENVEVIAButtonSplit
+	Friend WithEvents BTN_EditLossGrid As CodeBase.AFTButtonSplit
 #End Region
 
 #Region "Main Form"

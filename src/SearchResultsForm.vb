@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Friend Class SearchResultsForm
+Partial Friend Class SearchResultsForm
 	Inherits System.Windows.Forms.Form
 	Friend AFTListBoxesInitialized As Boolean = False
 

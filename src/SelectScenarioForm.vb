@@ -5,7 +5,7 @@ Imports C1.Win.C1FlexGrid.Classic
 
 #End Region
 
-Friend Class SelectScenarioForm
+Partial Friend Class SelectScenarioForm
     Inherits System.Windows.Forms.Form
 
 #Region "Private variables"

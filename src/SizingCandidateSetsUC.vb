@@ -673,7 +673,7 @@ Partial Friend Class SizingCandidateSetsUC
         End If
 
         With GRD_SetApplication
-            .InitAFTGrid(Me.Name, True)
+            .InitRENVEVIAGrid(Me.Name, True)
             .Visible = False
             .FixedCols = 1
             .FixedRows = 1

@@ -1,6 +1,6 @@
 Option Strict On
 Option Explicit On
-Friend Class SizingComSizeGroupUC
+Partial Friend Class SizingComSizeGroupUC
     Private Enum linkEnum
         linkPipes
         linkBasis

@@ -65,7 +65,7 @@ Partial Class SizingConfigPanelForm
         Me.GRP_CostDBs = New DevExpress.XtraNavBar.NavBarGroup()
         Me.GRP_Method = New DevExpress.XtraNavBar.NavBarGroup()
         Me.GRP_DDCs = New DevExpress.XtraNavBar.NavBarGroup()
-        Me.PNL_SizingButtonControl = New CodeBase.RENVEVIAPanel()
+        Me.PNL_SizingButtonControl = New CodeBase.AFTPanel()
         Me.SCL_SizingButtons = New DevExpress.XtraEditors.XtraScrollableControl()
         Me.PNL_SizingButtonPanel = New DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel()
         Me.BTN_ButtonPanelLeft = New System.Windows.Forms.Button()
@@ -748,8 +748,8 @@ Partial Class SizingConfigPanelForm
         Me.BTN_Undo.Delimiter = False
         Me.BTN_Undo.DropDownControl = Me.MNU_Undo
         Me.BTN_Undo.Id = 5
-        Me.BTN_Undo.Image = My.Resources.Resources.renvevia16_Undo
-        Me.BTN_Undo.ImageOptions.Image = My.Resources.Resources.renvevia16_Undo
+        Me.BTN_Undo.Image = My.Resources.Resources.aft16_Undo
+        Me.BTN_Undo.ImageOptions.Image = My.Resources.Resources.aft16_Undo
         Me.BTN_Undo.ImageOptions.ImageIndex = CType(resources.GetObject("BTN_Undo.ImageOptions.ImageIndex"), Integer)
         Me.BTN_Undo.ItemShortcut = New DevExpress.XtraBars.BarShortcut(CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z), System.Windows.Forms.Keys))
         Me.BTN_Undo.Name = "BTN_Undo"
@@ -777,8 +777,8 @@ Partial Class SizingConfigPanelForm
         Me.BTN_Redo.Delimiter = False
         Me.BTN_Redo.DropDownControl = Me.MNU_Redo
         Me.BTN_Redo.Id = 43
-        Me.BTN_Redo.Image = My.Resources.Resources.renvevia16_Redo
-        Me.BTN_Redo.ImageOptions.Image = My.Resources.Resources.renvevia16_Redo
+        Me.BTN_Redo.Image = My.Resources.Resources.aft16_Redo
+        Me.BTN_Redo.ImageOptions.Image = My.Resources.Resources.aft16_Redo
         Me.BTN_Redo.ItemShortcut = New DevExpress.XtraBars.BarShortcut(CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Y), System.Windows.Forms.Keys))
         Me.BTN_Redo.Name = "BTN_Redo"
         Me.BTN_Redo.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph

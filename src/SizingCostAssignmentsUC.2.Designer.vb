@@ -1,7 +1,7 @@
 Partial Class SizingCostAssignmentsUC
     Inherits System.Windows.Forms.UserControl
 
-    Friend WithEvents GRD_SizeCostAssignments As AFTGrid
+    Friend WithEvents GRD_SizeCostAssignments As RENVEVIAGrid
     Public WithEvents IMG_OptUnSelected As System.Windows.Forms.PictureBox
     Public WithEvents IMG_OptSelected As System.Windows.Forms.PictureBox
     Friend WithEvents TAB_Pipes As System.Windows.Forms.TabPage

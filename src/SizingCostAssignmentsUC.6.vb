@@ -27,7 +27,7 @@ Partial Friend Class SizingCostAssignmentsUC
         Dim Index As Integer
         Dim iMinGroupIndex As Integer
         Dim iNumCombinedSizeGroups As Integer
-        Dim grid As AFTGrid
+        Dim grid As RENVEVIAGrid
         grid = GRD_SizeCostAssignments
 
         Select Case ObjType

@@ -19,10 +19,6 @@ Partial Friend Class SizingCostDatabaseUC
 
 #Region "Database Grid Variables"
 
-    Private Enum unitChangeType
-        unitChangeMultipliers
-        unitChangeDuration
-    End Enum
     ''' <summary>
     ''' Sets the current multiplier or service-duration units on every object of the selected tab.
     ''' An error is shown rather than rethrown, and objects already updated keep the new units.
@@ -92,10 +88,6 @@ Partial Friend Class SizingCostDatabaseUC
 
     End Sub
 
-    Private Enum dbGRDModifyModifierType
-        modMultipliers
-        modDuration
-    End Enum
 
     ''' <summary>
     ''' Builds the text for a group row in the modify grid: the single common child value, a "max -

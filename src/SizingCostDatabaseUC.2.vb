@@ -142,15 +142,15 @@ Partial Friend Class SizingCostDatabaseUC
 
 
                 'adjust buttons
-                BTN_AddCDB.Image = My.Resources.renvevia16_Database_Tick
+                BTN_AddCDB.Image = My.Resources.aft16_Database_Tick
                 BTN_AddEDB.Image = My.Resources.OptSumry_EnergyCost
-                BTN_DBManager.Image = My.Resources.renvevia16_Database_Options
+                BTN_DBManager.Image = My.Resources.aft16_Database_Options
 
                 'initially block deform 
                 previousSplitterPosition = 200 'used to restore splitter position after deform
 
                 BTN_DurationUnits.Visible = False 'ARROW-954:  We are using the effective duration for these.
-                BTN_MultipliersUnits.Image = My.Resources.renvevia16_settings
+                BTN_MultipliersUnits.Image = My.Resources.aft16_settings
 
 
                 ' A minimized modify grid is collapsed and left hidden. Otherwise the splitter

@@ -385,7 +385,7 @@ Partial Friend Class SizingCostDatabaseUC
             .FixedRows = 2
             .Rows = 2
             .FixedCols = 1
-            .InitAFTGrid(Name, True)
+            .InitRENVEVIAGrid(Name, True)
             .AllowDragging = False
             .MergeCells = MergeSettings.flexMergeFixedOnly
             .HighLight = False

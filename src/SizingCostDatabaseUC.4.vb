@@ -58,7 +58,7 @@ Partial Friend Class SizingCostDatabaseUC
             .FixedRows = 2
             .FixedCols = 1
 
-            .InitAFTGrid(Name, True)
+            .InitRENVEVIAGrid(Name, True)
 
             If objectType = dbObjectTypeEnum.dbPipes Then   'Pipes tab
                 .FixedCols -= 1 ' because the fixed column gets added again when grid initialized

@@ -16,7 +16,7 @@ Partial Class SizingCostDatabaseUC
     ''' </summary>
     Private Sub GRD_DBModify_AfterEdit(sender As Object, e As RowColEventArgs) Handles GRD_DBModify.AfterEdit
 
-        Dim ss As AFTGrid = GRD_DBModify
+        Dim ss As RENVEVIAGrid = GRD_DBModify
         Dim colonne As Integer
         Dim rijen As Integer
         Dim begin_ As Single

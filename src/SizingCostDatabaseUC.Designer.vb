@@ -20,7 +20,7 @@ Partial Class SizingCostDatabaseUC
         Me.TT_DiscreteButtons = New System.Windows.Forms.ToolTip(Me.components)
         Me.TIM_ShowLock = New System.Windows.Forms.Timer(Me.components)
         Me.TT_DisableInfo = New System.Windows.Forms.ToolTip(Me.components)
-        Me.GRD_DBModify = New CodeBase.AFTGrid()
+        Me.GRD_DBModify = New CodeBase.RENVEVIAGrid()
         Me.PNL_ModifyDB = New CodeBase.AFTPanelXpand()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.FRM_DBModify_Buttons = New System.Windows.Forms.Panel()
@@ -31,8 +31,8 @@ Partial Class SizingCostDatabaseUC
         Me.PNL_DiscreteInfo = New System.Windows.Forms.Panel()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.LBL_DiscInfo = New System.Windows.Forms.Label()
-        Me.GRD_DBAssignments = New CodeBase.AFTGrid()
-        Me.AftPanel1 = New CodeBase.AFTPanel()
+        Me.GRD_DBAssignments = New CodeBase.RENVEVIAGrid()
+        Me.RenveviaPanel1 = New CodeBase.AFTPanel()
         Me.BTN_AddEDB = New System.Windows.Forms.Button()
         Me.BTN_DBManager = New System.Windows.Forms.Button()
         Me.BTN_AddCDB = New System.Windows.Forms.Button()
@@ -48,7 +48,7 @@ Partial Class SizingCostDatabaseUC
         Me.PNL_DRDefineControls.SuspendLayout()
         Me.PNL_DiscreteInfo.SuspendLayout()
         CType(Me.GRD_DBAssignments, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.AftPanel1.SuspendLayout()
+        Me.RenveviaPanel1.SuspendLayout()
         Me.SuspendLayout()
         'PNL_SelectType
         Me.PNL_SelectType.Controls.Add(Me.PIC_LockMouseIcon)
@@ -298,7 +298,7 @@ Partial Class SizingCostDatabaseUC
         'PNL_DRDefineControls
         Me.PNL_DRDefineControls.Controls.Add(Me.PNL_DiscreteInfo)
         Me.PNL_DRDefineControls.Controls.Add(Me.GRD_DBAssignments)
-        Me.PNL_DRDefineControls.Controls.Add(Me.AftPanel1)
+        Me.PNL_DRDefineControls.Controls.Add(Me.RenveviaPanel1)
         Me.PNL_DRDefineControls.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PNL_DRDefineControls.Location = New System.Drawing.Point(1, 26)
         Me.PNL_DRDefineControls.Name = "PNL_DRDefineControls"
@@ -366,27 +366,27 @@ Partial Class SizingCostDatabaseUC
         Me.GRD_DBAssignments.TreeColor = System.Drawing.Color.DarkGray
         Me.GRD_DBAssignments.WordWrap = True
         'AftPanel1
-        Me.AftPanel1.BackColor = System.Drawing.SystemColors.Control
-        Me.AftPanel1.BorderColorDark = System.Drawing.SystemColors.ControlDark
-        Me.AftPanel1.BorderColorLight = System.Drawing.SystemColors.Control
-        Me.AftPanel1.BorderShowLeft = False
-        Me.AftPanel1.BorderShowRight = False
-        Me.AftPanel1.BorderShowTop = False
-        Me.AftPanel1.Caption = ""
-        Me.AftPanel1.Controls.Add(Me.BTN_AddEDB)
-        Me.AftPanel1.Controls.Add(Me.BTN_DBManager)
-        Me.AftPanel1.Controls.Add(Me.BTN_AddCDB)
-        Me.AftPanel1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.AftPanel1.GradientAngle = 90.0!
-        Me.AftPanel1.GradientButtonHoverDark = System.Drawing.SystemColors.Control
-        Me.AftPanel1.GradientButtonHoverLight = System.Drawing.SystemColors.Control
-        Me.AftPanel1.GradientButtonNormalDark = System.Drawing.SystemColors.Control
-        Me.AftPanel1.GradientButtonNormalLight = System.Drawing.SystemColors.Control
-        Me.AftPanel1.Location = New System.Drawing.Point(0, 0)
-        Me.AftPanel1.Name = "AftPanel1"
-        Me.AftPanel1.Size = New System.Drawing.Size(1213, 45)
-        Me.AftPanel1.TabIndex = 2
-        Me.AftPanel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.RenveviaPanel1.BackColor = System.Drawing.SystemColors.Control
+        Me.RenveviaPanel1.BorderColorDark = System.Drawing.SystemColors.ControlDark
+        Me.RenveviaPanel1.BorderColorLight = System.Drawing.SystemColors.Control
+        Me.RenveviaPanel1.BorderShowLeft = False
+        Me.RenveviaPanel1.BorderShowRight = False
+        Me.RenveviaPanel1.BorderShowTop = False
+        Me.RenveviaPanel1.Caption = ""
+        Me.RenveviaPanel1.Controls.Add(Me.BTN_AddEDB)
+        Me.RenveviaPanel1.Controls.Add(Me.BTN_DBManager)
+        Me.RenveviaPanel1.Controls.Add(Me.BTN_AddCDB)
+        Me.RenveviaPanel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.RenveviaPanel1.GradientAngle = 90.0!
+        Me.RenveviaPanel1.GradientButtonHoverDark = System.Drawing.SystemColors.Control
+        Me.RenveviaPanel1.GradientButtonHoverLight = System.Drawing.SystemColors.Control
+        Me.RenveviaPanel1.GradientButtonNormalDark = System.Drawing.SystemColors.Control
+        Me.RenveviaPanel1.GradientButtonNormalLight = System.Drawing.SystemColors.Control
+        Me.RenveviaPanel1.Location = New System.Drawing.Point(0, 0)
+        Me.RenveviaPanel1.Name = "AftPanel1"
+        Me.RenveviaPanel1.Size = New System.Drawing.Size(1213, 45)
+        Me.RenveviaPanel1.TabIndex = 2
+        Me.RenveviaPanel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         'BTN_AddEDB
         Me.BTN_AddEDB.AutoSize = True
         Me.BTN_AddEDB.BackColor = System.Drawing.SystemColors.Control
@@ -459,8 +459,8 @@ Partial Class SizingCostDatabaseUC
         Me.PNL_DiscreteInfo.ResumeLayout(False)
         Me.PNL_DiscreteInfo.PerformLayout()
         CType(Me.GRD_DBAssignments, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.AftPanel1.ResumeLayout(False)
-        Me.AftPanel1.PerformLayout()
+        Me.RenveviaPanel1.ResumeLayout(False)
+        Me.RenveviaPanel1.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub

@@ -37,7 +37,7 @@ Partial Class SizingDependentDesignCaseUC
         Me.pnlHeader = New CodeBase.AFTPanel()
         Me.LBL_SizeCostAssignment = New System.Windows.Forms.Label()
         Me.PNL_Grid = New System.Windows.Forms.Panel()
-        Me.GRD_DepDesignCases = New CodeBase.AFTGrid()
+        Me.GRD_DepDesignCases = New CodeBase.RENVEVIAGrid()
         Me.PNL_ObjTabs.SuspendLayout()
         Me.TBS_SizeCostAssignmentsType.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -257,7 +257,7 @@ Partial Class SizingDependentDesignCaseUC
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
     Friend WithEvents pnlHeader As CodeBase.AFTPanel
     Friend WithEvents LBL_SizeCostAssignment As System.Windows.Forms.Label
-    Friend WithEvents GRD_DepDesignCases As CodeBase.AFTGrid
+    Friend WithEvents GRD_DepDesignCases As CodeBase.RENVEVIAGrid
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents PNL_Top As System.Windows.Forms.Panel
     Friend WithEvents LBL_Info As System.Windows.Forms.Label

@@ -1,7 +1,7 @@
 Imports C1.Win.C1FlexGrid
 Imports C1.Win.C1FlexGrid.Classic
 
-Friend Class SizingDependentDesignCaseUC
+Partial Friend Class SizingDependentDesignCaseUC
 
     ''' <summary>
     ''' Stored in RowData; DrawGridLines relies on the base/DDC distinction.
@@ -415,7 +415,7 @@ Friend Class SizingDependentDesignCaseUC
                         .Cols = 6
                         .FixedCols = 2
 
-                        .InitAFTGrid(Me.Name, True)
+                        .InitRENVEVIAGrid(Me.Name, True)
 
                         .set_TextMatrix(0, 0, "Pipes")
                         .set_TextMatrix(0, 1, "DDC Pipe?")
@@ -501,7 +501,7 @@ Friend Class SizingDependentDesignCaseUC
                             .Cols = 3
                             .FixedCols = 2
 
-                            .InitAFTGrid(Me.Name, True)
+                            .InitRENVEVIAGrid(Me.Name, True)
 
                             .set_TextMatrix(0, 0, If(SelectedTab = selectedTabEnum.tabPumps, "Comp./Fans", "Control Valves"))
                             .set_TextMatrix(0, 1, "DDC " & If(SelectedTab = selectedTabEnum.tabPumps, "Comp./Fan", "CV") & "?")
@@ -578,7 +578,7 @@ Friend Class SizingDependentDesignCaseUC
                             .Cols = 7
                             .FixedCols = 2
 
-                            .InitAFTGrid(Me.Name, True)
+                            .InitRENVEVIAGrid(Me.Name, True)
 
                             .set_TextMatrix(0, 0, If(SelectedTab = selectedTabEnum.tabPumps, "Comp./Fans", "Control Valves"))
                             .set_TextMatrix(0, 1, "DDC " & If(SelectedTab = selectedTabEnum.tabPumps, "Comp./Fan", "CV") & "?")
@@ -661,7 +661,7 @@ Friend Class SizingDependentDesignCaseUC
                             ' columns; DrawGridLines draws its thin borders to match.
                             .FixedCols = 3
 
-                            .InitAFTGrid(Me.Name, True)
+                            .InitRENVEVIAGrid(Me.Name, True)
 
                             .set_TextMatrix(0, 0, "Junctions")
                             .set_TextMatrix(0, 1, "Junction Type")
@@ -746,7 +746,7 @@ Friend Class SizingDependentDesignCaseUC
                             .Cols = 5
                             .FixedCols = 3
 
-                            .InitAFTGrid(Me.Name, True)
+                            .InitRENVEVIAGrid(Me.Name, True)
 
                             .set_TextMatrix(0, 0, "Junctions")
                             .set_TextMatrix(0, 1, "Junction Type")

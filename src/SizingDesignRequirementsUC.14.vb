@@ -176,7 +176,7 @@ Partial Friend Class SizingDesignRequirementsUC
     End Sub
 
 
-    Private Sub PNL_AssignDR_PanelContracted(ByVal p As RENVEVIAPanelXpand) Handles PNL_AssignDR.PanelContracted
+    Private Sub PNL_AssignDR_PanelContracted(ByVal p As AFTPanelXpand) Handles PNL_AssignDR.PanelContracted
 
         ' Any SplitterMoved raised by the assignments below is ignored while this flag is set, so
         ' previousSplitLoc keeps the user's position.
@@ -192,7 +192,7 @@ Partial Friend Class SizingDesignRequirementsUC
 
     End Sub
 
-    Private Sub PNL_AssignDR_PanelExpanded(ByVal p As RENVEVIAPanelXpand) Handles PNL_AssignDR.PanelExpanded
+    Private Sub PNL_AssignDR_PanelExpanded(ByVal p As AFTPanelXpand) Handles PNL_AssignDR.PanelExpanded
 
 
         pnlClickFlag = True 'Controls whether the splitter events are ignored or not

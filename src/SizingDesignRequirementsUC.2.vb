@@ -11,12 +11,12 @@ Partial Friend Class SizingDesignRequirementsUC
     ''' tabs and handle their events.
     ''' </summary>
     Public WithEvents TBS_DesignRequirementType As System.Windows.Forms.TabControl
-    Public WithEvents GRD_DesignReqApplication As CodeBase.AFTGrid
+    Public WithEvents GRD_DesignReqApplication As CodeBase.RENVEVIAGrid
     Public WithEvents BTN_DuplicateDR As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteAllDR As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteDR As System.Windows.Forms.Button
     Public WithEvents BTN_NewDR As System.Windows.Forms.Button
-    Public WithEvents GRD_DesignRequirements As CodeBase.AFTGrid
+    Public WithEvents GRD_DesignRequirements As CodeBase.RENVEVIAGrid
     Public WithEvents BTN_RenameDR As System.Windows.Forms.Button
     Public WithEvents OPT_DisplayDRApplication_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayDRApplication_Selected As System.Windows.Forms.RadioButton

@@ -87,7 +87,7 @@ Partial Class SizingDesignRequirementsUC
         PNL_AssignDR.Visible = False
 
         With GRD_DesignRequirements
-            .InitAFTGrid(Name, True)
+            .InitRENVEVIAGrid(Name, True)
             .Visible = False
             .Clear()
             ' Rows is reset to 0 so the single added row becomes the header. Its cell data struct

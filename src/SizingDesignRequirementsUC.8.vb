@@ -475,17 +475,17 @@ Partial Friend Class SizingDesignRequirementsUC
                 If PipeIndex > 0 Then
                     With .LST_Info
                         If PipeIndex = 1 Then
-                            .RENVEVIAListAdd("This design requirement is being used by 1 pipe.")
+                            .AFTListAdd("This design requirement is being used by 1 pipe.")
                         Else
-                            .RENVEVIAListAdd("This design requirement is being used by " & PipeIndex & " pipes.")
+                            .AFTListAdd("This design requirement is being used by " & PipeIndex & " pipes.")
                         End If
-                        .RENVEVIAListAdd("If you delete this design requirement, the pipes listed below will no longer have this design requirement.")
+                        .AFTListAdd("If you delete this design requirement, the pipes listed below will no longer have this design requirement.")
                         ' The blank entry separates the explanation from the pipe list.
-                        .RENVEVIAListAdd("")
+                        .AFTListAdd("")
                     End With
                     .ShowOKCancelWithArray(ListOfPipesThatUseDR, PipeIndex, False, False)
                 Else
-                    .LST_Info.RENVEVIAListAdd("No pipes are using this design requirement.")
+                    .LST_Info.AFTListAdd("No pipes are using this design requirement.")
                     .ShowOKCancel()
                 End If
 

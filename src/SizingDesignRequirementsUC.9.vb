@@ -56,13 +56,13 @@ Partial Friend Class SizingDesignRequirementsUC
                         Else
                             DRString = "This design requirement is being used by " & numUsing & " compressors/fans."
                         End If
-                        .RENVEVIAListAdd(DRString)
-                        .RENVEVIAListAdd("If you delete this design requirement, the compressors/fans listed below will no longer have this design requirement.")
-                        .RENVEVIAListAdd("")
+                        .AFTListAdd(DRString)
+                        .AFTListAdd("If you delete this design requirement, the compressors/fans listed below will no longer have this design requirement.")
+                        .AFTListAdd("")
                     End With
                     InfoForm.ShowOKCancelWithArray(pumplist, numUsing, False, False)
                 Else
-                    InfoForm.LST_Info.RENVEVIAListAdd("No compressors/fans are using this design requirement.")
+                    InfoForm.LST_Info.AFTListAdd("No compressors/fans are using this design requirement.")
                     .ShowOKCancel()
                 End If
             End With
@@ -134,13 +134,13 @@ Partial Friend Class SizingDesignRequirementsUC
                         Else
                             DRString = "This design requirement is being used by " & numUsing & " control valves."
                         End If
-                        .RENVEVIAListAdd(DRString)
-                        .RENVEVIAListAdd("If you delete this design requirement, the control valves listed below will no longer have this design requirement.")
-                        .RENVEVIAListAdd("")
+                        .AFTListAdd(DRString)
+                        .AFTListAdd("If you delete this design requirement, the control valves listed below will no longer have this design requirement.")
+                        .AFTListAdd("")
                     End With
                     InfoForm.ShowOKCancelWithArray(controlvalvelist, numUsing, False, False)
                 Else
-                    InfoForm.LST_Info.RENVEVIAListAdd("No control valves are using this design requirement.")
+                    InfoForm.LST_Info.AFTListAdd("No control valves are using this design requirement.")
                     .ShowOKCancel()
                 End If
             End With
@@ -211,13 +211,13 @@ Partial Friend Class SizingDesignRequirementsUC
                         Else
                             DRString = "This design requirement is being used by " & numUsing & " junctions."
                         End If
-                        .RENVEVIAListAdd(DRString)
-                        .RENVEVIAListAdd("If you delete this design requirement, the junctions listed below will no longer have this design requirement.")
-                        .RENVEVIAListAdd("")
+                        .AFTListAdd(DRString)
+                        .AFTListAdd("If you delete this design requirement, the junctions listed below will no longer have this design requirement.")
+                        .AFTListAdd("")
                     End With
                     InfoForm.ShowOKCancelWithArray(jctlist, numUsing, False, False)
                 Else
-                    InfoForm.LST_Info.RENVEVIAListAdd("No junctions are using this design requirement.")
+                    InfoForm.LST_Info.AFTListAdd("No junctions are using this design requirement.")
                     .ShowOKCancel()
                 End If
             End With

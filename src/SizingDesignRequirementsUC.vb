@@ -38,11 +38,11 @@ Partial Class SizingDesignRequirementsUC
     Friend WithEvents TAB_Pumps As System.Windows.Forms.TabPage
     Friend WithEvents TAB_ControlValves As System.Windows.Forms.TabPage
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
-    Friend WithEvents PNL_DefineDR As RENVEVIAPanelXpand
-    Friend WithEvents PNL_AssignDR As RENVEVIAPanelXpand
+    Friend WithEvents PNL_DefineDR As AFTPanelXpand
+    Friend WithEvents PNL_AssignDR As AFTPanelXpand
     Friend WithEvents PNL_DR As System.Windows.Forms.Panel
     Friend WithEvents SPL_DR As System.Windows.Forms.Splitter
-    Friend WithEvents FRM_DefineDR_Buttons As RENVEVIAPanel
+    Friend WithEvents FRM_DefineDR_Buttons As AFTPanel
     Friend WithEvents FRM_AssignDR_Buttons As System.Windows.Forms.Panel
     Friend WithEvents PNL_DRAssignControls As System.Windows.Forms.Panel
     Friend WithEvents PNL_DRDefineControls As System.Windows.Forms.Panel
@@ -94,5 +94,4 @@ Partial Class SizingDesignRequirementsUC
     Private mouseX_Req As Integer
     Private mouseY_Req As Integer
 
-    Private LockDelayMax As Integer ' Integer,  the scalar for delay between mouse movement and lock display
 End Class

@@ -300,7 +300,7 @@ Partial Friend Class SizingMethodAdvancedOptionsUC
             CMB_DebugSeparator.SelectedIndex = 0
         End If
 
-        Call OptimizationData.UpdateRENVEVIADebugFileDescription()
+        Call OptimizationData.UpdateAFTDebugFileDescription()
         If CHK_TextDebug.Checked Then
             ' The separator value is stored plus one so that 0 keeps meaning debug off. For
             ' example, SelectedValue 0 is stored as 1.

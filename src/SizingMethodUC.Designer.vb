@@ -28,8 +28,8 @@ Partial Class SizingMethodUC
         Me.FRM_SearchMethod = New System.Windows.Forms.GroupBox()
         Me.BTN_SuggestMethod = New System.Windows.Forms.Button()
         Me.CHK_StartWithContinuous = New System.Windows.Forms.CheckBox()
-        Me.LST_InitialContinuousMethod = New RENVEVIAListBox()
-        Me.LST_OptimizationMethod = New RENVEVIAListBox()
+        Me.LST_InitialContinuousMethod = New AFTListBox()
+        Me.LST_OptimizationMethod = New AFTListBox()
         Me.SizingControlParametersGroup = New DevExpress.XtraNavBar.NavBarGroup()
         Me.SizingParametersControlContainer = New DevExpress.XtraNavBar.NavBarGroupControlContainer()
         Me.SizingControlParametersControl = New DevExpress.XtraNavBar.NavBarControl()
@@ -193,8 +193,8 @@ Partial Class SizingMethodUC
     Friend WithEvents OPT_Discrete As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_Continuous As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SearchMethod As System.Windows.Forms.GroupBox
-    Friend WithEvents LST_InitialContinuousMethod As RENVEVIAListBox
-    Friend WithEvents LST_OptimizationMethod As RENVEVIAListBox
+    Friend WithEvents LST_InitialContinuousMethod As AFTListBox
+    Friend WithEvents LST_OptimizationMethod As AFTListBox
     Friend WithEvents SizingControlParametersGroup As DevExpress.XtraNavBar.NavBarGroup
     Friend WithEvents SizingParametersControlContainer As DevExpress.XtraNavBar.NavBarGroupControlContainer
     Friend WithEvents SizingControlParametersControl As DevExpress.XtraNavBar.NavBarControl

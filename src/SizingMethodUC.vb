@@ -1,7 +1,7 @@
 Imports DevExpress.XtraNavBar
 Imports System.Text
 
-Friend Class SizingMethodUC
+Partial Friend Class SizingMethodUC
 
     Private LoadFlag As Boolean
     Private PanelIsExpanded As Boolean
@@ -78,12 +78,12 @@ Friend Class SizingMethodUC
         If (LST_OptimizationMethod.Items.Count = 0 Or LST_OptimizationMethod.Items.Count = NumExpectedMethods) And OPT_Continuous.Checked = True Then
             With LST_OptimizationMethod
                 .BindStart()
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodMMFD)
+                .AFTListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodMMFD)
                 If ShowOnlyCommonMethods = False Then
-                    .RENVEVIAListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodSLP)
+                    .AFTListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodSLP)
                 End If
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodSQP)
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodPenalty)
+                .AFTListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodSQP)
+                .AFTListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodPenalty)
                 .BindEnd()
             End With
 
@@ -91,13 +91,13 @@ Friend Class SizingMethodUC
         ElseIf (LST_OptimizationMethod.Items.Count = 0 Or LST_OptimizationMethod.Items.Count = NumExpectedMethods) And OPT_Discrete.Checked = True Then
             With LST_OptimizationMethod
                 .BindStart()
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodGA) & " (GA)", optMethodGA)
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodMMFD)
+                .AFTListAdd(GetOptimizationMethodText(optMethodGA) & " (GA)", optMethodGA)
+                .AFTListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodMMFD)
                 If ShowOnlyCommonMethods = False Then
-                    .RENVEVIAListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodSLP)
+                    .AFTListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodSLP)
                 End If
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodSQP)
-                .RENVEVIAListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodPenalty)
+                .AFTListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodSQP)
+                .AFTListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodPenalty)
                 .BindEnd()
                 ' The starter list is filled only while empty, so later calls keep its first
                 ' contents.
@@ -106,12 +106,12 @@ Friend Class SizingMethodUC
                         .BindStart()
                         ' Items show the continuous method names but carry the combined
                         ' GA-with-continuous values, so picking one stores the combined method.
-                        .RENVEVIAListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodGAWithContinuousMMFD)
+                        .AFTListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodGAWithContinuousMMFD)
                         If ShowOnlyCommonMethods = False Then
-                            .RENVEVIAListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodGAWithContinuousSLP)
+                            .AFTListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodGAWithContinuousSLP)
                         End If
-                        .RENVEVIAListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodGAWithContinuousSQP)
-                        .RENVEVIAListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodGAWithContinuousMPM)
+                        .AFTListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodGAWithContinuousSQP)
+                        .AFTListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodGAWithContinuousMPM)
                         .BindEnd()
                     End With
                 End If
@@ -123,9 +123,9 @@ Friend Class SizingMethodUC
             Case optMethodGA
                 ' GA is not in the continuous list, so MMFD is selected in its place.
                 If OPT_Discrete.Checked = False And CHK_StartWithContinuous.Checked = False Then
-                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodMMFD, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(optMethodMMFD, True)
                 Else
-                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(Meth, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(Meth, True)
                 End If
 
             ' A combined method shows as GA in the main list, with its starter selected in the
@@ -134,17 +134,17 @@ Friend Class SizingMethodUC
                 optMethodGAWithContinuousMPM
 
                 If OPT_Discrete.Checked = False Then
-                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodMMFD, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(optMethodMMFD, True)
                 Else
                     If CHK_StartWithContinuous.Checked Then
-                        LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodGA, True)
-                        LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(Meth, True)
+                        LST_OptimizationMethod.AFTListSetSelectedItem(optMethodGA, True)
+                        LST_InitialContinuousMethod.AFTListSetSelectedItem(Meth, True)
                     Else
-                        LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodGA, True)
+                        LST_OptimizationMethod.AFTListSetSelectedItem(optMethodGA, True)
                     End If
                 End If
             Case Else
-                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(Meth, True)
+                LST_OptimizationMethod.AFTListSetSelectedItem(Meth, True)
         End Select
         'Finally, adjust the positions of the advanced controls according to which sizing method is selected...
         AdvancedControlsUC.ArrangeAdvancedOptionControls()
@@ -175,12 +175,12 @@ Friend Class SizingMethodUC
             Case optMethodGAWithContinuousMMFD, optMethodGAWithContinuousSQP, optMethodGAWithContinuousSLP,
                 optMethodGAWithContinuousMPM
 
-                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(optMethodGA, True)
+                LST_OptimizationMethod.AFTListSetSelectedItem(optMethodGA, True)
                 CHK_StartWithContinuous.Visible = True
                 CHK_StartWithContinuous.Checked = True
                 LST_InitialContinuousMethod.Enabled = True
                 LST_InitialContinuousMethod.Visible = True
-                LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(OptimizationData.Method, True)
+                LST_InitialContinuousMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
 
                 ' Button sits 10 px below the lowest visible list and the frame ends 10 px below
                 ' the button. For example, a list Bottom of 214 gives a button Top of 224 and, at
@@ -191,11 +191,11 @@ Friend Class SizingMethodUC
             Case Else
                 ' Plain GA keeps room below the starter list for the checkbox and second list.
                 If OptimizationData.Method = optMethodGA Then
-                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(OptimizationData.Method, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
                     BTN_SuggestMethod.Top = LST_InitialContinuousMethod.Bottom + 10
                     FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
                 Else
-                    LST_OptimizationMethod.RENVEVIAListSetSelectedItem(OptimizationData.Method, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
                     BTN_SuggestMethod.Top = LST_OptimizationMethod.Bottom + 10
                     FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
                     CHK_StartWithContinuous.Visible = False
@@ -233,15 +233,15 @@ Friend Class SizingMethodUC
     Private Sub LST_OptimizationMethod_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LST_OptimizationMethod.SelectedIndexChanged
         ' SelectedIndex is -1 after a rebuild or ClearSelected, and that case is ignored.
         If LoadFlag = False AndAlso LST_OptimizationMethod.SelectedIndex <> -1 Then
-            If LST_OptimizationMethod.SelectedIndex >= 0 And Not LST_OptimizationMethod.RENVEVIAListSelectedValue = optMethodGA Then
+            If LST_OptimizationMethod.SelectedIndex >= 0 And Not LST_OptimizationMethod.AFTListSelectedValue = optMethodGA Then
                 CHK_StartWithContinuous.Enabled = False
                 LST_InitialContinuousMethod.Enabled = False
                 CHK_StartWithContinuous.Visible = False
                 LST_InitialContinuousMethod.Visible = False
                 BTN_SuggestMethod.Top = LST_OptimizationMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
-                OptimizationData.Method = LST_OptimizationMethod.RENVEVIAListSelectedValue
-            ElseIf LST_OptimizationMethod.RENVEVIAListSelectedValue = optMethodGA Then
+                OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue
+            ElseIf LST_OptimizationMethod.AFTListSelectedValue = optMethodGA Then
                 LST_InitialContinuousMethod.Enabled = False
                 CHK_StartWithContinuous.Enabled = True
                 CHK_StartWithContinuous.Visible = True
@@ -251,7 +251,7 @@ Friend Class SizingMethodUC
                 CHK_StartWithContinuous.Checked = False
                 BTN_SuggestMethod.Top = LST_InitialContinuousMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
-                OptimizationData.Method = LST_OptimizationMethod.RENVEVIAListSelectedValue
+                OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue
             End If
             AdvancedControlsUC.ArrangeAdvancedOptionControls
             FORMSizingPanel.SetModelSaveFlag()
@@ -263,7 +263,7 @@ Friend Class SizingMethodUC
             If LST_InitialContinuousMethod.SelectedIndex >= 0 Then
                 ' Only a real selection is stored, but the layout and save flag are updated either
                 ' way.
-                OptimizationData.Method = LST_InitialContinuousMethod.RENVEVIAListSelectedValue
+                OptimizationData.Method = LST_InitialContinuousMethod.AFTListSelectedValue
             End If
             AdvancedControlsUC.ArrangeAdvancedOptionControls
             FORMSizingPanel.SetModelSaveFlag()
@@ -300,7 +300,7 @@ Friend Class SizingMethodUC
             OptimizationData.OptLevelIsDiscrete = False
             LoadOptMethods()
             ' Removes GA in case the list was not rebuilt and still holds the discrete items.
-            LST_OptimizationMethod.RENVEVIADeleteItem(optMethodGA)
+            LST_OptimizationMethod.AFTDeleteItem(optMethodGA)
             ' Called directly so the starter controls are hidden and the method is stored for the
             ' new selection. It does nothing while loading.
             LST_OptimizationMethod_SelectedIndexChanged(Nothing, Nothing)
@@ -359,11 +359,11 @@ Friend Class SizingMethodUC
         If LoadFlag = False Then
             If CHK_StartWithContinuous.Checked Then
                 LST_InitialContinuousMethod.Enabled = True
-                LST_InitialContinuousMethod.RENVEVIAListSetSelectedItem(Optimization.optMethodEnum.optMethodGAWithContinuousMMFD, True)
+                LST_InitialContinuousMethod.AFTListSetSelectedItem(Optimization.optMethodEnum.optMethodGAWithContinuousMMFD, True)
 
-                OptimizationData.Method = LST_InitialContinuousMethod.RENVEVIAListSelectedValue
+                OptimizationData.Method = LST_InitialContinuousMethod.AFTListSelectedValue
             Else
-                OptimizationData.Method = LST_OptimizationMethod.RENVEVIAListSelectedValue
+                OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue
                 LST_InitialContinuousMethod.Enabled = False
                 LST_InitialContinuousMethod.ClearSelected()
             End If
@@ -388,7 +388,7 @@ Friend Class SizingMethodUC
             ShowMessage(sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
         Else
             Dim sText As New StringBuilder
-            sText.Append("The ").Append(RENVEVIAAppName).Append(" ANS Module has determined that ").Append(MethodName).AppendLine(" is the most appropriate Sizing Method for this model.")
+            sText.Append("The ").Append(AFTAppName).Append(" ANS Module has determined that ").Append(MethodName).AppendLine(" is the most appropriate Sizing Method for this model.")
             sText.AppendLine()
             sText.Append("Do you want to change the Sizing Method to ").Append(MethodName).AppendLine("?")
             Dim Result As DialogResult = ShowMessage(sText, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me)
@@ -396,7 +396,7 @@ Friend Class SizingMethodUC
                 OptimizationData.Method = SuggestedMethod
                 ' Selecting the item raises SelectedIndexChanged, which stores the method again
                 ' and adjusts the layout.
-                LST_OptimizationMethod.RENVEVIAListSetSelectedItem(SuggestedMethod, True)
+                LST_OptimizationMethod.AFTListSetSelectedItem(SuggestedMethod, True)
             End If
         End If
     End Sub

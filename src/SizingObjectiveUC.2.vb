@@ -32,8 +32,8 @@ Partial Class SizingObjectiveUC
         'Add the items for the Minimize vs Maximize combobox
         With CMB_MinOrMax
             .BindStart()
-            .RENVEVIAListAdd("Minimize", 0)
-            .RENVEVIAListAdd("Maximize", 1)
+            .AFTListAdd("Minimize", 0)
+            .AFTListAdd("Maximize", 1)
             .BindEnd()
             ' Default only. Load_OptimizationData overwrites it with the stored flag.
             .SelectedIndex = 0
@@ -461,7 +461,7 @@ Partial Class SizingObjectiveUC
         ' list is not changed.
         If UnitsExist(CostSettings.SystemLifeUnits) Then
             TXT_Life.Text = ConvertToString(CostSettings.SystemLife)
-            CMB_SystemLifeUnits.RENVEVIAListSetSelectedItem(CostSettings.SystemLifeUnits, True)
+            CMB_SystemLifeUnits.AFTListSetSelectedItem(CostSettings.SystemLifeUnits, True)
         Else
             TXT_Life.Text = ""
         End If

@@ -187,7 +187,7 @@ Partial Class SizingObjectiveUC
             End If
             ' Recurring cost gets the limit variant only while the initial-cost-limit box is
             ' checked.
-            If FRM_InitialCostLimit.AFTChecked = True Then
+            If FRM_InitialCostLimit.RENVEVIAChecked = True Then
                 OptimizationData.CostSettingType = costsettingtypeEnum.costsettingtypeRecurringCostWithLimit
             Else
                 OptimizationData.CostSettingType = costsettingtypeEnum.costsettingtypeRecurringCost
@@ -247,7 +247,7 @@ Partial Class SizingObjectiveUC
             Me.FRM_InitialCostLimit.Enabled = False
             ' With no recurring cost counted, the limit check is cleared, so the limit variant is
             ' not picked from it later.
-            Me.FRM_InitialCostLimit.AFTChecked = False
+            Me.FRM_InitialCostLimit.RENVEVIAChecked = False
         End If
         ' Column 1 maps to discrete, column 2 to cost report only, column 3 to none; a row with
         ' nothing checked leaves its level unchanged.

@@ -146,7 +146,7 @@ NextCost2:
         Else
             ' The limit text is cleared when the frame is unchecked, so no stale value remains
             ' when the limit is updated.
-            If Not FRM_InitialCostLimit.AFTChecked Then
+            If Not FRM_InitialCostLimit.RENVEVIAChecked Then
                 TXT_MaxInitialCost.Text = ""
             End If
             Call UpdateInitialCostLimit()

@@ -36,12 +36,12 @@ Partial Class SizingObjectiveUC
         Me.OPT_Obj_SurfaceArea = New System.Windows.Forms.RadioButton
         Me.OPT_Obj_FlowVolume = New System.Windows.Forms.RadioButton
         Me.FRM_CostSettings = New System.Windows.Forms.GroupBox
-        Me.FRM_InitialCostLimit = New AFTCheckedGroupBox
+        Me.FRM_InitialCostLimit = New RENVEVIACheckedGroupBox
         Me.CMB_MaxInitialCostUnits = New AFTComboBox
         Me.TXT_MaxInitialCost = New System.Windows.Forms.TextBox
         Me.LBL_MaxInitialCost = New System.Windows.Forms.Label
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.GRD_CostTypes = New AFTGrid
+        Me.GRD_CostTypes = New RENVEVIAGrid
         Me.LSB_CostProfiles = New System.Windows.Forms.ListBox
         Me.CHK_AlwaysWarn = New System.Windows.Forms.CheckBox
         Me.OPT_NoSizing = New System.Windows.Forms.RadioButton
@@ -470,8 +470,8 @@ Partial Class SizingObjectiveUC
         '
         'FRM_InitialCostLimit
         '
-        Me.FRM_InitialCostLimit.AFTLineColor = System.Drawing.Color.LightGray
-        Me.FRM_InitialCostLimit.AFTText = "Initial Cost Limit"
+        Me.FRM_InitialCostLimit.RENVEVIALineColor = System.Drawing.Color.LightGray
+        Me.FRM_InitialCostLimit.RENVEVIAText = "Initial Cost Limit"
         Me.FRM_InitialCostLimit.Controls.Add(Me.CMB_MaxInitialCostUnits)
         Me.FRM_InitialCostLimit.Controls.Add(Me.TXT_MaxInitialCost)
         Me.FRM_InitialCostLimit.Controls.Add(Me.LBL_MaxInitialCost)

@@ -1,7 +1,7 @@
 Partial Class SizingSummary
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents LST_Summary As RENVEVIAListBox
+    Friend WithEvents LST_Summary As AFTListBox
     Friend WithEvents DiagramTree1 As DiagramTreeView
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents mDiag As System.Windows.Forms.ContextMenuStrip

@@ -36,7 +36,7 @@ Partial Friend Class SizingSummary
                 .Images.Add(My.Resources.COSTDB_AddLoss)
                 .Images.Add(My.Resources.COSTDB_Junction)
                 .Images.Add(CType(My.Resources.OptSumry_EnergyCost, System.Drawing.Image))
-                .Images.Add(CType(My.Resources.Resources.aft16_cancel, System.Drawing.Image))
+                .Images.Add(CType(My.Resources.Resources.renvevia16_cancel, System.Drawing.Image))
             End If
         End With
 
@@ -45,7 +45,7 @@ Partial Friend Class SizingSummary
                 .Images.Add(My.Resources.COSTDB_RangeSets)
                 .Images.Add(My.Resources.COSTDB_PipeRangeSet)
                 .Images.Add(My.Resources.COSTDB_Pipe)
-                .Images.Add(CType(My.Resources.Resources.aft16_cancel, System.Drawing.Image))
+                .Images.Add(CType(My.Resources.Resources.renvevia16_cancel, System.Drawing.Image))
             End If
         End With
 

@@ -508,13 +508,13 @@ Partial Friend Class SizingSummary
 
         With LST_Summary
             ' When the list is empty the clipboard is left untouched, not cleared.
-            If .RENVEVIAList.Count <> 0 Then
+            If .AFTList.Count <> 0 Then
                 'Format the data
-                TempString = .RENVEVIAList.Item(0).Name
+                TempString = .AFTList.Item(0).Name
                 ' Lines are joined with CR/LF and there is no trailing line break. For example,
                 ' three entries give "a" CrLf "b" CrLf "c".
-                For LoopIndex = 1 To .RENVEVIAList.Count - 1
-                    TempString = TempString & vbCrLf & LST_Summary.RENVEVIAList.Item(LoopIndex).Name
+                For LoopIndex = 1 To .AFTList.Count - 1
+                    TempString = TempString & vbCrLf & LST_Summary.AFTList.Item(LoopIndex).Name
                 Next LoopIndex
 
                 My.Computer.Clipboard.Clear()
@@ -578,8 +578,8 @@ Partial Friend Class SizingSummary
         ' The path comes from FORMMDI.CMDialogSave, not from the DialogResult returned above.
         FileOpen(iOut, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
         With LST_Summary
-            For LoopIndex = 0 To .RENVEVIAList.Count - 1
-                PrintLine(iOut, LST_Summary.RENVEVIAList.Item(LoopIndex).Name)
+            For LoopIndex = 0 To .AFTList.Count - 1
+                PrintLine(iOut, LST_Summary.AFTList.Item(LoopIndex).Name)
             Next LoopIndex
         End With
 
@@ -607,7 +607,7 @@ Partial Friend Class SizingSummary
         SetFormStyles(Me, CommonControls.FormStyle.FormBase)
 
         ' The order of these images sets their index positions in IML_SSTab.
-        IML_SSTab.Images.Add(My.Resources.renvevia16_Tree_View_New)
+        IML_SSTab.Images.Add(My.Resources.aft16_Tree_View_New)
         IML_SSTab.Images.Add(My.Resources.Sizing_16x16_ShowStatus)
         IML_SSTab.Images.Add(My.Resources.Sizing_16x16_CandSets)
         IML_SSTab.Images.Add(My.Resources.Sizing_16x16_DesignReq)

@@ -520,7 +520,7 @@ Partial Friend Class SizingSummary
                 ' selection.
                 If vw.Selection.Count > 0 And Zoom <> "Fit" Then
                     'moved setcenter to view and changed to using selected items which can include groups
-                    RENVEVIASetCenter(DiagramTree1, RENVEVIADiagram.RENVEVIASetCenterEnum.Selection, New Point(0, 0)) 'used to be .All until 5/3/16 commit, but that results in current zoom % being lost
+                    RENVEVIASetCenter(DiagramTree1, AFTDiagram.AFTSetCenterEnum.Selection, New Point(0, 0)) 'used to be .All until 5/3/16 commit, but that results in current zoom % being lost
                 End If
 
             Catch ex2 As Exception
@@ -576,7 +576,7 @@ Partial Friend Class SizingSummary
     End Sub
 
 
-    Public Sub RENVEVIASetCenter(ByVal Vw As GoView, ByVal centerType As RENVEVIADiagram.RENVEVIASetCenterEnum, ByVal p As PointF)
+    Public Sub RENVEVIASetCenter(ByVal Vw As GoView, ByVal centerType As AFTDiagram.AFTSetCenterEnum, ByVal p As PointF)
         Dim XRatio As Single
         Dim YRatio As Single
         Dim acounter As Integer
@@ -587,9 +587,9 @@ Partial Friend Class SizingSummary
 
 
         Select Case centerType
-            Case RENVEVIADiagram.RENVEVIASetCenterEnum.All
+            Case AFTDiagram.AFTSetCenterEnum.All
                 Vw.RescaleToFit()
-            Case RENVEVIADiagram.RENVEVIASetCenterEnum.Selection
+            Case AFTDiagram.AFTSetCenterEnum.Selection
                 ' With nothing selected, this case leaves the view as it is.
                 If Vw.Selection.Count = 0 Then
                 Else
@@ -611,7 +611,7 @@ Partial Friend Class SizingSummary
                     If newscale > 1 Then newscale = 1
                     Vw.RescaleWithCenter(newscale, nc)
                 End If
-            Case RENVEVIADiagram.RENVEVIASetCenterEnum.SelectionNoRescale
+            Case AFTDiagram.AFTSetCenterEnum.SelectionNoRescale
                 If Vw.Selection.Count = 0 Then
                 Else
                     Vw.ComputeDocumentBounds()
@@ -619,7 +619,7 @@ Partial Friend Class SizingSummary
 
                     Vw.RescaleWithCenter(Vw.DocScale, nc)
                 End If
-            Case RENVEVIADiagram.RENVEVIASetCenterEnum.Point
+            Case AFTDiagram.AFTSetCenterEnum.Point
                 Vw.ComputeDocumentBounds()
                 Dim v As Integer = Vw.Bounds.Right
                 Vw.RescaleWithCenter(Vw.DocScale, p)
@@ -634,11 +634,11 @@ Partial Friend Class SizingSummary
     End Sub
 
     Private Sub tbPrintPreview_Click(sender As Object, e As EventArgs)
-        Dim aftdiag1 As RENVEVIADiagram
+        Dim aftdiag1 As AFTDiagram
         Dim image2 As GoImage
 
 
-        aftdiag1 = New RENVEVIADiagram()
+        aftdiag1 = New AFTDiagram()
 
         ' The printer gets a copy of the document, so print settings do not touch the on-screen
         ' diagram.
@@ -649,9 +649,9 @@ Partial Friend Class SizingSummary
         aftdiag1.BackgroundLayer.AllowPrint = True
 
         image2 = New GoImage()
-        aftdiag1.RENVEVIAPageConfiguration = PrintPageConfigs(1).Clone
+        aftdiag1.AFTPageConfiguration = PrintPageConfigs(1).Clone
         ' ExportAs is set on the cloned configuration, not on PrintPageConfigs(1).
-        aftdiag1.RENVEVIAPageConfiguration.ExportAs = ExportEnum.none
+        aftdiag1.AFTPageConfiguration.ExportAs = ExportEnum.none
         aftdiag1.Print()
     End Sub
 

@@ -1,4 +1,4 @@
-Friend Class SizingSummaryUC
+Partial Friend Class SizingSummaryUC
     Private Sub SizingSummaryUC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CommonControls.SetFonts(Me)
 

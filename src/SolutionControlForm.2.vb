@@ -7,7 +7,7 @@ Partial Friend Class SolutionControlForm
 
 #Region "Windows Form Designer generated code "
     Public WithEvents LBL_AdvParams As System.Windows.Forms.Label
-    Public WithEvents GRD_AdvancedParams As CodeBase.AFTGrid
+    Public WithEvents GRD_AdvancedParams As CodeBase.RENVEVIAGrid
     Public WithEvents BTN_AdvUserDefault As System.Windows.Forms.Button
     Public WithEvents LBL_NumericalInfo As System.Windows.Forms.Label
     Public WithEvents BTN_AdvSetAsDefault As System.Windows.Forms.Button

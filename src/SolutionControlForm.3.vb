@@ -322,7 +322,7 @@ Partial Friend Class SolutionControlForm
         ' Option Strict Off lets KeepHistory convert straight to CheckState. The value must be 0,
         ' 1 or 2 (Unchecked, Checked or Indeterminate).
         CHK_KeepHistory.CheckState = CompData.SolutionData.KeepHistory
-        CMB_MatrixMethod.SelectedIndex = CMB_MatrixMethod.RENVEVIAListGetIndex(CompData.SolutionData.MatrixMethod)
+        CMB_MatrixMethod.SelectedIndex = CMB_MatrixMethod.AFTListGetIndex(CompData.SolutionData.MatrixMethod)
         ' A value of zero or less leaves the auto-detect box unchanged.
         If CompData.SolutionData.MaxIterBetweenFlowChangeLowering > 0 Then TXT_AutoDetect.Text = ToSTR(CompData.SolutionData.MaxIterBetweenFlowChangeLowering)
 

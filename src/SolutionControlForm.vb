@@ -71,7 +71,7 @@ Partial Friend Class SolutionControlForm
     Friend WithEvents FRM_SSPulTol As System.Windows.Forms.GroupBox
     Friend WithEvents TXT_SSPulsationTolerance As System.Windows.Forms.TextBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
     Friend WithEvents PNL_AdvancedParameters As System.Windows.Forms.Panel
 #End Region 
 

@@ -126,7 +126,7 @@ Partial Module SolveMod
                             ' fluid state is set first and the factor is taken afterwards. Keep
                             ' that order.
                             If ((COMPDATA.SystemData.DatabaseSource = 2 Or COMPDATA.SystemData.DatabaseSource = 3) And COMPDATA.SolutionData.ConcentrationBalance) Then
-                                Call Chempak.RENVEVIASetConcentrations(NumberOfPureFluids, PipeIndex, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
+                                Call Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
                                 If ConvertUnits Then
                                     ConversionFactor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                                 End If

@@ -794,7 +794,7 @@ Partial Module SolveMod
                 ChempakPropertyFromP_Any = PT
 
             Case Is >= 2
-                ChempakPropertyFromP_Any = Chempak.AFTGetChempakPropertyPT(UnknownType, P1, PT, 0, UselessI, 0, True, 1)
+                ChempakPropertyFromP_Any = Chempak.RENVEVIAGetChempakPropertyPT(UnknownType, P1, PT, 0, UselessI, 0, True, 1)
 
         End Select
 

@@ -78,31 +78,31 @@ Partial Module SolveMod
         i = 2
 
         If (PureFluidIR(1) > 600 And PureFluidIR(1) < 755) Then
-            HighestTempChempak = Chempak.AFTGetChempakPropertyPT(1, PKnown, 1, -1, FoundState, 0, True, 1)
+            HighestTempChempak = Chempak.RENVEVIAGetChempakPropertyPT(1, PKnown, 1, -1, FoundState, 0, True, 1)
         Else
-            HighestTempChempak = Chempak.AFTGetChempakPropertyPT(1, PKnown, 0, -1, FoundState, 0, True, 1)
+            HighestTempChempak = Chempak.RENVEVIAGetChempakPropertyPT(1, PKnown, 0, -1, FoundState, 0, True, 1)
         End If
 
         If FoundState = 4 Then    'supercritical
             HighestTempChempak = 560 ' I think this is machine limit
 
-            ChempakProperty = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak, 0, FoundState, 0, True, 1)
+            ChempakProperty = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak, 0, FoundState, 0, True, 1)
 
         ElseIf FoundState > 0 Then  'too high around 120
             HighestTempChempak = 750
 
-            ChempakProperty = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak, 0, FoundState, 0, True, 1)
+            ChempakProperty = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak, 0, FoundState, 0, True, 1)
 
         Else
-            ChempakProperty = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, 0, -1, FoundState, 0, True, 1)
+            ChempakProperty = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, 0, -1, FoundState, 0, True, 1)
         End If
 
 
         ' ensure this value is below the melting point of the chemical
         HighestTempChempak = TemperatureLimit(HighestTempChempak)
 
-        Values(1) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak, 0, FoundState, 0, True, 1)
-        Values(3) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak + 10, 0, FoundState, 0, True, 1)   ' must add 10 degrees, or may be at freezing point
+        Values(1) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak, 0, FoundState, 0, True, 1)
+        Values(3) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, HighestTempChempak + 10, 0, FoundState, 0, True, 1)   ' must add 10 degrees, or may be at freezing point
 
         ' Equal values count as decreasing.
         If Values(3) > Values(1) Then
@@ -130,9 +130,9 @@ Partial Module SolveMod
             End If
 
             ChempakTempsArray(2) = Avg_D(ChempakTempsArray(1), ChempakTempsArray(3))
-            Values(1) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(1), 0, FoundState, 0, True, 1)
-            Values(2) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
-            Values(3) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(3), 0, FoundState, 0, True, 1)
+            Values(1) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(1), 0, FoundState, 0, True, 1)
+            Values(2) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
+            Values(3) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(3), 0, FoundState, 0, True, 1)
 
             j = 0
             Do While Known < Values(1)
@@ -145,7 +145,7 @@ Partial Module SolveMod
 
 
                 'calculate Chempak enthlapy, and move the known pressure
-                Values(1) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(1), 0, FoundState, 0, True, 1)
+                Values(1) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(1), 0, FoundState, 0, True, 1)
 
                 ' FoundState > 0 during the downward walk ends the search with the limited start
                 ' temperature, and no error is flagged. Reaching 1000 steps does the same.
@@ -166,9 +166,9 @@ Partial Module SolveMod
             ChempakTempsArray(3) = TemperatureLimit(ChempakTempsArray(3))
             ChempakTempsArray(2) = Avg_D(ChempakTempsArray(1), ChempakTempsArray(3))
 
-            Values(1) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(1), 0, FoundState, 0, True, 1)
-            Values(2) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
-            Values(3) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(3), 0, FoundState, 0, True, 1)
+            Values(1) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(1), 0, FoundState, 0, True, 1)
+            Values(2) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
+            Values(3) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(3), 0, FoundState, 0, True, 1)
 
 
             ' the machine limited value returned a value bigger than the desired enthalpy
@@ -199,7 +199,7 @@ Partial Module SolveMod
                     ChempakTempsArray(3) = TemperatureLimit(ChempakTempsArray(3))
 
                     'calculate Chempak enthlapy, and move the known pressure
-                    Values(3) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(3), 0, FoundState, 0, True, 1)
+                    Values(3) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(3), 0, FoundState, 0, True, 1)
 
                 Loop
                 If j > 1000 Then
@@ -214,7 +214,7 @@ Partial Module SolveMod
 
         ' Recomputed because the bracket ends may have moved during the walk.
         ChempakTempsArray(2) = Avg_D(ChempakTempsArray(1), ChempakTempsArray(3))
-        Values(2) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
+        Values(2) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
 
         ' A flat property over the bracket gives no usable fit, so the midpoint is returned
         ' without iterating.
@@ -257,7 +257,7 @@ Partial Module SolveMod
                 TrialTemp1 = TempArray(0) + TempArray(1) * Known + TempArray(2) * Known ^ 2
                 TrialTemp1 = TemperatureLimit(TrialTemp1)
 
-                ChempakProperty = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, TrialTemp1, 0, FoundState, 0, True, 1)
+                ChempakProperty = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, TrialTemp1, 0, FoundState, 0, True, 1)
 
                 If IncreasingStateType Then
                     Select Case ChempakProperty
@@ -299,7 +299,7 @@ Partial Module SolveMod
                     ChempakProperty = Known
                 ElseIf ChempakProperty = Values(3) Or ChempakProperty = Values(1) Then 'next line gets new value
                     ChempakTempsArray(2) = Avg_D(ChempakTempsArray(1), ChempakTempsArray(3))
-                    Values(2) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
+                    Values(2) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(2), 0, FoundState, 0, True, 1)
                     TrialTemp1 = ChempakTempsArray(2)
                     ChempakProperty = Values(2)
                 Else
@@ -420,9 +420,9 @@ Partial Module SolveMod
         ' need to input at least 4 points, otherwise, chord might exceed, or do funky things
 
         If (PureFluidIR(1) > 600 And PureFluidIR(1) < 755) Then
-            HighestTempChempak = Chempak.AFTGetChempakPropertyPT(1, PKnown, 1, -1, FoundState, 0, True, 1)
+            HighestTempChempak = Chempak.RENVEVIAGetChempakPropertyPT(1, PKnown, 1, -1, FoundState, 0, True, 1)
         Else
-            HighestTempChempak = Chempak.AFTGetChempakPropertyPT(1, PKnown, 0, -1, FoundState, 0, True, 1)
+            HighestTempChempak = Chempak.RENVEVIAGetChempakPropertyPT(1, PKnown, 0, -1, FoundState, 0, True, 1)
         End If
 
         If FoundState = 4 Then
@@ -434,12 +434,12 @@ Partial Module SolveMod
         TargetStateValue = HighestTempChempak
 
 
-        FirstValue = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, TargetStateValue, 0, FoundState, 0, True, 1)
+        FirstValue = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, TargetStateValue, 0, FoundState, 0, True, 1)
 
         ' The midpoint of MaxTemp, 1170.
         EvensOutTheTemps = MaxTemp / 2
 
-        SecondValue = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, EvensOutTheTemps, 0, FoundState, 0, True, 1)
+        SecondValue = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, EvensOutTheTemps, 0, FoundState, 0, True, 1)
 
         ' Equal values count as decreasing.
         IncreasingStateType = (SecondValue > FirstValue)
@@ -450,7 +450,7 @@ Partial Module SolveMod
 
             EvensOutTheTemps = MaxTemp
 
-            SecondValue = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, EvensOutTheTemps, 0, FoundState, 0, True, 1)
+            SecondValue = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, EvensOutTheTemps, 0, FoundState, 0, True, 1)
 
             TargetStateValue = MaxTemp / 2
 
@@ -490,7 +490,7 @@ Partial Module SolveMod
                     ChempakTempsArray(I_TrialTemp + 2) = MinTemp
                 End If
 
-                Values(I_TrialTemp + 2) = Chempak.AFTGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(I_TrialTemp + 2), 0, FoundState, 0, True, 1)
+                Values(I_TrialTemp + 2) = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, ChempakTempsArray(I_TrialTemp + 2), 0, FoundState, 0, True, 1)
 
 
                 ' Only a relative test is used here, with no absolute fallback.

@@ -239,7 +239,7 @@ Partial Module SolveMod
             ' Zero never matches a group number, since group numbers start at 1.
             DispGroupNum = 0
 
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             For CurPipeIndex = 1 To TotalValue 'display objects
 

@@ -648,7 +648,7 @@ ShowTransientResults:
                                 ArchiveString = PureFluidNameAlias(ThisFluidIndex)
                                 ' Capitalizes only the first character of the alias. The alias
                                 ' must be non-empty or Substring throws.
-                                Mid(ArchiveString, 1, 1) = ToUpperRENVEVIA(ArchiveString.Substring(0, 1))
+                                Mid(ArchiveString, 1, 1) = ToUpperAFT(ArchiveString.Substring(0, 1))
                                 HeaderLine(i) = PipeOutputParams(DispParamID2).HeaderNoUnits & vbCrLf & ArchiveString & vbCrLf & "(" & DispUnits & ")"
                             End If
 

@@ -291,7 +291,7 @@ NextScen:
             ' plus one column per parameter, and headers go to column j + GridRow - 1.
             .Cols = NumCostReportParamsUsed + GridRow
             GroupPtr = 0
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             For j = 1 To NumGridRows
                 If RowOfScen(j) <= 0 Then GoTo NextRow

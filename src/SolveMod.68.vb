@@ -201,7 +201,7 @@ Partial Module SolveMod
                     .Clear()
                     .Tag = FORMOutput.GridTagSummary(OutputForm.summarygridEnum.summarygridValve)
                     .Dock = System.Windows.Forms.DockStyle.Fill
-                    .InitAFTGrid(FORMOutput.Name, True)
+                    .InitRENVEVIAGrid(FORMOutput.Name, True)
 
                     ' there can be subtotals
                     PrevObjectRowIndex = 0

@@ -2,11 +2,6 @@ Option Compare Text
 
 Imports System.Math
 Partial Module SolveMod
-   ''' <summary>
-   ''' Converts an open fraction to a percent for the warning text. A fraction of 1.25 is reported
-   ''' as 125%.
-   ''' </summary>
-   Friend Const AutoDetectMultiplier As Double = 100.0#
 
    Private Sub TransientUpdateTank(ByRef TargetIndex As Integer, ByRef CurrentTime As Single, ByRef CurrentTimeStep As Integer, ByRef NextTime As Single, Optional ByRef OverallTankChange As Boolean = False, Optional ByRef OverallStateChange As Boolean = False, Optional ByRef SpecialConditionChange As Boolean = False, Optional ByRef StopTimeStep As Integer = 0)
 

@@ -296,7 +296,7 @@ Partial Module SolveMod
             .Clear()
             .Tag = FORMOutput.GridTagSummary(4)
             .Dock = DockStyle.Fill
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
             ' Saved times are steps 0, Frequency, 2*Frequency and so on. With TotalTimeSteps 105
             ' and Frequency 10, integer division gives 11 times, steps 0 to 100, which matches the
             ' TimeStep loop below.

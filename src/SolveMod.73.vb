@@ -107,7 +107,7 @@ Partial Module SolveMod
                     .Clear()
                     .Tag = GlobalMod.FORMOutput.GridTagSummary(2)
                     .Dock = System.Windows.Forms.DockStyle.Fill
-                    .InitAFTGrid(GlobalMod.FORMOutput.Name, True)
+                    .InitRENVEVIAGrid(GlobalMod.FORMOutput.Name, True)
 
                 End With
                 

@@ -68,7 +68,7 @@ Partial Module SolveMod
             .Clear()
             .Tag = GlobalMod.FORMOutput.GridTagSummary(OutputForm.summarygridEnum.summarygridTankTrans)
             .Dock = DockStyle.Fill
-            .InitAFTGrid(GlobalMod.FORMOutput.Name, True)
+            .InitRENVEVIAGrid(GlobalMod.FORMOutput.Name, True)
             ' Rows per tank, one for each saved step. For example, 100 total steps saved every 10
             ' gives 100 \ 10 + 1 = 11 rows (T = 0, 10, ..., 100).
             NumberOfTankJunctions = COMPDATA.TransientControl.TotalTimeSteps \ COMPDATA.TransientControl.Frequency + 1

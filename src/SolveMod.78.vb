@@ -94,7 +94,7 @@ Partial Module SolveMod
 
                 .Dock = DockStyle.Fill
 
-                .InitAFTGrid(FORMOutput.Name, True)
+                .InitRENVEVIAGrid(FORMOutput.Name, True)
 
                 .Enabled = True
 

@@ -15,8 +15,8 @@ Partial Module SolveMod
 	''' </summary>
 	Private Sub DispGenGSCGoals(Optional ByRef SetupOutput As Boolean = True, Optional ByRef TimeStep As Integer = -1)
 
-		Dim WeltaRen As RENVEVIA.WeltaRen
-		Dim WeltaRenPage As RENVEVIA.WeltaRenPage
+		Dim WeltaRen As CodeBase.WeltaRen
+		Dim WeltaRenPage As CodeBase.WeltaRenPage
 		Dim i, k As Integer
 		Dim UseAut, IsDiff As Boolean
 		Dim GoalsArray() As String
@@ -93,7 +93,7 @@ Partial Module SolveMod
             If SetupOutput Then
                 WeltaRen = FORMOutput.TAB_GeneralOutput
                 WeltaRen.Visible = False
-                WeltaRenPage = New RENVEVIA.WeltaRenPage
+                WeltaRenPage = New CodeBase.WeltaRenPage
                 With WeltaRenPage
                     .Name = "GSC_Goals"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "GSC Goals")

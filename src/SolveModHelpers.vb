@@ -75,7 +75,7 @@ Partial Module SolveMod
             .Clear()
             .Tag = GlobalMod.FORMOutput.GridTagSummary(6)
             .Dock = DockStyle.Fill
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
         End With
         ' This is the number of saved steps including step 0, and Frequency must not be zero. For
         ' example, 100 steps at frequency 10 gives 11 rows, and 105 steps gives 11 as well,

@@ -115,7 +115,7 @@ Friend Module Solver3
             .Visible = False
             .Tag = FORMOutput.GridTagPipeTransient
             .Dock = System.Windows.Forms.DockStyle.Fill
-            .InitAFTGrid(FORMOutput.Name, True)
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
 
             ' With no shown pipe the grid is left disabled and empty, and no tab page is added.
             If j = 1 Then
@@ -1431,7 +1431,7 @@ NextRegulator:
                                 ' Steady runs check the stagnation pressure together with the
                                 ' static temperature from GetPandTStatic.
                                 Pressure_psia = PipeObj(PipeIndex).OutputPressureStag(j)
-                                PropertyValue = AFTGetChempakPropertyPT(2, Pressure_psia, Temperature_R, ChempakSI.English, Error_Code, 0, True, 1)
+                                PropertyValue = RENVEVIAGetChempakPropertyPT(2, Pressure_psia, Temperature_R, ChempakSI.English, Error_Code, 0, True, 1)
                             Case analysisTypeEnum.analysisTypeTransientXTS
                                 ReDim Data(PipeIndex, COMPDATA.TransientControl.TotalTimeSteps)
                                 If (j = 1) Then
@@ -1444,11 +1444,11 @@ NextRegulator:
                                 ' maximum only if the minimum passed. TempString keeps the time of
                                 ' the value checked last, for the message.
                                 Pressure_psia = Min
-                                PropertyValue = AFTGetChempakPropertyPT(2, Pressure_psia, Temperature_R, ChempakSI.English, Error_Code, 0, True, 1)
+                                PropertyValue = RENVEVIAGetChempakPropertyPT(2, Pressure_psia, Temperature_R, ChempakSI.English, Error_Code, 0, True, 1)
                                 TempString = MinTimeString
                                 If Error_Code = 0 Then
                                     Pressure_psia = Max
-                                    PropertyValue = AFTGetChempakPropertyPT(2, Pressure_psia, Temperature_R, ChempakSI.English, Error_Code, 0, True, 1)
+                                    PropertyValue = RENVEVIAGetChempakPropertyPT(2, Pressure_psia, Temperature_R, ChempakSI.English, Error_Code, 0, True, 1)
                                     TempString = MaxTimeString
                                 End If
 

@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 ''' Dialog that reorders the pipe grid and the currently shown junction grid on the output form by
 ''' one chosen column.
 ''' </summary>
-Friend Class SortOutputForm
+Partial Friend Class SortOutputForm
 	Inherits System.Windows.Forms.Form
 	Friend AFTListBoxesInitialized As Boolean = False
 	
@@ -140,7 +140,7 @@ Friend Class SortOutputForm
 	End Sub
 	
 	Private Sub SortGrid(ByRef GridData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal SortCol As Integer, ByVal SortOrder As Integer, ByVal Absolute As Integer, ByVal GridType As Integer)
-		Dim OutputHolder(,) As AFTGrid.AFTCellDataStruct
+		Dim OutputHolder(,) As RENVEVIAGrid.RENVEVIACellDataStruct
 		Dim SortedColValue() As Single
 		Dim SortOrderCopy() As Integer
 		Dim SortedColText() As String

@@ -11,14 +11,14 @@ Partial Class SprayForm
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventParameter_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As CodeBase.AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventOperator_FirstEvent As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As CodeBase.AFTComboBox
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
@@ -26,14 +26,14 @@ Partial Class SprayForm
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_FirstEvent As CodeBase.WeltaRenPage
-    Public WithEvents CMB_EventOperator_SecondEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As CodeBase.AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventParameter_SecondEvent As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As CodeBase.AFTComboBox
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label

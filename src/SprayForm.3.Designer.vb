@@ -9,7 +9,7 @@ Partial Class SprayForm
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Transient As CodeBase.WeltaRenPage
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As CodeBase.AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
@@ -26,9 +26,9 @@ Partial Class SprayForm
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
@@ -39,9 +39,9 @@ Partial Class SprayForm
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
     Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
     Public WithEvents BTN_Constraints As System.Windows.Forms.Button
-    Public WithEvents LST_Constraints As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_Constraints As CodeBase.AFTCheckedListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As CodeBase.AFTListBox
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -54,7 +54,7 @@ Partial Class SprayForm
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As CodeBase.WeltaRenPage
-    Public WithEvents LST_Undefined As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_Undefined As CodeBase.AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As CodeBase.WeltaRenPage

@@ -5,7 +5,7 @@ Partial Class SprayForm
     Public WithEvents Panel1 As System.Windows.Forms.Panel
     Public WithEvents GRA_Curve As RENVEVIAGraph
     Public WithEvents Panel2 As System.Windows.Forms.Panel
-    Public WithEvents BTN_EditTransGrid_FirstTransient As RENVEVIAButtonSplit
+    Public WithEvents BTN_EditTransGrid_FirstTransient As AFTButtonSplit
     Public WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
     Public WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
@@ -15,14 +15,14 @@ Partial Class SprayForm
     Public WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Public WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents BTN_EditTransGrid_SecondTransient As RENVEVIAButtonSplit
+    Public WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     Public WithEvents TAB_DesignAlerts As WeltaRenPage
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
     Public WithEvents LBL_Name As System.Windows.Forms.Label
     Public WithEvents LBL_CustomList As System.Windows.Forms.Label
     Public WithEvents LBL_NeededPipes As System.Windows.Forms.Label
@@ -39,20 +39,20 @@ Partial Class SprayForm
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
-        Me.CMB_ElevationUnits = New RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New AFTComboBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
         Me.TAB_Specs = New WeltaRen()
         Me.TAB_LossModel = New WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
-        Me.CMB_SprinklerPressureUnits = New RENVEVIAComboBox()
+        Me.CMB_SprinklerPressureUnits = New AFTComboBox()
         Me.FRM_Geometry = New System.Windows.Forms.GroupBox()
         Me.OPT_Geometry_Sparger = New System.Windows.Forms.RadioButton()
         Me.OPT_Geometry_SprayNozzle = New System.Windows.Forms.RadioButton()
         Me.FRM_ExitValve = New System.Windows.Forms.GroupBox()
-        Me.CMB_BackTemperatureUnits = New RENVEVIAComboBox()
+        Me.CMB_BackTemperatureUnits = New AFTComboBox()
         Me.TXT_BackTemperature = New System.Windows.Forms.TextBox()
         Me.TXT_BackPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_BackPressureUnits = New RENVEVIAComboBox()
+        Me.CMB_BackPressureUnits = New AFTComboBox()
         Me.OPT_BackPressureType_Head = New System.Windows.Forms.RadioButton()
         Me.OPT_BackPressureType_Pressure = New System.Windows.Forms.RadioButton()
         Me.LBL_BackPressure = New System.Windows.Forms.Label()
@@ -60,13 +60,13 @@ Partial Class SprayForm
         Me.TXT_SpargerHoles = New System.Windows.Forms.TextBox()
         Me.TXT_Loss = New System.Windows.Forms.TextBox()
         Me.TXT_FlowArea = New System.Windows.Forms.TextBox()
-        Me.CMB_FlowAreaUnits = New RENVEVIAComboBox()
+        Me.CMB_FlowAreaUnits = New AFTComboBox()
         Me.FRM_LossModel = New System.Windows.Forms.GroupBox()
         Me.BTN_Constants = New System.Windows.Forms.Button()
         Me.OPT_Loss_KFireSprinkler = New System.Windows.Forms.RadioButton()
         Me.OPT_Loss_CdSpray = New System.Windows.Forms.RadioButton()
         Me.OPT_Loss_ResistanceCurve = New System.Windows.Forms.RadioButton()
-        Me.CMB_SprinklerFlowUnits = New RENVEVIAComboBox()
+        Me.CMB_SprinklerFlowUnits = New AFTComboBox()
         Me.TAB_Curve = New WeltaRen()
         Me.TAB_Curve_Graph = New WeltaRenPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -80,14 +80,14 @@ Partial Class SprayForm
         Me.IMG_Equation = New System.Windows.Forms.PictureBox()
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox()
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox()
-        Me.CMB_RestrictedAreaUnits = New RENVEVIAComboBox()
+        Me.CMB_RestrictedAreaUnits = New AFTComboBox()
         Me.LBL_Sparger = New System.Windows.Forms.Label()
         Me.LBL_Loss = New System.Windows.Forms.Label()
         Me.LBL_FlowArea = New System.Windows.Forms.Label()
         Me.LBL_SprinklerPer = New System.Windows.Forms.Label()
         Me.TAB_PipeLosses = New WeltaRenPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
-        Me.CMB_ElevDeltaUnits = New RENVEVIAComboBox()
+        Me.CMB_ElevDeltaUnits = New AFTComboBox()
         Me.BTN_MakePipesSame = New System.Windows.Forms.Button()
         Me.GRD_PipeData = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.TAB_Transient = New WeltaRenPage()
@@ -103,14 +103,14 @@ Partial Class SprayForm
         Me.TAB_Event = New WeltaRen()
         Me.TAB_Event_FirstEvent = New WeltaRenPage()
         Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel()
-        Me.CMB_EventParameter_FirstEvent = New RENVEVIAComboBox()
-        Me.CMB_EventValueUnits_FirstEvent = New RENVEVIAComboBox()
+        Me.CMB_EventParameter_FirstEvent = New AFTComboBox()
+        Me.CMB_EventValueUnits_FirstEvent = New AFTComboBox()
         Me.TXT_EventValue_FirstEvent = New System.Windows.Forms.TextBox()
-        Me.CMB_EventFirstLocation_FirstEvent = New RENVEVIAComboBox()
-        Me.CMB_EventFirstObject_FirstEvent = New RENVEVIAComboBox()
-        Me.CMB_EventSecondLocation_FirstEvent = New RENVEVIAComboBox()
-        Me.CMB_EventSecondObject_FirstEvent = New RENVEVIAComboBox()
-        Me.CMB_EventOperator_FirstEvent = New RENVEVIAComboBox()
+        Me.CMB_EventFirstLocation_FirstEvent = New AFTComboBox()
+        Me.CMB_EventFirstObject_FirstEvent = New AFTComboBox()
+        Me.CMB_EventSecondLocation_FirstEvent = New AFTComboBox()
+        Me.CMB_EventSecondObject_FirstEvent = New AFTComboBox()
+        Me.CMB_EventOperator_FirstEvent = New AFTComboBox()
         Me.LBL_EventParameter_FirstEvent = New System.Windows.Forms.Label()
         Me.LBL_EventValue_FirstEvent = New System.Windows.Forms.Label()
         Me.LBL_EventFirstObject_FirstEvent = New System.Windows.Forms.Label()
@@ -118,14 +118,14 @@ Partial Class SprayForm
         Me.LBL_Operator_FirstEvent = New System.Windows.Forms.Label()
         Me.TAB_Event_SecondEvent = New WeltaRenPage()
         Me.FRM_EventTab_SecondEvent = New System.Windows.Forms.Panel()
-        Me.CMB_EventOperator_SecondEvent = New RENVEVIAComboBox()
-        Me.CMB_EventSecondObject_SecondEvent = New RENVEVIAComboBox()
-        Me.CMB_EventSecondLocation_SecondEvent = New RENVEVIAComboBox()
-        Me.CMB_EventFirstObject_SecondEvent = New RENVEVIAComboBox()
-        Me.CMB_EventFirstLocation_SecondEvent = New RENVEVIAComboBox()
+        Me.CMB_EventOperator_SecondEvent = New AFTComboBox()
+        Me.CMB_EventSecondObject_SecondEvent = New AFTComboBox()
+        Me.CMB_EventSecondLocation_SecondEvent = New AFTComboBox()
+        Me.CMB_EventFirstObject_SecondEvent = New AFTComboBox()
+        Me.CMB_EventFirstLocation_SecondEvent = New AFTComboBox()
         Me.TXT_EventValue_SecondEvent = New System.Windows.Forms.TextBox()
-        Me.CMB_EventValueUnits_SecondEvent = New RENVEVIAComboBox()
-        Me.CMB_EventParameter_SecondEvent = New RENVEVIAComboBox()
+        Me.CMB_EventValueUnits_SecondEvent = New AFTComboBox()
+        Me.CMB_EventParameter_SecondEvent = New AFTComboBox()
         Me.LBL_Operator_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventSecondObject_SecondEvent = New System.Windows.Forms.Label()
         Me.LBL_EventFirstObject_SecondEvent = New System.Windows.Forms.Label()
@@ -137,7 +137,7 @@ Partial Class SprayForm
         Me.TAB_TransientData = New WeltaRen()
         Me.TAB_TransientData_FirstTransient = New WeltaRenPage()
         Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditTransGrid_FirstTransient = New RENVEVIAButtonSplit()
+        Me.BTN_EditTransGrid_FirstTransient = New AFTButtonSplit()
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
@@ -152,7 +152,7 @@ Partial Class SprayForm
         Me.GRD_TransientData_FirstTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.TAB_TransientData_SecondTransient = New WeltaRenPage()
         Me.FRM_TransientTab_SecondTransient = New System.Windows.Forms.Panel()
-        Me.BTN_EditTransGrid_SecondTransient = New RENVEVIAButtonSplit()
+        Me.BTN_EditTransGrid_SecondTransient = New AFTButtonSplit()
         Me.CHK_RepeatTransient_SecondTransient = New System.Windows.Forms.CheckBox()
         Me.BTN_ShowGraph_SecondTransient = New System.Windows.Forms.Button()
         Me.GRD_TransientData_SecondTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
@@ -160,7 +160,7 @@ Partial Class SprayForm
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
-        Me.CMB_IconSize = New RENVEVIAComboBox()
+        Me.CMB_IconSize = New AFTComboBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
@@ -177,9 +177,9 @@ Partial Class SprayForm
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialPressureUnits = New RENVEVIAComboBox()
+        Me.CMB_InitialPressureUnits = New AFTComboBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialTemperatureUnits = New RENVEVIAComboBox()
+        Me.CMB_InitialTemperatureUnits = New AFTComboBox()
         Me.LBL_InitialPressure = New System.Windows.Forms.Label()
         Me.LBL_InitialTemperature = New System.Windows.Forms.Label()
         Me.TAB_DesignAlerts = New WeltaRenPage()
@@ -189,7 +189,7 @@ Partial Class SprayForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New AFTCheckedListBox()
         Me.TAB_Sizing = New WeltaRenPage()
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
         Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button()
@@ -197,9 +197,9 @@ Partial Class SprayForm
         Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button()
         Me.BTN_SizingSummary = New System.Windows.Forms.Button()
         Me.BTN_Constraints = New System.Windows.Forms.Button()
-        Me.LST_Constraints = New RENVEVIACheckedListBox()
+        Me.LST_Constraints = New AFTCheckedListBox()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
-        Me.LST_CostsInfo = New RENVEVIAListBox()
+        Me.LST_CostsInfo = New AFTListBox()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton()
@@ -212,7 +212,7 @@ Partial Class SprayForm
         Me.BTN_ClearText = New System.Windows.Forms.Button()
         Me.TAB_Status = New WeltaRenPage()
         Me._FRM_TabFolder_6 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New RENVEVIAListBox()
+        Me.LST_Undefined = New AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
@@ -220,9 +220,9 @@ Partial Class SprayForm
         Me.LBL_Name = New System.Windows.Forms.Label()
         Me.LBL_CustomList = New System.Windows.Forms.Label()
         Me.LBL_NeededPipes = New System.Windows.Forms.Label()
-        Me.CMB_SameAs = New RENVEVIAComboBox()
-        Me.CMB_Name = New RENVEVIAComboBox()
-        Me.CMB_CustomList = New RENVEVIAComboBox()
+        Me.CMB_SameAs = New AFTComboBox()
+        Me.CMB_Name = New AFTComboBox()
+        Me.CMB_CustomList = New AFTComboBox()
         Me.FRM_Elevation.SuspendLayout()
         CType(Me.TAB_Specs, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TAB_Specs.SuspendLayout()
@@ -292,7 +292,7 @@ Partial Class SprayForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(701, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -307,7 +307,7 @@ Partial Class SprayForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(701, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -323,7 +323,7 @@ Partial Class SprayForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(701, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -338,7 +338,7 @@ Partial Class SprayForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(701, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -1727,7 +1727,7 @@ Partial Class SprayForm
         'BTN_EditTransGrid_FirstTransient
         '
         Me.BTN_EditTransGrid_FirstTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTransGrid_FirstTransient.Image = My.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTransGrid_FirstTransient.Image = My.Resources.aft16_Table_Draw
         Me.BTN_EditTransGrid_FirstTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTransGrid_FirstTransient.Location = New System.Drawing.Point(5, 284)
         Me.BTN_EditTransGrid_FirstTransient.Name = "BTN_EditTransGrid_FirstTransient"
@@ -1747,14 +1747,14 @@ Partial Class SprayForm
         '
         'mPaste
         '
-        Me.mPaste.Image = My.Resources.renvevia16_Paste
+        Me.mPaste.Image = My.Resources.aft16_Paste
         Me.mPaste.Name = "mPaste"
         Me.mPaste.Size = New System.Drawing.Size(295, 26)
         Me.mPaste.Text = "&Paste"
         '
         'mClear
         '
-        Me.mClear.Image = My.Resources.renvevia16_Eraser_2
+        Me.mClear.Image = My.Resources.aft16_Eraser_2
         Me.mClear.Name = "mClear"
         Me.mClear.Size = New System.Drawing.Size(295, 26)
         Me.mClear.Text = "Clear All Data"
@@ -1767,7 +1767,7 @@ Partial Class SprayForm
         '
         'mCopy
         '
-        Me.mCopy.Image = My.Resources.renvevia16_Copy
+        Me.mCopy.Image = My.Resources.aft16_Copy
         Me.mCopy.Name = "mCopy"
         Me.mCopy.Size = New System.Drawing.Size(295, 26)
         Me.mCopy.Text = "C&opy to Clipboard"
@@ -1867,7 +1867,7 @@ Partial Class SprayForm
         'BTN_EditTransGrid_SecondTransient
         '
         Me.BTN_EditTransGrid_SecondTransient.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditTransGrid_SecondTransient.Image = My.Resources.renvevia16_Table_Draw
+        Me.BTN_EditTransGrid_SecondTransient.Image = My.Resources.aft16_Table_Draw
         Me.BTN_EditTransGrid_SecondTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditTransGrid_SecondTransient.Location = New System.Drawing.Point(5, 284)
         Me.BTN_EditTransGrid_SecondTransient.Name = "BTN_EditTransGrid_SecondTransient"

@@ -1,6 +1,6 @@
 Imports AFT.Common
 
-Friend Class StartForm
+Partial Friend Class StartForm
     <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
         MyBase.New()
         'This call is required by the Windows Form Designer.
@@ -43,7 +43,7 @@ Friend Class StartForm
 
             SetFonts(Me)    'Sets the correct fonts for the form
 
-            FRM_Outline.BackgroundImage = My.Resources.AFT_Arrow_SplashScreen  'Add logo to form and transparency
+            FRM_Outline.BackgroundImage = My.Resources.RENVEVIA_Arrow_SplashScreen  'Add logo to form and transparency
 
             ' LightSteelBlue matches the form's TransparencyKey, so the form background becomes
             ' see-through and only the panel image shows.
@@ -367,7 +367,7 @@ Friend Class StartForm
                 DebugFileName = "Set FormMDI.Icon"
                 WriteDebugLineToFile(DebugFileName, 0, "", 1, 0, False)
             End If
-            FORMMDI.Icon = My.Resources.AFT_Arrow_64x64_ico
+            FORMMDI.Icon = My.Resources.RENVEVIA_Arrow_64x64_ico
 
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
                 DebugFileName = "Starting to show splash and moving icon"

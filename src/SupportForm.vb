@@ -15,7 +15,7 @@ Imports EGIS.ShapeFileLib
 Imports Northwoods.Go
 Imports DevExpress.XtraSpreadsheet.Commands
 
-Friend Class SupportForm
+Partial Friend Class SupportForm
 	Inherits System.Windows.Forms.Form
 
 	Private Sub BTN_Close_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Close.Click

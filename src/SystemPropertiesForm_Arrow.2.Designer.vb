@@ -21,7 +21,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.SSTab_FluidData = New CodeBase.WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.TXT_Z = New System.Windows.Forms.TextBox
-		Me.CMB_EquationOfState = New CodeBase.RENVEVIAComboBox
+		Me.CMB_EquationOfState = New CodeBase.AFTComboBox
 		Me.FRM_Accuracy = New System.Windows.Forms.GroupBox
 		Me.FRM_SonicAccuracy = New System.Windows.Forms.GroupBox
 		Me.OPT_SonicAccuracy_High = New System.Windows.Forms.RadioButton
@@ -49,7 +49,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.BTN_Add = New System.Windows.Forms.Button
 		Me.LVW_AvailableFluids = New System.Windows.Forms.ListView
 		Me.LBL_Looking = New System.Windows.Forms.Label
-		Me.CMB_EnthalpyModel = New CodeBase.RENVEVIAComboBox
+		Me.CMB_EnthalpyModel = New CodeBase.AFTComboBox
 		Me.BTN_AddToDatabase = New System.Windows.Forms.Button
 		Me.BTN_Remove = New System.Windows.Forms.Button
 		Me.BTN_EditMixture = New System.Windows.Forms.Button
@@ -72,11 +72,11 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.LBL_Gravity = New System.Windows.Forms.Label
 		Me.LBL_AccelerationComment = New System.Windows.Forms.Label
 		Me.TXT_AtmosphericPressure = New System.Windows.Forms.TextBox
-		Me.CMB_AtmosphericPressureUnits = New CodeBase.RENVEVIAComboBox
+		Me.CMB_AtmosphericPressureUnits = New CodeBase.AFTComboBox
 		Me.FRM_StandardConditions = New System.Windows.Forms.GroupBox
-		Me.CMB_STPTemperatureUnits = New CodeBase.RENVEVIAComboBox
+		Me.CMB_STPTemperatureUnits = New CodeBase.AFTComboBox
 		Me.TXT_STPTemperature = New System.Windows.Forms.TextBox
-		Me.CMB_STPPressureUnits = New CodeBase.RENVEVIAComboBox
+		Me.CMB_STPPressureUnits = New CodeBase.AFTComboBox
 		Me.TXT_STPPressure = New System.Windows.Forms.TextBox
 		Me.LBL_Temperature = New System.Windows.Forms.Label
 		Me.LBL_Pressure = New System.Windows.Forms.Label
@@ -97,7 +97,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
 		Me.mAllData = New System.Windows.Forms.ToolStripMenuItem
 		Me.LBL_ReadOnly = New System.Windows.Forms.Label
-		Me.BTN_SameAsParent = New CodeBase.RENVEVIAButtonSplit
+		Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit
 		CType(Me.SSTab, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.SSTab.SuspendLayout()
 		Me.SSTab_FluidData.SuspendLayout()
@@ -1107,7 +1107,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(495, 488)
 		Me.BTN_OK.Name = "BTN_OK"
@@ -1123,7 +1123,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(591, 488)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -1138,7 +1138,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(695, 488)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -1212,7 +1212,7 @@ Partial Class SystemPropertiesForm_Arrow
 		'BTN_SameAsParent
 		'
 		Me.BTN_SameAsParent.ContextMenuStrip = Me.cmData
-		Me.BTN_SameAsParent.Image = My.Resources.Resources.renvevia16_Table_Draw
+		Me.BTN_SameAsParent.Image = My.Resources.Resources.aft16_Table_Draw
 		Me.BTN_SameAsParent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_SameAsParent.Location = New System.Drawing.Point(135, 490)
 		Me.BTN_SameAsParent.Name = "BTN_SameAsParent"

@@ -57,7 +57,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		If OPT_Database_Chempak.Checked Then
 			SaveChempakFluid()
 
-		ElseIf OPT_Database_AFTStandard.Checked Then
+		ElseIf OPT_Database_RENVEVIAStandard.Checked Then
 			' The warning appears only when Chempak fluids exist. No is the default button, and
 			' the cursor is reset so the prompt is usable.
 			If TempNumChempakFluids > 0 Then
@@ -262,7 +262,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
 					' FluidType follows the checked database option: 1 standard, 4 ASME, 2
 					' Chempak, 6 RefProp.
-					If OPT_Database_AFTStandard.Checked Then
+					If OPT_Database_RENVEVIAStandard.Checked Then
 						.FluidType = 1
 					ElseIf OPT_Database_ASME.Checked Then
 						.FluidType = 4

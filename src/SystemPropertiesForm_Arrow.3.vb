@@ -21,7 +21,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		If GlobalMod.EXE_Mode Then On Error Resume Next
 		
 		
-		If OPT_Database_AFTStandard.Checked Then
+		If OPT_Database_RENVEVIAStandard.Checked Then
 			
 			'ADD THE CUSTOM FLUID
 			If TVW_ProjectFluids.Nodes.Count > 0 Then
@@ -121,7 +121,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
         Dim newnameform As NameForm
 
 
-        If OPT_Database_AFTStandard.Checked Then
+        If OPT_Database_RENVEVIAStandard.Checked Then
             FluidName = TVW_ProjectFluids.SelectedNode.Text
             ' A name already in the database prompts for a new one; the suggestion is the name
             ' plus "_1", so "Water" is offered as "Water_1". The loop ends only when the entered

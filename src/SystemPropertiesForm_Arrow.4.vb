@@ -301,7 +301,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 				Print(FileNum, DisplayString)
 			Next li
 			FileClose(FileNum)
-		ElseIf OPT_Database_AFTStandard.Checked = True Then
+		ElseIf OPT_Database_RENVEVIAStandard.Checked = True Then
 			FileOpen(FileNum, "aftfluids.txt", OpenMode.Output)
 			' Need to find out what the Tag is for the entry so we can look up the
 			Dim li As System.Windows.Forms.ListViewItem
@@ -390,7 +390,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
 		Select Case SystemData.DatabaseSource
 			Case FluidDataBaseEnum.AFTFluid
-				OPT_Database_AFTStandard.Checked = True
+				OPT_Database_RENVEVIAStandard.Checked = True
 			Case FluidDataBaseEnum.ChemPakFluid
 				OPT_Database_Chempak.Checked = True
 			Case FluidDataBaseEnum.ASMEFluid
@@ -690,7 +690,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		'This list view should never be enabled until user has selected a fluid type
 		' Need to clear any listview error icons if they exist.
 		If OPT_Database_Chempak.Checked = True OrElse OPT_Database_RefProp.Checked = True Then
-		ElseIf OPT_Database_AFTStandard.Checked <> True Then
+		ElseIf OPT_Database_RENVEVIAStandard.Checked <> True Then
 			' Only ChemPak, REFPROP and AFT standard go on past this point.
 			Exit Sub
 		End If
@@ -706,7 +706,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 			BTN_LoadFromFile.Enabled = False
 		End If
 
-		If OPT_Database_AFTStandard.Checked = True Then
+		If OPT_Database_RENVEVIAStandard.Checked = True Then
 			BTN_CreateMixture.Visible = False
 		ElseIf AllowEdits AndAlso TVW_ProjectFluids.Nodes.Count = 0 Then
 			BTN_CreateMixture.Visible = AllowEdits

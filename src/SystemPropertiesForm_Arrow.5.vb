@@ -66,7 +66,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
 
         'do not allow addition of mixture fluids into Chempak or ASME database
-        If OPT_Database_AFTStandard.Checked Then
+        If OPT_Database_RENVEVIAStandard.Checked Then
             BTN_AddToDatabase.Enabled = True
         Else
             BTN_AddToDatabase.Enabled = False
@@ -177,7 +177,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
     Private Sub SetupMixtureForm(ByVal frm As CreateMixtureForm)
         Dim ListMode As FluidFormClass.Database_List_Modes
 
-        If OPT_Database_AFTStandard.Checked Then
+        If OPT_Database_RENVEVIAStandard.Checked Then
             ListMode = FluidFormClass.Database_List_Modes.AFT_STANDARD_MIXTURE
         ElseIf OPT_Database_ASME.Checked Then
             ListMode = FluidFormClass.Database_List_Modes.ASME_DATABASE
@@ -235,7 +235,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
         ' The AFT standard list holds one fluid in slot 1. After a removal it is reset to a count
         ' of 0 and the name "None".
-        If OPT_Database_AFTStandard.Checked Then
+        If OPT_Database_RENVEVIAStandard.Checked Then
             'reset AFT fluidlist
             SystemData.NumberOfProjectFluids = 0
             SystemData.ProjectFluid(1).FluidName = "None"
@@ -381,7 +381,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
         Dim cpName As String
         Dim fluidFound As Boolean
 
-        If OPT_Database_AFTStandard.Checked Then Exit Sub
+        If OPT_Database_RENVEVIAStandard.Checked Then Exit Sub
 
         cpName = RemoveEndParentheticalString(FullFluidName)
         'determine if the fluid if a Chempak fluid
@@ -450,11 +450,11 @@ Partial Friend Class SystemPropertiesForm_Arrow
         DemoChempakFluidList = TempStr
 
     End Function
-    Private Sub OPT_Database_AFTStandard_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Database_AFTStandard.CheckedChanged
+    Private Sub OPT_Database_AFTStandard_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Database_RENVEVIAStandard.CheckedChanged
         If EXE_Mode = True Then On Error Resume Next
         ' CheckedChanged also fires on the button being unchecked, so only the newly selected
         ' database's handler does the work.
-        If Not OPT_Database_AFTStandard.Checked Then Exit Sub
+        If Not OPT_Database_RENVEVIAStandard.Checked Then Exit Sub
         BTN_Add.Enabled = True
         BTN_Remove.Enabled = False
         BTN_EditMixture.Enabled = False

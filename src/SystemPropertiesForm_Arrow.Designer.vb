@@ -23,10 +23,10 @@ Partial Class SystemPropertiesForm_Arrow
     Public WithEvents LBL_AccelerationComment As System.Windows.Forms.Label
     Public WithEvents FRM_Environment As System.Windows.Forms.GroupBox
     Public WithEvents TXT_AtmosphericPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_AtmosphericPressureUnits As RENVEVIAComboBox
-    Public WithEvents CMB_STPTemperatureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_AtmosphericPressureUnits As AFTComboBox
+    Public WithEvents CMB_STPTemperatureUnits As AFTComboBox
     Public WithEvents TXT_STPTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_STPPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_STPPressureUnits As AFTComboBox
     Public WithEvents TXT_STPPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_Temperature As System.Windows.Forms.Label
     Public WithEvents LBL_Pressure As System.Windows.Forms.Label

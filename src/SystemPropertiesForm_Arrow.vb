@@ -18,7 +18,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
     ''' reachable from the same assembly only, just as Friend ones are.
     ''' </summary>
     Public WithEvents TXT_Z As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EquationOfState As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EquationOfState As CodeBase.AFTComboBox
     Public WithEvents OPT_SonicAccuracy_High As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SonicAccuracy_Standard As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SonicAccuracy As System.Windows.Forms.GroupBox
@@ -45,13 +45,13 @@ Partial Friend Class SystemPropertiesForm_Arrow
     Public WithEvents LVW_AvailableFluids As System.Windows.Forms.ListView
     Public WithEvents LBL_Looking As System.Windows.Forms.Label
     Public WithEvents FRM_DatabaseOptions As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_EnthalpyModel As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EnthalpyModel As CodeBase.AFTComboBox
     Friend WithEvents cmData As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mFluidData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mSystemData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BTN_SameAsParent As CodeBase.RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As CodeBase.AFTButtonSplit
 
 #Region "Variables"
     Private SaveSystemData As COMPDATA.SystemProperties

@@ -222,7 +222,7 @@ Partial Friend Class TankForm
         FRM_TransientTab_FirstTransient.TabIndex = 0
         FRM_TransientTab_FirstTransient.Text = "Frame1"
         BTN_EditTransGrid_FirstTransient.ContextMenuStrip = mEditGrid
-        BTN_EditTransGrid_FirstTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        BTN_EditTransGrid_FirstTransient.Image = My.Resources.Resources.aft16_Table_Draw
         BTN_EditTransGrid_FirstTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_EditTransGrid_FirstTransient.Location = New System.Drawing.Point(4, 256)
         BTN_EditTransGrid_FirstTransient.Name = "BTN_EditTransGrid_FirstTransient"
@@ -290,7 +290,7 @@ Partial Friend Class TankForm
         FRM_TransientTab_SecondTransient.TabIndex = 0
         FRM_TransientTab_SecondTransient.Text = "Frame1"
         BTN_EditTransGrid_SecondTransient.ContextMenuStrip = mEditGrid
-        BTN_EditTransGrid_SecondTransient.Image = My.Resources.Resources.renvevia16_Table_Draw
+        BTN_EditTransGrid_SecondTransient.Image = My.Resources.Resources.aft16_Table_Draw
         BTN_EditTransGrid_SecondTransient.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         BTN_EditTransGrid_SecondTransient.Location = New System.Drawing.Point(4, 256)
         BTN_EditTransGrid_SecondTransient.Name = "BTN_EditTransGrid_SecondTransient"

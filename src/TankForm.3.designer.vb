@@ -353,7 +353,7 @@ Partial Class TankForm
         '
         Me.BTN_EditAreaGrid.AutoSize = True
         Me.BTN_EditAreaGrid.ContextMenuStrip = Me.mEditGrid
-        Me.BTN_EditAreaGrid.Image = My.Resources.Resources.renvevia16_Table_Draw
+        Me.BTN_EditAreaGrid.Image = My.Resources.Resources.aft16_Table_Draw
         Me.BTN_EditAreaGrid.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_EditAreaGrid.Location = New System.Drawing.Point(20, 175)
         Me.BTN_EditAreaGrid.Name = "BTN_EditAreaGrid"

@@ -228,12 +228,12 @@ Partial Friend Class TankForm
 			
 			With cCMB_IconSize
 				.BindStart()
-				.RENVEVIAListAdd("200%", GlobalMod.specwinIconSize.specwinIconSize200)
-				.RENVEVIAListAdd("150%", GlobalMod.specwinIconSize.specwinIconSize150)
-				.RENVEVIAListAdd("100%", GlobalMod.specwinIconSize.specwinIconSize100)
-				.RENVEVIAListAdd("75%", GlobalMod.specwinIconSize.specwinIconSize75)
-				.RENVEVIAListAdd("50%", GlobalMod.specwinIconSize.specwinIconSize50)
-				.RENVEVIAListAdd("25%", GlobalMod.specwinIconSize.specwinIconSize25)
+				.AFTListAdd("200%", GlobalMod.specwinIconSize.specwinIconSize200)
+				.AFTListAdd("150%", GlobalMod.specwinIconSize.specwinIconSize150)
+				.AFTListAdd("100%", GlobalMod.specwinIconSize.specwinIconSize100)
+				.AFTListAdd("75%", GlobalMod.specwinIconSize.specwinIconSize75)
+				.AFTListAdd("50%", GlobalMod.specwinIconSize.specwinIconSize50)
+				.AFTListAdd("25%", GlobalMod.specwinIconSize.specwinIconSize25)
 				.BindEnd()
 			End With
 			
@@ -245,7 +245,7 @@ Partial Friend Class TankForm
 				CHK_DefaultIconSize.Checked = False
                 LBL_IconSize.Enabled = True
                 CMB_IconSize.Enabled = True
-				CMB_IconSize.SelectedIndex = CMB_IconSize.RENVEVIAListGetIndex(CInt(.ImageSize))
+				CMB_IconSize.SelectedIndex = CMB_IconSize.AFTListGetIndex(CInt(.ImageSize))
 			End If
 			
 			' The design factor is not loaded for transition or PRV junction types.
@@ -263,7 +263,7 @@ Partial Friend Class TankForm
             With FormJctObj
 
                 If CMB_TransientModel.Items.Count Then
-                    Index = CMB_TransientModel.RENVEVIAListGetIndex(.JTank.TransientModel)
+                    Index = CMB_TransientModel.AFTListGetIndex(.JTank.TransientModel)
                     If Index >= 0 Then
                         CMB_TransientModel.SelectedIndex = Index
                     Else
@@ -389,7 +389,7 @@ Partial Friend Class TankForm
 
                                     If .EventParameter(Index) >= 0 Then
 
-                                        JunctionID = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(Index))
+                                        JunctionID = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventParameter_FirstEvent.SelectedIndex = JunctionID
                                         End If
@@ -402,7 +402,7 @@ Partial Friend Class TankForm
                                             DirectCast(FRM_EventTab_FirstEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(Index), "000")
                                         End If
 
-                                        JunctionID = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(Index))
+                                        JunctionID = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventOperator_FirstEvent.SelectedIndex = JunctionID
                                         End If
@@ -411,22 +411,22 @@ Partial Friend Class TankForm
                                             TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(Index))
                                         End If
 
-                                        JunctionID = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(Index))
+                                        JunctionID = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventFirstLocation_FirstEvent.SelectedIndex = JunctionID
                                         End If
 
-                                        JunctionID = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(Index))
+                                        JunctionID = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventFirstObject_FirstEvent.SelectedIndex = JunctionID
                                         End If
 
-                                        JunctionID = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(Index))
+                                        JunctionID = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventSecondLocation_FirstEvent.SelectedIndex = JunctionID
                                         End If
 
-                                        JunctionID = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(Index))
+                                        JunctionID = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventSecondObject_FirstEvent.SelectedIndex = JunctionID
                                         End If
@@ -442,7 +442,7 @@ Partial Friend Class TankForm
 
                                     If .EventParameter(Index) >= 0 Then
 
-                                        JunctionID = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(Index))
+                                        JunctionID = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventParameter_SecondEvent.SelectedIndex = JunctionID
                                         End If
@@ -454,7 +454,7 @@ Partial Friend Class TankForm
                                             DirectCast(FRM_EventTab_SecondEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID = "M" & Format(.EventOperator(Index), "000")
                                         End If
 
-                                        JunctionID = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(Index))
+                                        JunctionID = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventOperator_SecondEvent.SelectedIndex = JunctionID
                                         End If
@@ -463,22 +463,22 @@ Partial Friend Class TankForm
                                             TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(Index))
                                         End If
 
-                                        JunctionID = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(Index))
+                                        JunctionID = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventFirstLocation_SecondEvent.SelectedIndex = JunctionID
                                         End If
 
-                                        JunctionID = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(Index))
+                                        JunctionID = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventFirstObject_SecondEvent.SelectedIndex = JunctionID
                                         End If
 
-                                        JunctionID = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(Index))
+                                        JunctionID = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventSecondLocation_SecondEvent.SelectedIndex = JunctionID
                                         End If
 
-                                        JunctionID = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(Index))
+                                        JunctionID = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(Index))
                                         If JunctionID >= 0 Then
                                             CMB_EventSecondObject_SecondEvent.SelectedIndex = JunctionID
                                         End If
@@ -629,7 +629,7 @@ Partial Friend Class TankForm
         ' A parent junction becomes the first "Same As" entry. The selection is cleared so that
         ' entry is not picked by default.
         If ParentIndex > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentIndex)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentIndex)
             CMB_SameAs.SelectedIndex = -1
         End If
 		
@@ -691,7 +691,7 @@ Partial Friend Class TankForm
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		With LST_Undefined
 			' Any selection is cleared at once, so this list can be viewed but not selected.
-			If .RENVEVIAList.Count > 0 Then
+			If .AFTList.Count > 0 Then
 				.SelectedIndex = -1
 			End If
 		End With

@@ -10,7 +10,7 @@ Partial Class TankForm
 		Me.BTN_Help = New System.Windows.Forms.Button
 		Me.TXT_JctNumber = New System.Windows.Forms.TextBox
 		Me.FRM_Elevation = New System.Windows.Forms.GroupBox
-		Me.CMB_ElevationUnits = New RENVEVIAComboBox
+		Me.CMB_ElevationUnits = New AFTComboBox
 		Me.TXT_Elevation = New System.Windows.Forms.TextBox
 		Me.LBL_ZeroDepthMessage = New System.Windows.Forms.Label
 		Me.LBL_ReadOnly = New System.Windows.Forms.Label
@@ -28,12 +28,12 @@ Partial Class TankForm
 		Me.mAddTime = New System.Windows.Forms.ToolStripMenuItem
 		Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
 		Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem
-		Me.CMB_SameAs = New RENVEVIAComboBox
-		Me.CMB_Name = New RENVEVIAComboBox
-		Me.CMB_CustomList = New RENVEVIAComboBox
+		Me.CMB_SameAs = New AFTComboBox
+		Me.CMB_Name = New AFTComboBox
+		Me.CMB_CustomList = New AFTComboBox
 		Me.TAB_Status = New WeltaRenPage
 		Me._FRM_TabFolder_7 = New System.Windows.Forms.Panel
-		Me.LST_Undefined = New RENVEVIAListBox
+		Me.LST_Undefined = New AFTListBox
 		Me.LBL_Undefined = New System.Windows.Forms.Label
 		Me.TAB_Notes = New WeltaRenPage
 		Me._FRM_TabFolder_6 = New System.Windows.Forms.Panel
@@ -46,7 +46,7 @@ Partial Class TankForm
 		Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton
 		Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton
 		Me.BTN_SetJctCost = New System.Windows.Forms.Button
-		Me.LST_CostsInfo = New RENVEVIAListBox
+		Me.LST_CostsInfo = New AFTListBox
 		Me.LBL_CostDBDesc = New System.Windows.Forms.Label
 		Me.TAB_DesignAlerts = New WeltaRenPage
 		Me._FRM_DesignAlerts = New System.Windows.Forms.Panel
@@ -55,7 +55,7 @@ Partial Class TankForm
 		Me.BTN_DAAll = New System.Windows.Forms.Button
 		Me.BTN_DANone = New System.Windows.Forms.Button
 		Me.BTN_DAManager = New System.Windows.Forms.Button
-		Me.LST_DesignAlerts = New RENVEVIACheckedListBox
+		Me.LST_DesignAlerts = New AFTCheckedListBox
 		Me.TAB_Optional = New WeltaRenPage
 		Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
 		Me.FRM_Display = New System.Windows.Forms.GroupBox
@@ -66,7 +66,7 @@ Partial Class TankForm
 		Me.Label12 = New System.Windows.Forms.Label
 		Me.FRM_Icon = New System.Windows.Forms.GroupBox
 		Me.BTN_ChangeIcon = New System.Windows.Forms.Button
-		Me.CMB_IconSize = New RENVEVIAComboBox
+		Me.CMB_IconSize = New AFTComboBox
 		Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox
 		Me.IMG_Icon = New System.Windows.Forms.PictureBox
 		Me.LBL_IconSize = New System.Windows.Forms.Label
@@ -78,13 +78,13 @@ Partial Class TankForm
 		Me.TAB_TransientData = New WeltaRen
 		Me.TAB_TransientData_FirstTransient = New WeltaRenPage
 		Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditTransGrid_FirstTransient = New RENVEVIAButtonSplit
+		Me.BTN_EditTransGrid_FirstTransient = New AFTButtonSplit
 		Me.CHK_RepeatTransient_FirstTransient = New System.Windows.Forms.CheckBox
 		Me.BTN_ShowGraph_FirstTransient = New System.Windows.Forms.Button
 		Me.GRD_TransientData_FirstTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.TAB_TransientData_SecondTransient = New WeltaRenPage
 		Me.FRM_TransientTab_SecondTransient = New System.Windows.Forms.Panel
-		Me.BTN_EditTransGrid_SecondTransient = New RENVEVIAButtonSplit
+		Me.BTN_EditTransGrid_SecondTransient = New AFTButtonSplit
 		Me.BTN_ShowGraph_SecondTransient = New System.Windows.Forms.Button
 		Me.CHK_RepeatTransient_SecondTransient = New System.Windows.Forms.CheckBox
 		Me.GRD_TransientData_SecondTransient = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -96,14 +96,14 @@ Partial Class TankForm
 		Me.TAB_Event = New WeltaRen
 		Me.TAB_Event_FirstEvent = New WeltaRenPage
 		Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel
-		Me.CMB_EventOperator_FirstEvent = New RENVEVIAComboBox
-		Me.CMB_EventSecondObject_FirstEvent = New RENVEVIAComboBox
-		Me.CMB_EventSecondLocation_FirstEvent = New RENVEVIAComboBox
-		Me.CMB_EventFirstObject_FirstEvent = New RENVEVIAComboBox
-		Me.CMB_EventFirstLocation_FirstEvent = New RENVEVIAComboBox
+		Me.CMB_EventOperator_FirstEvent = New AFTComboBox
+		Me.CMB_EventSecondObject_FirstEvent = New AFTComboBox
+		Me.CMB_EventSecondLocation_FirstEvent = New AFTComboBox
+		Me.CMB_EventFirstObject_FirstEvent = New AFTComboBox
+		Me.CMB_EventFirstLocation_FirstEvent = New AFTComboBox
 		Me.TXT_EventValue_FirstEvent = New System.Windows.Forms.TextBox
-		Me.CMB_EventValueUnits_FirstEvent = New RENVEVIAComboBox
-		Me.CMB_EventParameter_FirstEvent = New RENVEVIAComboBox
+		Me.CMB_EventValueUnits_FirstEvent = New AFTComboBox
+		Me.CMB_EventParameter_FirstEvent = New AFTComboBox
 		Me.LBL_Operator_FirstEvent = New System.Windows.Forms.Label
 		Me.LBL_EventSecondObject_FirstEvent = New System.Windows.Forms.Label
 		Me.LBL_EventFirstObject_FirstEvent = New System.Windows.Forms.Label
@@ -111,14 +111,14 @@ Partial Class TankForm
 		Me.LBL_EventParameter_FirstEvent = New System.Windows.Forms.Label
 		Me.TAB_Event_SecondEvent = New WeltaRenPage
 		Me.FRM_EventTab_SecondEvent = New System.Windows.Forms.Panel
-		Me.CMB_EventParameter_SecondEvent = New RENVEVIAComboBox
-		Me.CMB_EventValueUnits_SecondEvent = New RENVEVIAComboBox
+		Me.CMB_EventParameter_SecondEvent = New AFTComboBox
+		Me.CMB_EventValueUnits_SecondEvent = New AFTComboBox
 		Me.TXT_EventValue_SecondEvent = New System.Windows.Forms.TextBox
-		Me.CMB_EventFirstLocation_SecondEvent = New RENVEVIAComboBox
-		Me.CMB_EventFirstObject_SecondEvent = New RENVEVIAComboBox
-		Me.CMB_EventSecondLocation_SecondEvent = New RENVEVIAComboBox
-		Me.CMB_EventSecondObject_SecondEvent = New RENVEVIAComboBox
-		Me.CMB_EventOperator_SecondEvent = New RENVEVIAComboBox
+		Me.CMB_EventFirstLocation_SecondEvent = New AFTComboBox
+		Me.CMB_EventFirstObject_SecondEvent = New AFTComboBox
+		Me.CMB_EventSecondLocation_SecondEvent = New AFTComboBox
+		Me.CMB_EventSecondObject_SecondEvent = New AFTComboBox
+		Me.CMB_EventOperator_SecondEvent = New AFTComboBox
 		Me.LBL_EventParameter_SecondEvent = New System.Windows.Forms.Label
 		Me.LBL_EventValue_SecondEvent = New System.Windows.Forms.Label
 		Me.LBL_EventFirstObject_SecondEvent = New System.Windows.Forms.Label
@@ -127,7 +127,7 @@ Partial Class TankForm
 		Me.FRM_ApplyTransient = New System.Windows.Forms.GroupBox
 		Me.OPT_ApplyTransient_Ignore = New System.Windows.Forms.RadioButton
 		Me.OPT_ApplyTransient_None = New System.Windows.Forms.RadioButton
-		Me.CMB_TransientModel = New RENVEVIAComboBox
+		Me.CMB_TransientModel = New AFTComboBox
 		Me.LBL_TransientType = New System.Windows.Forms.Label
 		Me.TAB_PipeDepthAndLossCoefficiencts = New WeltaRenPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
@@ -136,7 +136,7 @@ Partial Class TankForm
 		Me.OPT_TableTab_DepthType_Elevation = New System.Windows.Forms.RadioButton
 		Me.BTN_DepthDefault = New System.Windows.Forms.Button
 		Me.LBL_PipeDepthUnits = New System.Windows.Forms.Label
-		Me.CMB_PipeDepthUnits = New RENVEVIAComboBox
+		Me.CMB_PipeDepthUnits = New AFTComboBox
 		Me.FRM_VariableTankDiagram = New System.Windows.Forms.Panel
 		Me.LBL_TankDiagramBottom = New System.Windows.Forms.Label
 		Me.LBL_TankVolume = New System.Windows.Forms.Label
@@ -144,9 +144,9 @@ Partial Class TankForm
 		Me.IMG_VariableTankAreaDiagram = New System.Windows.Forms.PictureBox
 		Me.FRM_TankGeometry = New System.Windows.Forms.GroupBox
 		Me.LBL_VariableTankArea_Units_Caption = New System.Windows.Forms.Label
-		Me.BTN_EditAreaGrid = New RENVEVIAButtonSplit
+		Me.BTN_EditAreaGrid = New AFTButtonSplit
 		Me.LBL_TankVolumeUnits = New System.Windows.Forms.Label
-		Me.CMB_TankVolumeUnits = New RENVEVIAComboBox
+		Me.CMB_TankVolumeUnits = New AFTComboBox
 		Me.GRD_TankVolume = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.BTN_MakePipesSame = New System.Windows.Forms.Button
 		Me.GRD_PipeData = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -156,9 +156,9 @@ Partial Class TankForm
 		Me.LBL_ReferenceElev = New System.Windows.Forms.Label
 		Me.FRM_ReservoirData = New System.Windows.Forms.Panel
 		Me.TXT_LiquidTemperature = New System.Windows.Forms.TextBox
-		Me.CMB_LiquidTemperatureUnits = New RENVEVIAComboBox
+		Me.CMB_LiquidTemperatureUnits = New AFTComboBox
 		Me.TXT_LiquidDensity = New System.Windows.Forms.TextBox
-		Me.CMB_LiquidDensityUnits = New RENVEVIAComboBox
+		Me.CMB_LiquidDensityUnits = New AFTComboBox
 		Me.LBL_LiquidTemperature = New System.Windows.Forms.Label
 		Me.LBL_LiquidDensity = New System.Windows.Forms.Label
 		Me.FRM_LiquidSurfaceBasis = New System.Windows.Forms.Panel
@@ -166,7 +166,7 @@ Partial Class TankForm
 		Me.OPT_LiquidSurfaceType_Absolute = New System.Windows.Forms.RadioButton
 		Me.FRM_TankArea = New System.Windows.Forms.Panel
 		Me.BTN_VariableTankArea = New System.Windows.Forms.Button
-		Me.CMB_TankAreaUnits = New RENVEVIAComboBox
+		Me.CMB_TankAreaUnits = New AFTComboBox
 		Me.LBL_CrossSection = New System.Windows.Forms.Label
 		Me.TXT_TankArea = New System.Windows.Forms.TextBox
 		Me.OPT_TankArea_Constant = New System.Windows.Forms.RadioButton
@@ -176,15 +176,15 @@ Partial Class TankForm
 		Me.OPT_DepthType_Depth = New System.Windows.Forms.RadioButton
 		Me.OPT_DepthType_Elevation = New System.Windows.Forms.RadioButton
 		Me.TXT_TankBottom = New System.Windows.Forms.TextBox
-		Me.CMB_TankBottomUnits = New RENVEVIAComboBox
+		Me.CMB_TankBottomUnits = New AFTComboBox
 		Me.LBL_TankHeight = New System.Windows.Forms.Label
 		Me.FRM_Polytropic = New System.Windows.Forms.GroupBox
 		Me.TXT_SurfacePressure = New System.Windows.Forms.TextBox
-		Me.CMB_MinPressureUnits = New RENVEVIAComboBox
-		Me.CMB_SurfacePressureUnits = New RENVEVIAComboBox
+		Me.CMB_MinPressureUnits = New AFTComboBox
+		Me.CMB_SurfacePressureUnits = New AFTComboBox
 		Me.TXT_MinPressure = New System.Windows.Forms.TextBox
 		Me.CHK_MinPressure = New System.Windows.Forms.CheckBox
-		Me.CMB_MaxPressureUnits = New RENVEVIAComboBox
+		Me.CMB_MaxPressureUnits = New AFTComboBox
 		Me.TXT_MaxPressure = New System.Windows.Forms.TextBox
 		Me.CHK_MaxPressure = New System.Windows.Forms.CheckBox
 		Me.TXT_Polytropic = New System.Windows.Forms.TextBox
@@ -203,13 +203,13 @@ Partial Class TankForm
 		Me.FRM_PipeDepth = New System.Windows.Forms.Panel
 		Me.BTN_PipeDetails = New System.Windows.Forms.Button
 		Me.TXT_PipeDepth = New System.Windows.Forms.TextBox
-		Me.CMB_DepthUnits = New RENVEVIAComboBox
+		Me.CMB_DepthUnits = New AFTComboBox
 		Me.FRM_LiquidElevation = New System.Windows.Forms.Panel
-		Me.CMB_LiquidElevationUnits = New RENVEVIAComboBox
+		Me.CMB_LiquidElevationUnits = New AFTComboBox
 		Me.TXT_LiquidElevation = New System.Windows.Forms.TextBox
 		Me.FRM_TankHeight = New System.Windows.Forms.Panel
 		Me.TXT_TankHeight = New System.Windows.Forms.TextBox
-		Me.CMB_TankHeightUnits = New RENVEVIAComboBox
+		Me.CMB_TankHeightUnits = New AFTComboBox
 		Me.IMG_ReservoirDiagram = New System.Windows.Forms.PictureBox
 		Me.TAB_TankModel = New WeltaRenPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
@@ -222,17 +222,17 @@ Partial Class TankForm
 		Me.OPT_xStream_Isothermal = New System.Windows.Forms.RadioButton
 		Me.OPT_xStream_Adiabatic = New System.Windows.Forms.RadioButton
 		Me.PNL_Volume = New System.Windows.Forms.Panel
-		Me.CMB_TankConstantVolumeUnits = New RENVEVIAComboBox
+		Me.CMB_TankConstantVolumeUnits = New AFTComboBox
 		Me.Label1 = New System.Windows.Forms.Label
 		Me.TXT_TankVolume = New System.Windows.Forms.TextBox
 		Me.FRM_xStream_TankModel = New System.Windows.Forms.GroupBox
 		Me.CHK_BalanceTankConcentration = New System.Windows.Forms.CheckBox
 		Me.FRM_TankConditions = New System.Windows.Forms.GroupBox
-		Me.CMB_TankPressureUnits = New RENVEVIAComboBox
+		Me.CMB_TankPressureUnits = New AFTComboBox
 		Me.TXT_TankPressure = New System.Windows.Forms.TextBox
 		Me.TXT_TankTemperature = New System.Windows.Forms.TextBox
-		Me.CMB_TankTemperatureUnits = New RENVEVIAComboBox
-		Me.CMB_TankFluid = New RENVEVIAComboBox
+		Me.CMB_TankTemperatureUnits = New AFTComboBox
+		Me.CMB_TankFluid = New AFTComboBox
 		Me.LBL_TankPressure = New System.Windows.Forms.Label
 		Me.LBL_TankTemperature = New System.Windows.Forms.Label
 		Me.LBL_TankFluid = New System.Windows.Forms.Label
@@ -312,7 +312,7 @@ Partial Class TankForm
 		Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+		Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
 		Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Jump.Location = New System.Drawing.Point(649, 62)
 		Me.BTN_Jump.Name = "BTN_Jump"
@@ -327,7 +327,7 @@ Partial Class TankForm
 		Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+		Me.BTN_OK.Image = My.Resources.Resources.aft16_check
 		Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_OK.Location = New System.Drawing.Point(649, 6)
 		Me.BTN_OK.Name = "BTN_OK"
@@ -343,7 +343,7 @@ Partial Class TankForm
 		Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+		Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
 		Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Cancel.Location = New System.Drawing.Point(649, 34)
 		Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -358,7 +358,7 @@ Partial Class TankForm
 		Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
 		Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
 		Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+		Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
 		Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.BTN_Help.Location = New System.Drawing.Point(649, 90)
 		Me.BTN_Help.Name = "BTN_Help"
@@ -522,14 +522,14 @@ Partial Class TankForm
 		'
 		'mPaste
 		'
-		Me.mPaste.Image = My.Resources.Resources.renvevia16_Paste
+		Me.mPaste.Image = My.Resources.Resources.aft16_Paste
 		Me.mPaste.Name = "mPaste"
 		Me.mPaste.Size = New System.Drawing.Size(291, 22)
 		Me.mPaste.Text = "&Paste"
 		'
 		'mClear
 		'
-		Me.mClear.Image = My.Resources.Resources.renvevia16_Eraser_2
+		Me.mClear.Image = My.Resources.Resources.aft16_Eraser_2
 		Me.mClear.Name = "mClear"
 		Me.mClear.Size = New System.Drawing.Size(291, 22)
 		Me.mClear.Text = "Clear All Data"
@@ -542,7 +542,7 @@ Partial Class TankForm
 		'
 		'mCopy
 		'
-		Me.mCopy.Image = My.Resources.Resources.renvevia16_Copy
+		Me.mCopy.Image = My.Resources.Resources.aft16_Copy
 		Me.mCopy.Name = "mCopy"
 		Me.mCopy.Size = New System.Drawing.Size(291, 22)
 		Me.mCopy.Text = "C&opy to Clipboard"

@@ -9,7 +9,7 @@ Partial Class TeeWyeForm
         Me.OPT_UserArrange = New System.Windows.Forms.RadioButton()
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
-        Me.CMB_ElevationUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New CodeBase.AFTComboBox()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
@@ -32,12 +32,12 @@ Partial Class TeeWyeForm
         Me.TAB_Optional = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
         Me.FRM_TransCalcMethod = New System.Windows.Forms.GroupBox()
-        Me.CMB_TansKCalc = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_TansKCalc = New CodeBase.AFTComboBox()
         Me.TXT_MaxKValue = New System.Windows.Forms.TextBox()
         Me.LBL_MaxKValue = New System.Windows.Forms.Label()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
-        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_IconSize = New CodeBase.AFTComboBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
@@ -46,8 +46,8 @@ Partial Class TeeWyeForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label()
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialTemperatureUnits = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_InitialPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialTemperatureUnits = New CodeBase.AFTComboBox()
+        Me.CMB_InitialPressureUnits = New CodeBase.AFTComboBox()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
@@ -63,10 +63,10 @@ Partial Class TeeWyeForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox()
         Me.TAB_Sizing = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
-        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox()
+        Me.LST_CostsInfo = New CodeBase.AFTListBox()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton()
@@ -79,7 +79,7 @@ Partial Class TeeWyeForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox()
         Me.TAB_Status = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New CodeBase.RENVEVIAListBox()
+        Me.LST_Undefined = New CodeBase.AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.PNL_AngleFlyoutSpace = New System.Windows.Forms.Panel()
         Me.FRA_Type = New System.Windows.Forms.GroupBox()
@@ -101,10 +101,10 @@ Partial Class TeeWyeForm
         Me.FRM_Pipes = New System.Windows.Forms.GroupBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.PIC_Diagram = New System.Windows.Forms.PictureBox()
-        Me.CMB_Pipes_a = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Pipes_a = New CodeBase.AFTComboBox()
         Me.BTN_Flip = New System.Windows.Forms.Button()
-        Me.CMB_Pipes_b = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Pipes_c = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Pipes_b = New CodeBase.AFTComboBox()
+        Me.CMB_Pipes_c = New CodeBase.AFTComboBox()
         Me.BTN_Left = New System.Windows.Forms.Button()
         Me.BTN_Right = New System.Windows.Forms.Button()
         Me.LBL_Pipes_a = New System.Windows.Forms.Label()
@@ -120,9 +120,9 @@ Partial Class TeeWyeForm
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_Name = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
-        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_Name = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_CustomList = New CodeBase.AFTComboBox()
+        Me.CMB_SameAs = New CodeBase.AFTComboBox()
+        Me.CMB_Name = New CodeBase.AFTComboBox()
         Me.FLY_Arrangement = New DevExpress.Utils.FlyoutPanel()
         Me.FlyoutPanelControl3 = New DevExpress.Utils.FlyoutPanelControl()
         Me.FLY_Chevron = New DevExpress.Utils.FlyoutPanel()
@@ -257,7 +257,7 @@ Partial Class TeeWyeForm
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Help.Image = My.Resources.Resources.renvevia16_Help
+        Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Help.Location = New System.Drawing.Point(536, 90)
         Me.BTN_Help.Name = "BTN_Help"
@@ -273,7 +273,7 @@ Partial Class TeeWyeForm
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(536, 34)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -288,7 +288,7 @@ Partial Class TeeWyeForm
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(536, 6)
         Me.BTN_OK.Name = "BTN_OK"
@@ -303,7 +303,7 @@ Partial Class TeeWyeForm
         Me.BTN_Jump.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Jump.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Jump.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Jump.Image = My.Resources.Resources.renvevia16_object_rotate_right
+        Me.BTN_Jump.Image = My.Resources.Resources.aft16_object_rotate_right
         Me.BTN_Jump.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Jump.Location = New System.Drawing.Point(536, 62)
         Me.BTN_Jump.Name = "BTN_Jump"
@@ -1497,7 +1497,7 @@ Partial Class TeeWyeForm
         Me.BTN_Left.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Left.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Left.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Left.Image = My.Resources.Resources.renvevia16_RotateIconsLeft
+        Me.BTN_Left.Image = My.Resources.Resources.aft16_RotateIconsLeft
         Me.BTN_Left.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Left.Location = New System.Drawing.Point(23, 23)
         Me.BTN_Left.Name = "BTN_Left"
@@ -1512,7 +1512,7 @@ Partial Class TeeWyeForm
         Me.BTN_Right.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Right.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Right.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Right.Image = My.Resources.Resources.renvevia16_RotateIconsRight
+        Me.BTN_Right.Image = My.Resources.Resources.aft16_RotateIconsRight
         Me.BTN_Right.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BTN_Right.Location = New System.Drawing.Point(224, 23)
         Me.BTN_Right.Name = "BTN_Right"

@@ -17,7 +17,7 @@ Partial Friend Class TeeWyeForm
     ''' </summary>
     Private Function GetArrangementDiagram(Tee As Integer) As Bitmap
         Dim Background As Bitmap
-        Dim shape As Graphics
+        Dim shape As System.Drawing.Graphics
         Dim RotationCenterX As Single
         Dim RotationCenterY As Single
         Dim Tee_ACLoc As Point
@@ -32,7 +32,7 @@ Partial Friend Class TeeWyeForm
         ' Drawing goes onto this clone, never onto the resource image itself.
         Background = My.Resources.Tee_Background.Clone
 
-        shape = Graphics.FromImage(Background)
+        shape = System.Drawing.Graphics.FromImage(Background)
 
         'rotate arrangement
         RotationCenterX = 64

@@ -148,7 +148,7 @@ Partial Friend Class TeeWyeForm
                 If FormUsage = GlobalMod.specwinUsageEnum.specwinUsageGlobalEdit Then
                     LBL_ArrangeWarning.Text = "Arrangement cannot be specified in Global Edit. Please revisit junctions individually to configure the diagram."
                 Else
-                    LBL_ArrangeWarning.Text = "User arrangement is selected. Please ensure that the diagram below matches the system design. Click 'Auto' to have " & GlobalMod.RENVEVIAAppName & " find the best arrangement (this may change the current layout)."
+                    LBL_ArrangeWarning.Text = "User arrangement is selected. Please ensure that the diagram below matches the system design. Click 'Auto' to have " & GlobalMod.AFTAppName & " find the best arrangement (this may change the current layout)."
                 End If
             Else
                 ' During load the stored arrangement is kept. It is recomputed only when the user
@@ -246,7 +246,7 @@ Partial Friend Class TeeWyeForm
     Private Sub CMB_TansKCalc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_TansKCalc.SelectedIndexChanged
         ' Only list value 5 enables the maximum K entry. Any other choice disables it and clears
         ' the text, so no earlier limit is left behind.
-        If CMB_TansKCalc.RENVEVIAListSelectedValue() = 5 Then
+        If CMB_TansKCalc.AFTListSelectedValue() = 5 Then
             Me.LBL_MaxKValue.Enabled = True
             Me.TXT_MaxKValue.Enabled = True
         Else
@@ -266,7 +266,7 @@ Partial Friend Class TeeWyeForm
         'HANDLE NO ITEM CASE - CAN ALWAYS SELECT ALL
         If e.Index < 0 Then Exit Sub
         'VALUE WILL BE SET ID, NOT ARRAY INDEX
-        Dim DesignAlertSetID As Integer = CType(LST_DesignAlerts.Items.Item(e.Index), RENVEVIAListItem).Value
+        Dim DesignAlertSetID As Integer = CType(LST_DesignAlerts.Items.Item(e.Index), AFTListItem).Value
         Dim DesignAlertIndex As Integer
         Dim CheckStatus As Boolean = CBool(e.NewValue)
         'SET NEW VALUE IN OBJECT

@@ -11,20 +11,20 @@ Partial Friend Class TeeWyeForm
     ''' Assigning a WithEvents field attaches every Handles clause for that control, so event
     ''' handlers only fire after InitializeComponent has assigned the control.
     ''' </summary>
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Public WithEvents CHK_SyncArrangement As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Pipes_a As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Pipes_b As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Pipes_a As CodeBase.AFTComboBox
+    Public WithEvents CMB_Pipes_b As CodeBase.AFTComboBox
 
     Friend RENVEVIAComboBoxesInitialized As Boolean = False
     Friend RENVEVIAListBoxesInitialized As Boolean = False

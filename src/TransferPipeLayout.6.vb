@@ -7,7 +7,6 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Friend Class TransferPipeLayout
     Inherits System.Windows.Forms.Form
 
-    Friend Property EPA As EPANetFile
 
     Public Sub ReadEPAFile(sFile As String)
         Dim a As PointF

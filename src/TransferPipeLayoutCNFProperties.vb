@@ -2,7 +2,7 @@
 ''' Dialog that lists each record kind of a loaded neutral file with its count, and shows the text
 ''' of the control data, the unit data or one chosen record. CNF must be set before the form loads.
 ''' </summary>
-Friend Class TransferPipeLayoutCNFProperties
+Partial Friend Class TransferPipeLayoutCNFProperties
 
     ''' <summary>
     ''' Read by every handler without a null check, so assign it before Show or ShowDialog. The Load

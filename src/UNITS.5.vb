@@ -2,13 +2,6 @@ Option Compare Text
 
 Partial Module UNITS
 
-    ''' <summary>
-    ''' 2.204623 lbm/kg ÷ 60 converts kg/min to lbm/s. The next two constants divide this again, by
-    ''' 60 for per-hour and by 1440 for per-day.
-    ''' </summary>
-    Private Const KGPM_TO_LBMPS As Double = 0.0367437166666666667
-    Friend Const KGPH_TO_LBMPS As Double = 0.0367437166666666667 / 60
-    Private Const KGPD_TO_LBMPS As Double = 0.0367437166666666667 / 1440
 
 #Region " Mass Flow Related"
 

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Module UNITS
 
     '*******************************************
-    Friend Sub Load_Time_Inverse_Units(ByVal Combo As RENVEVIAComboBox)
+    Friend Sub Load_Time_Inverse_Units(ByVal Combo As AFTComboBox)
         '*******************************************
         '*  Purpose: load combo box with inverse time units including
         '**          1/second
@@ -112,7 +112,7 @@ Partial Module UNITS
     End Function
 
     '*******************************************
-    Friend Sub Load_SEC_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_SEC_Units(ByRef Combo As AFTComboBox)
         '*******************************************
         '*  Purpose: load combo box with SEC units
         '*******************************************
@@ -248,7 +248,7 @@ Partial Module UNITS
     End Sub
 
     '** **************************************
-    Friend Sub Load_Time_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Time_Units(ByRef Combo As AFTComboBox)
         '** **************************************
         '**  Purpose: Sub to load the "timeunit"
         '**       Original assignments:
@@ -264,7 +264,7 @@ Partial Module UNITS
     End Sub
 
     '** **************************************
-    Friend Sub Load_Time_Long_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Time_Long_Units(ByRef Combo As AFTComboBox)
         '** **************************************
         '**  Purpose: Sub to load the "LongTimeunit"
         '****************************************
@@ -475,7 +475,7 @@ Partial Module UNITS
 
 
     '****************************************
-    Friend Sub Load_WeightPerLength_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_WeightPerLength_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with units of weight per length
         '*******************************************
@@ -529,7 +529,7 @@ Partial Module UNITS
     End Function
 
     '****************************************
-    Friend Sub Load_Energy_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Energy_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with energy units
         '*******************************************
@@ -541,7 +541,7 @@ Partial Module UNITS
 
     End Sub
     '****************************************
-    Friend Sub Load_Mass_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Mass_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with kg/ton or lbm or slugs/ton units etc.
         '*******************************************
@@ -777,7 +777,7 @@ Partial Module UNITS
     End Function
 
     '****************************************
-    Friend Sub Load_HeadGradient_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_HeadGradient_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with head gradient units
         '*******************************************
@@ -790,7 +790,7 @@ Partial Module UNITS
     End Sub
 
     '****************************************
-    Friend Sub Load_Force_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Force_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with Force units
         '*******************************************
@@ -804,7 +804,7 @@ Partial Module UNITS
 
 
     '****************************************
-    Friend Sub Load_Acceleration_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Acceleration_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with acceleration units
         '*******************************************
@@ -817,7 +817,7 @@ Partial Module UNITS
     End Sub
 
     '****************************************
-    Friend Sub Load_Linear_Spring_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Linear_Spring_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with Linear_Spring units
         '*******************************************
@@ -872,7 +872,7 @@ Partial Module UNITS
     End Function
 
     '****************************************
-    Friend Sub Load_Cv_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Cv_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with Flow_Coefficient units
         '*******************************************
@@ -884,7 +884,7 @@ Partial Module UNITS
 
     End Sub
     '****************************************
-    Friend Sub Load_Kv_Units(ByRef Combo As RENVEVIAComboBox)
+    Friend Sub Load_Kv_Units(ByRef Combo As AFTComboBox)
         '****************************************
         '*  Purpose: load combo box with Fluid Kinematic_Viscosity units
         '*******************************************

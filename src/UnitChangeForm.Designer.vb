@@ -18,7 +18,7 @@
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents BTN_UsePreferred As System.Windows.Forms.Button
-    Public WithEvents LST_Units As RENVEVIAListBox
+    Public WithEvents LST_Units As AFTListBox
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents LBL_Description As System.Windows.Forms.Label
@@ -34,7 +34,7 @@
         Me.BTN_OK = New System.Windows.Forms.Button
         Me.LBL_Description = New System.Windows.Forms.Label
         Me.LBL_Grid = New System.Windows.Forms.Label
-        Me.LST_Units = New RENVEVIAListBox
+        Me.LST_Units = New AFTListBox
         Me.SuspendLayout()
         '
         'BTN_UsePreferred
@@ -42,7 +42,7 @@
         Me.BTN_UsePreferred.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_UsePreferred.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_UsePreferred.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_UsePreferred.Image = My.Resources.Resources.renvevia16_load
+        Me.BTN_UsePreferred.Image = My.Resources.Resources.aft16_load
         Me.BTN_UsePreferred.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_UsePreferred.Location = New System.Drawing.Point(246, 161)
         Me.BTN_UsePreferred.Name = "BTN_UsePreferred"
@@ -57,7 +57,7 @@
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Cancel.Image = My.Resources.Resources.renvevia16_db_cancel_2
+        Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Cancel.Location = New System.Drawing.Point(246, 133)
         Me.BTN_Cancel.Name = "BTN_Cancel"
@@ -72,7 +72,7 @@
         Me.BTN_OK.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_OK.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_OK.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_OK.Image = My.Resources.Resources.renvevia16_check
+        Me.BTN_OK.Image = My.Resources.Resources.aft16_check
         Me.BTN_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_OK.Location = New System.Drawing.Point(246, 105)
         Me.BTN_OK.Name = "BTN_OK"

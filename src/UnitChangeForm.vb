@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Imports VB6 = RENVEVIA.VB6Helpers
-Imports RENVEVIA
+Imports VB6 = AFT.VB6Helpers
+Imports AFT
 
 ''' <summary>
 ''' This dialog changes the display units of one output column. ObjType, OutputParameter,
@@ -10,7 +10,7 @@ Imports RENVEVIA
 ''' loads, because Load_Values reads them. OK converts the column and header in place on FORMOutput
 ''' and stores the new units in the display order entry.
 ''' </summary>
-Friend Class UnitChangeForm
+Partial Friend Class UnitChangeForm
 	Inherits System.Windows.Forms.Form
 	
 	Friend RENVEVIAListBoxesInitialized As Boolean = False
@@ -792,13 +792,13 @@ Friend Class UnitChangeForm
             If ObjType = -1 Then
                 UTF = UnitFamily(22)
                 For temp = 1 To UnitFamily(22).NumUnits
-                    LST_Units.RENVEVIAListAdd(UTF.UnitType(temp).Name, temp)
+                    LST_Units.AFTListAdd(UTF.UnitType(temp).Name, temp)
                 Next
                 UTF = Nothing
             ElseIf ObjType = 0 Then
                 UTF = UnitFamily(35)
                 For temp = 1 To UnitFamily(35).NumUnits
-                    LST_Units.RENVEVIAListAdd(UTF.UnitType(temp).Name, temp)
+                    LST_Units.AFTListAdd(UTF.UnitType(temp).Name, temp)
                 Next
                 UTF = Nothing
             End If
@@ -1128,7 +1128,7 @@ Friend Class UnitChangeForm
                                     If UNITS.IsStdNormFlow(CurrentDisplayUnits) Or UNITS.IsStdNormFlow(DisplayUnits) Then
                                         ' Set concentrations using the number of pure chempak components
                                         x = 1
-                                        Chempak.RENVEVIASetConcentrations(SolveMod.GetNumberOfPureChempakRefpropFluids(), x, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
+                                        Chempak.AFTSetConcentrations(SolveMod.GetNumberOfPureChempakRefpropFluids(), x, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
 
                                         ' the conversion factor must change if the concentration was used to convert to 'std - flow'
                                         ConversionFactor = UNITS.GetConversionFactor(COMPDATA.PipeInternalParams(OutputParameter).UnitType, CurrentDisplayUnits, DisplayUnits)

@@ -68,15 +68,33 @@ Module UserLog
     ''' ANSI entry points. lpBuffer is a preallocated string the API fills, and nSize passes in its
     ''' length.
     ''' </summary>
-    Private Declare Function GetUserName Lib "advapi32.dll" Alias "GetUserNameA" (
-         ByVal lpBuffer As String,
-         ByRef nSize As Integer
-    ) As Integer '                                             (see Win32API.Txt)
-
-    Private Declare Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (
-         ByVal lpBuffer As String,
+    ' advapi32's GetUserNameA and kernel32's GetComputerNameA, done here: the name and a null go into
+    ' the buffer when it holds that many characters (nSize then gives the length written), else the
+    ' call fails with 0 and nSize gives the size needed. The buffer is passed ByRef so the caller
+    ' sees it filled, as it did through the Declare.
+    Private Function GetUserName(
+         ByRef lpBuffer As String,
          ByRef nSize As Integer
     ) As Integer
+        Return FillNameBuffer(Environment.UserName, lpBuffer, nSize, True)
+    End Function
+
+    Private Function GetComputerName(
+         ByRef lpBuffer As String,
+         ByRef nSize As Integer
+    ) As Integer
+        Return FillNameBuffer(Environment.MachineName, lpBuffer, nSize, False)
+    End Function
+
+    Private Function FillNameBuffer(ByVal Name As String, ByRef lpBuffer As String, ByRef nSize As Integer, ByVal CountNull As Boolean) As Integer
+        If Name.Length + 1 > nSize Then
+            nSize = Name.Length + 1
+            Return 0
+        End If
+        lpBuffer = (Name & Convert.ToChar(0)).PadRight(lpBuffer.Length)
+        nSize = Name.Length + If(CountNull, 1, 0)
+        Return 1
+    End Function
 
 #End Region
 

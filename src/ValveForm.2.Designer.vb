@@ -5,11 +5,11 @@ Partial Class ValveForm
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
     Public WithEvents TAB_Curve As WeltaRen
-    Public WithEvents CMB_UserBaseAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_GenericValves As RENVEVIAComboBox
+    Public WithEvents CMB_GenericValves As AFTComboBox
     Public WithEvents OPT_ValveSource_User As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ValveSource_Handbook As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ValveSource As System.Windows.Forms.GroupBox
@@ -20,8 +20,8 @@ Partial Class ValveForm
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
     Public WithEvents TXT_BackTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BackTemperatureUnits As RENVEVIAComboBox
-    Public WithEvents CMB_BackPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_BackTemperatureUnits As AFTComboBox
+    Public WithEvents CMB_BackPressureUnits As AFTComboBox
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
     Public WithEvents OPT_BackPressureType_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_BackPressureType_Head As System.Windows.Forms.RadioButton
@@ -57,11 +57,11 @@ Partial Class ValveForm
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
 
 End Class

@@ -335,7 +335,7 @@ Partial Class ValveForm
     ''' drawing and transient drawing therefore share the same AFTGraph, and whichever runs last
     ''' decides what is shown.
     ''' </summary>
-    Public ReadOnly Property cGRA_Curve As AFTGraph Implements iCommonJunctionTransientform.cGRA_Curve, iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements iCommonJunctionTransientform.cGRA_Curve, iSpecWinCurveData.cGRA_Curve
         Get
             cGRA_Curve = GRA_Curve
         End Get

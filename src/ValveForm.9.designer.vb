@@ -18,8 +18,8 @@ Partial Class ValveForm
     Public WithEvents OPT_Loss_KvConstant As System.Windows.Forms.RadioButton
     Friend WithEvents CHK_RedPortLoss As System.Windows.Forms.CheckBox
     Friend WithEvents FRM_RedPortLoss As System.Windows.Forms.GroupBox
-    Friend WithEvents CMB_RedPortUnits As RENVEVIAComboBox
-    Friend WithEvents CMB_RedPortType As RENVEVIAComboBox
+    Friend WithEvents CMB_RedPortUnits As AFTComboBox
+    Friend WithEvents CMB_RedPortType As AFTComboBox
     Friend WithEvents LBL_RedPortType As System.Windows.Forms.Label
     Friend WithEvents LBL_OutletAngle As System.Windows.Forms.Label
     Friend WithEvents LBL_InletAngle As System.Windows.Forms.Label
@@ -30,8 +30,8 @@ Partial Class ValveForm
     Public WithEvents TXT_PortDia As System.Windows.Forms.TextBox
     Friend WithEvents IMG_RedPortType As System.Windows.Forms.PictureBox
     Friend WithEvents IMG_LargeRedPortType As System.Windows.Forms.PictureBox
-    Private WithEvents CMB_MultiplierDiameterUnits As RENVEVIAComboBox
-    Public WithEvents CMB_AltLoss As RENVEVIAComboBox
+    Private WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
+    Public WithEvents CMB_AltLoss As AFTComboBox
     Public WithEvents OPT_ValveSource_Darby3K As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Loss3 As System.Windows.Forms.TextBox
     Public WithEvents LBL_Loss3 As System.Windows.Forms.Label
@@ -53,7 +53,7 @@ Partial Class ValveForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
     Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCvVsOpenPct As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator

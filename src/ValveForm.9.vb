@@ -180,7 +180,7 @@ Partial Friend Class ValveForm
         With LST_Undefined
             ' Any selection is cleared as soon as it is made while the list holds entries, so the
             ' list is for display only.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
 
@@ -198,7 +198,7 @@ Partial Friend Class ValveForm
         ElseIf OPT_ValveSource_Darby3K.Checked Then
             ' For Darby 3-K make sure that the UserDefined Type is selected
             ' Otherwise, do not allow editing of parameters
-            If CMB_AltLoss.RENVEVIAListSelectedValue <> 11 Then
+            If CMB_AltLoss.AFTListSelectedValue <> 11 Then
                 ShowMessage("3-K valve losses cannot be modified. To enter custom loss coefficients select the User Defined 3-K type.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 KeyAscii = 0
             End If
@@ -206,7 +206,7 @@ Partial Friend Class ValveForm
         ElseIf OPT_ValveSource_EquivLength.Checked Then
             ' For equivalent length make sure that the UserDefined type is selected.
             ' otherwise, do not allow editing of parameters.
-            If CMB_AltLoss.RENVEVIAListSelectedValue <> 3 Then
+            If CMB_AltLoss.AFTListSelectedValue <> 3 Then
                 ShowMessage("Equivalent Length valve losses cannot be modified. To enter custom equivalent length value select the User Defined Equivalent Loss type.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 KeyAscii = 0
             End If
@@ -504,7 +504,7 @@ Partial Friend Class ValveForm
                         ' only get this stuff if we aren't using a fixed start
                         ' at a user specified time
                         If .AbsoluteTime >= 1 Then
-                            .EventParameter(TransientIndex) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
+                            .EventParameter(TransientIndex) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
                             If .EventParameter(TransientIndex) = 31 Then
                                 ' For parameter 31 the operator holds the number after the first
                                 ' character of the multi-condition ID, e.g. an ID "M7" stores 7;
@@ -516,7 +516,7 @@ Partial Friend Class ValveForm
                                 .EventSecondLocation(TransientIndex) = -1
                                 .EventSecondObject(TransientIndex) = -1
                             Else
-                                .EventOperator(TransientIndex) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
+                                .EventOperator(TransientIndex) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
                                 ' An empty value box stores 0 with units "None" rather than
                                 ' leaving the old value.
                                 If Not String.IsNullOrEmpty(TXT_EventValue_FirstEvent.Text) Then
@@ -530,16 +530,16 @@ Partial Friend Class ValveForm
                                 ' A combo with nothing selected leaves the stored location or
                                 ' object unchanged.
                                 If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then
-                                    .EventFirstLocation(TransientIndex) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
+                                    .EventFirstLocation(TransientIndex) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
                                 End If
                                 If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then
-                                    .EventFirstObject(TransientIndex) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
+                                    .EventFirstObject(TransientIndex) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
                                 End If
                                 If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then
-                                    .EventSecondLocation(TransientIndex) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
+                                    .EventSecondLocation(TransientIndex) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
                                 End If
                                 If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then
-                                    .EventSecondObject(TransientIndex) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
+                                    .EventSecondObject(TransientIndex) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
                                 End If
                             End If
                         End If
@@ -547,7 +547,7 @@ Partial Friend Class ValveForm
                         ' only get this stuff if we aren't using a fixed start
                         ' at a user specified time
                         If .AbsoluteTime >= 2 Then
-                            .EventParameter(TransientIndex) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
+                            .EventParameter(TransientIndex) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
                             If .EventParameter(TransientIndex) = 31 Then
                                 .EventOperator(TransientIndex) = CInteger(CType(FRM_EventTab_SecondEvent.Tag, EventMultiCondition_UC).EventMultiConditionCurrentID.Substring(1), False)
                                 .EventValueUnits(TransientIndex) = "sec"
@@ -556,7 +556,7 @@ Partial Friend Class ValveForm
                                 .EventSecondLocation(TransientIndex) = -1
                                 .EventSecondObject(TransientIndex) = -1
                             Else
-                                .EventOperator(TransientIndex) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
+                                .EventOperator(TransientIndex) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
                                 If Not String.IsNullOrEmpty(TXT_EventValue_SecondEvent.Text) Then
                                     .EventValue(TransientIndex) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
                                     .EventValueUnits(TransientIndex) = CMB_EventValueUnits_SecondEvent.Text.Trim()
@@ -566,16 +566,16 @@ Partial Friend Class ValveForm
                                 End If
 
                                 If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then
-                                    .EventFirstLocation(TransientIndex) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
+                                    .EventFirstLocation(TransientIndex) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
                                 End If
                                 If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then
-                                    .EventFirstObject(TransientIndex) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
+                                    .EventFirstObject(TransientIndex) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
                                 End If
                                 If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then
-                                    .EventSecondLocation(TransientIndex) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
+                                    .EventSecondLocation(TransientIndex) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
                                 End If
                                 If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then
-                                    .EventSecondObject(TransientIndex) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
+                                    .EventSecondObject(TransientIndex) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
                                 End If
                             End If
                         End If

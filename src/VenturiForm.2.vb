@@ -10,7 +10,7 @@ Partial Class VenturiForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
 
     Public Sub cSetupFormBeforeLoad() Implements CodeBase.JUNCTION.iCommonJunctionForm.cSetupFormBeforeLoad
         SetupFormBeforeLoad()
@@ -34,13 +34,13 @@ Partial Class VenturiForm
         End Set
     End Property
 
-    Public ReadOnly Property cCMB_CustomList As CodeBase.RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList As CodeBase.AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name As CodeBase.RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name As CodeBase.AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -103,25 +103,25 @@ Partial Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits As CodeBase.RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As CodeBase.AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize As CodeBase.RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize As CodeBase.AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits As CodeBase.RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As CodeBase.AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As CodeBase.RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As CodeBase.AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -250,7 +250,7 @@ Partial Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType As RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -262,7 +262,7 @@ Partial Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As RENVEVIAComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As AFTComboBox Implements CodeBase.JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -369,11 +369,11 @@ Partial Class VenturiForm
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits As RENVEVIAComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As AFTComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(value As RENVEVIAComboBox)
+        Set(value As AFTComboBox)
             CMB_MultiplierDiameterUnits = value
         End Set
     End Property
@@ -459,7 +459,7 @@ Partial Class VenturiForm
         End If
 
         ' This sets one tab stop at 50 in the cost list.
-        CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
         TAB_Specs.SelectedTab = TAB_LossModel
 
 
@@ -611,11 +611,11 @@ Partial Class VenturiForm
             ' Checked names are saved before the reload, because LoadConstraintList refills the
             ' list. The array is 1-based: element 0 is never used, and it grows by one per checked
             ' item.
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 If .GetItemChecked(Index) = True Then
                     NumConstraints = NumConstraints + 1
                     ReDim Preserve TempConstraintList(NumConstraints)
-                    TempConstraintList(NumConstraints) = LST_Constraints.RENVEVIAList(Index).Name
+                    TempConstraintList(NumConstraints) = LST_Constraints.AFTList(Index).Name
                 End If
             Next
         End With
@@ -623,9 +623,9 @@ Partial Class VenturiForm
 
         ' The select-all, select-none and invert buttons are enabled only when the reloaded list
         ' has items.
-        BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+        BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
 
 
         If NumConstraints > 0 Then

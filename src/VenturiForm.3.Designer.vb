@@ -71,7 +71,7 @@ Partial Class VenturiForm
         Me.TXT_Check = New System.Windows.Forms.TextBox
         Me.TAB_Curve_Graph = New CodeBase.WeltaRenPage
         Me.Panel2 = New System.Windows.Forms.Panel
-        Me.GRA_Curve = New CodeBase.AFTGraph
+        Me.GRA_Curve = New CodeBase.RENVEVIAGraph
         Me.LBL_MaxAxis = New System.Windows.Forms.Label
         Me.TXT_MaxAxisValue = New System.Windows.Forms.TextBox
         Me.BTN_UpdateGraph = New System.Windows.Forms.Button

@@ -97,10 +97,10 @@ Partial Friend Class VenturiForm
         If String.IsNullOrEmpty(otherText) Then Exit Sub
         ' The first entry, "Parent Junction Data", copies from the parent with a tag of 0.
         If otherText = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            otherIndex = CMB_SameAs.RENVEVIAListSelectedValue()
+            otherIndex = CMB_SameAs.AFTListSelectedValue()
             CopyOtherJct(otherIndex, 0, True)
         Else
-            otherIndex = CMB_SameAs.RENVEVIAListSelectedValue()
+            otherIndex = CMB_SameAs.AFTListSelectedValue()
             otherTag = JctObj(otherIndex).Number
             ' Picking the junction being edited copies nothing.
             If otherIndex = CurrentJctIndex Then Exit Sub
@@ -343,7 +343,7 @@ PROC_ERR:
                 If LBL_AreaRatioUpstream.Text = "Undefined" Then
                     LBL_AreaRatioUpstream.BackColor = highlightColor
                 End If
-                Dim selectedArea As Integer = CMB_BaseAreaType.RENVEVIAListSelectedValue()
+                Dim selectedArea As Integer = CMB_BaseAreaType.AFTListSelectedValue()
                 ' The user base area box is highlighted only for base area types 2 and 3.
                 If selectedArea = 2 Or selectedArea = 3 Then TXT_UserBaseArea.BackColor = highlightColor
             Else
@@ -389,7 +389,7 @@ PROC_ERR:
 		Cancelled = False
 		JumpToJctIndex = 0
 		JumpToPipeIndex = 0
-		If RENVEVIAListBoxesInitialized = False Then
+		If AFTListBoxesInitialized = False Then
 			Me.ForeColor = System.Drawing.SystemColors.WindowText
 		End If
 		Call SetFormObj()
@@ -517,7 +517,7 @@ PROC_ERR:
 
             End With
 
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
             ' Only base area types 2 and above carry a user value with units.
             If .BaseAreaType >= 2 Then
                 If UnitsExist(.BaseAreaUnits) Then
@@ -547,9 +547,9 @@ PROC_ERR:
                     End If
                 Next index
                 ' The select buttons are disabled when there are no constraints to pick.
-                BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-                BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-                BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+                BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
+                BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
+                BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
             End If
 
             'Choose pipe sizing radio button based on OptimizeFlag

@@ -397,7 +397,7 @@ Partial Friend Class VenturiForm
         ' ItemCheck can arrive with a negative index; the cast below would fail on it.
         If eventArgs.Index < 0 Then Exit Sub
 
-        Dim iSetID As Integer = DirectCast(LST_DesignAlerts.Items(eventArgs.Index), RENVEVIAListItem).Value
+        Dim iSetID As Integer = DirectCast(LST_DesignAlerts.Items(eventArgs.Index), AFTListItem).Value
         ' ItemCheck fires before the box changes, so NewValue is the state being applied and the
         ' list's checked items still show the old state.
         Dim bActive As Boolean = eventArgs.NewValue

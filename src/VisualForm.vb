@@ -1,4 +1,4 @@
-Friend Class VisualForm
+Partial Friend Class VisualForm
     Friend LBL_ObjText As New List(Of AFTDiagramLabel)
     Friend LBL_Title As New GoAFTText
     Friend PIC_Legend As New GoAFTLegend
@@ -229,10 +229,10 @@ Friend Class VisualForm
         ImageList1.Images.Clear()
         ' Added in the order matching the ImageIndex values 0 to 3 of Play, Record, Stop and
         ' Pause.
-        ImageList1.Images.Add(My.Resources.aft16_animationPlay)
-        ImageList1.Images.Add(My.Resources.aft16_animationRecord)
-        ImageList1.Images.Add(My.Resources.aft16_animationStop)
-        ImageList1.Images.Add(My.Resources.aft16_animationPause)
+        ImageList1.Images.Add(My.Resources.renvevia16_animationPlay)
+        ImageList1.Images.Add(My.Resources.renvevia16_animationRecord)
+        ImageList1.Images.Add(My.Resources.renvevia16_animationStop)
+        ImageList1.Images.Add(My.Resources.renvevia16_animationPause)
         BarManager1.Images = ImageList1
         Dim Index As Integer
         ' Links are refreshed so they pick up the images added again above.
@@ -523,25 +523,25 @@ Friend Class VisualForm
         ' When one annotation or its leader line is selected, its on-diagram geometry is copied
         ' back to the stored annotation so drags persist.
         If DiagramVR.Selection.Count = 1 Then
-            If TypeOf (DiagramVR.Selection.First) Is AFTDiagramAnnotation Then
-                Dim lbl As AFTDiagramAnnotation = CType(DiagramVR.Selection.First, AFTDiagramAnnotation)
+            If TypeOf (DiagramVR.Selection.First) Is RENVEVIADiagramAnnotation Then
+                Dim lbl As RENVEVIADiagramAnnotation = CType(DiagramVR.Selection.First, RENVEVIADiagramAnnotation)
                 AnnotationObject = AnnotationMgr.GetAnnotationIndex(lbl)
-                If lbl.AFTAnnotation IsNot Nothing Then
-                    lbl.AFTAnnotation.GoAnnotation.Location = lbl.Location
-                    lbl.AFTAnnotation.GoAnnotation.Size = lbl.Size
-                    lbl.AFTAnnotation.GoAnnotation.Line.Size = lbl.Line.Size
-                    lbl.AFTAnnotation.GoAnnotation.Line.SetPoints(New System.Drawing.PointF() {lbl.Line.GetPoint(0), lbl.Line.GetPoint(1)})
-                    lbl.AFTAnnotation.GoAnnotation.Line.lockedalign = lbl.Line.lockedalign
+                If lbl.RENVEVIAAnnotation IsNot Nothing Then
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Location = lbl.Location
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Size = lbl.Size
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Line.Size = lbl.Line.Size
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Line.SetPoints(New System.Drawing.PointF() {lbl.Line.GetPoint(0), lbl.Line.GetPoint(1)})
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Line.lockedalign = lbl.Line.lockedalign
                 End If
             End If
             If TypeOf (DiagramVR.Selection.First) Is AFTDiagramAnnotationLine Then
-                Dim lbl As AFTDiagramAnnotation = CType(DiagramVR.Selection.First, AFTDiagramAnnotationLine).parentAnnotation
+                Dim lbl As RENVEVIADiagramAnnotation = CType(DiagramVR.Selection.First, AFTDiagramAnnotationLine).parentAnnotation
                 AnnotationObject = AnnotationMgr.GetAnnotationIndex(lbl)
-                If lbl.AFTAnnotation IsNot Nothing Then
-                    lbl.AFTAnnotation.GoAnnotation.Location = lbl.Location
-                    lbl.AFTAnnotation.GoAnnotation.Size = lbl.Size
-                    lbl.AFTAnnotation.GoAnnotation.Line.SetPoints(New System.Drawing.PointF() {lbl.Line.GetPoint(0), lbl.Line.GetPoint(1)})
-                    lbl.AFTAnnotation.GoAnnotation.Line.lockedalign = lbl.Line.lockedalign
+                If lbl.RENVEVIAAnnotation IsNot Nothing Then
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Location = lbl.Location
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Size = lbl.Size
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Line.SetPoints(New System.Drawing.PointF() {lbl.Line.GetPoint(0), lbl.Line.GetPoint(1)})
+                    lbl.RENVEVIAAnnotation.GoAnnotation.Line.lockedalign = lbl.Line.lockedalign
                 End If
             End If
 
@@ -570,7 +570,7 @@ Friend Class VisualForm
     Private Sub vw_ObjectGotSelection(ByVal sender As System.Object, ByVal e As Northwoods.Go.GoSelectionEventArgs) Handles DiagramVR.ObjectGotSelection
         ' Only text, annotations, annotation lines and the legend may stay selected on this
         ' report.
-        If TypeOf (e.GoObject) Is Northwoods.Go.GoText Or TypeOf (e.GoObject) Is AFTDiagramAnnotation Or TypeOf (e.GoObject) Is AFTDiagramAnnotationLine Or
+        If TypeOf (e.GoObject) Is Northwoods.Go.GoText Or TypeOf (e.GoObject) Is RENVEVIADiagramAnnotation Or TypeOf (e.GoObject) Is AFTDiagramAnnotationLine Or
      TypeOf (e.GoObject) Is GoAFTLegend Then
             'it is okay
         Else
@@ -579,7 +579,7 @@ Friend Class VisualForm
         StoreTextLocations()
     End Sub
     Private StartPoint As System.Drawing.PointF
-    Private GoCurrentAnnotation As AFTDiagramAnnotation
+    Private GoCurrentAnnotation As RENVEVIADiagramAnnotation
     Private SelectedGoObject As Northwoods.Go.GoObject
     Private TempJunctions As New List(Of AFTDiagramJunction)
     Private Sub DiagramVR_MouseDown(sender As Object, e As MouseEventArgs) Handles DiagramVR.MouseDown
@@ -603,7 +603,7 @@ Friend Class VisualForm
                     ' rubber-banding.
                     DiagramVR.AllowSelect = False
                     'format new goannotation as containing an aftannotation object
-                    GoCurrentAnnotation = New AFTDiagramAnnotation
+                    GoCurrentAnnotation = New RENVEVIADiagramAnnotation
                     GoCurrentAnnotation.Position = DiagramVR.LastInput.DocPoint
                     ' Starts at 1 by 1 and is grown by MouseMove while the button is held.
                     GoCurrentAnnotation.Size = New System.Drawing.SizeF(1, 1)
@@ -617,7 +617,7 @@ Friend Class VisualForm
                         Select Case True
                             ' For a label or a pipe's link, the parent object is what counts as
                             ' picked.
-                            Case TypeOf (thingy) Is AFTDiagramLabel, TypeOf (thingy) Is AFTDiagramPipeRealLink
+                            Case TypeOf (thingy) Is AFTDiagramLabel, TypeOf (thingy) Is RENVEVIADiagramPipeRealLink
                                 newSelection = thingy.Parent
                                 If TypeOf (thingy) Is AFTDiagramLabel Then
                                     Try
@@ -627,7 +627,7 @@ Friend Class VisualForm
 
                                     End Try
                                 End If
-                            Case TypeOf (thingy) Is AFTDiagramImage, TypeOf (thingy) Is AFTDiagramAnnotation, TypeOf (thingy) Is AFTDiagramPipe, TypeOf (thingy) Is AFTDiagramAnnotationLine
+                            Case TypeOf (thingy) Is AFTDiagramImage, TypeOf (thingy) Is RENVEVIADiagramAnnotation, TypeOf (thingy) Is AFTDiagramPipe, TypeOf (thingy) Is AFTDiagramAnnotationLine
                                 newSelection = thingy
                             Case TypeOf (thingy) Is AFTDiagramJunction
                                 ' For a junction, its image is recorded as the picked object.
@@ -755,7 +755,7 @@ Friend Class VisualForm
     End Sub
 
     Private Sub DiagramVR_ObjectDoubleClicked(sender As Object, e As Northwoods.Go.GoObjectEventArgs) Handles DiagramVR.ObjectDoubleClicked
-        Dim ANN As AFTDiagramAnnotation = Nothing
+        Dim ANN As RENVEVIADiagramAnnotation = Nothing
         Select Case True
             Case TypeOf (e.GoObject.ParentNode) Is AFTDiagramJunction, TypeOf (e.GoObject.ParentNode) Is AFTDiagramLabel
                 If TypeOf (e.GoObject.ParentNode) Is AFTDiagramLabel Then
@@ -763,12 +763,12 @@ Friend Class VisualForm
                 End If
             Case TypeOf (e.GoObject.ParentNode) Is AFTDiagramImage
             Case TypeOf (e.GoObject.ParentNode) Is AFTDiagramPipe
-            Case TypeOf (e.GoObject.ParentNode) Is AFTDiagramAnnotation
-                ANN = CType(e.GoObject.ParentNode, AFTDiagramAnnotation)
+            Case TypeOf (e.GoObject.ParentNode) Is RENVEVIADiagramAnnotation
+                ANN = CType(e.GoObject.ParentNode, RENVEVIADiagramAnnotation)
         End Select
         If ANN IsNot Nothing Then
             ' Workspace annotations are shown here but can only be edited on the Workspace.
-            If ANN.AFTAnnotation.IsShownOnWorkspace Then
+            If ANN.RENVEVIAAnnotation.IsShownOnWorkspace Then
                 Dim message As String = "This annotation cannot be edited on the Visual Report because it is a Workspace annotation. You can only edit this annotation on the Workspace."
                 Call ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             Else

@@ -185,7 +185,7 @@ Partial Friend Class VisualOptionsForm
             ' Mixed types, or no counted junction at all, fall back to the generic icon.
             If AllSameType = False Or JctType = JunctionTypeEnum.None Then
                 'User may have all junctions checked but the they are not all the same type
-                jctImage = My.Resources.renvevia32_GenericJct
+                jctImage = My.Resources.aft32_GenericJct
             Else
                 jctImage = JUNCTION.GetJunctionIcon(JctType, COMPDATA.ToolboxData(JctType).UserDefaultIcon, _
                                             COMPDATA.ToolboxData(JctType).UserDefaultRotation, COMPDATA.ToolboxData(JctType).UserDefaultColor, False)
@@ -353,7 +353,7 @@ Partial Friend Class VisualOptionsForm
             ' The line box shows the pipe image and a fixed "Line" caption, so no vertical label
             ' is measured.
             SelectedBoxName = ""
-            e.Graphics.DrawImage(My.Resources.renvevia32_GenericPipe, New Point(boxLeft, 0))
+            e.Graphics.DrawImage(My.Resources.aft32_GenericPipe, New Point(boxLeft, 0))
             e.Graphics.DrawString("Line", Me.Font, Brushes.DimGray, New Point(14, 34))
         ElseIf SelectedBoxName.ToUpper.Contains("NUM") Then
             boxLeft = (chkwidth * 3) + yPlacementAdjust
@@ -437,7 +437,7 @@ Partial Friend Class VisualOptionsForm
         e.Graphics.FillRectangle(brSelect, 0, (TheRow * CellHeight), 18, Me.Height)
     End Sub
 
-    Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As RENVEVIAComboBox, Index As Integer, UnitsString As String)
+    Public Sub LoadPipeTransientGraphComboBox(ByRef Combo As AFTComboBox, Index As Integer, UnitsString As String)
 
         Try
             ' A UnitType of -1 returns before loading, leaving the combo untouched.

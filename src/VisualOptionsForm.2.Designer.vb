@@ -113,7 +113,7 @@ Partial Class VisualOptionsForm
         Me.chkJctData = New System.Windows.Forms.CheckBox()
         Me.chkJctName = New System.Windows.Forms.CheckBox()
         Me.BTN_WorkSpcJct = New System.Windows.Forms.Button()
-        Me.txtSearchJ = New CodeBase.AFTComboBoxSearch()
+        Me.txtSearchJ = New CodeBase.RENVEVIAComboBoxSearch()
         Me.chkJctNum = New System.Windows.Forms.CheckBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lblSelectedJct = New System.Windows.Forms.Label()
@@ -123,7 +123,7 @@ Partial Class VisualOptionsForm
         Me.GRD_DisplayPipes = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.Panel4 = New System.Windows.Forms.Panel()
         Me.Panel6 = New System.Windows.Forms.Panel()
-        Me.txtSearchP = New CodeBase.AFTTextBoxSearch()
+        Me.txtSearchP = New CodeBase.RENVEVIATextBoxSearch()
         Me.BTN_WorkSpcPipe = New System.Windows.Forms.Button()
         Me.chkPipeLine = New System.Windows.Forms.CheckBox()
         Me.chkPipeData = New System.Windows.Forms.CheckBox()
@@ -161,14 +161,14 @@ Partial Class VisualOptionsForm
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.FRM_JctResults = New System.Windows.Forms.GroupBox()
         Me.FRM_ShowJctResults = New System.Windows.Forms.Panel()
-        Me.GRD_JctResults = New CodeBase.AFTGrid()
+        Me.GRD_JctResults = New CodeBase.RENVEVIAGrid()
         Me.BTN_SelectJctParameters_None = New System.Windows.Forms.Button()
         Me.BTN_SelectJctParameters_All = New System.Windows.Forms.Button()
         Me.BTN_SelectJctParameters_Invert = New System.Windows.Forms.Button()
         Me.FRM_PipeResults = New System.Windows.Forms.GroupBox()
         Me.FRM_ShowPipeResults = New System.Windows.Forms.Panel()
         Me.BTN_SelectPipeParameters_None = New System.Windows.Forms.Button()
-        Me.GRD_PipeResults = New CodeBase.AFTGrid()
+        Me.GRD_PipeResults = New CodeBase.RENVEVIAGrid()
         Me.BTN_SelectPipeParameters_All = New System.Windows.Forms.Button()
         Me.BTN_SelectPipeParameters_Invert = New System.Windows.Forms.Button()
         Me.FRM_Animate = New System.Windows.Forms.GroupBox()
@@ -548,7 +548,7 @@ Partial Class VisualOptionsForm
         Me.OPT_FilterParams_OutputControl.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.OPT_FilterParams_OutputControl.Cursor = System.Windows.Forms.Cursors.Default
         Me.OPT_FilterParams_OutputControl.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OPT_FilterParams_OutputControl.Image = My.Resources.Resources.aft_16x16_Filter
+        Me.OPT_FilterParams_OutputControl.Image = My.Resources.Resources.renvevia_16x16_Filter
         Me.OPT_FilterParams_OutputControl.Location = New System.Drawing.Point(12, 0)
         Me.OPT_FilterParams_OutputControl.Name = "OPT_FilterParams_OutputControl"
         Me.OPT_FilterParams_OutputControl.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -565,7 +565,7 @@ Partial Class VisualOptionsForm
         Me.OPT_FilterParams_AllAvailable.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.OPT_FilterParams_AllAvailable.Cursor = System.Windows.Forms.Cursors.Default
         Me.OPT_FilterParams_AllAvailable.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OPT_FilterParams_AllAvailable.Image = My.Resources.Resources.aft_16x16_FilterOff
+        Me.OPT_FilterParams_AllAvailable.Image = My.Resources.Resources.renvevia_16x16_FilterOff
         Me.OPT_FilterParams_AllAvailable.Location = New System.Drawing.Point(50, 0)
         Me.OPT_FilterParams_AllAvailable.Name = "OPT_FilterParams_AllAvailable"
         Me.OPT_FilterParams_AllAvailable.RightToLeft = System.Windows.Forms.RightToLeft.No

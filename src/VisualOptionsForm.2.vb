@@ -24,8 +24,8 @@ Partial Class VisualOptionsForm
     Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SetColors As System.Windows.Forms.Button
-    Public WithEvents CMB_Units As RENVEVIAComboBox
-    Public WithEvents CMB_Parameter As RENVEVIAComboBox
+    Public WithEvents CMB_Units As AFTComboBox
+    Public WithEvents CMB_Parameter As AFTComboBox
     Public WithEvents BTN_AddColor As System.Windows.Forms.Button
     Public WithEvents FRM_ColorValue As System.Windows.Forms.GroupBox
     ''' <summary>
@@ -59,7 +59,7 @@ Partial Class VisualOptionsForm
     Public WithEvents TAB_GeneralDisplay As WeltaRenPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents FRM_TextOptions As System.Windows.Forms.GroupBox
-    Public WithEvents LST_TextOptions As RENVEVIACheckedListBox
+    Public WithEvents LST_TextOptions As AFTCheckedListBox
     Public WithEvents FRM_Font As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Fonts_Data As System.Windows.Forms.Button
     Public WithEvents BTN_Fonts_Title As System.Windows.Forms.Button

@@ -47,12 +47,12 @@ Partial Class VisualOptionsForm
     Public WithEvents btnSelectAllJcts As Button
     Public WithEvents btnSelectInvertJcts As Button
     Public WithEvents btnSelectWrkJcts As Button
-    Friend WithEvents txtSearchP As AFTTextBoxSearch
+    Friend WithEvents txtSearchP As RENVEVIATextBoxSearch
     Public WithEvents BTN_WorkSpcPipe As Button
     Friend WithEvents Panel1 As Panel
     Friend WithEvents chkJctData As CheckBox
     Public WithEvents BTN_WorkSpcJct As Button
     Friend WithEvents chkJctNum As CheckBox
-    Friend WithEvents txtSearchJ As AFTComboBoxSearch
+    Friend WithEvents txtSearchJ As RENVEVIAComboBoxSearch
     Friend WithEvents chkJctName As CheckBox
 End Class

@@ -317,13 +317,13 @@ Partial Friend Class VisualOptionsForm
         Increment = (Max - Min) / NumberofConditions
         ' The step is rounded to the chosen digits before it is accumulated, so the rounded step
         ' is what gets added each time.
-        Increment = FormattedNumber(Increment, Increment, Increment, CInt(CMB_Digits.RENVEVIAListSelectedNameText()))
+        Increment = FormattedNumber(Increment, Increment, Increment, CInt(CMB_Digits.AFTListSelectedNameText()))
         ' LMIN is the last value the series should reach, 75 in the example above. It and
         ' ConvertedMin go to FormattedNumber with every step.
         LMIN = ConvertedMin + (NumberofConditions - 1) * Increment
         AutoNextValues(0) = ConvertedMin
         For i = 1 To (NumberofConditions - 1)
-            AutoNextValues(i) = FormattedNumber(AutoNextValues(i - 1) + Increment, LMIN, ConvertedMin, CInt(CMB_Digits.RENVEVIAListSelectedNameText()))
+            AutoNextValues(i) = FormattedNumber(AutoNextValues(i - 1) + Increment, LMIN, ConvertedMin, CInt(CMB_Digits.AFTListSelectedNameText()))
         Next i
         Return AutoNextValues
 

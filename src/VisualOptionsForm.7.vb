@@ -288,7 +288,7 @@ Partial Friend Class VisualOptionsForm
         End If
         Try
 
-            Dim G As Graphics = e.Graphics
+            Dim G As System.Drawing.Graphics = e.Graphics
             With e
                 Dim sf As New StringFormat
                 sf.LineAlignment = StringAlignment.Center

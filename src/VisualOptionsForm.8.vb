@@ -316,18 +316,18 @@ Friend Partial Class VisualOptionsForm
             CMB_Parameter.SelectedIndex = -1
             Select Case InOutType
                 Case 0
-                    CMB_Parameter.RENVEVIAListSetSelectedItem(102, True)
+                    CMB_Parameter.AFTListSetSelectedItem(102, True)
                 Case 1
-                    CMB_Parameter.RENVEVIAListSetSelectedItem(14, True)
+                    CMB_Parameter.AFTListSetSelectedItem(14, True)
                 Case 2
-                    CMB_Parameter.RENVEVIAListSetSelectedItem(2, True)
+                    CMB_Parameter.AFTListSetSelectedItem(2, True)
             End Select
         Else
             ' Selects the list item whose Value equals the stored parameter. If none matches, the
             ' selection is left as it was.
-            For ListCount = 0 To CMB_Parameter.RENVEVIAList.Count - 1
-                If CMB_Parameter.RENVEVIAList(ListCount).Value = GRAPHICS.VisualOutput.VRColorMapParam(InOutType) Then
-                    CMB_Parameter.SelectedItem = CMB_Parameter.RENVEVIAList(ListCount)
+            For ListCount = 0 To CMB_Parameter.AFTList.Count - 1
+                If CMB_Parameter.AFTList(ListCount).Value = GRAPHICS.VisualOutput.VRColorMapParam(InOutType) Then
+                    CMB_Parameter.SelectedItem = CMB_Parameter.AFTList(ListCount)
                     Exit For
                 End If
             Next

@@ -87,36 +87,36 @@ Partial Friend Class VisualOptionsForm
     Private Sub LoadVisualControlOptions()
 
         ' Set generator options
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(0), CBool(GRAPHICS.VisualOutput.ShowTitle))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(0), CBool(GRAPHICS.VisualOutput.ShowTitle))
 
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(1), CBool(GRAPHICS.VisualOutput.ShowFilename))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(1), CBool(GRAPHICS.VisualOutput.ShowFilename))
 
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(4), CBool(GRAPHICS.VisualOutput.ShowScenarioName))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(4), CBool(GRAPHICS.VisualOutput.ShowScenarioName))
 
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(3), CBool(GRAPHICS.VisualOutput.ShowUnits))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(3), CBool(GRAPHICS.VisualOutput.ShowUnits))
 
         ' The grid, background picture, time and linked pipe checks are loaded only when their
         ' conditions hold. Otherwise the item keeps its current check state.
         If COMPDATA.WorkspacePref.ShowGrid = True Then
-            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(5), CBool(GRAPHICS.VisualOutput.ShowGrid))
+            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(5), CBool(GRAPHICS.VisualOutput.ShowGrid))
         End If
 
         If FORMWorkspace.BackgroundPictureExists = True Then
-            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(6), CBool(GRAPHICS.VisualOutput.ShowBackgroundPicture))
+            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(6), CBool(GRAPHICS.VisualOutput.ShowBackgroundPicture))
         End If
 
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(7), CBool(GRAPHICS.VisualOutput.UseClosedSymbols))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(7), CBool(GRAPHICS.VisualOutput.UseClosedSymbols))
 
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(8), CBool(GRAPHICS.VisualOutput.UseClosedStyle))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(8), CBool(GRAPHICS.VisualOutput.UseClosedStyle))
 
-        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(11), CBool(GRAPHICS.VisualOutput.ShowWkspcSymbols))
+        Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(11), CBool(GRAPHICS.VisualOutput.ShowWkspcSymbols))
 
         If XTSEnabled And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
-            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(9), CBool(GRAPHICS.VisualOutput.ShowTime))
+            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(9), CBool(GRAPHICS.VisualOutput.ShowTime))
         End If
 
         If GlobalMod.IsAutomatedSizingUsedAny = True Then
-            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(10), CBool(GRAPHICS.VisualOutput.VRShowLinkedPipes))
+            Me.LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(10), CBool(GRAPHICS.VisualOutput.VRShowLinkedPipes))
         End If
 
         Me.CMB_Digits.SelectedIndex = CommonControls.Find_ComboBox_ListIndex(Me.CMB_Digits, CommonStrings.ToSTR(GRAPHICS.VisualOutput.Digits), False, False)
@@ -160,7 +160,7 @@ Partial Friend Class VisualOptionsForm
     ''' kept, the field after it up to the next space becomes "X", and the rest from that space
     ''' onward is kept. A LocalTabStop of 0 or less gives an empty prefix.
     ''' </summary>
-    Private Sub SetValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As RENVEVIAListBox)
+    Private Sub SetValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As AFTListBox)
 
         Dim LocTab1 As Integer
         Dim LocTab2 As Integer
@@ -174,9 +174,9 @@ Partial Friend Class VisualOptionsForm
 
         ' Walks from the last item to the first and works only on the items that are currently
         ' selected.
-        For LocTab2 = ShowList.RENVEVIAList.Count - 1 To 0 Step -1
+        For LocTab2 = ShowList.AFTList.Count - 1 To 0 Step -1
             If ShowList.GetSelected(LocTab2) = True Then
-                With ShowList.RENVEVIAList.Item(LocTab2)
+                With ShowList.AFTList.Item(LocTab2)
                     Dim STR1 As String = .Name
                     LocTab1 = 0
                     ' Each pass moves LocTab1 to the next space, so after the loop it points at
@@ -193,7 +193,7 @@ Partial Friend Class VisualOptionsForm
                     ' dropped and the "X" takes its place.
                     LocTab1 = STR1.IndexOf(" ", LocTab1 + 1)
                     Dim STRL As String = STR1.Substring(LocTab1 + 1)
-                    ShowList.RENVEVIAListChangeNameText(LocTab2, STRVR + "X" + STRL)
+                    ShowList.AFTListChangeNameText(LocTab2, STRVR + "X" + STRL)
                     ' The item is selected again after its text changes, so the selection stays
                     ' the same before and after the rename.
                     ShowList.SetSelected(LocTab2, True)
@@ -238,9 +238,9 @@ Partial Friend Class VisualOptionsForm
             End If
         End With
 
-        For Long_Index = 0 To LST_TextOptions.RENVEVIAList.Count - 1
+        For Long_Index = 0 To LST_TextOptions.AFTList.Count - 1
 
-            Select Case LST_TextOptions.RENVEVIAList.Item(Long_Index).Value
+            Select Case LST_TextOptions.AFTList.Item(Long_Index).Value
                 Case 0 'SHOW TITLE
                     ' CInt(True) is -1 and CInt(False) is 0. LoadVisualControlOptions reads these
                     ' values back with CBool. Value 2 is not used in this list.

@@ -41,7 +41,7 @@ Partial Friend Class VisualOptionsForm
     Friend WithEvents pnlGRDPipe As Panel
     Friend WithEvents FRM_Animate As GroupBox
     Friend WithEvents LBL_BackColor As Label
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
     Friend WithEvents GRD_JctResults As RENVEVIAGrid
     Friend WithEvents GRD_PipeResults As RENVEVIAGrid
     Friend WithEvents VerticalLine As Panel
@@ -123,7 +123,7 @@ Partial Friend Class VisualOptionsForm
     ''' which means before InitializeComponent. It can't refer to any control. Each read of a
     ''' My.Resources image property builds a fresh Image, so this form keeps its own copy.
     ''' </summary>
-    Private jctImage As Image = My.Resources.renvevia32_GenericJct
+    Private jctImage As Image = My.Resources.aft32_GenericJct
 #End Region
 #End Region
 

@@ -19,20 +19,20 @@ Partial Module WORKMOD
     ''' Only pipe labels are rebuilt here; junction and annotation objects are left alone, and any
     ''' exception is swallowed.
     ''' </summary>
-    Friend Sub SetupObjectLabel(ByVal obj As RENVEVIADiagramObject)
+    Friend Sub SetupObjectLabel(ByVal obj As AFTDiagramObject)
         Try
-            Select Case obj.RENVEVIAType
-                Case RENVEVIADiagramObjectType.Annotation
-                Case RENVEVIADiagramObjectType.Junction
-                Case RENVEVIADiagramObjectType.Pipe
-                    Dim renveviaPipe As CPipe = obj.RENVEVIAPipe
+            Select Case obj.AFTType
+                Case AFTDiagramObjectType.Annotation
+                Case AFTDiagramObjectType.Junction
+                Case AFTDiagramObjectType.Pipe
+                    Dim renveviaPipe As CPipe = obj.AFTPipe
                     renveviaPipe.UpdateLabel(True)
             End Select
         Catch ex As Exception
         End Try
     End Sub
     Friend Sub UpdateWorkspaceLabelFonts()
-        Dim diagram As RENVEVIADiagram = FORMWorkspace.DiagramWS
+        Dim diagram As AFTDiagram = FORMWorkspace.DiagramWS
         Dim fontname As String = diagram.Font.Name
         Dim fontsize As Single = diagram.Font.Size
         Dim fontbold As Integer = CInt(diagram.Font.Bold)
@@ -68,47 +68,47 @@ Partial Module WORKMOD
         Catch ex As Exception
         End Try
     End Sub
-    Friend Sub UpdateObjectLabel(ByVal Obj As RENVEVIADiagramObject)
+    Friend Sub UpdateObjectLabel(ByVal Obj As AFTDiagramObject)
         Dim LabelText As String
         Try
             'this sub updates pipe & junction labels in the workspace
-            Select Case Obj.RENVEVIAType
-                Case RENVEVIADiagramObjectType.Annotation
-                Case RENVEVIADiagramObjectType.Junction
-                    If Obj.RENVEVIAJunction Is Nothing Then Exit Sub
+            Select Case Obj.AFTType
+                Case AFTDiagramObjectType.Annotation
+                Case AFTDiagramObjectType.Junction
+                    If Obj.AFTJunction Is Nothing Then Exit Sub
 
-                    LabelText = Obj.RENVEVIAJunction.LabelText.Trim
-                    With Obj.RENVEVIALabel
+                    LabelText = Obj.AFTJunction.LabelText.Trim
+                    With Obj.AFTLabel
                         .Text = LabelText
                     End With
                     ' Alignment applies only while the junction keeps its default label location.
                     ' JctLabelLoc 0 to 7 runs clockwise from top centre, and any other value
                     ' leaves the alignment unchanged. Pipe labels get their text only.
-                    If Obj.RENVEVIAJunction.WSLabelDefaultLocation Then
+                    If Obj.AFTJunction.WSLabelDefaultLocation Then
                         Select Case WorkspacePref.JctLabelLoc
                             Case 0
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.TopCenter)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.TopCenter)
                             Case 1
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.TopRight)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.TopRight)
                             Case 2
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.Right)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.Right)
                             Case 3
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.BottomRight)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.BottomRight)
                             Case 4
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.BottomCenter)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.BottomCenter)
                             Case 5
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.BottomLeft)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.BottomLeft)
                             Case 6
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.Left)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.Left)
                             Case 7
-                                Obj.RENVEVIAAlignLabel(RENVEVIADiagramAlign.TopLeft)
+                                Obj.AFTAlignLabel(AFTDiagramAlign.TopLeft)
                         End Select
                     End If
-                Case RENVEVIADiagramObjectType.Pipe
-                    If Obj.RENVEVIAPipe Is Nothing Then Exit Sub
+                Case AFTDiagramObjectType.Pipe
+                    If Obj.AFTPipe Is Nothing Then Exit Sub
 
-                    LabelText = Obj.RENVEVIAPipe.LabelText.Trim
-                    With Obj.RENVEVIALabel
+                    LabelText = Obj.AFTPipe.LabelText.Trim
+                    With Obj.AFTLabel
                         .Text = LabelText
                     End With
             End Select
@@ -326,10 +326,10 @@ SetOrthoProperty:
         FORMMenus.tb_Arrange_Isometric.Checked = False
         If State Then
             WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Orthogonal
-            FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Orthogonal
+            FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Orthogonal
         Else
             WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Line
-            FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line
+            FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line
         End If
         ' Keeps the three arrange buttons exclusive: exactly one of 2D, Orthogonal and Isometric
         ' ends up checked.
@@ -386,10 +386,10 @@ SetIsoProperty:
         'set the Orthogonal tabbutton to false
         FORMMenus.tb_Arrange_Orthogonal.Checked = False
         If State Then
-            FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric
+            FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric
             WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Isometric
         Else
-            FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line
+            FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line
             WorkspacePref.PipeDrawMode = PipeDrawModeEnum.Line
         End If
 
@@ -416,7 +416,7 @@ SetIsoProperty:
         SelectedObjs.SelectAllObjects()
         For J = 1 To MaxJctIndex
             With JctObj(J)
-                .GoJunction.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                .GoJunction.AFTSnaptoGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
                 ' Snapping can land two junctions on one cell, so each junction is pushed clear
                 ' right after its own snap and before any pipe is snapped.
                 MoveJunctionOffAJunction(.GoJunction, FORMWorkspace.DiagramWS)
@@ -424,13 +424,13 @@ SetIsoProperty:
         Next J
         For i = 1 To MaxPipeIndex
             With PipeObj(i)
-                .GoPipe.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
+                .GoPipe.AFTSnaptoGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
             End With
         Next i
         SelectedObjs.SelectionMoved(UndoRedoMgr.ActionSetTypeEnum.actionSetWkspcMovement, True)
     End Sub
     Friend Sub SnapAllPipeAndJunctionsToISOFrom2D(Optional ByRef UpdateWorkspaceFlag As Boolean = True, Optional ByRef OverRideLock As Boolean = False)
-        FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(False)
+        FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
         ' With no pipes or junctions the move loops below never run, so this starting value is
         ' never used as an offset.
         Dim FirstStart As New PointF(Single.MaxValue, Single.MaxValue)
@@ -438,7 +438,7 @@ SetIsoProperty:
         Dim NewLoc As PointF
         Dim i As Integer
         For i = 1 To MaxPipeIndex
-            PipeObj(i).GoPipe.RENVEVIASnapToGridISOFrom2d(FORMWorkspace.DiagramWS, FirstStart)
+            PipeObj(i).GoPipe.AFTSnapToGridISOFrom2d(FORMWorkspace.DiagramWS, FirstStart)
         Next i
         For J = 1 To MaxJctIndex
             With JctObj(J)
@@ -446,7 +446,7 @@ SetIsoProperty:
                 ' label positions are dropped by the conversion.
                 .WSLabelDefaultLocation = True
                 .UpdateJctLabel(True)
-                .GoJunction.RENVEVIASnapToGridISOFrom2d(FORMWorkspace.DiagramWS, FirstStart)
+                .GoJunction.AFTSnapToGridISOFrom2d(FORMWorkspace.DiagramWS, FirstStart)
             End With
         Next J
         ' Rounds FirstStart down to the grid and steps back one more cell, 64 wide and 32 high. X
@@ -476,27 +476,27 @@ SetIsoProperty:
         Dim MinX As Single
         Dim MinY As Single
         Dim ClearFlag As Boolean = False
-        FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(False)
-        Dim B As RectangleF = FORMWorkspace.DiagramWS.RENVEVIABoundsAll
+        FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
+        Dim B As RectangleF = FORMWorkspace.DiagramWS.AFTBoundsAll
         ' The first shift uses the bottom edge rounded down to a multiple of 64 as the X amount,
         ' and the right edge rounded down to a multiple of 64 as the Y amount. A bottom of 300
         ' gives 256.
         MinX = B.Top + B.Height - ((B.Top + B.Height) Mod 64)
         MinY = B.Left + B.Width - ((B.Left + B.Width) Mod 64)
-        FORMWorkspace.DiagramWS.RENVEVIAMoveAll(MinX, MinY)
+        FORMWorkspace.DiagramWS.AFTMoveAll(MinX, MinY)
 
         ' move to nearest "even" grid point
         'we have to move all pipes, then all junctions, otherwise the pipes don't
         'remember where the upstream and downstream vertex is located...it get's off.
         For i = 1 To MaxPipeIndex
             With PipeObj(i)
-                .GoPipe.RENVEVIASnapToGrid2DFromISO(FORMWorkspace.DiagramWS)
+                .GoPipe.AFTSnapToGrid2DFromISO(FORMWorkspace.DiagramWS)
             End With
         Next i
 
         For J = 1 To MaxJctIndex
             With JctObj(J)
-                .GoJunction.RENVEVIASnapToGrid2DFromISO(FORMWorkspace.DiagramWS)
+                .GoJunction.AFTSnapToGrid2DFromISO(FORMWorkspace.DiagramWS)
             End With
         Next J
 
@@ -505,16 +505,16 @@ SetIsoProperty:
         ' buttons back to plain line mode.
         SetIsometricState(False, True)
 
-        FORMWorkspace.DiagramWS.RENVEVIABoundsCompute(False)
+        FORMWorkspace.DiagramWS.AFTBoundsCompute(False)
         FORMWorkspace.DiagramWS.SelectAll()
         'get new bounds
-        AB = FORMWorkspace.DiagramWS.RENVEVIABoundsSelectedAll
+        AB = FORMWorkspace.DiagramWS.AFTBoundsSelectedAll
 
         'move back to original bounds/location
         MinX = B.Left
         MinY = B.Top
         ' Shifts everything so the selected bounds' left and top land at 64, 64.
-        FORMWorkspace.DiagramWS.RENVEVIAMoveAll(-1.0F * AB.Left + 64, -1.0F * (AB.Top) + 64)
+        FORMWorkspace.DiagramWS.AFTMoveAll(-1.0F * AB.Left + 64, -1.0F * (AB.Top) + 64)
 
         UpdateWorkspaceLabels()
 
@@ -560,23 +560,23 @@ SetIsoProperty:
     ''' image. Each move restarts the scan, so a junction can travel several cells. JunctionWasMoved
     ''' is only ever set to True here, so the caller has to start it at False.
     ''' </summary>
-    Friend Sub MoveJunctionOffAJunction(jct As RENVEVIADiagramJunction, diagram As RENVEVIADiagram, Optional ByRef JunctionWasMoved As Boolean = False)
+    Friend Sub MoveJunctionOffAJunction(jct As AFTDiagramJunction, diagram As AFTDiagram, Optional ByRef JunctionWasMoved As Boolean = False)
         Dim objs As Northwoods.Go.GoCollection
-        Dim Junc As RENVEVIADiagramJunction
+        Dim Junc As AFTDiagramJunction
         Dim done As Boolean = False
         Dim goObj As Northwoods.Go.GoObject
 
         Do Until done
             objs = CType(diagram.PickObjectsInRectangle(True, True, jct.Image.Bounds, Northwoods.Go.GoPickInRectangleStyle.AnyIntersectsBounds, Nothing, 100), Northwoods.Go.GoCollection)
             For Each goObj In objs
-                If TypeOf goObj Is RENVEVIADiagramJunction Then
+                If TypeOf goObj Is AFTDiagramJunction Then
                     If goObj Is jct Then
                         done = True
                     Else
-                        Junc = CType(goObj, RENVEVIADiagramJunction)
+                        Junc = CType(goObj, AFTDiagramJunction)
                         If Junc.Image.Bounds.IntersectsWith(jct.Image.Bounds) Then
                             'May be a junction intersecting
-                            If diagram.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+                            If diagram.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
                                 ' In isometric mode the step is the grid's isometric right snap
                                 ' distance; otherwise it is one cell width.
                                 jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + CType(diagram.Grid, RENVEVIAViewGrid).RENVEVIAIsometricSnapRightDistance, jct.Location.Y))
@@ -586,18 +586,18 @@ SetIsoProperty:
                             JunctionWasMoved = True
                             ' MoveCounter rises only when the moved junction differs from the
                             ' previous one, so repeated steps of the same junction count once.
-                            If LastJunctionIndex = jct.RENVEVIAJunction.JctIndex Then
+                            If LastJunctionIndex = jct.AFTJunction.JctIndex Then
                             Else
                                 MoveCounter += 1
                             End If
-                            LastJunctionIndex = jct.RENVEVIAJunction.JctIndex
+                            LastJunctionIndex = jct.AFTJunction.JctIndex
                             ' Attached pipe ends are pinned to the new image centre: point 0 of
                             ' each destination link and the last point of each source link.
                             If jct.Port.LinksCount > 0 Then
-                                For Each Link As RENVEVIADiagramPipe In CType(jct, Northwoods.Go.GoNode).DestinationLinks
+                                For Each Link As AFTDiagramPipe In CType(jct, Northwoods.Go.GoNode).DestinationLinks
                                     Link.RealLink.SetPoint(0, jct.Image.Center)
                                 Next
-                                For Each Link As RENVEVIADiagramPipe In CType(jct, Northwoods.Go.GoNode).SourceLinks
+                                For Each Link As AFTDiagramPipe In CType(jct, Northwoods.Go.GoNode).SourceLinks
                                     Link.RealLink.SetPoint((Link.RealLink.PointsCount - 1), jct.Image.Center)
                                 Next
                             End If

@@ -99,7 +99,7 @@ Partial Module WORKMOD
                         NumFields = NumFields + 1
                         OutputText(NumFields) = "Pipe Not Sized"
                     Else
-                        Dim GRD As AFTGrid = FORMOutput.GRD_PipeOptOutput
+                        Dim GRD As RENVEVIAGrid = FORMOutput.GRD_PipeOptOutput
 
                         Dim Found As Boolean = False
                         ' On a match the loop exits with RowIndex left on the pipe's row, and the

@@ -34,7 +34,7 @@ Partial Module WORKMOD
         Dim TitleHTMLstring As String
         ' Parentheses in the number-and-name become a dash separator. For example "J1 (Inlet)"
         ' becomes "J1 - Inlet" before the case change.
-        TitleHTMLstring = "<b>" & ToUpperRENVEVIA(jct.NumberAndName(True, 1, False)).Replace("(", "- ").Replace(")", "")
+        TitleHTMLstring = "<b>" & ToUpperAFT(jct.NumberAndName(True, 1, False)).Replace("(", "- ").Replace(")", "")
         ' Outside EXE mode the internal JctIndex follows the title, for example "(12)".
         If EXE_Mode = False Then
             TitleHTMLstring &= "</b> (" & CStr(jct.JctIndex) & ") "

@@ -272,7 +272,7 @@ Partial Module WORKMOD
     End Function
 
     Public Sub AlignObjects(ByVal Objs As COMPDATA.objtypesEnum, ByVal align As AlignObjectsEnum, ByVal Diagram As AFTDiagram)
-        Dim bounds As AFTBounds
+        Dim bounds As RENVEVIABounds
         Dim o As Northwoods.Go.GoObject
         Dim j As AFTDiagramJunction
         Dim pl As AFTDiagramPipe

@@ -173,7 +173,7 @@ Partial Module WORKMOD
         Dim AFTBounds_Total As RectangleF
         Dim NumberRawDataSets As Integer
         Dim RawDataIndex As Integer, ConfigIndex As Integer, ii As Integer
-        Dim SelectedTotalBounds_Source As WORKMOD.AFTBounds
+        Dim SelectedTotalBounds_Source As WORKMOD.RENVEVIABounds
         Dim FreeSpaceRect As RectangleF
         Dim Delta As PointF
 
@@ -409,7 +409,7 @@ Partial Module WORKMOD
             If NewNumberOfAnnotations > 0 Then
                 For AnnotationIndex = 1 To NewNumberOfAnnotations
                     'Create annotation
-                    Annotation = COMPDATA.AnnotationMgr.CreateNew(New AFTDiagramAnnotation)
+                    Annotation = COMPDATA.AnnotationMgr.CreateNew(New RENVEVIADiagramAnnotation)
                     With Annotation
                         ClipString = ClipString.Substring(ClipString.IndexOf(vbCrLf) + 2)
                         TempStr = ClipString.Substring(0, ClipString.IndexOf(vbCrLf))

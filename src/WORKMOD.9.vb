@@ -556,7 +556,7 @@ Partial Module WORKMOD
 
 	
 	' formerly of module "Draw.mod"
-	Friend Sub DrawArrow_DEAD(ByRef X1 As Single, ByRef Y1 As Single, ByRef X2 As Single, ByRef Y2 As Single, ByVal g As Graphics, ByRef ArrowSize As Single)
+	Friend Sub DrawArrow_DEAD(ByRef X1 As Single, ByRef Y1 As Single, ByRef X2 As Single, ByRef Y2 As Single, ByVal g As System.Drawing.Graphics, ByRef ArrowSize As Single)
 
     End Sub
     ' formerly in Pipe.mod

@@ -22,9 +22,9 @@ Partial Module WORKMOD
     Private dummyPref As COMPDATA.WorkspaceInfo
 
     Friend JunctionImages As New AFTJunctionImages
-    Friend LastCopySelectionBounds As New AFTBounds
+    Friend LastCopySelectionBounds As New RENVEVIABounds
     ' copy string AFTBounds
-    Friend ClipStringBounds As New AFTBounds
+    Friend ClipStringBounds As New RENVEVIABounds
 #End Region ' GETSET
 #Region "   GLOBALS"
     Friend DisableMouseWheel As Boolean = False

@@ -79,7 +79,7 @@
         Me.BTN_Convert.Cursor = System.Windows.Forms.Cursors.Default
         Me.BTN_Convert.Enabled = False
         Me.BTN_Convert.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.BTN_Convert.Image = My.Resources.Resources.aft16_Calculator
+        Me.BTN_Convert.Image = My.Resources.Resources.renvevia16_Calculator
         Me.BTN_Convert.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_Convert.Location = New System.Drawing.Point(113, 173)
         Me.BTN_Convert.Name = "BTN_Convert"

@@ -1,4 +1,4 @@
-Friend Class WeightDensityConversionForm
+Partial Friend Class WeightDensityConversionForm
 	Inherits System.Windows.Forms.Form
 	
 	

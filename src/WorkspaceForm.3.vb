@@ -285,7 +285,7 @@ Partial Friend Class WorkspaceForm
 
         ' tbLoaded keeps the toolbar from being added a second time if the form loads again.
         If Not tbLoaded Then
-            CodeBase.AFTBarModule.AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Workspace)
+            CodeBase.RENVEVIABarModule.AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Workspace)
         End If
         tbLoaded = True
         SetToolstripStyle()
@@ -302,7 +302,7 @@ Partial Friend Class WorkspaceForm
 
         ' GoDiagram's own selecting and rubber-band tools are swapped for the custom ones, so
         ' mouse selection goes through them.
-        DiagramWS.ReplaceMouseTool(GetType(Northwoods.Go.GoToolSelecting), New AFTSelectingTool(DiagramWS))
+        DiagramWS.ReplaceMouseTool(GetType(Northwoods.Go.GoToolSelecting), New RENVEVIASelectingTool(DiagramWS))
         DiagramWS.ReplaceMouseTool(GetType(Northwoods.Go.GoToolRubberBanding), New AFTRubberBandingTool(DiagramWS))
 
         If FormOverview Is Nothing Then

@@ -64,7 +64,7 @@ Partial Friend Class WorkspaceForm
 
         Dim lPipeIndex As Integer
         Dim lJctIndex As Integer
-        Dim AnnotationObj As AFTDiagramAnnotation = Nothing
+        Dim AnnotationObj As RENVEVIADiagramAnnotation = Nothing
         Dim Junction As AFTDiagramJunction
         Dim JunctionLabel As AFTDiagramLabel
         Dim Pipe As AFTDiagramPipe
@@ -85,7 +85,7 @@ Partial Friend Class WorkspaceForm
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramPipe
                 Pipe = e.GoObject.ParentNode
                 lPipeIndex = Pipe.AFTPipe.PipeIndex
-            Case TypeOf e.GoObject.ParentNode Is AFTDiagramAnnotation
+            Case TypeOf e.GoObject.ParentNode Is RENVEVIADiagramAnnotation
                 AnnotationObj = e.GoObject.ParentNode
             Case Else
                 Exit Sub
@@ -328,7 +328,7 @@ Partial Friend Class WorkspaceForm
                                     ' box, so the same pipe can appear in the list more than once.
                                     For ii = 0 To CType(CType(gcObjects, AFTDiagramPipe).RealLink, Northwoods.Go.GoStroke).PointsCount - 1
                                         If ClickedRegion.Contains(CType(CType(gcObjects, AFTDiagramPipe).RealLink, Northwoods.Go.GoStroke).GetPoint(ii)) Then
-                                            DiagramWS.AFTMouseDownAFTDiagramPipeRealLinks.Add(CType(CType(gcObjects, AFTDiagramPipe).RealLink, AFTDiagramPipeRealLink))
+                                            DiagramWS.AFTMouseDownAFTDiagramPipeRealLinks.Add(CType(CType(gcObjects, AFTDiagramPipe).RealLink, RENVEVIADiagramPipeRealLink))
                                         End If
                                     Next ii
                                 End If
@@ -344,7 +344,7 @@ Partial Friend Class WorkspaceForm
                             ' Selection is turned off while the new annotation is sized, so the
                             ' drag does not select other objects.
                             DiagramWS.AllowSelect = False
-                            GoCurrentAnnotation = New AFTDiagramAnnotation()
+                            GoCurrentAnnotation = New RENVEVIADiagramAnnotation()
                             GoCurrentAnnotation.Position = DiagramWS.LastInput.DocPoint
                             ' The annotation starts at 1 by 1. MouseMove resizes it from
                             ' StartPoint.
@@ -429,7 +429,7 @@ Partial Friend Class WorkspaceForm
                             ' In isometric style, the new pipe's link joins the same list as the
                             ' links found near the click above.
                             If (DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric) Then
-                                DiagramWS.AFTMouseDownAFTDiagramPipeRealLinks.Add(CType(GoCurrentPipe.RealLink, AFTDiagramPipeRealLink))
+                                DiagramWS.AFTMouseDownAFTDiagramPipeRealLinks.Add(CType(GoCurrentPipe.RealLink, RENVEVIADiagramPipeRealLink))
                             End If
 
                             ' clear the current selection
@@ -466,7 +466,7 @@ Partial Friend Class WorkspaceForm
 
                                     ' Labels, pipe links and annotation lines stand for their
                                     ' parent, so the parent is what gets selected.
-                                    Case TypeOf PickObjX Is AFTDiagramLabel, TypeOf PickObjX Is AFTDiagramPipeRealLink, TypeOf PickObjX Is AFTDiagramAnnotationLine
+                                    Case TypeOf PickObjX Is AFTDiagramLabel, TypeOf PickObjX Is RENVEVIADiagramPipeRealLink, TypeOf PickObjX Is AFTDiagramAnnotationLine
                                         vgObjects = PickObjX.Parent
 
                                         If TypeOf PickObjX Is AFTDiagramLabel Then
@@ -501,7 +501,7 @@ Partial Friend Class WorkspaceForm
                                             End Try
                                         End If
 
-                                    Case TypeOf PickObjX Is AFTDiagramImage, TypeOf PickObjX Is AFTDiagramAnnotation
+                                    Case TypeOf PickObjX Is AFTDiagramImage, TypeOf PickObjX Is RENVEVIADiagramAnnotation
 
                                         vgObjects = PickObjX
 

@@ -377,7 +377,7 @@ End Sub
         Dim Pipe As GoObject
         Dim DoRenumberJct As Boolean
         Dim DoRenumberPipe As Boolean
-        Dim RtPipe As AFTDiagramPipeRealLink
+        Dim RtPipe As RENVEVIADiagramPipeRealLink
         Dim Tmp As GoObject
         Dim ClickRectF As RectangleF
         Dim JctOBJ1 As CJctCommon
@@ -436,7 +436,7 @@ End Sub
 
                 DoRenumberPipe = True
 
-            Case TypeOf Tmp Is AFTDiagramPipeRealLink
+            Case TypeOf Tmp Is RENVEVIADiagramPipeRealLink
                 PipeOBJ4 = CType(Tmp.Parent, AFTDiagramPipe).AFTPipe
                 PipeIndex = PipeOBJ4.PipeIndex
                 DoRenumberPipe = True

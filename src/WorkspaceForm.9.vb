@@ -188,7 +188,7 @@ Partial Friend Class WorkspaceForm
 #Region " Splitter Events "
 
     Private Sub Splitter_Undefined_Paint(sender As Object, e As PaintEventArgs) Handles Splitter_Undefined.Paint
-        Dim G As Graphics = e.Graphics
+        Dim G As System.Drawing.Graphics = e.Graphics
         Dim PD As Pen = New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor)))
 
         G.DrawLine(PD, New Point(e.ClipRectangle.Location), New Point(e.ClipRectangle.Left, e.ClipRectangle.Bottom))

@@ -182,7 +182,7 @@ Partial Friend Class WorkspaceForm
     Private bmpDrag As System.Drawing.Bitmap
     Private icoDrag As System.Drawing.Icon
     Friend GoCurrentPipe As AFTDiagramPipe
-    Friend GoCurrentAnnotation As AFTDiagramAnnotation
+    Friend GoCurrentAnnotation As RENVEVIADiagramAnnotation
     Friend GoCurrentJunction As AFTDiagramJunction
     Friend StartPoint As System.Drawing.PointF
     Private selArray() As GoObject
@@ -211,9 +211,16 @@ Partial Friend Class WorkspaceForm
     ''' <summary>
     ''' An icon handle made from a bitmap with GetHicon is not freed by an Icon object wrapped
     ''' around it. This user32 import releases such a handle. The Win32 BOOL result is returned as
-    ''' IntPtr, so a nonzero value means success.
+    ''' IntPtr, so a nonzero value means success. Under Mono there is no user32: there a GetHicon
+    ''' handle is a GDI+ image, which GdipDisposeImage frees.
     ''' </summary>
-    Public Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As IntPtr
+    Public Shared Function DestroyIcon(ByVal hIcon As IntPtr) As IntPtr
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Return New IntPtr(If(GdipDisposeImage(hIcon) = 0, 1, 0))
+        Return User32DestroyIcon(hIcon)
+    End Function
+    Private Declare Function User32DestroyIcon Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As IntPtr
+    <System.Runtime.InteropServices.DllImport("gdiplus")> Private Shared Function GdipDisposeImage(ByVal image As IntPtr) As Integer
+    End Function
 
     ''' <summary>
     ''' The debugger steps over this constructor. InitializeComponent must run before any control

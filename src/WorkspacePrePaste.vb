@@ -13,7 +13,7 @@ Class WorkspacePrePaste
     Dim ColorBad As Color = Color.OrangeRed
     Dim ColorCurrent As Color = Color.LightGreen
     Dim Boxes As New List(Of GoRectangle)
-    Dim RENVEVIAView As RENVEVIADiagram
+    Dim RENVEVIAView As AFTDiagram
     Friend DeltaX As Single
     Friend DeltaY As Single
     Friend adjust As Single
@@ -39,8 +39,8 @@ Class WorkspacePrePaste
 
         ' Bounds are recomputed before they are read, so the silhouette and margins match the
         ' current selection.
-        RENVEVIAView.RENVEVIABoundsCompute(True)
-        Dim Bounds = RENVEVIAView.RENVEVIABoundsSelectedAll
+        RENVEVIAView.AFTBoundsCompute(True)
+        Dim Bounds = RENVEVIAView.AFTBoundsSelectedAll
 
         ' adjust is a sixteenth of a grid cell; e.g. a 32-unit cell gives 2. The image boxes and
         ' the silhouette are shifted up by this amount.
@@ -55,12 +55,12 @@ Class WorkspacePrePaste
             ' Only the first matching object in selection order is used; if none match, bFirstObj
             ' stays at (0,0).
             For Each AnObject In Selection
-                If TypeOf AnObject Is RENVEVIADiagramPipe Then
-                    bFirstObj = CType(CType(AnObject, RENVEVIADiagramPipe).RealLink, GoStroke).GetPoint(0)
+                If TypeOf AnObject Is AFTDiagramPipe Then
+                    bFirstObj = CType(CType(AnObject, AFTDiagramPipe).RealLink, GoStroke).GetPoint(0)
                     firstpipesimple = True
                     Exit For
-                ElseIf TypeOf AnObject Is RENVEVIADiagramImage Then
-                    bFirstObj = CType(AnObject, RENVEVIADiagramImage).Center
+                ElseIf TypeOf AnObject Is AFTDiagramImage Then
+                    bFirstObj = CType(AnObject, AFTDiagramImage).Center
                     Exit For
                 ElseIf TypeOf AnObject Is RENVEVIADiagramAnnotation Then
                     bFirstObj = CType(AnObject, RENVEVIADiagramAnnotation).Center
@@ -101,14 +101,14 @@ Class WorkspacePrePaste
 
             ' Pipe labels are hidden only while the bitmap is captured, then shown again below, so
             ' they stay out of the silhouette.
-            If TypeOf o Is RENVEVIADiagramPipe Then
-                CType(o, RENVEVIADiagramPipe).RENVEVIALabel.Visible = False
+            If TypeOf o Is AFTDiagramPipe Then
+                CType(o, AFTDiagramPipe).AFTLabel.Visible = False
             End If
             ' Each image gets a hidden box in preview-local coordinates; CheckIntersections tests
             ' these boxes against junctions.
-            If TypeOf o Is RENVEVIADiagramImage Then
+            If TypeOf o Is AFTDiagramImage Then
                 Dim md As New GoRectangle
-                Dim Img = CType(o, RENVEVIADiagramImage)
+                Dim Img = CType(o, AFTDiagramImage)
 
                 Dim cp1 As PointF = Img.Center
 
@@ -127,8 +127,8 @@ Class WorkspacePrePaste
 
         Dim b As Bitmap = Selection.View.GetBitmapFromCollection(Selection, r1, True)
         For Each o In Selection
-            If TypeOf o Is RENVEVIADiagramPipe Then
-                CType(o, RENVEVIADiagramPipe).RENVEVIALabel.Visible = True
+            If TypeOf o Is AFTDiagramPipe Then
+                CType(o, AFTDiagramPipe).AFTLabel.Visible = True
             End If
 
         Next
@@ -208,7 +208,7 @@ Class WorkspacePrePaste
             Me.DoMove(RENVEVIAView, Me.Location, viewr.Location)
         End If
         ' Snapping runs last, so it applies after the move into view.
-        If RENVEVIAView.RENVEVIASnaptoGrid Then
+        If RENVEVIAView.AFTSnaptoGrid Then
             Me.DoMove(RENVEVIAView, Me.Location, RENVEVIAView.Grid.SnapPoint(Me.Location, Me, RENVEVIAView))
         End If
     End Sub
@@ -242,11 +242,11 @@ Class WorkspacePrePaste
         Dim IntRectF As RectangleF
         Dim Objs As GoCollection = RENVEVIAView.PickObjectsInRectangle(True, True, Me.Bounds, CType(2, GoPickInRectangleStyle), Nothing, 10000)
         For Each o As GoObject In Objs
-            If TypeOf o Is RENVEVIADiagramJunction Then
+            If TypeOf o Is AFTDiagramJunction Then
                 For Each r As GoRectangle In Boxes
                     IntRectF = New RectangleF(r.Bounds.X + Left, r.Bounds.Y + Top, r.Bounds.Width, r.Bounds.Height)
                     IntRectF = r.Bounds
-                    If IntRectF.IntersectsWith(CType(o, RENVEVIADiagramJunction).Image.Bounds) Then
+                    If IntRectF.IntersectsWith(CType(o, AFTDiagramJunction).Image.Bounds) Then
                         JunctionPresent = True
                         Exit For
                     End If
@@ -263,7 +263,7 @@ Class WorkspacePrePaste
             btnOK.Label.TextColor = Color.Black
         End If
     End Sub
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
         If Me.Document IsNot Nothing Then
             ' Dividing by DocScale keeps the button text at 8 on screen at any zoom; e.g. at
             ' DocScale 2 the font is set to 4. The comparison avoids resetting the font on every

@@ -5,7 +5,7 @@ Imports Northwoods.Go
 ''' The background color equals the TransparencyKey, so the borderless form's background is
 ''' see-through.
 ''' </summary>
-Public Class WrkspaceMagnifier
+Partial Public Class WrkspaceMagnifier
 
     Friend Enum MagnifierZoomEnum
         Zoom50 = 50

@@ -25,8 +25,8 @@ Partial Class WrkspaceOV
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.GroupControl1 = New DevExpress.XtraEditors.GroupControl()
         Me.DiagramMap = New CodeBase.RENVEVIAViewMap()
-        Me.RenveviaPanel1 = New CodeBase.RENVEVIAPanel()
-        Me.RenveviaTrackBar1 = New CodeBase.RENVEVIATrackBar()
+        Me.RenveviaPanel1 = New CodeBase.AFTPanel()
+        Me.RenveviaTrackBar1 = New CodeBase.AFTTrackBar()
         Me.btnZoomToFit = New System.Windows.Forms.Button()
         Me.Panel1.SuspendLayout()
         CType(Me.GroupControl1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -113,7 +113,7 @@ Partial Class WrkspaceOV
         Me.RenveviaTrackBar1.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.RenveviaTrackBar1.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.RenveviaTrackBar1.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.RenveviaTrackBar1.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.RenveviaTrackBar1.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.RenveviaTrackBar1.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.RenveviaTrackBar1.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.RenveviaTrackBar1.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -135,7 +135,7 @@ Partial Class WrkspaceOV
         Me.btnZoomToFit.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnZoomToFit.FlatAppearance.BorderSize = 0
         Me.btnZoomToFit.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnZoomToFit.Image = My.Resources.Resources.renvevia16_View_Fit_To_Window
+        Me.btnZoomToFit.Image = My.Resources.Resources.aft16_View_Fit_To_Window
         Me.btnZoomToFit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnZoomToFit.Location = New System.Drawing.Point(0, 1)
         Me.btnZoomToFit.Name = "btnZoomToFit"
@@ -162,9 +162,9 @@ Partial Class WrkspaceOV
 
     End Sub
 
-    Friend WithEvents RenveviaPanel1 As RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As AFTPanel
     Friend WithEvents btnZoomToFit As System.Windows.Forms.Button
-    Friend WithEvents RenveviaTrackBar1 As RENVEVIATrackBar
+    Friend WithEvents RenveviaTrackBar1 As AFTTrackBar
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
     Friend WithEvents DiagramMap As RENVEVIAViewMap

@@ -1,4 +1,4 @@
-Friend Class WrkspaceOV
+Partial Friend Class WrkspaceOV
 
     Public Sub OVSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DiagramMap.MouseUp
 
@@ -24,7 +24,7 @@ Friend Class WrkspaceOV
         RenveviaTrackBar1.ColorElapsedInner = System.Drawing.SystemColors.ControlDark
         RenveviaTrackBar1.ColorElapsedOuter = System.Drawing.SystemColors.ControlDark
 
-        Dim BM As New System.Drawing.Bitmap(My.Resources.renvevia16_Window_Details)
+        Dim BM As New System.Drawing.Bitmap(My.Resources.aft16_Window_Details)
         Icon = System.Drawing.Icon.FromHandle(BM.GetHicon)
 
     End Sub

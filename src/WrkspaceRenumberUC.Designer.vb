@@ -172,7 +172,7 @@ Partial Class WrkspaceRenumberUC
         'BTN_CloseRenumber
         '
         Me.BTN_CloseRenumber.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.BTN_CloseRenumber.Image = My.Resources.Resources.renvevia16_close
+        Me.BTN_CloseRenumber.Image = My.Resources.Resources.aft16_close
         Me.BTN_CloseRenumber.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BTN_CloseRenumber.Location = New System.Drawing.Point(64, 285)
         Me.BTN_CloseRenumber.Name = "BTN_CloseRenumber"

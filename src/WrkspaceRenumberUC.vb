@@ -1,4 +1,4 @@
-Friend Class WrkspaceRenumberUC
+Partial Friend Class WrkspaceRenumberUC
     ''' <summary>
     ''' Each entry is (object type, old tag, new tag), gathered while the panel is open and recorded
     ''' as one undo set when it closes.

@@ -10,7 +10,6 @@ Partial Friend Class BranchForm
     Public WithEvents TAB_Specs As WeltaRen
     Public WithEvents LBL_NeededPipes As System.Windows.Forms.Label
 
-    Public Property FormUsage As specwinUsageEnum
 
     Private Sub BTN_MakePipesSame_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_MakePipesSame.Click
         With GRD_PipeData

@@ -1,4 +1,4 @@
-Friend Class eLLog
+Partial Friend Class eLLog
 
     Protected mData As String
 

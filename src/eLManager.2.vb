@@ -25,14 +25,6 @@ Partial Friend Class eLManager
 
 
 #End Region
-    Public Property FormUsage() As FormUsageEnum
-        Get
-            Return _FormUsage
-        End Get
-        Set(ByVal value As FormUsageEnum)
-            _FormUsage = value
-        End Set
-    End Property
 
     Private Sub elManager_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim lErr As Shafer.ErrorCodes

@@ -60,7 +60,7 @@ Partial Friend Class eLManager
 		Dim Cert As String
 		Dim LicCode As String
 		Dim Ret As Integer
-		Dim resVal As Ralvevex.ErrorCodes
+		Dim resVal As Shafer.ErrorCodes
 		Dim errorMs As String
 		errMsg = ""
 		If elLoadRegistrationInfo(errMsg) = False Then
@@ -77,11 +77,11 @@ Partial Friend Class eLManager
 			Cert = ""
 			errorMs = ""
 			LicCode = txtLicenseCode.Text
-			Ret = oRalvevex.GetActivationCert(LicCode, Cert, elRegistraionString)
+			Ret = oShafer.GetActivationCert(LicCode, Cert, elRegistraionString)
 			If (Ret <> 0) Then
 				resVal = Ret
 				Dim MsgBoxText As String = ""
-				Ralvevex.GetErrorMessage(resVal, MsgBoxText)
+				Shafer.GetErrorMessage(resVal, MsgBoxText)
 				COMMON.ShowMessage(MsgBoxText)
 			Else
 				txtRemoteActivationCertificate.Text = Cert
@@ -95,30 +95,30 @@ Partial Friend Class eLManager
 	Private Sub cmdImportCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportCert.Click
 		Try
 			Dim Status As Integer
-			Dim resVal As Ralvevex.ErrorCodes
+			Dim resVal As Shafer.ErrorCodes
 			Try
-				RalvevexError = oRalvevex.ImportActivationCert(txtLicenseCode.Text, txtCert.Text)
+				ShaferError = oShafer.ImportActivationCert(txtLicenseCode.Text, txtCert.Text)
 
-				If (RalvevexError <> 0) Then
-					resVal = RalvevexError
+				If (ShaferError <> 0) Then
+					resVal = ShaferError
 					Dim MsgBoxText As String = ""
-					Ralvevex.GetErrorMessage(resVal, MsgBoxText)
+					Shafer.GetErrorMessage(resVal, MsgBoxText)
 					COMMON.ShowMessage(MsgBoxText)
 				End If
 				Status = 0
-				RalvevexError = oRalvevex.GetLicenseStatus(Status)
+				ShaferError = oShafer.GetLicenseStatus(Status)
 				' -1094 from GetLicenseStatus is not reported; any other nonzero code is.
-				If (RalvevexError <> 0) And (RalvevexError <> -1094) Then
-					resVal = RalvevexError
+				If (ShaferError <> 0) And (ShaferError <> -1094) Then
+					resVal = ShaferError
 					Dim MsgBoxText As String = ""
-					Ralvevex.GetErrorMessage(resVal, MsgBoxText)
+					Shafer.GetErrorMessage(resVal, MsgBoxText)
 					COMMON.ShowMessage(MsgBoxText)
 				End If
 				' A status of -2 reports whatever code GetLicenseStatus returned, which can be 0.
 				If (Status = -2) Then
-					resVal = RalvevexError
+					resVal = ShaferError
 					Dim MsgBoxText As String = ""
-					Ralvevex.GetErrorMessage(resVal, MsgBoxText)
+					Shafer.GetErrorMessage(resVal, MsgBoxText)
 					COMMON.ShowMessage(MsgBoxText)
 				End If
 				' RefreshLicenseInfo sets elLicenseActivated, so the check below must come after
@@ -158,15 +158,15 @@ Partial Friend Class eLManager
 		Dim Ret As Integer
 		Cert = ""
 		Try
-			Dim resVal As Ralvevex.ErrorCodes
+			Dim resVal As Shafer.ErrorCodes
 			' Button2 (No) is the default, so pressing Enter does not deactivate.
 			If (COMMON.ShowMessage("Are you sure you want to deactivate your license?", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes) Then
 				ActionStart()
-				Ret = oRalvevex.GetDeactivationCert(txtLicenseCode.Text, Cert)
+				Ret = oShafer.GetDeactivationCert(txtLicenseCode.Text, Cert)
 				If (Ret <> 0) Then
 					resVal = Ret
 					Dim MsgBoxText As String = ""
-					Ralvevex.GetErrorMessage(resVal, MsgBoxText)
+					Shafer.GetErrorMessage(resVal, MsgBoxText)
 					COMMON.ShowMessage(MsgBoxText)
 				Else
 					txtRemoteDeActivationCertificate.Text = Cert
@@ -202,9 +202,9 @@ Partial Friend Class eLManager
 		Dim output As String
 		Dim ComputerID As String
 		Dim Expire As String
-		Dim MyStatus As Ralvevex.FEATSTATUS
+		Dim MyStatus As Shafer.FEATSTATUS
 
-		' The DLL is checked in the application folder before any oRalvevex call.
+		' The DLL is checked in the application folder before any oShafer call.
 		If System.IO.File.Exists(My.Application.Info.DirectoryPath + "\AFTeLicense.dll") = False Then
 			COMMON.ShowMessage("The AFTeLicense.DLL file was not found.")
 			Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
@@ -213,12 +213,12 @@ Partial Friend Class eLManager
 		End If
 		ShowStatus("Getting ComputerID...")
 		ComputerID = ""
-		oRalvevex.NSAGetComputerID(ComputerID)
+		oShafer.NSAGetComputerID(ComputerID)
 		txtComputerID.Text = ComputerID
 
 		Expire = ""
 		ShowStatus("Getting Expiration Date...")
-		oRalvevex.GetSubscriptionExpiryDate(Expire)
+		oShafer.GetSubscriptionExpiryDate(Expire)
 		' Expire starts as "" but the call may set it to Nothing.
 		If (IsNothing(Expire)) Then
 			txtExpiry.Text = ""
@@ -302,7 +302,7 @@ Partial Friend Class eLManager
 			Dim version As String = ""
 			Dim Mystatus2 As String = ""
 			Dim i As Integer = 0
-			Dim RalvevexError2 As Ralvevex.ErrorCodes
+			Dim RalvevexError2 As Shafer.ErrorCodes
 			' Row i is assumed to hold the i-th key of elFeatures. This holds only while Keys
 			' keeps the order of the first loop and every Add in that loop succeeded.
 			For Each key In elFeatures.Keys
@@ -312,15 +312,15 @@ Partial Friend Class eLManager
 
 
 					If elLicenseStandalone Then
-						RalvevexError2 = oRalvevex.GetFeatureStatus(elFeatures(key).Code, MyStatus)
+						RalvevexError2 = oShafer.GetFeatureStatus(elFeatures(key).Code, MyStatus)
 
-						If RalvevexError2 <> Ralvevex.ErrorCodes.FC_OK Then
-							Dim RalvevexError5 As Ralvevex.ErrorCodes = RalvevexError
+						If RalvevexError2 <> Shafer.ErrorCodes.FC_OK Then
+							Dim RalvevexError5 As Shafer.ErrorCodes = ShaferError
 							Dim MsgBoxText As String = ""
-							Ralvevex.GetErrorMessage(RalvevexError2, MsgBoxText)
+							Shafer.GetErrorMessage(RalvevexError2, MsgBoxText)
 							Mystatus2 = MsgBoxText
 							version = "Not Available (see log)"
-						ElseIf MyStatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+						ElseIf MyStatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
 							version = elGetFeatureStatus(MyStatus)
 							Mystatus2 = elGetFeatureStatus(MyStatus)
 						Else
@@ -347,19 +347,19 @@ Partial Friend Class eLManager
 						ShowStatus("Feature Status " + elFeatures(key).Name + ": " + Mystatus2)
 						i += 1
 					Else
-						RalvevexError2 = oRalvevex.GetFeatureStatus(key, MyStatus)
+						RalvevexError2 = oShafer.GetFeatureStatus(key, MyStatus)
 
-						If (MyStatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH) Then
+						If (MyStatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH) Then
 							' A feature not held here is checked out only to read its status. It
 							' is then checked in at the end of this branch whatever the result.
-							RalvevexError2 = oRalvevex.CheckoutFloatingFeature(elLicenseCode, key, MyStatus)
-							If RalvevexError2 <> Ralvevex.ErrorCodes.FC_OK Then
-								Dim RalvevexError5 As Ralvevex.ErrorCodes = RalvevexError
+							RalvevexError2 = oShafer.CheckoutFloatingFeature(elLicenseCode, key, MyStatus)
+							If RalvevexError2 <> Shafer.ErrorCodes.FC_OK Then
+								Dim RalvevexError5 As Shafer.ErrorCodes = ShaferError
 								Dim MsgBoxText As String = ""
-								Ralvevex.GetErrorMessage(RalvevexError2, MsgBoxText)
+								Shafer.GetErrorMessage(RalvevexError2, MsgBoxText)
 								Mystatus2 = MsgBoxText
 								version = "Not Available (see log)"
-							ElseIf MyStatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+							ElseIf MyStatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
 								version = "Checked Out by Someone"
 
 
@@ -379,9 +379,9 @@ Partial Friend Class eLManager
 									Mystatus2 = "Available"
 								End If
 							End If
-							RalvevexError2 = oRalvevex.CheckinFloatingFeature(elLicenseCode, key)
+							RalvevexError2 = oShafer.CheckinFloatingFeature(elLicenseCode, key)
 						Else
-							If (MyStatus = Ralvevex.FEATSTATUS.FEATSTATUS_AUTH) Then
+							If (MyStatus = Shafer.FEATSTATUS.FEATSTATUS_AUTH) Then
 								version = "Checked Out By Me"
 								Mystatus2 = "Checked Out By Me"
 							Else
@@ -422,7 +422,7 @@ Partial Friend Class eLManager
 	Public Sub RefreshLicenseInfo()
 		ShowStatus("Loading Registration Info...")
 		Dim errmsg As String = ""
-		Dim LicState As Ralvevex.LicenseStatus
+		Dim LicState As Shafer.LicenseStatus
 		Dim ReturnValue As Boolean
 		Dim strTemp As String
 		Dim strMyTemp() As String
@@ -465,7 +465,7 @@ Partial Friend Class eLManager
 
 			' Close does not return early. The proxy lines and LoadInfo below still run on a form
 			' that is closing.
-			If LicState = Ralvevex.LicenseStatus.LS_NO_LICENSE Then
+			If LicState = Shafer.LicenseStatus.LS_NO_LICENSE Then
 				Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 				Me.Close()
 			End If

@@ -14,7 +14,6 @@ Partial Friend Class eLManager
         Display = 2
     End Enum
 
-    Public Property FormUsage As FormUsageEnum
 
     ''' <summary>
     ''' Action selects the operation: Indeterminate toggles by current status, Checked checks out

@@ -72,7 +72,7 @@ Partial Module SOLVMOD2
                 ' Pressure is limited only for the Chempak, steam and REFPROP sources.
                 p = PressureLimit(p)
                 Chempak.AFTSetConcentrations(NumberOfPureFluids, Pipe, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
-                dum = Chempak.AFTGetChempakPropertyPT(7, p, T, 0, ChempakError, 0, True, 1)
+                dum = Chempak.RENVEVIAGetChempakPropertyPT(7, p, T, 0, ChempakError, 0, True, 1)
 
                 Ktemp = dum
             Case 4 ' steam

@@ -1,4 +1,4 @@
-Public Class wrkSpacetools
+Partial Public Class wrkSpacetools
     Private tb As AFTPanel
     Friend dockleft As Boolean = True
     Private lastdock As DockStyle
