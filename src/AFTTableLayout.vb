@@ -465,7 +465,7 @@ Public Class AFTTableLayoutDropDown
   ''' Clicking either the button or the label toggles the state. The event reports the new state
   ''' after visibility has changed.
   ''' </summary>
-  Private Sub ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+  Protected Overridable Sub ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
     AFTCollapse = Not AFTCollapse
     RaiseEvent Collapse(AFTCollapse)
   End Sub

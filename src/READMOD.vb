@@ -1211,12 +1211,12 @@ Module READMOD
     Public Function NewFileOpen(ByVal FileNum As Integer, ByVal ProjectPathName As String, Optional m As Object = Nothing, Optional n As Object = Nothing, Optional o As Object = Nothing, Optional p As Object = Nothing) As String
         Try
             Dim zError As String = ""
-            Dim RENVEVIAFile As RENVEVIAFile = New RENVEVIAFile(FileNum, ProjectPathName, zError)
+            Dim aftfile As RENVEVIAFile = New RENVEVIAFile(FileNum, ProjectPathName, zError)
             ' Add throws when FileNum is already a key, so a number cannot be opened twice.
             ' That failure and any constructor failure come back as the exception message.
             ' Otherwise the zError text from the AFTFile constructor is returned, and the
             ' entry is kept either way.
-            AFTFiles.Add(FileNum, RENVEVIAFile)
+            AFTFiles.Add(FileNum, aftfile)
             Return (zError)
         Catch ex As Exception
             WriteLog(ex)

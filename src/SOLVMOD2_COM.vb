@@ -718,7 +718,7 @@ Partial Module SOLVMOD2
                                 For c27 = 0 To .NumHeatRateCurveFitConsts - 1
                                     ' c27 is both the index and the power of VG. For example,
                                     ' constants 2 and 3 with VG 4 give 14.
-                                    Heat = Heat + .get_HeatRateCurveFitConstantSolver(c27) * VG ^ c27
+                                    Heat = Heat + .HeatRateCurveFitConstantSolver(c27) * VG ^ c27
                                 Next c27
                             ElseIf .HeatRateCurveFitType = 2 Then
                                 'using join of points on a curve

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports DevExpress.XtraEditors
 Imports DevExpress.LookAndFeel
+Imports CodeBase.EPANetFile
 Partial Friend Class TransferEPA
     Inherits System.Windows.Forms.Form
 

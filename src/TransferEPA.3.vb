@@ -2,6 +2,7 @@ Imports DevExpress.XtraEditors
 Imports AFTAPI40
 Imports Arrow_GlobalDirectives
 
+Imports CodeBase.EPANetFile
 Partial Friend Class TransferEPA
     Inherits Form
 

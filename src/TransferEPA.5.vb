@@ -1,3 +1,4 @@
+Imports CodeBase.EPANetFile
 Partial Friend Class TransferEPA
     Inherits Form
 

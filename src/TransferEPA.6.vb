@@ -1,3 +1,4 @@
+Imports CodeBase.EPANetFile
 Partial Class TransferEPA
     Inherits System.Windows.Forms.Form
 

@@ -22,7 +22,7 @@ Partial Friend Class WorkspaceForm
     Friend Sub EPA_PlaceComponents(import As TransferEPA.EPA_Info, JctCorrections As Dictionary(Of String, Integer),
         PipeCorrections As Dictionary(Of String, Integer), ByRef importForm As TransferEPA)
 
-        Dim EpaJcts() As TransferEPA.EPA_CommonJct = import.GetCommonJcts
+        Dim EpaJcts() As EPANetFile.EPA_CommonJct = import.GetCommonJcts
         Dim NumEpaJcts As Integer
         Dim NumJctImported As Integer
         Dim NumPipeImported As Integer
@@ -270,7 +270,7 @@ Partial Friend Class WorkspaceForm
                                 End If
                             Else
                                 .JTank.UseTankVolumeData = TankVolumeSourceEnum.VOLUME_VS_ELEVATION
-                                Dim EpaCurve As TransferEPA.EPA_Curve = GetCurveFromNumber(EpaJcts(i).tank.CurveID, import.GetCurves)
+                                Dim EpaCurve As EPANetFile.EPA_Curve = GetCurveFromNumber(EpaJcts(i).tank.CurveID, import.GetCurves)
                                 If EpaCurve IsNot Nothing Then
                                 End If
                             End If
@@ -301,7 +301,7 @@ Partial Friend Class WorkspaceForm
                             ' A pump whose curve ID does not resolve keeps its default pump data.
                             ' Only a pump with a matching curve gets a configuration and a raw
                             ' data table.
-                            Dim EpaPumpCurve As TransferEPA.EPA_Curve = GetCurveFromNumber(EpaJcts(i).pump.CurveID, import.GetCurves)
+                            Dim EpaPumpCurve As EPANetFile.EPA_Curve = GetCurveFromNumber(EpaJcts(i).pump.CurveID, import.GetCurves)
                             If EpaPumpCurve IsNot Nothing Then
                                 GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.PumpCategory = GlobalMod.PumpCategoryEnum.PUMP
                                 GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.PumpType = GlobalMod.PumpTypeEnum.CENTRIFUGAL
@@ -382,7 +382,7 @@ Partial Friend Class WorkspaceForm
 
         'Place pipes from new model
         Try
-            For Each EpaPipe As TransferEPA.EPA_Pipe In import.GetPipes
+            For Each EpaPipe As EPANetFile.EPA_Pipe In import.GetPipes
                 If EpaPipe IsNot Nothing Then
                     If EPAprogForm.Cancelled Then
                         importForm.Hide()

@@ -30,7 +30,7 @@ Partial Friend Class WorkspaceForm
 #End Region
 
     'get curve from array based on 'CurveID'
-    Public Function GetCurveFromNumber(CurveIDToFind As String, curves() As TransferEPA.EPA_Curve) As TransferEPA.EPA_Curve
+    Public Function GetCurveFromNumber(CurveIDToFind As String, curves() As EPANetFile.EPA_Curve) As EPANetFile.EPA_Curve
         Dim idx As Integer
         For idx = 1 To curves.Length - 1
             'legend element # matches 
@@ -44,7 +44,7 @@ Partial Friend Class WorkspaceForm
     'dead end if the number only has one link (not incl. pump) attached to it (considering if the junction is the downstream link)
     Public Function EPA_IsDeadEnd(number As Integer, [import] As TransferEPA.EPA_Info) As Boolean
         Dim count As Integer = 0
-        Dim pipes() As TransferEPA.EPA_Pipe = [import].GetPipes
+        Dim pipes() As EPANetFile.EPA_Pipe = [import].GetPipes
         For i As Integer = 1 To pipes.Length - 1
             If pipes(i).UpstreamNumber = number Then Return False
             If pipes(i).DownstreamNumber = number Then count += 1
@@ -56,7 +56,7 @@ Partial Friend Class WorkspaceForm
     'the number only has links attached to it as an upstream number (except for pumps) i.e. flow assigned node. All links recieve some assigned flow from this node.
     Public Function EPA_IsAssignedFlow(number As Integer, [import] As TransferEPA.EPA_Info)
         Dim count As Integer = 0
-        Dim pipes() As TransferEPA.EPA_Pipe = [import].GetPipes
+        Dim pipes() As EPANetFile.EPA_Pipe = [import].GetPipes
         For i As Integer = 1 To pipes.Length - 1
             If pipes(i).DownstreamNumber = number Then Return False
             If pipes(i).UpstreamNumber = number Then count += 1
