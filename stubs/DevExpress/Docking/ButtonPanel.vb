@@ -9,7 +9,6 @@ Namespace DevExpress.XtraBars.Docking2010
     ''' <summary>Image of a WindowsUIButton.</summary>
     Public Class WindowsUIButtonImageOptions
         Public Property Image As Image
-        Public Property ImageUri As String = ""
     End Class
 
     ''' <summary>Settings of one button of a button panel.</summary>
@@ -79,7 +78,7 @@ Namespace DevExpress.XtraBars.Docking2010
         Public Property ToolTip As String = ""
         Public Property Style As ButtonStyle = ButtonStyle.PushButton
         Public Property GroupIndex As Integer = -1
-        Public Property UseCaption As Boolean = True
+        Friend Property UseCaption As Boolean = True
         Public Property Width As Integer = -1
         Public Property SuperTip As DevExpress.Utils.SuperToolTip
     End Class

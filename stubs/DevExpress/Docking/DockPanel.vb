@@ -49,16 +49,9 @@ Namespace DevExpress.XtraBars.Docking
 
     Public Class ActivePanelChangedEventArgs
         Inherits DockPanelEventArgs
-        Private ReadOnly _old As DockPanel
-        Public Sub New(panel As DockPanel, oldPanel As DockPanel)
+        Public Sub New(panel As DockPanel)
             MyBase.New(panel)
-            _old = oldPanel
         End Sub
-        Public ReadOnly Property OldPanel As DockPanel
-            Get
-                Return _old
-            End Get
-        End Property
     End Class
 
     Public Class EndDockingEventArgs
@@ -72,13 +65,11 @@ Namespace DevExpress.XtraBars.Docking
 
     Public Class VisibilityChangedEventArgs
         Inherits DockPanelEventArgs
-        Public Sub New(panel As DockPanel, visibility As DockVisibility, oldVisibility As DockVisibility)
+        Public Sub New(panel As DockPanel, visibility As DockVisibility)
             MyBase.New(panel)
             Me.Visibility = visibility
-            Me.OldVisibility = oldVisibility
         End Sub
         Public ReadOnly Property Visibility As DockVisibility
-        Public ReadOnly Property OldVisibility As DockVisibility
     End Class
 
     Public Class SizingEventArgs
@@ -164,7 +155,6 @@ Namespace DevExpress.XtraBars.Docking
 
         Public Event ActivePanelChanged As ActivePanelChangedEventHandler
         Public Event ClosingPanel As DockPanelCancelEventHandler
-        Public Event ClosedPanel As DockPanelEventHandler
         Public Event StartDocking As DockPanelCancelEventHandler
         Public Event EndDocking As EndDockingEventHandler
         Public Event VisibilityChanged As VisibilityChangedEventHandler
@@ -230,7 +220,6 @@ Namespace DevExpress.XtraBars.Docking
             End Get
             Set(value As DockPanel)
                 If _activePanel Is value Then Return
-                Dim old = _activePanel
                 _activePanel = value
                 If value IsNot Nothing Then
                     If value.Visibility = DockVisibility.Hidden Then value.Visibility = DockVisibility.Visible
@@ -238,25 +227,9 @@ Namespace DevExpress.XtraBars.Docking
                     value.Host?.ActivatePanel(value)
                     If value.CanFocus Then value.Focus()
                 End If
-                RaiseEvent ActivePanelChanged(Me, New ActivePanelChangedEventArgs(value, old))
+                RaiseEvent ActivePanelChanged(Me, New ActivePanelChangedEventArgs(value))
             End Set
         End Property
-
-        ''' <summary>A new panel docked to the given side of the form.</summary>
-        Public Function AddPanel(dock As DockingStyle) As DockPanel
-            Dim p As New DockPanel()
-            _rootPanels.Add(p)
-            p.Dock = dock
-            Return p
-        End Function
-
-        Public Sub RemovePanel(panel As DockPanel)
-            _rootPanels.Remove(panel)
-            _panels.Remove(panel)
-            panel.Host?.ReleasePanel(panel)
-            panel.Parent = Nothing
-            panel.Manager = Nothing
-        End Sub
 
         ''' <summary>True between BeginInit and EndInit: panels only record their settings until then.</summary>
         Friend ReadOnly Property IsInitializing As Boolean
@@ -342,10 +315,6 @@ Namespace DevExpress.XtraBars.Docking
             Return Not e.Cancel
         End Function
 
-        Friend Sub RaiseClosed(panel As DockPanel)
-            RaiseEvent ClosedPanel(Me, New DockPanelEventArgs(panel))
-        End Sub
-
         Friend Function RaiseStartDocking(panel As DockPanel) As Boolean
             Dim e As New DockPanelCancelEventArgs(panel)
             RaiseEvent StartDocking(Me, e)
@@ -410,16 +379,12 @@ Namespace DevExpress.XtraBars.Docking
         End Property
 
         Public Property ShowMaximizeButton As Boolean = True
-        Public Property ShowMinimizeButton As Boolean
-        Public Property ShowAutoHideButton As Boolean = True
         Public Property AllowDockLeft As Boolean = True
         Public Property AllowDockRight As Boolean = True
         Public Property AllowDockTop As Boolean = True
         Public Property AllowDockBottom As Boolean = True
         Public Property AllowDockFill As Boolean = True
         Public Property AllowDockAsTabbedDocument As Boolean = True
-        Public Property AllowFloating As Boolean = True
-        Public Property FloatOnDblClick As Boolean = True
     End Class
 
     ''' <summary>A panel docked to an edge of its manager's form, floated, or shown as a tabbed document.</summary>
@@ -448,7 +413,6 @@ Namespace DevExpress.XtraBars.Docking
         Friend Host As DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView
 
         Public Event ClosingPanel As DockPanelCancelEventHandler
-        Public Event ClosedPanel As DockPanelEventHandler
         Public Event VisibilityChanged As VisibilityChangedEventHandler
         Public Event CustomButtonClick As DevExpress.XtraBars.Docking2010.ButtonEventHandler
 
@@ -519,7 +483,6 @@ Namespace DevExpress.XtraBars.Docking
         Public Property FloatVertical As Boolean
         Public Property SavedIndex As Integer
         Public Property SavedMdiDocument As Boolean
-        Public Property SavedDock As DockingStyle = DockingStyle.Float
 
         Public ReadOnly Property Options As DockPanelOptions
             Get
@@ -604,7 +567,6 @@ Namespace DevExpress.XtraBars.Docking
                 Return _dock
             End Get
             Set(value As DockingStyle)
-                If value <> DockingStyle.Float Then SavedDock = value
                 Dim changed = _dock <> value OrElse _dockedAsTabbed
                 _dock = value
                 If _dockedAsTabbed Then
@@ -656,7 +618,7 @@ Namespace DevExpress.XtraBars.Docking
                 Dim old = _visibility
                 _visibility = value
                 ApplyVisibility()
-                Dim e As New VisibilityChangedEventArgs(Me, value, old)
+                Dim e As New VisibilityChangedEventArgs(Me, value)
                 RaiseEvent VisibilityChanged(Me, e)
                 _manager?.RaiseVisibilityChanged(e)
             End Set
@@ -678,8 +640,6 @@ Namespace DevExpress.XtraBars.Docking
             If e.Cancel Then Return
             If _manager IsNot Nothing AndAlso Not _manager.RaiseClosing(Me) Then Return
             Visibility = DockVisibility.Hidden
-            RaiseEvent ClosedPanel(Me, New DockPanelEventArgs(Me))
-            _manager?.RaiseClosed(Me)
         End Sub
 
         Friend Sub SetBaseDock(style As System.Windows.Forms.DockStyle)
@@ -1038,12 +998,11 @@ Namespace DevExpress.XtraBars.Docking
         Protected Overrides Sub OnDoubleClick(e As EventArgs)
             MyBase.OnDoubleClick(e)
             Dim p = PointToClient(Cursor.Position)
-            If ShowsCaption AndAlso p.Y < CaptionHeight AndAlso _options.FloatOnDblClick AndAlso _options.AllowFloating Then BeginDragFloat()
+            If ShowsCaption AndAlso p.Y < CaptionHeight Then BeginDragFloat()
         End Sub
 
         ''' <summary>Dragging the caption: StartDocking may refuse it; otherwise the panel floats under the cursor.</summary>
         Private Sub BeginDragFloat()
-            If Not _options.AllowFloating Then Return
             If _manager IsNot Nothing AndAlso Not _manager.RaiseStartDocking(Me) Then Return
             If _dock <> DockingStyle.Float Then _originalSize = Size
             _floatLocation = New Point(Cursor.Position.X - 20, Cursor.Position.Y - 10)

@@ -29,7 +29,6 @@ Namespace DevExpress.XtraBars.Docking2010
         Private Shared ReadOnly _all As New List(Of WeakReference)
         Private _container As Control
         Private _view As Views.BaseView
-        Private _mdiParent As Form
         Private _initializing As Integer
         Private ReadOnly _views As New Views.BaseViewCollection()
 
@@ -71,21 +70,6 @@ Namespace DevExpress.XtraBars.Docking2010
             End Set
         End Property
 
-        ''' <summary>A form whose MDI children are shown as documents.</summary>
-        Public Property MdiParent As Form
-            Get
-                Return _mdiParent
-            End Get
-            Set(value As Form)
-                _mdiParent = value
-                If value IsNot Nothing Then
-                    value.IsMdiContainer = True
-                    _container = value
-                End If
-                Attach()
-            End Set
-        End Property
-
         Public Property View As Views.BaseView
             Get
                 Return _view
@@ -108,7 +92,6 @@ Namespace DevExpress.XtraBars.Docking2010
 
         Public Property BarAndDockingController As BarAndDockingController
         Public Property ShowToolTips As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
-        Public Property MenuManager As Object
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             _initializing += 1
@@ -213,7 +196,6 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         End Sub
         ''' <summary>Whether the closed document's control is disposed (True unless a handler keeps it).</summary>
         Public Property DisposeControl As Boolean = True
-        Public Property KeepControl As Boolean
     End Class
 
     Public Class CustomHeaderButtonEventArgs
@@ -276,8 +258,20 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         Public Property AllowFloat As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property AllowFloatOnDoubleClick As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property AllowActivate As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
-        Public Property AllowDock As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
-        Public Property AllowTabReordering As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
+
+        Friend Owner As BaseDocument
+        Private _tabWidth As Integer
+
+        ''' <summary>Width of the document's tab header in pixels (0: fitted to the caption).</summary>
+        Public Property TabWidth As Integer
+            Get
+                Return _tabWidth
+            End Get
+            Set(value As Integer)
+                _tabWidth = Math.Max(0, value)
+                If Owner IsNot Nothing Then Owner.View?.DocumentChanged(Owner)
+            End Set
+        End Property
     End Class
 
     ''' <summary>One document of a view: a control shown in a tab (or a float window), with its caption and image.</summary>
@@ -291,11 +285,14 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         Private _control As Control
         Friend View As BaseView
         Friend FloatWindow As Form
+        Private ReadOnly _properties As New DocumentProperties()
 
         Public Sub New()
+            _properties.Owner = Me
         End Sub
 
         Public Sub New(container As IContainer)
+            Me.New()
             container?.Add(Me)
         End Sub
 
@@ -345,9 +342,13 @@ Namespace DevExpress.XtraBars.Docking2010.Views
             End Get
         End Property
 
-        Public ReadOnly Property Properties As New DocumentProperties()
+        Public ReadOnly Property Properties As DocumentProperties
+            Get
+                Return _properties
+            End Get
+        End Property
 
-        Public ReadOnly Property IsFloating As Boolean
+        Friend ReadOnly Property IsFloating As Boolean
             Get
                 Return FloatWindow IsNot Nothing
             End Get
@@ -356,12 +357,6 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         Public ReadOnly Property IsActive As Boolean
             Get
                 Return View IsNot Nothing AndAlso (View.ActiveDocumentInternal Is Me OrElse (IsFloating AndAlso FloatWindow.ContainsFocus))
-            End Get
-        End Property
-
-        Public ReadOnly Property IsVisible As Boolean
-            Get
-                Return _control IsNot Nothing AndAlso _control.Visible
             End Get
         End Property
 

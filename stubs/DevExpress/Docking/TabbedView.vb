@@ -304,15 +304,12 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
         Public Event DocumentActivated As DocumentEventHandler
         Public Event DocumentDeactivated As DocumentEventHandler
-        Public Event DocumentAdded As DocumentEventHandler
-        Public Event DocumentRemoved As DocumentEventHandler
         Public Event DocumentClosing As DocumentCancelEventHandler
         Public Event DocumentClosed As DocumentEventHandler
         Public Event ControlReleasing As ControlReleasingEventHandler
         Public Event BeginFloating As DocumentCancelEventHandler
         Public Event Floating As DocumentEventHandler
         Public Event EndFloating As DocumentEventHandler
-        Public Event BeginDocking As DocumentCancelEventHandler
         Public Event EndDocking As DocumentEventHandler
         Public Event TabMouseActivating As DocumentCancelEventHandler
         Public Event PopupMenuShowing As PopupMenuShowingEventHandler
@@ -483,7 +480,6 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         Private Sub Documents_ItemAdded(doc As BaseDocument)
             doc.View = Me
             If _host IsNot Nothing Then ResolveDocument(doc)
-            RaiseEvent DocumentAdded(Me, New DocumentEventArgs(doc))
         End Sub
 
         ''' <summary>Finds a document's control (a dock panel named by ControlName) and shows its tab.</summary>
@@ -584,6 +580,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         Friend Overrides Sub DocumentChanged(doc As BaseDocument)
             Dim page = PageOf(doc)
             If page IsNot Nothing Then
+                If TypeOf page.Parent Is TabControl Then ApplyHeader(CType(page.Parent, TabControl))
                 page.Text = doc.Caption
                 page.ToolTipText = If(doc.Tag IsNot Nothing, doc.Tag.ToString(), doc.Tooltip)
                 Dim tabs = TryCast(page.Parent, TabControl)
@@ -665,12 +662,17 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                 Case DevExpress.XtraTab.TabHeaderLocation.Right : tabs.Alignment = TabAlignment.Right
                 Case Else : tabs.Alignment = TabAlignment.Top
             End Select
+            Dim startSize = If(TypeOf tabs.Tag Is Size, CType(tabs.Tag, Size), tabs.ItemSize)
             If _groupDefaults.ShowTabHeader Then
-                If tabs.SizeMode = TabSizeMode.Fixed Then
-                    ' Headers shown again after being hidden: back to the size the control started with.
-                    tabs.Appearance = TabAppearance.Normal
+                tabs.Appearance = TabAppearance.Normal
+                ' A tab width set on the documents makes every header of the group that wide.
+                Dim width = tabs.TabPages.Cast(Of TabPage)().Select(Function(p) If(TryCast(p.Tag, BaseDocument)?.Properties.TabWidth, 0)).DefaultIfEmpty(0).Max()
+                If width > 0 Then
+                    tabs.SizeMode = TabSizeMode.Fixed
+                    tabs.ItemSize = New Size(width, startSize.Height)
+                ElseIf tabs.SizeMode = TabSizeMode.Fixed Then
                     tabs.SizeMode = TabSizeMode.Normal
-                    If TypeOf tabs.Tag Is Size Then tabs.ItemSize = CType(tabs.Tag, Size)
+                    tabs.ItemSize = startSize
                 End If
             Else
                 ' Tabs without headers: the strip of headers is squeezed to nothing.
@@ -767,7 +769,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             RaiseEvent ControlReleasing(Me, rel)
             If ctl IsNot Nothing Then
                 ctl.Parent = Nothing
-                If rel.DisposeControl AndAlso Not rel.KeepControl Then ctl.Dispose()
+                If rel.DisposeControl Then ctl.Dispose()
             End If
             RaiseEvent DocumentClosed(Me, New DocumentEventArgs(doc))
             Return True
@@ -797,7 +799,6 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             For Each g In _groups
                 If TypeOf doc Is Document Then g.Items.Remove(CType(doc, Document))
             Next
-            RaiseEvent DocumentRemoved(Me, New DocumentEventArgs(doc))
             If wasActive Then
                 ActiveDocumentInternal = Nothing
                 RaiseEvent DocumentDeactivated(Me, New DocumentEventArgs(doc))

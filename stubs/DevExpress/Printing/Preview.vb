@@ -23,8 +23,8 @@ Namespace DevExpress.XtraPrinting.Preview
         Private _selected As Integer
 
         Public Event SelectedPageChanged As EventHandler
-        Public Event DocumentChanged As EventHandler
-        Public Event ZoomChanged As EventHandler
+        Friend Event DocumentChanged As EventHandler
+        Friend Event ZoomChanged As EventHandler
 
         Public Sub New()
             _preview = New PagesView(_printingSystem) With {.Dock = DockStyle.Fill}
@@ -61,7 +61,7 @@ Namespace DevExpress.XtraPrinting.Preview
         ''' <summary>Page setup shows millimetres when set, inches otherwise.</summary>
         Public Property IsMetric As Boolean = Globalization.RegionInfo.CurrentRegion.IsMetric
 
-        Public ReadOnly Property PageCount As Integer
+        Friend ReadOnly Property PageCount As Integer
             Get
                 Return _printingSystem.Pages.Count
             End Get
@@ -91,7 +91,7 @@ Namespace DevExpress.XtraPrinting.Preview
             _thumbs.Visible = visible
         End Sub
 
-        Public ReadOnly Property ThumbnailsVisible As Boolean
+        Friend ReadOnly Property ThumbnailsVisible As Boolean
             Get
                 Return _thumbs.Visible
             End Get
@@ -117,7 +117,7 @@ Namespace DevExpress.XtraPrinting.Preview
             RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
 
-        Public Sub SelectFirstPage()
+        Friend Sub SelectFirstPage()
             SelectedPageIndex = 0
         End Sub
 
@@ -125,16 +125,16 @@ Namespace DevExpress.XtraPrinting.Preview
             SelectedPageIndex = Math.Max(0, PageCount - 1)
         End Sub
 
-        Public Sub SelectNextPage()
+        Friend Sub SelectNextPage()
             If _selected < PageCount - 1 Then SelectedPageIndex = _selected + 1
         End Sub
 
-        Public Sub SelectPrevPage()
+        Friend Sub SelectPrevPage()
             If _selected > 0 Then SelectedPageIndex = _selected - 1
         End Sub
 
         ''' <summary>Zoom factor (1 = 100%).</summary>
-        Public Property Zoom As Single
+        Friend Property Zoom As Single
             Get
                 Return CSng(_preview.Zoom)
             End Get
@@ -145,22 +145,22 @@ Namespace DevExpress.XtraPrinting.Preview
             End Set
         End Property
 
-        Public Sub ZoomIn()
+        Friend Sub ZoomIn()
             Zoom = Zoom * 1.25F
         End Sub
 
-        Public Sub ZoomOut()
+        Friend Sub ZoomOut()
             Zoom = Zoom / 1.25F
         End Sub
 
         ''' <summary>Fits whole pages in the view.</summary>
-        Public Sub ZoomToWholePage()
+        Friend Sub ZoomToWholePage()
             _preview.AutoZoom = True
             RaiseEvent ZoomChanged(Me, EventArgs.Empty)
         End Sub
 
         ''' <summary>Prints after the user confirms the printer in the PrintDialog.</summary>
-        Public Sub Print()
+        Friend Sub Print()
             Dim doc = TryCast(_source, PrintDocument)
             If doc Is Nothing Then Return
             Using dlg As New PrintDialog() With {.Document = doc, .UseEXDialog = True}
@@ -169,11 +169,11 @@ Namespace DevExpress.XtraPrinting.Preview
         End Sub
 
         ''' <summary>Prints on the current printer without asking.</summary>
-        Public Sub PrintDirect()
+        Friend Sub PrintDirect()
             TryCast(_source, PrintDocument)?.Print()
         End Sub
 
-        Public Sub ShowPageSetupDialog()
+        Friend Sub ShowPageSetupDialog()
             Dim doc = TryCast(_source, PrintDocument)
             If doc Is Nothing Then Return
             Using dlg As New PageSetupDialog() With {.Document = doc, .EnableMetric = IsMetric}
@@ -552,7 +552,7 @@ Namespace DevExpress.XtraPrinting.Preview
         End Sub
 
         ''' <summary>Runs a printing-system command on the viewer.</summary>
-        Public Sub Execute(cmd As DevExpress.XtraPrinting.PrintingSystemCommand, Optional item As DevExpress.XtraBars.BarItem = Nothing)
+        Friend Sub Execute(cmd As DevExpress.XtraPrinting.PrintingSystemCommand, Optional item As DevExpress.XtraBars.BarItem = Nothing)
             Select Case cmd
                 Case DevExpress.XtraPrinting.PrintingSystemCommand.Print : _viewer.Print()
                 Case DevExpress.XtraPrinting.PrintingSystemCommand.PrintDirect : _viewer.PrintDirect()

@@ -104,10 +104,9 @@ Namespace DevExpress.XtraPrinting
     Public Class PdfExportOptions
         Public Property ImageQuality As PdfJpegImageQuality = PdfJpegImageQuality.High
         Public Property PdfACompatibility As PdfACompatibility = PdfACompatibility.None
-        Public Property ConvertImagesToJpeg As Boolean = True
     End Class
 
-    ''' <summary>Page size and margins of the document, read from and written to the PrintDocument's default page settings (hundredths of an inch).</summary>
+    ''' <summary>Margins of the document, read from and written to the PrintDocument's default page settings (hundredths of an inch).</summary>
     Public Class XtraPageSettings
         Private ReadOnly _ps As PrintingSystem
 
@@ -129,69 +128,19 @@ Namespace DevExpress.XtraPrinting
                 If Settings IsNot Nothing Then Settings.Margins.Left = value
             End Set
         End Property
-
-        Public Property RightMargin As Integer
-            Get
-                Return If(Settings Is Nothing, 0, Settings.Margins.Right)
-            End Get
-            Set(value As Integer)
-                If Settings IsNot Nothing Then Settings.Margins.Right = value
-            End Set
-        End Property
-
-        Public Property TopMargin As Integer
-            Get
-                Return If(Settings Is Nothing, 0, Settings.Margins.Top)
-            End Get
-            Set(value As Integer)
-                If Settings IsNot Nothing Then Settings.Margins.Top = value
-            End Set
-        End Property
-
-        Public Property BottomMargin As Integer
-            Get
-                Return If(Settings Is Nothing, 0, Settings.Margins.Bottom)
-            End Get
-            Set(value As Integer)
-                If Settings IsNot Nothing Then Settings.Margins.Bottom = value
-            End Set
-        End Property
-
-        Public Property Landscape As Boolean
-            Get
-                Return Settings IsNot Nothing AndAlso Settings.Landscape
-            End Get
-            Set(value As Boolean)
-                If Settings IsNot Nothing Then Settings.Landscape = value
-            End Set
-        End Property
     End Class
 
-    ''' <summary>The built document: its pages and page settings.</summary>
+    ''' <summary>The built document's page settings.</summary>
     Public Class PrintingDocument
-        Private ReadOnly _ps As PrintingSystem
         Private ReadOnly _pageSettings As XtraPageSettings
 
         Friend Sub New(ps As PrintingSystem)
-            _ps = ps
             _pageSettings = New XtraPageSettings(ps)
         End Sub
 
         Public ReadOnly Property PageSettings As XtraPageSettings
             Get
                 Return _pageSettings
-            End Get
-        End Property
-
-        Public ReadOnly Property PageCount As Integer
-            Get
-                Return _ps.Pages.Count
-            End Get
-        End Property
-
-        Public ReadOnly Property IsEmpty As Boolean
-            Get
-                Return _ps.Pages.Count = 0
             End Get
         End Property
     End Class
@@ -210,15 +159,15 @@ Namespace DevExpress.XtraPrinting
         Private ReadOnly _document As PrintingDocument
         Friend ReadOnly Pages As New List(Of RenderedPage)
 
-        Public Event CommandVisibilityChanged As EventHandler
-        Public Event DocumentChanged As EventHandler
+        Friend Event CommandVisibilityChanged As EventHandler
+        Friend Event DocumentChanged As EventHandler
 
         Public Sub New()
             _document = New PrintingDocument(Me)
         End Sub
 
         ''' <summary>The document printed (the viewer's DocumentSource).</summary>
-        Public Property PrintDocument As PrintDocument
+        Friend Property PrintDocument As PrintDocument
 
         Public ReadOnly Property Document As PrintingDocument
             Get
@@ -226,11 +175,6 @@ Namespace DevExpress.XtraPrinting
             End Get
         End Property
 
-        Public ReadOnly Property PageSettings As XtraPageSettings
-            Get
-                Return _document.PageSettings
-            End Get
-        End Property
 
         Public Sub SetCommandVisibility(command As PrintingSystemCommand, visibility As CommandVisibility)
             _visibility(command) = visibility
@@ -245,14 +189,14 @@ Namespace DevExpress.XtraPrinting
         End Sub
 
         ''' <summary>A command's visibility (All until set).</summary>
-        Public Function GetCommandVisibility(command As PrintingSystemCommand) As CommandVisibility
+        Friend Function GetCommandVisibility(command As PrintingSystemCommand) As CommandVisibility
             Dim v As CommandVisibility
             If _visibility.TryGetValue(command, v) Then Return v
             Return CommandVisibility.All
         End Function
 
         ''' <summary>Prints the document into page images (through a PreviewPrintController).</summary>
-        Public Sub CreateDocument()
+        Friend Sub CreateDocument()
             ClearPages()
             Dim doc = PrintDocument
             If doc IsNot Nothing Then
@@ -268,11 +212,6 @@ Namespace DevExpress.XtraPrinting
                     doc.PrintController = old
                 End Try
             End If
-            RaiseEvent DocumentChanged(Me, EventArgs.Empty)
-        End Sub
-
-        Public Sub ClearContent()
-            ClearPages()
             RaiseEvent DocumentChanged(Me, EventArgs.Empty)
         End Sub
 
@@ -326,7 +265,7 @@ Namespace DevExpress.XtraPrinting
         End Sub
 
         ''' <summary>Writes the pages as images: one file for the first page, more files (name_2, name_3…) for the rest.</summary>
-        Public Sub ExportToImage(path As String, format As ImageFormat)
+        Friend Sub ExportToImage(path As String, format As ImageFormat)
             EnsurePages()
             For i = 0 To Pages.Count - 1
                 Dim target = If(i = 0, path, IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetFullPath(path)), IO.Path.GetFileNameWithoutExtension(path) & "_" & (i + 1) & IO.Path.GetExtension(path)))
@@ -336,17 +275,17 @@ Namespace DevExpress.XtraPrinting
             Next
         End Sub
 
-        Public Sub ExportToImage(path As String)
+        Friend Sub ExportToImage(path As String)
             ExportToImage(path, ImageFormat.Png)
         End Sub
 
         ''' <summary>Writes an HTML page showing every page as an embedded PNG image.</summary>
-        Public Sub ExportToHtml(path As String)
+        Friend Sub ExportToHtml(path As String)
             File.WriteAllText(path, BuildHtml(Function(i, b64) "data:image/png;base64," & b64))
         End Sub
 
         ''' <summary>Writes a single-file web archive (MHT): the HTML page and its page images as MIME parts.</summary>
-        Public Sub ExportToMht(path As String)
+        Friend Sub ExportToMht(path As String)
             EnsurePages()
             Dim boundary = "----=_NextPart_" & Guid.NewGuid().ToString("N")
             Dim sb As New Text.StringBuilder()

@@ -102,9 +102,6 @@ Namespace DevExpress.Spreadsheet
             End Set
         End Property
 
-        Public Function GetReferenceA1() As String
-            Return A1.Reference(_row, _col)
-        End Function
     End Class
 
     ''' <summary>A rectangle of cells.</summary>
@@ -125,10 +122,10 @@ Namespace DevExpress.Spreadsheet
             End Get
         End Property
 
-        Public ReadOnly Property TopRowIndex As Integer
-        Public ReadOnly Property BottomRowIndex As Integer
-        Public ReadOnly Property LeftColumnIndex As Integer
-        Public ReadOnly Property RightColumnIndex As Integer
+        Friend ReadOnly Property TopRowIndex As Integer
+        Friend ReadOnly Property BottomRowIndex As Integer
+        Friend ReadOnly Property LeftColumnIndex As Integer
+        Friend ReadOnly Property RightColumnIndex As Integer
 
         Public ReadOnly Property RowCount As Integer
             Get
@@ -142,7 +139,7 @@ Namespace DevExpress.Spreadsheet
             End Get
         End Property
 
-        Public Function GetReferenceA1() As String
+        Friend Function GetReferenceA1() As String
             Return A1.Reference(TopRowIndex, LeftColumnIndex) & ":" & A1.Reference(BottomRowIndex, RightColumnIndex)
         End Function
 
@@ -331,14 +328,6 @@ Namespace DevExpress.Spreadsheet
             Next
             Changed()
         End Sub
-
-        Public Sub ClearContents(range As CellRange)
-            If range Is Nothing Then Return
-            For Each kv In _cells.ToList()
-                If range.Contains(CInt(kv.Key \ 100000L), CInt(kv.Key Mod 100000L)) Then kv.Value.Value = Nothing
-            Next
-            Changed()
-        End Sub
     End Class
 
     ''' <summary>The sheets of a workbook.</summary>
@@ -407,7 +396,7 @@ Namespace DevExpress.Spreadsheet
             _workbook.RaiseChanged()
         End Sub
 
-        Public Property ActiveWorksheet As Worksheet
+        Friend Property ActiveWorksheet As Worksheet
             Get
                 Return _active
             End Get
@@ -515,7 +504,7 @@ Namespace DevExpress.XtraSpreadsheet
             End Get
         End Property
 
-        Public ReadOnly Property ActiveWorksheet As DevExpress.Spreadsheet.Worksheet
+        Friend ReadOnly Property ActiveWorksheet As DevExpress.Spreadsheet.Worksheet
             Get
                 Return _document.Worksheets.ActiveWorksheet
             End Get

@@ -21,8 +21,6 @@ Namespace DevExpress.XtraBars
         Public Property RotateWhenVertical As Boolean = True
         Public Property DisableClose As Boolean
         Public Property DisableCustomization As Boolean
-        Public Property DrawSizeGrip As Boolean
-        Public Property AllowRename As Boolean
 
         ''' <summary>The bar takes the whole row of its dock side.</summary>
         Public Property UseWholeRow As Boolean
@@ -247,25 +245,17 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Public ReadOnly Property IsMainMenu As Boolean
+        Friend ReadOnly Property IsMainMenu As Boolean
             Get
                 Return _manager IsNot Nothing AndAlso _manager.MainMenu Is Me
             End Get
         End Property
 
-        Public ReadOnly Property IsStatusBar As Boolean
+        Friend ReadOnly Property IsStatusBar As Boolean
             Get
                 Return _manager IsNot Nothing AndAlso _manager.StatusBar Is Me
             End Get
         End Property
-
-        Public Function AddItem(item As BarItem) As BarItemLink
-            Return _itemLinks.Add(item)
-        End Function
-
-        Public Sub AddItems(items As BarItem())
-            _itemLinks.AddRange(items)
-        End Sub
 
         ''' <summary>The ToolStrip drawing this bar.</summary>
         Public Function GetBarControl() As Control

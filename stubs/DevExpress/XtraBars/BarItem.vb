@@ -11,7 +11,6 @@ Namespace DevExpress.XtraBars
     Public Class BarItemImageOptions
         Private ReadOnly _owner As BarItem
         Private _image As Image
-        Private _largeImage As Image
         Private _imageIndex As Integer = -1
 
         Friend Sub New(owner As BarItem)
@@ -24,16 +23,6 @@ Namespace DevExpress.XtraBars
             End Get
             Set(value As Image)
                 _image = value
-                _owner?.UpdateViews()
-            End Set
-        End Property
-
-        Public Property LargeImage As Image
-            Get
-                Return _largeImage
-            End Get
-            Set(value As Image)
-                _largeImage = value
                 _owner?.UpdateViews()
             End Set
         End Property
@@ -103,7 +92,6 @@ Namespace DevExpress.XtraBars
 
         Public Event ItemClick As ItemClickEventHandler
         Public Event ItemPress As ItemClickEventHandler
-        Public Event ItemDoubleClick As ItemClickEventHandler
 
         Public Sub New()
             _imageOptions = New BarItemImageOptions(Me)
@@ -242,11 +230,6 @@ Namespace DevExpress.XtraBars
             UpdateViews()
         End Sub
 
-        ''' <summary>Runs the item as a click on its first link would.</summary>
-        Public Sub PerformClick()
-            OnClick(If(_links.Count > 0, _links(0), Nothing))
-        End Sub
-
         ''' <summary>The image shown: the item's own, else the manager's Images entry at ImageIndex.</summary>
         Friend Function GetImage() As Image
             If _imageOptions.Image IsNot Nothing Then Return _imageOptions.Image
@@ -337,10 +320,6 @@ Namespace DevExpress.XtraBars
             _manager?.RaiseItemPress(e)
             RaiseEvent ItemClick(Me, e)
             _manager?.RaiseItemClick(e)
-        End Sub
-
-        Friend Sub OnDoubleClick(link As BarItemLink)
-            RaiseEvent ItemDoubleClick(Me, New ItemClickEventArgs(Me, link))
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)
@@ -452,7 +431,7 @@ Namespace DevExpress.XtraBars
         End Property
 
         ''' <summary>Whether the link is shown now: its own Visible and the item's visibility at run time.</summary>
-        Public ReadOnly Property IsLinkVisible As Boolean
+        Friend ReadOnly Property IsLinkVisible As Boolean
             Get
                 Return _visible AndAlso _item.Visibility <> BarItemVisibility.Never AndAlso _item.Visibility <> BarItemVisibility.OnlyInCustomizing
             End Get
@@ -495,7 +474,6 @@ Namespace DevExpress.XtraBars
             v.Item = _item.CreateView(Me, inMenu)
             v.Item.Tag = Me
             AddHandler v.Item.Click, AddressOf View_Click
-            AddHandler v.Item.DoubleClick, AddressOf View_DoubleClick
             target.Add(v.Item)
             Views.Add(v)
             ApplyView(v)
@@ -504,7 +482,6 @@ Namespace DevExpress.XtraBars
         Friend Sub RemoveViews()
             For Each v In Views
                 RemoveHandler v.Item.Click, AddressOf View_Click
-                RemoveHandler v.Item.DoubleClick, AddressOf View_DoubleClick
                 v.Item.Owner?.Items.Remove(v.Item)
                 v.Separator.Owner?.Items.Remove(v.Separator)
                 v.Item.Dispose()
@@ -534,9 +511,6 @@ Namespace DevExpress.XtraBars
             _item.OnClick(Me)
         End Sub
 
-        Private Sub View_DoubleClick(sender As Object, e As EventArgs)
-            _item.OnDoubleClick(Me)
-        End Sub
     End Class
 
     ''' <summary>Link of a BarButtonItem.</summary>

@@ -2,7 +2,7 @@
 ' can be a check button or a split button opening a PopupMenu), BarCheckItem (a checkable item),
 ' BarSubItem (a drop-down menu holding links of other items), BarStaticItem (a label or status-bar
 ' text), BarEditItem (the editor its repository item makes, hosted on the bar), BarListItem (a
-' sub-menu of strings), BarToolbarsListItem (a sub-menu that shows and hides the manager's bars) and
+' sub-menu of its links), BarToolbarsListItem (a sub-menu that shows and hides the manager's bars) and
 ' SkinBarSubItem / SkinDropDownButtonItem (a sub-menu of the registered skins).
 Imports System.ComponentModel
 
@@ -51,12 +51,10 @@ Namespace DevExpress.XtraBars
                     Next
                 End If
                 UpdateViews()
-                OnDownChanged()
             End Set
         End Property
 
         Public Property GroupIndex As Integer
-        Public Property AllowAllUp As Boolean = True
 
         Public Property DropDownControl As PopupMenu
             Get
@@ -77,14 +75,6 @@ Namespace DevExpress.XtraBars
                 RecreateViews()
             End Set
         End Property
-
-        Public Property DropDownEnabled As Boolean = True
-
-        Public Event DownChanged As ItemClickEventHandler
-
-        Protected Overridable Sub OnDownChanged()
-            RaiseEvent DownChanged(Me, New ItemClickEventArgs(Me, If(Links.Count > 0, Links(0), Nothing)))
-        End Sub
 
         Private Shared Function IsDropDown(style As BarButtonStyle) As Boolean
             Return style = BarButtonStyle.DropDown OrElse style = BarButtonStyle.CheckDropDown
@@ -147,14 +137,12 @@ Namespace DevExpress.XtraBars
             If btn IsNot Nothing Then btn.Checked = isCheck AndAlso _down
             Dim mi = TryCast(view, ToolStripMenuItem)
             If mi IsNot Nothing Then mi.Checked = isCheck AndAlso _down
-            Dim dd = TryCast(view, ToolStripDropDownItem)
-            If dd IsNot Nothing AndAlso Not TypeOf view Is ToolStripMenuItem Then dd.DropDown.Enabled = DropDownEnabled
         End Sub
 
         Friend Overrides Sub OnClick(link As BarItemLink)
             If Not Enabled Then Return
             If _buttonStyle = BarButtonStyle.Check OrElse _buttonStyle = BarButtonStyle.CheckDropDown Then
-                If GroupIndex > 0 AndAlso _down AndAlso Not AllowAllUp Then
+                If GroupIndex > 0 AndAlso _down Then
                     ' A pressed button of a group stays pressed when clicked again.
                 Else
                     Down = Not _down
@@ -170,9 +158,6 @@ Namespace DevExpress.XtraBars
 
         Private ReadOnly _itemLinks As BarItemLinkCollection
         Private ReadOnly _persist As LinksInfo
-
-        Public Event Popup As EventHandler
-        Public Event CloseUp As EventHandler
 
         Public Sub New()
             _itemLinks = New BarItemLinkCollection(Me)
@@ -193,14 +178,6 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Public Function AddItem(item As BarItem) As BarItemLink
-            Return _itemLinks.Add(item)
-        End Function
-
-        Public Sub AddItems(items As BarItem())
-            _itemLinks.AddRange(items)
-        End Sub
-
         Friend Overrides Function CreateView(link As BarItemLink, inMenu As Boolean) As ToolStripItem
             Dim dd As ToolStripDropDownItem
             If inMenu OrElse TypeOf link.Holder?.Owner Is Bar AndAlso CType(link.Holder.Owner, Bar).IsMainMenu Then
@@ -209,14 +186,8 @@ Namespace DevExpress.XtraBars
                 dd = New ToolStripDropDownButton()
             End If
             FillDropDown(dd)
-            AddHandler dd.DropDownOpening, Sub(s, e) OnPopup()
-            AddHandler dd.DropDownClosed, Sub(s, e) RaiseEvent CloseUp(Me, EventArgs.Empty)
             Return dd
         End Function
-
-        Protected Overridable Sub OnPopup()
-            RaiseEvent Popup(Me, EventArgs.Empty)
-        End Sub
 
         ''' <summary>Fills the drop-down of one ToolStripItem of this sub-menu with its links.</summary>
         Friend Overridable Sub FillDropDown(dd As ToolStripDropDownItem)
@@ -612,79 +583,12 @@ Namespace DevExpress.XtraBars
             If n.Options.UseForeColor Then panel.Label.ForeColor = n.ForeColor
         End Sub
 
-        ''' <summary>The editor control of the first link on screen (Nothing when none is shown).</summary>
-        Public ReadOnly Property EditorControl As Control
-            Get
-                For Each link As BarItemLink In Links
-                    For Each v In link.Views
-                        Dim panel = TryCast(TryCast(v.Item, ToolStripControlHost)?.Control, EditorPanel)
-                        If panel IsNot Nothing Then Return panel.Editor
-                    Next
-                Next
-                Return Nothing
-            End Get
-        End Property
     End Class
 
-    ''' <summary>A sub-menu listing strings; clicking one sets ItemIndex and raises ListItemClick.</summary>
+    ''' <summary>A sub-menu of its links (shown like a BarSubItem).</summary>
     Public Class BarListItem
         Inherits BarCustomContainerItem
-
-        Private ReadOnly _strings As New System.Collections.Specialized.StringCollection()
-        Public Property ItemIndex As Integer = -1
-        Public Property ShowChecks As Boolean
-
-        Public Event ListItemClick As ListItemClickEventHandler
-
-        Public ReadOnly Property Strings As System.Collections.Specialized.StringCollection
-            Get
-                Return _strings
-            End Get
-        End Property
-
-        Friend Overrides Sub FillDropDown(dd As ToolStripDropDownItem)
-            MyBase.FillDropDown(dd)
-            For i = 0 To _strings.Count - 1
-                Dim index = i
-                Dim mi As New ToolStripMenuItem(_strings(i)) With {.Tag = "list"}
-                mi.Checked = ShowChecks AndAlso i = ItemIndex
-                AddHandler mi.Click, Sub(s, e)
-                                         ItemIndex = index
-                                         RaiseEvent ListItemClick(Me, New ListItemClickEventArgs(index))
-                                     End Sub
-                dd.DropDownItems.Add(mi)
-            Next
-            AddHandler dd.DropDownOpening, Sub(s, e)
-                                               ClearOwnViews(dd)
-                                               For i = 0 To _strings.Count - 1
-                                                   Dim index = i
-                                                   Dim mi As New ToolStripMenuItem(_strings(i)) With {.Tag = "list", .Checked = ShowChecks AndAlso i = ItemIndex}
-                                                   AddHandler mi.Click, Sub(s2, e2)
-                                                                            ItemIndex = index
-                                                                            RaiseEvent ListItemClick(Me, New ListItemClickEventArgs(index))
-                                                                        End Sub
-                                                   dd.DropDownItems.Add(mi)
-                                               Next
-                                           End Sub
-        End Sub
-
-        Friend Overrides Sub ClearOwnViews(dd As ToolStripDropDownItem)
-            For Each it In dd.DropDownItems.OfType(Of ToolStripItem)().Where(Function(x) "list".Equals(x.Tag)).ToArray()
-                dd.DropDownItems.Remove(it)
-                it.Dispose()
-            Next
-        End Sub
     End Class
-
-    Public Class ListItemClickEventArgs
-        Inherits EventArgs
-        Public Sub New(index As Integer)
-            Me.Index = index
-        End Sub
-        Public ReadOnly Property Index As Integer
-    End Class
-
-    Public Delegate Sub ListItemClickEventHandler(sender As Object, e As ListItemClickEventArgs)
 
     ''' <summary>A sub-menu listing the manager's bars; clicking one shows or hides that bar.</summary>
     Public Class BarToolbarsListItem
@@ -724,7 +628,6 @@ Namespace DevExpress.XtraBars
                 Dim skin = skinEntry.SkinName
                 Dim mi As New ToolStripMenuItem(skin) With {.Tag = "skin"}
                 AddHandler mi.Click, Sub(s, e)
-                                         CurrentSkin = skin
                                          DevExpress.LookAndFeel.UserLookAndFeel.Default.SkinName = skin
                                          OnClick(If(Links.Count > 0, Links(0), Nothing))
                                      End Sub
@@ -732,8 +635,12 @@ Namespace DevExpress.XtraBars
             Next
         End Sub
 
-        ''' <summary>The skin last picked from this menu.</summary>
-        Public Property CurrentSkin As String = ""
+        Friend Overrides Sub ClearOwnViews(dd As ToolStripDropDownItem)
+            For Each it In dd.DropDownItems.OfType(Of ToolStripItem)().Where(Function(x) "skin".Equals(x.Tag)).ToArray()
+                dd.DropDownItems.Remove(it)
+                it.Dispose()
+            Next
+        End Sub
     End Class
 
     ''' <summary>A drop-down button listing the look-and-feel skins (same list as SkinBarSubItem).</summary>

@@ -68,10 +68,6 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Public Function FindById(id As Integer) As BarItem
-            Return Me.FirstOrDefault(Function(i) i.Id = id)
-        End Function
-
         Protected Overrides Sub InsertItem(index As Integer, item As BarItem)
             MyBase.InsertItem(index, item)
             If item.Id < 0 Then
@@ -107,17 +103,6 @@ Namespace DevExpress.XtraBars
         End Sub
     End Class
 
-    ''' <summary>Repository items (editor descriptions) a manager's edit items use.</summary>
-    Public Class RepositoryItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of Object)
-
-        Public Sub AddRange(items As Object())
-            For Each it In items
-                Add(it)
-            Next
-        End Sub
-    End Class
-
     ''' <summary>The bars and items of one form.</summary>
     Public Class BarManager
         Inherits Component
@@ -126,7 +111,7 @@ Namespace DevExpress.XtraBars
         Private ReadOnly _bars As Bars
         Private ReadOnly _items As BarManagerItems
         Private ReadOnly _dockControls As BarManagerDockControls
-        Private ReadOnly _repositoryItems As New RepositoryItemCollection()
+        Private ReadOnly _repositoryItems As New DevExpress.XtraEditors.Repository.RepositoryItemCollection()
         Private _form As Control
         Private _mainMenu As Bar
         Private _statusBar As Bar
@@ -167,7 +152,7 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Public ReadOnly Property RepositoryItems As RepositoryItemCollection
+        Public ReadOnly Property RepositoryItems As DevExpress.XtraEditors.Repository.RepositoryItemCollection
             Get
                 Return _repositoryItems
             End Get
@@ -216,7 +201,6 @@ Namespace DevExpress.XtraBars
 
         ''' <summary>The image list items take their ImageIndex images from.</summary>
         Public Property Images As Object
-        Public Property LargeImages As Object
         Public Property Controller As BarAndDockingController
         Public Property DockManager As DevExpress.XtraBars.Docking.DockManager
         Public Property ToolTipController As DevExpress.Utils.ToolTipController
@@ -227,8 +211,6 @@ Namespace DevExpress.XtraBars
         Public Property AllowQuickCustomization As Boolean = True
         Public Property AllowShowToolbarsPopup As Boolean = True
         Public Property CloseButtonAffectAllTabs As Boolean = True
-        Public Property ShowFullMenus As Boolean
-        Public Property ShowScreenTipsInToolbars As Boolean = True
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             _initializing += 1
@@ -238,20 +220,6 @@ Namespace DevExpress.XtraBars
             If _initializing > 0 Then _initializing -= 1
             If _initializing = 0 Then PlaceAllBars()
         End Sub
-
-        Public Sub BeginUpdate()
-            BeginInit()
-        End Sub
-
-        Public Sub EndUpdate()
-            EndInit()
-        End Sub
-
-        Public ReadOnly Property IsLoading As Boolean
-            Get
-                Return _initializing > 0
-            End Get
-        End Property
 
         Friend Sub PlaceAllBars()
             If _initializing > 0 Then Return
@@ -330,7 +298,7 @@ Namespace DevExpress.XtraBars
 
         ''' <summary>Raises ShortcutItemClick for the item and, unless cancelled, runs it.</summary>
         Friend Function ProcessShortcut(item As BarItem) As Boolean
-            Dim args As New ShortcutItemClickEventArgs(item, item.ItemShortcut)
+            Dim args As New ShortcutItemClickEventArgs(item)
             RaiseEvent ShortcutItemClick(Me, args)
             If args.Cancel Then Return False
             item.OnClick(If(item.Links.Count > 0, item.Links(0), Nothing))
@@ -534,21 +502,6 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Public Function AddItem(item As BarItem) As BarItemLink
-            Return _itemLinks.Add(item)
-        End Function
-
-        Public Sub AddItems(items As BarItem())
-            _itemLinks.AddRange(items)
-        End Sub
-
-        ''' <summary>Whether the menu is open now.</summary>
-        Public ReadOnly Property Opened As Boolean
-            Get
-                Return _shown IsNot Nothing AndAlso _shown.Visible
-            End Get
-        End Property
-
         ''' <summary>Makes a drop-down showing this menu's links (rebuilt each time it opens).</summary>
         Friend Function CreateDropDown() As ContextMenuStrip
             Dim cms As New ContextMenuStrip()
@@ -602,20 +555,14 @@ Namespace DevExpress.XtraBars
         End Sub
     End Class
 
-    ''' <summary>Docking appearances a controller hands to dock managers (panel and caption colours and fonts).</summary>
+    ''' <summary>Docking appearances a controller hands to dock managers (the panel caption's colours and font).</summary>
     Public Class DockingAppearances
         Public ReadOnly Property Panel As New DevExpress.Utils.AppearanceObject()
-        Public ReadOnly Property PanelCaption As New DevExpress.Utils.AppearanceObject()
-        Public ReadOnly Property PanelCaptionActive As New DevExpress.Utils.AppearanceObject()
-        Public ReadOnly Property ActiveTab As New DevExpress.Utils.AppearanceObject()
-        Public ReadOnly Property Tabs As New DevExpress.Utils.AppearanceObject()
     End Class
 
     ''' <summary>Bar settings a controller hands to its managers.</summary>
     Public Class BarManagerProperties
         Public Property AllowLinkLighting As Boolean = True
-        Public Property LargeIcons As Boolean
-        Public Property ScaleIcons As Boolean = True
     End Class
 
     ''' <summary>Shared look of the bars and dock panels that point at it.</summary>
@@ -645,8 +592,6 @@ Namespace DevExpress.XtraBars
                 Return _propertiesBar
             End Get
         End Property
-
-        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Me)
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

@@ -96,7 +96,7 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Public ReadOnly Property IsExist As Boolean
+        Friend ReadOnly Property IsExist As Boolean
             Get
                 Return _key <> Keys.None
             End Get
@@ -116,7 +116,7 @@ Namespace DevExpress.XtraBars
         Public Property Visible As Boolean = True
         Public Property Caption As String = ""
         Public Property Width As Integer
-        Public Property UserDefines As BarLinkUserDefines
+        Friend Property UserDefines As BarLinkUserDefines
 
         Public Sub New()
         End Sub
@@ -197,22 +197,14 @@ Namespace DevExpress.XtraBars
         Inherits CancelEventArgs
 
         Private ReadOnly _item As BarItem
-        Private ReadOnly _shortcut As BarShortcut
 
-        Public Sub New(item As BarItem, shortcut As BarShortcut)
+        Public Sub New(item As BarItem)
             _item = item
-            _shortcut = shortcut
         End Sub
 
         Public ReadOnly Property Item As BarItem
             Get
                 Return _item
-            End Get
-        End Property
-
-        Public ReadOnly Property Shortcut As BarShortcut
-            Get
-                Return _shortcut
             End Get
         End Property
     End Class

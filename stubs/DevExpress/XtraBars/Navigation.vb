@@ -215,9 +215,6 @@ Namespace DevExpress.XtraBars.Navigation
         Public ReadOnly Property Appearance As New AccordionControlAppearances()
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Me)
         Public Property ScrollBarMode As ScrollBarMode = ScrollBarMode.Default
-        Public Property AllowItemSelection As Boolean
-
-        Public Property SelectedElement As AccordionControlElement
 
         ''' <summary>Stacks the headers top to bottom, each expanded element's content panel below its header.</summary>
         Friend Sub LayoutElements()
@@ -235,7 +232,6 @@ Namespace DevExpress.XtraBars.Navigation
                         b.FlatAppearance.BorderSize = 1
                         Dim target = el
                         AddHandler b.Click, Sub(s, e)
-                                                SelectedElement = target
                                                 target.OnHeaderClick()
                                             End Sub
                         el.Header = b

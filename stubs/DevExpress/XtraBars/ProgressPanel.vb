@@ -11,8 +11,6 @@ Namespace DevExpress.XtraWaitForm
 
         Private ReadOnly _timer As New Timer() With {.Interval = 80}
         Private ReadOnly _appearance As New DevExpress.Utils.AppearanceObject()
-        Private ReadOnly _appearanceCaption As New DevExpress.Utils.AppearanceObject()
-        Private ReadOnly _appearanceDescription As New DevExpress.Utils.AppearanceObject()
         Private _caption As String = "Please Wait"
         Private _description As String = "Loading ..."
         Private _step As Integer
@@ -36,18 +34,6 @@ Namespace DevExpress.XtraWaitForm
             End Get
         End Property
 
-        Public ReadOnly Property AppearanceCaption As DevExpress.Utils.AppearanceObject
-            Get
-                Return _appearanceCaption
-            End Get
-        End Property
-
-        Public ReadOnly Property AppearanceDescription As DevExpress.Utils.AppearanceObject
-            Get
-                Return _appearanceDescription
-            End Get
-        End Property
-
         Public Property Caption As String
             Get
                 Return _caption
@@ -68,8 +54,6 @@ Namespace DevExpress.XtraWaitForm
             End Set
         End Property
 
-        Public Property ShowCaption As Boolean = True
-        Public Property ShowDescription As Boolean = True
         Public Property WaitAnimationType As DevExpress.Utils.Animation.WaitingAnimatorType = DevExpress.Utils.Animation.WaitingAnimatorType.Default
 
         Protected Overrides Sub OnVisibleChanged(e As EventArgs)
@@ -110,13 +94,13 @@ Namespace DevExpress.XtraWaitForm
                 Next
             End If
             Dim left = indicator.Right + 10
-            Dim captionFont = If(_appearanceCaption.Options.UseFont, _appearanceCaption.Font, New Font(Font.FontFamily, Font.Size + 2, FontStyle.Regular))
-            Dim descFont = If(_appearanceDescription.Options.UseFont, _appearanceDescription.Font, Font)
-            Dim captionH = If(ShowCaption, TextRenderer.MeasureText(_caption, captionFont).Height, 0)
-            Dim descH = If(ShowDescription, TextRenderer.MeasureText(_description, descFont).Height, 0)
+            Dim captionFont = New Font(Font.FontFamily, Font.Size + 2, FontStyle.Regular)
+            Dim captionH = TextRenderer.MeasureText(_caption, captionFont).Height
+            Dim descH = TextRenderer.MeasureText(_description, Font).Height
             Dim top = (Height - captionH - descH) \ 2
-            If ShowCaption Then TextRenderer.DrawText(g, _caption, captionFont, New Rectangle(left, top, Width - left, captionH), ForeColor, TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
-            If ShowDescription Then TextRenderer.DrawText(g, _description, descFont, New Rectangle(left, top + captionH, Width - left, descH), ForeColor, TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
+            TextRenderer.DrawText(g, _caption, captionFont, New Rectangle(left, top, Width - left, captionH), ForeColor, TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
+            TextRenderer.DrawText(g, _description, Font, New Rectangle(left, top + captionH, Width - left, descH), ForeColor, TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
+            captionFont.Dispose()
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)
