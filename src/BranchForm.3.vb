@@ -13,27 +13,27 @@ Partial Friend Class BranchForm
     ''' Each call returns a new grid that is not placed on the form, so anything done to it is
     ''' neither shown nor kept.
     ''' </summary>
-    Public Function get_cGRD_FailureTransientData_OpeningTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-
-        Return New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-
-    End Function
+    Public ReadOnly Property cGRD_FailureTransientData_OpeningTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Implements iCommonJunctionTransientform.cGRD_FailureTransientData_OpeningTransient
+        Get
+            Return New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        End Get
+    End Property
 
     ''' <summary>
     ''' Same as the grid getter: a new button that is not on the form, so clicks or text changes on
     ''' it do nothing here.
     ''' </summary>
-    Public Function get_cBTN_EditFailureTransGrid_OpeningTransient() As System.Windows.Forms.Button
+    Public ReadOnly Property cBTN_EditFailureTransGrid_OpeningTransient() As System.Windows.Forms.Button Implements iCommonJunctionTransientform.cBTN_EditFailureTransGrid_OpeningTransient
+        Get
+            Return New Button
+        End Get
+    End Property
 
-        Return New Button
-
-    End Function
-
-    Public Function get_cBTN_ShowFailureGraph_OpeningTransient() As System.Windows.Forms.Button
-
-        Return New Button
-
-    End Function
+    Public ReadOnly Property cBTN_ShowFailureGraph_OpeningTransient() As System.Windows.Forms.Button Implements iCommonJunctionTransientform.cBTN_ShowFailureGraph_OpeningTransient
+        Get
+            Return New Button
+        End Get
+    End Property
 
     Private Sub ArrangeForm()
 

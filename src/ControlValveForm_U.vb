@@ -132,7 +132,7 @@ Partial Class ControlValveForm
     ''' This property is not part of iCommonJunctionForm, so it can only be reached through a
     ''' ControlValveForm reference, not through the interface.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As JUNCTION.CJctCommon
+    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -305,7 +305,7 @@ Partial Class ControlValveForm
     ''' Unlike the downstream label, this property is not part of the interface. Code working
     ''' through iCommonJunctionForm can reach only the downstream label.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

@@ -30,7 +30,7 @@ Partial Class EventPanel_UC
         Me.BTN_ExpandNode = New System.Windows.Forms.Button
         Me.btn_OpenEvents = New System.Windows.Forms.Button
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.EventMultiCondition_UCTree = New WindowsApplication3.EventMultiCondition_UC
+        Me.EventMultiCondition_UCTree = New CodeBase.EventMultiCondition_UC
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -126,7 +126,7 @@ Partial Class EventPanel_UC
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents btn_OpenEvents As System.Windows.Forms.Button
-    Friend WithEvents EventMultiCondition_UCTree As WindowsApplication3.EventMultiCondition_UC
+    Friend WithEvents EventMultiCondition_UCTree As CodeBase.EventMultiCondition_UC
     Public WithEvents BTN_ExpandTree As System.Windows.Forms.Button
     Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents BTN_CollapseTree As System.Windows.Forms.Button

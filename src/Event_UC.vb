@@ -634,4 +634,17 @@ Partial Friend Class Event_UC
         End Get
     End Property
 
+    ''' <summary>The event control belongs to no junction.</summary>
+    Friend ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Friend ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+        Get
+            Return New Label
+        End Get
+    End Property
+
 End Class

@@ -119,21 +119,17 @@ Partial Module JUNCTION
         ReadOnly Property cCMB_EventValueUnits_FirstEvent() As AFTComboBox
         ReadOnly Property cCMB_EventValueUnits_SecondEvent() As AFTComboBox
         ReadOnly Property cCMB_TransientModel() As AFTComboBox
-        Property cCurrentJctIndex() As Integer
         ReadOnly Property cFormJCTObj() As CJctCommon
-        Property cFormUsage() As GlobalMod.specwinUsageEnum
         ReadOnly Property cFRM_EventTab_First() As Panel
         ReadOnly Property cFRM_EventTab_Second() As Panel
         ReadOnly Property cFRM_FailureTransientTab_ClosingTransient() As Panel
         ReadOnly Property cFRM_FailureTransientTab_OpeningTransient() As Panel
         ReadOnly Property cFRM_TransientTab_FirstTransient() As Panel
         ReadOnly Property cFRM_TransientTab_SecondTransient() As Panel
-        ReadOnly Property cGRA_Curve() As RENVEVIAGraph
         ReadOnly Property cGRD_FailureTransientData_ClosingTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         ReadOnly Property cGRD_FailureTransientData_OpeningTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         ReadOnly Property cGRD_TransientData_FirstTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         ReadOnly Property cGRD_TransientData_SecondTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-        Property cJumpToJctIndex() As Integer
         ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label
         ReadOnly Property cLBL_EventFirstObject_FirstEvent() As Label
         ReadOnly Property cLBL_EventFirstObject_SecondEvent() As Label
@@ -156,8 +152,6 @@ Partial Module JUNCTION
         ReadOnly Property cOPT_StartTransient_DualSequential() As RadioButton
         ReadOnly Property cOPT_StartTransient_Single() As RadioButton
         ReadOnly Property cOPT_StartTransient_Time() As RadioButton
-        Property cRawDataFileName() As String
-        Sub cSetupFormBeforeLoad()
         ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage
         ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage
         ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage

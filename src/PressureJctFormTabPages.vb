@@ -158,7 +158,7 @@ Partial Class PressureJctForm
     ''' Has no Implements clause, so it is reachable only through a PressureJctForm reference, not
     ''' through either interface.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj As CJctCommon
+    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
         Get
             Return FormJctObj
         End Get
@@ -338,7 +338,7 @@ Partial Class PressureJctForm
     ''' Has no Implements clause, unlike the downstream label below, so only a PressureJctForm
     ''' reference can reach it.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
         Get
             Return Nothing
         End Get

@@ -10,7 +10,7 @@ Partial Friend Class PumpForm
     ''' Each read builds a new Panel that is never added to any form. Settings made on the returned
     ''' object are not kept, and the next read returns a different instance.
     ''' </summary>
-    Public ReadOnly Property cFRM_FailureTransientTab_OpeningTransient() As System.Windows.Forms.Panel
+    Public ReadOnly Property cFRM_FailureTransientTab_OpeningTransient() As System.Windows.Forms.Panel Implements JUNCTION.iCommonJunctionTransientform.cFRM_FailureTransientTab_OpeningTransient
         Get
             Dim Failure As New System.Windows.Forms.Panel()
             Return Failure
@@ -21,7 +21,7 @@ Partial Friend Class PumpForm
     ''' Each read returns a new, empty grid with no parent. Data written to it is not seen by later
     ''' reads.
     ''' </summary>
-    Public ReadOnly Property cGRD_FailureTransientData_OpeningTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public ReadOnly Property cGRD_FailureTransientData_OpeningTransient() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Implements JUNCTION.iCommonJunctionTransientform.cGRD_FailureTransientData_OpeningTransient
         Get
             Dim Failure As New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
             Return Failure
@@ -32,7 +32,7 @@ Partial Friend Class PumpForm
     ''' Each read returns a new button that is not on the form. Wiring events to it has no visible
     ''' effect.
     ''' </summary>
-    Public ReadOnly Property cBTN_EditFailureTransGrid_OpeningTransient() As System.Windows.Forms.Button
+    Public ReadOnly Property cBTN_EditFailureTransGrid_OpeningTransient() As System.Windows.Forms.Button Implements JUNCTION.iCommonJunctionTransientform.cBTN_EditFailureTransGrid_OpeningTransient
         Get
             Dim Failure As New System.Windows.Forms.Button()
             Return Failure
@@ -43,7 +43,7 @@ Partial Friend Class PumpForm
     ''' Each read returns a new button that is not on the form. Wiring events to it has no visible
     ''' effect.
     ''' </summary>
-    Public ReadOnly Property cBTN_ShowFailureGraph_OpeningTransient() As System.Windows.Forms.Button
+    Public ReadOnly Property cBTN_ShowFailureGraph_OpeningTransient() As System.Windows.Forms.Button Implements JUNCTION.iCommonJunctionTransientform.cBTN_ShowFailureGraph_OpeningTransient
         Get
             Dim Failure As New System.Windows.Forms.Button()
             Return Failure

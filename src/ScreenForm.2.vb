@@ -500,6 +500,13 @@ Partial Friend Class ScreenForm
         End With
 
     End Sub
+    Friend Sub ShowCustomJctEdit(ByRef CustomIndex As Integer) Implements JUNCTION.iCommonJunctionForm.cShowCustomJctEdit
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+        LoadDataFromCustomObj(CustomIndex)
+    End Sub
+
     ''' <summary>
     ''' Holds LoadFlag True for the whole copy and resets it only after Load_ScreenData. Under
     ''' EXE_Mode an error skips to the next statement, so the reset is still reached.

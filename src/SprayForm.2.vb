@@ -42,7 +42,7 @@ Partial Friend Class SprayForm
     ''' One property serves both interfaces, so common and transient code read and write the same
     ''' JumpToJctIndex. A value set through either view is seen by the other.
     ''' </summary>
-    Public Property cJumpToJctIndex() As Integer Implements JUNCTION.iCommonJunctionForm.cJumpToJctIndex, JUNCTION.iCommonJunctionTransientform.cJumpToJctIndex
+    Public Property cJumpToJctIndex() As Integer Implements JUNCTION.iCommonJunctionForm.cJumpToJctIndex
         Get
             Return JumpToJctIndex
         End Get
@@ -64,7 +64,7 @@ Partial Friend Class SprayForm
     ''' Like cJumpToJctIndex, both interfaces share this one backing field. A change made by
     ''' transient code is seen by common code and the other way round.
     ''' </summary>
-    Public Property cCurrentJctIndex As Integer Implements JUNCTION.iCommonJunctionForm.cCurrentJctIndex, JUNCTION.iCommonJunctionTransientform.cCurrentJctIndex
+    Public Property cCurrentJctIndex As Integer Implements JUNCTION.iCommonJunctionForm.cCurrentJctIndex
         Get
             Return CurrentJctIndex
         End Get

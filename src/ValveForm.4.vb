@@ -16,7 +16,7 @@ Partial Class ValveForm
     ''' holding either interface runs the same SetupFormBeforeLoad. Code that calls it through both
     ''' interfaces runs the setup twice.
     ''' </summary>
-    Public Sub cSetupFormBeforeLoad() Implements iCommonJunctionForm.cSetupFormBeforeLoad, iCommonJunctionTransientform.cSetupFormBeforeLoad
+    Public Sub cSetupFormBeforeLoad() Implements iCommonJunctionForm.cSetupFormBeforeLoad
         SetupFormBeforeLoad()
     End Sub
 
@@ -61,7 +61,7 @@ Partial Class ValveForm
     ''' Both junction interfaces map to this one property. A junction index written by the common
     ''' code is the same value the transient code reads, and the reverse holds too.
     ''' </summary>
-    Public Property cCurrentJctIndex As Integer Implements iCommonJunctionForm.cCurrentJctIndex, iCommonJunctionTransientform.cCurrentJctIndex
+    Public Property cCurrentJctIndex As Integer Implements iCommonJunctionForm.cCurrentJctIndex
         Get
             cCurrentJctIndex = CurrentJctIndex
         End Get
@@ -74,7 +74,7 @@ Partial Class ValveForm
     ''' This member is shared by both interfaces, so the general and the transient code always see
     ''' the same specwinUsageEnum value.
     ''' </summary>
-    Public Property cFormUsage As GlobalMod.specwinUsageEnum Implements iCommonJunctionForm.cFormUsage, iCommonJunctionTransientform.cFormUsage
+    Public Property cFormUsage As GlobalMod.specwinUsageEnum Implements iCommonJunctionForm.cFormUsage
         Get
             cFormUsage = FormUsage
         End Get
@@ -87,7 +87,7 @@ Partial Class ValveForm
     ''' This member is shared by both interfaces and backed by the single RawDataFileName field.
     ''' Null or empty is stored unchanged.
     ''' </summary>
-    Public Property cRawDataFileName As String Implements iCommonJunctionForm.cRawDataFileName, iCommonJunctionTransientform.cRawDataFileName
+    Public Property cRawDataFileName As String Implements iCommonJunctionForm.cRawDataFileName
         Get
             cRawDataFileName = RawDataFileName
         End Get
@@ -300,7 +300,7 @@ Partial Class ValveForm
     ''' through the private property in the Warning Color Labels region. Renaming or removing this
     ''' one does not affect that interface.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
         Get
             cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
         End Get
@@ -335,7 +335,7 @@ Partial Class ValveForm
     ''' drawing and transient drawing therefore share the same AFTGraph, and whichever runs last
     ''' decides what is shown.
     ''' </summary>
-    Public ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements iCommonJunctionTransientform.cGRA_Curve, iSpecWinCurveData.cGRA_Curve
+    Public ReadOnly Property cGRA_Curve As RENVEVIAGraph Implements iSpecWinCurveData.cGRA_Curve
         Get
             cGRA_Curve = GRA_Curve
         End Get
@@ -453,7 +453,7 @@ Partial Class ValveForm
 
 #Region "Transient Options"
 
-    Public ReadOnly Property cCMB_TransientModel As AFTComboBox
+    Public ReadOnly Property cCMB_TransientModel As AFTComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
         Get
             cCMB_TransientModel = New AFTComboBox
         End Get

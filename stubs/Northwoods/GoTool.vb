@@ -56,13 +56,13 @@ Namespace Northwoods.Go
             Return False
         End Function
 
-        Friend Overridable Sub DoMouseDown()
+        Public Overridable Sub DoMouseDown()
         End Sub
 
-        Friend Overridable Sub DoMouseMove()
+        Public Overridable Sub DoMouseMove()
         End Sub
 
-        Friend Overridable Sub DoMouseUp()
+        Public Overridable Sub DoMouseUp()
             StopTool()
         End Sub
 
@@ -92,7 +92,7 @@ Namespace Northwoods.Go
             MyBase.New(view)
         End Sub
 
-        Friend Overrides Sub DoMouseDown()
+        Public Overrides Sub DoMouseDown()
             For Each t As GoTool In View.MouseDownTools.ToArray()
                 If t.CanStart() Then
                     View.Tool = t
@@ -102,7 +102,7 @@ Namespace Northwoods.Go
             Next
         End Sub
 
-        Friend Overrides Sub DoMouseMove()
+        Public Overrides Sub DoMouseMove()
             Dim li As GoInputEventArgs = LastInput
             If (li.Buttons And (MouseButtons.Left Or MouseButtons.Right)) = MouseButtons.None Then
                 View.UpdateHover(li.DocPoint)
@@ -120,7 +120,7 @@ Namespace Northwoods.Go
             Next
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             For Each t As GoTool In View.MouseUpTools.ToArray()
                 If t.CanStart() Then
                     View.Tool = t
@@ -163,7 +163,7 @@ Namespace Northwoods.Go
             Return (FirstInput.Buttons And MouseButtons.Right) = MouseButtons.Right
         End Function
 
-        Friend Overrides Sub DoMouseDown()
+        Public Overrides Sub DoMouseDown()
             If Not View.AllowSelect Then Return
             Dim obj As GoObject = View.PickObject(True, False, FirstInput.DocPoint, True)
             If obj Is Nothing Then
@@ -173,7 +173,7 @@ Namespace Northwoods.Go
             End If
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             Dim o As GoObject = View.PickObject(True, False, LastInput.DocPoint, False)
             While o IsNot Nothing
                 Dim cms As ContextMenuStrip = o.GetContextMenuStrip(View)
@@ -204,7 +204,7 @@ Namespace Northwoods.Go
             Return (LastInput.Buttons And MouseButtons.Left) = MouseButtons.Left OrElse LastInput.Buttons = MouseButtons.None
         End Function
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             If View.AllowSelect Then DoSelect(LastInput)
             DoClick(LastInput)
             StopTool()
@@ -263,7 +263,7 @@ Namespace Northwoods.Go
             Return obj IsNot Nothing AndAlso obj.Movable
         End Function
 
-        Friend Overrides Sub DoMouseDown()
+        Public Overrides Sub DoMouseDown()
             Dim obj As GoObject = View.PickObject(True, False, FirstInput.DocPoint, True)
             If obj IsNot Nothing AndAlso Not Selection.Contains(obj) Then
                 If FirstInput.Shift OrElse FirstInput.Control Then Selection.Add(obj) Else Selection.Select(obj)
@@ -289,7 +289,7 @@ Namespace Northwoods.Go
             End If
         End Sub
 
-        Friend Overrides Sub DoMouseMove()
+        Public Overrides Sub DoMouseMove()
             Dim p As PointF = LastInput.DocPoint
             Dim d As New SizeF(p.X - myLast.X, p.Y - myLast.Y)
             myLast = p
@@ -306,7 +306,7 @@ Namespace Northwoods.Go
             End If
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             DoMouseMove()
             If myOutline IsNot Nothing Then
                 myOutline.Remove()
@@ -355,7 +355,7 @@ Namespace Northwoods.Go
             Return h.HandledObject.Resizable
         End Function
 
-        Friend Overrides Sub DoMouseDown()
+        Public Overrides Sub DoMouseDown()
             myHandle = View.PickHandle(FirstInput.DocPoint)
             myOrig = myHandle.HandledObject.Bounds
             View.StartTransaction()
@@ -367,14 +367,14 @@ Namespace Northwoods.Go
             End Get
         End Property
 
-        Friend Overrides Sub DoMouseMove()
+        Public Overrides Sub DoMouseMove()
             If myHandle Is Nothing OrElse Not Realtime Then Return
             Dim p As PointF = LastInput.DocPoint
             If View.GridSnapResize = GoViewSnapStyle.Jump Then p = View.SnapPoint(p, myHandle.HandledObject)
             myHandle.HandledObject.DoResize(View, myOrig, p, myHandle.HandleID)
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             If myHandle IsNot Nothing Then
                 Dim p As PointF = LastInput.DocPoint
                 If View.GridSnapResize <> GoViewSnapStyle.None Then p = View.SnapPoint(p, myHandle.HandledObject)
@@ -420,7 +420,7 @@ Namespace Northwoods.Go
             End Get
         End Property
 
-        Friend Overrides Sub DoMouseDown()
+        Public Overrides Sub DoMouseDown()
             Dim h As GoHandle = View.PickHandle(FirstInput.DocPoint)
             myLink = CType(h.HandledObject, GoLink)
             myFromEnd = h.HandleID = GoStroke.RelinkFromHandle
@@ -434,11 +434,11 @@ Namespace Northwoods.Go
             myLink.SetPoint(If(myFromEnd, 0, myLink.PointsCount - 1), p)
         End Sub
 
-        Friend Overrides Sub DoMouseMove()
+        Public Overrides Sub DoMouseMove()
             If myLink IsNot Nothing Then MoveEnd(LastInput.DocPoint)
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             If myLink IsNot Nothing Then
                 Dim p As PointF = LastInput.DocPoint
                 Dim other As GoPort = TryCast(If(myFromEnd, Abstract.ToPort, Abstract.FromPort), GoPort)
@@ -480,7 +480,7 @@ Namespace Northwoods.Go
             Return TypeOf View.PickObject(True, False, FirstInput.DocPoint, False) Is GoPort
         End Function
 
-        Friend Overrides Sub DoMouseDown()
+        Public Overrides Sub DoMouseDown()
             myFrom = CType(View.PickObject(True, False, FirstInput.DocPoint, False), GoPort)
             myTemp = New GoLink()
             myTemp.Selectable = False
@@ -489,11 +489,11 @@ Namespace Northwoods.Go
             View.Layers.Top.Add(myTemp)
         End Sub
 
-        Friend Overrides Sub DoMouseMove()
+        Public Overrides Sub DoMouseMove()
             If myTemp IsNot Nothing Then myTemp.SetPoint(1, LastInput.DocPoint)
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             If myTemp IsNot Nothing Then
                 myTemp.Remove()
                 myTemp = Nothing
@@ -538,11 +538,11 @@ Namespace Northwoods.Go
             Return New Rectangle(Math.Min(a.X, b.X), Math.Min(a.Y, b.Y), Math.Abs(a.X - b.X), Math.Abs(a.Y - b.Y))
         End Function
 
-        Friend Overrides Sub DoMouseMove()
+        Public Overrides Sub DoMouseMove()
             View.DrawXorBox(BandRect(), True)
         End Sub
 
-        Friend Overrides Sub DoMouseUp()
+        Public Overrides Sub DoMouseUp()
             Dim r As Rectangle = BandRect()
             View.DrawXorBox(r, False)
             Dim picked As GoCollection = View.PickObjectsInRectangle(True, False, View.ConvertViewToDoc(r), View.SelectInRectangleStyle, Nothing, Integer.MaxValue)

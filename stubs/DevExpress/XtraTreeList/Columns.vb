@@ -13,6 +13,7 @@ Namespace DevExpress.XtraTreeList.Columns
         Public Property AllowMove As Boolean = True
         Public Property AllowMoveToCustomizationForm As Boolean = True
         Public Property AllowSize As Boolean = True
+        Public Property FixedWidth As Boolean
         Public Property AllowSort As Boolean = True
         Public Property [ReadOnly] As Boolean
         Public Property ShowInCustomizationForm As Boolean = True

@@ -1,0 +1,71 @@
+Partial Class CJctCommon
+    Public Enum PumpTypeEnum
+        Impeller
+    End Enum
+    Public Enum JctTypeEnum
+        vacComp
+        surgeTank
+        noJctType
+        gasAccumulator
+        reliefValve
+        areaChange
+        branch
+        checkValve
+        ctrlValve
+        Endcap
+        flowKnown
+        genComp
+        pressureKnown
+        pump
+        Reservoir
+        spray
+        teeWye
+        valve
+        wsLabel
+        jcttypeCONTROLVALVE
+        jcttypePUMP
+        jncJunction
+        jncPump
+        jncControlValve
+        jncBranch
+    End Enum
+    Public Enum CopyToObjEnum
+        copyFormToObjGen
+        copyFormToObjKeepOutput
+    End Enum
+    Public Enum JunctionTypeEnum
+        PumpType
+        CVType
+        jtTRINARYSPLIT
+        jtBINARYSPLIT
+        jtSPRAY
+        jtPUMP
+        JunctionTypePump
+    End Enum
+    Public Enum specialsolverEnum
+        specialsolverSPECIFIED_FLOW
+        specialsolverBYPASS
+        specialsolverSPECIFIED_PRESSURE
+    End Enum
+    Public Enum modelStatusEnum
+        STATUS_ALONEDELETED
+        STATUS_ALONEADDED
+    End Enum
+    Public Enum ComponentType
+        jctPBV
+    End Enum
+    Public Enum jnctypeEnum
+        jTypeFlowSplit
+        jTypeControlValve
+        jTypeExit
+        jTypePump
+        jTypeSource
+    End Enum
+    Public Enum JunctionTypes
+        TeeWye
+    End Enum
+    Public Enum ShowOnWorkspaceEnum
+        JctNodeHiddenButOnList
+        JctNodeMustDeleteFromGoDocument
+    End Enum
+End Class

@@ -1,0 +1,12 @@
+Partial Class CJctControlValve
+    Public Enum valvetypeEnum
+        valvetypeBALVALVE
+        valvetypeFLOWCTRL
+        valvetypePRV
+        valvetypePSV
+        valvetypeControlFlow
+    End Enum
+    Public Enum stagnationEnum
+        stagnationON
+    End Enum
+End Class

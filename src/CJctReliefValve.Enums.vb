@@ -1,0 +1,6 @@
+Partial Class CJctReliefValve
+    Public Enum VariableDataTypeEnum
+        LinearVarData
+        NonlinearVarData
+    End Enum
+End Class

@@ -1,0 +1,5 @@
+Partial Module Chempak
+    Public Enum PROPFLAG
+        MOLECULAR_WEIGHT
+    End Enum
+End Module

@@ -1,0 +1,12 @@
+Partial Module CommonControls
+    Public Enum ControlTypeEnum
+        Input
+    End Enum
+    Public Enum FormStyle
+        Other
+        FormBase
+    End Enum
+    Public Enum StyleEnum
+        Transparent
+    End Enum
+End Module

@@ -1,0 +1,5 @@
+Public NotInheritable Class AFTConstants
+    Public Enum SpecialProperties
+        [Nothing]
+    End Enum
+End Class

@@ -1,0 +1,3 @@
+Public Enum AFTDiagramPipeVisibility
+    FullVisibility
+End Enum

@@ -1,0 +1,4 @@
+Public Enum AFTJldTyp
+    Closed
+    Open
+End Enum

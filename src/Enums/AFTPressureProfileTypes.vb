@@ -1,0 +1,4 @@
+Public Enum AFTPressureProfileTypes
+    Surge
+    Charging
+End Enum

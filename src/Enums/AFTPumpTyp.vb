@@ -1,0 +1,3 @@
+Public Enum AFTPumpTyp
+    IsOff
+End Enum

@@ -1,0 +1,3 @@
+Public Enum APVDBVisTextOpt3
+    APVDBOTHERSYMBOLS
+End Enum

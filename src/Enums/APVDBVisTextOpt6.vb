@@ -1,0 +1,3 @@
+Public Enum APVDBVisTextOpt6
+    APVDBSHOWSIZEGROUPSCOLOR
+End Enum

@@ -1,0 +1,4 @@
+Public Enum AbsRelEnum
+    AbsoluteVale
+    RelativeVale
+End Enum

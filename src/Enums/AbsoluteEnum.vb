@@ -1,0 +1,4 @@
+Public Enum AbsoluteEnum
+    absoluteAbsolute
+    absoluteRelative
+End Enum

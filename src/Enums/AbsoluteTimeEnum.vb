@@ -1,0 +1,10 @@
+Public Enum AbsoluteTimeEnum
+    absoluteTimeAbsolute
+    absoluteTimeRelativeSingleEvent
+    absoluteTimeRelativeDualCyclicEvents
+    absoluteTimeRelativeDualSequentialEvents
+    absolutetimeStartTime
+    absolutetimeSingleEvent
+    absolutetimeCommonPeriod
+    absolutetimeSequential
+End Enum

@@ -1,0 +1,4 @@
+Public Enum AccelerationEnum
+    Gravity
+    Rms
+End Enum

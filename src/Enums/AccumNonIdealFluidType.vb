@@ -1,0 +1,3 @@
+Public Enum AccumNonIdealFluidType
+    FluidRatioNone
+End Enum

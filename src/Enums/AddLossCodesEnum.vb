@@ -1,0 +1,5 @@
+Public Enum AddLossCodesEnum
+    GenericCompIndex
+    OrificeIndex
+    ValveIndex
+End Enum

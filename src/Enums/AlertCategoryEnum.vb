@@ -1,0 +1,3 @@
+Public Enum AlertCategoryEnum
+    AlertCategoryDataEntry
+End Enum

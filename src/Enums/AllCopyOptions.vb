@@ -1,0 +1,3 @@
+Public Enum AllCopyOptions
+    DontCopyData
+End Enum

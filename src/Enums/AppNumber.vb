@@ -1,0 +1,3 @@
+Public Enum AppNumber
+    TANS
+End Enum

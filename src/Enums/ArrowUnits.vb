@@ -1,0 +1,6 @@
+Public NotInheritable Class ArrowUnits
+    Public Enum MixtureFractionType
+        MixtureFractionByMass
+        MixtureFractionByMole
+    End Enum
+End Class

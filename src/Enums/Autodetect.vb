@@ -1,0 +1,3 @@
+Public Enum Autodetect
+    autodetectnow_local
+End Enum

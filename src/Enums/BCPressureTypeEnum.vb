@@ -1,0 +1,3 @@
+Public Enum BCPressureTypeEnum
+    Elevation
+End Enum

@@ -1,0 +1,3 @@
+Public Enum BaseComponents
+    TANKS
+End Enum

@@ -1,0 +1,4 @@
+Public Enum BaseFilePaths
+    OUTPUT
+    SHAREDATA
+End Enum

@@ -1,0 +1,3 @@
+Public Enum BaseHeadingEnum
+    UnitSettings
+End Enum

@@ -1,0 +1,3 @@
+Public Enum BatchExportModeEnum
+    PerScenario
+End Enum

@@ -1,0 +1,5 @@
+Public Enum BorderShape
+    Rect
+    Ellipse
+    RoundedCorner
+End Enum

@@ -1,0 +1,3 @@
+Public Enum BranchBoundaryFlowTypeEnum
+    BranchBoundaryFlowValue
+End Enum

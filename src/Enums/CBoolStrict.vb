@@ -1,0 +1,3 @@
+Public Enum CBoolStrict
+    booleanF
+End Enum

@@ -1,0 +1,7 @@
+Public Enum CCOMEnums
+    geoPipeCircPipe
+    geoPipeAnnularPipe
+    geoPipeRectPipe
+    geoPipeCircCoil
+    geoPipeRectDuct
+End Enum

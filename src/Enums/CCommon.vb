@@ -1,0 +1,12 @@
+Public NotInheritable Class CCommon
+    Public Enum LocationEnum
+        LocationEnumabove
+        LocationEnumtopright
+        LocationEnumright
+        LocationEnumbottomright
+        LocationEnumbelow
+        LocationEnumbottomleft
+        LocationEnumleft
+        LocationEnumtopleft
+    End Enum
+End Class

@@ -1,0 +1,8 @@
+Public NotInheritable Class CControlValveObject
+    Public Enum ValveTypeEnum
+        vtypeF
+        vtypePup
+        vtypeDuo
+        vtypeATComp
+    End Enum
+End Class

@@ -1,0 +1,8 @@
+Public NotInheritable Class CEnums
+    Public Enum AnchorTypeEnum
+        atJunction
+    End Enum
+    Public Enum ModelStatusEnum
+        mstOpen
+    End Enum
+End Class

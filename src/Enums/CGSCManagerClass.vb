@@ -1,0 +1,5 @@
+Public NotInheritable Class CGSCManagerClass
+    Public Enum objectTypeEnum
+        Pipe
+    End Enum
+End Class

@@ -1,0 +1,7 @@
+Public Enum CJunctionTypeEnum
+    jctypePump
+    jctypeControlValve
+    jctypeNone
+    jctypePSV
+    jctypePRV
+End Enum

@@ -1,0 +1,4 @@
+Public Enum CMB_InitialPressureUnitsIndex
+    Head
+    Pressure
+End Enum

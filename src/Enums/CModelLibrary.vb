@@ -1,0 +1,6 @@
+Public NotInheritable Class CModelLibrary
+    Public Enum DataSelectEnum
+        cvOutPres
+        cvOutPresRatio
+    End Enum
+End Class

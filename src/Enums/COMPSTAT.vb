@@ -1,0 +1,3 @@
+Public Enum COMPSTAT
+    COMPSTAT_UNDEFD
+End Enum

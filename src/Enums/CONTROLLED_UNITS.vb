@@ -1,0 +1,6 @@
+Public NotInheritable Class CONTROLLED_UNITS
+    Public Enum enumFlowType
+        Volume
+        Mass
+    End Enum
+End Class

@@ -1,0 +1,3 @@
+Public Enum CONTROLVARIABLETYPES
+    CONSTANT
+End Enum

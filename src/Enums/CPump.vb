@@ -1,0 +1,9 @@
+Public NotInheritable Class CPump
+    Public Enum PumpFlowOptEnums
+        QH
+        HE_Const
+    End Enum
+    Public Enum PumpTypeEnum
+        PumpBank
+    End Enum
+End Class

@@ -1,0 +1,8 @@
+Public Enum CRITICALFLOWENUM
+    flowpumpEnum
+    pumpBoost
+    pumpFlow
+    pumpDeltaP
+    pumpDeltaH
+    pumpCompressionRatio
+End Enum

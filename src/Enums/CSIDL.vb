@@ -1,0 +1,6 @@
+Public Enum CSIDL
+    APPDATA
+    LOCAL_APPDATA
+    STARTUP
+    COMMON_APPDATA
+End Enum

@@ -1,0 +1,9 @@
+Public NotInheritable Class CSystem
+    Public Enum VariablePropertiesEnum
+        viscNSL
+        constantProperties
+    End Enum
+    Public Enum ViscosityModelEnum
+        userEquationOrTable
+    End Enum
+End Class

@@ -1,0 +1,5 @@
+Public NotInheritable Class CSystemData
+    Public Enum PropertiesOpts
+        specified
+    End Enum
+End Class

@@ -1,0 +1,7 @@
+Public Enum CVlossENUM
+    None
+    CVLoss
+    KVLoss
+    cvlossCV
+    cvlossKvConstant
+End Enum

@@ -1,0 +1,3 @@
+Public Enum CheckType
+    ChecksForJunctions
+End Enum

@@ -1,0 +1,6 @@
+Public Enum ChempakPhaseEnum
+    chempakSolid
+    chempakTwoPhase
+    chempakGas
+    chempakLiquid
+End Enum

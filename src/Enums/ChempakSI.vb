@@ -1,0 +1,3 @@
+Public Enum ChempakSI
+    English
+End Enum

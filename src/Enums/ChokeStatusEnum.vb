@@ -1,0 +1,4 @@
+Public Enum ChokeStatusEnum
+    unchoked
+    choked
+End Enum

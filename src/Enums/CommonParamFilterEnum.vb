@@ -1,0 +1,4 @@
+Public Enum CommonParamFilterEnum
+    ParamFilterOutputControl
+    ParamFilterAllAvailable
+End Enum

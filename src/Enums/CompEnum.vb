@@ -1,0 +1,3 @@
+Public Enum CompEnum
+    CompHeatExchanger
+End Enum

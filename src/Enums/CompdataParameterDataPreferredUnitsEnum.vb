@@ -1,0 +1,4 @@
+Public Enum CompdataParameterDataPreferredUnitsEnum
+    UNITS_FLOWRATE
+    UNITS_PRESSURE
+End Enum

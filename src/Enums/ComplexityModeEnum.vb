@@ -1,0 +1,3 @@
+Public Enum ComplexityModeEnum
+    COMPLEXITY_ENABLED_TEXT
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ComponentIndexEnumFlowPosition
+    Upstream
+    Downstream
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ComponentIndexEnumJunctionObjectTypes
+    JunctionImplicit
+End Enum

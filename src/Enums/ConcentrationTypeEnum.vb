@@ -1,0 +1,4 @@
+Public Enum ConcentrationTypeEnum
+    IsRelative
+    IsAbsolute
+End Enum

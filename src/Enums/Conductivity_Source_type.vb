@@ -1,0 +1,3 @@
+Public Enum Conductivity_Source_type
+    ValueOnly
+End Enum

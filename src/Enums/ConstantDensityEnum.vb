@@ -1,0 +1,3 @@
+Public Enum ConstantDensityEnum
+    CONSTANT
+End Enum

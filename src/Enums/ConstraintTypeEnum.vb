@@ -1,0 +1,3 @@
+Public Enum ConstraintTypeEnum
+    optconstraintsysmaxcost
+End Enum

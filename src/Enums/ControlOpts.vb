@@ -1,0 +1,8 @@
+Public Enum ControlOpts
+    head
+    pressure
+    flow
+    massflow
+    suctionhead
+    suctionpressure
+End Enum

@@ -1,0 +1,5 @@
+Public Enum ControlTypeEnum
+    CONTROLTYPE_FLOW
+    NoControl
+    PumpControlDesignFlow
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ControlValueType
+    valueTypePRESSURE
+    valueTypeHEAD
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ControlValveCol
+    losscoef
+    cda
+End Enum

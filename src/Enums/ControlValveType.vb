@@ -1,0 +1,3 @@
+Public Enum ControlValveType
+    Check
+End Enum

@@ -1,0 +1,6 @@
+Public Enum ControlValveTypeEnums
+    cvtypePRV
+    cvtypePSV
+    cvtypeFCV
+    cvtypePDCV
+End Enum

@@ -1,0 +1,3 @@
+Public Enum Conv
+    JCTOBJ
+End Enum

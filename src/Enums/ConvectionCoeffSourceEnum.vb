@@ -1,0 +1,3 @@
+Public Enum ConvectionCoeffSourceEnum
+    nUserInput
+End Enum

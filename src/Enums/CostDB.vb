@@ -1,0 +1,3 @@
+Public Enum CostDB
+    EnergyCostInfo
+End Enum

@@ -1,0 +1,3 @@
+Public Enum CostDB_EnergyCsts
+    HasEnergyCosts
+End Enum

@@ -1,0 +1,5 @@
+Public Enum CostOptimizationEnum
+    costoptimizationNone
+    costoptimizationCostReport
+    costoptimizationOptimize
+End Enum

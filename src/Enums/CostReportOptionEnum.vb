@@ -1,0 +1,5 @@
+Public Enum CostReportOptionEnum
+    DoNotInclude
+    IncludeErrorReport
+    IncludeAll
+End Enum

@@ -1,0 +1,3 @@
+Public Enum CtrlValveActionsEightParams
+    CtrlVal_SetPoint
+End Enum

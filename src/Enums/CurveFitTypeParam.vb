@@ -1,0 +1,3 @@
+Public Enum CurveFitTypeParam
+    Actual_Test_Data
+End Enum

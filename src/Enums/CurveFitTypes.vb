@@ -1,0 +1,5 @@
+Public Enum CurveFitTypes
+    fitPolynomial
+    fitInterpData
+    POLYNOMIAL
+End Enum

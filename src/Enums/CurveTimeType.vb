@@ -1,0 +1,3 @@
+Public Enum CurveTimeType
+    RelativeTimeBasis
+End Enum

@@ -1,0 +1,3 @@
+Public Enum DAObjectType
+    Valve
+End Enum

@@ -1,0 +1,3 @@
+Public Enum DOTSearchEnum
+    Continuous
+End Enum

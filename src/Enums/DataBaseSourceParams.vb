@@ -1,0 +1,6 @@
+Public Enum DataBaseSourceParams
+    RENVEVIA_Steam_Water
+    RENVEVIA_Fluids
+    RefProp_Fluids
+    Project
+End Enum

@@ -1,0 +1,4 @@
+Public Enum DatabaseEnum
+    datasourceSteamTables
+    datasourceChempak
+End Enum

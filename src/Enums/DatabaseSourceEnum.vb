@@ -1,0 +1,19 @@
+Public Enum DatabaseSourceEnum
+    ARROW_Library
+    CHEMPAK
+    REFPROP
+    ASH_Steam
+    ChemPak_Binary
+    ChemPak_ASCII
+    General_Fluids
+    SrcChempak
+    ChempakAFT
+    ChempakGUMP
+    Mathpak
+    FromCHEMPAK
+    FromSTMCALC
+    FromREFPROP
+    defDataSourceTHERMO
+    defDataSourceREFPROP
+    defDataSourceREFPROP70
+End Enum

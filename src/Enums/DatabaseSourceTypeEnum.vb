@@ -1,0 +1,4 @@
+Public Enum DatabaseSourceTypeEnum
+    Database_AFTStandard
+    Database_ASME
+End Enum

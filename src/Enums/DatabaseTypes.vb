@@ -1,0 +1,3 @@
+Public Enum DatabaseTypes
+    DBSourceBuiltIn
+End Enum

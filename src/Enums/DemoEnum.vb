@@ -1,0 +1,3 @@
+Public Enum DemoEnum
+    nodemo
+End Enum

@@ -1,0 +1,3 @@
+Public Enum DemoLevels
+    PressureDemo
+End Enum

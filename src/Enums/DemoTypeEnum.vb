@@ -1,0 +1,6 @@
+Public Enum DemoTypeEnum
+    demoNone
+    NotDemo
+    democonfignone
+    DEMOTYPE_NOGRAV
+End Enum

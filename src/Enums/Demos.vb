@@ -1,0 +1,3 @@
+Public Enum Demos
+    ThreeD_Model
+End Enum

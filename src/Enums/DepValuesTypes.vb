@@ -1,0 +1,3 @@
+Public Enum DepValuesTypes
+    PctDependent
+End Enum

@@ -1,0 +1,3 @@
+Public Enum DependentCaseEnum
+    DependentCaseNone
+End Enum

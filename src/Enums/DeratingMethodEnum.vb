@@ -1,0 +1,3 @@
+Public Enum DeratingMethodEnum
+    noderate
+End Enum

@@ -1,0 +1,4 @@
+Public Enum DiameterVariationEnum
+    DiameterVariationDiscrete
+    DiameterVariationContinuous
+End Enum

@@ -1,0 +1,4 @@
+Public Enum DirectionEnum
+    OutLetEnd
+    InletEnd
+End Enum

@@ -1,0 +1,5 @@
+' COutputParam.DisplayStatus: negative hides the column, 0 leaves it to the user (Output.9.vb).
+Public Enum DisplayStatusEnum
+    DisplayStatusOff = -1
+    DisplayStatusAutomatic = 0
+End Enum

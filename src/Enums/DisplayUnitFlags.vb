@@ -1,0 +1,4 @@
+Public Enum DisplayUnitFlags
+    DisplayEnglish
+    DisplaySI
+End Enum

@@ -1,0 +1,3 @@
+Public Enum DisplayUnitTypeEnum
+    DisplaySI
+End Enum

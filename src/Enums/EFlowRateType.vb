@@ -1,0 +1,3 @@
+Public Enum EFlowRateType
+    ftvolumetric
+End Enum

@@ -1,0 +1,6 @@
+Public Enum EFluidDatabase
+    eAFT
+    eChempak
+    eSteam
+    eRefProp
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ENUMJunctionInitPressType
+    HEAD
+    PRESSURE
+End Enum

@@ -1,0 +1,3 @@
+Public Enum EPowerEffType
+    petype_efficiency
+End Enum

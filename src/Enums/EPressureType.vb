@@ -1,0 +1,3 @@
+Public Enum EPressureType
+    pthydraulicgrade
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ETimeVariables
+    evTime
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ETransType
+    ETransient1
+    ETransient2
+End Enum

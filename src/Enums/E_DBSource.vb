@@ -1,0 +1,4 @@
+Public Enum E_DBSource
+    Chempak
+    UserDefinedCustom
+End Enum

@@ -1,0 +1,4 @@
+Public Enum E_EndOfPipe
+    endFinish
+    endStart
+End Enum

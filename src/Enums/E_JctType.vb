@@ -1,0 +1,6 @@
+Public Enum E_JctType
+    StartJunction
+    ENDJct
+    UnspecStartEndJct
+    FlowControl
+End Enum

@@ -1,0 +1,3 @@
+Public Enum E_PressureType
+    RelPropertyError
+End Enum

@@ -1,0 +1,3 @@
+Public Enum E_SolutionStatus
+    AvailablePipingDataOnly
+End Enum

@@ -1,0 +1,4 @@
+Public Enum E_SpecialOutputValues
+    DeltaHFromEnd
+    InputValue
+End Enum

@@ -1,0 +1,3 @@
+Public Enum E_UN
+    MolecularWeight
+End Enum

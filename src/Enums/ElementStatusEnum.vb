@@ -1,0 +1,4 @@
+Public Enum ElementStatusEnum
+    PipeStatusParent
+    PipeStatusNeighbor
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ElevationSpecCriteria
+    ecElevationSetForSomeJunctions
+End Enum

@@ -1,0 +1,4 @@
+Public Enum EnablePropType
+    EtypeTime
+    EtypeSingle
+End Enum

@@ -1,0 +1,3 @@
+Public Enum EndPts
+    InletEndPt
+End Enum

@@ -1,0 +1,4 @@
+Public Enum EnergyCostSourceEnum
+    UseprogramDefaults
+    DefinedbyUser
+End Enum

@@ -1,0 +1,4 @@
+Public Enum EnergyCostSrcType
+    NonCurrent
+    FromCostDB
+End Enum

@@ -1,0 +1,4 @@
+Public Enum EnergySourceEnum
+    energyFromCostDatabase
+    energyFromThisInformation
+End Enum

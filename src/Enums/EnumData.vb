@@ -1,0 +1,3 @@
+Public Enum EnumData
+    Code_Mol_Weight
+End Enum

@@ -1,0 +1,3 @@
+Public Enum EnumObjectSetupCode
+    SetupFromObject
+End Enum

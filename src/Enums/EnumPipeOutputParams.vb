@@ -1,0 +1,3 @@
+Public Enum EnumPipeOutputParams
+    flow
+End Enum

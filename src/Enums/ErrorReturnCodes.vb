@@ -1,0 +1,3 @@
+Public Enum ErrorReturnCodes
+    NoErrorRet
+End Enum

@@ -1,0 +1,3 @@
+Public Enum EventParameterEnum
+    eventparametermulticondition
+End Enum

@@ -1,0 +1,3 @@
+Public Enum EventTypeEnum
+    eventundefined
+End Enum

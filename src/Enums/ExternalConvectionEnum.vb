@@ -1,0 +1,5 @@
+Public Enum ExternalConvectionEnum
+    ExtConvectionForced
+    ExtConvectionNatHorizontal
+    ExtConvectionNatVertical
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FLOWTYPEOPTION
+    flowtypeoptionMFR
+    flowtypeoptionVFR
+End Enum

@@ -1,0 +1,8 @@
+Public Enum FYIType
+    LimitsWindow
+    CalculationWindow
+    GridSearchWindow
+    FieldInfoWindow
+    DiagramWindow
+    VisualFlowFieldWindow
+End Enum

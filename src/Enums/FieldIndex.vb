@@ -1,0 +1,3 @@
+Public Enum FieldIndex
+    Area
+End Enum

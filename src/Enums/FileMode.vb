@@ -1,0 +1,3 @@
+Public Enum FileMode
+    none
+End Enum

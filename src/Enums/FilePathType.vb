@@ -1,0 +1,5 @@
+Public Enum FilePathType
+    LocalData
+    CompiledCode
+    ProgramData
+End Enum

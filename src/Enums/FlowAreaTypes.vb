@@ -1,0 +1,4 @@
+Public Enum FlowAreaTypes
+    fAreaTypeArea
+    fAreaTypeDiameter
+End Enum

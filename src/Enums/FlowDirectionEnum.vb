@@ -1,0 +1,5 @@
+Public Enum FlowDirectionEnum
+    DIRECTION_LOSS
+    DIRECTION_BOOST
+    DIRECTION_BOTH
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FlowEnum
+    VolumetricFlow
+    MassFlow
+End Enum

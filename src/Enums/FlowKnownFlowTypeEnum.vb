@@ -1,0 +1,4 @@
+Public Enum FlowKnownFlowTypeEnum
+    FlowKnownFlowVolCFS
+    FlowKnownFlowKgs
+End Enum

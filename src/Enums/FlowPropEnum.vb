@@ -1,0 +1,3 @@
+Public Enum FlowPropEnum
+    Gas_Constant_R
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FlowRateFractionEnum
+    Mass
+    Mole
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FlowSelectionEnum
+    flowSelQ
+    flowSelMdot
+End Enum

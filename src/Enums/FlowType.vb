@@ -1,0 +1,3 @@
+Public Enum FlowType
+    MASSFLOW
+End Enum

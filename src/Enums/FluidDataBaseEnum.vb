@@ -1,0 +1,10 @@
+Public Enum FluidDataBaseEnum
+    AFTFluid
+    ChemPakFluid
+    ASMEFluid
+    REFPROP
+    dbAFT_STD_API
+    dbREFPROP
+    dbChempak
+    dbSteam
+End Enum

@@ -1,0 +1,3 @@
+Public Enum FluidDatabaseTypeEnum
+    Refprop
+End Enum

@@ -1,0 +1,3 @@
+Public Enum FluidEnum
+    fluidMixtureChild
+End Enum

@@ -1,0 +1,3 @@
+Public Enum FluidGammaAccuracyParams
+    Empirical
+End Enum

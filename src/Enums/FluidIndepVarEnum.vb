@@ -1,0 +1,5 @@
+Public Enum FluidIndepVarEnum
+    fluidIndVarDensity
+    fluidIndVarViscosity
+    fluidIndVarBinghamViscosity
+End Enum

@@ -1,0 +1,6 @@
+Public Enum FluidIndependentVariableType
+    ivtViscosityPressure
+    ivtTemperature
+    PercentSolidsByWeight
+    PercentSolidsByVolume
+End Enum

@@ -1,0 +1,3 @@
+Public Enum FluidNumberEnum
+    fluidNumber1
+End Enum

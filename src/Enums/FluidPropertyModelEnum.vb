@@ -1,0 +1,9 @@
+Public Enum FluidPropertyModelEnum
+    AmbientAir
+    AmbientUserFLUIDM
+    AmbientHYSIS
+    AmbientASPEN
+    AmbientCHEMPAK
+    AmbientREFPROP
+    AmbientUserTable
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FluidTypeParam
+    MoleFraction
+    MassFraction
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FlxRoughnessEnum
+    flxRelativeRoughness
+    flxClassicBlasius
+End Enum

@@ -1,0 +1,3 @@
+Public Enum FractionUnitTypeEnum
+    fractionunitFraction
+End Enum

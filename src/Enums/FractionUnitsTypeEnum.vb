@@ -1,0 +1,3 @@
+Public Enum FractionUnitsTypeEnum
+    Molar
+End Enum

@@ -1,0 +1,4 @@
+Public Enum FrictionSourceEnum
+    Unspecified
+    Database
+End Enum

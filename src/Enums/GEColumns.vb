@@ -1,0 +1,5 @@
+Public Enum GEColumns
+    Flow
+    Elevation
+    InletTemp
+End Enum

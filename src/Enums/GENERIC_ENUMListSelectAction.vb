@@ -1,0 +1,5 @@
+Public Enum GENERIC_ENUMListSelectAction
+    SelectAll
+    DeselectAll
+    Invert
+End Enum

@@ -1,0 +1,7 @@
+Public Enum GSCGoalEnum
+    gscReqFlow
+    gscReqMassFlow
+    gscReqPressureDropFriction
+    gscReqHeadLoss
+    gscReqHeatRateIn
+End Enum

@@ -1,0 +1,4 @@
+Public Enum GSHXColCon
+    losscoef
+    cda
+End Enum

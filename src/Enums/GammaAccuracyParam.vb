@@ -1,0 +1,3 @@
+Public Enum GammaAccuracyParam
+    CONSTANT
+End Enum

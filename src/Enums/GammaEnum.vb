@@ -1,0 +1,3 @@
+Public Enum GammaEnum
+    gammaUSER
+End Enum

@@ -1,0 +1,3 @@
+Public Enum GateValveCol
+    OpenPercentage
+End Enum

@@ -1,0 +1,7 @@
+Public Enum GeneralJuncConsCol
+    diarat
+    losscoef
+    elev
+    cda
+    sonic
+End Enum

@@ -1,0 +1,3 @@
+Public Enum GeneralLevels
+    Quick
+End Enum

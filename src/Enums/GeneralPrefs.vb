@@ -1,0 +1,5 @@
+Public NotInheritable Class GeneralPrefs
+    Public Enum ExtrapolateDataEnum
+        No
+    End Enum
+End Class

@@ -1,0 +1,6 @@
+Public Enum GeneralValveColCon
+    losscoef
+    elevation
+    cda
+    OpenPercent
+End Enum

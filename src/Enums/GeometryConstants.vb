@@ -1,0 +1,6 @@
+Public Enum GeometryConstants
+    GeomPDxDxH
+    GeomCircular
+    GeomRectangular
+    GeomDuct
+End Enum

@@ -1,0 +1,5 @@
+Public Enum GeometryEnum
+    geomCircle
+    geomCustom
+    geomSquare
+End Enum

@@ -1,0 +1,6 @@
+Public NotInheritable Class GlobalCommon
+    Public Enum CrackPressureTypeEnum
+        HeadType
+        PressureType
+    End Enum
+End Class

@@ -1,0 +1,4 @@
+Public Enum GoalSeekMethodEnum
+    GoalSeekMethodEnumSecant
+    GoalSeekMethodEnumBeta
+End Enum

@@ -1,0 +1,3 @@
+Public Enum HTLayerAppliedEnum
+    None
+End Enum

@@ -1,0 +1,3 @@
+Public Enum HTLayerSourceEnum
+    None
+End Enum

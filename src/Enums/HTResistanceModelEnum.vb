@@ -1,0 +1,6 @@
+Public Enum HTResistanceModelEnum
+    apiinsSTEEL
+    apiinsGAP
+    apiinsSHELL
+    pipepipe
+End Enum

@@ -1,0 +1,3 @@
+Public Enum HTResistanceParams
+    InternalPipeHT
+End Enum

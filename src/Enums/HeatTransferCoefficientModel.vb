@@ -1,0 +1,9 @@
+Public Enum HeatTransferCoefficientModel
+    none
+    BuriedPipe
+    InsulatedPipeKnown
+    ConvectionComplex
+    ConvectionSimple
+    InsulatedPipeSimple
+    InsulatedPipe
+End Enum

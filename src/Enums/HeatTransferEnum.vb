@@ -1,0 +1,3 @@
+Public Enum HeatTransferEnum
+    HEATMODEL_ADIABATIC
+End Enum

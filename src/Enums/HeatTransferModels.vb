@@ -1,0 +1,3 @@
+Public Enum HeatTransferModels
+    HeatTransferOn
+End Enum

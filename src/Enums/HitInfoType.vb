@@ -1,0 +1,3 @@
+Public Enum HitInfoType
+    Cell
+End Enum

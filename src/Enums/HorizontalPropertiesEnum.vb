@@ -1,0 +1,4 @@
+Public Enum HorizontalPropertiesEnum
+    Temperature
+    Enthalpy
+End Enum

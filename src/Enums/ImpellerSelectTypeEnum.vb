@@ -1,0 +1,5 @@
+Public Enum ImpellerSelectTypeEnum
+    ImpellerNone
+    ImpellerRatio
+    ImpellerSize
+End Enum

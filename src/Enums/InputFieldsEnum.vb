@@ -1,0 +1,9 @@
+Public Enum InputFieldsEnum
+    frm_Text
+    frm_ModelSeg
+    frm_ModelName
+    frm_State
+    frm_Status
+    frm_OptLev_desc
+    frm_Linking_desc
+End Enum

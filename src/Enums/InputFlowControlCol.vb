@@ -1,0 +1,3 @@
+Public Enum InputFlowControlCol
+    setpoint
+End Enum

@@ -1,0 +1,7 @@
+Public Enum InputGoalEnum
+    inputReqStagPres
+    inputReqStatPres
+    inputReqEnergyGradeline
+    inputReqHydraulicGradeLine
+    inputReqStagTemp
+End Enum

@@ -1,0 +1,3 @@
+Public Enum InsulationPropertyEnum
+    ipThermalConductivity
+End Enum

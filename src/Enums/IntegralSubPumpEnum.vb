@@ -1,0 +1,3 @@
+Public Enum IntegralSubPumpEnum
+    SubmergedElevation
+End Enum

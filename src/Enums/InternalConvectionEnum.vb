@@ -1,0 +1,4 @@
+Public Enum InternalConvectionEnum
+    IntConvectionDittusBoelter
+    IntConvectionGnielinski
+End Enum

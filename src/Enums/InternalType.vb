@@ -1,0 +1,3 @@
+Public Enum InternalType
+    InternalInsulation
+End Enum

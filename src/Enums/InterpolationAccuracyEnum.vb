@@ -1,0 +1,4 @@
+Public Enum InterpolationAccuracyEnum
+    Norm
+    High
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JCTVars
+    JCTVARDelta_Pressure
+End Enum

@@ -1,0 +1,5 @@
+Public NotInheritable Class JControlValveClass
+    Public Enum ControlValveTransientState
+        Modulate
+    End Enum
+End Class

@@ -1,0 +1,5 @@
+Public NotInheritable Class JFlowKnownClass
+    Public Enum FlowKnownPositionType
+        Inlet
+    End Enum
+End Class

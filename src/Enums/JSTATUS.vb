@@ -1,0 +1,5 @@
+Public Enum JSTATUS
+    FOWARDS
+    CLOSED
+    BACKWARDS
+End Enum

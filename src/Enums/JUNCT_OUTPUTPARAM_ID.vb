@@ -1,0 +1,4 @@
+' Transient output parameter IDs of this object type; none is listed yet, so the count is 1 (IDs run below it).
+Public Enum JUNCT_OUTPUTPARAM_ID
+    NumOutputParams = 1
+End Enum

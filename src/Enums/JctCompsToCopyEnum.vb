@@ -1,0 +1,3 @@
+Public Enum JctCompsToCopyEnum
+    jctCopySame
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JctConstantEnum
+    CDAJct
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JctCopySubset
+    EntireJunction
+End Enum

@@ -1,0 +1,5 @@
+Public Enum JctDimEnum
+    jctdimOK
+    jctdimRLO
+    jctdimRLC
+End Enum

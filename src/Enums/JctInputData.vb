@@ -1,0 +1,4 @@
+Public Enum JctInputData
+    OutputElevIn
+    OutputElevOut
+End Enum

@@ -1,0 +1,4 @@
+Public Enum JctParams
+    JctPTotal
+    JctPStatic
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JctPumpControlParams
+    NormStdFlow
+End Enum

@@ -1,0 +1,4 @@
+Public Enum JctReliefValveCrackPressureTypeEnum
+    crackPressureInputTypeMeasured
+    crackPressureInputTypeStatic
+End Enum

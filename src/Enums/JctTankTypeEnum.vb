@@ -1,0 +1,3 @@
+Public Enum JctTankTypeEnum
+    JunctionFinite
+End Enum

@@ -1,0 +1,4 @@
+Public Enum JctType
+    HeatExchanger
+    jctVenturi
+End Enum

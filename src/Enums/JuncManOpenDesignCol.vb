@@ -1,0 +1,3 @@
+Public Enum JuncManOpenDesignCol
+    flow
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JunctionAppNum
+    jtAppWQAnalyzer
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JunctionFlagsEnum
+    HEAT_EXCH_BURST
+End Enum

@@ -1,0 +1,6 @@
+Public Enum JunctionGeometryEnum
+    Specific
+    DynamicMixing
+    FixedFlow
+    Boundary
+End Enum

@@ -1,0 +1,5 @@
+Public Enum JunctionHXInputCol
+    Pressure
+    Elevation
+    Temperature
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JunctionListEnum
+    jctlistNone
+End Enum

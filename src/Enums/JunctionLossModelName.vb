@@ -1,0 +1,6 @@
+Public Enum JunctionLossModelName
+    JctKFireSprinkler
+    JctCdSpray
+    JctSpecifiedCurve
+    JctNotModeled
+End Enum

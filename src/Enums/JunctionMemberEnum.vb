@@ -1,0 +1,3 @@
+Public Enum JunctionMemberEnum
+    JctWholeClass
+End Enum

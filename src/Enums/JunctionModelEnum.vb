@@ -1,0 +1,11 @@
+Public Enum JunctionModelEnum
+    HeadLossJct
+    ThreeWayPointJct
+    ThreeWayValveJct
+    FlowJct
+    DynamicValveJct
+    PumpJct
+    PsvPrvJct
+    TeeJct
+    DemandJct
+End Enum

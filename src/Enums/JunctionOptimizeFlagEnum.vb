@@ -1,0 +1,5 @@
+Public Enum JunctionOptimizeFlagEnum
+    DontOptimizeFlag
+    OptimizeAddCost
+    OptimizeDoSizing
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JunctionOrientationTypeEnum
+    Upper_Right
+End Enum

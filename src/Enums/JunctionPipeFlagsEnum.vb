@@ -1,0 +1,4 @@
+Public Enum JunctionPipeFlagsEnum
+    PIPE_START
+    PIPE_STOP
+End Enum

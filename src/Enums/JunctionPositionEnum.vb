@@ -1,0 +1,4 @@
+Public Enum JunctionPositionEnum
+    Inflow
+    Outflow
+End Enum

@@ -1,0 +1,6 @@
+Public Enum JunctionSolutionStatusEnum
+    junctionSolutionStatusPartialFirstSolutionThree2OfThreeLegs
+    junctionSolutionStatusPartialSecondSolutionOneLeg
+    junctionSolutionStatusPartialSecondSolutionTwoLegs
+    junctionSolutionStatusUnknown
+End Enum

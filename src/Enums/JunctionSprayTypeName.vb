@@ -1,0 +1,4 @@
+Public Enum JunctionSprayTypeName
+    JctSprayNozzle
+    JctSpargerNozzle
+End Enum

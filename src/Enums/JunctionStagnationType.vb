@@ -1,0 +1,4 @@
+Public Enum JunctionStagnationType
+    stagnationTypeSTAGNA
+    stagnationTypeSTATIC
+End Enum

@@ -1,0 +1,3 @@
+Public Enum JunctionTypeOptions
+    jcttypeoptionKnownFlows
+End Enum

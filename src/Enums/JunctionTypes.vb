@@ -1,0 +1,3 @@
+Public Enum JunctionTypes
+    Pump
+End Enum

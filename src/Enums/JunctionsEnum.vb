@@ -1,0 +1,4 @@
+Public Enum JunctionsEnum
+    juncPump
+    juncCV
+End Enum

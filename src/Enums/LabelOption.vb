@@ -1,0 +1,3 @@
+Public Enum LabelOption
+    JctLabelShowContents
+End Enum

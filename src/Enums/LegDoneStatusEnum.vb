@@ -1,0 +1,3 @@
+Public Enum LegDoneStatusEnum
+    Not_Updated
+End Enum

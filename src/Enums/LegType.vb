@@ -1,0 +1,3 @@
+Public Enum LegType
+    OpenLeg
+End Enum

@@ -1,0 +1,5 @@
+Public Enum LegTypeEnum
+    legClosed
+    VacIn
+    legtypeReverseLeg
+End Enum

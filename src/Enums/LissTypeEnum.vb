@@ -1,0 +1,4 @@
+Public Enum LissTypeEnum
+    lissGlobal
+    lissKv
+End Enum

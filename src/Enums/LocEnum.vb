@@ -1,0 +1,5 @@
+Public Enum LocEnum
+    LocationMed
+    LocationInlet
+    LocationOutlet
+End Enum

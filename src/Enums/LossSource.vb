@@ -1,0 +1,3 @@
+Public Enum LossSource
+    lsCurve
+End Enum

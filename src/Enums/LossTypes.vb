@@ -1,0 +1,7 @@
+Public Enum LossTypes
+    ResistanceCurve
+    KConstant
+    CvConstant
+    KvConstant
+    KVariable
+End Enum

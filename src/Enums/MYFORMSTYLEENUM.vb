@@ -1,0 +1,3 @@
+Public Enum MYFORMSTYLEENUM
+    FS_SPECIAL
+End Enum

@@ -1,0 +1,3 @@
+Public Enum MenuChangeParam
+    menuChangeActionSet
+End Enum

@@ -1,0 +1,3 @@
+Public Enum MenuSchemeEnum
+    SCHEME_VISUAL_REPORT
+End Enum

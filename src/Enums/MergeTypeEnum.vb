@@ -1,0 +1,7 @@
+Public Enum MergeTypeEnum
+    BRANCHTYPE
+    MIXING_MODEL
+    SEPARATOR
+    HEAT_EXCHANGER
+    P_THEORY
+End Enum

@@ -1,0 +1,3 @@
+Public Enum MiscLeg
+    FLOW_REGULATOR
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ModelStatusEnum
+    CV_AutoCloser
+    failed_Solver_Meter
+End Enum

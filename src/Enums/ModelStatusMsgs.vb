@@ -1,0 +1,3 @@
+Public Enum ModelStatusMsgs
+    NoInitialFlow
+End Enum

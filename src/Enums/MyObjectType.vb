@@ -1,0 +1,4 @@
+Public Enum MyObjectType
+    OBJJuntion
+    OBJPipe
+End Enum

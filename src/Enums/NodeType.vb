@@ -1,0 +1,6 @@
+Public Enum NodeType
+    Junction
+    Pipe
+    Difference
+    Point
+End Enum

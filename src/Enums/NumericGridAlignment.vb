@@ -1,0 +1,3 @@
+Public Enum NumericGridAlignment
+    Ones
+End Enum

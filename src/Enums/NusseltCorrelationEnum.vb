@@ -1,0 +1,3 @@
+Public Enum NusseltCorrelationEnum
+    nuDittusBoelter
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OBJ
+    clsPipe
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OPTIMIZEENUM
+    pumpOptimize
+End Enum

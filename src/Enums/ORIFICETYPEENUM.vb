@@ -1,0 +1,3 @@
+Public Enum ORIFICETYPEENUM
+    KnownBetaAndDischargeCoeffCd
+End Enum

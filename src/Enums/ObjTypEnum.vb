@@ -1,0 +1,4 @@
+Public Enum ObjTypEnum
+    ObjPump
+    ObjCV
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ObjectType
+    ePipe
+End Enum

@@ -1,0 +1,6 @@
+Public Enum OptChoicesEnum
+    optnotspecified
+    optcreatedataset
+    optoverwritedataset
+    optsaveasdataset
+End Enum

@@ -1,0 +1,4 @@
+Public Enum OptControlLevelEnum
+    OptLevelCostNoCalcs
+    OptLevelCostReportOnly
+End Enum

@@ -1,0 +1,6 @@
+Public Enum OptFlagEnum
+    OPT_NONE
+    OPT_CAN_BE_CHANGED
+    OPT_LINK_TO_STOCKPLANT
+    OPT_DIAMETER
+End Enum

@@ -1,0 +1,4 @@
+Public Enum OptSumryNodeImgEnum
+    JunctionNormal
+    NoCostData
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OptimizationCostReportItems
+    optCostCatMonetary
+End Enum

@@ -1,0 +1,5 @@
+Public Enum OptimizationEnum
+    optComDia
+    optComDiaBasis
+    optScaleDiaDependent
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OptimizationLevelType
+    Components
+End Enum

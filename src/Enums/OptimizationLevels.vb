@@ -1,0 +1,5 @@
+Public Enum OptimizationLevels
+    ConstituentTypesOptimize
+    WallOptimize
+    DiameterOptimize
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OptimizationPanelEnum
+    Sizing_Design
+End Enum

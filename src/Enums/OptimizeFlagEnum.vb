@@ -1,0 +1,6 @@
+Public Enum OptimizeFlagEnum
+    WallCalc
+    DiameterWalltakeoff
+    optimApplyCostDB
+    AD_OPT
+End Enum

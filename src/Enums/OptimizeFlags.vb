@@ -1,0 +1,3 @@
+Public Enum OptimizeFlags
+    flgCalcObjective
+End Enum

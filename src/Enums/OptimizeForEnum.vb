@@ -1,0 +1,4 @@
+Public Enum OptimizeForEnum
+    OptimizeForNothing
+    OptimizeForCustomComp
+End Enum

@@ -1,0 +1,4 @@
+Public Enum OptimizeForJctEnum
+    OptimizeForCostDiscreteOrDependent
+    OptimizeForRemoveDiameter
+End Enum

@@ -1,0 +1,7 @@
+Public Enum OptimizeLevelEnum
+    Continuous
+    BestDiscrete
+    Discrete
+    LevelSystem
+    Catenary
+End Enum

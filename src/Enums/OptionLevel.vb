@@ -1,0 +1,3 @@
+Public Enum OptionLevel
+    optimizedDevice
+End Enum

@@ -1,0 +1,5 @@
+Public Enum OrificeLossTypes
+    oLoss_Cd
+    oLoss_kconst
+    oLoss_ResCurve
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OrificeVenturiLossType
+    lossTypeLossK
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OutputOption
+    noOutput
+End Enum

@@ -1,0 +1,3 @@
+Public Enum OutputTimeControlEnum
+    DB_TSTEP
+End Enum

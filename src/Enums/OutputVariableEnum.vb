@@ -1,0 +1,4 @@
+Public Enum OutputVariableEnum
+    ovirJctMassFlow
+    ovirJctValveFlow
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PARAM_UNITTYPE
+    NoUnitType
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PDFlowrateType
+    Simple
+End Enum

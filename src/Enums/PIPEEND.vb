@@ -1,0 +1,4 @@
+Public Enum PIPEEND
+    OUTLET
+    INLET
+End Enum

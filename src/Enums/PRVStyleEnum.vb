@@ -1,0 +1,4 @@
+Public Enum PRVStyleEnum
+    pressureReducingValve
+    pressureReliefValve
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PaletteOption
+    UserDefinedPalette
+End Enum

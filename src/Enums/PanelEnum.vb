@@ -1,0 +1,3 @@
+Public Enum PanelEnum
+    PanelPopulation
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PanelLockDescriptor
+    lockCostsRadioGrid
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ParamEnum
+    TimeSecID
+End Enum

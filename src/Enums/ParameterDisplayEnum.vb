@@ -1,0 +1,4 @@
+Public Enum ParameterDisplayEnum
+    paramdisplayStaticTemperature
+    paramdisplayPartialPressure
+End Enum

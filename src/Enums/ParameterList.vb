@@ -1,0 +1,3 @@
+Public Enum ParameterList
+    TimeParm
+End Enum

@@ -1,0 +1,7 @@
+Public Enum ParameterTypeEnum
+    PARAMETER_VELOCITY
+    PARAMETER_PRESSURE
+    PARAMETER_ABSSTATICPRESSURE
+    PARAMETER_TEMPERATURE
+    ParameterTypeTime
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ParameterUnitsEnum
+    suelapsedtime
+    suepressure
+End Enum

@@ -1,0 +1,4 @@
+Public Enum PathEnum
+    Data_Path
+    Project_Path
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PctDependentValueOptions
+    UseActualValues
+End Enum

@@ -1,0 +1,4 @@
+Public Enum PipeEndEnum
+    pipeEndUpstream
+    InletEnd
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PipeEndParams
+    Downstream
+End Enum

@@ -1,0 +1,6 @@
+Public Enum PipeEntryDataCol
+    opendesign
+    friction
+    scaling
+    insulation
+End Enum

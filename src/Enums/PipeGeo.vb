@@ -1,0 +1,3 @@
+Public Enum PipeGeo
+    flxCoil
+End Enum

@@ -1,0 +1,5 @@
+Public Enum PipeGeometry
+    Rectangular
+    Circular
+    Cylindrical
+End Enum

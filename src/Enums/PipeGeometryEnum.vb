@@ -1,0 +1,4 @@
+Public Enum PipeGeometryEnum
+    Rectangle
+    Circle
+End Enum

@@ -1,0 +1,33 @@
+' Pipe heat transfer output parameter IDs (index into the pipe heat transfer output table).
+Public Enum PipeHTParams
+    PipeNameIn = 1
+    TempFluidIn = 2
+    TempFluidOut = 3
+    TempWallInsideIn = 4
+    TempWallInsideOut = 5
+    TempWallOutsideIn = 6
+    TempWallOutsideOut = 7
+    Tinsul1OutsideIn = 8
+    Tinsul1OutsideOut = 9
+    Tinsul2OutsideIn = 10
+    Tinsul2OutsideOut = 11
+    Tinsul3OutsideIn = 12
+    Tinsul3OutsideOut = 13
+    TambNoJctINPUT = 14
+    Tinsul1InsideIn = 15
+    Tinsul1InsideOut = 16
+    Tinsul2InsideIn = 17
+    Tinsul2InsideOut = 18
+    Tinsul3InsideIn = 19
+    Tinsul3InsideOut = 20
+    FlowLiqGasToHtIn = 21
+    FlowLiqGasToHtOut = 22
+    KinsulpIn = 23
+    Kinsulp2In = 24
+    Kinsulp3In = 25
+    KinsuOutlp1Out = 26
+    KinsuOutlp2Out = 27
+    KinsuOutlp3Out = 28
+    heatRate = 29
+    heatFlux = 30
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PipeLinePlacementSnapModeEnum
+    Off
+End Enum

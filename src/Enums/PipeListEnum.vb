@@ -1,0 +1,3 @@
+Public Enum PipeListEnum
+    pipelistNone
+End Enum

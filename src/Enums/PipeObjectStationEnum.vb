@@ -1,0 +1,4 @@
+Public Enum PipeObjectStationEnum
+    pipeSTATION_VANEINLET
+    pipeSTATION_VANEEXIT
+End Enum

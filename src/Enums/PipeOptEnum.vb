@@ -1,0 +1,3 @@
+Public Enum PipeOptEnum
+    PipeNotOptimized
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PipeOptimizeFlags
+    Optimize
+End Enum

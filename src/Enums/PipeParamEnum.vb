@@ -1,0 +1,3 @@
+Public Enum PipeParamEnum
+    PipeParamMachNumber
+End Enum

@@ -1,0 +1,9 @@
+Public Enum PipeParams
+    PipeOutletPr
+    PipeInletPr
+    PipeUStreamPStatic
+    PipeDStreamPStatic
+    PipeUStreamPTotal
+    PipeDStreamPTotal
+    PipeDensityOutput
+End Enum

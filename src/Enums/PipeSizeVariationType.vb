@@ -1,0 +1,3 @@
+Public Enum PipeSizeVariationType
+    DiscreteSizes
+End Enum

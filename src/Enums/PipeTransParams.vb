@@ -1,0 +1,3 @@
+Public Enum PipeTransParams
+    PSL
+End Enum

@@ -1,0 +1,5 @@
+Public Enum PipeheatTransferModelEnum
+    Buried
+    SetFrictProvided
+    PipeTraced
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PopUpTypeOptions
+    poptypeoptionRestrictedArea
+End Enum

@@ -1,0 +1,4 @@
+Public Enum PossComponents
+    Rejunction
+    JctPump
+End Enum

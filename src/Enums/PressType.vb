@@ -1,0 +1,6 @@
+Public Enum PressType
+    OutputPressure
+    OutputPressureRelative
+    OutputPressureEither
+    OutputPressureBoth
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PressureFlowUnitsOptions
+    KeepPF
+End Enum

@@ -1,0 +1,4 @@
+Public Enum PressureJctCols
+    colJK_InValue
+    colJK_OutValue
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PressureTypes
+    RatioTPRS
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ProblemOptimizationFlagEnum
+    Optimize
+End Enum

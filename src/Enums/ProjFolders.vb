@@ -1,0 +1,3 @@
+Public Enum ProjFolders
+    Opt
+End Enum

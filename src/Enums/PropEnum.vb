@@ -1,0 +1,3 @@
+Public Enum PropEnum
+    pipeFlowRate
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PropertyModelOptions
+    RunAllEngineeringProperty
+End Enum

@@ -1,0 +1,4 @@
+Public Enum PropertyUnitIndex
+    Deg_R
+    Pressure_abs
+End Enum

@@ -1,0 +1,8 @@
+Public Enum PumpCol
+    Speed
+    Flow
+    head
+    DP
+    DTrim
+    SetPoint
+End Enum

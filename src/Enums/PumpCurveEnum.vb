@@ -1,0 +1,3 @@
+Public Enum PumpCurveEnum
+    PUMP_CURVE_FLOW
+End Enum

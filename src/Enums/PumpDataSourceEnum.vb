@@ -1,0 +1,4 @@
+Public Enum PumpDataSourceEnum
+    USeParameters
+    UseDataOnly
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PumpDischargePressureOptions
+    GaugePressureDischarge
+End Enum

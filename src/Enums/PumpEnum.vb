@@ -1,0 +1,3 @@
+Public Enum PumpEnum
+    StandarDPump
+End Enum

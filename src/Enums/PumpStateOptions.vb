@@ -1,0 +1,3 @@
+Public Enum PumpStateOptions
+    JctOperational
+End Enum

@@ -1,0 +1,3 @@
+Public Enum PumpSumOutputCalcMode
+    ConstantSpeed
+End Enum

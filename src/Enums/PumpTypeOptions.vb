@@ -1,0 +1,3 @@
+Public Enum PumpTypeOptions
+    LiquidCentrifugal
+End Enum

@@ -1,0 +1,4 @@
+Public Enum QuarticSolution
+    QUADRATIC
+    CUBIC
+End Enum

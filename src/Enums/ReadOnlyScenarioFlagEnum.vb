@@ -1,0 +1,3 @@
+Public Enum ReadOnlyScenarioFlagEnum
+    none
+End Enum

@@ -1,0 +1,4 @@
+Public Enum RegulatorCol
+    losscoef
+    cda
+End Enum

@@ -1,0 +1,3 @@
+Public Enum RelValveType
+    FullBore
+End Enum

@@ -1,0 +1,3 @@
+Public Enum RelaxType
+    Relax
+End Enum

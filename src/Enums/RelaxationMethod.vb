@@ -1,0 +1,4 @@
+Public Enum RelaxationMethod
+    Automatic
+    Fixed
+End Enum

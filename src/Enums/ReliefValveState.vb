@@ -1,0 +1,3 @@
+Public Enum ReliefValveState
+    rvValveStateClosed
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ResistanceGeomEnum
+    geompipe_jacket
+    geompipe_insulation
+End Enum

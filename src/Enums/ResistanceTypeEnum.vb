@@ -1,0 +1,3 @@
+Public Enum ResistanceTypeEnum
+    External
+End Enum

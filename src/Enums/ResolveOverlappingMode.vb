@@ -1,0 +1,3 @@
+Public Enum ResolveOverlappingMode
+    JustifyAllAroundPoint
+End Enum

@@ -1,0 +1,3 @@
+Public Enum RoughnessTypeListEnum
+    ManualIDBased
+End Enum

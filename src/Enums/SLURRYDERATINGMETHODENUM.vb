@@ -1,0 +1,3 @@
+Public Enum SLURRYDERATINGMETHODENUM
+    slurryDeratingFromUser
+End Enum

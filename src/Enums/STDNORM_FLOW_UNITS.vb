@@ -1,0 +1,3 @@
+Public Enum STDNORM_FLOW_UNITS
+    NONE
+End Enum

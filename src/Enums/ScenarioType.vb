@@ -1,0 +1,3 @@
+Public Enum ScenarioType
+    PFAScenario
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ScnTypeEnum
+    Scenario_PFA
+End Enum

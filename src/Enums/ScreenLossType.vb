@@ -1,0 +1,3 @@
+Public Enum ScreenLossType
+    lossTypeLossK
+End Enum

@@ -1,0 +1,4 @@
+Public Enum Selected_Phases
+    Liquid_Phase
+    Vapor_Phase
+End Enum

@@ -1,0 +1,6 @@
+Public NotInheritable Class ShowGradeline
+    Public Enum NodeType
+        Difference
+        Point
+    End Enum
+End Class

@@ -1,0 +1,5 @@
+Public Enum SizingAccessType
+    notApplicable
+    arrOnly
+    optFreq
+End Enum

@@ -1,0 +1,5 @@
+Public NotInheritable Class SizingPanel
+    Public Enum sizingTypeEnum
+        Database
+    End Enum
+End Class

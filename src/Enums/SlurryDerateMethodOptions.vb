@@ -1,0 +1,3 @@
+Public Enum SlurryDerateMethodOptions
+    SimilarTerminalVelocity
+End Enum

@@ -1,0 +1,3 @@
+Public Enum SlurryEffDeratingTypeOptions
+    DeratingOffIndex
+End Enum

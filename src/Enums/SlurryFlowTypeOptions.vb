@@ -1,0 +1,3 @@
+Public Enum SlurryFlowTypeOptions
+    StandardFlowRate
+End Enum

@@ -1,0 +1,5 @@
+Public Enum SoWStorageJunCol
+    LToD
+    Pressure
+    Temperature
+End Enum

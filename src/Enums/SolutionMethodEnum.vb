@@ -1,0 +1,6 @@
+Public Enum SolutionMethodEnum
+    Adiabatic
+    Isothermal
+    IsothermalMethod
+    Transient
+End Enum

@@ -1,0 +1,10 @@
+Public Enum SolutionStatusEnum
+    StatusXfer
+    StatusComputedByNonAFT
+    StatusSaturated
+    solstatusNormal
+    solstatus_Subcritical
+    Flow_Into_Unset_Pres_BC_And_Blockage
+    Flow_Into_Blockage
+    Flow_Out_Of_Blockage
+End Enum

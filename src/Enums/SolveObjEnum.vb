@@ -1,0 +1,3 @@
+Public Enum SolveObjEnum
+    DISCRETEOPT
+End Enum

@@ -1,0 +1,4 @@
+Public Enum SolverStatEnum
+    solverstatusJunctionAutoClosed
+    solverstatusJunctionManuallyClosed
+End Enum

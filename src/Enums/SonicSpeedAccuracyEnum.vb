@@ -1,0 +1,3 @@
+Public Enum SonicSpeedAccuracyEnum
+    StandardCalculation
+End Enum

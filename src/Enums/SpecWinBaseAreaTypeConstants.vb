@@ -1,0 +1,3 @@
+Public Enum SpecWinBaseAreaTypeConstants
+    sw_USERBASEAREA
+End Enum

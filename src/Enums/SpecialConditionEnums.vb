@@ -1,0 +1,6 @@
+Public Enum SpecialConditionEnums
+    noSpecialCondition
+    ignoreTransient
+    infinitePipe
+    noData
+End Enum

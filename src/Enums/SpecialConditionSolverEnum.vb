@@ -1,0 +1,6 @@
+Public Enum SpecialConditionSolverEnum
+    speccondalwaysclosed
+    speccondothFixedDP
+    speccondothCloseValve
+    speccondalwaysopen
+End Enum

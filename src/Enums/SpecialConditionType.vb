@@ -1,0 +1,5 @@
+Public Enum SpecialConditionType
+    Ignore
+    FROpen
+    Normal
+End Enum

@@ -1,0 +1,4 @@
+Public Enum SpecialOutputFlagEnum
+    flagNAReturnNumber
+    flagNAReturnBlank
+End Enum

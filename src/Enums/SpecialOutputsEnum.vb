@@ -1,0 +1,3 @@
+Public Enum SpecialOutputsEnum
+    PresOutput
+End Enum

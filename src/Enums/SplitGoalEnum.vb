@@ -1,0 +1,4 @@
+Public Enum SplitGoalEnum
+    SplitReqMassFlow
+    SplitReqFlow
+End Enum

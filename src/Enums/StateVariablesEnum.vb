@@ -1,0 +1,5 @@
+Public Enum StateVariablesEnum
+    eFluid
+    ePressureDrop
+    eAllStateVariables
+End Enum

@@ -1,0 +1,5 @@
+Public NotInheritable Class StyleSheets
+    Public Enum FormStyles
+        Setup
+    End Enum
+End Class

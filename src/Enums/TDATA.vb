@@ -1,0 +1,3 @@
+Public Enum TDATA
+    DPDLflag
+End Enum

@@ -1,0 +1,7 @@
+Public Enum THERMALEFFICIENCYTYPEENUM
+    thermalefficiencyDeviation
+    thermalefficiencyFromEfficiency
+    thermalefficiencyFromIdeal
+    thermalefficiencyOfInefficiency
+    thermalefficiencyUserSpecified
+End Enum

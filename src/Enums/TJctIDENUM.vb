@@ -1,0 +1,4 @@
+Public Enum TJctIDENUM
+    IDENUM_TeeDeleted
+    IDENUM_Tee
+End Enum

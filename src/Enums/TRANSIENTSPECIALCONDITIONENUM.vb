@@ -1,0 +1,4 @@
+Public Enum TRANSIENTSPECIALCONDITIONENUM
+    transientsnConditionNone
+    transientsnConditionIgnoreData
+End Enum

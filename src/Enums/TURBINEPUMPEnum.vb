@@ -1,0 +1,3 @@
+Public Enum TURBINEPUMPEnum
+    isTurbine
+End Enum

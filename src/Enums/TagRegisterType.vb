@@ -1,0 +1,4 @@
+Public Enum TagRegisterType
+    PipeData
+    JunctionData
+End Enum

@@ -1,0 +1,5 @@
+Public Enum TankDrainColCon
+    OpenAreaFt
+    losscoef
+    CadDrain
+End Enum

@@ -1,0 +1,4 @@
+Public Enum TeeWyeLossTypeEnum
+    TeeWyeBasic
+    teeloss_IndividualLegK
+End Enum

@@ -1,0 +1,6 @@
+Public Enum TempUnitIndex
+    Deg_R
+    Deg_F
+    Deg_C
+    Deg_K
+End Enum

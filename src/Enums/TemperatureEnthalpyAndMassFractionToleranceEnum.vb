@@ -1,0 +1,6 @@
+Public Enum TemperatureEnthalpyAndMassFractionToleranceEnum
+    tempenthConvergeAbsolute
+    tempenthConvergeRelative
+    tempenthConvergeEither
+    tempenthConvergeBoth
+End Enum

@@ -1,0 +1,3 @@
+Public Enum TextEditStyles
+    DisableTextEditor
+End Enum

@@ -1,0 +1,5 @@
+Public Enum TextLengthEnum
+    gridAbbrev
+    gridMSG
+    gridComboBox
+End Enum

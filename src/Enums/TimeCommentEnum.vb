@@ -1,0 +1,6 @@
+Public Enum TimeCommentEnum
+    SteadyStateTime
+    InitialEventStart
+    RepeatTimePeriod
+    SecondEventStart
+End Enum

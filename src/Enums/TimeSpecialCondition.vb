@@ -1,0 +1,6 @@
+Public Enum TimeSpecialCondition
+    JctTime
+    JctSingleEventTransientDriven
+    JctDualEventCyclic
+    JctDualEventSequential
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ToleranceTypeEnum
+    toleranceRelative
+    toleranceAbsolute
+End Enum

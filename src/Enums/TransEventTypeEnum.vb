@@ -1,0 +1,4 @@
+Public Enum TransEventTypeEnum
+    Transient
+    Emptying
+End Enum

@@ -1,0 +1,5 @@
+Public NotInheritable Class TransientControlData
+    Public Enum DifferenceMethodEnum
+        Adaptive
+    End Enum
+End Class

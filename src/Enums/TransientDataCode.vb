@@ -1,0 +1,3 @@
+Public Enum TransientDataCode
+    transientData_PercentOpen
+End Enum

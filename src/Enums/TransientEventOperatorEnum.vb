@@ -1,0 +1,5 @@
+Public Enum TransientEventOperatorEnum
+    opNOT
+    opOR
+    opAND
+End Enum

@@ -1,0 +1,3 @@
+Public Enum TransientEventParameter
+    Multi_Condition_Event
+End Enum

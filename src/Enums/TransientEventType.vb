@@ -1,0 +1,4 @@
+Public Enum TransientEventType
+    Simple
+    MultiCondition
+End Enum

@@ -1,0 +1,3 @@
+Public Enum TransientMaxMinSetEnum
+    transientmaxminsetReverseOrForward
+End Enum

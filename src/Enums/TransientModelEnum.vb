@@ -1,0 +1,6 @@
+Public Enum TransientModelEnum
+    TransientModelNone
+    TransientModelLevel
+    TransientModelPressure
+    TransientModelRelief
+End Enum

@@ -1,0 +1,3 @@
+Public Enum TransientModelOptions
+    SimpleModel
+End Enum

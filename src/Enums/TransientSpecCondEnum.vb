@@ -1,0 +1,3 @@
+Public Enum TransientSpecCondEnum
+    transientSpecCondOFF
+End Enum

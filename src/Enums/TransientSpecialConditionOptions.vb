@@ -1,0 +1,3 @@
+Public Enum TransientSpecialConditionOptions
+    NormalTransientSimulationType
+End Enum

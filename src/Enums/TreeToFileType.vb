@@ -1,0 +1,4 @@
+Public Enum TreeToFileType
+    FullPath
+    DispNameOnly
+End Enum

@@ -1,0 +1,6 @@
+Public Enum TurbineModelEnum
+    turbineModelShutDown
+    turbineModelStartUp
+    turbineModelNormal
+    turbineModelNone
+End Enum

@@ -1,0 +1,4 @@
+Public Enum TypeTeeWye
+    TypeEntrance
+    TypeOutlet
+End Enum

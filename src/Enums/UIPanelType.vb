@@ -1,0 +1,3 @@
+Public Enum UIPanelType
+    Sizing
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_ABSVISC
+    LB_FTxSEC_ABSVISC
+End Enum

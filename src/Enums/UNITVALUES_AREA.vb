@@ -1,0 +1,4 @@
+Public Enum UNITVALUES_AREA
+    SQFT_AREA
+    SQIN_AREA
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_CONV_COEF
+    BTU_HR_SQFT_R_CONV_COEF
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_DENS
+    LBCUFT_DENS
+End Enum

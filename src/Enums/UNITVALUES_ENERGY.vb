@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_ENERGY
+    FTLB_LB_ENERGY
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_ENGPK
+    FTLBYINE2xPK_ENGPK
+End Enum

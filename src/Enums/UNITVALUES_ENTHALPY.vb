@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_ENTHALPY
+    BTU_LB_ENTHALPY
+End Enum

@@ -1,0 +1,4 @@
+Public Enum UNITVALUES_FLOW
+    LB_SEC_FLOW
+    CFS_FLOW
+End Enum

@@ -1,0 +1,4 @@
+Public Enum UNITVALUES_PRESS
+    ABSOLUTE_PRESS
+    PSI_PRESS
+End Enum

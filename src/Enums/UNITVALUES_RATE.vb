@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_RATE
+    POWER_RATE
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_SPC_HT
+    BTU_LB_R_SPC_HT
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UNITVALUES_TEMP
+    DEGF_TEMP
+End Enum

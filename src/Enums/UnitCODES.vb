@@ -1,0 +1,3 @@
+Public Enum UnitCODES
+    TimeUnits
+End Enum

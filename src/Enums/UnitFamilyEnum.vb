@@ -1,0 +1,9 @@
+Public Enum UnitFamilyEnum
+    UnitFamilyFlowVolume
+    UnitFamilySmallLength
+    UnitFamilyMass
+    UnitsTemperature
+    UnitsThermalConductivity
+    UnitsStress
+    UnitsLAST
+End Enum

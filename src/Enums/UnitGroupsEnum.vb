@@ -1,0 +1,5 @@
+Public Enum UnitGroupsEnum
+    DollarLikeUnits
+    LengthUnits
+    MassUnits
+End Enum

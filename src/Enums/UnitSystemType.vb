@@ -1,0 +1,3 @@
+Public Enum UnitSystemType
+    usEnglish
+End Enum

@@ -1,0 +1,7 @@
+Public Enum UnitTypePump
+    Pressure
+    PumpVolFlow
+    PumpSmallVolFlow
+    Head
+    SmallLength
+End Enum

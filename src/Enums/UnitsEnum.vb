@@ -1,0 +1,6 @@
+Public Enum UnitsEnum
+    UnitsTemperature
+    UnitsTemperatureRise
+    UnitsEnthalpyRise
+    pressurg
+End Enum

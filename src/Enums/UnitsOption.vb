@@ -1,0 +1,4 @@
+Public Enum UnitsOption
+    LabUnits
+    DefaultUnits
+End Enum

@@ -1,0 +1,3 @@
+Public Enum UnitsTypeEnum
+    ufTime
+End Enum

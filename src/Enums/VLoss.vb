@@ -1,0 +1,4 @@
+Public Enum VLoss
+    vlossCv
+    vlossExternalCurve
+End Enum

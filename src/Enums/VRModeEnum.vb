@@ -1,0 +1,5 @@
+Public Enum VRModeEnum
+    ModeInput
+    ModeSteadyOutput
+    ModeTransientOutput
+End Enum

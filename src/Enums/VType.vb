@@ -1,0 +1,6 @@
+Public Enum VType
+    cvFCV
+    cvPSV
+    cvPCV
+    cvTCV
+End Enum

@@ -1,0 +1,9 @@
+Public Enum ValveFailureStateEnum
+    failurestateCouldNotKeepPressureAbove
+    failurestateReversed
+    failurestateReversedAddedPressure
+    failurestateChoked
+    failurestateCouldNotKeepPressureBelow
+    failurestateReversedPSV
+    failurestateReversedAddedPressurePSV
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ValveLossType
+    ValveLossOptionCV
+    ValveLossOptionKV
+End Enum

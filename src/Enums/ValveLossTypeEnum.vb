@@ -1,0 +1,6 @@
+Public Enum ValveLossTypeEnum
+    Kv
+    Cv
+    Kfactor
+    Minus_1
+End Enum

@@ -1,0 +1,12 @@
+Public Enum ValveTypeEnum
+    FlowVlv
+    UpstrPresVlv
+    DnstrPresVlv
+    PresRegVlv
+    TypeIntoPipe
+    TypeIntoTank
+    TypeOpenToAtmosphere
+    valvetypePRV
+    valvetypePSV
+    valvetypeFCV
+End Enum

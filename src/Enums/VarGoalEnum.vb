@@ -1,0 +1,4 @@
+Public Enum VarGoalEnum
+    VarReqPres
+    VarReqGradeline
+End Enum

@@ -1,0 +1,7 @@
+Public Enum VariablePropertiesEnum
+    StudentProperty
+    AdvancedProperty
+    NoProperty
+    EQUIL_FLUID_PROPS
+    USEPROFILE
+End Enum

@@ -1,0 +1,4 @@
+Public Enum VariableTextEnum
+    longtext
+    shorttext
+End Enum

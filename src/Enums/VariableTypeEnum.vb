@@ -1,0 +1,3 @@
+Public Enum VariableTypeEnum
+    VarTypeUnitsJunctionOutput
+End Enum

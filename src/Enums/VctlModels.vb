@@ -1,0 +1,4 @@
+Public Enum VctlModels
+    vctlPressureStdCV
+    vctlPressure
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ViewType
+    Line
+    Point
+End Enum

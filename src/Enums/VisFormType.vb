@@ -1,0 +1,5 @@
+Public Enum VisFormType
+    vrOutput
+    vrInputTransient
+    vrInput
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ViscosityCorrectionOptions
+    NoCorrection
+End Enum

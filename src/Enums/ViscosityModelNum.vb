@@ -1,0 +1,3 @@
+Public Enum ViscosityModelNum
+    viscModelHershelBulkley
+End Enum

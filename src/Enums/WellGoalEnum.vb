@@ -1,0 +1,4 @@
+Public Enum WellGoalEnum
+    WellReqFlow
+    WellReqMassFlow
+End Enum

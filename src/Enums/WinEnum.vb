@@ -1,0 +1,3 @@
+Public Enum WinEnum
+    WndVR
+End Enum

@@ -1,0 +1,3 @@
+Public Enum WorkspaceLockStateEnum
+    WorkspaceLocked
+End Enum

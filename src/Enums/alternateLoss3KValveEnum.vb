@@ -1,0 +1,3 @@
+Public Enum alternateLoss3KValveEnum
+    user3KValve
+End Enum

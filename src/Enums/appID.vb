@@ -1,0 +1,3 @@
+Public Enum appID
+    Pipe
+End Enum

@@ -1,0 +1,8 @@
+Public Enum baseAreaEnum
+    baseAreaOriginalUP
+    baseAreaReducedUp
+    baseAreaOriginalDOWN
+    baseAreaReducedDown
+    baseAreaSpecified
+    baseAreaSpecifiedDiameter
+End Enum

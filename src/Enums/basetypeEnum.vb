@@ -1,0 +1,8 @@
+Public Enum basetypeEnum
+    UserSpecified
+    UserSpecifiedDiameter
+    DefaultUpstreamPipe
+    DefaultDownstreamPipe
+    UpstreamPipeReduced
+    DownstreamPipeReduced
+End Enum

@@ -1,0 +1,5 @@
+Public Enum cConvertTypes
+    ePipeRoughnessMultiply
+    eUnitlessFactor
+    ePipeLengthMultiply
+End Enum

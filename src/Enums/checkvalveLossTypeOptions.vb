@@ -1,0 +1,7 @@
+Public Enum checkvalveLossTypeOptions
+    CVConstant
+    KVConstant
+    KConstant
+    KVariable
+    ResistanceCurve
+End Enum

@@ -1,0 +1,4 @@
+Public Enum checkvalveTransientConditionType
+    None
+    Ignore
+End Enum

@@ -1,0 +1,3 @@
+Public Enum class_JctValveLC
+    lossTypeKv
+End Enum

@@ -1,0 +1,3 @@
+Public Enum controlvalvectrltypeEnum
+    controlvalvectrltypeKMult
+End Enum

@@ -1,0 +1,4 @@
+Public Enum crValveTypesEnum
+    crValveTypeSpecify
+    crValveTypeTable
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ctlvlvPctorigEnum
+    PctDependentValuesOff
+End Enum

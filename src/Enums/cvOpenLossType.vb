@@ -1,0 +1,4 @@
+Public Enum cvOpenLossType
+    Fully_Open
+    Custom
+End Enum

@@ -1,0 +1,3 @@
+Public Enum cvValveState
+    cvValveStateFullyClosed
+End Enum

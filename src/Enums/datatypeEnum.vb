@@ -1,0 +1,3 @@
+Public Enum datatypeEnum
+    datatypeJunction
+End Enum

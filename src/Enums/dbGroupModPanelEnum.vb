@@ -1,0 +1,3 @@
+Public Enum dbGroupModPanelEnum
+    dbModifyGridPanel
+End Enum

@@ -1,0 +1,7 @@
+Public Enum dbitemsectionEnum
+    dbitemPipeMaterial
+    dbitemFittingLoss
+    dbitemJunctionExclusivePipeType
+    dbitemJunctionInclusivePipeType
+    dbitemJunctionCustomPipeType
+End Enum

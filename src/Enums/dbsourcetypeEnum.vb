@@ -1,0 +1,5 @@
+Public Enum dbsourcetypeEnum
+    dbsourcetypeInternal
+    dbsourcetypeLocalUser
+    dbsourcetypeNetworkUser
+End Enum

@@ -1,0 +1,3 @@
+Public Enum designAlertEnum
+    designAlertRecommendation
+End Enum

@@ -1,0 +1,3 @@
+Public Enum designAlertsEnum
+    designAlertUser
+End Enum

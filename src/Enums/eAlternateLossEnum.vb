@@ -1,0 +1,3 @@
+Public Enum eAlternateLossEnum
+    NONE
+End Enum

@@ -1,0 +1,5 @@
+Public Enum eChkBox2
+    GRAY
+    UNCHECK
+    CHECK
+End Enum

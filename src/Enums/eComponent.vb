@@ -1,0 +1,4 @@
+Public Enum eComponent
+    CentrifugalPump
+    Compressor
+End Enum

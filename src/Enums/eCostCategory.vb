@@ -1,0 +1,3 @@
+Public Enum eCostCategory
+    costPDPipes
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eDOT
+    DOTScalingFactor
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eDataPathID
+    PathChempak
+End Enum

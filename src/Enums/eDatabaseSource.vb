@@ -1,0 +1,4 @@
+Public Enum eDatabaseSource
+    REFPROP
+    NIST_WTMC
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eDiameterVariation
+    Continuous
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eFieldDataType
+    VenturiType
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eForms
+    frmNodeDataGrid
+End Enum

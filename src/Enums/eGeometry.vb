@@ -1,0 +1,6 @@
+Public Enum eGeometry
+    eRectangle
+    eCircTunnelLined
+    eElliptical
+    eAnnular
+End Enum

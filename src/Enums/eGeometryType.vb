@@ -1,0 +1,3 @@
+Public Enum eGeometryType
+    GeomOctagon
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eGoalSeekMethod
+    GSCNewton
+End Enum

@@ -1,0 +1,4 @@
+Public Enum eJctClass
+    PumpClass
+    CvClass
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eJctOptimizationLevel
+    OptimizeNoSize
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eModelDataCategory
+    ModelStateData
+End Enum

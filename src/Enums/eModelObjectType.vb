@@ -1,0 +1,4 @@
+Public Enum eModelObjectType
+    CJunction
+    CPipe
+End Enum

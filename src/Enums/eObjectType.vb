@@ -1,0 +1,6 @@
+Public Enum eObjectType
+    JUNCT
+    Pipe
+    PipeType
+    JctType
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eOpeningType
+    PressureOmitted
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eOptSizingSubPanels
+    GridTab
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eOptimizeLevel
+    MinimumNumberOfControlValves
+End Enum

@@ -1,0 +1,5 @@
+Public Enum eOptimizeTypes
+    eLookupOptimization
+    eBothRegressionNLP
+    eRegressionOptimization
+End Enum

@@ -1,0 +1,3 @@
+Public Enum ePipeHeatTransferModel
+    hxIsothermal
+End Enum

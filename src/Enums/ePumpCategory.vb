@@ -1,0 +1,3 @@
+Public Enum ePumpCategory
+    SteadyFlowMoment
+End Enum

@@ -1,0 +1,4 @@
+Public Enum ePumpCtrl
+    PRV
+    SetInternal
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eReadOnlyScenarioMode
+    [ReadOnly]
+End Enum

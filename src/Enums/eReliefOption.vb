@@ -1,0 +1,4 @@
+Public Enum eReliefOption
+    RuptureDisk
+    BuckleDisk
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eReliefValveStatus
+    Highest
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eReliefValveType
+    Type_A
+End Enum

@@ -1,0 +1,4 @@
+Public Enum eSolutionMethod
+    Isothermal
+    Adiabatic
+End Enum

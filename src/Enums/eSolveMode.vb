@@ -1,0 +1,3 @@
+Public Enum eSolveMode
+    KFactorKAddedBalance
+End Enum

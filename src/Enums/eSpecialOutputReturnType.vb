@@ -1,0 +1,4 @@
+Public Enum eSpecialOutputReturnType
+    FirstDataPointFlag
+    NotFound
+End Enum

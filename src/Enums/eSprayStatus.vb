@@ -1,0 +1,3 @@
+Public Enum eSprayStatus
+    Closed
+End Enum

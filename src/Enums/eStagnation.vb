@@ -1,0 +1,3 @@
+Public Enum eStagnation
+    [Static]
+End Enum

@@ -1,0 +1,5 @@
+Public Enum eVarSetColumns
+    Column7
+    Column5
+    Column3
+End Enum

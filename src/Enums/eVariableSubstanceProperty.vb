@@ -1,0 +1,3 @@
+Public Enum eVariableSubstanceProperty
+    vspConstantDensity
+End Enum

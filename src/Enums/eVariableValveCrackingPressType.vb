@@ -1,0 +1,4 @@
+Public Enum eVariableValveCrackingPressType
+    pvCrackingPressure
+    pvBlowdownOverpressure
+End Enum

@@ -1,0 +1,7 @@
+Public Enum eVariableValveLossType
+    vvlossTypeVariableCv
+    vvlossTypeConstantCv
+    vvlossTypeVariableKv
+    vvlossTypeConstantKv
+    vvlossTypeCrane
+End Enum

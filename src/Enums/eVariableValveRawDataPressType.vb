@@ -1,0 +1,4 @@
+Public Enum eVariableValveRawDataPressType
+    rawdataFluidPressure
+    rawdataPressDiff
+End Enum

@@ -1,0 +1,4 @@
+Public Enum eVariableValveType
+    vvTypeArrow_Bend_Pipe
+    vvTypeArrow_Cone_Pipe
+End Enum

@@ -1,0 +1,4 @@
+Public Enum efficiencyMode
+    effmodePercent
+    effmodePower
+End Enum

@@ -1,0 +1,3 @@
+Public Enum enumChempakPhase
+    ChemcadNotUsed
+End Enum

@@ -1,0 +1,3 @@
+Public Enum enumDemoType
+    ZenvotiaModeler
+End Enum

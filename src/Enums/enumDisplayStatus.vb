@@ -1,0 +1,4 @@
+Public Enum enumDisplayStatus
+    DISPLAY_NOT
+    ALWAYS_SHOW_NOT
+End Enum

@@ -1,0 +1,6 @@
+Public Enum enumJunctiontype
+    jctcontrolvalve
+    jctpumpsingle
+    jctspecial
+    jctthermalvapor
+End Enum

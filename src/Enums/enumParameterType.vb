@@ -1,0 +1,7 @@
+Public Enum enumParameterType
+    Flow
+    MassFlow
+    Pressure
+    FanPower
+    HydPower
+End Enum

@@ -1,0 +1,3 @@
+Public Enum enumPumpType
+    comp_dp
+End Enum

@@ -1,0 +1,3 @@
+Public Enum enumSourceCode
+    SourceCustomUnit
+End Enum

@@ -1,0 +1,3 @@
+Public Enum enumTernary
+    tFalse
+End Enum

@@ -1,0 +1,5 @@
+Public Enum enumUnitStatus
+    Units_2
+    Units_1
+    UnitAvailable
+End Enum

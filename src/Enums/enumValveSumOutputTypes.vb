@@ -1,0 +1,5 @@
+Public Enum enumValveSumOutputTypes
+    valvesumRatioPsPd
+    valvesumAoptA1
+    valvesumPumpQ_Qr
+End Enum

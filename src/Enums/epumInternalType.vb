@@ -1,0 +1,3 @@
+Public Enum epumInternalType
+    NODEPUMP
+End Enum

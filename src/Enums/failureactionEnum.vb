@@ -1,0 +1,4 @@
+Public Enum failureactionEnum
+    failureactionOpenFully
+    failureactionClose
+End Enum

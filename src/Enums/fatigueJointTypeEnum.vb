@@ -1,0 +1,5 @@
+Public Enum fatigueJointTypeEnum
+    fatigueBranchConnection
+    fatigueTeeConnectionHotTGuide
+    fatigueTeeConnectionRotationAllowed
+End Enum

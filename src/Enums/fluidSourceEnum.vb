@@ -1,0 +1,5 @@
+Public Enum fluidSourceEnum
+    fluidSourceREFPROP9
+    fluidSourceREFPROP10
+    StandardProgramDatabase
+End Enum

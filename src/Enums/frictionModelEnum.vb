@@ -1,0 +1,3 @@
+Public Enum frictionModelEnum
+    Absolute
+End Enum

@@ -1,0 +1,3 @@
+Public Enum frmGSCControllersCols
+    VariableTypeCOL
+End Enum

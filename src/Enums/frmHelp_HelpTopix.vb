@@ -1,0 +1,3 @@
+Public Enum frmHelp_HelpTopix
+    frmHelp_CostRelatedMessages
+End Enum

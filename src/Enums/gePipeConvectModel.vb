@@ -1,0 +1,3 @@
+Public Enum gePipeConvectModel
+    DittusBoelter
+End Enum

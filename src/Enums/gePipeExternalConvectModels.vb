@@ -1,0 +1,5 @@
+Public Enum gePipeExternalConvectModels
+    NoConvectiveHeatTransfer
+    ForcedConvection
+    FreeConvection
+End Enum

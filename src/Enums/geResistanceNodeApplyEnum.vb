@@ -1,0 +1,3 @@
+Public Enum geResistanceNodeApplyEnum
+    geHTResistanceNodeApply
+End Enum

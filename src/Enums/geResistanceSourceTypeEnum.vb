@@ -1,0 +1,4 @@
+Public Enum geResistanceSourceTypeEnum
+    geHTCalculated
+    geHTUserSpecified
+End Enum

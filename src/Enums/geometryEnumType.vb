@@ -1,0 +1,3 @@
+Public Enum geometryEnumType
+    CYLINDRICAL_PIPE
+End Enum

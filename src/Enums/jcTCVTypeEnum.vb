@@ -1,0 +1,6 @@
+Public Enum jcTCVTypeEnum
+    tcv
+    gpv
+    fcv
+    pbv
+End Enum

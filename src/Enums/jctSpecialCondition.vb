@@ -1,0 +1,3 @@
+Public Enum jctSpecialCondition
+    jctSpecialConditionSteady
+End Enum

@@ -1,0 +1,3 @@
+Public Enum jcttyp
+    OpenChannel
+End Enum

@@ -1,0 +1,6 @@
+Public Enum jnType
+    Valve
+    CheckValve
+    SafetyRelief
+    ControlValve
+End Enum

@@ -1,0 +1,4 @@
+Public Enum lossktypeEnum
+    lossktypeSum
+    lossktypeReliefValve
+End Enum

@@ -1,0 +1,3 @@
+Public Enum matrixMethodEnum
+    matrixMethodGaussElim
+End Enum

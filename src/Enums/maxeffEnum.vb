@@ -1,0 +1,3 @@
+Public Enum maxeffEnum
+    maxeffBestPoint
+End Enum

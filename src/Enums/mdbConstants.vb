@@ -1,0 +1,7 @@
+Public NotInheritable Class mdbConstants
+    Public Enum DBSource
+        DBCoolProp
+        DBREFPROP
+        DBPETROX
+    End Enum
+End Class

@@ -1,0 +1,5 @@
+Public Enum modelStatusTypes
+    gsCLOSE
+    gsVALVECLOSED
+    gsPUMPSHUTDOWN
+End Enum

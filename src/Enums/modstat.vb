@@ -1,0 +1,3 @@
+Public Enum modstat
+    None
+End Enum

@@ -1,0 +1,6 @@
+Public Enum objOptimizeEnum
+    objOptimizeOff
+    objOptimizeOn
+    objOptimizeSizing
+    optlevelThrottled
+End Enum

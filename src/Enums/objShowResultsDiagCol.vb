@@ -1,0 +1,3 @@
+Public Enum objShowResultsDiagCol
+    objInclude
+End Enum

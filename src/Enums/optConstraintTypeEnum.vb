@@ -1,0 +1,7 @@
+' Goal-seek objective form, read back from GSCData.DOTCtrlData(OptObjectiveConstraintType).ParamVal (Optimization.13.vb).
+Public Enum optConstraintTypeEnum
+    OptConstraintEquality
+    OptConstraintMinimumLeastSquares
+    OptConstraintWeightedLeastSquares
+    OptConstraintMinimumWeightedLeastSquares
+End Enum

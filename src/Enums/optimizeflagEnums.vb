@@ -1,0 +1,5 @@
+Public Enum optimizeflagEnums
+    optimizeflagCV_Sized
+    optimizeflagCostInSizing
+    optimizeflagCostReportOnly
+End Enum

@@ -1,0 +1,3 @@
+Public Enum optimizestateEnum
+    optUnSized
+End Enum

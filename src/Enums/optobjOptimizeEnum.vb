@@ -1,0 +1,3 @@
+Public Enum optobjOptimizeEnum
+    optobjOptimizeMinFlow
+End Enum

@@ -1,0 +1,5 @@
+Public Enum optobjSlurry
+    optobjSlurryFlowTypeSlurryOnly
+    optobjSlurryFlowTypeSolidsOnly
+    optobjSlurryFlowTypeClearLiquidOnly
+End Enum

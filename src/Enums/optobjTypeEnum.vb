@@ -1,0 +1,6 @@
+Public Enum optobjTypeEnum
+    optobjStatusSized
+    optobjTypeCost
+    OptObjStatusCostReportOnly
+    optobjTypeDependentDesignCase
+End Enum

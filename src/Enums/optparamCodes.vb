@@ -1,0 +1,5 @@
+Public Enum optparamCodes
+    optparamCodePIPEDIAMETER
+    optparamCodePIPEINTDIAM
+    optparamCodeJUNCTIONDIAMETER
+End Enum

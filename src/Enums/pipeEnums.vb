@@ -1,0 +1,3 @@
+Public Enum pipeEnums
+    pipeStandard
+End Enum

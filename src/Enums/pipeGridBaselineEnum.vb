@@ -1,0 +1,5 @@
+Public Enum pipeGridBaselineEnum
+    pipeGridElbows
+    pipeGridTees
+    pipeGridValves
+End Enum

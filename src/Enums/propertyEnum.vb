@@ -1,0 +1,3 @@
+Public Enum propertyEnum
+    PropertiesConstant
+End Enum

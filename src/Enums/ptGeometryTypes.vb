@@ -1,0 +1,3 @@
+Public Enum ptGeometryTypes
+    eDuct
+End Enum

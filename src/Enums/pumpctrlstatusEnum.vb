@@ -1,0 +1,3 @@
+Public Enum pumpctrlstatusEnum
+    pumpctrlON
+End Enum

@@ -1,0 +1,3 @@
+Public Enum registryintEnum
+    registryintTrue
+End Enum

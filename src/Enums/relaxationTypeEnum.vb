@@ -1,0 +1,3 @@
+Public Enum relaxationTypeEnum
+    relaxationAutomatic
+End Enum

@@ -1,0 +1,3 @@
+Public Enum roughnessEnum
+    roughnessHW
+End Enum

@@ -1,0 +1,4 @@
+Public Enum showInOutputEnum
+    No
+    All
+End Enum

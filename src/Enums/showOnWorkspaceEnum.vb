@@ -1,0 +1,4 @@
+Public Enum showOnWorkspaceEnum
+    No
+    yes
+End Enum

@@ -1,0 +1,6 @@
+Public Enum sizingLevelEnum
+    sizingLevelDoNotSize
+    sizingLevelCalcOnly
+    sizingLevelContinuousSizing
+    sizingLevelSizing
+End Enum

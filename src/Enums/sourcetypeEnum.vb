@@ -1,0 +1,5 @@
+Public Enum sourcetypeEnum
+    sourcelocalmachine
+    sourceuserdefault
+    sourcecodebase
+End Enum

@@ -1,0 +1,4 @@
+Public Enum specwinPressureJctConditions
+    PercW_Stagnation
+    PercW_Static
+End Enum

@@ -1,0 +1,8 @@
+Public Enum svRecColCon
+    SprayArea
+    SprayK
+    elev
+    CadSpray
+    NumSpr
+    numsparg
+End Enum

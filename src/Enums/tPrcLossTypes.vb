@@ -1,0 +1,3 @@
+Public Enum tPrcLossTypes
+    nPLNone
+End Enum

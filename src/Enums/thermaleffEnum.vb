@@ -1,0 +1,3 @@
+Public Enum thermaleffEnum
+    thermaleffNone
+End Enum

@@ -1,0 +1,4 @@
+Public Enum transSpecCondEnum
+    transSpecCondHydraulicTimescale
+    transSpecCondNormal
+End Enum

@@ -1,0 +1,5 @@
+Public Enum valveControlTypeEnum
+    valveControlTypeHead
+    valveControlTypeVolFlow
+    valveControlTypeMassFlow
+End Enum

@@ -1,0 +1,4 @@
+Public Enum valveDeltaPressureEnum
+    NO_DeltaP
+    USER_DeltaP
+End Enum

@@ -1,0 +1,6 @@
+Public Enum viscosityModelEnum
+    viscosityModelNewtonian
+    viscosityModelBinghamPlastic
+    viscosityModelPowerLaw
+    viscmodelUserSuppliedTable
+End Enum

@@ -1,0 +1,3 @@
+Public Enum wavespeedSourceEnum
+    GlobalUserSpecifiedSource
+End Enum

@@ -1,0 +1,5 @@
+Partial Module FLUID
+    Public Enum FluidTypes
+        Mixture
+    End Enum
+End Module

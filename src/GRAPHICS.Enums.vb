@@ -1,0 +1,6 @@
+Partial Module GRAPHICS
+    Public Enum VRModeEnum
+        ModeSteadyOutput
+        ModeInput
+    End Enum
+End Module

@@ -1,0 +1,6 @@
+Partial Class OutputForm
+    Public Enum SortOrderEnum
+        SortOrderAscending
+        SortOrderDescending
+    End Enum
+End Class

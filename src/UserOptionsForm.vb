@@ -1,0 +1,130 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>
+''' The user options dialog. The tree on the left lists the option pages (the Options* user
+''' controls); the page picked is shown on the right. Each page loads its own values when it is
+''' first shown; OK hands the values of the pages that were shown back to the preferences and
+''' stores them.
+''' </summary>
+Partial Friend Class UserOptionsForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>The pages, keyed by the name of their tree node; created when first shown.</summary>
+    Private ReadOnly Pages As New Dictionary(Of String, UserControl)
+
+    Friend Cancelled As Boolean = True
+
+    Private Sub UserOptionsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        SetFonts(Me)
+
+        Dim General As TreeNode = TVW_Options.Nodes.Add("General", "General")
+        General.Nodes.Add("OptionsGenShow", "Show and Confirm")
+        General.Nodes.Add("OptionsGenOther", "Other")
+        Dim Units As TreeNode = TVW_Options.Nodes.Add("Units", "Units")
+        Units.Nodes.Add("OptionsUnitSystem", "Unit System")
+        Units.Nodes.Add("OptionsUnitItems", "Unit Items")
+        Dim Params As TreeNode = TVW_Options.Nodes.Add("Parameters", "Parameters")
+        Params.Nodes.Add("OptionsParamTypes", "Parameter Types")
+        Params.Nodes.Add("OptionsParamPipeJct", "Pipes and Junctions")
+        Dim Wksp As TreeNode = TVW_Options.Nodes.Add("Workspace", "Workspace")
+        Wksp.Nodes.Add("OptionsWkspColors", "Colors and Fonts")
+        Wksp.Nodes.Add("OptionsWkspGrid", "Grid")
+        Wksp.Nodes.Add("OptionsWkspOther", "Other")
+        TVW_Options.Nodes.Add("OptionsDispVisual", "Visual Report")
+        TVW_Options.Nodes.Add("OptionsSizingPrefs", "Sizing")
+
+        TVW_Options.ExpandAll()
+        TVW_Options.SelectedNode = General.Nodes(0)
+    End Sub
+
+    Private Sub TVW_Options_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TVW_Options.AfterSelect
+        ' A category node shows its first page.
+        Dim node As TreeNode = e.Node
+        If node.Nodes.Count > 0 Then node = node.Nodes(0)
+        ShowPage(node.Name)
+    End Sub
+
+    ''' <summary>
+    ''' Shows one page, creating it the first time. The page's own Load fills it from the
+    ''' preferences.
+    ''' </summary>
+    Private Sub ShowPage(ByVal PageName As String)
+        Dim Page As UserControl = Nothing
+
+        If Not Pages.TryGetValue(PageName, Page) Then
+            Select Case PageName
+                Case "OptionsGenShow" : Page = New OptionsGenShow
+                Case "OptionsGenOther" : Page = New OptionsGenOther
+                Case "OptionsUnitSystem" : Page = New OptionsUnitSystem
+                Case "OptionsUnitItems" : Page = New OptionsUnitItems
+                Case "OptionsParamTypes" : Page = New OptionsParamTypes
+                Case "OptionsParamPipeJct" : Page = New OptionsParamPipeJct
+                Case "OptionsWkspColors" : Page = New OptionsWkspColors
+                Case "OptionsWkspGrid" : Page = New OptionsWkspGrid
+                Case "OptionsWkspOther" : Page = New OptionsWkspOther
+                Case "OptionsDispVisual" : Page = New OptionsDispVisual
+                Case "OptionsSizingPrefs" : Page = New OptionsSizingPrefs
+                Case Else : Exit Sub
+            End Select
+            Page.Dock = DockStyle.Fill
+            Page.Visible = False
+            PNL_Page.Controls.Add(Page)
+            Pages.Add(PageName, Page)
+            If TypeOf Page Is OptionsUnitSystem Then CType(Page, OptionsUnitSystem).AdjustControlLocationAfterDock()
+        End If
+
+        For Each OtherPage As UserControl In Pages.Values
+            If OtherPage IsNot Page Then OtherPage.Visible = False
+        Next
+        Page.Visible = True
+        Page.BringToFront()
+    End Sub
+
+    Private Sub BTN_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_OK.Click
+        ApplyPages()
+        Cancelled = False
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub BTN_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Cancel.Click
+        Cancelled = True
+        Me.Close()
+    End Sub
+
+    Private Sub BTN_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
+        Call Dialog.Get_Help(0)
+    End Sub
+
+    ''' <summary>
+    ''' Hands the values of the pages that were shown back to the preferences and stores them.
+    ''' </summary>
+    Private Sub ApplyPages()
+        Dim Page As UserControl = Nothing
+
+        If Pages.TryGetValue("OptionsGenShow", Page) Then
+            With CType(Page, OptionsGenShow)
+                GeneralPref.ConfirmClearOutput = If(.CHK_Confirm.Checked, 1, 0)
+                GeneralPref.HighlightRequired = .CHK_Highlight.Checked
+                GeneralPref.HighlightColor = .TXT_HighlightColor.BackColor
+                GeneralPref.SaveLastScenario = If(.CHK_SaveLastScenario.Checked, 1, 0)
+                GeneralPref.PromptWhenOpening = If(.CHK_ShowOpenPrompt.Checked, 1, 0)
+                GeneralPref.ShowStartUpWindow = .CHK_ShowStartup.Checked
+                GeneralPref.ShowTipAtStartup = If(.CHK_ShowTips.Checked, 1, 0)
+                GeneralPref.ShowOrthoTips = .CHK_OrthogonalDrawingTips.Checked
+            End With
+            ' The highlight state follows the choice at once, as the toolbar button does.
+            If ParameterData.Highlight <> GeneralPref.HighlightRequired Then FORMMDI.MNU_OptionsHighlight(False)
+            Write_INI_GeneralPref()
+            Write_INI_Highlight()
+        End If
+
+        If Pages.TryGetValue("OptionsWkspColors", Page) Then
+            CType(Page, OptionsWkspColors).TransferColorAndFontData(WorkspacePref)
+            Write_INI_WorkspacePref()
+            FORMWorkspace.DiagramWS.Refresh()
+        End If
+    End Sub
+
+End Class
