@@ -69,7 +69,7 @@ Friend Class AFTPageConfig
     ''' several sheets HorizontalMax/VerticalPage/VerticalMax give its place ("Page 2-3 of 4x3").
     ''' </summary>
     Friend Sub PaintPage(ByVal e As PrintPageEventArgs, ByVal PageNumber As Integer, ByVal HorizontalMax As Integer, ByVal VerticalPage As Integer, ByVal VerticalMax As Integer, ByVal TotalPages As Integer)
-        Dim g As Graphics = e.Graphics
+        Dim g As System.Drawing.Graphics = e.Graphics
         Dim Box As RectangleF
         Dim PageText As String
         Dim ImagePart As RectangleF

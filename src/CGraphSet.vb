@@ -14,8 +14,14 @@ Friend Class CGraphSet
     Private Const FieldSep As Char = ";"c
     Private Const ListSep As Char = ","c
 
+    ''' <summary>
+    ''' Raised when SetProperties has read new choices; the graph window and list refresh.
+    ''' </summary>
+    Friend Event PropertiesChanged(ByVal GS As CGraphSet)
+
     Friend Name As String = ""
     Friend Group As String = ""
+    Friend [Type] As Integer
     Friend Index As Integer
     Friend Format As New CGraphSetFormat
     Friend OriginalFormat As String = ""
@@ -57,6 +63,26 @@ Friend Class CGraphSet
     Friend ShowEfficiencyCurve As Boolean
     Friend ShowAllCompositeCombinations As Boolean
     Friend PORAOR As Integer
+
+    Friend Sub New()
+        MyBase.New()
+    End Sub
+
+    ''' <summary>
+    ''' A copy of another graph: its name, folder, choices and format.
+    ''' </summary>
+    Friend Sub New(ByVal Other As CGraphSet)
+        MyBase.New()
+        If Other Is Nothing Then Exit Sub
+        Name = Other.Name
+        Group = Other.Group
+        Index = Other.Index
+        [Type] = Other.[Type]
+        OriginalFormat = Other.OriginalFormat
+        ChangedFormat = Other.ChangedFormat
+        SetProperties(Other.GetProperties)
+        Format.SetProperties(Other.Format.GetProperties)
+    End Sub
 
     Private Shared Function Escape(ByVal Text As String) As String
         If Text Is Nothing Then Return ""
@@ -200,6 +226,7 @@ Friend Class CGraphSet
                 ' A damaged field keeps its value.
             End Try
         Next
+        RaiseEvent PropertiesChanged(Me)
     End Sub
 
     ''' <summary>

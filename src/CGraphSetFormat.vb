@@ -222,7 +222,7 @@ Friend Class CGraphSetFormat
         YTitle = CStr(GraphWindow.GraphAxisY.Title.Text)
         Y2Title = CStr(GraphWindow.GraphAxisY2.Title.Text)
         Annotations.Clear()
-        For Each ant As Object In CType(GraphWindow.GRA_Data, ChartControl).AnnotationRepository
+        For Each ant As Object In CType(GraphWindow.GRA_Data, ChartControl).Annotations
             If TypeOf ant Is TextAnnotation AndAlso Not CStr(ant.Name).ToUpper.StartsWith("TEMP") Then
                 Annotations.Add(New Annotation(CType(ant, TextAnnotation)))
             End If

@@ -14,7 +14,6 @@ Partial Class CGroup
     Friend GroupType As grouptypeEnum
     Friend Apply As Boolean                         'Fluid groups: applied in the current scenario
     Friend SizeGroupPipeLinkTag As Integer          'Common size groups: the pipe the others follow
-    Friend NumSubGroups As Integer
 
     Private mvarPipeTag As New List(Of Integer)
     Private mvarJctTag As New List(Of Integer)
@@ -83,6 +82,24 @@ Partial Class CGroup
             If Index < 1 Or Index > mvarJctTag.Count Then Return 0
             If mvarJctIndex Is Nothing OrElse mvarJctIndex.GetUpperBound(0) < mvarJctTag.Count Then SetObjectIndices()
             Return mvarJctIndex(Index)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Named parts of the group, listed under it in the group windows (one-based).
+    ''' </summary>
+    Private mvarSubGroupNames As New List(Of String)
+
+    Friend ReadOnly Property NumSubGroups() As Integer
+        Get
+            Return mvarSubGroupNames.Count
+        End Get
+    End Property
+
+    Friend ReadOnly Property SubGroupName(ByVal Index As Integer) As String
+        Get
+            If Index < 1 Or Index > mvarSubGroupNames.Count Then Return ""
+            Return mvarSubGroupNames(Index - 1)
         End Get
     End Property
 

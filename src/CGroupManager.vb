@@ -17,9 +17,18 @@ Friend Class CGroupManager
         ReDim mvarGroup(0)
     End Sub
 
-    Friend ReadOnly Property NumGroups() As Integer
+    ''' <summary>
+    ''' The number of groups, or with a group type the number of groups of that type.
+    ''' </summary>
+    Friend ReadOnly Property NumGroups(Optional ByVal GroupType As Integer = -1) As Integer
         Get
-            Return mvarNumGroups
+            Dim Index As Integer
+            Dim Count As Integer
+            If GroupType < 0 Then Return mvarNumGroups
+            For Index = 1 To mvarNumGroups
+                If mvarGroup(Index).GroupType = GroupType Then Count += 1
+            Next
+            Return Count
         End Get
     End Property
 

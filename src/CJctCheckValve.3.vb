@@ -304,7 +304,7 @@ Partial Friend Class CJctCheckValve
     Public Sub AddTransientData(ByRef Index As Integer, ByRef Time As Single, ByRef Trans As Single)
         If EXE_Mode Then On Error Resume Next
         Dim Ret As Integer
-        With mvarTransientData.Item(Index)
+        With mvarTransientData(Index)
             Ret = .AddXYData(Time, Trans, 1, -2, False)
         End With
     End Sub

@@ -28,6 +28,36 @@ Partial Class CJctCommon
         jncPump
         jncControlValve
         jncBranch
+        jcttypeTNK
+        jcttypeHLE
+        jcttypeJEF
+        jcttypeLRG
+        jcttypeNZL
+        jcttypeGEN
+        jcttypeHTR
+        jcttypeVUP
+        jcttypeSGP
+        jAreachangeJct
+        jBranchJct
+        jCheckvalveJct
+        jControlValveJct
+        jDeadEndJct
+        jElbowJct
+        jFlowKnownJct
+        jGenericCompJct
+        jHeatExchJct
+        jOrificeJct
+        jPresKnownJct
+        jPumpJct
+        jReliefValveJct
+        jTankJct
+        jScreenJct
+        jSeparatorJct
+        jSprayJct
+        jTeeWyeJct
+        jThreeWayValveJct
+        jValveJct
+        jVenturiJct
     End Enum
     Public Enum CopyToObjEnum
         copyFormToObjGen
@@ -41,6 +71,27 @@ Partial Class CJctCommon
         jtSPRAY
         jtPUMP
         JunctionTypePump
+        AREA_CHANGE
+        BRANCH
+        CHECK_VALVE
+        CONTROL_VALVE
+        DEAD_END
+        ELBOW
+        FLOW_KNOWN
+        GENCOMP
+        HEAT_EXCH
+        ORIFICE
+        PRESSURE_KNOWN
+        PUMP
+        RELIEF_VALVE
+        SEPARATOR_JCT
+        SCREEN_LOSS
+        SPRAY
+        TANK
+        TEE_AND_WYE
+        THREE_WAY_VALVE
+        VALVE
+        VENTURI
     End Enum
     Public Enum specialsolverEnum
         specialsolverSPECIFIED_FLOW

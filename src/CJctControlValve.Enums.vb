@@ -5,6 +5,10 @@ Partial Class CJctControlValve
         valvetypePRV
         valvetypePSV
         valvetypeControlFlow
+        FlowVlv
+        UpstrPresVlv
+        DnstrPresVlv
+        PresRegVlv
     End Enum
     Public Enum stagnationEnum
         stagnationON

@@ -14,9 +14,13 @@ Partial Class CJctPump
         PumpTypeFixedDP
         PDPump
         pumpManufacturerCurves
+        Specified
     End Enum
     Public Enum pumpcategoryEnum
         FANPOWER
+        PAT_PUMP
+        TAKOFF_PUMP
+        PUMP_CAT
     End Enum
     Public Enum TEMPEFFTYPEenum
         ThermalSpecifyPoly

@@ -155,7 +155,7 @@ Friend Partial Class CJctValve
                                 If .RawDataFileName <> SourceJct.RawDataFileName Then
 
                                     ' An empty old name has no reference to release.
-                                    If Not EmptyString(.RawDataFileName) Then COMPDATA.RawDataManager().RemoveRawDataReference(.RawDataFileName, .Number, COMPDATA.ScenarioMgr.CurrentNumber)
+                                    If Not EmptyString(.RawDataFileName) Then COMPDATA.RawDataManager.RemoveRawDataReference(.RawDataFileName, .Number, COMPDATA.ScenarioMgr.CurrentNumber)
 
                                     .RawDataFileName = SourceJct.RawDataFileName
                                     If Not EmptyString(.RawDataFileName) Then

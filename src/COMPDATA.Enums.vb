@@ -1,13 +1,53 @@
 Partial Module COMPDATA
     Public Enum ComponentTypeEnum
         cmptypeValve
+        node_AreaChange
+        node_Branch
+        node_CheckValve
+        node_ControlValve
+        node_DeadEnd
+        node_Elbow
+        node_FlowKnown
+        node_HyGenComp
+        node_HeatExch
+        node_Orifice
+        node_PressureKnown
+        node_Pump
+        node_ReliefValve
+        node_Screen
+        node_Spray
+        node_Tank
+        node_TeeWye
+        node_ThreeWayValve
+        node_Valve
+        node_Venturi
+        JTPUMP
+        TCV
+        PCV
+        CONTROLVALVE
+        TypeControlValve
+        TypePump
+        compJctPump
+        compJctControlValve
     End Enum
     Public Enum jcttypesEnum
         jcttypePump
         jcttypeControlValve
+        TypePump
+        TypeCheckValve
+        TypeReliefValve
+        TypeControlValve
+        TypeAllJunction
+        TypeSpray
+        TypeReservoir
+        TypeValveCV
+        TypePRV
     End Enum
     Public Enum CompDataJctIndices
         JctType_Pump
+        JctType_Dummy
+        JctType_Riser
+        JctType_ControlValve
     End Enum
     Public Enum enumParamTypes
         ptypTransVariable
@@ -24,9 +64,14 @@ Partial Module COMPDATA
         jcttypeFLOWKNOWN
         jctcheckvalve
         jctReliefValve
+        branchflowknownPump
+        branchPumpSum
+        branchflowknownPumpmult
+        GravityLevelVlv
     End Enum
     Public Enum FlowType
         VOLUMETRICFLOW
+        MASSFLOW
     End Enum
     Public Enum jTypeEnum
         jPump
@@ -126,5 +171,47 @@ Partial Module COMPDATA
         PRVJCT
         HEATEXJCT
         TANKJCT
+        FlowBoundary
+        Branch
+        PressureBoundary
+        TransientBoundary
+        Valve
+        REGULATOR
+        SprayHead
+        ValveType
+        JPump
+        JControlValve
+        AreaChange
+        CheckValve
+        ControlValve
+        RelValve
+        Receiver
+        FlowKnown
+        FlowVar
+        HeatExchanger
+        Source
+        Orifice
+        PressureKnown
+        Pump
+        ReliefValve
+        Tank
+        TankVolumeHgt
+        Spray
+        Tee
+        GeneralPen
+        PipePen
+        ValveL
+        None
+        PowerSupply
+        DistBus
+        GSCGoalGroupMaxMin
+        GSCGoalGroupSum
+        JctTypePipe
+        IsJunction
+        IsMeterJct
+        FixedSolverJunction
+        SPECIFIED_TANK
+        SPECIFIED_FLOW
+        REAL_GAS_COMPRESSIBLE
     End Enum
 End Module

@@ -229,30 +229,40 @@ Friend Class CRawDataSet
         Next
     End Function
 
-    Friend Function GetMaxYValue(ByVal YColumn As Integer) As Single
+    ''' <summary>
+    ''' The largest value of column YColumn (a Single), Nothing when the column holds none.
+    ''' </summary>
+    Friend Function GetMaxYValue(ByVal YColumn As Integer) As Object
         Dim PointIndex As Integer
         Dim Found As Boolean
-        GetMaxYValue = 0
-        If YColumn < 1 Or YColumn > mvarNumYGroups Then Exit Function
+        Dim Result As Single
+        If YColumn < 1 Or YColumn > mvarNumYGroups Then Return Nothing
         For PointIndex = 1 To mvarNumDataPoints
             If mvarYValue(PointIndex, YColumn) > GetSpecialOutputFlags(0, True) Then
-                If Not Found OrElse mvarYValue(PointIndex, YColumn) > GetMaxYValue Then GetMaxYValue = mvarYValue(PointIndex, YColumn)
+                If Not Found OrElse mvarYValue(PointIndex, YColumn) > Result Then Result = mvarYValue(PointIndex, YColumn)
                 Found = True
             End If
         Next
+        If Not Found Then Return Nothing
+        Return Result
     End Function
 
-    Friend Function GetMinYValue(ByVal YColumn As Integer) As Single
+    ''' <summary>
+    ''' The smallest value of column YColumn (a Single), Nothing when the column holds none.
+    ''' </summary>
+    Friend Function GetMinYValue(ByVal YColumn As Integer) As Object
         Dim PointIndex As Integer
         Dim Found As Boolean
-        GetMinYValue = 0
-        If YColumn < 1 Or YColumn > mvarNumYGroups Then Exit Function
+        Dim Result As Single
+        If YColumn < 1 Or YColumn > mvarNumYGroups Then Return Nothing
         For PointIndex = 1 To mvarNumDataPoints
             If mvarYValue(PointIndex, YColumn) > GetSpecialOutputFlags(0, True) Then
-                If Not Found OrElse mvarYValue(PointIndex, YColumn) < GetMinYValue Then GetMinYValue = mvarYValue(PointIndex, YColumn)
+                If Not Found OrElse mvarYValue(PointIndex, YColumn) < Result Then Result = mvarYValue(PointIndex, YColumn)
                 Found = True
             End If
         Next
+        If Not Found Then Return Nothing
+        Return Result
     End Function
 
     ''' <summary>

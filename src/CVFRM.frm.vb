@@ -53,7 +53,7 @@ Partial Friend Class ControlValveForm
 					' unchanged and no graph is shown.
 					If .NumDataPoints > 0 Then
 						.XUnits = GRD_ControlTransientData_FirstTransient.TextMatrix(0, 1)
-						.YUnits = GRD_ControlTransientData_FirstTransient.TextMatrix(0, 2)
+						.YUnits(1) = GRD_ControlTransientData_FirstTransient.TextMatrix(0, 2)
 						CommonControls.DisplayQuickGraphData(Me, FormJctObj.JControlValve.TransientData(Index), "", "", "Junction J" & CommonStrings.ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
 					End If
 				End With
@@ -69,7 +69,7 @@ Partial Friend Class ControlValveForm
 				With FormJctObj.JControlValve.TransientData(Index)
 					If .NumDataPoints > 0 Then
 						.XUnits = GRD_ControlTransientData_SecondTransient.TextMatrix(0, 1)
-						.YUnits = GRD_ControlTransientData_SecondTransient.TextMatrix(0, 2)
+						.YUnits(1) = GRD_ControlTransientData_SecondTransient.TextMatrix(0, 2)
 						CommonControls.DisplayQuickGraphData(Me, FormJctObj.JControlValve.TransientData(Index), "", "", "Junction J" & CommonStrings.ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
 					End If
 				End With
@@ -85,7 +85,7 @@ Partial Friend Class ControlValveForm
 				With FormJctObj.JControlValve.TransientData(Index)
 					If .NumDataPoints > 0 Then
 						.XUnits = GRD_FailureTransientData_ClosingTransient.TextMatrix(0, 1)
-						.YUnits = GRD_FailureTransientData_ClosingTransient.TextMatrix(0, 2)
+						.YUnits(1) = GRD_FailureTransientData_ClosingTransient.TextMatrix(0, 2)
 						CommonControls.DisplayQuickGraphData(Me, FormJctObj.JControlValve.TransientData(Index), "", "", "Junction J" & CommonStrings.ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
 					End If
 				End With
@@ -101,7 +101,7 @@ Partial Friend Class ControlValveForm
 				With FormJctObj.JControlValve.TransientData(Index)
 					If .NumDataPoints > 0 Then
 						.XUnits = GRD_FailureTransientData_OpeningTransient.TextMatrix(0, 1)
-						.YUnits = GRD_FailureTransientData_OpeningTransient.TextMatrix(0, 2)
+						.YUnits(1) = GRD_FailureTransientData_OpeningTransient.TextMatrix(0, 2)
 						CommonControls.DisplayQuickGraphData(Me, FormJctObj.JControlValve.TransientData(Index), "", "", "Junction J" & CommonStrings.ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
 					End If
 				End With

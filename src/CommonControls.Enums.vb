@@ -1,6 +1,9 @@
 Partial Module CommonControls
     Public Enum ControlTypeEnum
         Input
+        CONTROLTYPE_FLOW
+        NoControl
+        PumpControlDesignFlow
     End Enum
     Public Enum FormStyle
         Other

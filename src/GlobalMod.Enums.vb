@@ -75,9 +75,36 @@ Partial Module GlobalMod
     End Enum
     Public Enum eJunctionType
         VFD
+        More
+        Noding
+        Pressure
+        Reservoir
+        Valve
+        ReliefValve
+        FlowControl
+        Spray
+        Boundary
+        Thermal
+        Pump
+        FCV
+        CV
+        CTRLVALVE
+        ModifiedTee
+        Source
+        PumpSourceTank
+        HighPointVacuumReliefSystem
+        RenewableHeatExchanger
+        ReliefValveDischargeMixingJct
+        ModifiedYJct
+        ModifiedXJct
     End Enum
     Public Enum DBCategoryEnum
         dbcategorycustompump
+        dbcategoryEngineering
+        dbcategoryEnergyCost
+        Imported_dataDB
+        Cost_dataDB
+        Cost
     End Enum
     Public Enum discrcostEnum
         discrcostNextHigherCost
@@ -92,6 +119,8 @@ Partial Module GlobalMod
         lossktypeLinear
         lossktypepipes
         lossktypeTable
+        lossktypeSum
+        lossktypeReliefValve
     End Enum
     Public Enum pflowtypeEnum
         pflowtypeVolume
@@ -163,11 +192,13 @@ Partial Module GlobalMod
         HTTDPS
         rohsenAverage
         rohsenBulk
+        HEATMODEL_ADIABATIC
     End Enum
     Public Enum DatabaseSourceTypeEnum
         Database_AFTStandard
         Database_RefProp
         Database_Chempak
+        Database_ASME
     End Enum
     Public Enum specwinReferenceEnumeration
         specwinCLReference
@@ -213,5 +244,16 @@ Partial Module GlobalMod
     End Enum
     Public Enum objsubtypesEnum
         jctsubtypeBase
+    End Enum
+    Public Enum lossTypeEnum
+        losscd
+        lossKminor
+        lossKcenterline
+        lossCurve
+        SPRAY_VALVE
+        HEAD_LOSS
+    End Enum
+    Public Enum PumpCurveTypeEnum
+        CUBIC
     End Enum
 End Module

@@ -15,11 +15,20 @@ Friend Class GraphStyleType
     Private mvarLineColor(NumLineStyles) As System.Drawing.Color
 
     Friend Sub New()
+        Initialize()
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the default palette, white background and the default line styles.
+    ''' </summary>
+    Friend Sub Initialize()
         Dim DefaultColors() As System.Drawing.Color = {System.Drawing.Color.Blue, System.Drawing.Color.Red, System.Drawing.Color.Green,
             System.Drawing.Color.Magenta, System.Drawing.Color.DarkOrange, System.Drawing.Color.Cyan, System.Drawing.Color.Brown,
             System.Drawing.Color.Purple, System.Drawing.Color.Olive, System.Drawing.Color.Black}
         Dim i As Integer
 
+        Palette = 0
+        BackgroundColor = System.Drawing.Color.White
         For i = 0 To NumLineStyles
             mvarLineThickness(i) = 2
             mvarLineColor(i) = DefaultColors(LineSlot(i) - 1)

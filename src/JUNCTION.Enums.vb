@@ -46,5 +46,18 @@ Partial Module JUNCTION
     End Enum
     Public Enum SpecialCondEnum
         None
+        SpecialCond_UpstreamBlocked
+        SpecialCond_CycleClosed
+        SpecialCond_NoSpecialCondition
+        specialCondNone
+        specialCondOpen
+    End Enum
+    Public Enum DirectEnum
+        bAreaTypeDischarge_In
+        bAreaTypeDischarge_Com
+        bAreaTypesource_Com
+        bAreaTypeSource_In
+        bAreaTypeUserDefinded
+        bAreaTypeUserDefindedCircle
     End Enum
 End Module

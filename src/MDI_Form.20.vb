@@ -239,6 +239,28 @@ Partial Friend Class MDI_Form
 
     End Sub
 
+    Private Sub RepositoryItemSearchControl1_Click(sender As Object, e As EventArgs)
+        ' A click in the box shows the list for the text already there, as entering the box does.
+        If SearchUC.Visible And Me.Controls.Contains(SearchUC) Then
+        Else
+            SearchUC.Init(Search.EditValue)
+        End If
+        SearchEntered = True
+        ShowSearch(Search.EditValue)
+    End Sub
+
+    Private Sub RepositoryItemSearchControl1_KeyDown(sender As Object, e As KeyEventArgs)
+        ' Up and Down reach MDI_Form_KeyDown through the form's key preview. Enter picks the
+        ' selected row of the list and Escape closes the list.
+        If SearchUC.Visible = False Then Exit Sub
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            SearchUC.SelectItem()
+        ElseIf e.KeyCode = Keys.Escape Then
+            SearchUC.Visible = False
+        End If
+    End Sub
+
     Sub SearchGetNext(direction As Integer)
 
         ' A negative direction moves the selection down a row and a positive one moves it up. It

@@ -13,7 +13,7 @@ Namespace MatLibArrow8
 
         Public ReadOnly Property VerInfo(ByVal Index As Integer) As Integer
             Get
-                Dim LibVersion As Version = GetType(MatLibA8).Assembly.GetName().Version
+                Dim LibVersion As System.Version = GetType(MatLibA8).Assembly.GetName().Version
                 Select Case Index
                     Case 1
                         VerInfo = LibVersion.Major

@@ -30,7 +30,7 @@ Partial Friend Class MaterialEditForm
 
         ' Or evaluates both sides. Interpolated data (type 2) is also refused when the property
         ' has no curve-fit constants.
-        If PipeMaterialList(DBIndex).get_NumCurveFitConsts(PropID) = 0 Or ((Not UnitsExist(PipeMaterialList(DBIndex).get_PropertyUnits(PropID)))) Then
+        If PipeMaterialList(DBIndex).NumCurveFitConsts(PropID) = 0 Or ((Not UnitsExist(PipeMaterialList(DBIndex).PropertyUnits(PropID)))) Then
             units = CMB_GraphPropertyTypes.Text & " not specified. Cannot show graph."
             Call ShowMessage(units, MsgBoxButtons:=MessageBoxButtons.OK, _
                              Msg_Box_Icon:=MessageBoxIcon.Exclamation, _
@@ -49,14 +49,14 @@ Partial Friend Class MaterialEditForm
 			.GRA_Curve.SetDefaultStyle()
             .GRA_Curve.Series.Clear()
 			
-            CurveType = PipeMaterialList(DBIndex).get_CurveFitType(PropID)
+            CurveType = PipeMaterialList(DBIndex).CurveFitType(PropID)
             TempUnits = "Temperature (" & PipeMaterialList(DBIndex).TemperatureUnits & ")"
 			
 			Select Case CurveType
                 Case 1
-                    .LBL_Text_1.Text = "Polynomial, " & GetPipeMaterialPropertyText(PropID) & " (" & PipeMaterialList(DBIndex).get_PropertyUnits(PropID) & ") vs. " & TempUnits
+                    .LBL_Text_1.Text = "Polynomial, " & GetPipeMaterialPropertyText(PropID) & " (" & PipeMaterialList(DBIndex).PropertyUnits(PropID) & ") vs. " & TempUnits
                     .LBL_Text_2.Text = GetPipeMaterialPropertyText(PropID) & "(T) = a + bT + cT^2 + dT^3 + eT^4"
-                    For I = 0 To PipeMaterialList(DBIndex).get_NumCurveFitConsts(PropID) - 1
+                    For I = 0 To PipeMaterialList(DBIndex).NumCurveFitConsts(PropID) - 1
                         Select Case I
                             Case 0
                                 ' Labels the coefficients by offset from "a": I = 2 gives "c".
@@ -73,7 +73,7 @@ Partial Friend Class MaterialEditForm
                         CurveFits(I) = CSng(PipeMaterialList(DBIndex)(PropID, I))
                     Next I
                 Case 2
-                    .LBL_Text_1.Text = "X-Y Interpolated Data, " & GetPipeMaterialPropertyText(PropID) & " (" & PipeMaterialList(DBIndex).get_PropertyUnits(PropID) & ") vs. " & TempUnits
+                    .LBL_Text_1.Text = "X-Y Interpolated Data, " & GetPipeMaterialPropertyText(PropID) & " (" & PipeMaterialList(DBIndex).PropertyUnits(PropID) & ") vs. " & TempUnits
 					RawData = PipeMaterialList(DBIndex).RawDataSet
 					ColIndex = PipeMaterialList(DBIndex).InterpolatedColumn(PropID)
 					
@@ -115,7 +115,7 @@ Partial Friend Class MaterialEditForm
                 .AxisX.Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .AxisY.Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .AxisX.Title.Text = TempUnits
-                .AxisY.Title.Text = GetPipeMaterialPropertyText(PropID) & " (" & PipeMaterialList(DBIndex).get_PropertyUnits(PropID) & ")"
+                .AxisY.Title.Text = GetPipeMaterialPropertyText(PropID) & " (" & PipeMaterialList(DBIndex).PropertyUnits(PropID) & ")"
 				
                 ' Only the last PropValue is checked. Because the loop exits on the marker, this
                 ' is enough to tell whether any point failed, and a failed curve is never shown.
@@ -158,7 +158,7 @@ Partial Friend Class MaterialEditForm
 		SizeIndex = GetSizeIndex
 		TypeIndex = GetTypeIndex
 		If SizeIndex > 0 Then
-			MaterialObj = PipeMaterialList(DBIndex).get_PipeSize(SizeIndex)
+			MaterialObj = PipeMaterialList(DBIndex).PipeSize(SizeIndex)
 			DataMode = editEnum.editNewType
 			' The deepest selection decides what is created: a selected size gets a new type, a
 			' selected material gets a new size, and no selection gets a new material.
@@ -245,7 +245,7 @@ Partial Friend Class MaterialEditForm
 		' The friction data set attaches to the deepest selected level. A type selection also
 		' relies on SizeIndex naming its parent size.
 		If TypeIndex > 0 Then
-            MaterialObj = PipeMaterialList(DBIndex).get_PipeSize(SizeIndex).get_PipeType(TypeIndex)
+            MaterialObj = PipeMaterialList(DBIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
             With W
                 .TXT_Material.Text = MaterialObj.MaterialName
                 .TXT_Size.Text = MaterialObj.SizeName
@@ -267,7 +267,7 @@ Partial Friend Class MaterialEditForm
                 .TXT_FrictionDescription.Text = GetNewFrictionName(MaterialObj)
             End With
         ElseIf SizeIndex > 0 Then 
-            MaterialObj = PipeMaterialList(DBIndex).get_PipeSize(SizeIndex)
+            MaterialObj = PipeMaterialList(DBIndex).PipeSize(SizeIndex)
             With W
                 .TXT_Material.Text = MaterialObj.MaterialName
                 .TXT_Size.Text = MaterialObj.Name
@@ -322,7 +322,7 @@ Partial Friend Class MaterialEditForm
 		Call W.SetupMSTEdit(5)
 		
 		If TypeIndex > 0 Then
-            MaterialObj = PipeMaterialList(DBIndex).get_PipeSize(SizeIndex).get_PipeType(TypeIndex)
+            MaterialObj = PipeMaterialList(DBIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
             With W
                 .TXT_Material.Text = MaterialObj.MaterialName
                 .TXT_Size.Text = MaterialObj.SizeName
@@ -336,7 +336,7 @@ Partial Friend Class MaterialEditForm
                 .TXT_InsulationDescription.Text = GetNewInsulationName(MaterialObj)
             End With
         ElseIf SizeIndex > 0 Then 
-            MaterialObj = PipeMaterialList(DBIndex).get_PipeSize(SizeIndex)
+            MaterialObj = PipeMaterialList(DBIndex).PipeSize(SizeIndex)
             With W
                 .TXT_Material.Text = MaterialObj.MaterialName
                 .TXT_Size.Text = MaterialObj.Name

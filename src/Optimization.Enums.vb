@@ -9,6 +9,14 @@ Partial Module Optimization
     Public Enum MethodEnum
         MethodGAContinuousOnly
         MethodPS
+        MethodHybridGA
+        MethodGA
+        MethodHybridPS
+        MethodPSContinuousOnly
+        MethodDOTSUMTSunconstrained
+        MethodDOTModifiedMethodFeasibleDirection
+        MethodDOTBroydenFletcherGoldfarbShanno
+        MethodDOTSequentialQuadraticProgramming
     End Enum
     Public Enum OptimizationMethodEnum
         InteriorPoint

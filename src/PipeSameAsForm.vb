@@ -2,11 +2,12 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Confirms a "Same As" copy on a pipe or junction spec window and does it. The caller puts the
-''' data of the window into the scratch object (PipeObj(0) or JctObj(0)); on OK the data of the
-''' other object (OtherObjIndex), or of this object in the parent scenario, is copied into it;
-''' the scratch object keeps its own name.
-''' The caller then reloads the window from the scratch object unless Cancelled.
+''' The "Same As" dialog of the pipe and junction spec windows, also used for the global edit of
+''' annotations. It lists the parameters of the source object (FillEditGrid) with a tick box each;
+''' on OK the ticked parameters of the other object (OtherObjIndex), or of this object in the
+''' parent scenario, are copied into the scratch object (PipeObj(0) or JctObj(0)) that holds the
+''' spec window's data. The caller reloads the window from it unless Cancelled. For annotations the
+''' caller copies the ticked rows of GRD_SpecificPipeChanges itself.
 ''' </summary>
 Partial Friend Class PipeSameAsForm
     Inherits System.Windows.Forms.Form
@@ -19,83 +20,106 @@ Partial Friend Class PipeSameAsForm
     Friend OtherJctType As Integer
     Friend Cancelled As Boolean = True
 
-    Private Enum SameAsKindEnum
-        Jct
-        JctParent
-        Pipe
-        PipeParent
-    End Enum
-    Private SameAsKind As SameAsKindEnum
+    Private SourceJct As CJctCommon
+    Private SourcePipe As CPipe
 
     Friend Sub ShowJctSameAs(ByVal Owner As IWin32Window)
-        SameAsKind = SameAsKindEnum.Jct
         Me.Text = "Junction Same As"
-        LBL_Message.Text = "Copy the data of junction J" & ToSTR(OtherObjTag) & " (" & JctObj(OtherObjIndex).Name & ") into this junction?"
+        LBL_Message.Text = "Tick the data of junction J" & ToSTR(OtherObjTag) & " (" & JctObj(OtherObjIndex).Name & ") to copy into this junction."
+        SourceJct = JctObj(OtherObjIndex)
+        SourceJct.FillEditGrid(GRD_SpecificPipeChanges)
         ShowDialog(Owner)
     End Sub
 
     Friend Sub ShowJctSameAsParent(ByVal Owner As IWin32Window)
-        SameAsKind = SameAsKindEnum.JctParent
+        Dim ParentTag As Integer
+        Dim ParentData As String = ""
+
         Me.Text = "Junction Same As Parent"
-        LBL_Message.Text = "Copy this junction's data from the parent scenario, undoing the changes made in this scenario?"
+        LBL_Message.Text = "Tick the data to take back from this junction in the parent scenario."
+        ScenarioMgr.GetParentJctInfo(OtherObjIndex, ParentTag, ParentData)
+        If String.IsNullOrEmpty(ParentData) Then Exit Sub
+        SourceJct = New CJctCommon
+        SourceJct.ThisIsATempObj = True
+        SourceJct.InitializeJctType(OtherJctType)
+        SourceJct.ParseData(ParentData)
+        SourceJct.FillEditGrid(GRD_SpecificPipeChanges)
         ShowDialog(Owner)
     End Sub
 
     Friend Sub ShowPipeSameAs(ByVal Owner As IWin32Window)
-        SameAsKind = SameAsKindEnum.Pipe
         Me.Text = "Pipe Same As"
-        LBL_Message.Text = "Copy the data of pipe P" & ToSTR(OtherObjTag) & " (" & PipeObj(OtherObjIndex).Name & ") into this pipe?"
+        LBL_Message.Text = "Tick the data of pipe P" & ToSTR(OtherObjTag) & " (" & PipeObj(OtherObjIndex).Name & ") to copy into this pipe."
+        SourcePipe = PipeObj(OtherObjIndex)
+        SourcePipe.FillEditGrid(GRD_SpecificPipeChanges)
         ShowDialog(Owner)
     End Sub
 
     Friend Sub ShowPipeSameAsParent(ByVal Owner As IWin32Window)
-        SameAsKind = SameAsKindEnum.PipeParent
+        Dim ParentTag As Integer
+        Dim ParentData As String = ""
+
         Me.Text = "Pipe Same As Parent"
-        LBL_Message.Text = "Copy this pipe's data from the parent scenario, undoing the changes made in this scenario?"
+        LBL_Message.Text = "Tick the data to take back from this pipe in the parent scenario."
+        ScenarioMgr.GetParentPipeInfo(OtherObjIndex, ParentTag, ParentData)
+        If String.IsNullOrEmpty(ParentData) Then Exit Sub
+        SourcePipe = New CPipe
+        SourcePipe.ThisIsATempObj = True
+        SourcePipe.ParseData(ParentData)
+        SourcePipe.FillEditGrid(GRD_SpecificPipeChanges)
+        ShowDialog(Owner)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the settings of the edited annotation so the user ticks those to apply to every
+    ''' annotation being edited.
+    ''' </summary>
+    Friend Sub ShowAnnotationSameAs(ByVal Owner As IWin32Window, ByVal TempAnnotation As CAnnotation)
+        Me.Text = "Annotation Global Edit"
+        LBL_Message.Text = "Tick the settings to apply to all the annotations being edited."
+        TempAnnotation.FillEditGrid(GRD_SpecificPipeChanges)
         ShowDialog(Owner)
     End Sub
 
     Private Sub PipeSameAsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetFonts(Me)
+        With GRD_SpecificPipeChanges
+            .ShowButtons = C1.Win.C1FlexGrid.ShowButtonsEnum.Always
+            .Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
+            If .Cols > 1 Then .AutoSizeCols(1, .Cols - 1, 10)
+        End With
+    End Sub
+
+    Private Sub SetAllChecks(ByVal Checked As Boolean)
+        With GRD_SpecificPipeChanges
+            If .Cols < 2 Then Exit Sub
+            For r As Integer = 0 To .Rows - 1
+                If .Cell(CellPropertySettings.flexcpChecked, r, 1) <> CellCheckedSettings.flexNoCheckbox Then
+                    If Checked Then
+                        .Cell(CellPropertySettings.flexcpChecked, r, 1) = CellCheckedSettings.flexChecked
+                    Else
+                        .Cell(CellPropertySettings.flexcpChecked, r, 1) = CellCheckedSettings.flexUnchecked
+                    End If
+                End If
+            Next
+        End With
+    End Sub
+
+    Private Sub BTN_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_All.Click
+        SetAllChecks(True)
+    End Sub
+
+    Private Sub BTN_None_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_None.Click
+        SetAllChecks(False)
     End Sub
 
     Private Sub BTN_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_OK.Click
-        Dim KeepName As String
-        Dim ParentTag As Integer
-        Dim ParentData As String = ""
-
         Try
-            Select Case SameAsKind
-                Case SameAsKindEnum.Jct
-                    KeepName = JctObj(0).Name
-                    JctObj(0).CopyMeFrom(JctObj(OtherObjIndex), 5)
-                    JctObj(0).Name = KeepName
-
-                Case SameAsKindEnum.JctParent
-                    ScenarioMgr.GetParentJctInfo(OtherObjIndex, ParentTag, ParentData)
-                    If String.IsNullOrEmpty(ParentData) Then Exit Sub
-                    Dim ParentJct As New CJctCommon
-                    ParentJct.InitializeJctType(OtherJctType)
-                    ParentJct.ParseData(ParentData)
-                    KeepName = JctObj(0).Name
-                    JctObj(0).CopyMeFrom(ParentJct, 5)
-                    JctObj(0).Name = KeepName
-
-                Case SameAsKindEnum.Pipe
-                    KeepName = PipeObj(0).Name
-                    PipeObj(0).CopyMeFrom(PipeObj(OtherObjIndex), 5)
-                    PipeObj(0).Name = KeepName
-
-                Case SameAsKindEnum.PipeParent
-                    ScenarioMgr.GetParentPipeInfo(OtherObjIndex, ParentTag, ParentData)
-                    If String.IsNullOrEmpty(ParentData) Then Exit Sub
-                    Dim ParentPipe As New CPipe
-                    ParentPipe.ThisIsATempObj = True
-                    ParentPipe.ParseData(ParentData)
-                    KeepName = PipeObj(0).Name
-                    PipeObj(0).CopyMeFrom(ParentPipe, 5)
-                    PipeObj(0).Name = KeepName
-            End Select
+            If SourceJct IsNot Nothing Then
+                JctObj(0).CopyDataFromGrid(SourceJct, GRD_SpecificPipeChanges)
+            ElseIf SourcePipe IsNot Nothing Then
+                PipeObj(0).CopyDataFromGrid(SourcePipe, GRD_SpecificPipeChanges)
+            End If
         Catch ex As Exception
             ShowMessage(ex, Me)
             Exit Sub

@@ -14,7 +14,7 @@ Partial Module SolveMod
     ''' ConvertUnits is False, values stay in internal units and Units is only read by the few
     ''' branches that test it directly.
     ''' </summary>
-    Friend Sub GetPipeOutputVars(ByRef TempArray() As Double, ByRef OutType As Integer, ByRef Units As String, ByRef Index As Integer, Optional ByRef GetTrueInput As Boolean = False, Optional ByRef ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByRef UseOutputFile As Boolean = False, Optional ByRef PrimaryWindow As Integer = PrimaryWindowEnum.primaryWindowOutput) 'Primary Window optional parameter used by the Visual Solve All loop calls
+    Friend Sub GetPipeOutputVars(ByRef TempArray() As Double, ByRef OutType As Integer, ByRef Units As String, ByRef Index As Integer, Optional ByRef GetTrueInput As Boolean = False, Optional ByRef ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByRef UseOutputFile As Boolean = False, Optional ByRef PrimaryWindow As Integer = PrimaryWindowEnum.OUTPUT_WINDOW) 'Primary Window optional parameter used by the Visual Solve All loop calls
 
         'This may be called as a general function or when animating. If TimeStep is >= 0, then the
         'values need to be read from the output file at the indicated time step. In this case, Index
@@ -60,7 +60,7 @@ Partial Module SolveMod
             ' from the active window. The Visual window is used for its own Solve All loop calls,
             ' and the Output window otherwise.
             If TimeStep = -1 And UseOutput Then
-                If PrimaryWindow = PrimaryWindowEnum.primaryWindowVisual Then
+                If PrimaryWindow = PrimaryWindowEnum.VISUAL_REPORT_WINDOW Then
                     TimeStep = FORMVisual.CurrentStep
                 Else
                     TimeStep = FORMOutput.CurrentStep

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports DevExpress.XtraEditors
 Imports DevExpress.LookAndFeel
-Imports CodeBase.EPANetFile
 Partial Friend Class TransferEPA
     Inherits System.Windows.Forms.Form
 
@@ -713,7 +712,7 @@ Partial Friend Class TransferEPA
             '   ---------------------------------------------
             '   Place free vertices onto pipes that they belong to
             '   ---------------------------------------------
-            Dim verts As EPA_Vertex() = epa.GetVertices
+            Dim verts As EPANetFile.EPA_Vertex() = epa.GetVertices
             Dim idx As Integer, n As Integer
             ' The loop starts at index 1, so verts(0) is never attached to a pipe.
             For idx = 1 To verts.Length - 1

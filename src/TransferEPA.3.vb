@@ -2,7 +2,6 @@ Imports DevExpress.XtraEditors
 Imports AFTAPI40
 Imports Arrow_GlobalDirectives
 
-Imports CodeBase.EPANetFile
 Partial Friend Class TransferEPA
     Inherits Form
 
@@ -23,21 +22,21 @@ Partial Friend Class TransferEPA
         Dim length As Double
         Dim loss As Double
         Dim loop1 As Integer
-        Dim jctcoord As EPA_Coordinate
-        Dim start, en As EPA_Coordinate
+        Dim jctcoord As EPANetFile.EPA_Coordinate
+        Dim start, en As EPANetFile.EPA_Coordinate
         Dim upindex, downindex As Integer
         Dim uptype, downtype As EPA_JunctionTypes
-        Dim uppipe, downpipe As EPA_Pipe
-        Dim diampipe As EPA_Pipe = Nothing
+        Dim uppipe, downpipe As EPANetFile.EPA_Pipe
+        Dim diampipe As EPANetFile.EPA_Pipe = Nothing
         Dim vertInd As Integer
 
-        Dim jcts() As EPA_Jct = CType(import.GetJcts, EPA_Jct())
-        Dim pumps() As EPA_Pump = CType(import.GetPumps, EPA_Pump())
-        Dim resvrs() As EPA_Reservoir = CType(import.GetResvrs, EPA_Reservoir())
-        Dim tanks() As EPA_Tank = CType(import.GetTanks, EPA_Tank())
-        Dim valves() As EPA_Valve = CType(import.GetValves, EPA_Valve())
-        Dim emitters() As EPA_Emitter = CType(import.GetEmitters, EPA_Emitter())
-        Dim pipes() As EPA_Pipe = CType(import.GetPipes, EPA_Pipe())
+        Dim jcts() As EPANetFile.EPA_Jct = CType(import.GetJcts, EPANetFile.EPA_Jct())
+        Dim pumps() As EPANetFile.EPA_Pump = CType(import.GetPumps, EPANetFile.EPA_Pump())
+        Dim resvrs() As EPANetFile.EPA_Reservoir = CType(import.GetResvrs, EPANetFile.EPA_Reservoir())
+        Dim tanks() As EPANetFile.EPA_Tank = CType(import.GetTanks, EPANetFile.EPA_Tank())
+        Dim valves() As EPANetFile.EPA_Valve = CType(import.GetValves, EPANetFile.EPA_Valve())
+        Dim emitters() As EPANetFile.EPA_Emitter = CType(import.GetEmitters, EPANetFile.EPA_Emitter())
+        Dim pipes() As EPANetFile.EPA_Pipe = CType(import.GetPipes, EPANetFile.EPA_Pipe())
 
         Dim tempemit As Integer
 
@@ -83,26 +82,26 @@ Partial Friend Class TransferEPA
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
                         start = FindCoord(jcts(upindex).Number, import)
-                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         start = FindCoord(resvrs(upindex).Number, import)
-                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         start = FindCoord(tanks(upindex).Number, import)
-                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
                 downindex = FindJunctionIndexFromNumber(pumps(loop1).EndNode, jcts, resvrs, tanks, downtype)
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
-                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         en = FindCoord(resvrs(downindex).Number, import)
-                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         en = FindCoord(tanks(downindex).Number, import)
-                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
 
@@ -128,7 +127,7 @@ Partial Friend Class TransferEPA
                 If vertInd = -1 Then   ' there are no vertices
                     newpt = New PointF((en.X + start.X) / 2, (en.Y + start.Y) / 2)
                 Else
-                    newpt = New PointF((CType(import.GetVertices, EPA_Vertex())(vertInd).X + en.X) / 2, (CType(import.GetVertices, EPA_Vertex())(vertInd).Y + en.Y) / 2)
+                    newpt = New PointF((CType(import.GetVertices, EPANetFile.EPA_Vertex())(vertInd).X + en.X) / 2, (CType(import.GetVertices, EPANetFile.EPA_Vertex())(vertInd).Y + en.Y) / 2)
                 End If
 
                 import.AddCommonJct("Pump", pumps(loop1).Number, newpt.X, newpt.Y, EPA_JunctionTypes.Pump, loop1, 0, False)
@@ -213,26 +212,26 @@ Partial Friend Class TransferEPA
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
                         start = FindCoord(jcts(upindex).Number, import)
-                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         start = FindCoord(resvrs(upindex).Number, import)
-                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         start = FindCoord(tanks(upindex).Number, import)
-                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
                 downindex = FindJunctionIndexFromNumber(valves(loop1).EndNode, jcts, resvrs, tanks, downtype)
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
-                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         en = FindCoord(resvrs(downindex).Number, import)
-                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         en = FindCoord(tanks(downindex).Number, import)
-                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
 
@@ -250,7 +249,7 @@ Partial Friend Class TransferEPA
                 If vertInd = -1 Then   ' there are no vertices
                     newpt = New PointF((en.X + start.X) / 2, (en.Y + start.Y) / 2)
                 Else
-                    newpt = New PointF((CType(import.GetVertices, EPA_Vertex())(vertInd).X + en.X) / 2, (CType(import.GetVertices, EPA_Vertex())(vertInd).Y + en.Y) / 2)
+                    newpt = New PointF((CType(import.GetVertices, EPANetFile.EPA_Vertex())(vertInd).X + en.X) / 2, (CType(import.GetVertices, EPANetFile.EPA_Vertex())(vertInd).Y + en.Y) / 2)
 
                 End If
 
@@ -326,26 +325,26 @@ Partial Friend Class TransferEPA
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
                         start = FindCoord(jcts(upindex).Number, import)
-                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         start = FindCoord(resvrs(upindex).Number, import)
-                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         start = FindCoord(tanks(upindex).Number, import)
-                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
                 downindex = FindJunctionIndexFromNumber(pipes(loop1).DownstreamNumber, jcts, resvrs, tanks, downtype)
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
-                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         en = FindCoord(resvrs(downindex).Number, import)
-                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         en = FindCoord(tanks(downindex).Number, import)
-                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPA_Pipe()))
+                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
 
@@ -424,7 +423,7 @@ Partial Friend Class TransferEPA
         Dim loop1 As Integer
         Dim vertInd As Integer
 
-        Dim vertices() As EPA_Vertex = CType(import.GetVertices, EPA_Vertex())
+        Dim vertices() As EPANetFile.EPA_Vertex = CType(import.GetVertices, EPANetFile.EPA_Vertex())
 
         vertInd = -1
         For loop1 = 1 To vertices.Length - 1
@@ -442,7 +441,7 @@ Partial Friend Class TransferEPA
     ''' </summary>
     Private Function VertExistsForPump_or_Valve(ByRef import As EPA_Info, ID As Integer) As Boolean
         Dim loop1 As Integer
-        Dim vertices() As EPA_Vertex = CType(import.GetVertices, EPA_Vertex())
+        Dim vertices() As EPANetFile.EPA_Vertex = CType(import.GetVertices, EPANetFile.EPA_Vertex())
 
         For loop1 = 1 To vertices.Length - 1
             If vertices(loop1).Number = ID Then
@@ -473,7 +472,7 @@ Partial Friend Class TransferEPA
     ''' consecutive numbers past it. Each move is recorded in corrections as old number
     ''' (converted to a string key) to new number.
     ''' </summary>
-    Friend Sub FixSpecialJunctionNumbers(jcts() As EPA_Jct, resvrs() As EPA_Reservoir, tanks() As EPA_Tank, valves() As EPA_Valve, pumps() As EPA_Pump, ByRef corrections As Dictionary(Of String, Integer), ByRef import As EPA_Info)
+    Friend Sub FixSpecialJunctionNumbers(jcts() As EPANetFile.EPA_Jct, resvrs() As EPANetFile.EPA_Reservoir, tanks() As EPANetFile.EPA_Tank, valves() As EPANetFile.EPA_Valve, pumps() As EPANetFile.EPA_Pump, ByRef corrections As Dictionary(Of String, Integer), ByRef import As EPA_Info)
         Dim loop1 As Integer
         ' Starting at 0 means that with no nodes at all, only valve and pump numbers below 1
         ' are moved.

@@ -1,4 +1,3 @@
-Imports CodeBase.EPANetFile
 Partial Class TransferEPA
     Inherits System.Windows.Forms.Form
 
@@ -17,7 +16,7 @@ Partial Class TransferEPA
             Print(file, "[JUNCTIONS]" & vbCrLf)
             Print(file, ";ID" & vbTab & "Elev" & vbTab & "Demand" & vbTab & "Pattern" & vbCrLf)
 
-            For Each jct As EPA_Jct In jcts
+            For Each jct As EPANetFile.EPA_Jct In jcts
                 If jct IsNot Nothing Then
                     ' The double tab leaves the Pattern column empty. The junction name follows
                     ' ";" as an inline comment, so it does not count as a data field.
@@ -29,7 +28,7 @@ Partial Class TransferEPA
             Print(file, "[RESERVOIRS]" & vbCrLf)
             Print(file, ";Needs verification on head property" & vbCrLf)
             Print(file, ";ID" & vbTab & "Head" & vbTab & "Pattern" & vbCrLf)
-            For Each res As EPA_Reservoir In reservoirs
+            For Each res As EPANetFile.EPA_Reservoir In reservoirs
                 If res IsNot Nothing Then
                     Print(file, " " & res.Number & vbTab & res.Head & vbTab & ";" & vbCrLf)
                 End If
@@ -39,7 +38,7 @@ Partial Class TransferEPA
             Print(file, "[TANKS]" & vbCrLf)
             Print(file, ";ID" & vbTab & "Elev." & vbTab & "InitLvl" & vbTab & "MinLvl" & vbTab & "MaxLvl" & vbTab & "Diam" & vbTab & "MinVol" & vbTab & "VolCurve" & vbTab & vbCrLf)
 
-            For Each tnk As EPA_Tank In tanks
+            For Each tnk As EPANetFile.EPA_Tank In tanks
                 If tnk IsNot Nothing Then
                     ' CurveID must not be Nothing, or Length throws. An empty ID leaves the
                     ' VolCurve column blank instead of writing an empty token.
@@ -56,7 +55,7 @@ Partial Class TransferEPA
 
             Print(file, "[PIPES]" & vbCrLf)
             Print(file, ";ID" & vbTab & "Node1" & vbTab & "Node2" & vbTab & "Length" & vbTab & "Diameter" & vbTab & "Roughness" & vbTab & "MinorLoss" & vbTab & "Status" & vbCrLf)
-            For Each pipe As EPA_Pipe In pipes
+            For Each pipe As EPANetFile.EPA_Pipe In pipes
                 If pipe IsNot Nothing Then
                     Print(file, " " & pipe.Number & vbTab & pipe.UpstreamNumber & vbTab & pipe.DownstreamNumber & vbTab & pipe.Length & vbTab & Math.Round(pipe.Diameter, 5) &
                           "        " & vbTab & Math.Round(pipe.Roughness, 5) & " " & vbTab & pipe.MinorLoss & "       " & vbTab & pipe.Status.ToString & vbTab & ";" & vbCrLf)
@@ -66,7 +65,7 @@ Partial Class TransferEPA
 
             Print(file, "[PUMPS]" & vbCrLf)
             Print(file, ";ID" & vbTab & "Node1" & vbTab & "Node2" & vbTab & "Pump Curve" & vbCrLf)
-            For Each pump As EPA_Pump In pumps
+            For Each pump As EPANetFile.EPA_Pump In pumps
                 If pump IsNot Nothing Then
                     ' The curve ID goes after the "HEAD" keyword. With no curve, the pump line
                     ' ends after its two nodes.
@@ -81,7 +80,7 @@ Partial Class TransferEPA
 
             Print(file, "[VALVES]" & vbCrLf)
             Print(file, ";ID" & vbTab & "Node1" & vbTab & "Node2" & vbTab & "Diameter" & vbTab & "Valve Type" & vbTab & "Valve Setting" & vbCrLf)
-            For Each valve As EPA_Valve In valves
+            For Each valve As EPANetFile.EPA_Valve In valves
                 If valve IsNot Nothing Then
                     Print(file, " " & valve.Number & vbTab & valve.StartNode & vbTab & valve.EndNode & vbTab & valve.Diameter & vbTab & valve.ValveType.ToString & vbTab & valve.ValveSetting & vbTab & ";" & vbCrLf)
                 End If
@@ -89,7 +88,7 @@ Partial Class TransferEPA
             Print(file, vbCrLf)
 
             Print(file, "[CURVES]" & vbCrLf)
-            For Each curve As EPA_Curve In curves
+            For Each curve As EPANetFile.EPA_Curve In curves
                 If curve IsNot Nothing Then
                     Print(file, ";ID " & curve.XType & "  " & curve.YType & vbCrLf)
                     If curve.Type.Length > 0 Then
@@ -115,7 +114,7 @@ Partial Class TransferEPA
 
             Print(file, "[EMITTERS]" & vbCrLf)
             Print(file, ";ID" & vbTab & "Flow Coefficient" & vbCrLf)
-            For Each emitter As EPA_Emitter In emitters
+            For Each emitter As EPANetFile.EPA_Emitter In emitters
                 If emitter IsNot Nothing Then
                     Print(file, " " & emitter.Number & vbTab & emitter.FlowCoefficient & vbTab & ";" & vbCrLf)
                 End If
@@ -156,7 +155,7 @@ Partial Class TransferEPA
 
             Print(file, "[COORDINATES]" & vbCrLf)
             Print(file, ";Node" & vbTab & "X-Coord" & vbTab & "Y-Coord" & vbCrLf)
-            For Each crd As EPA_Coordinate In coord
+            For Each crd As EPANetFile.EPA_Coordinate In coord
                 If crd IsNot Nothing Then
                     Print(file, " " & crd.Number & vbTab & crd.X & vbTab & crd.Y & vbCrLf)
                 End If
@@ -165,7 +164,7 @@ Partial Class TransferEPA
 
             Print(file, "[VERTICES]" & vbCrLf)
             Print(file, ";Link ID" & vbTab & "X-Coord" & vbTab & "Y-Coord" & vbCrLf)
-            For Each vertex As EPA_Vertex In vertices
+            For Each vertex As EPANetFile.EPA_Vertex In vertices
                 If vertex IsNot Nothing Then
                     Print(file, " " & vertex.Number & vbTab & vertex.X & vbTab & vertex.Y & vbCrLf)
                 End If
@@ -174,7 +173,7 @@ Partial Class TransferEPA
 
             Print(file, "[LABELS]" & vbCrLf)
             Print(file, ";X" & vbTab & "Y" & vbTab & "Label" & vbCrLf)
-            For Each label As EPA_Label In labels
+            For Each label As EPANetFile.EPA_Label In labels
                 If label IsNot Nothing Then
                     ' Convert.ToChar(34) is the double quote, so the label text is quoted and any
                     ' spaces in it stay part of one field.
@@ -199,7 +198,7 @@ Partial Class TransferEPA
             ' and the new slot 3 is filled below. allJcts must already be an array, even an empty
             ' one, or Length throws.
             ReDim Preserve allJcts(allJcts.Length)
-            allJcts(allJcts.Length - 1) = New EPA_CommonJct
+            allJcts(allJcts.Length - 1) = New EPANetFile.EPA_CommonJct
             allJcts(allJcts.Length - 1).setCommonJ(NameIn, NumberIn, XIn, YIn, TypeIn)
 
             Select Case TypeIn
@@ -216,7 +215,7 @@ Partial Class TransferEPA
                     ' It is stored only on the common entry, never in valves, so [VALVES] does not
                     ' list it.
                     If isCheckValve Then
-                        Dim vlv As New EPA_Valve
+                        Dim vlv As New EPANetFile.EPA_Valve
                         vlv.setValve(pipes(index).Number, pipes(index).UpstreamNumber, pipes(index).DownstreamNumber, pipes(index).Diameter, 0, EPA_ValveTypes.CV, "", "", "")
                         allJcts(allJcts.Length - 1).setValve(vlv)
                     Else
@@ -240,7 +239,7 @@ Partial Class TransferEPA
 
             ' Same grow-by-one append as in AddCommonJct, so jcts must not be Nothing.
             ReDim Preserve jcts(jcts.Length)
-            jcts(jcts.Length - 1) = New EPA_Jct
+            jcts(jcts.Length - 1) = New EPANetFile.EPA_Jct
             ' CInt rounds the demand to the nearest whole number, with halves going to the even
             ' neighbour: 2.5 becomes 2 and 3.5 becomes 4.
             jcts(jcts.Length - 1).setJunction(Name, Number, Elevation, CInt(BaseDemand), DemandPattern, NameInFileIn)
@@ -248,7 +247,7 @@ Partial Class TransferEPA
         End Sub
 
         Friend Sub SetPipeOnJct(ByVal JctName As String, ByVal PipeName As String, ByVal PipeDir As Integer)
-            Dim tmpJct As EPA_Jct = FindJctFromNameInFile(JctName)
+            Dim tmpJct As EPANetFile.EPA_Jct = FindJctFromNameInFile(JctName)
             ' An unknown junction name is ignored without any error.
             If tmpJct Is Nothing Then
                 Exit Sub

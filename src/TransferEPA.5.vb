@@ -1,4 +1,3 @@
-Imports CodeBase.EPANetFile
 Partial Friend Class TransferEPA
     Inherits Form
 
@@ -13,7 +12,7 @@ Partial Friend Class TransferEPA
         ''' <summary>
         ''' The first match wins. Nothing is returned when no junction has that name.
         ''' </summary>
-        Friend Function FindJctFromNameInFile(ByVal JctName As String) As EPA_Jct
+        Friend Function FindJctFromNameInFile(ByVal JctName As String) As EPANetFile.EPA_Jct
             Dim i As Integer
 
             For i = 1 To jcts.Length - 1
@@ -24,7 +23,7 @@ Partial Friend Class TransferEPA
 
             Return Nothing
         End Function
-        Friend Function FindPipeFromNameInFile(ByVal PipeName As String) As EPA_Pipe
+        Friend Function FindPipeFromNameInFile(ByVal PipeName As String) As EPANetFile.EPA_Pipe
             Dim i As Integer
 
             For i = 1 To pipes.Length - 1
@@ -35,7 +34,7 @@ Partial Friend Class TransferEPA
 
             Return Nothing
         End Function
-        Friend Function FindCoordFromJctName(ByVal Name As String) As EPA_Coordinate
+        Friend Function FindCoordFromJctName(ByVal Name As String) As EPANetFile.EPA_Coordinate
             Dim i As Integer
 
             For i = 1 To coord.Length - 1
@@ -91,7 +90,7 @@ Partial Friend Class TransferEPA
             Dim CoordsNewJct As Queue = New Queue
 
 
-            Dim CurrentCoord As EPA_Coordinate
+            Dim CurrentCoord As EPANetFile.EPA_Coordinate
             Dim pipeIndex As Integer
             Dim i, j As Integer
 
@@ -184,7 +183,7 @@ Partial Friend Class TransferEPA
             ' Growing by one puts the new pipe at the old Length. An empty array of length 1
             ' becomes length 2, with the pipe at index 1.
             ReDim Preserve pipes(pipes.Length)
-            pipes(pipes.Length - 1) = New EPA_Pipe
+            pipes(pipes.Length - 1) = New EPANetFile.EPA_Pipe
             pipes(pipes.Length - 1).setPipe(NumberIn, upIn, downIn, LengthIn, DiamIn, RoughnessIn, LossIn, StatusIn, isUpFormerLink, isDownFormerLink, NameIn, NameInFileIn, upJctNameIn, downJctNameIn)
         End Sub
         ''' <summary>
@@ -208,7 +207,7 @@ Partial Friend Class TransferEPA
             EPA_GetAvailablePipeNum = maxNum + 1
             Return EPA_GetAvailablePipeNum
         End Function
-        Public Sub AddVertexToPipe(ByVal i As Integer, ByVal vertex As EPA_Vertex)
+        Public Sub AddVertexToPipe(ByVal i As Integer, ByVal vertex As EPANetFile.EPA_Vertex)
             ' Index 0 is the "not found" result of the pipe searches, so it is ignored here.
             If i = 0 Then
                 Exit Sub
@@ -234,7 +233,7 @@ Partial Friend Class TransferEPA
 
         Public Sub AddVertex(ByVal NumberIn As Integer, ByVal XIn As Double, ByVal YIn As Double)
             ReDim Preserve vertices(vertices.Length)
-            vertices(vertices.Length - 1) = New EPA_Vertex
+            vertices(vertices.Length - 1) = New EPANetFile.EPA_Vertex
             vertices(vertices.Length - 1).setVertex(NumberIn, XIn, YIn)
         End Sub
         Public Sub SetVertexNumberOnly(ByVal i As Integer, ByVal newNumber As Integer)
@@ -247,7 +246,7 @@ Partial Friend Class TransferEPA
         Public Sub UpdateVertices(ByVal oldNumber As Integer, ByVal newNumber As Integer)
             ' For Each also visits slot 0, unlike the 1-based loops, so empty entries have to be
             ' skipped.
-            For Each v As EPA_Vertex In vertices
+            For Each v As EPANetFile.EPA_Vertex In vertices
                 If v IsNot Nothing Then
                     If v.Number = oldNumber Then
                         v.Number = newNumber
@@ -257,13 +256,13 @@ Partial Friend Class TransferEPA
         End Sub
         Public Sub AddCoord(ByVal Number As Integer, ByVal xIn As Double, ByVal yIn As Double, Optional ByVal NameIn As String = "")
             ReDim Preserve coord(coord.Length)
-            coord(coord.Length - 1) = New EPA_Coordinate
+            coord(coord.Length - 1) = New EPANetFile.EPA_Coordinate
             coord(coord.Length - 1).setCoord(Number, xIn, yIn, NameIn)
         End Sub
         Public Sub AddPump(ByVal Number As Integer, ByVal startNode As Integer, _
             ByVal endNode As Integer, Optional ByVal CurveID As String = "", Optional ByVal NameIn As String = "", Optional ByVal StartNodeNameIn As String = "", Optional ByVal EndNodeNameIn As String = "")
             ReDim Preserve pumps(pumps.Length)
-            pumps(pumps.Length - 1) = New EPA_Pump
+            pumps(pumps.Length - 1) = New EPANetFile.EPA_Pump
             pumps(pumps.Length - 1).setPump(Number, startNode, endNode, CurveID, NameIn, StartNodeNameIn, EndNodeNameIn)
         End Sub
         ''' <summary>
@@ -273,7 +272,7 @@ Partial Friend Class TransferEPA
             Optional ByVal HeadPatternIn As Integer = Nothing)
 
             ReDim Preserve reservoirs(reservoirs.Length)
-            reservoirs(reservoirs.Length - 1) = New EPA_Reservoir
+            reservoirs(reservoirs.Length - 1) = New EPANetFile.EPA_Reservoir
             reservoirs(reservoirs.Length - 1).setReservoir(NumberIn, HeadIn, HeadPatternIn)
         End Sub
         Public Sub AddTank(ByVal NumberIn As Integer, ByVal BottomIn As Double, _
@@ -281,25 +280,25 @@ Partial Friend Class TransferEPA
 
             ReDim Preserve tanks(tanks.Length)
 
-            tanks(tanks.Length - 1) = New EPA_Tank
+            tanks(tanks.Length - 1) = New EPANetFile.EPA_Tank
             tanks(tanks.Length - 1).setTank(NumberIn, BottomIn, InitIn, MinWIn, MaxWIn, DiameterIn, MinVolIn, CurveID)
         End Sub
         Public Sub AddValve(ByVal NumberIn As Integer, ByVal StartIn As Integer, _
             ByVal EndIn As Integer, ByVal DiameterIn As Double, ByVal ValveSettingIn As Double, Optional ByVal ValveTypeIn As EPA_ValveTypes = EPA_ValveTypes.FCV, Optional ByVal NameIn As String = "", Optional ByVal StartNodeNameIn As String = "", Optional ByVal EndNodeNameIn As String = "")
 
             ReDim Preserve valves(valves.Length)
-            valves(valves.Length - 1) = New EPA_Valve
+            valves(valves.Length - 1) = New EPANetFile.EPA_Valve
             valves(valves.Length - 1).setValve(NumberIn, StartIn, EndIn, DiameterIn, ValveSettingIn, ValveTypeIn, NameIn, StartNodeNameIn, EndNodeNameIn)
         End Sub
         Public Sub AddEmitter(ByVal NumberIn As Integer, ByVal FlowIn As Double)
 
             ReDim Preserve emitters(emitters.Length)
-            emitters(emitters.Length - 1) = New EPA_Emitter
+            emitters(emitters.Length - 1) = New EPANetFile.EPA_Emitter
             emitters(emitters.Length - 1).setEmitter(NumberIn, FlowIn)
         End Sub
         Public Sub AddLabel(ByVal XIn As Double, ByVal YIn As Double, ByVal TextIn As String)
             ReDim Preserve labels(labels.Length)
-            labels(labels.Length - 1) = New EPA_Label
+            labels(labels.Length - 1) = New EPANetFile.EPA_Label
             labels(labels.Length - 1).setLabel(XIn, YIn, TextIn)
         End Sub
         Public Sub SetTimeInfo(ByVal DurationIn As String, ByVal HydroStepIn As String, _
@@ -347,7 +346,7 @@ Partial Friend Class TransferEPA
 
 
             ReDim Preserve curves(curves.Length)
-            curves(curves.Length - 1) = New EPA_Curve
+            curves(curves.Length - 1) = New EPANetFile.EPA_Curve
             curves(curves.Length - 1).CurveID = curveID
             curves(curves.Length - 1).Type = "PUMP"
             curves(curves.Length - 1).XType = "FLOW"
@@ -382,7 +381,7 @@ Partial Friend Class TransferEPA
             Dim xUnits As String = volumeCurve.XUnits
             Dim yUnits As String = volumeCurve.YUnits(1)
             ReDim Preserve curves(curves.Length)
-            curves(curves.Length - 1) = New EPA_Curve
+            curves(curves.Length - 1) = New EPANetFile.EPA_Curve
             curves(curves.Length - 1).CurveID = curveID
             curves(curves.Length - 1).Type = "VOLUME"
             curves(curves.Length - 1).XType = "DEPTH"
@@ -444,7 +443,7 @@ Partial Friend Class TransferEPA
                 curves(curveIndex).setPair(curves(curveIndex).XValues.Length - 1, xIn, yIn)
             Else
                 ReDim Preserve curves(curves.Length)
-                curves(curves.Length - 1) = New EPA_Curve
+                curves(curves.Length - 1) = New EPANetFile.EPA_Curve
                 curves(curves.Length - 1).CurveID = curveID
                 curves(curves.Length - 1).Type = curveType
                 curves(curves.Length - 1).XType = curveXtype
@@ -466,9 +465,9 @@ Partial Friend Class TransferEPA
 
             'if this pump is connected to a jct
             Dim i As Integer
-            Dim startCoord, endCoord As EPA_Coordinate
-            Dim ConnectedNodeOnStart, ConnectedPipeNext As EPA_Pipe
-            Dim startJct, endJct As EPA_Jct
+            Dim startCoord, endCoord As EPANetFile.EPA_Coordinate
+            Dim ConnectedNodeOnStart, ConnectedPipeNext As EPANetFile.EPA_Pipe
+            Dim startJct, endJct As EPANetFile.EPA_Jct
             Dim startNodeName, endNodeName As String
 
             For i = 1 To pumps.Length - 1
@@ -555,9 +554,9 @@ Partial Friend Class TransferEPA
 
             'if this valve is connected to a jct
             Dim i As Integer
-            Dim startCoord, endCoord As EPA_Coordinate
-            Dim ConnectedNodeOnStart, ConnectedPipeNext As EPA_Pipe
-            Dim startJct, endJct As EPA_Jct
+            Dim startCoord, endCoord As EPANetFile.EPA_Coordinate
+            Dim ConnectedNodeOnStart, ConnectedPipeNext As EPANetFile.EPA_Pipe
+            Dim startJct, endJct As EPANetFile.EPA_Jct
             Dim startNodeName, endNodeName As String
 
             For i = 1 To valves.Length - 1

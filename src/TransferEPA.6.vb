@@ -1,22 +1,21 @@
-Imports CodeBase.EPANetFile
 Partial Class TransferEPA
     Inherits System.Windows.Forms.Form
 
     Partial Friend Class EPA_Info
-        Private jcts(0) As EPA_Jct
-        Private pipes(0) As EPA_Pipe
-        Private coord(0) As EPA_Coordinate
-        Private pumps(0) As EPA_Pump
-        Private reservoirs(0) As EPA_Reservoir
-        Private tanks(0) As EPA_Tank
-        Private valves(0) As EPA_Valve
-        Private emitters(0) As EPA_Emitter
-        Private curves(0) As EPA_Curve
-        Private vertices(0) As EPA_Vertex
-        Private labels(0) As EPA_Label
-        Friend allJcts(0) As EPA_CommonJct
-        Friend timeInfo As New EPA_TimeInfo
-        Friend options As New EPA_Options
+        Private jcts(0) As EPANetFile.EPA_Jct
+        Private pipes(0) As EPANetFile.EPA_Pipe
+        Private coord(0) As EPANetFile.EPA_Coordinate
+        Private pumps(0) As EPANetFile.EPA_Pump
+        Private reservoirs(0) As EPANetFile.EPA_Reservoir
+        Private tanks(0) As EPANetFile.EPA_Tank
+        Private valves(0) As EPANetFile.EPA_Valve
+        Private emitters(0) As EPANetFile.EPA_Emitter
+        Private curves(0) As EPANetFile.EPA_Curve
+        Private vertices(0) As EPANetFile.EPA_Vertex
+        Private labels(0) As EPANetFile.EPA_Label
+        Friend allJcts(0) As EPANetFile.EPA_CommonJct
+        Friend timeInfo As New EPANetFile.EPA_TimeInfo
+        Friend options As New EPANetFile.EPA_Options
         Friend ScalingFactor As Single = 1
         Friend Property cancel As Boolean = False
         ''' <summary>
@@ -30,7 +29,7 @@ Partial Class TransferEPA
                 Dim minY As Double = coord(1).Y
                 ' Nothing slots, such as an unfilled index 0, are skipped, so gaps do not affect
                 ' the bound.
-                For Each c As EPA_Coordinate In coord
+                For Each c As EPANetFile.EPA_Coordinate In coord
                     If Not c Is Nothing Then
                         If c.Y < minY Then
                             minY = c.Y
@@ -43,7 +42,7 @@ Partial Class TransferEPA
         Friend ReadOnly Property GetMaxY()
             Get
                 Dim maxY As Double = coord(1).Y
-                For Each c As EPA_Coordinate In coord
+                For Each c As EPANetFile.EPA_Coordinate In coord
                     If Not c Is Nothing Then
                         If c.Y > maxY Then
                             maxY = c.Y
@@ -59,7 +58,7 @@ Partial Class TransferEPA
         Friend ReadOnly Property GetMinX()
             Get
                 Dim minX As Double = coord(1).X
-                For Each c As EPA_Coordinate In coord
+                For Each c As EPANetFile.EPA_Coordinate In coord
                     If Not c Is Nothing Then
                         If c.X < minX Then
                             minX = c.X
@@ -72,7 +71,7 @@ Partial Class TransferEPA
         Friend ReadOnly Property GetMaxX()
             Get
                 Dim maxX As Double = coord(1).X
-                For Each c As EPA_Coordinate In coord
+                For Each c As EPANetFile.EPA_Coordinate In coord
                     If Not c Is Nothing Then
                         If c.X > maxX Then
                             maxX = c.X

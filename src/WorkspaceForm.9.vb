@@ -333,4 +333,95 @@ Partial Friend Class WorkspaceForm
     Private Sub BarManager1_ItemPress(sender As Object, e As ItemClickEventArgs) Handles BarManager1.ItemPress
 
     End Sub
+
+#Region " Workspace diagram, toolbox and zoom panel events "
+
+    Private Sub DiagramWS_KeyDown(sender As Object, e As KeyEventArgs) Handles DiagramWS.KeyDown
+        ' Keys typed in the diagram reach the form's shortcuts once: through the key preview when
+        ' the form has it, otherwise from here.
+        If Not Me.KeyPreview Then Form_KeyDown(sender, e)
+    End Sub
+
+    Private Sub DiagramWS_MouseUp(sender As Object, e As MouseEventArgs) Handles DiagramWS.MouseUp
+        ' The press is over: no delayed properties tip, and the wheel zooms again.
+        TimerRightMouseDown.Stop()
+        FirstDrag = False
+
+        ' Ends the pan that a middle-button press started in vw_MouseDown.
+        If e.Button = MouseButtons.Middle AndAlso WorkspaceMode = workspaceModeEnum.workspaceModePan Then
+            setWorkspaceMode(workspaceModeEnum.workspaceModeNone)
+        End If
+
+        ' Clears any highlight on temporary junctions.
+        For Each JCT As AFTDiagramJunction In TempJunctions
+            JCT.AFTPaintSelected = False
+        Next
+    End Sub
+
+    Private Sub DiagramWS_ObjectSingleClicked(sender As Object, e As GoObjectEventArgs) Handles DiagramWS.ObjectSingleClicked
+        ' The click changed the selection: the selected lists and the menus follow it.
+        SetSelectedArrays()
+        ChangeMenus(PrimaryWindowEnum.WORKSPACE_WINDOW)
+    End Sub
+
+    Private Sub DiagramWS_SelectionMoved(sender As Object, e As EventArgs) Handles DiagramWS.SelectionMoved
+        WORKMOD.SelectionMoved(DiagramWS)
+    End Sub
+
+    Private Sub ToolStrip1_DragOver(sender As Object, e As DragEventArgs) Handles ToolStrip1.DragOver
+        ' A toolbox button dragged over the strip between buttons reports Copy, as over a button.
+        e.Effect = DragDropEffects.Copy
+    End Sub
+
+    Private Sub ToolStrip1_MouseDown(sender As Object, e As MouseEventArgs) Handles ToolStrip1.MouseDown
+        FORMMDI.SetActiveForm(Me)
+        TooltipTools.HideToolTipHTML()
+    End Sub
+
+    Private Sub SetAsDefaultToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetAsDefaultToolStripMenuItem.Click
+        ' The current toolbox layout and colours become the user's defaults.
+        Write_INI_ToolboxPreferences()
+    End Sub
+
+    Private Sub UserDefaultsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserDefaultsToolStripMenuItem.Click
+        Read_INI_ToolboxPref(0)
+        ArrangeWorkspaceToolbox()
+        UpdateWorkspaceJunctionIcons()
+        UpdateJctImages()
+    End Sub
+
+    Private Sub FathomDefaultsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FathomDefaultsToolStripMenuItem.Click
+        LoadToolboxPrefDefaults(Color.Empty)
+        ArrangeWorkspaceToolbox()
+        UpdateWorkspaceJunctionIcons()
+        UpdateJctImages()
+    End Sub
+
+    Private Sub tbZoom_Scroll(sender As Object, e As EventArgs) Handles tbZoom.Scroll
+        ' The box shows the percentage while the slider moves; it is applied when the slider is let go.
+        txtZoom.Text = CStr(tbZoom.Value)
+    End Sub
+
+    Private Sub tbZoom_MouseUp(sender As Object, e As MouseEventArgs) Handles tbZoom.MouseUp
+        FORMMenus.DoZoom(CStr(tbZoom.Value), DiagramWS)
+    End Sub
+
+    Private Sub tbZoom_LostFocus(sender As Object, e As EventArgs) Handles tbZoom.LostFocus
+        ' A value set with the keyboard is applied when the slider loses the focus.
+        If CStr(tbZoom.Value) <> CStr(CInt(DiagramWS.DocScale * 100)) Then
+            FORMMenus.DoZoom(CStr(tbZoom.Value), DiagramWS)
+        End If
+    End Sub
+
+    Private Sub txtZoom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtZoom.KeyDown
+        ' Enter applies the typed percentage and moves the slider to it.
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        e.SuppressKeyPress = True
+        FORMMenus.DoZoom(txtZoom.Text.Trim, DiagramWS)
+        Dim pct As Integer = CInt(DiagramWS.DocScale * 100)
+        tbZoom.Value = Math.Max(tbZoom.Minimum, Math.Min(tbZoom.Maximum, pct))
+        txtZoom.Text = CStr(pct)
+    End Sub
+
+#End Region
 End Class

@@ -20,8 +20,11 @@ Public NotInheritable Class CJunction
     Public Enum ENUM_ABSOLUTE_TIME
         [Single]
         DualCyclic
+        Time
+        DualSequential
     End Enum
     Public Enum BaseAreaTypeConstant
         BaseAreaTypeEnum
+        X_Q_A
     End Enum
 End Class

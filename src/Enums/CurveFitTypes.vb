@@ -2,4 +2,5 @@ Public Enum CurveFitTypes
     fitPolynomial
     fitInterpData
     POLYNOMIAL
+    RAW_DATA
 End Enum

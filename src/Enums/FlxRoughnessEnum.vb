@@ -1,4 +1,8 @@
 Public Enum FlxRoughnessEnum
     flxRelativeRoughness
     flxClassicBlasius
+    flxAbsolute
+    flxLaminar
+    flxFullyTurbulent
+    flxAirConditioningDuct
 End Enum

@@ -1,3 +1,6 @@
 Public Enum HeatTransferModels
     HeatTransferOn
+    LiquidConvection
+    None
+    UserSpecified
 End Enum

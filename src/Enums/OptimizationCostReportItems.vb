@@ -1,3 +1,7 @@
+' Cost report categories. Optimization.3.vb walks CostReportOutputParams from 1 To optCostCatMonetary, so
+' Monetary is the last cost report ID (CostReportOutputParams is ReDim 23 in OutputMain.vb).
 Public Enum OptimizationCostReportItems
-    optCostCatMonetary
+    optCostCatAll = 0
+    optCostCatEngineer = 1
+    optCostCatMonetary = 23
 End Enum

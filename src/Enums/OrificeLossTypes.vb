@@ -2,4 +2,5 @@ Public Enum OrificeLossTypes
     oLoss_Cd
     oLoss_kconst
     oLoss_ResCurve
+    oLoss_UserCurve
 End Enum

@@ -1,3 +1,6 @@
 Public Enum frmGSCControllersCols
     VariableTypeCOL
+    VariableCOL
+    SettingLowerCOL
+    SettingUpperCOL
 End Enum

@@ -3,4 +3,10 @@ Public Enum viscosityModelEnum
     viscosityModelBinghamPlastic
     viscosityModelPowerLaw
     viscmodelUserSuppliedTable
+    ViscosityModelPaperDuffy
+    ViscosityModelPaperBH
+    ViscosityModelBingham
+    ViscosityModelHomogeneousScaleup
+    VariableViscWashingtonEPRIGrainySolids
+    VariableVisc2EPRIFiberySolids
 End Enum

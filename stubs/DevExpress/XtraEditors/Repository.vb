@@ -6,7 +6,7 @@
 ' How hosts use an item: CreateEditor() makes a WinForms control that shows and edits a value under
 ' the item's settings (a TextBox, ComboBox, TrackBar …). The control implements IRepositoryEditor
 ' (EditValue, and the item it came from). Its events are raised as the item's events, with the
-' editor control as sender: EditValueChanging/EditValueChanged, Enter, Leave, MouseUp, MouseWheel,
+' editor control as sender: EditValueChanging/EditValueChanged, Enter, Leave, MouseUp, MouseWheel, Click, KeyDown,
 ' and the item-specific ones (Closed, DrawItem, ButtonPressed, ValueChanged, AddingMRUItem).
 ' Changing an item's settings updates the editors already made from it.
 Imports System.ComponentModel
@@ -41,6 +41,8 @@ Namespace DevExpress.XtraEditors.Repository
         Public Shadows Event Leave As EventHandler
         Public Event MouseUp As MouseEventHandler
         Public Event MouseWheel As MouseEventHandler
+        Public Event Click As EventHandler
+        Public Event KeyDown As KeyEventHandler
 
         Protected Sub New()
             AddHandler _appearance.Changed, Sub() OnPropertiesChanged()
@@ -132,6 +134,8 @@ Namespace DevExpress.XtraEditors.Repository
             AddHandler c.Leave, Sub(s, e) RaiseEvent Leave(s, e)
             AddHandler c.MouseUp, Sub(s, e) RaiseEvent MouseUp(s, e)
             AddHandler c.MouseWheel, Sub(s, e) RaiseEvent MouseWheel(s, e)
+            AddHandler c.Click, Sub(s, e) RaiseEvent Click(s, e)
+            AddHandler c.KeyDown, Sub(s, e) RaiseEvent KeyDown(s, e)
             For Each child As Control In c.Controls
                 AddHandler child.MouseUp, Sub(s, e) RaiseEvent MouseUp(c, e)
                 AddHandler child.MouseWheel, Sub(s, e) RaiseEvent MouseWheel(c, e)

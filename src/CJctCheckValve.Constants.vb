@@ -1,0 +1,3 @@
+Partial Class CJctCheckValve
+    Private Const Eol As String = vbCrLf
+End Class

@@ -1,0 +1,3 @@
+Partial Class CJctCommon
+    Private Const FnctRtnError As Integer = -1
+End Class

@@ -1,0 +1,3 @@
+Partial Class CJctValve
+    Private Const lossTypeKv As Integer = 0
+End Class

@@ -1,0 +1,3 @@
+Partial Module CUSTOM
+    Private Const jcttypePump As Integer = 0
+End Module

@@ -1,0 +1,259 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Friend Class CheckValveForm
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        CommonControls.InitListControls(Me)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing Then
+            If components IsNot Nothing Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'The controls that InitializeComponent and its parts create
+    Friend WithEvents BTN_CVGuide As System.Windows.Forms.Button
+    Friend WithEvents BTN_CVInfo As System.Windows.Forms.Button
+    Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
+    Friend WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Friend WithEvents BTN_ClearText As System.Windows.Forms.Button
+    Friend WithEvents BTN_Constants As System.Windows.Forms.Button
+    Friend WithEvents BTN_Constraints As System.Windows.Forms.Button
+    Friend WithEvents BTN_DAAll As System.Windows.Forms.Button
+    Friend WithEvents BTN_DAInvert As System.Windows.Forms.Button
+    Friend WithEvents BTN_DAManager As System.Windows.Forms.Button
+    Friend WithEvents BTN_DANone As System.Windows.Forms.Button
+    Friend WithEvents BTN_EditCvThetaGrid As System.Windows.Forms.Button
+    Friend WithEvents BTN_EditLossGrid As AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_ClosingTransient As AFTButtonSplit
+    Friend WithEvents BTN_EditTransGrid_OpeningTransient As AFTButtonSplit
+    Friend WithEvents BTN_FDInfo As System.Windows.Forms.Button
+    Friend WithEvents BTN_FLInfo As System.Windows.Forms.Button
+    Friend WithEvents BTN_GetNominalID As System.Windows.Forms.Button
+    Friend WithEvents BTN_Help As System.Windows.Forms.Button
+    Friend WithEvents BTN_Help_SubmergedWeight As System.Windows.Forms.Button
+    Friend WithEvents BTN_Help_SwingCheckInertia As System.Windows.Forms.Button
+    Friend WithEvents BTN_IDInfo As System.Windows.Forms.Button
+    Friend WithEvents BTN_Inertia_Info As System.Windows.Forms.Button
+    Friend WithEvents BTN_Jump As System.Windows.Forms.Button
+    Friend WithEvents BTN_OK As System.Windows.Forms.Button
+    Friend WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
+    Friend WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
+    Friend WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
+    Friend WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
+    Friend WithEvents BTN_SetJctCost As System.Windows.Forms.Button
+    Friend WithEvents BTN_ShowCVThetaGraph As System.Windows.Forms.Button
+    Friend WithEvents BTN_ShowGraph_ClosingTransient As System.Windows.Forms.Button
+    Friend WithEvents BTN_ShowGraph_OpeningTransient As System.Windows.Forms.Button
+    Friend WithEvents BTN_SizingSummary As System.Windows.Forms.Button
+    Friend WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
+    Friend WithEvents CHK_AllowReopen As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
+    Friend WithEvents CMB_BaseAreaType As AFTComboBox
+    Friend WithEvents CMB_CloseVelocityUnits As AFTComboBox
+    Friend WithEvents CMB_CustomList As AFTComboBox
+    Friend WithEvents CMB_DeltaPressureUnits As AFTComboBox
+    Friend WithEvents CMB_DiskAreaUnits As AFTComboBox
+    Friend WithEvents CMB_DiskInertiaUnits As AFTComboBox
+    Friend WithEvents CMB_DiskWeightUnits As AFTComboBox
+    Friend WithEvents CMB_DynPerformance As AFTComboBox
+    Friend WithEvents CMB_ElevationUnits As AFTComboBox
+    Friend WithEvents CMB_IDUnits As AFTComboBox
+    Friend WithEvents CMB_IconSize As AFTComboBox
+    Friend WithEvents CMB_InitialPressureUnits As AFTComboBox
+    Friend WithEvents CMB_InitialTemperatureUnits As AFTComboBox
+    Friend WithEvents CMB_LengthToCGUnits As AFTComboBox
+    Friend WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
+    Friend WithEvents CMB_Name As AFTComboBox
+    Friend WithEvents CMB_RestrictedAreaUnits As AFTComboBox
+    Friend WithEvents CMB_SameAs As AFTComboBox
+    Friend WithEvents CMB_SpringConstantUnits As AFTComboBox
+    Friend WithEvents CMB_UserBaseAreaUnits As AFTComboBox
+    Friend WithEvents CMB_ValveClosedTorqueUnits As AFTComboBox
+    Friend WithEvents CMB_ValveOrientationAngle As System.Windows.Forms.ComboBox
+    Friend WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_CloseVelocity As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_DeltaPressure As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_InertiaModel As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_PipeSlope As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_SwingCheck_Model As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
+    Friend WithEvents FRM_TransientTab_ClosingTransient As System.Windows.Forms.Panel
+    Friend WithEvents FRM_TransientTab_OpeningTransient As System.Windows.Forms.Panel
+    Friend WithEvents FRM_ValveCvData As System.Windows.Forms.GroupBox
+    Friend WithEvents GRA_Curve As RENVEVIAGraph
+    Friend WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents GRD_CvVsTheta As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents GRD_TransientData_ClosingTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents GRD_TransientData_OpeningTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Friend WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+    Friend WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Friend WithEvents LBL_ConnectedPipe_Downstream As System.Windows.Forms.Label
+    Friend WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
+    Friend WithEvents LBL_Constraints As System.Windows.Forms.Label
+    Friend WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
+    Friend WithEvents LBL_CustomList As System.Windows.Forms.Label
+    Friend WithEvents LBL_DeltaPressure As System.Windows.Forms.Label
+    Friend WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
+    Friend WithEvents LBL_DiskArea As System.Windows.Forms.Label
+    Friend WithEvents LBL_DiskInertia As System.Windows.Forms.Label
+    Friend WithEvents LBL_DiskWeight As System.Windows.Forms.Label
+    Friend WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
+    Friend WithEvents LBL_DynamicPerf As System.Windows.Forms.Label
+    Friend WithEvents LBL_ElevationIn As System.Windows.Forms.Label
+    Friend WithEvents LBL_ElevationOut As System.Windows.Forms.Label
+    Friend WithEvents LBL_FD As System.Windows.Forms.Label
+    Friend WithEvents LBL_FDOptional As System.Windows.Forms.Label
+    Friend WithEvents LBL_FL As System.Windows.Forms.Label
+    Friend WithEvents LBL_FLOptional As System.Windows.Forms.Label
+    Friend WithEvents LBL_FullyClosedAngle As System.Windows.Forms.Label
+    Friend WithEvents LBL_FullyOpenAngle As System.Windows.Forms.Label
+    Friend WithEvents LBL_ID As System.Windows.Forms.Label
+    Friend WithEvents LBL_IDOptional As System.Windows.Forms.Label
+    Friend WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Friend WithEvents LBL_InitialPressure As System.Windows.Forms.Label
+    Friend WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
+    Friend WithEvents LBL_JctNumber As System.Windows.Forms.Label
+    Friend WithEvents LBL_LengthToCG As System.Windows.Forms.Label
+    Friend WithEvents LBL_Loss As System.Windows.Forms.Label
+    Friend WithEvents LBL_MaxAxisValue As System.Windows.Forms.Label
+    Friend WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
+    Friend WithEvents LBL_Name As System.Windows.Forms.Label
+    Friend WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Friend WithEvents LBL_ReadOnly As System.Windows.Forms.Label
+    Friend WithEvents LBL_SameAs As System.Windows.Forms.Label
+    Friend WithEvents LBL_SpringConstant As System.Windows.Forms.Label
+    Friend WithEvents LBL_ThorleyReference As System.Windows.Forms.Label
+    Friend WithEvents LBL_Undefined As System.Windows.Forms.Label
+    Friend WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
+    Friend WithEvents LBL_ValveClosedTorque As System.Windows.Forms.Label
+    Friend WithEvents LBL_ValveOrientationAngle As System.Windows.Forms.Label
+    Friend WithEvents LBL_WithInertia As System.Windows.Forms.Label
+    Friend WithEvents LBL_WithoutInertia As System.Windows.Forms.Label
+    Friend WithEvents LBL_xt As System.Windows.Forms.Label
+    Friend WithEvents LST_Constraints As AFTCheckedListBox
+    Friend WithEvents LST_CostsInfo As AFTListBox
+    Friend WithEvents LST_DesignAlerts As AFTCheckedListBox
+    Friend WithEvents LST_Undefined As AFTListBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_DeltaPressureType_Head As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_DeltaPressureType_Pressure As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Inertia_Decelerate As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Inertia_SwingCheck As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Inertia_Traditional As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Loss_Cv As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Loss_KvConstant As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_SpecialCondition_Open As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_ValveOrientation_Horizontal As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_ValveOrientation_SpecifyAngle As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_ValveOrientation_Vertical As System.Windows.Forms.RadioButton
+    Friend WithEvents PIC_CheckValveDiagram As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_CvThetaButton As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_DynamicPerf As System.Windows.Forms.PictureBox
+    Friend WithEvents PIC_ValveOrientationAngle As System.Windows.Forms.PictureBox
+    Friend WithEvents PNL_WithInertia As AFTPanel
+    Friend WithEvents PNL_WithoutInertia As AFTPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents TAB_ClosingTransient As WeltaRenPage
+    Friend WithEvents TAB_Curve As WeltaRen
+    Friend WithEvents TAB_Curve_Graph As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_LossMultipliers As WeltaRenPage
+    Friend WithEvents TAB_Notes As WeltaRenPage
+    Friend WithEvents TAB_OpeningTransient As WeltaRenPage
+    Friend WithEvents TAB_Optional As WeltaRenPage
+    Friend WithEvents TAB_Parameters As WeltaRenPage
+    Friend WithEvents TAB_Sizing As WeltaRenPage
+    Friend WithEvents TAB_Specs As WeltaRen
+    Friend WithEvents TAB_Status As WeltaRenPage
+    Friend WithEvents TAB_Transient As WeltaRenPage
+    Friend WithEvents TAB_TransientData As WeltaRen
+    Friend WithEvents TAB_ValveModel As WeltaRenPage
+    Friend WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
+    Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_Check As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_CloseVelocity As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_DeltaPressure As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_DiskArea As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_DiskInertia As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_DiskWeight As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_Elevation As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_FD As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_FL As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_FullyClosedAngle As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_FullyOpenAngle As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_ID As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_LengthToCG As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_Loss As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_Notes As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_SpringConstant As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_ValveClosedTorque As System.Windows.Forms.TextBox
+    Friend WithEvents TXT_xt As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
+    Friend WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Friend WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Friend WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Friend WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Friend WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Friend WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
+    Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,4 @@
+Partial Module CommonControls
+    ' Win32 list box message.
+    Private Const LB_SETTABSTOPS As Integer = &H192
+End Module

@@ -1,0 +1,8 @@
+Public Enum BaseArea
+    baseareaPipeConnected
+    baseareaPipeAssociated
+    baseareaUser
+    basePressureMainParent
+    baseareaDiameterUser
+    baseareaDiameterPipe
+End Enum

@@ -1,0 +1,4 @@
+Public Enum Bingham
+    Rigidity
+    YieldStress
+End Enum

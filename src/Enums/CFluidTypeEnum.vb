@@ -1,0 +1,6 @@
+Public Enum CFluidTypeEnum
+    SingleComponentChempak
+    MultiComponentChempak
+    SingleComponentRefprop
+    MultiComponentRefprop
+End Enum

@@ -1,0 +1,5 @@
+Public Enum ComponentModelEnum
+    WATER
+    ETHANOL
+    REFPROP
+End Enum

@@ -1,5 +1,0 @@
-Public Enum ControlTypeEnum
-    CONTROLTYPE_FLOW
-    NoControl
-    PumpControlDesignFlow
-End Enum

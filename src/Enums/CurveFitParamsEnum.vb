@@ -1,0 +1,4 @@
+Public Enum CurveFitParamsEnum
+    GasCp
+    RawDataSet
+End Enum

@@ -1,0 +1,7 @@
+Public Enum DBFluidEnum
+    Mixture
+    PPDS
+    PundCovLib
+    OLDPASTE
+    SETTINGS
+End Enum

@@ -1,0 +1,6 @@
+Public Enum DataChangeTypeEnum
+    datachangetypeNONE
+    datachangetypeCELLCOLORS
+    datachangetypeBORDERS
+    datachangetypeCELLCOLORSANDBORDERS
+End Enum

@@ -1,4 +1,0 @@
-Public Enum DatabaseSourceTypeEnum
-    Database_AFTStandard
-    Database_ASME
-End Enum

@@ -1,3 +1,0 @@
-Public Enum FlowType
-    MASSFLOW
-End Enum

@@ -1,0 +1,3 @@
+Public Enum FluidDataSetType
+    ThermalConductivity
+End Enum

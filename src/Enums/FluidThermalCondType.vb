@@ -1,0 +1,4 @@
+Public Enum FluidThermalCondType
+    BtuPerHrFtDegF_SimpleQuartic
+    Custom_Table
+End Enum

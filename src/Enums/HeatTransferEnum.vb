@@ -1,3 +1,0 @@
-Public Enum HeatTransferEnum
-    HEATMODEL_ADIABATIC
-End Enum

@@ -1,0 +1,4 @@
+Public Enum HexHeatFlowType
+    FLOWCFS
+    FLOWKGS
+End Enum

@@ -1,0 +1,4 @@
+Public Enum HexHeatRateCurveFitType
+    JctCurveFit
+    JctTabularData
+End Enum

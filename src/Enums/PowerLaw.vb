@@ -1,0 +1,4 @@
+Public Enum PowerLaw
+    ConsistencyIndex
+    PowerIndex
+End Enum

@@ -1,7 +1,0 @@
-Public Enum SpecialCondEnum
-    SpecialCond_UpstreamBlocked
-    SpecialCond_CycleClosed
-    SpecialCond_NoSpecialCondition
-    specialCondNone
-    specialCondOpen
-End Enum

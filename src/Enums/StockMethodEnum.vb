@@ -1,0 +1,4 @@
+Public Enum StockMethodEnum
+    Dryness
+    SafteyFactor
+End Enum

@@ -1,0 +1,3 @@
+Public Enum TankLiquidSurfaceTypeEnum
+    SPECIFIED_PRESSURE
+End Enum

@@ -1,5 +1,0 @@
-Public Enum VRModeEnum
-    ModeInput
-    ModeSteadyOutput
-    ModeTransientOutput
-End Enum

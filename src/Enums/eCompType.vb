@@ -1,0 +1,4 @@
+Public Enum eCompType
+    CentrifugalPump
+    PositiveDispPump
+End Enum

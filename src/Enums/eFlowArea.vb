@@ -1,0 +1,3 @@
+Public Enum eFlowArea
+    Continuous
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eHTResistance
+    htrBaseValue
+End Enum

@@ -1,0 +1,6 @@
+Public Enum eHeatTransferModel
+    HeatLoss
+    Manual
+    PipedRadiant
+    BuriedPipe
+End Enum

@@ -1,0 +1,3 @@
+Public Enum eTransientPumpSumOutputs
+    RPM
+End Enum

@@ -1,0 +1,4 @@
+Public Enum eVRFilter
+    FilterUsingOutputControl
+    ShowAllAvailable
+End Enum

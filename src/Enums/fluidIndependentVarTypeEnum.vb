@@ -1,0 +1,4 @@
+Public Enum fluidIndependentVarTypeEnum
+    IndVarTypeTemperatureINT
+    IndVarTypeMassFracINT
+End Enum

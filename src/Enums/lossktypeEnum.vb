@@ -1,4 +1,0 @@
-Public Enum lossktypeEnum
-    lossktypeSum
-    lossktypeReliefValve
-End Enum

@@ -1,0 +1,5 @@
+Public Enum specwinCostEnum
+    OptimizeNone
+    OptimizeCostReport
+    OptimizeAll
+End Enum

@@ -1,0 +1,3 @@
+Partial Module Graph
+    Private Const PipeCount As Integer = 0
+End Module

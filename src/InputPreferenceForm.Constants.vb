@@ -1,0 +1,3 @@
+Partial Class InputPreferenceForm
+    Private Const BasicMode As Integer = 0
+End Class

@@ -1,0 +1,31 @@
+Partial Module OUTPUT
+    Private Const paraLength As Integer = 0
+    Private Const paraMachNum As Integer = 1
+    Private Const paraTstatic As Integer = 2
+    Private Const paraTstag As Integer = 3
+    Private Const paraPstatic As Integer = 4
+    Private Const paraPstag As Integer = 5
+    Private Const paraRHOstatic As Integer = 6
+    Private Const paraRHOstag As Integer = 7
+    Private Const paraHstatic As Integer = 8
+    Private Const paraHstag As Integer = 9
+    Private Const paraCondstatic As Integer = 10
+    Private Const paraMu As Integer = 11
+    Private Const paraCpstatic As Integer = 12
+    Private Const paraVstatic As Integer = 13
+    Private Const paraVsonic As Integer = 14
+    Private Const paraRe As Integer = 15
+    Private Const paraQ As Integer = 16
+    Private Const paraM As Integer = 17
+    Private Const paraZ As Integer = 18
+    Private Const paraGamma As Integer = 19
+    Private Const paraFriz As Integer = 20
+    Private Const paraUstatic As Integer = 21
+    Private Const paraHConvi As Integer = 22
+    Private Const paraHConvO As Integer = 23
+    Private Const paraTw As Integer = 24
+    Private Const paraDPgrav As Integer = 25
+    Private Const paraDPStaticAccel As Integer = 26
+    Private Const paraDPStaticTotal As Integer = 27
+    Private Const paraDPStaticFric As Integer = 28
+End Module

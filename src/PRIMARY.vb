@@ -1,0 +1,123 @@
+Option Compare Text
+
+''' <summary>
+''' Menu and toolbar state of the main window. ChangeMenus sets the items of MDI_Form for the
+''' primary window whose menus are shown and for the state of the model (selection, output,
+''' undo lists); the lock state is the pressed state of the Lock items.
+''' </summary>
+Module PRIMARY
+
+    ''' <summary>
+    ''' The lock state kept by the Lock items: 0 unlocked, 1 locked (MNU_ArrangeLock toggles 0 and
+    ''' 1, CheckLock reads 1 as locked).
+    ''' </summary>
+    Friend Enum WorkspaceLockStateEnum
+        WorkspaceUnLocked = 0
+        WorkspaceLocked = 1
+    End Enum
+
+    ''' <summary>
+    ''' MenuScheme is the primary window whose menus are to be shown (PrimaryWindowEnum). Any other
+    ''' value (e.g. menuChangeActionSet after an undo set is finalized) refreshes the menus of the
+    ''' active window. The scheme is kept in FORMMDI.MenuIndex, which the menu handlers compare with
+    ''' PrimaryWindowActive.
+    ''' </summary>
+    Friend Sub ChangeMenus(ByVal MenuScheme As Integer)
+        Dim Scheme As Integer
+        Dim InWorkspace As Boolean
+        Dim NumSelected As Integer
+        Dim HaveOutput As Boolean
+        Dim ClipHasObjects As Boolean
+
+        If FORMMDI Is Nothing Then Exit Sub
+        If EXE_Mode Then On Error Resume Next
+
+        If MenuScheme >= PrimaryWindowEnum.WORKSPACE_WINDOW And MenuScheme <= PrimaryWindowEnum.SIZING_WINDOW Then
+            Scheme = MenuScheme
+        Else
+            Scheme = FORMMDI.PrimaryWindowActive
+        End If
+        FORMMDI.MenuIndex = Scheme
+
+        InWorkspace = (Scheme = PrimaryWindowEnum.WORKSPACE_WINDOW)
+        NumSelected = 0
+        If SelectedObjs IsNot Nothing Then
+            NumSelected = SelectedObjs.NumSelectedJcts() + SelectedObjs.NumSelectedPipes() + SelectedObjs.NumSelectedAnnotations()
+        End If
+        HaveOutput = (OutputData.IsThereOutput <> 0)
+        ClipHasObjects = False
+        If My.Computer.Clipboard.ContainsText() Then
+            ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
+        End If
+
+        With FORMMDI
+            ' Edit menu: the workspace edits act on the selection, the copy also on the grids of the
+            ' model data and output windows and on the graphs and the visual report.
+            .tb_Edit_Cut.Enabled = InWorkspace And NumSelected > 0
+            .tb_Edit_Copy.Enabled = (Not InWorkspace) Or NumSelected > 0
+            .tb_Edit_Delete.Enabled = (InWorkspace And NumSelected > 0) Or Scheme = PrimaryWindowEnum.VISUAL_REPORT_WINDOW
+            .tb_Edit_Duplicate.Enabled = InWorkspace And NumSelected > 0
+            .tb_Edit_DuplicateSpecial.Enabled = InWorkspace And NumSelected > 0
+            .tb_Edit_Paste.Enabled = InWorkspace And ClipHasObjects
+            .tb_Edit_SelectAll.Enabled = InWorkspace
+            .tb_Edit_specialconditions.Enabled = InWorkspace And NumSelected > 0
+            .tb_Edit_CreateAnnotation.Enabled = InWorkspace
+            .tb_Edit_TransferResultsToInitial.Enabled = HaveOutput
+
+            .tb_Workspace_Cut.Enabled = NumSelected > 0
+            .tb_Workspace_Copy.Enabled = NumSelected > 0
+            .tb_Workspace_Delete.Enabled = NumSelected > 0
+            .tb_Workspace_Duplicate.Enabled = NumSelected > 0
+            .tb_Workspace_Paste.Enabled = ClipHasObjects
+            .tb_Workspace_lock.Enabled = NumSelected > 0
+            .tb_Workspace_spec_cond.Enabled = NumSelected > 0
+            .tb_Arrange_lock.Enabled = InWorkspace And NumSelected > 0
+
+            ' Items that show or save results need output.
+            .tb_View_SelectGraphData.Enabled = HaveOutput
+            .tb_Options_CustomizeGraph.Enabled = HaveOutput
+            .tb_Output_TransferResultsToInitial.Enabled = HaveOutput
+            .tb_File_saveoutputas.Enabled = HaveOutput
+            .tb_File_savegraphas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
+            .tb_File_savegraphdataas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
+
+            ' Sizing undo follows the sizing undo list.
+            .tb_Tools_UndoSizing.Enabled = UndoRedoManager.NumUndoSets(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing) > 0
+        End With
+
+        Call UpdateEditMenus()
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns 1 when the Lock items are pressed (the selection is locked), else 0.
+    ''' </summary>
+    Friend Function GetLockState() As Integer
+        If FORMMenus Is Nothing Then Return WorkspaceLockStateEnum.WorkspaceUnLocked
+        If FORMMenus.tb_Arrange_lock.Pressed Then
+            Return WorkspaceLockStateEnum.WorkspaceLocked
+        Else
+            Return WorkspaceLockStateEnum.WorkspaceUnLocked
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Presses (1) or releases (0) the Lock items of the Arrange menu and the workspace toolbar.
+    ''' </summary>
+    Friend Sub SetLockState(ByVal LockState As Integer)
+        If FORMMenus Is Nothing Then Exit Sub
+        FORMMenus.tb_Arrange_lock.Pressed = (LockState = WorkspaceLockStateEnum.WorkspaceLocked)
+        FORMMenus.tb_Workspace_lock.Pressed = (LockState = WorkspaceLockStateEnum.WorkspaceLocked)
+    End Sub
+
+    ''' <summary>
+    ''' Developer command: enables every menu and toolbar button. Command_Click returns before its
+    ''' ChangeMenus so the buttons stay enabled.
+    ''' </summary>
+    Friend Sub EnableAllToolbarItems()
+        For Each Item As DevExpress.XtraBars.BarItem In FORMMDI.BarManager1.Items
+            Item.Enabled = True
+        Next
+    End Sub
+
+End Module

@@ -1,0 +1,3 @@
+Partial Class ReliefValveForm
+    Private Const cdaiReliefValve As Integer = 0
+End Class

@@ -1,0 +1,9 @@
+Partial Module SOLVMOD2
+    Private Const jctACOUSTIC_CAPTURE As Integer = 0
+    Private Const jctEXTERNAL_SYSTEM As Integer = 1
+    Private Const LOSSCALC_CUSTOM_EQ As Integer = 0
+    Private Const LOSSCALC_K_FACTOR As Integer = 1
+    Private Const LOSSCALC_Cv_TABLE As Integer = 2
+    Private Const LOSSCALC_CVADJ As Integer = 3
+    Private Const CODE_ERROR As Integer = 0
+End Module
