@@ -30,6 +30,7 @@ Partial Class CAddLoss
         addlossGeometryType
         addlossGeometryPipeSize
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum addlossSourceEnum
         addlossSourceUser
         addlossSourceCrane
@@ -40,6 +41,7 @@ Partial Class CAddLoss
         addlossSourceNotUsed
         addlossSourceJctDB
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum displayNameEnum
         nameValveFitting
     End Enum

@@ -48,6 +48,13 @@ Friend Class CAddLossCategory
         Next i
     End Sub
 
+    ''' <summary>Number of items in the category.</summary>
+    Public ReadOnly Property Count() As Integer
+        Get
+            Count = mvarItems.Count
+        End Get
+    End Property
+
     Public ReadOnly Property NumTypes() As Integer
         Get
             NumTypes = mvarTypes.Count

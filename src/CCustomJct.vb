@@ -33,7 +33,6 @@ Friend Class CCustomJct
     ''' when the fields were read, nonzero when the line was missing or short.
     ''' </summary>
     Public Sub SetUpCustomData(ByRef ErrFlag As Integer, Optional ByVal DataString As String = "")
-        Dim LocalJct As CJctCommon
         Dim Line As String
         Dim IPos As Integer
         Dim ReadErr As Integer
@@ -42,10 +41,7 @@ Friend Class CCustomJct
         ErrFlag = 0
         If EXE_Mode Then On Error Resume Next
 
-        LocalJct = New CJctCommon
-        LocalJct.SetObjWithAllJctTypes()
-        LocalJct.SetInteralToJctType(JctType, True)
-        mvarInternalJctObj = LocalJct.SpecificJunctionType
+        InitializeJctType()
         mvarRawDataSets.Clear()
         If mvarInternalJctObj Is Nothing Then
             ErrFlag = 1
@@ -79,6 +75,27 @@ Friend Class CCustomJct
             If mvarRawDataSets.Count > 100 Then Exit Do
         Loop
     End Sub
+
+    ''' <summary>A new type object of JctType with the type's defaults.</summary>
+    Public Sub InitializeJctType()
+        Dim LocalJct As New CJctCommon
+        If EXE_Mode Then On Error Resume Next
+        LocalJct.SetObjWithAllJctTypes()
+        LocalJct.SetInteralToJctType(JctType, True)
+        mvarInternalJctObj = LocalJct.SpecificJunctionType
+    End Sub
+
+    ''' <summary>Starts the component's raw data with one empty set (Item(1)).</summary>
+    Public Sub InitializeRawDataSet()
+        mvarRawDataSets.Clear()
+        mvarRawDataSets.Add(New CRawDataSet)
+    End Sub
+
+    Public ReadOnly Property RawData(ByVal Index As Integer) As CRawDataSet
+        Get
+            RawData = Item(Index)
+        End Get
+    End Property
 
     Public Sub UnloadCustomData()
         mvarInternalJctObj = Nothing

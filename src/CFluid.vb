@@ -14,12 +14,6 @@ Imports System.Text
 ''' </summary>
 Friend Class CFluid
 
-    Friend Class MixtureItem
-        Public Fluidname As String = ""
-        Public FluidNameAlias As String = ""
-        Public Fluid_IR As Integer
-        Public MixtureFraction As Single
-    End Class
 
     Private Const MAX_CONSTS As Integer = 5
     Private Const MAX_CURVES As Integer = 20
@@ -103,7 +97,7 @@ Friend Class CFluid
     Public NumPressure_DensityCurves As Integer
     Private mvarDensityPressurePoint(MAX_CURVES) As Single
     Public RefPropComposition() As Double
-    Private mvarMixture As New List(Of MixtureItem)
+    Private mvarMixture As New List(Of CCPMixture)
     Public NSLScaleData As CRawDataSet
     Private mvarRawDataSet As CRawDataSet
     Private mvarNumRawDataSets As Integer
@@ -349,8 +343,8 @@ Friend Class CFluid
             Next j
         Next i
         D.Append("," & CDecimalWrite(ToSTR(mvarMixture.Count)))
-        For Each Item As MixtureItem In mvarMixture
-            D.Append("," & RemoveFluidComma(Item.Fluidname, "", True) & "," & CDecimalWrite(ToSTR(Item.Fluid_IR)) & "," & CDecimalWrite(ToSTR(Item.MixtureFraction)))
+        For Each Item As CCPMixture In mvarMixture
+            D.Append("," & RemoveFluidComma(If(Item.Fluidname, ""), "", True) & "," & CDecimalWrite(ToSTR(Item.Fluid_IR)) & "," & CDecimalWrite(ToSTR(Item.MixtureFraction)))
         Next
         D.Append("," & CDecimalWrite(ToSTR(mvarNumRawDataSets)))
         If mvarNumRawDataSets > 0 And mvarRawDataSet IsNot Nothing Then D.Append("," & mvarRawDataSet.BuildDataSetData(True))
@@ -525,11 +519,11 @@ Friend Class CFluid
         GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, Count, ErrFlag)
         mvarMixture.Clear()
         For i = 1 To Count
-            Dim Item As New MixtureItem
+            Dim Item As New CCPMixture
             Text = ""
             GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, Text, ErrFlag, True)
             Item.Fluidname = AddFluidComma(Text, True)
-            GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, Item.Fluid_IR, ErrFlag)
+            GetLongData(DataString, IPos, sepTypeEnum.SepTypeComma, Item.Fluid_IR, ErrFlag)
             GetSingleData(DataString, IPos, sepTypeEnum.SepTypeComma, Item.MixtureFraction, ErrFlag)
             mvarMixture.Add(Item)
         Next i
@@ -554,23 +548,84 @@ Friend Class CFluid
         RefPropComposition = CType(Other.RefPropComposition.Clone(), Double())
     End Sub
 
-    ''' <summary>Copies the property data; name, database and read-only flags stay this fluid's.</summary>
-    Public Sub CopyMeFromFluidData(ByRef Other As CFluid)
+    ''' <summary>
+    ''' Copies the property data; name, database and read-only flags stay this fluid's unless
+    ''' CopyName (name and alias) or CopySource (database and read-only flag) says otherwise.
+    ''' </summary>
+    Public Sub CopyMeFromFluidData(ByRef Other As CFluid, Optional ByVal CopyName As Boolean = False, Optional ByVal CopySource As Boolean = False)
         Dim KeepName As String = FluidName
         Dim KeepAlias As String = FluidNameAlias
         Dim KeepDB As Integer = DBSourceNum
         Dim KeepReadOnly As Boolean = FluidReadOnly
         CopyMeFrom(Other)
-        FluidName = KeepName
-        FluidNameAlias = KeepAlias
-        DBSourceNum = KeepDB
-        FluidReadOnly = KeepReadOnly
+        If Not CopyName Then
+            FluidName = KeepName
+            FluidNameAlias = KeepAlias
+        End If
+        If Not CopySource Then
+            DBSourceNum = KeepDB
+            FluidReadOnly = KeepReadOnly
+        End If
     End Sub
+
+    ''' <summary>
+    ''' Property PropertyIndex has data (its units are set): 0 density, 1 specific heat, 2 thermal
+    ''' conductivity, 3 viscosity, 4 vapor pressure, 5 enthalpy table, 6 density table, 7 bulk
+    ''' modulus, 8 rigidity coefficient, 9 yield stress.
+    ''' </summary>
+    Default Public ReadOnly Property PropertyIsUsed(ByVal PropertyIndex As Integer) As Boolean
+        Get
+            Dim Units As String = "None"
+            Select Case PropertyIndex
+                Case 0 : Units = DensityUnits
+                Case 1 : Units = SpecificHeatUnits
+                Case 2 : Units = ThermalConductivityUnits
+                Case 3 : Units = ViscosityUnits
+                Case 4 : Units = VaporPressureUnits
+                Case 5 : Units = EnthalpyUnits
+                Case 6 : Units = DensityTableUnits
+                Case 7 : Units = BulkModulusUnits
+                Case 8 : Units = RigidityCoefUnits
+                Case 9 : Units = YieldStressUnits
+            End Select
+            PropertyIsUsed = UnitsExist(Units)
+        End Get
+    End Property
 
     ''' <summary>After CopyMeFrom of a database fluid: ErrFlag 0 when it has what a solution needs.</summary>
     Public Sub SetUpCustomData(ByRef ErrFlag As Integer)
         ErrFlag = 0
         If Not UnitsExist(TemperatureUnits) Then ErrFlag = 1
+    End Sub
+
+    ''' <summary>The file the fluid's data came from ("None" when typed in).</summary>
+    Public FileName As String = "None"
+
+    Public Sub CreateRawDataSet(ByRef LocalRawDataObj As CRawDataSet)
+        mvarRawDataSet = New CRawDataSet
+        mvarRawDataSet.CopyMeFrom(LocalRawDataObj)
+        mvarNumRawDataSets = 1
+    End Sub
+
+    Public Sub DestroyRawDataSet()
+        mvarRawDataSet = Nothing
+        mvarNumRawDataSets = 0
+    End Sub
+
+    ''' <summary>Sets the number of enthalpy curves (pressures) and constants per curve.</summary>
+    Public Sub ReDimEnthalpyArrays(ByVal NumCurves As Integer, ByVal NumConstants As Integer)
+        NumPressure_EnthalpyCurves = Math.Max(0, Math.Min(NumCurves, MAX_CURVES))
+        NumEnthalpyCurveFitConstants = Math.Max(0, Math.Min(NumConstants, MAX_CONSTS))
+        Array.Clear(mvarEnthalpyConstant, 0, mvarEnthalpyConstant.Length)
+        Array.Clear(mvarEnthalpyTablePressurePoint, 0, mvarEnthalpyTablePressurePoint.Length)
+    End Sub
+
+    ''' <summary>Sets the number of density curves (pressures) and constants per curve.</summary>
+    Public Sub ReDimDensityArrays(ByVal NumCurves As Integer, ByVal NumConstants As Integer)
+        NumPressure_DensityCurves = Math.Max(0, Math.Min(NumCurves, MAX_CURVES))
+        NumDensityTableCurveFitConstants = Math.Max(0, Math.Min(NumConstants, MAX_CONSTS))
+        Array.Clear(mvarDensityTableConstant, 0, mvarDensityTableConstant.Length)
+        Array.Clear(mvarDensityTablePressurePoint, 0, mvarDensityTablePressurePoint.Length)
     End Sub
 
 #Region "Mixtures"
@@ -581,7 +636,7 @@ Friend Class CFluid
     End Property
 
     ''' <summary>Mixture component Index (1-based).</summary>
-    Public ReadOnly Property CPMixture(ByVal Index As Integer) As MixtureItem
+    Public ReadOnly Property CPMixture(ByVal Index As Integer) As CCPMixture
         Get
             CPMixture = Nothing
             If Index >= 1 And Index <= mvarMixture.Count Then CPMixture = mvarMixture(Index - 1)
@@ -589,7 +644,7 @@ Friend Class CFluid
     End Property
 
     Public Sub AddMixtureItem()
-        mvarMixture.Add(New MixtureItem)
+        mvarMixture.Add(New CCPMixture)
     End Sub
 
     Public Sub ClearAllMixtures()

@@ -1,4 +1,5 @@
 Partial Class CJctControlValve
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valvetypeEnum
         valvetypeBALVALVE
         valvetypeFLOWCTRL
@@ -10,6 +11,7 @@ Partial Class CJctControlValve
         DnstrPresVlv
         PresRegVlv
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum stagnationEnum
         stagnationON
     End Enum

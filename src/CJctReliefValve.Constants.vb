@@ -1,9 +1,14 @@
+' Constants that the code of CJctReliefValve uses and no file declares. A value the code shows (a comment, the junction
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' reason; the others are numbered in order of first use within their family (the routine they are passed to,
+' or their common prefix).
 Partial Class CJctReliefValve
     Private Const notapplicable As Integer = 0
     Private Const psiaOrft As Integer = 0
     Private Const psiaOrftOut As Integer = 1
     Private Const PressureIDVar As Integer = 0
     Private Const PressureVar As Integer = 1
+    Private Const TimeVar As Integer = 2
     Private Const unitlessType As Integer = 0
     Private Const SingleDynamicProfile As Integer = 0
     Private Const ConstantTransients As Integer = 0
@@ -13,7 +18,6 @@ Partial Class CJctReliefValve
     Private Const closeandcycleopenprofile As Integer = 0
     Private Const fullopen As Integer = 0
     Private Const base_pipe_area As Integer = 0
-    Private Const TimeVar As Integer = 0
     Private Const Yindex1 As Integer = 0
     Private Const Yindex2 As Integer = 1
     Private Const Yindex3 As Integer = 2

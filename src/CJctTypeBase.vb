@@ -332,20 +332,81 @@ Friend MustInherit Class CJctTypeBase
     Public Sub TransientUpdate()
     End Sub
 
+#Region "Model data parameters"
+    ' The parameters of this junction shown in the model data table, 1-based, in selection order.
+    Private mvarNumMDParameters As Integer
+    Private mvarMDParameters(0) As Integer
+
     Public ReadOnly Property NumMDParams() As Integer
         Get
-            NumMDParams = 0
+            NumMDParams = mvarNumMDParameters
         End Get
     End Property
 
     Public ReadOnly Property MDParam(ByVal Index As Integer) As Integer
         Get
             MDParam = 0
+            If Index > 0 And Index <= mvarNumMDParameters Then MDParam = mvarMDParameters(Index)
         End Get
     End Property
 
+    ''' <summary>The common parameters: NumBefore and NumAfter entries of CommonArray from index 1.
+    ''' These types add no parameters of their own between them.</summary>
+    Public Sub SetMDDefaults(ByRef CommonArray() As Integer, ByRef NumBefore As Integer, ByRef NumAfter As Integer)
+        Dim LoopCnt As Integer
+        If EXE_Mode Then On Error Resume Next
+        mvarNumMDParameters = NumBefore + NumAfter
+        ReDim mvarMDParameters(mvarNumMDParameters)
+        For LoopCnt = 1 To mvarNumMDParameters
+            mvarMDParameters(LoopCnt) = CommonArray(LoopCnt)
+        Next LoopCnt
+    End Sub
+
+    ''' <summary>1-based position of Param, 0 when it isn't selected.</summary>
+    Public Function MDParamIndex(ByRef Param As Integer) As Integer
+        Dim LoopCnt As Integer
+        MDParamIndex = 0
+        For LoopCnt = 1 To mvarNumMDParameters
+            If mvarMDParameters(LoopCnt) = Param Then Return LoopCnt
+        Next LoopCnt
+    End Function
+
+    Public Sub SetJctTypeMDParam(ByRef Param As Integer, ByRef Selected As Boolean)
+        Dim LoopCnt As Integer
+        Dim Position As Integer = MDParamIndex(Param)
+        If Selected And Position = 0 Then
+            mvarNumMDParameters = mvarNumMDParameters + 1
+            ReDim Preserve mvarMDParameters(mvarNumMDParameters)
+            mvarMDParameters(mvarNumMDParameters) = Param
+        ElseIf Not Selected And Position > 0 Then
+            For LoopCnt = Position + 1 To mvarNumMDParameters
+                mvarMDParameters(LoopCnt - 1) = mvarMDParameters(LoopCnt)
+            Next LoopCnt
+            mvarNumMDParameters = mvarNumMDParameters - 1
+            ReDim Preserve mvarMDParameters(mvarNumMDParameters)
+        End If
+    End Sub
+
+    Friend Function JctTypeMDParamIsSelected(ByVal iMDParam As Integer) As Boolean
+        Return MDParamIndex(iMDParam) > 0
+    End Function
+
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
+        Dim i As Integer
+        With LocalList
+            For i = 0 To .AFTList.Count - 1
+                .SetItemChecked(i, JctTypeMDParamIsSelected(LocalList.AFTList(i).Value))
+            Next i
+        End With
+    End Sub
+
+    ''' <summary>Adds the names of the type's own parameters; these types have none.</summary>
+    Friend Sub GetJctTypeMDParamDictionary(ByRef LocalDictionary As System.Collections.Generic.Dictionary(Of Integer, String))
+    End Sub
+
     Public Sub LoadJctTypeMDHeader(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByRef ParamNum As Integer)
     End Sub
+#End Region
 
     Public Overridable Sub UpdateRawDataLink(ByRef OldNumber As Integer, ByRef NewNumber As Integer)
     End Sub

@@ -165,6 +165,18 @@ Friend Class CPipeMaterial
         End Get
     End Property
 
+    Public ReadOnly Property PropertyVal(ByVal PropertyIndex As Integer, ByVal Index As Integer) As Single
+        Get
+            PropertyVal = CurveFitConstant(PropertyIndex, Index)
+        End Get
+    End Property
+
+    Public ReadOnly Property CurveFitConst(ByVal PropertyIndex As Integer, ByVal Index As Integer) As Single
+        Get
+            CurveFitConst = CurveFitConstant(PropertyIndex, Index)
+        End Get
+    End Property
+
     ''' <summary>The material has values for property PropertyIndex (constants or X-Y data).</summary>
     Public Function DataExists(ByVal PropertyIndex As Integer) As Boolean
         DataExists = False

@@ -109,10 +109,31 @@ Friend Class CPipeType
         End Get
     End Property
 
+    ''' <summary>" (database description)" for an insulation set from a database, else "".</summary>
+    Public ReadOnly Property InsulationDatabaseNameAppend(Optional ByVal Index As Integer = -1) As String
+        Get
+            Dim Source As Integer = InsulationSourceDBIndex(Index)
+            InsulationDatabaseNameAppend = ""
+            If EXE_Mode Then On Error Resume Next
+            If Source > 0 Then InsulationDatabaseNameAppend = " (" & DatabaseObj(Source).Description & ")"
+        End Get
+    End Property
+
+    ''' <summary>The insulation sets as a grid combo list ("|" between the names).</summary>
+    Public Function InsulationComboString() As String
+        Dim Names As New System.Text.StringBuilder
+        Dim i As Integer
+        For i = 1 To NumInsulationDataSets
+            If Names.Length > 0 Then Names.Append("|")
+            Names.Append(InsulationDescription(i) & InsulationDatabaseNameAppend(i))
+        Next i
+        InsulationComboString = Names.ToString
+    End Function
+
     ''' <summary>The default insulation set's name, with its database's name when it has one.</summary>
     Public ReadOnly Property InsulationDataSetAndDatabaseDefault() As String
         Get
-            InsulationDataSetAndDatabaseDefault = InsulationDataSetDefault
+            InsulationDataSetAndDatabaseDefault = InsulationDataSetDefault & InsulationDatabaseNameAppend(InsulationDataSetIndex(InsulationDataSetDefault))
         End Get
     End Property
 

@@ -22,7 +22,7 @@ Friend Class CUnitFamily
 	''' value. Otherwise the new unit is inserted in sorted order by moving later units down one
 	''' place. For example, adding B to A, C, D moves C and D to 3 and 4 and puts B at 2.
 	''' </summary>
-	Friend Sub AddUnitType(ByRef UnitName As String, ByRef UnitSystem As Integer, ByRef UnitStatus As Integer, ByRef UnitDescription As String, ByRef UnitSource As Integer, Optional ByVal CommonUnitLevel As UNITS.unitcommonlevelEnum = UNITS.unitcommonlevelEnum.unitcommonlevelComplete)
+	Friend Sub AddUnitType(ByRef UnitName As String, ByRef UnitSystem As Integer, Optional ByRef UnitStatus As Integer = UNITS.unitstatusEnum.unitstatusActive, Optional ByRef UnitDescription As String = "", Optional ByRef UnitSource As Integer = UNITS.unitsourceEnum.unitsourceApplication, Optional ByVal CommonUnitLevel As UNITS.unitcommonlevelEnum = UNITS.unitcommonlevelEnum.unitcommonlevelComplete)
 		' When a family is created the caller tells us how many units to make
 		' This is the first chance we have to find out the unit name and passed value
 		

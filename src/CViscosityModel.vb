@@ -14,17 +14,22 @@ Friend Class CViscosityModel
 
     Private mvarViscosityModel As Integer
     Private mvarPulpType As Integer
-    Private mvarConstant(2) As Single
-    Private mvarConstantUnits(2) As String
+    ' Model constants 0 to 4 (the models name them: consistency, dryness, safety factor, K and n,
+    ' Rc and Sy) and their units.
+    Private Const NUM_CONSTANTS As Integer = 5
+    Private mvarConstant(NUM_CONSTANTS - 1) As Single
+    Private mvarConstantUnits(NUM_CONSTANTS - 1) As String
     Private mvarNSLDataUsed As Boolean
     Private mvarNSLData As CRawDataSet
 
     ' Number of fields BuildData writes before the rheological data set.
-    Private Const NUM_FIELDS As Integer = 7
+    Private Const NUM_FIELDS As Integer = 3 + 2 * NUM_CONSTANTS
 
     Public Sub New()
-        mvarConstantUnits(1) = "None"
-        mvarConstantUnits(2) = "None"
+        Dim i As Integer
+        For i = 0 To NUM_CONSTANTS - 1
+            mvarConstantUnits(i) = "None"
+        Next i
         mvarNSLData = New CRawDataSet
     End Sub
 
@@ -46,24 +51,33 @@ Friend Class CViscosityModel
         End Set
     End Property
 
-    ''' <summary>Constant 1 or 2 of the model (K and n, Rc and Sy, consistency and correction).</summary>
+    ''' <summary>Constant Index of the model (K and n, Rc and Sy, consistency and correction ...).</summary>
     Default Public Property ViscosityData(ByVal Index As Integer) As Single
         Get
             ViscosityData = 0
-            If Index >= 1 And Index <= 2 Then ViscosityData = mvarConstant(Index)
+            If Index >= 0 And Index < NUM_CONSTANTS Then ViscosityData = mvarConstant(Index)
         End Get
         Set(ByVal Value As Single)
-            If Index >= 1 And Index <= 2 Then mvarConstant(Index) = Value
+            If Index >= 0 And Index < NUM_CONSTANTS Then mvarConstant(Index) = Value
+        End Set
+    End Property
+
+    Public Property Data(ByVal Index As Integer) As Single
+        Get
+            Data = ViscosityData(Index)
+        End Get
+        Set(ByVal Value As Single)
+            ViscosityData(Index) = Value
         End Set
     End Property
 
     Public Property ViscosityConstantUnits(ByVal Index As Integer) As String
         Get
             ViscosityConstantUnits = "None"
-            If Index >= 1 And Index <= 2 Then ViscosityConstantUnits = mvarConstantUnits(Index)
+            If Index >= 0 And Index < NUM_CONSTANTS Then ViscosityConstantUnits = mvarConstantUnits(Index)
         End Get
         Set(ByVal Value As String)
-            If Index >= 1 And Index <= 2 Then mvarConstantUnits(Index) = Value
+            If Index >= 0 And Index < NUM_CONSTANTS Then mvarConstantUnits(Index) = Value
         End Set
     End Property
 
@@ -120,15 +134,16 @@ Friend Class CViscosityModel
         ParseData("," & Other.BuildData(), IPos)
     End Sub
 
-    ''' <summary>Model, pulp type, both constants and units, the data flag, then the data set.</summary>
+    ''' <summary>Model, pulp type, the constants and their units, the data flag, then the data set.</summary>
     Public Function BuildData() As String
         Dim SB As New StringBuilder
+        Dim i As Integer
         SB.Append(CDecimalWrite(ToSTR(mvarViscosityModel)))
         SB.Append("," & CDecimalWrite(ToSTR(mvarPulpType)))
-        SB.Append("," & CDecimalWrite(ToSTR(mvarConstant(1))))
-        SB.Append("," & mvarConstantUnits(1).Trim)
-        SB.Append("," & CDecimalWrite(ToSTR(mvarConstant(2))))
-        SB.Append("," & mvarConstantUnits(2).Trim)
+        For i = 0 To NUM_CONSTANTS - 1
+            SB.Append("," & CDecimalWrite(ToSTR(mvarConstant(i))))
+            SB.Append("," & mvarConstantUnits(i).Trim)
+        Next i
         SB.Append("," & CDecimalWrite(ToSTR(CInt(mvarNSLDataUsed))))
         SB.Append("," & mvarNSLData.BuildDataSetData(True))
         BuildData = SB.ToString
@@ -137,13 +152,14 @@ Friend Class CViscosityModel
     Public Sub ParseData(ByRef DataString As String, ByRef IPos As Integer)
         Dim ErrFlag As Integer
         Dim Flag As Integer
+        Dim i As Integer
         If EXE_Mode Then On Error Resume Next
         GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarViscosityModel, ErrFlag)
         GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarPulpType, ErrFlag)
-        GetSingleData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarConstant(1), ErrFlag)
-        GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarConstantUnits(1), ErrFlag, True)
-        GetSingleData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarConstant(2), ErrFlag)
-        GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarConstantUnits(2), ErrFlag, True)
+        For i = 0 To NUM_CONSTANTS - 1
+            GetSingleData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarConstant(i), ErrFlag)
+            GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, mvarConstantUnits(i), ErrFlag, True)
+        Next i
         GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, Flag, ErrFlag)
         mvarNSLDataUsed = (Flag <> 0)
         mvarNSLData = New CRawDataSet

@@ -83,8 +83,11 @@ Partial Friend Class CostDatabaseForm
         Me.BTN_JunctionImport = New System.Windows.Forms.Button()
         Me.BTN_JunctionExport = New System.Windows.Forms.Button()
         Me.TAB_Insulation = New WeltaRenPage()
+        Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
         Me.TAB_Flanges = New WeltaRenPage()
+        Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel()
         Me.TAB_Operational = New WeltaRenPage()
+        Me._FRM_TabFolder_6 = New System.Windows.Forms.Panel()
         Me.TAB_Tables = New WeltaRenPage()
         Me._FRM_TabFolder_7 = New System.Windows.Forms.Panel()
         Me.LVW_ScaleTables = New System.Windows.Forms.ListView()
@@ -220,7 +223,6 @@ Partial Friend Class CostDatabaseForm
         Me.mEditGrid.Items.Add(Me.mClear)
         Me.mEditGrid.Items.Add(Me.mImport)
         Me.mEditGrid.Items.Add(Me.mChangeMaxDataPoints)
-        Me.mEditGrid.Location = New System.Drawing.Point(8, 8)
         Me.mEditGrid.Name = "mEditGrid"
         '
         'mPaste
@@ -697,18 +699,39 @@ Partial Friend Class CostDatabaseForm
         '
         'TAB_Insulation
         '
+        Me.TAB_Insulation.Controls.Add(Me._FRM_TabFolder_4)
         Me.TAB_Insulation.Name = "TAB_Insulation"
         Me.TAB_Insulation.Text = "Insulation"
         '
+        '_FRM_TabFolder_4
+        '
+        Me._FRM_TabFolder_4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_4.Name = "_FRM_TabFolder_4"
+        Me._FRM_TabFolder_4.Size = New System.Drawing.Size(100, 24)
+        '
         'TAB_Flanges
         '
+        Me.TAB_Flanges.Controls.Add(Me._FRM_TabFolder_5)
         Me.TAB_Flanges.Name = "TAB_Flanges"
         Me.TAB_Flanges.Text = "Flanges"
         '
+        '_FRM_TabFolder_5
+        '
+        Me._FRM_TabFolder_5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_5.Name = "_FRM_TabFolder_5"
+        Me._FRM_TabFolder_5.Size = New System.Drawing.Size(100, 24)
+        '
         'TAB_Operational
         '
+        Me.TAB_Operational.Controls.Add(Me._FRM_TabFolder_6)
         Me.TAB_Operational.Name = "TAB_Operational"
         Me.TAB_Operational.Text = "Operational"
+        '
+        '_FRM_TabFolder_6
+        '
+        Me._FRM_TabFolder_6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me._FRM_TabFolder_6.Name = "_FRM_TabFolder_6"
+        Me._FRM_TabFolder_6.Size = New System.Drawing.Size(100, 24)
         '
         'TAB_Tables
         '

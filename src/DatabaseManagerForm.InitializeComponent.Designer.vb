@@ -76,7 +76,6 @@ Partial Friend Class DatabaseManagerForm
         '
         'ToolTip1
         '
-        Me.ToolTip1.Location = New System.Drawing.Point(8, 8)
         '
         'cmEditAvailableList
         '
@@ -84,7 +83,6 @@ Partial Friend Class DatabaseManagerForm
         Me.cmEditAvailableList.Items.Add(Me.mAddCostDatabase)
         Me.cmEditAvailableList.Items.Add(Me.mAddEnergyCostDatabase)
         Me.cmEditAvailableList.Items.Add(Me.mRemoveSelectedDatabase)
-        Me.cmEditAvailableList.Location = New System.Drawing.Point(8, 38)
         Me.cmEditAvailableList.Name = "cmEditAvailableList"
         '
         'mAddEngineeringDatabase
@@ -110,7 +108,6 @@ Partial Friend Class DatabaseManagerForm
         'cmSameAsParent
         '
         Me.cmSameAsParent.Items.Add(Me.mDatabaseSections)
-        Me.cmSameAsParent.Location = New System.Drawing.Point(8, 56)
         Me.cmSameAsParent.Name = "cmSameAsParent"
         '
         'mDatabaseSections

@@ -51,7 +51,6 @@ Partial Friend Class ExcelExportManagerForm
         'MNU_Reset
         '
         Me.MNU_Reset.Items.Add(Me.TSM_Reset)
-        Me.MNU_Reset.Location = New System.Drawing.Point(8, 8)
         Me.MNU_Reset.Name = "MNU_Reset"
         '
         'TSM_Reset

@@ -190,12 +190,12 @@ Partial Friend Class GlobalJctForm
 			InfoFrm.ShowDialog()
 		End If
 	End Sub
-	Private Sub CMB_JunctionTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub CMB_JunctionTypes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_JunctionTypes.SelectedIndexChanged
 		
 		Call UpdateAppliedJcts()
 		
 	End Sub
-	Private Sub GlobalJctForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub GlobalJctForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		Dim KeyCode As Integer = eventArgs.KeyCode
 		' Keys keeps its modifier flags above the low 16 bits, so dividing by &H10000 moves them
 		' down: Shift gives 1, Control gives 2, Alt gives 4, and these add together when combined.
@@ -218,7 +218,7 @@ Partial Friend Class GlobalJctForm
 			KeyCode = 0
 		End If
 	End Sub
-	Private Sub GlobalJctForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub GlobalJctForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
 		Call AddOrRemoveControlBox(Me, False)
 		
@@ -242,7 +242,7 @@ Partial Friend Class GlobalJctForm
 		LoadFlag = False
 		
 	End Sub
-	Private Sub GRD_SpecificJctChanges_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs)
+	Private Sub GRD_SpecificJctChanges_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SpecificJctChanges.AfterEdit
 		Dim CheckedStatus As C1.Win.C1FlexGrid.Classic.CellCheckedSettings
 		''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 		'' Sub GRD_SpecificJctChanges_AfterEdit
@@ -262,7 +262,7 @@ Partial Friend Class GlobalJctForm
 			End If
 		End With
 	End Sub
-	Private Sub GRD_SpecificJctChanges_ComboCloseUp(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs)
+	Private Sub GRD_SpecificJctChanges_ComboCloseUp(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SpecificJctChanges.ComboCloseUp
 		Dim CellTextSave As String
 		''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 		'' Sub GRD_SpecificJctChanges_ComboCloseUp
@@ -306,7 +306,7 @@ Partial Friend Class GlobalJctForm
 		End With
 		
 	End Sub
-	Private Sub GRD_SpecificJctChanges_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub GRD_SpecificJctChanges_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GRD_SpecificJctChanges.DoubleClick
 		Dim Row As Integer
 		With GRD_SpecificJctChanges
 			Row = .Row
@@ -317,7 +317,7 @@ Partial Friend Class GlobalJctForm
 			End If
 		End With
 	End Sub
-	Private Sub GRD_SpecificJctChanges_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs)
+	Private Sub GRD_SpecificJctChanges_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_SpecificJctChanges.BeforeEdit
 		''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 		'' Sub GRD_SpecificJctChanges_BeforeEdit
 		''
@@ -515,7 +515,7 @@ Partial Friend Class GlobalJctForm
 		
 	End Sub
 
-	Private Sub OPT_DisplayJcts_All_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OPT_DisplayJcts_All_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_DisplayJcts_All.CheckedChanged
 		If EXE_Mode Then On Error Resume Next
 		' CheckedChanged fires on the button that loses the check as well as the one that gains
 		' it, so only the newly checked option acts.
@@ -528,7 +528,7 @@ Partial Friend Class GlobalJctForm
 		End If
 		
 	End Sub
-	Private Sub OPT_DisplayJcts_Selected_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OPT_DisplayJcts_Selected_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_DisplayJcts_Selected.CheckedChanged
 		If EXE_Mode Then On Error Resume Next
 		If OPT_DisplayJcts_Selected.Checked = False Then Exit Sub
 		
@@ -542,7 +542,7 @@ Partial Friend Class GlobalJctForm
 		End If
 		
 	End Sub
-	Private Sub OPT_ShowGEParams_All_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OPT_ShowGEParams_All_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ShowGEParams_All.CheckedChanged
 		If Not OPT_ShowGEParams_All.Checked Then Exit Sub
 		
 		Dim i As Integer
@@ -554,7 +554,7 @@ Partial Friend Class GlobalJctForm
 			Next i
 		End With
 	End Sub
-	Private Sub OPT_ShowGEParams_CollapseAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OPT_ShowGEParams_CollapseAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ShowGEParams_CollapseAll.CheckedChanged
 		If Not OPT_ShowGEParams_CollapseAll.Checked Then Exit Sub
 		
 		Dim i As Integer

@@ -25,7 +25,7 @@ Partial Friend Class GlobalJctForm
         jcttypeExisting
     End Enum
 
-    Private Sub OPT_ShowGEParams_Selected_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OPT_ShowGEParams_Selected_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_ShowGEParams_Selected.CheckedChanged
         Dim RowNum As Integer
         Dim JctRowNum As Integer
 
@@ -101,7 +101,7 @@ Partial Friend Class GlobalJctForm
         End With
     End Sub
 
-    Private Sub OPT_JunctionTypes_Common_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OPT_JunctionTypes_Common_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_JunctionTypes_Common.CheckedChanged
         ' Common needs neither combo. Choosing a mode always returns the directions to step 2.
         CMB_JunctionTypes.Enabled = 0
         CMB_ExistingJunctions.Enabled = 0
@@ -109,7 +109,7 @@ Partial Friend Class GlobalJctForm
         Directions_SetupForNextStep(2)
     End Sub
 
-    Private Sub OPT_JunctionTypes_Specific_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OPT_JunctionTypes_Specific_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_JunctionTypes_Specific.CheckedChanged
         ' Specific uses the type combo, so the existing junction combo is turned off.
         CMB_JunctionTypes.Enabled = 1
         CMB_ExistingJunctions.Enabled = 0
@@ -117,7 +117,7 @@ Partial Friend Class GlobalJctForm
         Directions_SetupForNextStep(2)
     End Sub
 
-    Private Sub BTN_Select_All_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Select_All_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_All.Click
         CommonControls.ListSelect(-1, LST_Junctions, True)
         ' The total shown is MaxJctIndex only when Specific is chosen with type value 0. In every
         ' other case, including Common and Existing, it is the count for the type in the combo,
@@ -130,7 +130,7 @@ Partial Friend Class GlobalJctForm
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_Select_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Select_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_Invert.Click
         CommonControls.ListSelect(1, LST_Junctions, True)
         If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.AFTListSelectedValue = 0 Then
             LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_Junctions, GlobalMod.MaxJctIndex, "Selected:")
@@ -140,7 +140,7 @@ Partial Friend Class GlobalJctForm
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_Select_None_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Select_None_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_None.Click
         CommonControls.ListSelect(0, LST_Junctions, True)
         If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.AFTListSelectedValue = 0 Then
             LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_Junctions, GlobalMod.MaxJctIndex, "Selected:")
@@ -150,7 +150,7 @@ Partial Friend Class GlobalJctForm
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_Select_Special_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Select_Special_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_Special.Click
         Dim JctNum As Integer
         Dim LSTJctIndex As Integer
 
@@ -209,7 +209,7 @@ Partial Friend Class GlobalJctForm
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_Select_Workspace_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Select_Workspace_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Select_Workspace.Click
         CommonControls.ListSelect(3, LST_Junctions, True)
         If OPT_JunctionTypes_Specific.Checked And CMB_JunctionTypes.AFTListSelectedValue = 0 Then
             LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_Junctions, GlobalMod.MaxJctIndex, "Selected:")
@@ -219,19 +219,19 @@ Partial Friend Class GlobalJctForm
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_SelectData_All_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_SelectData_All_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectData_All.Click
         CommonControls.GridSelect(-1, GRD_SpecificJctChanges, True)
         GRD_SpecificJctChanges.Visible = True
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_SelectData_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_SelectData_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectData_Invert.Click
         CommonControls.GridSelect(1, GRD_SpecificJctChanges, True)
         GRD_SpecificJctChanges.Visible = True
         CheckForStepFour()
     End Sub
 
-    Private Sub BTN_SelectData_None_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTN_SelectData_None_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectData_None.Click
         CommonControls.GridSelect(0, GRD_SpecificJctChanges, True)
         GRD_SpecificJctChanges.Visible = True
         CheckForStepFour()
@@ -240,7 +240,7 @@ Partial Friend Class GlobalJctForm
     ''' <summary>
     ''' The check state is updated before the step is reevaluated, so the count includes this click.
     ''' </summary>
-    Private Sub GRD_SpecificJctChanges_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub GRD_SpecificJctChanges_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_SpecificJctChanges.MouseClick
         CommonControls.GridClickCheck(GRD_SpecificJctChanges)
         CheckForStepFour()
     End Sub
@@ -440,7 +440,7 @@ Partial Friend Class GlobalJctForm
         CMB_ExistingJunctions.Text = ""
         LoadFlag = False
     End Sub
-    Private Sub GRD_SpecificJctChanges_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GRD_SpecificJctChanges_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_SpecificJctChanges.MouseEnter
         ' Focus is taken on entry so that mouse wheel events, which go to the focused control,
         ' reach the grid.
         GRD_SpecificJctChanges.Focus()
@@ -475,7 +475,7 @@ Partial Friend Class GlobalJctForm
         End If
 
     End Sub
-    Private Sub GRD_SpecificJctChanges_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub GRD_SpecificJctChanges_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_SpecificJctChanges.MouseWheel
         'desired functionality is to scroll the page up and down by 5 rows when mouse wheel is used above the bottom or top row
         With GRD_SpecificJctChanges
             ' The grid moves 5 rows per wheel event, whatever the size of Delta. Only the sign of

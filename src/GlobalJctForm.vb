@@ -41,7 +41,7 @@ Partial Friend Class GlobalJctForm
 	Friend WithEvents Panel3 As System.Windows.Forms.Panel
 	Friend WithEvents LBL_ChangesApplied As System.Windows.Forms.Label
 
-	Private Sub FrmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub FrmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Try
 			' Any error while disposing is ignored so that closing still goes ahead.
 			Call DisposeControls(Me)
@@ -195,7 +195,7 @@ Partial Friend Class GlobalJctForm
 
     End Sub
 
-    Private Sub BTN_ApplyChanges_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_ApplyChanges_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ApplyChanges.Click
         If EXE_Mode Then On Error Resume Next
 
         Dim ErrMsg As String
@@ -281,7 +281,7 @@ Partial Friend Class GlobalJctForm
 
     End Sub
 
-    Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Cancel.Click
         ' Without an apply the junction data was never changed, so there is nothing to restore.
         If ChangesMade Then
             '---------------------------------------------------------------------------------------
@@ -318,11 +318,11 @@ Partial Friend Class GlobalJctForm
 
     End Sub
 
-    Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         Call Get_Help(520)
     End Sub
 
-    Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         Dim J As Integer
         Dim JctIndex As Integer
         Dim Dummy As Integer
@@ -364,14 +364,14 @@ Partial Friend Class GlobalJctForm
     End Sub
 
 
-    Private Sub LST_Junctions_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LST_Junctions_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LST_Junctions.MouseUp
         '---------------------------------------------------------------------------------------
         'Check to see if anything is selected
         '---------------------------------------------------------------------------------------
         Call CheckForStepFour()
     End Sub
 
-    Private Sub LST_Junctions_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub LST_Junctions_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Junctions.SelectedIndexChanged
 
         ' For Common the count is against all junctions; for a single type, against the number of
         ' junctions of that type.
@@ -383,7 +383,7 @@ Partial Friend Class GlobalJctForm
 
     End Sub
 
-    Private Sub BTN_OpenSpecWindow_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_OpenSpecWindow_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OpenSpecWindow.Click
         Dim JctIndex As Integer
         Dim JustCancel As Boolean
         Dim CompIndex As Integer

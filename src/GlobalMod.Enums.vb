@@ -1,22 +1,28 @@
 Partial Module GlobalMod
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum UnitsGroupEnum
         HPGroup
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PressTypeEnum
         PressType
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum slrViscosityModelEnum
         slurryViscNotSet
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ShowItemFlag
         ShowNum
         ShowName
         ShowSize
         ShowScheduleFlag
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eDisplayControlLevels
         Student
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum typeEnum
         typePump
         typeReliefValve
@@ -27,6 +33,7 @@ Partial Module GlobalMod
         typeHEX
         typeTank
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum archivevalOutputParamEnum
         archivevalPFTemperature
         archivevalPFDP
@@ -37,67 +44,85 @@ Partial Module GlobalMod
         archivevalJFTotalFluidToEnv
         archivevalJFTemperature
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum speccond
         special_FXDCMP_Virtual
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum gscObjectEnum
         gscDiameter
         gscPipe
     End Enum
+    ' Junction kinds, compared with a junction's JctType: each kind takes the number of its type in
+    ' GlobalMod.JunctionTypeEnum (1 branch, 2 tank, 3 assigned flow, 4 assigned pressure, 5 area change, 6 elbow, 7 tee,
+    ' 8 valve, 9 control valve, 10 check valve, 11 dead end, 12 orifice, 13 venturi, 14 screen, 15 heat exchanger,
+    ' 16 spray, 17 pump, 18 jet pump, 19 volume balance, 20 general component, 21 relief valve, 22 gas accumulator,
+    ' 23 liquid accumulator, 24 surge tank, 25 vacuum breaker, 26 separator, 27 three-way valve, 28 weir, 29 turbine);
+    ' kinds that are no junction type of their own are numbered from 101.
     Public Enum jcttypeEnum
-        jcttypeBranch
-        jcttypeDeadEnd
-        jcttypeDOLEndUp
-        jcttypeVapInDown
-        jcttypeSpray
-        jcttypeCtrlVlv
-        jcttypeReliefVlv
-        jcttypeVlv3Way
-        jcttypeVlv
-        jcttypeElbow
-        jcttypeBndry
-        jcttypePump
-        jcttypeTank
-        PumpTyp
-        CvTyp
-        ReservTyp
-        CtrlValvTyp
-        jctSPRAY
+        jcttypeBranch = 1
+        jcttypeTank = 2
+        jcttypeElbow = 6
+        jcttypeVlv = 8
+        jcttypeCtrlVlv = 9
+        CtrlValvTyp = 9
+        jcttypeDeadEnd = 11
+        jcttypeSpray = 16
+        jctSPRAY = 16
+        jcttypePump = 17
+        PumpTyp = 17
+        jcttypeReliefVlv = 21
+        jcttypeVlv3Way = 27
+        jcttypeDOLEndUp = 101
+        jcttypeVapInDown = 102
+        jcttypeBndry = 103
+        CvTyp = 104
+        ReservTyp = 105
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeFrictionTypeEnum
         userSpecified
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeInsulationGeometryTypeEnum
         externalResistance
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeHeatTransferModelTypeEnum
         Buried
     End Enum
+    ' Junction kinds, compared with a junction's JctType: each kind takes the number of its type in
+    ' GlobalMod.JunctionTypeEnum (1 branch, 2 tank, 3 assigned flow, 4 assigned pressure, 5 area change, 6 elbow, 7 tee,
+    ' 8 valve, 9 control valve, 10 check valve, 11 dead end, 12 orifice, 13 venturi, 14 screen, 15 heat exchanger,
+    ' 16 spray, 17 pump, 18 jet pump, 19 volume balance, 20 general component, 21 relief valve, 22 gas accumulator,
+    ' 23 liquid accumulator, 24 surge tank, 25 vacuum breaker, 26 separator, 27 three-way valve, 28 weir, 29 turbine);
+    ' kinds that are no junction type of their own are numbered from 101.
     Public Enum eJunctionType
-        VFD
-        More
-        Noding
-        Pressure
-        Reservoir
-        Valve
-        ReliefValve
-        FlowControl
-        Spray
-        Boundary
-        Thermal
-        Pump
-        FCV
-        CV
-        CTRLVALVE
-        ModifiedTee
-        Source
-        PumpSourceTank
-        HighPointVacuumReliefSystem
-        RenewableHeatExchanger
-        ReliefValveDischargeMixingJct
-        ModifiedYJct
-        ModifiedXJct
+        Reservoir = 2
+        Pressure = 4
+        ModifiedTee = 7
+        Valve = 8
+        FlowControl = 9
+        FCV = 9
+        CV = 9
+        CTRLVALVE = 9
+        Thermal = 15
+        RenewableHeatExchanger = 15
+        Spray = 16
+        Pump = 17
+        PumpSourceTank = 17
+        ReliefValve = 21
+        ReliefValveDischargeMixingJct = 21
+        HighPointVacuumReliefSystem = 25
+        VFD = 101
+        More = 102
+        Noding = 103
+        Boundary = 104
+        Source = 105
+        ModifiedYJct = 106
+        ModifiedXJct = 107
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum DBCategoryEnum
         dbcategorycustompump
         dbcategoryEngineering
@@ -106,12 +131,15 @@ Partial Module GlobalMod
         Cost_dataDB
         Cost
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum discrcostEnum
         discrcostNextHigherCost
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum relvalvelossEnum
         relvalvelossPressureLossCurve
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum lossktypeEnum
         lossktypeLoss3
         lossktypeNothing
@@ -122,20 +150,24 @@ Partial Module GlobalMod
         lossktypeSum
         lossktypeReliefValve
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pflowtypeEnum
         pflowtypeVolume
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eHeatTransferModels
         ePipeHeatTransferCalculations
         eExternalTempHeatTransfer
         ePulpTPipeWallHeatTransfer
         ePipeWallRegionHeatTransfer
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eSolutionStatus
         ePressureFlowProblemFailed
         eHeatTransferProblemFailed
         eHeatTransferDidNotConverge
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ePipeOutputVariables
         evHeatFluxBasedOnID
         evHeatRateBasedOnID
@@ -144,49 +176,60 @@ Partial Module GlobalMod
         evHeatFlux
         evHeatRate
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveTypeEnum
         ValveLossMethod_Cv
         ValveLossMethod_Kv
         ValveLossMethod_KNoValve
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum BaseObjTypeEnum
         BaseObjJctFlowKnown
         BaseObjJctPump
         BaseObjJctControlValve
         BaseObjJctBranch
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpResultsEnum
         PumpSpecifyHead
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveResultsEnum
         ValveControlValve
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveLossTypeEum
         LtypeTableKV_Cv
         LtypeKvFactor
         LtypeReliefVentSilencer_RuptureDisk
         LtypeReliefVentSilencer_SpringOpen
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JunctionSpecialConditionEnum
         JctCal_Closed
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SpecialOutputIndexEnum
         SpecZeroFlowCondition
         SpecZeroValue
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum jctvalvetypeEnum
         RELIEF_DIRECT_BACKPRESS_SOLVER
         RELIEF_DIRECT_BACKPRESS_INPUT
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JctValveModelStatusEnum
         jctvalvestatusCONTROLDP_FOR_FULLY_OPEN
         jctvalvestatusCONTROLDP
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SpecialLossCoefficientTypes
         Rejunction
         Contraction
         Expansion
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum heattransferEnum
         rohsenWall
         HTTDPS
@@ -194,29 +237,35 @@ Partial Module GlobalMod
         rohsenBulk
         HEATMODEL_ADIABATIC
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum DatabaseSourceTypeEnum
         Database_AFTStandard
         Database_RefProp
         Database_Chempak
         Database_ASME
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinReferenceEnumeration
         specwinCLReference
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinTemperatureOrEnthalpy
         specwinTemperature
         specwinEnthalpy
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinOptimize
         specwinOptimizeNone
         specwinOptimizeCostReportOnly
         specwinOptimizeAll
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinShowNameNumEnum
         specwinShowNumbers
         specwinShowNames
         specwinShowNamesAndNumbers
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinIconSize
         specwinIconSize200
         specwinIconSize150
@@ -225,26 +274,32 @@ Partial Module GlobalMod
         specwinIconSize50
         specwinIconSize25
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinJunctionSubType
         specwinPRVJct
         specwinTransitionJct
         specwinTankJct
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinFormsEnum
         specwinTank
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum venturilossTypeEnum
         venturilosstypeCd
         venturilosstypeK
         venturilosstypeResistance
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum longbaseareaEnum
         longbaseareaPipeArea
         longbaseareaLongUserInput
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum objsubtypesEnum
         jctsubtypeBase
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum lossTypeEnum
         losscd
         lossKminor
@@ -253,6 +308,7 @@ Partial Module GlobalMod
         SPRAY_VALVE
         HEAD_LOSS
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpCurveTypeEnum
         CUBIC
     End Enum

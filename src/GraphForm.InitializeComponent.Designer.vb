@@ -41,6 +41,7 @@ Partial Friend Class GraphForm
         Me.tb_gr_timeUnits = New CodeBase.RENVEVIABarSubItem()
         Me.tb_gr_GenerationDetails = New CodeBase.SolvaDex()
         Me.tb_gr_AddNewTab = New CodeBase.SolvaDex()
+        Me.tb_gr_ShowHeader = New CodeBase.SolvaDex()
         Me.tb_gr_SaveAs = New CodeBase.SolvaDex()
         Me.tb_gr_Save = New CodeBase.SolvaDex()
         Me.tb_gr_SaveOverwrite = New CodeBase.SolvaDex()
@@ -162,7 +163,7 @@ Partial Friend Class GraphForm
         Me.BarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.tsb_Graph_Results})
         Me.BarManager1.DockControls.Add(Me.barDockControlTop)
         Me.BarManager1.Form = Me
-        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.tb_GR_SelectGraphData, Me.tb_GR_Copy, Me.tb_GR_CopyData, Me.cmCopyData, Me.tb_gr_CopyDataMenu, Me.tb_gr_CopyDataandHeaders, Me.tb_gr_ShowData, Me.tb_Gr_Label, Me.tb_gr_ShowPointMarkers, Me.tb_GR_Legend, Me.tb_gr_LegendShowCheckMarks, Me.tb_gr_CrossHair, Me.tb_gr_ShowRangeFinder, Me.tb_Gr_ShowJctOverlay, Me.tb_gr_ManageJunctionLabels, Me.tb_gr_Zoom100, Me.cmFormat, Me.tb_gr_FormatQuick, Me.tb_Gr_FmtTitle, Me.tb_Gr_FmtAxisX, Me.tb_gr_FmtAxisY, Me.tb_gr_FmtAxisY2, Me.tb_gr_FmtLegend, Me.tb_gr_FmtPlotLines, Me.tb_gr_Series, Me.tb_gr_FormatDetail, Me.cmGraph, Me.tb_gr_TimeShow, Me.tb_gr_timeFontSize, Me.tb_gr_TimeDecimalPlaces, Me.tb_gr_timeUnits, Me.tb_gr_GenerationDetails, Me.tb_gr_AddNewTab, Me.tb_gr_SaveAs, Me.tb_gr_Save, Me.tb_gr_SaveOverwrite, Me.tb_gr_GraphGuide, Me.cmGraphObject, Me.tb_gr_Text, Me.tb_gr_Font, Me.tb_gr_Scale, Me.tb_gr_LegendAlign, Me.tb_gr_LegendDirection, Me.tb_gr_FontGet, Me.tb_gr_BackColor, Me.tb_gr_DeleteAnnot, Me.tb_ResetDefault, Me.tb_ResetLast, Me.tb_gr_FindMaximum, Me.tb_gr_FindMinimum, Me.tb_gr_CreateAnnotationforPoint, Me.tb_gr_CopyPoint, Me.tb_gr_CopySeries, Me.tb_gr_AddToPFATable, Me.tb_gr_RemoveFromPFATable, Me.tb_gr_RemoveJunctionLabel})
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.tb_GR_SelectGraphData, Me.tb_GR_Copy, Me.tb_GR_CopyData, Me.cmCopyData, Me.tb_gr_CopyDataMenu, Me.tb_gr_CopyDataandHeaders, Me.tb_gr_ShowData, Me.tb_Gr_Label, Me.tb_gr_ShowPointMarkers, Me.tb_GR_Legend, Me.tb_gr_LegendShowCheckMarks, Me.tb_gr_CrossHair, Me.tb_gr_ShowRangeFinder, Me.tb_Gr_ShowJctOverlay, Me.tb_gr_ManageJunctionLabels, Me.tb_gr_Zoom100, Me.cmFormat, Me.tb_gr_FormatQuick, Me.tb_Gr_FmtTitle, Me.tb_Gr_FmtAxisX, Me.tb_gr_FmtAxisY, Me.tb_gr_FmtAxisY2, Me.tb_gr_FmtLegend, Me.tb_gr_FmtPlotLines, Me.tb_gr_Series, Me.tb_gr_FormatDetail, Me.cmGraph, Me.tb_gr_TimeShow, Me.tb_gr_timeFontSize, Me.tb_gr_TimeDecimalPlaces, Me.tb_gr_timeUnits, Me.tb_gr_GenerationDetails, Me.tb_gr_AddNewTab, Me.tb_gr_ShowHeader, Me.tb_gr_SaveAs, Me.tb_gr_Save, Me.tb_gr_SaveOverwrite, Me.tb_gr_GraphGuide, Me.cmGraphObject, Me.tb_gr_Text, Me.tb_gr_Font, Me.tb_gr_Scale, Me.tb_gr_LegendAlign, Me.tb_gr_LegendDirection, Me.tb_gr_FontGet, Me.tb_gr_BackColor, Me.tb_gr_DeleteAnnot, Me.tb_ResetDefault, Me.tb_ResetLast, Me.tb_gr_FindMaximum, Me.tb_gr_FindMinimum, Me.tb_gr_CreateAnnotationforPoint, Me.tb_gr_CopyPoint, Me.tb_gr_CopySeries, Me.tb_gr_AddToPFATable, Me.tb_gr_RemoveFromPFATable, Me.tb_gr_RemoveJunctionLabel})
         '
         'tsb_Graph_Results
         '
@@ -246,7 +247,7 @@ Partial Friend Class GraphForm
         Me.tb_gr_FormatDetail.Text = "Detailed Format..."
         Me.cmGraph.Name = "cmGraph"
         Me.cmGraph.Text = "Graph"
-        Me.cmGraph.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.tb_gr_TimeShow, Me.tb_gr_timeFontSize, Me.tb_gr_TimeDecimalPlaces, Me.tb_gr_timeUnits, Me.tb_gr_GenerationDetails, Me.tb_gr_AddNewTab})
+        Me.cmGraph.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.tb_gr_TimeShow, Me.tb_gr_timeFontSize, Me.tb_gr_TimeDecimalPlaces, Me.tb_gr_timeUnits, Me.tb_gr_GenerationDetails, Me.tb_gr_AddNewTab, Me.tb_gr_ShowHeader})
         Me.tb_gr_TimeShow.Name = "tb_gr_TimeShow"
         Me.tb_gr_TimeShow.Text = "Show Time"
         Me.tb_gr_TimeShow.ButtonStyle = DevExpress.XtraBars.BarButtonStyle.Check
@@ -260,6 +261,8 @@ Partial Friend Class GraphForm
         Me.tb_gr_GenerationDetails.Text = "Generation Details..."
         Me.tb_gr_AddNewTab.Name = "tb_gr_AddNewTab"
         Me.tb_gr_AddNewTab.Text = "Add New Graph Tab"
+        Me.tb_gr_ShowHeader.Name = "tb_gr_ShowHeader"
+        Me.tb_gr_ShowHeader.Text = "Show Header"
         Me.tb_gr_SaveAs.Name = "tb_gr_SaveAs"
         Me.tb_gr_SaveAs.Text = "Save Graph As..."
         Me.tb_gr_Save.Name = "tb_gr_Save"

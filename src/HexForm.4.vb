@@ -50,7 +50,7 @@ Implements JUNCTION.iSpecWinOptimization
 		' A type value of 0 means no catalog type, and the diameter box is left as the user set
 		' it.
 		If PipeType > 0 Then
-			myPipeType = PipeMaterialList.Item(PipeMaterial).PipeSize(PipeSize).PipeType(PipeType)
+			myPipeType = PipeMaterialList(PipeMaterial).PipeSize(PipeSize).PipeType(PipeType)
 			
 			'From the user's selection, calculate the inner diameter
 			TXT_InnerDiameter.Text = ""

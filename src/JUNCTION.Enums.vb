@@ -1,39 +1,48 @@
 Partial Module JUNCTION
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JUNCTION_TYPE
         jtSpray
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpRelate
         Parallel
         Series
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FlowParameter
         LBMSec
         CFSec
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PressureParameter
         PSIDiff
         FTHead
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valvetypeEnum
         Internal
         [exit]
         InlineExit
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum OpenType
         SnapOpen
         SteppedOpen
         PressureOpen
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CloseType
         SnapClose
         SteppedClose
         PressureClose
         NeverClose
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum remotelocationtypeEnum
         remoteinlet
         remoteoutlet
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum losstypeEnum
         LossCvConstant
         Kv_Constant
@@ -44,6 +53,7 @@ Partial Module JUNCTION
         losstypeKvVariable
         losstypeCdAConstant
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SpecialCondEnum
         None
         SpecialCond_UpstreamBlocked
@@ -52,6 +62,7 @@ Partial Module JUNCTION
         specialCondNone
         specialCondOpen
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum DirectEnum
         bAreaTypeDischarge_In
         bAreaTypeDischarge_Com

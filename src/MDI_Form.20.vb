@@ -239,7 +239,7 @@ Partial Friend Class MDI_Form
 
     End Sub
 
-    Private Sub RepositoryItemSearchControl1_Click(sender As Object, e As EventArgs)
+    Private Sub RepositoryItemSearchControl1_Click(sender As Object, e As EventArgs) Handles RepositoryItemSearchControl1.Click
         ' A click in the box shows the list for the text already there, as entering the box does.
         If SearchUC.Visible And Me.Controls.Contains(SearchUC) Then
         Else
@@ -249,7 +249,7 @@ Partial Friend Class MDI_Form
         ShowSearch(Search.EditValue)
     End Sub
 
-    Private Sub RepositoryItemSearchControl1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub RepositoryItemSearchControl1_KeyDown(sender As Object, e As KeyEventArgs) Handles RepositoryItemSearchControl1.KeyDown
         ' Up and Down reach MDI_Form_KeyDown through the form's key preview. Enter picks the
         ' selected row of the list and Escape closes the list.
         If SearchUC.Visible = False Then Exit Sub

@@ -5,6 +5,9 @@
 ' MDIMenusTools_Load); captions are the English texts that UpdateMenuTextAndLanguage translates.
 Partial Class MDI_Form
 
+    Friend WithEvents tb_tools_PelsaTix As CodeBase.SolvaDex
+    Friend WithEvents PNL_MainToolBars1 As System.Windows.Forms.Panel
+
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -542,6 +545,7 @@ Partial Class MDI_Form
         Me.tsbMagnifierVR = New CodeBase.SolvaDex()
         Me.tb_propView_SC = New CodeBase.SolvaDex()
         Me.tb_propViewer_CP = New CodeBase.SolvaDex()
+        Me.tb_tools_PelsaTix = New CodeBase.SolvaDex()
         Me.RepositoryItemSearchControl1 = New DevExpress.XtraEditors.Repository.RepositoryItemSearchControl()
         Me.ToolTipController1 = New DevExpress.Utils.ToolTipController(Me.components)
         Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
@@ -556,6 +560,7 @@ Partial Class MDI_Form
         Me.Application_Help = New System.Windows.Forms.HelpProvider()
         Me.Examples_Help_US = New System.Windows.Forms.HelpProvider()
         Me.Examples_Help_SI = New System.Windows.Forms.HelpProvider()
+        Me.PNL_MainToolBars1 = New System.Windows.Forms.Panel()
         Me.DockLayer = New MDIFormDockLayer()
         Me.BarManager1.BeginInit()
         Me.SuspendLayout()
@@ -655,9 +660,9 @@ Partial Class MDI_Form
             Me.tb_P_NoSnap, Me.tb_Dev_GenerateLangXMLs, Me.tb_options_language_SpanishIberian, Me.tb_CompareScen_Parent, Me.tb_CompareScen_Ancestors, Me.tb_CompareScen_Custom,
             Me.tb_Tools_MeVsParent, Me.tb_Tools_MyAncestors, Me.tb_Tools_OpenScenarioCompare, Me.MNU_Developer_DiagnosticWindow, Me.tb_Tools_ModelDiagnostics, Me.tb_Help_Online,
             Me.ts_sm_Edit_SelectShortestPath_AtoB, Me.ts_sm_Edit_SelectShortestPath_BtoA, Me.tb_P_CreateForceSet, Me.tb_Analysis_AnalysisSetup, Me.tsbPointVR, Me.tsbPanVR,
-            Me.tsbMagnifierVR, Me.tb_propView_SC, Me.tb_propViewer_CP})
+            Me.tsbMagnifierVR, Me.tb_propView_SC, Me.tb_propViewer_CP, Me.tb_tools_PelsaTix})
         Me.BarManager1.MainMenu = Me.ts_Main
-        Me.BarManager1.MaxItemId = 519
+        Me.BarManager1.MaxItemId = 520
         Me.BarManager1.RepositoryItems.AddRange(New Object() {Me.RepositoryItemSearchControl1})
         Me.BarManager1.ToolTipController = Me.ToolTipController1
         '
@@ -677,7 +682,7 @@ Partial Class MDI_Form
         Me.tsb_Common.Text = "Common"
         Me.tsb_Common.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
         Me.tsb_Common.DockRow = 1
-        Me.tsb_Common.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Open), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Save), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Print), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_ScenarioManager), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_LastScenario), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_SystemProperties), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Checklist), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Run), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_OutputControl), New DevExpress.XtraBars.LinkPersistInfo(Me.Search)})
+        Me.tsb_Common.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Open), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Save), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Print), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_ScenarioManager), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_LastScenario), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_SystemProperties), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Checklist), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_Run), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Common_OutputControl), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_Primary), New DevExpress.XtraBars.LinkPersistInfo(Me.Search)})
         '
         'tsb_Workspace
         '
@@ -686,7 +691,7 @@ Partial Class MDI_Form
         Me.tsb_Workspace.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
         Me.tsb_Workspace.DockRow = 2
         Me.tsb_Workspace.Visible = False
-        Me.tsb_Workspace.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeWorkspaceP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeModelDataP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeOutputP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeGraphResultsP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeVisualReportP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Paste), New DevExpress.XtraBars.LinkPersistInfo(Me.tbWrkspaceHints), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Undo), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Cut), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Copy), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Duplicate), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Delete), New DevExpress.XtraBars.LinkPersistInfo(Me.tsbPoint), New DevExpress.XtraBars.LinkPersistInfo(Me.tsbPan), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Find), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Reverse), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_RotateIconsLeft), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_RotateIconsRight), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_lock), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_SelectIcon), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_LastView), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_OPENSPEC), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_spec_cond), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_ListUndefinedObjects), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_status), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_LinkSelectedPipesO), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_SelectLinkedPipesO), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ZOOMHEADER_WS), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ZOOM100), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_ZoomIn), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_ZoomOut), New DevExpress.XtraBars.LinkPersistInfo(Me.AlternateIconsToolStripMenuItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleDockScenarioTab), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_GLOBAL_EDIT), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ALIGN), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ZOOMWS), New DevExpress.XtraBars.LinkPersistInfo(Me.ts_Primary), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Redo), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Magnifier)})
+        Me.tsb_Workspace.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Paste), New DevExpress.XtraBars.LinkPersistInfo(Me.tbWrkspaceHints), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Undo), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Cut), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Copy), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Duplicate), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Delete), New DevExpress.XtraBars.LinkPersistInfo(Me.tsbPoint), New DevExpress.XtraBars.LinkPersistInfo(Me.tsbPan), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Find), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Reverse), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_RotateIconsLeft), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_RotateIconsRight), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_lock), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_SelectIcon), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_LastView), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_OPENSPEC), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_spec_cond), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_ListUndefinedObjects), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_status), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_LinkSelectedPipesO), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_SelectLinkedPipesO), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ZOOMHEADER_WS), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ZOOM100), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_ZoomIn), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_ZoomOut), New DevExpress.XtraBars.LinkPersistInfo(Me.AlternateIconsToolStripMenuItem), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleDockScenarioTab), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_GLOBAL_EDIT), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ALIGN), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ZOOMWS), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Redo), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Workspace_Magnifier)})
         '
         'tsb_Input
         '
@@ -1476,18 +1481,21 @@ Partial Class MDI_Form
         Me.tb_Window_Output.Caption = "&Output"
         Me.tb_Window_Output.Id = 113
         Me.tb_Window_Output.Name = "tb_Window_Output"
+        Me.tb_Window_Output.ImageOptions.Image = My.Resources.Resources.ti_tb_Window_Output
         '
         'tb_Window_GraphResults
         '
         Me.tb_Window_GraphResults.Caption = "&Graph Results"
         Me.tb_Window_GraphResults.Id = 114
         Me.tb_Window_GraphResults.Name = "tb_Window_GraphResults"
+        Me.tb_Window_GraphResults.ImageOptions.Image = My.Resources.Resources.ti_tb_Window_GraphResults
         '
         'tb_Window_ModelData
         '
         Me.tb_Window_ModelData.Caption = "&Model Data"
         Me.tb_Window_ModelData.Id = 115
         Me.tb_Window_ModelData.Name = "tb_Window_ModelData"
+        Me.tb_Window_ModelData.ImageOptions.Image = My.Resources.Resources.ti_tb_Window_ModelData
         '
         'tb_ChangeWorkspaceP
         '
@@ -1500,12 +1508,14 @@ Partial Class MDI_Form
         Me.tb_Window_VisualReport.Caption = "&Visual Report"
         Me.tb_Window_VisualReport.Id = 117
         Me.tb_Window_VisualReport.Name = "tb_Window_VisualReport"
+        Me.tb_Window_VisualReport.ImageOptions.Image = My.Resources.Resources.ti_tb_Window_VisualReport
         '
         'tb_Window_Workspace
         '
         Me.tb_Window_Workspace.Caption = "&Workspace"
         Me.tb_Window_Workspace.Id = 118
         Me.tb_Window_Workspace.Name = "tb_Window_Workspace"
+        Me.tb_Window_Workspace.ImageOptions.Image = My.Resources.Resources.ti_tb_Window_Workspace
         '
         'tb_ChangeModelDataP
         '
@@ -1581,7 +1591,7 @@ Partial Class MDI_Form
         '
         'tb_Options_ToolbarCustomize
         '
-        Me.tb_Options_ToolbarCustomize.Caption = "Toolbar Customize"
+        Me.tb_Options_ToolbarCustomize.Caption = "Customize Toolbar..."
         Me.tb_Options_ToolbarCustomize.Id = 131
         Me.tb_Options_ToolbarCustomize.Name = "tb_Options_ToolbarCustomize"
         '
@@ -1611,7 +1621,7 @@ Partial Class MDI_Form
         '
         'tb_Arrange_SnaptoGrid
         '
-        Me.tb_Arrange_SnaptoGrid.Caption = "Snapto Grid"
+        Me.tb_Arrange_SnaptoGrid.Caption = "Snap to Grid"
         Me.tb_Arrange_SnaptoGrid.Id = 136
         Me.tb_Arrange_SnaptoGrid.Name = "tb_Arrange_SnaptoGrid"
         '
@@ -1821,7 +1831,7 @@ Partial Class MDI_Form
         '
         'TB_DEVELOPER_PRINTINDEXES
         '
-        Me.TB_DEVELOPER_PRINTINDEXES.Caption = "Printindexes"
+        Me.TB_DEVELOPER_PRINTINDEXES.Caption = "Print Indexes"
         Me.TB_DEVELOPER_PRINTINDEXES.Id = 171
         Me.TB_DEVELOPER_PRINTINDEXES.Name = "TB_DEVELOPER_PRINTINDEXES"
         '
@@ -1833,55 +1843,55 @@ Partial Class MDI_Form
         '
         'TB_DEVELOPER_PRINTLEGS
         '
-        Me.TB_DEVELOPER_PRINTLEGS.Caption = "Printlegs"
+        Me.TB_DEVELOPER_PRINTLEGS.Caption = "Print Legs"
         Me.TB_DEVELOPER_PRINTLEGS.Id = 173
         Me.TB_DEVELOPER_PRINTLEGS.Name = "TB_DEVELOPER_PRINTLEGS"
         '
         'TB_DEVELOPER_PRINTLEGTYPES
         '
-        Me.TB_DEVELOPER_PRINTLEGTYPES.Caption = "Printlegtypes"
+        Me.TB_DEVELOPER_PRINTLEGTYPES.Caption = "Print Leg Types"
         Me.TB_DEVELOPER_PRINTLEGTYPES.Id = 174
         Me.TB_DEVELOPER_PRINTLEGTYPES.Name = "TB_DEVELOPER_PRINTLEGTYPES"
         '
         'TB_DEVELOPER_EXEMODE
         '
-        Me.TB_DEVELOPER_EXEMODE.Caption = "Exemode"
+        Me.TB_DEVELOPER_EXEMODE.Caption = "EXE Mode"
         Me.TB_DEVELOPER_EXEMODE.Id = 175
         Me.TB_DEVELOPER_EXEMODE.Name = "TB_DEVELOPER_EXEMODE"
         '
         'TB_DEVELOPER_SOLVERERRORTRAPPING
         '
-        Me.TB_DEVELOPER_SOLVERERRORTRAPPING.Caption = "Solvererrortrapping"
+        Me.TB_DEVELOPER_SOLVERERRORTRAPPING.Caption = "Solver Error Trapping"
         Me.TB_DEVELOPER_SOLVERERRORTRAPPING.Id = 176
         Me.TB_DEVELOPER_SOLVERERRORTRAPPING.Name = "TB_DEVELOPER_SOLVERERRORTRAPPING"
         '
         'TB_DEVELOPER_OPT_DOTPRINT
         '
-        Me.TB_DEVELOPER_OPT_DOTPRINT.Caption = "Opt Dotprint"
+        Me.TB_DEVELOPER_OPT_DOTPRINT.Caption = "Opt Dot Print"
         Me.TB_DEVELOPER_OPT_DOTPRINT.Id = 177
         Me.TB_DEVELOPER_OPT_DOTPRINT.Name = "TB_DEVELOPER_OPT_DOTPRINT"
         '
         'TB_DEVELOPER_OPT_OPENDOTFILE
         '
-        Me.TB_DEVELOPER_OPT_OPENDOTFILE.Caption = "Opt Opendotfile"
+        Me.TB_DEVELOPER_OPT_OPENDOTFILE.Caption = "Opt Open Dot File"
         Me.TB_DEVELOPER_OPT_OPENDOTFILE.Id = 178
         Me.TB_DEVELOPER_OPT_OPENDOTFILE.Name = "TB_DEVELOPER_OPT_OPENDOTFILE"
         '
         'TB_DEVELOPER_OPT_DEBUGLINKBASIS
         '
-        Me.TB_DEVELOPER_OPT_DEBUGLINKBASIS.Caption = "Opt Debuglinkbasis"
+        Me.TB_DEVELOPER_OPT_DEBUGLINKBASIS.Caption = "Opt Debug Link Basis"
         Me.TB_DEVELOPER_OPT_DEBUGLINKBASIS.Id = 179
         Me.TB_DEVELOPER_OPT_DEBUGLINKBASIS.Name = "TB_DEVELOPER_OPT_DEBUGLINKBASIS"
         '
         'TB_DEVELOPER_OPT_DEBUGALL
         '
-        Me.TB_DEVELOPER_OPT_DEBUGALL.Caption = "Opt Debugall"
+        Me.TB_DEVELOPER_OPT_DEBUGALL.Caption = "Opt Debug All"
         Me.TB_DEVELOPER_OPT_DEBUGALL.Id = 180
         Me.TB_DEVELOPER_OPT_DEBUGALL.Name = "TB_DEVELOPER_OPT_DEBUGALL"
         '
         'TB_DEVELOPER_HIDEDEVELOPERMENU
         '
-        Me.TB_DEVELOPER_HIDEDEVELOPERMENU.Caption = "Hidedevelopermenu"
+        Me.TB_DEVELOPER_HIDEDEVELOPERMENU.Caption = "Hide Developer Menu"
         Me.TB_DEVELOPER_HIDEDEVELOPERMENU.Id = 181
         Me.TB_DEVELOPER_HIDEDEVELOPERMENU.Name = "TB_DEVELOPER_HIDEDEVELOPERMENU"
         '
@@ -1893,19 +1903,19 @@ Partial Class MDI_Form
         '
         'TB_DEVELOPER_ENABLE_ALL_TB
         '
-        Me.TB_DEVELOPER_ENABLE_ALL_TB.Caption = "Enable All TB"
+        Me.TB_DEVELOPER_ENABLE_ALL_TB.Caption = "Enable All Toolbar Items"
         Me.TB_DEVELOPER_ENABLE_ALL_TB.Id = 183
         Me.TB_DEVELOPER_ENABLE_ALL_TB.Name = "TB_DEVELOPER_ENABLE_ALL_TB"
         '
         'TB_DEVELOPER_CHANGETEETOBRANCH
         '
-        Me.TB_DEVELOPER_CHANGETEETOBRANCH.Caption = "Changeteetobranch"
+        Me.TB_DEVELOPER_CHANGETEETOBRANCH.Caption = "Change Tee to Branch"
         Me.TB_DEVELOPER_CHANGETEETOBRANCH.Id = 184
         Me.TB_DEVELOPER_CHANGETEETOBRANCH.Name = "TB_DEVELOPER_CHANGETEETOBRANCH"
         '
         'TB_DEVELOPER_CHANGEALLTEESTOBRANCHES
         '
-        Me.TB_DEVELOPER_CHANGEALLTEESTOBRANCHES.Caption = "Changeallteestobranches"
+        Me.TB_DEVELOPER_CHANGEALLTEESTOBRANCHES.Caption = "Change All Tees to Branches"
         Me.TB_DEVELOPER_CHANGEALLTEESTOBRANCHES.Id = 185
         Me.TB_DEVELOPER_CHANGEALLTEESTOBRANCHES.Name = "TB_DEVELOPER_CHANGEALLTEESTOBRANCHES"
         '
@@ -1983,7 +1993,7 @@ Partial Class MDI_Form
         '
         'TB_VIEW_SHOWDATA_PIPESANDJUNCTIONS
         '
-        Me.TB_VIEW_SHOWDATA_PIPESANDJUNCTIONS.Caption = "Pipesandjunctions..."
+        Me.TB_VIEW_SHOWDATA_PIPESANDJUNCTIONS.Caption = "Pipes and Junctions"
         Me.TB_VIEW_SHOWDATA_PIPESANDJUNCTIONS.Id = 198
         Me.TB_VIEW_SHOWDATA_PIPESANDJUNCTIONS.Name = "TB_VIEW_SHOWDATA_PIPESANDJUNCTIONS"
         '
@@ -2124,7 +2134,7 @@ Partial Class MDI_Form
         '
         'tbWrkspaceHints
         '
-        Me.tbWrkspaceHints.Caption = "Tb Wrkspace Hints"
+        Me.tbWrkspaceHints.Caption = "Workspace Hints"
         Me.tbWrkspaceHints.Id = 221
         Me.tbWrkspaceHints.Name = "tbWrkspaceHints"
         '
@@ -2264,13 +2274,13 @@ Partial Class MDI_Form
         '
         'TB_OPENSPEC
         '
-        Me.TB_OPENSPEC.Caption = "Openspec"
+        Me.TB_OPENSPEC.Caption = "Open Specifications"
         Me.TB_OPENSPEC.Id = 244
         Me.TB_OPENSPEC.Name = "TB_OPENSPEC"
         '
         'tb_Workspace_spec_cond
         '
-        Me.tb_Workspace_spec_cond.Caption = "Spec cond"
+        Me.tb_Workspace_spec_cond.Caption = "Special Conditions"
         Me.tb_Workspace_spec_cond.Id = 245
         Me.tb_Workspace_spec_cond.Name = "tb_Workspace_spec_cond"
         '
@@ -2408,13 +2418,13 @@ Partial Class MDI_Form
         '
         'tb_LinkSelectedPipesO
         '
-        Me.tb_LinkSelectedPipesO.Caption = "Link Selected Pipes O"
+        Me.tb_LinkSelectedPipesO.Caption = "Link Selected Pipes"
         Me.tb_LinkSelectedPipesO.Id = 268
         Me.tb_LinkSelectedPipesO.Name = "tb_LinkSelectedPipesO"
         '
         'tb_SelectLinkedPipesO
         '
-        Me.tb_SelectLinkedPipesO.Caption = "Select Linked Pipes O"
+        Me.tb_SelectLinkedPipesO.Caption = "Select Linked Pipes"
         Me.tb_SelectLinkedPipesO.Id = 269
         Me.tb_SelectLinkedPipesO.Name = "tb_SelectLinkedPipesO"
         '
@@ -2483,6 +2493,7 @@ Partial Class MDI_Form
         Me.tb_GR_FormatDetail.Caption = "Format Detail"
         Me.tb_GR_FormatDetail.Id = 280
         Me.tb_GR_FormatDetail.Name = "tb_GR_FormatDetail"
+        Me.tb_GR_FormatDetail.ImageOptions.Image = My.Resources.Resources.GuideFormatting16x16
         '
         'tb_GR_HotSpot
         '
@@ -2522,7 +2533,7 @@ Partial Class MDI_Form
         '
         'tb_Gr_ShowJctOverlay
         '
-        Me.tb_Gr_ShowJctOverlay.Caption = "Show Jct Overlay"
+        Me.tb_Gr_ShowJctOverlay.Caption = "Show Junction Overlay"
         Me.tb_Gr_ShowJctOverlay.Id = 287
         Me.tb_Gr_ShowJctOverlay.Name = "tb_Gr_ShowJctOverlay"
         '
@@ -2726,7 +2737,7 @@ Partial Class MDI_Form
         '
         'AlternateIconsToolStripMenuItem
         '
-        Me.AlternateIconsToolStripMenuItem.Caption = "Alternate Icons Tool Strip Menu Item"
+        Me.AlternateIconsToolStripMenuItem.Caption = "Alternate Icons"
         Me.AlternateIconsToolStripMenuItem.Id = 321
         Me.AlternateIconsToolStripMenuItem.Name = "AlternateIconsToolStripMenuItem"
         '
@@ -2792,7 +2803,7 @@ Partial Class MDI_Form
         '
         'ToggleDockScenarioTab
         '
-        Me.ToggleDockScenarioTab.Caption = "Toggle Dock Scenario Tab"
+        Me.ToggleDockScenarioTab.Caption = "Dock Scenario Tab"
         Me.ToggleDockScenarioTab.Id = 332
         Me.ToggleDockScenarioTab.Name = "ToggleDockScenarioTab"
         '
@@ -3093,9 +3104,10 @@ Partial Class MDI_Form
         '
         'ts_P_Arrange_Segments
         '
-        Me.ts_P_Arrange_Segments.Caption = "Ts P Arrange Segments"
+        Me.ts_P_Arrange_Segments.Caption = "Add/Remove &Segments"
         Me.ts_P_Arrange_Segments.Id = 382
         Me.ts_P_Arrange_Segments.Name = "ts_P_Arrange_Segments"
+        Me.ts_P_Arrange_Segments.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ARRANGE_SEGMENTPIPE_ADD), New DevExpress.XtraBars.LinkPersistInfo(Me.SegmentTop), New DevExpress.XtraBars.LinkPersistInfo(Me.SegmentBottom), New DevExpress.XtraBars.LinkPersistInfo(Me.Segment2), New DevExpress.XtraBars.LinkPersistInfo(Me.Segment4), New DevExpress.XtraBars.LinkPersistInfo(Me.Segment3), New DevExpress.XtraBars.LinkPersistInfo(Me.Segment5), New DevExpress.XtraBars.LinkPersistInfo(Me.Remove2), New DevExpress.XtraBars.LinkPersistInfo(Me.Remove3), New DevExpress.XtraBars.LinkPersistInfo(Me.Remove4), New DevExpress.XtraBars.LinkPersistInfo(Me.Remove5), New DevExpress.XtraBars.LinkPersistInfo(Me.TB_ARRANGE_SEGMENTPIPE_REMOVE)})
         '
         'TB_GLOBAL_EDIT
         '
@@ -3128,6 +3140,7 @@ Partial Class MDI_Form
         Me.ts_Primary.Caption = "Primary Windows"
         Me.ts_Primary.Id = 387
         Me.ts_Primary.Name = "ts_Primary"
+        Me.ts_Primary.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeWorkspaceP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeModelDataP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeOutputP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeGraphResultsP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_ChangeVisualReportP)})
         '
         'tb_Options_OutputLanguage
         '
@@ -3141,7 +3154,7 @@ Partial Class MDI_Form
         Me.ts_Tools.Caption = "&Tools"
         Me.ts_Tools.Id = 389
         Me.ts_Tools.Name = "ts_Tools"
-        Me.ts_Tools.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_Options), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_Integration_Query), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_DesignAlerts), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_NFPAOptions), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_ExcelExportManager), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_MultiConditionEvents), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_SizingLockCurrent), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_UnlockSizing), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_UndoSizing), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_ShowSizingStatus), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_ShowSizingSummary), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_MeVsParent), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_MyAncestors), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_OpenScenarioCompare), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_ModelDiagnostics), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_propView_SC), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_propViewer_CP)})
+        Me.ts_Tools.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_Options), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_Integration_Query), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_DesignAlerts), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_NFPAOptions), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_ExcelExportManager), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_MultiConditionEvents), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_SizingLockCurrent), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_UnlockSizing), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_UndoSizing), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_ShowSizingStatus), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_ShowSizingSummary), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_MeVsParent), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_MyAncestors), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_OpenScenarioCompare), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Tools_ModelDiagnostics), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_propView_SC), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_propViewer_CP), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_tools_PelsaTix)})
         '
         'tb_Help_UserGuides
         '
@@ -3213,7 +3226,7 @@ Partial Class MDI_Form
         '
         'tb_Options_CustomizeGraph
         '
-        Me.tb_Options_CustomizeGraph.Caption = "Customize Graph"
+        Me.tb_Options_CustomizeGraph.Caption = "Customize Graph..."
         Me.tb_Options_CustomizeGraph.Id = 400
         Me.tb_Options_CustomizeGraph.Name = "tb_Options_CustomizeGraph"
         '
@@ -3225,7 +3238,7 @@ Partial Class MDI_Form
         '
         'tb_Options_ToolbarandTooltips
         '
-        Me.tb_Options_ToolbarandTooltips.Caption = "Toolbarand Tooltips"
+        Me.tb_Options_ToolbarandTooltips.Caption = "Toolbar and Tooltips..."
         Me.tb_Options_ToolbarandTooltips.Id = 402
         Me.tb_Options_ToolbarandTooltips.Name = "tb_Options_ToolbarandTooltips"
         '
@@ -3237,7 +3250,7 @@ Partial Class MDI_Form
         '
         'tb_Options_Modules
         '
-        Me.tb_Options_Modules.Caption = "Modules"
+        Me.tb_Options_Modules.Caption = "Modules..."
         Me.tb_Options_Modules.Id = 404
         Me.tb_Options_Modules.Name = "tb_Options_Modules"
         '
@@ -3789,7 +3802,7 @@ Partial Class MDI_Form
         '
         'BTN_SplitPipeIntermediateElev
         '
-        Me.BTN_SplitPipeIntermediateElev.Caption = "Btn Split Pipe Intermediate Elev"
+        Me.BTN_SplitPipeIntermediateElev.Caption = "Split Pipe at Intermediate Elevations..."
         Me.BTN_SplitPipeIntermediateElev.Id = 495
         Me.BTN_SplitPipeIntermediateElev.Name = "BTN_SplitPipeIntermediateElev"
         '
@@ -3825,37 +3838,37 @@ Partial Class MDI_Form
         '
         'tb_CompareScen_Parent
         '
-        Me.tb_CompareScen_Parent.Caption = "Parent"
+        Me.tb_CompareScen_Parent.Caption = "Compare to Parent..."
         Me.tb_CompareScen_Parent.Id = 501
         Me.tb_CompareScen_Parent.Name = "tb_CompareScen_Parent"
         '
         'tb_CompareScen_Ancestors
         '
-        Me.tb_CompareScen_Ancestors.Caption = "Ancestors"
+        Me.tb_CompareScen_Ancestors.Caption = "Compare to Ancestors..."
         Me.tb_CompareScen_Ancestors.Id = 502
         Me.tb_CompareScen_Ancestors.Name = "tb_CompareScen_Ancestors"
         '
         'tb_CompareScen_Custom
         '
-        Me.tb_CompareScen_Custom.Caption = "Custom"
+        Me.tb_CompareScen_Custom.Caption = "Custom Comparison..."
         Me.tb_CompareScen_Custom.Id = 503
         Me.tb_CompareScen_Custom.Name = "tb_CompareScen_Custom"
         '
         'tb_Tools_MeVsParent
         '
-        Me.tb_Tools_MeVsParent.Caption = "Me Vs Parent..."
+        Me.tb_Tools_MeVsParent.Caption = "Compare to Parent..."
         Me.tb_Tools_MeVsParent.Id = 504
         Me.tb_Tools_MeVsParent.Name = "tb_Tools_MeVsParent"
         '
         'tb_Tools_MyAncestors
         '
-        Me.tb_Tools_MyAncestors.Caption = "My Ancestors..."
+        Me.tb_Tools_MyAncestors.Caption = "Compare to Ancestors..."
         Me.tb_Tools_MyAncestors.Id = 505
         Me.tb_Tools_MyAncestors.Name = "tb_Tools_MyAncestors"
         '
         'tb_Tools_OpenScenarioCompare
         '
-        Me.tb_Tools_OpenScenarioCompare.Caption = "Open Scenario Compare..."
+        Me.tb_Tools_OpenScenarioCompare.Caption = "Scenario Comparison..."
         Me.tb_Tools_OpenScenarioCompare.Id = 506
         Me.tb_Tools_OpenScenarioCompare.Name = "tb_Tools_OpenScenarioCompare"
         '
@@ -3921,15 +3934,22 @@ Partial Class MDI_Form
         '
         'tb_propView_SC
         '
-        Me.tb_propView_SC.Caption = "Prop View SC"
+        Me.tb_propView_SC.Caption = "SteamCalc..."
         Me.tb_propView_SC.Id = 517
         Me.tb_propView_SC.Name = "tb_propView_SC"
         '
         'tb_propViewer_CP
         '
-        Me.tb_propViewer_CP.Caption = "Prop Viewer CP"
+        Me.tb_propViewer_CP.Caption = "Chempak..."
         Me.tb_propViewer_CP.Id = 518
         Me.tb_propViewer_CP.Name = "tb_propViewer_CP"
+        '
+        'tb_tools_PelsaTix
+        '
+        Me.tb_tools_PelsaTix.Caption = "PelsaTix"
+        Me.tb_tools_PelsaTix.Id = 519
+        Me.tb_tools_PelsaTix.Name = "tb_tools_PelsaTix"
+        Me.tb_tools_PelsaTix.ButtonStyle = DevExpress.XtraBars.BarButtonStyle.Check
         '
         'RepositoryItemSearchControl1
         '
@@ -3969,6 +3989,14 @@ Partial Class MDI_Form
         '
         Me.TIM_AutoSave.Interval = 60000
         '
+        'PNL_MainToolBars1: the main menu and the common toolbar (barDockControlTop)
+        '
+        Me.PNL_MainToolBars1.AutoSize = True
+        Me.PNL_MainToolBars1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.PNL_MainToolBars1.Controls.Add(Me.barDockControlTop)
+        Me.PNL_MainToolBars1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PNL_MainToolBars1.Name = "PNL_MainToolBars1"
+        '
         'DockLayer
         '
         Me.DockLayer.Name = "DockLayer"
@@ -3981,7 +4009,7 @@ Partial Class MDI_Form
         Me.Controls.Add(Me.barDockControlLeft)
         Me.Controls.Add(Me.barDockControlRight)
         Me.Controls.Add(Me.barDockControlBottom)
-        Me.Controls.Add(Me.barDockControlTop)
+        Me.Controls.Add(Me.PNL_MainToolBars1)
         Me.KeyPreview = True
         Me.Name = "MDI_Form"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

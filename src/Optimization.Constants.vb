@@ -1,3 +1,7 @@
+' Constants that the code of Optimization uses and no file declares. A value the code shows (a comment, the junction
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' reason; the others are numbered in order of first use within their family (the routine they are passed to,
+' or their common prefix).
 Partial Module Optimization
     Private Const priInput As Integer = 0
     Private Const ctlpcSpeed As Integer = 0
@@ -7,14 +11,18 @@ Partial Module Optimization
     Private Const ctlpcSizeContinuous As Integer = 4
     Private Const ctlpcNone As Integer = 5
     Private Const OptNone As Integer = 0
-    Private Const OptObjectiveSpecCostScaleFactor As Integer = 1
-    Private Const OptBinaryGA As Integer = 2
-    Private Const OptBFGS As Integer = 3
-    Private Const OptGSCBeta As Integer = 4
-    Private Const OptGSCLeastSquares As Integer = 5
-    Private Const OptObjectiveConstraintType As Integer = 6
+    Private Const OptBinaryGA As Integer = 1
+    Private Const OptBFGS As Integer = 2
+    Private Const OptGSCLeastSquares As Integer = 3
+    Private Const OptConstraintEquality As Integer = 4
+    Private Const OptConstraintMinimumLeastSquares As Integer = 5
+    Private Const OptConstraintWeightedLeastSquares As Integer = 6
+    Private Const OptConstraintMinimumWeightedLeastSquares As Integer = 7
     Private Const vbMinimum As Integer = 0
     Private Const PosHuge As Integer = 0
+    Private Const OptObjectiveSpecCostScaleFactor As Integer = 0
+    Private Const OptObjectiveConstraintType As Integer = 1
+    Private Const OptGSCBeta As Integer = 0
     Private Const dtRectangular As Integer = 0
     Private Const GSCDesignFactor As Integer = 0
     Private Const GSCRoughness As Integer = 1
@@ -87,7 +95,7 @@ Partial Module Optimization
     Private Const optparamCodeCSTSRFCA As Integer = 3
     Private Const optparamCodeCSTWEIGHT As Integer = 4
     Private Const optparamCodeCSTWGHTP As Integer = 5
-    Private Const optparamCodeSPMANUF As Integer = 6
-    Private Const optparamCodeJCTMANUFACTURER As Integer = 7
+    Private Const optparamCodeSPMANUF As Integer = 0
+    Private Const optparamCodeJCTMANUFACTURER As Integer = 0
     Private Const optlevelContinuous As Integer = 0
 End Module

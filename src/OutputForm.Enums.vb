@@ -1,4 +1,5 @@
 Partial Class OutputForm
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SortOrderEnum
         SortOrderAscending
         SortOrderDescending

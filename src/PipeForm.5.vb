@@ -184,7 +184,7 @@ Partial Friend Class PipeForm
 		' Index 0 and "no selection" (-1) are both treated as not chosen. All three of material,
 		' size and type are needed to look up the pipe type.
 		If (TempCode > 0) And (DiameterIndex > 0) And (TypeIndex > 0) Then
-			TempPipe = PipeMaterialList.Item(TempCode).PipeSize(DiameterIndex).PipeType(TypeIndex)
+			TempPipe = PipeMaterialList(TempCode).PipeSize(DiameterIndex).PipeType(TypeIndex)
 			TXT_Friction.Text = ""
 			With CMB_FrictionType
 				' The friction type list is rebuilt with only the database's model, and the text

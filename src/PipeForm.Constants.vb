@@ -1,19 +1,19 @@
+' Constants that the code of PipeForm uses and no file declares. A value the code shows (a comment, the junction
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' reason; the others are numbered in order of first use within their family (the routine they are passed to,
+' or their common prefix).
 Partial Class PipeForm
-    Private Const ResistanceTypeRow As Integer = 5
-    Private Const Row_Number_Units As Integer = 6
-    Private Const FIRST_PROP_ROW As Integer = 1
-    Private Const LAST_PROP_ROW As Integer = 4
-    Private Const WALL_THICKNESS_ROW As Integer = 1
-    Private Const INSULATION_THICKNESS_ROW As Integer = 2
-    Private Const ThicknessCol As Integer = 1
-    Private Const HTAreaRatioCol As Integer = 2
-    Private Const KSourceCol As Integer = 3
-    Private Const ConductivityCol As Integer = 4
-    Private Const UCol As Integer = 5
-    Private Const ResistanceTypeCol As Integer = 6
-    Private Const Col_HT_Thickness As Integer = 7
-    Private Const Col_HT_Insulation As Integer = 8
-    Private Const Col_HT_Source As Integer = 9
+    Private Const ResistanceTypeRow As Integer = 0
+    Private Const Row_Number_Units As Integer = 1
+    Private Const ThicknessCol As Integer = 0
+    Private Const KSourceCol As Integer = 1
+    Private Const ConductivityCol As Integer = 2
+    Private Const UCol As Integer = 3
+    Private Const ResistanceTypeCol As Integer = 4
+    Private Const HTAreaRatioCol As Integer = 1
+    Private Const Col_HT_Thickness As Integer = 2
+    Private Const Col_HT_Insulation As Integer = 3
+    Private Const Col_HT_Source As Integer = 4
     Private Const DataSource_Standard As Integer = 0
     Private Const DataSource_Custom As Integer = 1
     Private Const DataSource_None As Integer = 2
@@ -48,6 +48,10 @@ Partial Class PipeForm
     Private Const FREE_CONVECTION As Integer = 3
     Private Const MODIFIED_MURPHREE As Integer = 5
     Private Const STILL_AIR As Integer = 4
+    Private Const FIRST_PROP_ROW As Integer = 1
+    Private Const LAST_PROP_ROW As Integer = 4
+    Private Const WALL_THICKNESS_ROW As Integer = 1
+    Private Const INSULATION_THICKNESS_ROW As Integer = 2
     Private Const NONE_SELECTED As Integer = -1
     Private Const PHYSVAL As Integer = 0
     Private Const DESC As Integer = 0

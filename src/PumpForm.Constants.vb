@@ -1,3 +1,7 @@
+' Constants that the code of PumpForm uses and no file declares. A value the code shows (a comment, the junction
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' reason; the others are numbered in order of first use within their family (the routine they are passed to,
+' or their common prefix).
 Partial Class PumpForm
     Private Const PctOfDesignValues As Integer = 0
     Private Const TimeParameter As Integer = 0
@@ -33,8 +37,8 @@ Partial Class PumpForm
     Private Const stagnBasisStatic As Integer = 1
     Private Const theoreticalviscosityCorrectionMethod As Integer = 0
     Private Const objRawData As Integer = 0
-    Private Const objPump As Integer = 1
     Private Const rawdataOVerwriteExisting As Integer = 0
+    Private Const objPump As Integer = 0
     Private Const optSIZING_Nothing As Integer = 0
     Private Const optNOTHING As Integer = 1
     Private Const optSIZING_NumPumps As Integer = 2

@@ -1,3 +1,7 @@
+' Constants that the code of SolveMod uses and no file declares. A value the code shows (a comment, the junction
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' reason; the others are numbered in order of first use within their family (the routine they are passed to,
+' or their common prefix).
 Partial Module SolveMod
     Private Const JunctionSpecialCondition_Closed As Integer = 0
     Private Const JunctionSpecialCondition_ClosedBySuccessiveSubSteps As Integer = 1
@@ -60,7 +64,7 @@ Partial Module SolveMod
     Private Const Enum_HeatStagnationUp As Integer = 6
     Private Const Enum_TotalCost As Integer = 7
     Private Const pdcFeet As Integer = 0
-    Private Const pdcMonetary As Integer = 1
+    Private Const pdcMonetary As Integer = 0
     Private Const eltypeRotationalSpeed As Integer = 0
     Private Const eltypeABSFlowRate As Integer = 1
     Private Const eltypeStdFlowRateStdDens As Integer = 2

@@ -363,21 +363,21 @@ Partial Friend Class SprayForm
         LoadFlag = True
 
         'Set up the custom object
-        With CustomJctObj.Item(CustomIndex)
+        With CustomJctObj(CustomIndex)
             ' Custom data must be set up before it is copied to the form object, and it is
             ' unloaded only after the raw data has been copied out.
             Call .SetUpCustomData(UnusedErrorLevel, DummyName)
         End With
 
         'Transfer the custom obj to the form obj
-        Call FormJctObj.SetInternalToCustomJct(CustomJctObj.Item(CustomIndex))
-        FormJctObj.CustomName = CustomJctObj.Item(CustomIndex).CustomName
+        Call FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
+        FormJctObj.CustomName = CustomJctObj(CustomIndex).CustomName
 
         Call TransferOptimizationData()
         Call TransferTransientData()
 
         'Open the raw data file
-        With CustomJctObj.Item(CustomIndex) 'store the custom data in the form's local custom object
+        With CustomJctObj(CustomIndex) 'store the custom data in the form's local custom object
             ' Without raw data, TempRawDataObj keeps whatever it held before.
             If .IsThereRawData(1) = True Then
 
@@ -389,7 +389,7 @@ Partial Friend Class SprayForm
 
                 ' The raw data is copied by turning it into text and parsing that text into a new
                 ' object, so the form's copy does not depend on the custom item after unload.
-                TempString = CustomJctObj.Item(CustomIndex).Item(1).BuildDataSetData(True)
+                TempString = CustomJctObj(CustomIndex).Item(1).BuildDataSetData(True)
                 ' Reset to 1 before each parse.
                 LengthOfBuffer = 1
                 Call TempRawDataObj.ParseDataSetData(TempString, LengthOfBuffer, True)
@@ -398,7 +398,7 @@ Partial Friend Class SprayForm
             End If
         End With
 
-        Call CustomJctObj.Item(CustomIndex).UnloadCustomData()
+        Call CustomJctObj(CustomIndex).UnloadCustomData()
 
         'Fill in the data
         Call Load_SprayData()

@@ -1,4 +1,5 @@
 Partial Module UNITS
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FluidTypeEnum
         Native_Renamed
         SingleComponent
@@ -18,9 +19,11 @@ Partial Module UNITS
         MixtureSolution
         NonCondensing
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum MeasuredVariable
         TimeLarge
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FamilyTypeEnums
         ENTHALPY
     End Enum

@@ -116,12 +116,57 @@ Partial Friend Class UserOptionsForm
             End With
             ' The highlight state follows the choice at once, as the toolbar button does.
             If ParameterData.Highlight <> GeneralPref.HighlightRequired Then FORMMDI.MNU_OptionsHighlight(False)
-            Write_INI_GeneralPref()
             Write_INI_Highlight()
+        End If
+
+        If Pages.TryGetValue("OptionsGenOther", Page) Then
+            With CType(Page, OptionsGenOther)
+                If IsNumeric(.TXT_MaxTablePoints.Text) AndAlso CInt(Val(.TXT_MaxTablePoints.Text)) >= 50 Then GeneralPref.MaxDataPointsInTables = CInt(Val(.TXT_MaxTablePoints.Text))
+                If .FRM_Flash.RENVEVIAChecked AndAlso IsNumeric(.TXT_Flash.Text) Then
+                    GeneralPref.NumFlashes = CInt(Val(.TXT_Flash.Text))
+                Else
+                    GeneralPref.NumFlashes = 0
+                End If
+                If IsNumeric(.TXT_MaxGraphPoints.Text) Then GraphMaxTotalPoints = CInt(Val(.TXT_MaxGraphPoints.Text))
+            End With
+        End If
+
+        If Pages.ContainsKey("OptionsGenShow") Or Pages.ContainsKey("OptionsGenOther") Then Write_INI_GeneralPref()
+
+        If Pages.TryGetValue("OptionsWkspGrid", Page) Then
+            With CType(Page, OptionsWkspGrid)
+                If .OPT_Grid_Fine.Checked Then
+                    WorkspacePref.GridSizeIndex = 1
+                ElseIf .OPT_Grid_Coarse.Checked Then
+                    WorkspacePref.GridSizeIndex = 3
+                Else
+                    WorkspacePref.GridSizeIndex = 2
+                End If
+                If .CMB_GridStyle.SelectedIndex >= 0 Then WorkspacePref.GridLineStyle = CInt(.CMB_GridStyle.AFTListSelectedValue)
+                WorkspacePref.SnapToGrid = .CHK_SnapToGrid.Checked
+                SetShowGrid(.CHK_ShowGrid.Checked, True)
+
+                ' A new drawing mode goes through the Arrange menu's change, which asks first.
+                Dim NewMode As PipeDrawModeEnum = WorkspacePref.PipeDrawMode
+                If .OPT_DrawMode2DFree.Checked Then
+                    NewMode = PipeDrawModeEnum.Line
+                ElseIf .OPT_DrawMode2DOrtho.Checked Then
+                    NewMode = PipeDrawModeEnum.Orthogonal
+                ElseIf .OPT_DrawModeIsometric.Checked Then
+                    NewMode = PipeDrawModeEnum.Isometric
+                End If
+                If NewMode <> WorkspacePref.PipeDrawMode Then FORMMDI.ChangePipeDrawMode(NewMode)
+            End With
         End If
 
         If Pages.TryGetValue("OptionsWkspColors", Page) Then
             CType(Page, OptionsWkspColors).TransferColorAndFontData(WorkspacePref)
+        End If
+
+        ' The unit pages change the unit preferences as the user picks; OK stores them.
+        If Pages.ContainsKey("OptionsUnitSystem") Or Pages.ContainsKey("OptionsUnitItems") Then Write_INI_UnitPref()
+
+        If Pages.ContainsKey("OptionsWkspColors") Or Pages.ContainsKey("OptionsWkspGrid") Then
             Write_INI_WorkspacePref()
             FORMWorkspace.DiagramWS.Refresh()
         End If

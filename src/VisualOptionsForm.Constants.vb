@@ -1,3 +1,7 @@
+' Constants that the code of VisualOptionsForm uses and no file declares. A value the code shows (a comment, the junction
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' reason; the others are numbered in order of first use within their family (the routine they are passed to,
+' or their common prefix).
 Partial Class VisualOptionsForm
     ' VB6 AlignmentConstants.vbCenter.
     Private Const vbCenter As Integer = 2
@@ -6,8 +10,8 @@ Partial Class VisualOptionsForm
     Private Const DATABASEON As Integer = 0
     Private Const DATABASEOFF As Integer = 0
     Private Const VRNTYPE As Integer = 0
-    Private Const VRWTYPE As Integer = 0
-    Private Const VRJTYPE As Integer = 0
+    Private Const VRWTYPE As Integer = 1
+    Private Const VRJTYPE As Integer = 2
     Private Const TRUEVALUE As Integer = -1
     Private Const FALSEVALUE As Integer = 0
     Private Const AVCMColorPipes As Integer = 0

@@ -1,6 +1,6 @@
 ' InitializeComponent of the workspace window: the diagram DiagramWS in pnlDiagram (with the renumber
-' overlay DiagramRenumber), the toolbox ToolStrip1 in the docked tools panel DockPanel1 with its context
-' menu cmToolbar, the custom zoom panel (tbZoom, txtZoom), the undefined-objects panel on the right, the
+' overlay DiagramRenumber), the toolbox ToolStrip1 on the left edge with its context
+' menu cmToolbar, the tools dock panel DockPanel1 that Form_Load hides, the custom zoom panel (tbZoom, txtZoom), the undefined-objects panel on the right, the
 ' strip StandaloneBarDockControl1 that Form_Load fills with the workspace toolbar, and the status bar SBR.
 Partial Class WorkspaceForm
 
@@ -25,6 +25,7 @@ Partial Class WorkspaceForm
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
         Me.DockManager1 = New DevExpress.XtraBars.Docking.DockManager(Me.components)
         Me.DockPanel1 = New DevExpress.XtraBars.Docking.DockPanel()
+        Me.DockPanel2 = New DevExpress.XtraBars.Docking.DockPanel()
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.ToolboxPipe = New System.Windows.Forms.ToolStripButton()
         Me.ToolboxAnnotation = New System.Windows.Forms.ToolStripButton()
@@ -82,7 +83,6 @@ Partial Class WorkspaceForm
         CType(Me.tbZoom, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.IMG_ComboUp, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.DockManager1.BeginInit()
-        Me.DockPanel1.SuspendLayout()
         Me.ToolStrip1.SuspendLayout()
         Me.cmToolbar.SuspendLayout()
         Me.pnlDiagram.SuspendLayout()
@@ -208,11 +208,10 @@ Partial Class WorkspaceForm
         'DockManager1
         '
         Me.DockManager1.Form = Me
-        Me.DockManager1.RootPanels.AddRange(New DevExpress.XtraBars.Docking.DockPanel() {Me.DockPanel1})
+        Me.DockManager1.RootPanels.AddRange(New DevExpress.XtraBars.Docking.DockPanel() {Me.DockPanel1, Me.DockPanel2})
         '
         'DockPanel1
         '
-        Me.DockPanel1.Controls.Add(Me.ToolStrip1)
         Me.DockPanel1.Dock = DevExpress.XtraBars.Docking.DockingStyle.Left
         Me.DockPanel1.Name = "DockPanel1"
         Me.DockPanel1.Options.AllowDockAsTabbedDocument = False
@@ -224,11 +223,20 @@ Partial Class WorkspaceForm
         Me.DockPanel1.Size = New System.Drawing.Size(116, 400)
         Me.DockPanel1.Text = "Tools"
         '
+        'DockPanel2
+        '
+        Me.DockPanel2.Dock = DevExpress.XtraBars.Docking.DockingStyle.Right
+        Me.DockPanel2.Name = "DockPanel2"
+        Me.DockPanel2.Text = "DockPanel2"
+        Me.DockPanel2.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
+        '
         'ToolStrip1
         '
         Me.ToolStrip1.AllowDrop = True
         Me.ToolStrip1.ContextMenuStrip = Me.cmToolbar
-        Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ToolStrip1.AutoSize = False
+        Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.ToolStrip1.Size = New System.Drawing.Size(112, 500)
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(32, 32)
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolboxPipe, Me.ToolboxAnnotation, Me.IMGToolbox01, Me.IMGToolbox02, Me.IMGToolbox03, Me.IMGToolbox04, Me.IMGToolbox05, Me.IMGToolbox06, Me.IMGToolbox07, Me.IMGToolbox08, Me.IMGToolbox09, Me.IMGToolbox10, Me.IMGToolbox11, Me.IMGToolbox12, Me.IMGToolbox13, Me.IMGToolbox14, Me.IMGToolbox15, Me.IMGToolbox16, Me.IMGToolbox17, Me.IMGToolbox18, Me.IMGToolbox19, Me.IMGToolbox20, Me.IMGToolbox21, Me.IMGToolbox22, Me.IMGToolbox23, Me.IMGToolbox24, Me.IMGToolbox25, Me.IMGToolbox26, Me.IMGToolbox27, Me.IMGToolbox28, Me.IMGToolbox29, Me.TooltipLabel})
@@ -549,11 +557,10 @@ Partial Class WorkspaceForm
         '
         'PanelZoomCustom
         '
-        Me.PanelZoomCustom.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PanelZoomCustom.Controls.Add(Me.lblSize)
         Me.PanelZoomCustom.Controls.Add(Me.txtZoom)
         Me.PanelZoomCustom.Controls.Add(Me.tbZoom)
-        Me.PanelZoomCustom.Location = New System.Drawing.Point(560, 420)
+        Me.PanelZoomCustom.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.PanelZoomCustom.Name = "PanelZoomCustom"
         Me.PanelZoomCustom.Size = New System.Drawing.Size(240, 30)
         '
@@ -621,7 +628,7 @@ Partial Class WorkspaceForm
         Me.Controls.Add(Me.pnlDiagram)
         Me.Controls.Add(Me.Splitter_Undefined)
         Me.Controls.Add(Me.pnlUndefined)
-        Me.Controls.Add(Me.DockPanel1)
+        Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.IMG_ComboUp)
         Me.Controls.Add(Me.StandaloneBarDockControl1)
         Me.Controls.Add(Me.barDockControlLeft)
@@ -634,7 +641,6 @@ Partial Class WorkspaceForm
         CType(Me.tbZoom, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.IMG_ComboUp, System.ComponentModel.ISupportInitialize).EndInit()
         Me.DockManager1.EndInit()
-        Me.DockPanel1.ResumeLayout(False)
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
         Me.cmToolbar.ResumeLayout(False)

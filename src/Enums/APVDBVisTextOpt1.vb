@@ -1,3 +1,4 @@
+' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
 Public Enum APVDBVisTextOpt1
     APVDBSHOWTITLE
     APVDBINPUTFILE

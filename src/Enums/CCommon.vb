@@ -1,4 +1,5 @@
 Public NotInheritable Class CCommon
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum LocationEnum
         LocationEnumabove
         LocationEnumtopright

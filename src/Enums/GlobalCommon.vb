@@ -1,4 +1,5 @@
 Public NotInheritable Class GlobalCommon
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CrackPressureTypeEnum
         HeadType
         PressureType

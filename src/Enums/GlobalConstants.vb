@@ -1,9 +1,10 @@
 Public NotInheritable Class GlobalConstants
     Public Const CalculateAllVariableProperties As Integer = 0
     Public Const CalculateOnlyLiquidProperties As Integer = 1
-    Public Const True_Renamed As Integer = 2
+    Public Const True_Renamed As Integer = -1
     Public Const CalculateOnlySpecifiedProperties As Integer = 3
     Public Const AllChemPakPropertiesConstant As Integer = 4
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eGeneralInfoTypes
         OutputFileTitle
         RunDateAndTime
@@ -12,6 +13,7 @@ Public NotInheritable Class GlobalConstants
         ScenarioNameOnly
         ScenarioNameAndFullPath
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eSystemDataTypes
         FluidName
         FluidAlias
@@ -21,7 +23,24 @@ Public NotInheritable Class GlobalConstants
         Viscosity
         VaporPressure
     End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eProjectTextTypes
         OutputProjectGeneralInfo
+    End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    Public Enum FluidTypeEnum
+        ftUser
+        ftREFPROPmixture
+        ftREFPROP
+        ftBayer
+        ftSteam
+        ftSIFluidMixture
+        ftSIFluidMix
+        ftSIFluid
+    End Enum
+    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    Public Enum IndependentVariableTypeEnum
+        TothSolid
+        TSolid
     End Enum
 End Class

@@ -1,84 +1,90 @@
+' Junction kinds, compared with a junction's JctType: each kind takes the number of its type in
+' GlobalMod.JunctionTypeEnum (1 branch, 2 tank, 3 assigned flow, 4 assigned pressure, 5 area change, 6 elbow, 7 tee,
+' 8 valve, 9 control valve, 10 check valve, 11 dead end, 12 orifice, 13 venturi, 14 screen, 15 heat exchanger,
+' 16 spray, 17 pump, 18 jet pump, 19 volume balance, 20 general component, 21 relief valve, 22 gas accumulator,
+' 23 liquid accumulator, 24 surge tank, 25 vacuum breaker, 26 separator, 27 three-way valve, 28 weir, 29 turbine);
+' kinds that are no junction type of their own are numbered from 101.
 Public Enum JctTypeEnum
-    PUMP
-    JCT
-    JCTARB
-    RELIEF
-    PRFLOW
-    PRESSURE
-    MACH
-    SPRAY
-    LEV_COMBO_JUNCTION
-    DO_COMBO_JUNCTION
-    [EXIT]
-    ORIFICE
-    LEVEL
-    DISCHARGE
-    [STATIC]
-    TANK
-    ARBITRARY
-    jcttypeTNK
-    jcttypeNZL
-    jcttypeHLE
-    jcttypeJEF
-    jcttypeLRG
-    jcttypeVUP
-    jcttypeGEN
-    jcttypeHTR
-    jcttypeSGP
-    jAreachangeJct
-    jBranchJct
-    jCheckvalveJct
-    jControlValveJct
-    jDeadEndJct
-    jElbowJct
-    jFlowKnownJct
-    jGenericCompJct
-    jHeatExchJct
-    jOrificeJct
-    jPresKnownJct
-    jPumpJct
-    jReliefValveJct
-    jTankJct
-    jScreenJct
-    jSeparatorJct
-    jSprayJct
-    jTeeWyeJct
-    jThreeWayValveJct
-    jValveJct
-    jVenturiJct
-    branchflowknownPump
-    branchPumpSum
-    branchflowknownPumpmult
-    GravityLevelVlv
-    jctTypeDisplacementPump
-    jctTypeMixer
-    jcttypePump
-    jctCheckValve
-    jctPump
-    jctBasic
-    jctTransientReservoir
-    jctHydraulicTank
-    jctTransientTank
-    jctHydraulicReservoirTransient
-    jctHydropneumaticTank
-    jctSurgeTank
-    jctMOV
-    jctHydraulicStandpipe
-    jctPSV
-    jctDistributedIntake
-    jctDistributedLeak
-    jctUserDefinedJunction
-    jctSinkSource
-    PumpJct
-    jcttypeTEE
-    jcttypeCheckVlv
-    jcttypeReliefVlv
-    jctTypeControlValve
-    jctTypeReliefValve
-    jctTypeCheckValve
-    PumpType
-    Reservoir
-    jcttypeSimpleCheckValve
-    jcttypeSpecialContValve
-    jctEXTERNAL_SYSTEM
+    JCT = 1
+    LEV_COMBO_JUNCTION = 1
+    DO_COMBO_JUNCTION = 1
+    jBranchJct = 1
+    jctUserDefinedJunction = 1
+    TANK = 2
+    jcttypeTNK = 2
+    jTankJct = 2
+    jctTransientReservoir = 2
+    jctHydraulicTank = 2
+    jctTransientTank = 2
+    jctHydraulicReservoirTransient = 2
+    jctHydropneumaticTank = 2
+    Reservoir = 2
+    jcttypeJEF = 3
+    jFlowKnownJct = 3
+    PRESSURE = 4
+    jPresKnownJct = 4
+    jAreachangeJct = 5
+    jElbowJct = 6
+    jTeeWyeJct = 7
+    jcttypeTEE = 7
+    jValveJct = 8
+    GravityLevelVlv = 8
+    jcttypeSpecialContValve = 8
+    jControlValveJct = 9
+    jctPSV = 9
+    jctTypeControlValve = 9
+    jCheckvalveJct = 10
+    jctCheckValve = 10
+    jcttypeCheckVlv = 10
+    jctTypeCheckValve = 10
+    jcttypeSimpleCheckValve = 10
+    jDeadEndJct = 11
+    ORIFICE = 12
+    jOrificeJct = 12
+    jVenturiJct = 13
+    jScreenJct = 14
+    jHeatExchJct = 15
+    SPRAY = 16
+    jcttypeNZL = 16
+    jSprayJct = 16
+    PUMP = 17
+    jPumpJct = 17
+    branchflowknownPump = 17
+    branchPumpSum = 17
+    branchflowknownPumpmult = 17
+    jctTypeDisplacementPump = 17
+    jcttypePump = 17
+    jctPump = 17
+    PumpJct = 17
+    PumpType = 17
+    jcttypeGEN = 20
+    jGenericCompJct = 20
+    RELIEF = 21
+    jReliefValveJct = 21
+    jcttypeReliefVlv = 21
+    jctTypeReliefValve = 21
+    jctSurgeTank = 24
+    jSeparatorJct = 26
+    jThreeWayValveJct = 27
+    JCTARB = 101
+    PRFLOW = 102
+    MACH = 103
+    [EXIT] = 104
+    LEVEL = 105
+    DISCHARGE = 106
+    [STATIC] = 107
+    ARBITRARY = 108
+    jcttypeHLE = 109
+    jcttypeLRG = 110
+    jcttypeVUP = 111
+    jcttypeHTR = 112
+    jcttypeSGP = 113
+    jctTypeMixer = 114
+    jctBasic = 115
+    jctMOV = 116
+    jctHydraulicStandpipe = 117
+    jctDistributedIntake = 118
+    jctDistributedLeak = 119
+    jctSinkSource = 120
+    jctEXTERNAL_SYSTEM = 121
 End Enum

@@ -1,24 +1,30 @@
+' Junction kinds, compared with a junction's JctType: each kind takes the number of its type in
+' GlobalMod.JunctionTypeEnum (1 branch, 2 tank, 3 assigned flow, 4 assigned pressure, 5 area change, 6 elbow, 7 tee,
+' 8 valve, 9 control valve, 10 check valve, 11 dead end, 12 orifice, 13 venturi, 14 screen, 15 heat exchanger,
+' 16 spray, 17 pump, 18 jet pump, 19 volume balance, 20 general component, 21 relief valve, 22 gas accumulator,
+' 23 liquid accumulator, 24 surge tank, 25 vacuum breaker, 26 separator, 27 three-way valve, 28 weir, 29 turbine);
+' kinds that are no junction type of their own are numbered from 101.
 Public Enum JunctionEnum
-    jTypePump
-    jTypeRD
-    jTypeINL
-    jTypeCVL
-    jTypeCVFO
-    jTypeCV
-    jTypeHX
-    jTypeTank
-    eventJctPumpTrip
-    eventJctCheck
-    eventJctReliefValve
-    eventJctControlValve
-    JCT_Separator
-    JCT_SetFlowOut
-    JCT_SetFlowThrough
-    JCT_VariableConductance
-    JCT_Spray
-    JCT_KnownPressure
-    JCT_Orifice
-    JCT_Screen
-    JCT_Venturi
-    JCT_SetPressThrough
+    jTypeTank = 2
+    JCT_SetFlowOut = 3
+    JCT_SetFlowThrough = 3
+    JCT_KnownPressure = 4
+    JCT_SetPressThrough = 4
+    jTypeCVL = 9
+    jTypeCVFO = 9
+    jTypeCV = 9
+    eventJctControlValve = 9
+    JCT_Orifice = 12
+    JCT_Venturi = 13
+    JCT_Screen = 14
+    jTypeHX = 15
+    JCT_Spray = 16
+    jTypePump = 17
+    eventJctPumpTrip = 17
+    jTypeRD = 21
+    eventJctReliefValve = 21
+    JCT_Separator = 26
+    jTypeINL = 101
+    eventJctCheck = 102
+    JCT_VariableConductance = 103
 End Enum
