@@ -428,7 +428,7 @@ Partial Friend Class CExcelExportManager
             ' The guide is built while the table of contents and the error and task lists still
             ' hold this run's data, so it must come before they are cleared.
             BuildExportGuide(True)
-            For Each ExcelExportItem In ExcelExportItemList
+            For Each ExcelExportItem As CExcelExportItem In ExcelExportItemList
                ExcelExportItem.SheetName = BatchSheetList(ExcelExportItem.ExportItemID)
             Next
             FileLocationType = BatchFileLocation

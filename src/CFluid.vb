@@ -568,28 +568,134 @@ Friend Class CFluid
         End If
     End Sub
 
-    ''' <summary>
-    ''' Property PropertyIndex has data (its units are set): 0 density, 1 specific heat, 2 thermal
-    ''' conductivity, 3 viscosity, 4 vapor pressure, 5 enthalpy table, 6 density table, 7 bulk
-    ''' modulus, 8 rigidity coefficient, 9 yield stress.
-    ''' </summary>
+    ' Property indexes as GlobalMod.fluidPropertyTypeEnum numbers them: 0 density, 1 viscosity,
+    ' 2 specific heat, 3 thermal conductivity, 4 vapor pressure, 5 bulk modulus, 6 rigidity
+    ' coefficient, 7 yield stress, 8 enthalpy tables, 9 density tables.
+
+    ''' <summary>Property PropertyIndex has data (its units are set).</summary>
     Default Public ReadOnly Property PropertyIsUsed(ByVal PropertyIndex As Integer) As Boolean
         Get
-            Dim Units As String = "None"
-            Select Case PropertyIndex
-                Case 0 : Units = DensityUnits
-                Case 1 : Units = SpecificHeatUnits
-                Case 2 : Units = ThermalConductivityUnits
-                Case 3 : Units = ViscosityUnits
-                Case 4 : Units = VaporPressureUnits
-                Case 5 : Units = EnthalpyUnits
-                Case 6 : Units = DensityTableUnits
-                Case 7 : Units = BulkModulusUnits
-                Case 8 : Units = RigidityCoefUnits
-                Case 9 : Units = YieldStressUnits
-            End Select
-            PropertyIsUsed = UnitsExist(Units)
+            PropertyIsUsed = UnitsExist(PropertyUnits(PropertyIndex))
         End Get
+    End Property
+
+    Public Property PropertyUnits(ByVal PropertyIndex As Integer) As String
+        Get
+            Select Case PropertyIndex
+                Case 0 : PropertyUnits = DensityUnits
+                Case 1 : PropertyUnits = ViscosityUnits
+                Case 2 : PropertyUnits = SpecificHeatUnits
+                Case 3 : PropertyUnits = ThermalConductivityUnits
+                Case 4 : PropertyUnits = VaporPressureUnits
+                Case 5 : PropertyUnits = BulkModulusUnits
+                Case 6 : PropertyUnits = RigidityCoefUnits
+                Case 7 : PropertyUnits = YieldStressUnits
+                Case 8 : PropertyUnits = EnthalpyUnits
+                Case 9 : PropertyUnits = DensityTableUnits
+                Case Else : PropertyUnits = "None"
+            End Select
+        End Get
+        Set(ByVal Value As String)
+            Select Case PropertyIndex
+                Case 0 : DensityUnits = Value
+                Case 1 : ViscosityUnits = Value
+                Case 2 : SpecificHeatUnits = Value
+                Case 3 : ThermalConductivityUnits = Value
+                Case 4 : VaporPressureUnits = Value
+                Case 5 : BulkModulusUnits = Value
+                Case 6 : RigidityCoefUnits = Value
+                Case 7 : YieldStressUnits = Value
+                Case 8 : EnthalpyUnits = Value
+                Case 9 : DensityTableUnits = Value
+            End Select
+        End Set
+    End Property
+
+    Public Property CurveFitType(ByVal PropertyIndex As Integer) As Integer
+        Get
+            Select Case PropertyIndex
+                Case 0 : CurveFitType = DensityCurveFitType
+                Case 1 : CurveFitType = ViscosityCurveFitType
+                Case 2 : CurveFitType = SpecificHeatCurveFitType
+                Case 3 : CurveFitType = ThermalConductivityCurveFitType
+                Case 4 : CurveFitType = VaporPressureCurveFitType
+                Case 5 : CurveFitType = BulkModulusCurveFitType
+                Case 6 : CurveFitType = RigidityCoefCurveFitType
+                Case 7 : CurveFitType = YieldStressCurveFitType
+                Case 8 : CurveFitType = EnthalpyCurveFitType
+                Case 9 : CurveFitType = DensityTableCurveFitType
+            End Select
+        End Get
+        Set(ByVal Value As Integer)
+            Select Case PropertyIndex
+                Case 0 : DensityCurveFitType = Value
+                Case 1 : ViscosityCurveFitType = Value
+                Case 2 : SpecificHeatCurveFitType = Value
+                Case 3 : ThermalConductivityCurveFitType = Value
+                Case 4 : VaporPressureCurveFitType = Value
+                Case 5 : BulkModulusCurveFitType = Value
+                Case 6 : RigidityCoefCurveFitType = Value
+                Case 7 : YieldStressCurveFitType = Value
+                Case 8 : EnthalpyCurveFitType = Value
+                Case 9 : DensityTableCurveFitType = Value
+            End Select
+        End Set
+    End Property
+
+    ''' <summary>Number of constants of a property's polynomial (Curve is for the tables).</summary>
+    Public Property NumCurveFitConsts(ByVal PropertyIndex As Integer, Optional ByVal Curve As Integer = -1) As Integer
+        Get
+            Select Case PropertyIndex
+                Case 1 : NumCurveFitConsts = NumViscosityCurveFitConstants
+                Case 2 : NumCurveFitConsts = NumSpecificHeatCurveFitConstants
+                Case 3 : NumCurveFitConsts = NumThermalConductivityCurveFitConstants
+                Case 8 : NumCurveFitConsts = NumEnthalpyCurveFitConstants
+                Case 9 : NumCurveFitConsts = NumDensityTableCurveFitConstants
+                Case Else : NumCurveFitConsts = MAX_CONSTS
+            End Select
+        End Get
+        Set(ByVal Value As Integer)
+            Value = Math.Max(0, Math.Min(Value, MAX_CONSTS))
+            Select Case PropertyIndex
+                Case 1 : NumViscosityCurveFitConstants = Value
+                Case 2 : NumSpecificHeatCurveFitConstants = Value
+                Case 3 : NumThermalConductivityCurveFitConstants = Value
+                Case 8 : NumEnthalpyCurveFitConstants = Value
+                Case 9 : NumDensityTableCurveFitConstants = Value
+            End Select
+        End Set
+    End Property
+
+    ''' <summary>Constant Index of a property's polynomial; for the tables (8, 9) of table Curve.</summary>
+    Public Property CurveFitConstant(ByVal PropertyIndex As Integer, ByVal Index As Integer, Optional ByVal Curve As Integer = 1) As Single
+        Get
+            Select Case PropertyIndex
+                Case 0 : CurveFitConstant = DensityConstant(Index)
+                Case 1 : CurveFitConstant = ViscosityConstant(Index)
+                Case 2 : CurveFitConstant = SpecificHeatConstant(Index)
+                Case 3 : CurveFitConstant = ThermalConductivityConstant(Index)
+                Case 4 : CurveFitConstant = VaporPressureConstant(Index)
+                Case 5 : CurveFitConstant = BulkModulusConstant(Index)
+                Case 6 : CurveFitConstant = RigidityCoefConstant(Index)
+                Case 7 : CurveFitConstant = YieldStressConstant(Index)
+                Case 8 : CurveFitConstant = EnthalpyConstant(Curve, Index)
+                Case 9 : CurveFitConstant = DensityTableConstant(Curve, Index)
+            End Select
+        End Get
+        Set(ByVal Value As Single)
+            Select Case PropertyIndex
+                Case 0 : DensityConstant(Index) = Value
+                Case 1 : ViscosityConstant(Index) = Value
+                Case 2 : SpecificHeatConstant(Index) = Value
+                Case 3 : ThermalConductivityConstant(Index) = Value
+                Case 4 : VaporPressureConstant(Index) = Value
+                Case 5 : BulkModulusConstant(Index) = Value
+                Case 6 : RigidityCoefConstant(Index) = Value
+                Case 7 : YieldStressConstant(Index) = Value
+                Case 8 : EnthalpyConstant(Curve, Index) = Value
+                Case 9 : DensityTableConstant(Curve, Index) = Value
+            End Select
+        End Set
     End Property
 
     ''' <summary>After CopyMeFrom of a database fluid: ErrFlag 0 when it has what a solution needs.</summary>
@@ -679,11 +785,10 @@ Friend Class CFluid
         GetVaporPressureValue = CSng(Polynomial(mvarVaporPressureConstant, MAX_CONSTS, T))
     End Function
 
-    ''' <summary>Index order of the properties: 0 density, 1 specific heat, 2 thermal conductivity,
-    ''' 3 viscosity, 4 vapor pressure, 5 enthalpy; all but the tables are polynomials.</summary>
+    ''' <summary>Properties 0 to 7 are polynomials in temperature; the tables (8, 9) are not.</summary>
     Public ReadOnly Property PhysicalPropertyIsPolynomial(ByVal PropertyIndex As Integer) As Boolean
         Get
-            PhysicalPropertyIsPolynomial = (PropertyIndex >= 0 And PropertyIndex <= 4)
+            PhysicalPropertyIsPolynomial = (PropertyIndex >= 0 And PropertyIndex <= 7)
         End Get
     End Property
 

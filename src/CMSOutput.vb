@@ -28,7 +28,7 @@ Friend Class CMSOutput
     ''' Appends a row at index mvarNumItems + 1, so a new row always goes last, whatever its
     ''' scenario or tag.
     ''' </summary>
-    Friend Sub AddGridItem(ByRef LocalObjIndex As Integer, ByRef LocalCurrentScenarioObjIndex As Integer, ByRef LocalTag As Integer, ByRef LocalScenIndex As Integer, ByRef LocalMSOutScenIndex As Integer, ByRef LocalDispText As String, ByRef LocalObjTypeIndex As Integer)
+    Friend Sub AddGridItem(ByRef LocalObjIndex As Integer, ByRef LocalCurrentScenarioObjIndex As Integer, ByRef LocalTag As Integer, ByRef LocalScenIndex As Integer, ByRef LocalMSOutScenIndex As Integer, ByRef LocalDispText As String, Optional ByRef LocalObjTypeIndex As Integer = 0)
         If EXE_Mode Then On Error Resume Next
         mvarNumItems = mvarNumItems + 1
         ' Every array must grow together, or the row numbers stop matching across them. ReDim

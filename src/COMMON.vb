@@ -590,7 +590,7 @@ End Function
 ''' its own threshold and below the next one up. In ascending order the sentinels are types 1, 3, 4,
 ''' 2, 5, 6, 0, running from -1E+30 up to -1E+29. An unlisted OutputType returns 0.
 ''' </summary>
-Friend Function GetSpecialOutputFlags(ByRef OutputType As Integer, Optional ByRef CheckingValue As Boolean = False) As Double
+Friend Function GetSpecialOutputFlags(Optional ByRef OutputType As Integer = 0, Optional ByRef CheckingValue As Boolean = False) As Double
   If (EXE_Mode = True) Then On Error GoTo ErrHandler
   GetSpecialOutputFlags = 0
   If Not (CheckingValue) Then

@@ -141,7 +141,7 @@ Partial Class CPipe
     ''' Falls back to the neutral multiplier, 100 for "Percent" units and 1 otherwise. The first
     ''' entry of the asked type wins.
     ''' </summary>
-    Friend Function GetCostMult(ByRef CostMultType As optobjCostTypeEnum) As Single
+    Friend Function GetCostMult(Optional ByRef CostMultType As optobjCostTypeEnum = 0) As Single
         Dim I As Integer
         Dim returnValue As Single
         If mvarCostMultUnits = "Percent" Then

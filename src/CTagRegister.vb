@@ -234,7 +234,7 @@ Friend Class CTagRegister
 	End Function
 	
 	
-	Friend Sub DeleteTag(ByRef TagNumber As Integer, ByRef ScenarioPathName As String, ByRef MarkOnly As Boolean)
+	Friend Sub DeleteTag(ByRef TagNumber As Integer, ByRef ScenarioPathName As String, Optional ByRef MarkOnly As Boolean = False)
 		
 		If EXE_Mode Then On Error Resume Next
 		

@@ -205,7 +205,7 @@ Partial Module CommonControls
         End If
     End Sub
 
-    Friend Function AddCheckBoxGridHeaderSection(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef SectionLabel As String, ByRef ComboBoxType As Integer, ByRef GEDataType As Integer, Optional ByVal TwoColGrid As Boolean = False) As Boolean
+    Friend Function AddCheckBoxGridHeaderSection(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef SectionLabel As String, Optional ByRef ComboBoxType As Integer = 0, Optional ByRef GEDataType As Integer = 0, Optional ByVal TwoColGrid As Boolean = False) As Boolean
 
         With LocalGrid
             ' The four tabs fill the remaining columns, so the label lands in column 0 and columns
@@ -230,7 +230,7 @@ Partial Module CommonControls
 
     End Function
 
-    Friend Function AddCheckBoxGridRow(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef DataLabel As String, ByRef DataValue As Object, ByRef ComboBoxType As Integer, ByRef GEDataType As Integer, Optional ByRef ComboText As String = "", Optional ByVal TwoColGrid As Boolean = False, Optional ByVal TwoColGridRowData As String = "") As Object
+    Friend Function AddCheckBoxGridRow(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef DataLabel As String, ByRef DataValue As Object, Optional ByRef ComboBoxType As Integer = 0, Optional ByRef GEDataType As Integer = 0, Optional ByRef ComboText As String = "", Optional ByVal TwoColGrid As Boolean = False, Optional ByVal TwoColGridRowData As String = "") As Object
         With LocalGrid
             ' Two-column layout: the checkbox is in column 0 and the label in column 1. Otherwise
             ' the label goes in column 3 and the value in column 4, with the checkbox in column 1.

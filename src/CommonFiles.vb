@@ -546,7 +546,7 @@ CatchErrFileWrite:
 
   End Function
 
-  Friend Sub WriteDebugLineToFile(ByRef DebugLine As String, ByVal FileNum As Integer, Optional ByRef FileName As String = "", Optional ByRef PathType As Integer = PathTypeEnum.App_Path, Optional ByVal WriteToLogFile As Integer = 0, Optional ByVal DoNotWriteTime As Boolean = False)
+  Friend Sub WriteDebugLineToFile(ByRef DebugLine As String, Optional ByVal FileNum As Integer = 0, Optional ByRef FileName As String = "", Optional ByRef PathType As Integer = PathTypeEnum.App_Path, Optional ByVal WriteToLogFile As Integer = 0, Optional ByVal DoNotWriteTime As Boolean = False)
     '' Note: Expect a call from a sub without a open debug file so we'll assume and open
     '' that needs closing when done in the case of being called from an inactive subroutine.
     Dim CloseFileAtEnd As Boolean

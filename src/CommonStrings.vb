@@ -69,7 +69,7 @@ Module CommonStrings
     ''' <param name="UseFormat"></param>
     ''' <returns> Returns a string. </returns>
     ''' <remarks></remarks>
-    Friend Function FormatCostValue(ByVal CostValue As Single, ByRef UnitStyle As COMPDATA.unitstyleEnum, ByRef NumDecPlaces As Integer, Optional ByRef UseFormat As String = "") As String
+    Friend Function FormatCostValue(ByVal CostValue As Single, ByRef UnitStyle As COMPDATA.unitstyleEnum, Optional ByRef NumDecPlaces As Integer = -1, Optional ByRef UseFormat As String = "") As String
         ' Errors are ignored only when EXE_Mode is set; otherwise they are raised to the caller.
         If EXE_Mode Then On Error Resume Next
         ' The enum's numeric value is used as a power of ten. Example: a style valued 3 turns
@@ -1658,7 +1658,7 @@ Module CommonStrings
     ''' <param name="SepType">      The separator type between each field. </param>
     ''' <returns> Returns a string. </returns>
     ''' <remarks></remarks>
-    Friend Function NullFieldInString(ByRef InString As String, ByRef FieldNumber As Integer, ByRef SepType As sepTypeEnum) As String
+    Friend Function NullFieldInString(ByRef InString As String, ByRef FieldNumber As Integer, Optional ByRef SepType As sepTypeEnum = sepTypeEnum.SepTypeComma) As String
         Dim Loc1 As Integer
         Dim Loc2 As Integer
         Dim SepString As String

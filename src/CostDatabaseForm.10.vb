@@ -321,7 +321,7 @@ Partial Class CostDatabaseForm
 
         'Load Database description
         TXT_Description.Text = DBVersion.Trim()
-        EnableTextBox(TXT_Description)
+        EnableTextBox(TXT_Description, False)
 
         FoundSI = False
         ' The DatabaseType in [GENERAL] must equal the type taken from the extension. For example,

@@ -726,7 +726,6 @@ Partial Class MDI_Form
         Me.tsb_Graph_Results.Text = "Graph Results"
         Me.tsb_Graph_Results.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
         Me.tsb_Graph_Results.DockRow = 2
-        Me.tsb_Graph_Results.Visible = False
         Me.tsb_Graph_Results.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_SelectGraphData), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_FormatQuick), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_FormatDetail), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_HotSpot), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_gr_ShowData), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_Legend), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_Copy), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_CopyData), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Gr_Label), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_Gr_ShowJctOverlay), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_GR_GraphFormatting)})
         '
         'tsb_GraphList
@@ -744,7 +743,6 @@ Partial Class MDI_Form
         Me.tsb_Optimization.Text = "Sizing"
         Me.tsb_Optimization.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
         Me.tsb_Optimization.DockRow = 2
-        Me.tsb_Optimization.Visible = False
         Me.tsb_Optimization.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tb_OptimizationControlO), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_OptimizationSummaryO), New DevExpress.XtraBars.LinkPersistInfo(Me.tb_OptimizationAssistantO)})
         '
         'ts_Popupsi

@@ -61,14 +61,14 @@ Partial Module SOLVMOD2
             ' pipe. P1 = 100, M1 = 0.3 and M2 = 0.6 give P2 = 50.
             P2 = P1 * M1 / M2
 
-            GetPandTStag(Pipe, P2, T2, M2, GAMMA2, PipeObj(Pipe).OutputRg, Po_2, To_2)
+            GetPandTStag(Pipe, P2, T2, M2, GAMMA2, PipeObj(Pipe).OutputRg(2), Po_2, To_2)
 
             Dim H1 As Double
 
             ' H1 is the static enthalpy at outlet T2 and P2. The stagnation value adds the kinetic
             ' term from M2 times the local sound speed.
             H1 = H_From_T(T2, P2, Pipe)
-            a_1 = a_sonic(Pipe, T2, P2, Z1, gamma1, PipeObj(Pipe).OutputRg)
+            a_1 = a_sonic(Pipe, T2, P2, Z1, gamma1, PipeObj(Pipe).OutputRg(2))
 
             If SolverError = SolverErrorEnum.STMCALC_ERROR Then
                 GoTo LOCAL_EXIT
@@ -79,9 +79,9 @@ Partial Module SOLVMOD2
 
             ' Stores only two points, the inlet at length 0 and the outlet at the full length.
             If SaveInternalResults Then
-                SaveInternalPipeResults(0, 0, Pipe, Mdot_pipe, Po_1, To_1, Ho_1, M1, T1, P1, Z1, 0, ff1)
+                SaveInternalPipeResults(0, 0, Pipe, Mdot_pipe, Po_1, To_1, Ho_1, M1, T1, P1, Z1, 0, ff1, 0, 0, 0)
                 SaveInternalPipeResults(10, PipeObj(Pipe).LengthTotalFeet _
-                               , Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, 0, ff1)
+                               , Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, 0, ff1, 0, 0, 0)
             End If
 
         End If
@@ -834,7 +834,7 @@ LOCAL_EXIT:
                         GoTo LOCAL_EXIT
                     End If
 
-                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, To_2, P_avg, CDbl(.AmbientTemperatureDegR), TemperatureProfile, U1_Overall, T_Wall, H1_internal, H1_external)
+                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, To_2, P_avg, CDbl(.AmbientTemperatureDegR), TemperatureProfile, U1_Overall, T_Wall, H1_internal, H1_external, True)
 
                     ' At DX = 0 the exponential is 1, so this gives To_1 back. As DX grows it
                     ' approaches T_Wall plus ambient.
@@ -911,7 +911,7 @@ LOCAL_EXIT:
 
 
         '********************STEP # 1 determine To_2  *******************************
-        Rg = PipeObj(Pipe).OutputRg
+        Rg = PipeObj(Pipe).OutputRg(2)
         Select Case PipeObj(Pipe).HeatTransferModel
             Case 1 'Isothermal
                 'Ho2 is not known  M2 is known solve for Ho_2 and other state parameters
@@ -1020,7 +1020,7 @@ LOCAL_EXIT:
                 'use to_avg just calculated above to determine the twall profile and furture calculations
                 'no change in flowrate because iteration on Mdot was solved with known M1 and M2
                 With PipeObj(Pipe)
-                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, To_2, P_avg, CDbl(.AmbientTemperatureDegR), TemperatureProfile, U1_Overall, T_wall, H1_internal, H1_External)
+                    CalcWallTemperatureProfile(Pipe, Mdot_pipe, To_2, P_avg, CDbl(.AmbientTemperatureDegR), TemperatureProfile, U1_Overall, T_wall, H1_internal, H1_External, True)
 
                     To_2 = (T_wall + .AmbientTemperatureDegR) - (.AmbientTemperatureDegR - To_1 + T_wall) * Exp(-1 * U1_Overall * DX * .Perimeter(diaChangeEnum.diaSolverReduced) / (3600 * Mdot_pipe * CP1))
 

@@ -55,35 +55,26 @@ Partial Friend Class ScenarioMgrControl
         With ScenarioMgr
             If .NumScenarios < 1 Then GoTo done
 
-            NumDone = 0
-            For X = 1 To .NumScenarios
-                With .Scenario(X)
-                    .DoneFlag = 0
-                    .TreeNodeIndex = -1
-                End With
-            Next X
+            ' Placed(X) marks the scenarios already in the tree.
+            Dim Placed(.NumScenarios) As Boolean
 
             'The base scenario is the only root
             TVW_Scenarios.Nodes.Add(.Scenario(1).FullPath, .Scenario(1).Name)
-            NumDone = NumDone + 1
-            .Scenario(1).TreeNodeIndex = NumDone
-            .Scenario(1).DoneFlag = True
+            NumDone = 1
+            Placed(1) = True
 
             ' Each pass adds every scenario whose parent is already in the tree.
             Do
                 FoundOne = False
                 For X = 2 To .NumScenarios
-                    If Not (.Scenario(X).DoneFlag) Then
+                    If Not Placed(X) Then
                         Y = .GetScenarioIndex(.Scenario(X).Parent)
-                        If Y > 0 Then
-                            If .Scenario(Y).DoneFlag Then
-                                Dim FoundNodes = TVW_Scenarios.Nodes.Find(.Scenario(Y).FullPath, True)
-                                FoundNodes(0).Nodes.Add(.Scenario(X).FullPath, .Scenario(X).Name)
-                                NumDone = NumDone + 1
-                                .Scenario(X).TreeNodeIndex = NumDone
-                                .Scenario(X).DoneFlag = True
-                                FoundOne = True
-                            End If
+                        If Y > 0 AndAlso Placed(Y) Then
+                            Dim FoundNodes = TVW_Scenarios.Nodes.Find(.Scenario(Y).FullPath, True)
+                            FoundNodes(0).Nodes.Add(.Scenario(X).FullPath, .Scenario(X).Name)
+                            NumDone = NumDone + 1
+                            Placed(X) = True
+                            FoundOne = True
                         End If
                     End If
                 Next X

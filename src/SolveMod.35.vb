@@ -81,7 +81,7 @@ Partial Module SolveMod
                         With PipeObj(MyPipeIndex)
                             ' Abs is applied to the flow, so reverse flow gives the same Reynolds
                             ' number as forward flow.
-                            TempStrArray(Row) = Format(Re_Arrow(MyPipeIndex, Abs(.OutputFlowPipe), TemperatureStaticInPipe(MyPipeIndex), PressureStaticInPipe(MyPipeIndex)), TempStr1)
+                            TempStrArray(Row) = Format(Re_Arrow(MyPipeIndex, Abs(.OutputFlowPipe), TemperatureStaticInPipe(MyPipeIndex, 0), PressureStaticInPipe(MyPipeIndex, 0)), TempStr1)
                         End With
 
                     Else

@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.Math
 Imports ArrowGlobal.PumpGlobal
 Imports ArrowGlobal.PipeGlobal
-Imports AFT = ChempakInterface
+Imports AFT = CodeBase.Chempak
 Imports Arro = ArrowGlobal
 Imports ArrowGlobal
 Imports ArrowGlobal.ArrowEnums
@@ -200,7 +200,7 @@ Partial Module SolveMod
         Select Case COMPDATA.SystemData.DatabaseSource
             Case DatabaseSourceEnum.SrcChempak
                 AFT.AFTSetConcentrations(NumberOfPureFluids, Pipe, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
-                TSat = AFT.AFTGetChempakPropertyPT(DynamicPropertyEnum.dynPropBubT, PStat, 0.0, -1, z, TempType, True, 1)
+                TSat = AFT.RENVEVIAGetChempakPropertyPT(DynamicPropertyEnum.dynPropBubT, PStat, 0.0, -1, z, TempType, True, 1)
         End Select
         ' TSat is only set for Chempak. For other sources it stays 0, so only TemperatureLimit
         ' bounds the bulk temperature.

@@ -243,8 +243,8 @@ Partial Module SolveMod
         Next Pipe
 
         'Convert to preferred pressure units
-        MaxPipeInletPress = ConvertPressure(MaxPipeInletPress, , COMPDATA.ParameterData.PreferredUnits(6))
-        MinPipeInletPress = ConvertPressure(MinPipeInletPress, , COMPDATA.ParameterData.PreferredUnits(6))
+        MaxPipeInletPress = ConvertPressure(MaxPipeInletPress, "", COMPDATA.ParameterData.PreferredUnits(6))
+        MinPipeInletPress = ConvertPressure(MinPipeInletPress, "", COMPDATA.ParameterData.PreferredUnits(6))
 
         If i > 0 Then
             ' The static pressure lines are only listed for steady analysis.

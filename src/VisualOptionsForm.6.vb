@@ -260,7 +260,7 @@ Partial Friend Class VisualOptionsForm
         Dim IsPipeGrid As Boolean
         Dim sSelectSpecialForm As New SelectSpecialForm()
         Dim grdSelectSpecial As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-        Dim lsbSelectSpecial As BaseClasses.AFTCheckedListBox
+        Dim lsbSelectSpecial As CodeBase.AFTCheckedListBox
         Dim S1 As AFTListItem
         Dim D As Integer, I As Integer
         Dim Found As Boolean

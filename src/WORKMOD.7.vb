@@ -377,8 +377,8 @@ Partial Module WORKMOD
                 myPipe = JctIndexFromTag(OldJunctionNumber(i))
                 If myPipe = 0 Then
                     'means dup did not also dup the pipe this came off of
-                    DestroyJctObject(, )
-                    CreateJctObject("", , JctObj(i).JctType)
+                    DestroyJctObject(0, False, 0)
+                    CreateJctObject("", 0, JctObj(i).JctType, False, 0)
                     JctObj(0).CopyMeFrom(JctObj(i), 1)
                 End If
                 JctObj(i).ResetJctTypePipeValues(myPipe, OldNumPipes, OldPipeNumber)
@@ -422,15 +422,15 @@ Partial Module WORKMOD
         Dim i As Integer
         Index = 1
 
-        GetIntegerData(OneLine, Index, sepTypeEnum.isComma, Pipe)
-        GetIntegerData(OneLine, Index, sepTypeEnum.isComma, PipeNumber_Caption)
-        GetIntegerData(OneLine, Index, sepTypeEnum.isComma, NumVert)
+        GetIntegerData(OneLine, Index, sepTypeEnum.isComma, Pipe, 0)
+        GetIntegerData(OneLine, Index, sepTypeEnum.isComma, PipeNumber_Caption, 0)
+        GetIntegerData(OneLine, Index, sepTypeEnum.isComma, NumVert, 0)
         ' The vertex arrays are 1-based and element 0 is left unused.
         ReDim XVert(NumVert)
         ReDim YVert(NumVert)
         For i = 1 To NumVert
-            GetSingleData(OneLine, Index, sepTypeEnum.isComma, XVert(i))
-            GetSingleData(OneLine, Index, sepTypeEnum.isComma, YVert(i))
+            GetSingleData(OneLine, Index, sepTypeEnum.isComma, XVert(i), 0)
+            GetSingleData(OneLine, Index, sepTypeEnum.isComma, YVert(i), 0)
         Next i
     End Sub
 
