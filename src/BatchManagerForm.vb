@@ -466,7 +466,7 @@ Partial Friend Class BatchManagerForm
 
       If BatchRunTypeSelected = BatchRunTypeEnum.SelectedScenarios Or BatchRunTypeEnum.AutomaticVariation Then
         FormGlobalMesssage = New CancelForm
-        FormGlobalMesssage.ShowGenericMessage(AFTAppName, "Reloading ORIGINAL scenario. Please wait.")
+        FormGlobalMesssage.ShowGenericMessage(AFTAppName, "Reloading ORIGINAL scenario. Please wait.", False)
         FormGlobalMesssage.Show()
         ' Lets the wait message paint before the blocking reload starts.
         Application.DoEvents()

@@ -392,7 +392,7 @@ Partial Class CostDatabaseForm
         Else
             LBL_Global.Visible = True
             BTN_NoneGlobal.Visible = True
-            CostDB.ReadDBGlobalMultipliers(CostDBFilename)
+            CostDB.ReadDBGlobalMultipliers(CostDBFilename, 0)
             LoadGlobalMultiplierTable()
         End If
 
@@ -429,7 +429,7 @@ Partial Class CostDatabaseForm
                 ShowMessage(AuxLine, 0, MessageBoxIcon.Exclamation, Me)
 
                 ' An error or an empty selection stops the load. The form is then left cleared.
-                PromptForEngDB(EngineeringDBFilename, , ErrorNum)
+                PromptForEngDB(EngineeringDBFilename, False, ErrorNum)
                 If ErrorNum > 0 Or EmptyString(EngineeringDBFilename) Then
                     Cursor.Current = Cursors.Default
                     FileClose(FileNum)
@@ -508,7 +508,7 @@ Partial Class CostDatabaseForm
 
         LoadAddLosses()
         FillAddLossTree()
-        CostDB.ReadAllAddLossCosts(CostDBFilename, FileNum, , IsEncrypted)
+        CostDB.ReadAllAddLossCosts(CostDBFilename, FileNum, False, IsEncrypted)
 
         CostDB.ReadAllScaleTables(CostDBFilename, FileNum, IsEncrypted)
 

@@ -218,7 +218,7 @@ Partial Friend Class EnergyCostForm
                     Case Optimization.costperEnum.costperTime
                         .TextMatrix(J, grdcolEnum.grdcolCostPerType) = PerTimeConst
                 End Select
-                .TextMatrix(J, grdcolEnum.grdcolCostPerUnits) = CostDB.CostItem(I).DependentUnits()
+                .TextMatrix(J, grdcolEnum.grdcolCostPerUnits) = CostDB.CostItem(I).DependentUnits
 
                 ' Negative times are the stored form of "not set" and appear as empty cells.
                 ' DataOK then requires start and stop to be both blank or both filled.
@@ -232,7 +232,7 @@ Partial Friend Class EnergyCostForm
                 Else
                     .TextMatrix(J, grdcolEnum.grdcolStop) = ""
                 End If
-                .TextMatrix(J, grdcolEnum.grdcolTimeUnits) = CostDB.CostItem(I).Dependent2Units()
+                .TextMatrix(J, grdcolEnum.grdcolTimeUnits) = CostDB.CostItem(I).Dependent2Units
 
                 ' Converts the database's "None" to the grid's "(None)". TransferEnergyCosts does
                 ' the reverse.

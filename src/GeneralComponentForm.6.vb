@@ -49,7 +49,7 @@ Partial Friend Class GeneralComponentForm
         Else
             TAB_Curve.SelectedIndex = 2
         End If
-        LossControlArrangement(Me)
+        LossControlArrangement(Me, 1)
         DisplaySpecWinCurveData(Me, FormJctObj)
         SpecWindowLoadMultiplierHeaders(Me, False, , True)
         With BTN_Constants
@@ -267,7 +267,7 @@ Partial Friend Class GeneralComponentForm
 
         ' The list is refilled because the manager dialog can change it. Check marks are then
         ' rebuilt from the junction's stored alerts.
-        DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts)
+        DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1)
 
         ' With no current junction index, every item in the refilled list stays unchecked.
         If CurrentJctIndex > 0 Then

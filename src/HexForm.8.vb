@@ -146,9 +146,9 @@ ERR1:
         FRM_BaseAreaType.Visible = True
         If LoadFlag = False Then FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
 
-        ' This is called without the second argument, unlike the curve options, and the fixed
-        ' positions below are set after it, so they are the final ones.
-        Call LossControlArrangement(Me)
+        ' -1 hides both the loss box and the constants: the tube configuration takes neither. The
+        ' fixed positions below are set after it, so they are the final ones.
+        Call LossControlArrangement(Me, -1)
 
         TAB_Curve.Visible = False
         TXT_BaseArea.Visible = False

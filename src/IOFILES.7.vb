@@ -272,7 +272,7 @@ Partial Module IOFILES
                     .LST_Info.AFTListAdd(AddedDBDesc(a) & " (" & AddedDBFileNames(a) & ")")
                 Next
                 .LST_Info.BindEnd()
-                .ShowData()
+                .ShowData(0, 0, True)
             End With
             ' The report is not shown in batch mode.
             If BatchMode = False Then Report.ShowDialog()
@@ -531,7 +531,7 @@ ERRDefaults:
         'Cannot fix error load defaults.
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ShowMessage("There was an error reading the Toolbox Preferences.", 0, MsgBoxStyle.Critical)
-        LoadToolboxPrefDefaults()
+        LoadToolboxPrefDefaults(Color.Empty)
 
         ErrLocation = "Reading Toolbox Preferences"
 

@@ -108,7 +108,7 @@ Partial Friend Class MDI_Form
                             ScenarioMgr.GetParentJctInfo(ParentPipeIndex, OldPipeNumber, ParseData)
                             ' Sets the junction type first so the parent data is parsed against
                             ' the same type as this junction.
-                            ErrorFlag = AllJctTypeObj.SetInteralToJctType(JctObj(i).JctType)
+                            ErrorFlag = AllJctTypeObj.SetInteralToJctType(JctObj(i).JctType, True)
                             Call AllJctTypeObj.ParseData(ParseData, True, appNumberCurrent)
                             JctObj(i).WSLabelDefaultLocation = AllJctTypeObj.WSLabelDefaultLocation
                             JctObj(i).LabelX = AllJctTypeObj.LabelX
@@ -154,7 +154,7 @@ Partial Friend Class MDI_Form
                         ParentPipeIndex = ScenarioMgr.FindParentArrayIndex(1, JctObj(i).Number)
                         If ParentPipeIndex > 0 Then
                             ScenarioMgr.GetParentJctInfo(ParentPipeIndex, OldPipeNumber, ParseData)
-                            ErrorFlag = AllJctTypeObj.SetInteralToJctType(JctObj(i).JctType)
+                            ErrorFlag = AllJctTypeObj.SetInteralToJctType(JctObj(i).JctType, True)
                             Call AllJctTypeObj.ParseData(ParseData, True, appNumberCurrent)
                             JctObj(i).WSLabelDefaultLocation = AllJctTypeObj.WSLabelDefaultLocation
                             JctObj(i).LabelX = AllJctTypeObj.LabelX

@@ -346,7 +346,7 @@ EXIT_SUB:
 
     End Sub
 
-    Private Sub CheckUniquePipeCost(ByRef UniqPipeIndex As Integer, ByRef NumMSTCostsNotFound As Integer, ByRef ItemNotFoundString As String, ByRef RefersToType As objtypesEnum, ByRef RefersToName As String, Optional ByRef CheckSizeFeet As Single = 0.0!, Optional ByRef FoundAnyCosts As Boolean = False)
+    Private Sub CheckUniquePipeCost(ByRef UniqPipeIndex As Integer, ByRef NumMSTCostsNotFound As Integer, ByRef ItemNotFoundString As String, Optional ByRef RefersToType As objtypesEnum = objtypesEnum.objtypePipe, Optional ByRef RefersToName As String = "", Optional ByRef CheckSizeFeet As Single = 0.0!, Optional ByRef FoundAnyCosts As Boolean = False)
 
         If EXE_Mode And ErrorTrap Then On Error Resume Next
 

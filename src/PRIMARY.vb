@@ -120,4 +120,65 @@ Module PRIMARY
         Next
     End Sub
 
+    ''' <summary>
+    ''' Applies the toolbar preferences of the [Primary] section (text style and tooltips) to the
+    ''' toolbars, after they are written or reset.
+    ''' </summary>
+    Friend Sub ChangeVisibleToolbars()
+        Call SetToolbarTextType()
+        Call SetToolbarTooltips()
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the items of the Color Pipes by Common Size Group menu: Off (UserData 0), All
+    ''' (-1) and one item per common size group (its group index), the one shown pressed.
+    ''' MNU_OptimizationColorLinks handles them.
+    ''' </summary>
+    Friend Sub RefreshPipeColorsMenu()
+        Dim Item As SolvaDex
+        Dim GroupIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With FORMMenus.tb_Optimization_ColorLinks.CommandLinks
+            .Clear()
+            .Add(NewColorMenuItem("Off", 0, WorkspacePipeLinkColorMode = 0, AddressOf FORMMDI.MNU_OptimizationColorLinks))
+            .Add(NewColorMenuItem("All", -1, WorkspacePipeLinkColorMode = -1, AddressOf FORMMDI.MNU_OptimizationColorLinks))
+            For GroupIndex = 1 To COMPDATA.WkspGroups.NumGroups
+                If COMPDATA.WkspGroups(GroupIndex).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
+                    Item = NewColorMenuItem(COMPDATA.WkspGroups(GroupIndex).GroupName, GroupIndex, WorkspacePipeLinkColorMode = GroupIndex, AddressOf FORMMDI.MNU_OptimizationColorLinks)
+                    .Add(Item)
+                End If
+            Next GroupIndex
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the items of the Color Pipes by Design Requirement menu: Off (UserData 0) and one
+    ''' item per pipe design requirement set (its set index), the one shown pressed.
+    ''' MNU_ViewColorDR handles them.
+    ''' </summary>
+    Friend Sub RefreshDRColorsMenu()
+        Dim SetIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With FORMMenus.tb_View_ColorDRs.CommandLinks
+            .Clear()
+            .Add(NewColorMenuItem("Off", 0, WorkspacePipeDRColorMode = 0, AddressOf FORMMDI.MNU_ViewColorDR))
+            For SetIndex = 1 To Optimization.PipeConstraints.NumConstraintSets
+                .Add(NewColorMenuItem(Optimization.PipeConstraints.ConstraintSet(SetIndex).SetName, SetIndex, WorkspacePipeDRColorMode = SetIndex, AddressOf FORMMDI.MNU_ViewColorDR))
+            Next SetIndex
+        End With
+    End Sub
+
+    Private Function NewColorMenuItem(ByVal Caption As String, ByVal UserData As Integer, ByVal IsDown As Boolean, ByVal Handler As DevExpress.XtraBars.ItemClickEventHandler) As SolvaDex
+        Dim Item As New SolvaDex
+        Item.Text = Caption
+        Item.UserData = UserData
+        Item.Down = IsDown
+        AddHandler Item.ItemClick, Handler
+        Return Item
+    End Function
+
 End Module

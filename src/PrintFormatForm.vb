@@ -654,8 +654,8 @@ Partial Friend Class PrintFormatForm
 
         ' Both formats are set up even when only one is exported, because CHK_ModelData can add
         ' the model data alongside the output.
-        pfInput.Setup(FORMInput.TAB_MDGeneral, FORMInput.TAB_MDPipes, FORMInput.TAB_MDJunctions, , True)
-        pfOutput.Setup(FORMOutput.TAB_GeneralOutput, FORMOutput.TAB_PipeOutput, FORMOutput.TAB_JunctionOutput, , True)
+        pfInput.Setup(FORMInput.TAB_MDGeneral, FORMInput.TAB_MDPipes, FORMInput.TAB_MDJunctions, Nothing, True)
+        pfOutput.Setup(FORMOutput.TAB_GeneralOutput, FORMOutput.TAB_PipeOutput, FORMOutput.TAB_JunctionOutput, Nothing, True)
 
         OLDexp = New ExportControls
 

@@ -583,7 +583,7 @@ LOCAL_EXIT:
 
                 Select Case COMPDATA.SystemData.ProjectFluid(1).ViscosityCurveFitType
 
-                    Case CFluid.CurveFitType.Cubic
+                    Case CurveFitEnum.CurveFitEquationPolynomial
 
                         'cubic curve fit
                         mu1 = 0
@@ -593,7 +593,7 @@ LOCAL_EXIT:
                             mu1 = mu1 + mu_Prop(ProductIndex).con(n) * Temp1 ^ n
                         Next n
 
-                    Case CFluid.CurveFitType.RawData
+                    Case CurveFitEnum.CurveFitEquationInterpXY
 
                         With COMPDATA.SystemData.ProjectFluid(1)
                             ' Column 2 of the raw data is interpolated, then converted from the

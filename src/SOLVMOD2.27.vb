@@ -286,7 +286,7 @@ Partial Module SOLVMOD2
                     JIndex(1) = JctIndex
                     Select Case MDI_Form.AnalysisType
                         Case analysisTypeEnum.analysisTypeSteady
-                            GetPumpSumOutputVars(1, JIndex, Q, pumpsumOutputEnum.pumpsumPumpEff)
+                            GetPumpSumOutputVars(1, JIndex, Q, pumpsumOutputEnum.pumpsumPumpEff, "", 0, False)
                             Eff = CType(Q(1), Single)
                         ' In transient analysis no efficiency is read here.
                         Case analysisTypeEnum.analysisTypeTransientXTS

@@ -1277,7 +1277,7 @@ ErrHandler:
     ''' </summary>
     Private Sub mSaveTreeFullPathToFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mSaveTreeFullPathToFile.Click
         Dim thisScenarioMgrControl As ScenarioMgrControl = FORMMDI.ScenarioMgrControl1
-        SaveTreeToFile(thisScenarioMgrControl.TVW_Scenarios, TreeToFileType.FullPath)
+        SaveTreeToFile(thisScenarioMgrControl.TVW_Scenarios, TreeToFileType.FullPath, True, "Save Scenario Paths As")
     End Sub
 
     Private Sub mSaveTreeNameToFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mSaveTreeNameToFile.Click

@@ -4,8 +4,9 @@ Option Explicit On
 ''' <summary>
 ''' The user options dialog. The tree on the left lists the option pages (the Options* user
 ''' controls); the page picked is shown on the right. Each page loads its own values when it is
-''' first shown; OK hands the values of the pages that were shown back to the preferences and
-''' stores them.
+''' first shown. OK hands back the values of the general, workspace colour and workspace grid
+''' pages that were shown and stores them; the unit pages change the unit preferences as the user
+''' picks, and OK stores those.
 ''' </summary>
 Partial Friend Class UserOptionsForm
     Inherits System.Windows.Forms.Form

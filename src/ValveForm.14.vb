@@ -30,7 +30,7 @@ Partial Friend Class ValveForm
         DesignAlertMgr.ShowDialog(Me)
         DesignAlertMgr.Close()
         ' Reload list box
-        COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, , True)
+        COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
 
         Dim NewIndex As Integer
         If CurrentJctIndex > 0 Then

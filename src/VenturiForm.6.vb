@@ -442,7 +442,7 @@ Partial Friend Class VenturiForm
         frm.ShowDialog(Me)
         ' The list is rebuilt after the manager closes, because alerts may have been added or
         ' removed there.
-        DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts)
+        DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1)
 
         ' set the checks on current
         If CurrentJctIndex > 0 Then

@@ -179,8 +179,8 @@ Partial Module WORKMOD
             Call AutoConnectAll(True)
 
         ' Reset layout and plots
-        Call ModelChangeEffect()
-        Call SetModelStatus()
+        Call ModelChangeEffect(0)
+        Call SetModelStatus(False)
 
         ' Update the Pipe and Junction labels
         If SelectedObjs.NumSelectedPipes = 1 And SelectedObjs.NumSelectedJcts = 0 And SelectedObjs.NumSelectedAnnotations = 0 Then
@@ -519,8 +519,8 @@ Partial Module WORKMOD
 
         'The model has been changed so force a re-solve
         'Re-align all Object layers.  Reset the Flow Error flag
-        Call ModelChangeEffect()
-        Call SetModelStatus()
+        Call ModelChangeEffect(0)
+        Call SetModelStatus(False)
 
         'Reset the WorkspaceWaitCursor
         Cursor.Current = Cursors.Default

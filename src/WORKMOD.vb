@@ -85,7 +85,7 @@ Partial Module WORKMOD
 
         ' Check each junction
         For JctIndex = 1 To MaxJctIndex
-            If JctObj(JctIndex).IsJctDefined = False Then AllDefinedFlag = False
+            If JctObj(JctIndex).IsJctDefined(False) = False Then AllDefinedFlag = False
         Next JctIndex
 
         FORMMenus.tb_View_ShowObjectStatus.Pressed = objectStatusVisible
