@@ -14,6 +14,10 @@ Imports Northwoods.Go
     Friend Property ViewName As String
     Friend Property ParentObj As AFTDiagramObject
 
+    Friend Sub New(ByVal Parent As AFTDiagramObject)
+        ParentObj = Parent
+    End Sub
+
     ''' <summary>
     ''' Left empty so a selected label shows no selection handles.
     ''' </summary>

@@ -116,7 +116,7 @@ Partial Friend Class BatchManagerForm
     BTN_ClearList.Enabled = False
     BTN_SaveListFile.Enabled = False
     BTN_Remove.Enabled = False
-    EnableControlsInContainer(Me, FRM_PrintOptions, False, , [End]:=True)
+    EnableControlsInContainer(Me, FRM_PrintOptions, False, , True)
   End Sub
 
   Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
@@ -209,7 +209,7 @@ Partial Friend Class BatchManagerForm
         .AFTList.RemoveAt(ColIndex(i))
       Next
       If .AFTList.Count > 0 Then
-        EnableControlsInContainer(Me, FRM_PrintOptions, True, , [End]:=True)
+        EnableControlsInContainer(Me, FRM_PrintOptions, True, , True)
         BTN_Start.Enabled = True
         CHK_File.CheckState = System.Windows.Forms.CheckState.Unchecked
 
@@ -768,7 +768,7 @@ Partial Friend Class BatchManagerForm
     BTN_ClearList.Enabled = False
     BTN_Remove.Enabled = False
     BTN_SaveListFile.Enabled = False
-    EnableControlsInContainer(Me, FRM_PrintOptions, False, , [End]:=True)
+    EnableControlsInContainer(Me, FRM_PrintOptions, False, , True)
 
     ' Undoes the Close label set by Start.
     BTN_Cancel.Text = "Cancel"
@@ -801,7 +801,7 @@ Partial Friend Class BatchManagerForm
     BTN_ClearList.Enabled = False
     BTN_Remove.Enabled = False
     BTN_SaveListFile.Enabled = False
-    EnableControlsInContainer(Me, FRM_PrintOptions, False, , [End]:=True)
+    EnableControlsInContainer(Me, FRM_PrintOptions, False, , True)
 
     BTN_Cancel.Text = "Cancel"
     BTN_LoadListFile.Enabled = True
@@ -829,7 +829,7 @@ Partial Friend Class BatchManagerForm
     If OPT_BatchRunType_AutoVariation.Checked = False Then Exit Sub
     BTN_SaveListFile.Enabled = False
 
-    EnableControlsInContainer(Me, FRM_PrintOptions, False, , [End]:=True)
+    EnableControlsInContainer(Me, FRM_PrintOptions, False, , True)
 
     BTN_Cancel.Text = "Cancel"
     If BatchRunTypeSelected = BatchRunTypeEnum.ProjectFileList Then

@@ -159,7 +159,7 @@ Partial Friend Class BranchForm
     ''' Only the transient interface exposes the junction object, and it returns the form's own
     ''' FormJctObj reference.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             cFormJCTObj = FormJctObj
         End Get

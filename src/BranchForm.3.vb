@@ -564,7 +564,7 @@ Partial Friend Class BranchForm
                 ' working.
                 If e.X < GRD_PipeData.ColWidth(0) And e.Y > GRD_PipeData.RowHeight(0) And CurrentJctIndex > 0 Then
                     PipeIndex = GridPipeNumber(GRD_PipeData, e.Y)
-                    globalToolTipShow(objtypesEnum.objtypePipe, PipeIndex, GRD_PipeData, GlobalMod.PopUpConstants.popupSelectData)
+                    globalToolTipShow(objtypesEnum.objtypePipe, PipeIndex, GRD_PipeData, GlobalMod.PopUpConstants.popupSelectData, False)
                 End If
             Catch excep As System.Exception
             End Try

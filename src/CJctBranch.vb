@@ -1218,7 +1218,7 @@ ChangeJctSpecificParamsExit:
 				' count stay empty so rows line up. Pipe numbers are shown without sign.
 				For LoopCnt = 1 To mvarMaxNumPipes
 					If LoopCnt <= ParentObj.NumberOfPipes Then
-						FillString = "(P" & ToSTR(System.Math.Abs(ParentObj.get_PipeNumber(LoopCnt))) & ")"
+						FillString = "(P" & ToSTR(System.Math.Abs(ParentObj.PipeNumber(LoopCnt))) & ")"
 						FillString = FillString & " " & ToSTR(mvarK_In(LoopCnt))
 						FillString = FillString & ", " & ToSTR(mvarK_Out(LoopCnt))
 						ClipString = ClipString & vbTab & FillString
@@ -1229,7 +1229,7 @@ ChangeJctSpecificParamsExit:
 			Case jctbranchlistItems.jctbranchlistElevDelta
 				For LoopCnt = 1 To mvarMaxNumPipes
 					If LoopCnt <= ParentObj.NumberOfPipes Then
-						FillString = "(P" & ToSTR(System.Math.Abs(ParentObj.get_PipeNumber(LoopCnt))) & ")"
+						FillString = "(P" & ToSTR(System.Math.Abs(ParentObj.PipeNumber(LoopCnt))) & ")"
 						FillString = FillString & " " & ToSTR(mvarElevationDelta(LoopCnt))
 						ClipString = ClipString & vbTab & FillString
 					Else
@@ -1360,7 +1360,7 @@ ChangeJctSpecificParamsExit:
 				For KFactorIndex = 1 To mvarMaxNumPipes
 					If KFactorIndex <= ParentJct.NumberOfPipes Then
 						If KFactorIndex <> 1 Then KFactorString = KFactorString & vbNewLine
-						KFactorString = KFactorString & "(P" & ToSTR(System.Math.Abs(ParentJct.get_PipeNumber(KFactorIndex))) & ")"
+						KFactorString = KFactorString & "(P" & ToSTR(System.Math.Abs(ParentJct.PipeNumber(KFactorIndex))) & ")"
 						KFactorString = KFactorString & " " & ToSTR(mvarK_In(KFactorIndex))
 						KFactorString = KFactorString & ", " & ToSTR(mvarK_Out(KFactorIndex))
 					End If
@@ -1372,7 +1372,7 @@ ChangeJctSpecificParamsExit:
 				For ElevDeltaIndex = 1 To mvarMaxNumPipes
 					If ElevDeltaIndex <= ParentJct.NumberOfPipes Then
 						If ElevDeltaIndex <> 1 Then ElevDeltaString = ElevDeltaString & vbNewLine
-						ElevDeltaString = ElevDeltaString & "(P" & ToSTR(System.Math.Abs(ParentJct.get_PipeNumber(ElevDeltaIndex))) & ")"
+						ElevDeltaString = ElevDeltaString & "(P" & ToSTR(System.Math.Abs(ParentJct.PipeNumber(ElevDeltaIndex))) & ")"
 						ElevDeltaString = ElevDeltaString & " " & ToSTR(mvarElevationDelta(ElevDeltaIndex))
 					End If
 				Next ElevDeltaIndex
@@ -2358,7 +2358,7 @@ ChangeJctSpecificParamsExit:
 				' When a tag is not found LoopI ends at NumOldPipes + 1, and that pipe is skipped
 				' below.
 				For LoopI = 1 To NumOldPipes
-					If JctObj(ParentJctIndex).get_PipeNumber(LoopI) = OrigPipeTags(LoopJ) Then Exit For
+					If JctObj(ParentJctIndex).PipeNumber(LoopI) = OrigPipeTags(LoopJ) Then Exit For
 				Next
 
 				'This will do a move from LoopJ to LoopI but only once - if already on a lower pipe number than original, leave it alone

@@ -239,7 +239,7 @@ Partial Friend Class CJctCommon
             ClearAllDesignAlerts()
             If CopyLevel < 4 Then
                 For i = 1 To .NumDesignAlerts
-                    AddDesignAlert(.DesignAlert(i), .DesignAlertVersion(i), .DesignAlertObjType(i))
+                    AddDesignAlert(.DesignAlertSetID(i), .DesignAlertVersion(i), .DesignAlertObjType(i))
                 Next i
             End If
             If CopyLevel < 5 Then ImageIndex = .ImageIndex

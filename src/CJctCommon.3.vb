@@ -219,20 +219,20 @@ Partial Friend Class CJctCommon
                             If GetGEJctGridComboListEnum(geJctDesignLimitsComboText) = geJctGridComboListEnum.geJctDesignLimitsOverwrite Then
                                 ClearAllDesignAlerts()
                                 For CommandIndex = 1 To .NumDesignAlerts
-                                    AddDesignAlert(.DesignAlert(CommandIndex), .DesignAlertVersion(CommandIndex), COMPDATA.objtypesEnum.objtypeJct)
+                                    AddDesignAlert(.DesignAlertSetID(CommandIndex), .DesignAlertVersion(CommandIndex), COMPDATA.objtypesEnum.objtypeJct)
                                 Next CommandIndex
                             ElseIf GetGEJctGridComboListEnum(geJctDesignLimitsComboText) = geJctGridComboListEnum.geJctDesignLimitsAddNew Then
                                 For CommandIndex = 1 To .NumDesignAlerts
-                                    If GetDesignAlertIndexInObject(.DesignAlert(CommandIndex)) = 0 Then
-                                        AddDesignAlert(.DesignAlert(CommandIndex), .DesignAlertVersion(CommandIndex), COMPDATA.objtypesEnum.objtypeJct)
+                                    If GetDesignAlertIndexInObject(.DesignAlertSetID(CommandIndex)) = 0 Then
+                                        AddDesignAlert(.DesignAlertSetID(CommandIndex), .DesignAlertVersion(CommandIndex), COMPDATA.objtypesEnum.objtypeJct)
                                     End If
                                 Next CommandIndex
                             ElseIf GetGEJctGridComboListEnum(geJctDesignLimitsComboText) = geJctGridComboListEnum.geJctDesignLimitsNoChange Then
                             ElseIf GetGEJctGridComboListEnum(geJctDesignLimitsComboText) = geJctGridComboListEnum.geJctDesignLimitsDelete Then
                                 For CommandIndex = 1 To .NumDesignAlerts
-                                    DesignAlertIndex = GetDesignAlertIndexInObject(.DesignAlert(CommandIndex))
+                                    DesignAlertIndex = GetDesignAlertIndexInObject(.DesignAlertSetID(CommandIndex))
                                     If DesignAlertIndex > 0 Then
-                                        RemoveDesignAlert(.DesignAlert(CommandIndex))
+                                        RemoveDesignAlert(.DesignAlertSetID(CommandIndex))
                                     End If
                                 Next CommandIndex
                             Else

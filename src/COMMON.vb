@@ -1125,7 +1125,7 @@ Public Sub ShowFluidProps()
 End Sub
 
 
-    Friend Function ShowMessage(ByRef msg As String, ButtonType As MessageBoxButtons, IconType As MessageBoxIcon, Optional ByRef Sender As Object = Nothing, Optional HelpContextID As Integer = -1, Optional DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, Optional TitleText As String = Nothing) As DialogResult
+    Friend Function ShowMessage(ByRef msg As String, Optional ButtonType As MessageBoxButtons = MessageBoxButtons.OK, Optional IconType As MessageBoxIcon = MessageBoxIcon.None, Optional ByRef Sender As Object = Nothing, Optional HelpContextID As Integer = -1, Optional DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, Optional TitleText As String = Nothing) As DialogResult
 
         Dim ResultDialog As DialogResult
         Dim CallingForm As Form = SwitchIncomingObjectToForm(Sender)

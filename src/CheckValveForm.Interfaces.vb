@@ -371,7 +371,7 @@ Partial Friend Class CheckValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJctObj As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             cFormJctObj = FormJctObj
         End Get

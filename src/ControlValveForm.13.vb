@@ -402,7 +402,7 @@ Partial Friend Class ControlValveForm
             ' Checks are restored from the object's own alert IDs, which run from 1. IDs that no
             ' longer appear in the rebuilt list are skipped.
             For SetID = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertIDs(SetID))
+                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(SetID))
                 If ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ListIndex, True)
             Next SetID
 

@@ -439,14 +439,14 @@ Partial Friend Class ControlValveForm
 			NumSaveDAIDs = .NumDesignAlerts
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For B = 1 To .NumDesignAlerts
-				SaveDAIDs(B) = .DesignAlertID(B)
+				SaveDAIDs(B) = .DesignAlertSetID(B)
 			Next
 			DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
 			For B = 1 To .NumDesignAlerts
 				' Only alerts of version 2 or above are checked. Older ones stay in SaveDAIDs
 				' but are shown unchecked.
 				If .DesignAlertVersion(B) >= 2 Then
-					S = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(B))
+					S = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(B))
 					If S >= 0 Then LST_DesignAlerts.SetItemChecked(S, True)
 				End If
 			Next

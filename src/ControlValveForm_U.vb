@@ -132,7 +132,7 @@ Partial Class ControlValveForm
     ''' This property is not part of iCommonJunctionForm, so it can only be reached through a
     ''' ControlValveForm reference, not through the interface.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -183,7 +183,7 @@ Partial Friend Class DeadendForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj() As CJctCommon
+    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             cFormJCTObj = FormJctObj
         End Get
@@ -825,7 +825,7 @@ Partial Friend Class DeadendForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For Index1 = 1 To .NumDesignAlerts
-                SaveDAIDs(Index1) = .DesignAlerts(Index1)
+                SaveDAIDs(Index1) = .DesignAlertSetID(Index1)
             Next Index1
 
             DesignAlertMgr.FillDesignAlertCheckedList(Me.LST_DesignAlerts, 1, False)
@@ -834,7 +834,7 @@ Partial Friend Class DeadendForm
                 ' rebuilds the object's alerts from the ticked items only, so older-version alerts
                 ' are not carried through a transfer.
                 If .DesignAlertVersion(Index1) >= 2 Then
-                    Index2 = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlerts(Index1))
+                    Index2 = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, .DesignAlertSetID(Index1))
                     If Index2 >= 0 Then
                         Me.LST_DesignAlerts.SetItemChecked(Index2, True)
                     End If
@@ -1544,7 +1544,7 @@ Partial Friend Class DeadendForm
         ' the version filter used in Load_DeadEndData. With index 0 the list is left unticked.
         If CurrentJctIndex > 0 Then
             For Index1 = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                Index2 = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlerts(Index1))
+                Index2 = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(Index1))
                 If Index2 >= 0 Then
                     Me.LST_DesignAlerts.SetItemChecked(Index2, True)
                 End If

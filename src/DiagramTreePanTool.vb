@@ -14,6 +14,10 @@ Imports Northwoods.Go.Layout
     Private panDefault As Cursor
     Private panGrab As Cursor
 
+    Public Sub New(ByVal view As GoView)
+        MyBase.New(view)
+    End Sub
+
     ''' <summary>
     ''' Called when this tool begins an action.
     ''' </summary>

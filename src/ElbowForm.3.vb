@@ -343,7 +343,7 @@ Partial Class ElbowForm
             Return CMB_InitialTemperatureUnits
         End Get
     End Property
-    Public ReadOnly Property cFormJCTObj() As CJctCommon
+    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -155,7 +155,7 @@ Partial Friend Class FlowJctForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -296,7 +296,7 @@ Partial Friend Class FlowJctForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For idx = 1 To .NumDesignAlerts
-                SaveDAIDs(idx) = .DesignAlertID(idx)
+                SaveDAIDs(idx) = .DesignAlertSetID(idx)
             Next idx
         End With
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -305,7 +305,7 @@ Partial Friend Class FlowJctForm
                 ' Only alerts of version 2 or higher are shown checked. Lower versions are still
                 ' recorded in SaveDAIDs above.
                 If .DesignAlertVersion(idx) >= 2 Then
-                    i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(idx))
+                    i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(idx))
                     If i >= 0 Then
                         LST_DesignAlerts.SetItemChecked(i, True)
                     End If

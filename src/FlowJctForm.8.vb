@@ -20,7 +20,7 @@ Partial Class FlowJctForm
         ' as filled.
         If CurrentJctIndex > 0 Then
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                TempInteger = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlert(i))
+                TempInteger = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 ' If the junction holds an alert that is no longer in the list, the lookup gives a
                 ' negative index and that alert is skipped.
                 If TempInteger >= 0 Then

@@ -86,4 +86,19 @@ Partial Module GRAPHICS
 
     End Sub
 
+    ''' <summary>
+    ''' Empties the visual report: its drawing, undo history, background picture and time slider
+    ''' go, until DisplayVisualReport builds it again.
+    ''' </summary>
+    Friend Sub ClearVR()
+        If EXE_Mode Then On Error Resume Next
+        If FORMVisual Is Nothing Then Exit Sub
+
+        FORMVisual.DiagramVR.Document.Clear()
+        FORMVisual.DiagramVR.Document.UndoManager.Clear()
+        FORMVisual.DiagramVR.BackgroundImage = Nothing
+        FORMVisual.PIC_TimeStep.Visible = False
+        FORMVisual.DiagramVR.Invalidate()
+    End Sub
+
 End Module

@@ -351,7 +351,7 @@ Partial Class GeneralComponentForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJctObj() As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj() As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -405,7 +405,7 @@ Partial Friend Class GeneralComponentForm
 
                 CurrentJctIndex = JumpForm.JumpToJctIndex
                 FORMInput.JumpToJctIndex = CurrentJctIndex
-                SelectObjectGraphics(CurrentJctIndex, SelectedFromGrid:=False)
+                SelectObjectGraphics(CurrentJctIndex, False)
 
                 New_JctLoad()
                 JumpToPipeIndex = 0
@@ -417,7 +417,7 @@ Partial Friend Class GeneralComponentForm
                 JumpToPipeIndex = JumpForm.JumpToPipeIndex
 
                 FORMInput.JumpToJctIndex = JumpToJctIndex
-                SelectObjectGraphics(JumpToJctIndex, SelectedFromGrid:=False)
+                SelectObjectGraphics(JumpToJctIndex, False)
 
                 DialogResult = DialogResult.OK
                 Me.Close()
@@ -429,7 +429,7 @@ Partial Friend Class GeneralComponentForm
             FORMInput.JumpToPipeIndex = JumpToPipeIndex
             ' Pipes are passed to SelectObjectGraphics as negative indices and junctions as
             ' positive ones.
-            SelectObjectGraphics(-JumpToPipeIndex, SelectedFromGrid:=False)
+            SelectObjectGraphics(-JumpToPipeIndex, False)
 
             DialogResult = DialogResult.OK
             Me.Close()

@@ -287,7 +287,7 @@ Partial Friend Class GeneralComponentForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(.NumDesignAlerts)
             For Count = 1 To .NumDesignAlerts
-                SaveDAIDs(Count) = .DesignAlertID(Count)
+                SaveDAIDs(Count) = .DesignAlertSetID(Count)
             Next Count
 
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -296,7 +296,7 @@ Partial Friend Class GeneralComponentForm
                 ' Only alerts of version 2 or later are checked in the list. Older ones are
                 ' still kept in SaveDAIDs.
                 If .DesignAlertVersion(Count) >= 2 Then
-                    MultiplierIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(Count))
+                    MultiplierIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Count))
                     If MultiplierIndex >= 0 Then LST_DesignAlerts.SetItemChecked(MultiplierIndex, True)
                 End If
             Next

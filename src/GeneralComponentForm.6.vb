@@ -273,7 +273,7 @@ Partial Friend Class GeneralComponentForm
         If CurrentJctIndex > 0 Then
             For i As Integer = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
                 Dim index As Integer
-                index = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlert(i))
+                index = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 ' Alerts no longer in the list are skipped. SetItemChecked raises ItemCheck, which
                 ' writes the same usage back to the junction.
                 If index >= 0 Then LST_DesignAlerts.SetItemChecked(index, True)

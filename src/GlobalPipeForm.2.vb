@@ -37,7 +37,7 @@ Partial Friend Class GlobalPipeForm
         If Not (ErrorFlag) Then
             With GRD_SpecificPipeChanges
                 For k = 0 To .Rows - 1
-                    If (.Cell(Styles:=CellPropertySettings.flexcpChecked, Row1:=k, Col1:=1, Row2:=k, Col2:=1) = CellCheckedSettings.flexChecked) Then
+                    If (.Cell(setting:=CellPropertySettings.flexcpChecked, Row1:=k, Col1:=1, Row2:=k, Col2:=1) = CellCheckedSettings.flexChecked) Then
                         ErrorFlag = 1
                         Exit For
                     End If
@@ -265,7 +265,7 @@ ReportError:
             PrevRow = 0
             Row = eventArgs.Row
             ' Only checking a box propagates; unchecking leaves dependent rows as they are.
-            If (Row >= 0 AndAlso .Cell(Styles:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, _
+            If (Row >= 0 AndAlso .Cell(setting:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, _
             Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked) Then
                 ' Each call returns the next dependent row after PrevRow, and 0 ends the loop, so
                 ' every dependent row gets checked as well.
@@ -295,11 +295,11 @@ ReportError:
                 ' checkbox is set.
                 If eventArgs.Col <> 1 And eventArgs.Col <> 2 Then eventArgs.Cancel = 1
                 If (.RowData(eventArgs.Row) = 0) Then eventArgs.Cancel = 1 'if not selected, cancel 
-                If (.Cell(Styles:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col) <> geEditGridComboBoxesEnum.gePipeNoCombo) Then
+                If (.Cell(setting:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col) <> geEditGridComboBoxesEnum.gePipeNoCombo) Then
                     ' ComboParam is 1 when the default object holds nothing for that item, which
                     ' changes the list built by FillGEPipeGridComboLists.
                     ComboParam = 0
-                    Select Case .Cell(Styles:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col)
+                    Select Case .Cell(setting:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col)
                         Case geEditGridComboBoxesEnum.gePipeShowOnWorkspaceCombo
                             If PipeObj(0).ShowNameNum = False Then ComboParam = 1
                         Case geEditGridComboBoxesEnum.gePipeDesignLimitsCombo
@@ -312,7 +312,7 @@ ReportError:
                             If PipeObj(0).IsAllCostDBsSelected() = True Or PipeObj(0).NumCostDBsUsed = 0 Then ComboParam = 1
                     End Select
                     With GRD_SpecificPipeChanges
-                        .ComboList = FillGEPipeGridComboLists(.Cell(Styles:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col), ComboParam)
+                        .ComboList = FillGEPipeGridComboLists(.Cell(setting:=C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, Row1:=eventArgs.Row, Col1:=eventArgs.Col, Row2:=eventArgs.Row, Col2:=eventArgs.Col), ComboParam)
                     End With
                 Else
                     ' Cells marked gePipeNoCombo are not edited in place.

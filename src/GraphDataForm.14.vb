@@ -360,7 +360,7 @@ Partial Friend Class GraphDataForm
 					PumpUnits = COMPDATA.ParameterData.PreferredUnits(UnitsFlowIndex)
 				End If
                 ' JctVals is filled for the requested units and read at this pump's own index.
-                GetJctOutputVars(JctVals, TRANSIENTJCTQ, PumpUnits, Idx, True, Iteration:=-1, CheckInFilePath:=False, IgnoreRunSuccess:=True)
+                GetJctOutputVars(JctVals, TRANSIENTJCTQ, PumpUnits, Idx, True, -1, False)
                 iFlowValue = CSng(JctVals(Idx))
                 If EnableMisaVoFeatures Then
                     ' The flow text is rounded to DefaultNumSigDigits here; otherwise it always

@@ -156,14 +156,14 @@ Partial Friend Class HexForm
             ReDim SaveDAIDs(NumSaveDAIDs)
             Dim DAIIdx As Integer
             For DAIIdx = 1 To .NumDesignAlerts
-                SaveDAIDs(DAIIdx) = .DesignAlertCode(DAIIdx)
+                SaveDAIDs(DAIIdx) = .DesignAlertSetID(DAIIdx)
             Next
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 22, True)
             For DAIIdx = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 or higher are checked in the list. Older codes are
                 ' still kept in SaveDAIDs.
                 If .DesignAlertVersion(DAIIdx) >= 2 Then
-                    Dim ItemIdx As Integer = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertCode(DAIIdx))
+                    Dim ItemIdx As Integer = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(DAIIdx))
                     If ItemIdx >= 0 Then
                         LST_DesignAlerts.SetItemChecked(ItemIdx, True)
                     End If

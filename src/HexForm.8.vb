@@ -362,7 +362,7 @@ ERR1:
         ' no longer in the list returns a negative index and is skipped.
         If CurrentJctIndex > 0 Then
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts Step 1
-                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertNum(i))
+                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 If ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ListIndex, True)
             Next i
         End If

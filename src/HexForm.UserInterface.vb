@@ -741,7 +741,7 @@ Partial Friend Class HexForm
     End Get
   End Property
 
-  ReadOnly Property cFormJctObj() As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj
+  ReadOnly Property cFormJctObj() As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
     Get
 
       Return Me.FormJctObj

@@ -30,7 +30,7 @@ Partial Module IOFILES
 
         LayoutRead = False
         INI_File = FreeFile()
-        FileOpen(INI_File, INI_FileName, OpenMode.Input, shareMode:=OpenShare.Shared)
+        FileOpen(INI_File, INI_FileName, OpenMode.Input, Share:=OpenShare.Shared)
         Call LoadHeadingData(INI_File, "[Layout]", LineNumber, False, False)
         If LineNumber = 0 Then
             FileClose(INI_File)
@@ -98,7 +98,7 @@ Partial Module IOFILES
         Try
             Msg = "Opening " & INI_FileName
             INI_File = FreeFile()
-            FileOpen(INI_File, INI_FileName, OpenMode.Input, shareMode:=OpenShare.Shared)
+            FileOpen(INI_File, INI_FileName, OpenMode.Input, Share:=OpenShare.Shared)
             Call LoadHeadingData(INI_File, "[Tab Style Preferences]", LineNumber, False, False)
         Catch ex As Exception
 
@@ -153,7 +153,7 @@ Not_Found:
         r_close_row_number = 0
 
         INI_File = FreeFile()
-        FileOpen(INI_File, INI_FileName, OpenMode.Input, shareMode:=OpenShare.Shared)
+        FileOpen(INI_File, INI_FileName, OpenMode.Input, Share:=OpenShare.Shared)
         Call LoadHeadingData(INI_File, "[Primary]", LineNumber, False, False)
         If LineNumber = 0 Then
             Dim closeFileArray0(0) As Integer
@@ -239,7 +239,7 @@ Not_Found:
         INI_File_Temp = FreeFile()
         FileOpen(INI_File_Temp, FILEACC_Temp, OpenMode.Output)
         INI_File = FreeFile()
-        FileOpen(INI_File, INI_FileName, OpenMode.Input, shareMode:=OpenShare.Shared)
+        FileOpen(INI_File, INI_FileName, OpenMode.Input, Share:=OpenShare.Shared)
         Msg = ""
         While (Msg <> "[Layout]") And (Not EOF(INI_File))
             Msg = LineInput(INI_File)
@@ -308,7 +308,7 @@ Write_INI_Layout_Err:
         INI_File_Temp = FreeFile()
         FileOpen(INI_File_Temp, FILEACC_Temp, OpenMode.Output)
         INI_File = FreeFile()
-        FileOpen(INI_File, INI_FileName, OpenMode.Input, shareMode:=OpenShare.Shared)
+        FileOpen(INI_File, INI_FileName, OpenMode.Input, Share:=OpenShare.Shared)
         Msg = ""
         While (Msg <> "[Primary]") And (Not EOF(INI_File))
             Msg = LineInput(INI_File)
@@ -387,7 +387,7 @@ Write_INI_Primary_Err:
         INI_File_Temp = FreeFile()
         FileOpen(INI_File_Temp, accessfile, OpenMode.Output)
         INI_File = FreeFile()
-        FileOpen(INI_File, INI_FileName, OpenMode.Input, shareMode:=OpenShare.Shared)
+        FileOpen(INI_File, INI_FileName, OpenMode.Input, Share:=OpenShare.Shared)
         msg = ""
         While (msg <> SectionName) And Not EOF(INI_File)
             msg = LineInput(INI_File)

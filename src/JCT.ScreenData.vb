@@ -156,7 +156,7 @@ Partial Friend Class ScreenForm
             For DAIndex = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
                 ' SetItemChecked raises ItemCheck, so each re-check also passes through
                 ' UpdateDesignAlertUsage.
-                DASelected = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlerts(DAIndex))
+                DASelected = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(DAIndex))
                 If DASelected >= 0 Then LST_DesignAlerts.SetItemChecked(DASelected, True)
             Next DAIndex
         End If

@@ -330,7 +330,7 @@ Partial Module JUNCTION
                                 ' downstream end is the partner pump is taken as the path to that
                                 ' pump.
                                 For J = 1 To JctObj(CBJIndex).NumberOfPipes
-                                    DSBLEED_PIPE_INDEX = JctObj(CBJIndex).get_PipeIndex(J)
+                                    DSBLEED_PIPE_INDEX = JctObj(CBJIndex).PipeIndex(J)
                                     If PipeObj(DSBLEED_PIPE_INDEX).DownstreamJctIndex = DS_CBRANCH_JCT_INDEX Then
                                         'FOUND PUMP'S DS_CBRANCH_JCT_INDEX
                                         DNPumpFound = True
@@ -347,7 +347,7 @@ Partial Module JUNCTION
                                 ' a pipe is flagged, and the last one found is the one named in
                                 ' the message.
                                 For J = 1 To JctObj(CBJIndex).NumberOfPipes
-                                    DSBLEED_PIPE_INDEX = JctObj(CBJIndex).get_PipeIndex(J)
+                                    DSBLEED_PIPE_INDEX = JctObj(CBJIndex).PipeIndex(J)
                                     If DSBLEED_PIPE_INDEX <> BleedPipeIndex And DSBLEED_PIPE_INDEX <> DownstreamPumpIndex Then
                                         'MAKE SURE NOT TO COUNT UPSTREAM PIPE OR PUMP DISCHARGE PIPE
                                         If CBJIndex = PipeObj(DSBLEED_PIPE_INDEX).DownstreamJctIndex And PipeObj(DSBLEED_PIPE_INDEX).UpstreamJctIndex <> JctIndexFromTag(JctPump(PU).JPump.DownstreamJctForTakeoffCalcs) Then
@@ -614,20 +614,20 @@ Partial Module JUNCTION
             If ExitValType = PressureTypeEnum.TYPE_HGL Then
                 ' The first connected pipe supplies the HToP factor, so the junction must have at
                 ' least one pipe for an HGL value.
-                Dim DS_PIPE_INDEX As Integer = JctObj(JctIndex).get_PipeIndex(1)
+                Dim DS_PIPE_INDEX As Integer = JctObj(JctIndex).PipeIndex(1)
                 ConvertExitValueToPressure = ExitValue * UNITS.Convert_To_Feet(ExitValUnits)
                 If Not SystemData.VariableGExists Then
-                    Dim PZ As Single = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(JctIndex).get_JctElevation(JctElevLocationToUse), 0)
+                    Dim PZ As Single = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(JctIndex).JctElevation(JctElevLocationToUse), 0)
                     ' With constant gravity, pressure is (HGL - elevation) * HToP + ambient. For
                     ' example, HGL 120, elevation 100, HToP 0.433 and ambient 14.696 give 20 *
                     ' 0.433 + 14.696 = 23.356. When VariableGExists, the value is returned still
                     ' as HGL in feet.
-                    ConvertExitValueToPressure = (ConvertExitValueToPressure - JctObj(JctIndex).get_JctElevation(JctElevLocationToUse)) * PipeObj(DS_PIPE_INDEX).HToP + PZ
+                    ConvertExitValueToPressure = (ConvertExitValueToPressure - JctObj(JctIndex).JctElevation(JctElevLocationToUse)) * PipeObj(DS_PIPE_INDEX).HToP + PZ
                 End If
             Else
                 ' Ambient pressure at the junction elevation is passed in so the unit conversion
                 ' can use it.
-                Dim PZ As Single = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(JctIndex).get_JctElevation(JctElevLocationToUse), 0)
+                Dim PZ As Single = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(JctIndex).JctElevation(JctElevLocationToUse), 0)
                 ConvertExitValueToPressure = UNITS.ConvertPressure(ExitValue, ExitValUnits, "", PZ)
             End If
         Else

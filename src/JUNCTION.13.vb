@@ -6,6 +6,7 @@ Partial Module JUNCTION
     ''' any junction form without knowing its concrete type.
     ''' </summary>
     Friend Interface iCommonJunctionForm
+        ReadOnly Property cFormJCTObj() As CJctCommon
         Sub cSetupFormBeforeLoad()
         ''' <summary>
         ''' ByRef lets the implementation change the caller's index variable.

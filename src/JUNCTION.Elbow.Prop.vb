@@ -243,7 +243,7 @@ Partial Friend Class ElbowForm
         ' Alert IDs are read 1-based, and only when a junction index above 0 is set.
         If CurrentJctIndex > 0 Then
             For lCtr = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                lResult = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).lDesignAlertID(lCtr))
+                lResult = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(lCtr))
                 ' SetItemChecked raises ItemCheck, so each re-checked alert is written to the
                 ' junction again through LST_DesignAlerts_ItemCheck.
                 If lResult >= 0 Then LST_DesignAlerts.SetItemChecked(lResult, True)

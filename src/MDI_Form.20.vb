@@ -241,12 +241,7 @@ Partial Friend Class MDI_Form
 
     Private Sub RepositoryItemSearchControl1_Click(sender As Object, e As EventArgs) Handles RepositoryItemSearchControl1.Click
         ' A click in the box shows the list for the text already there, as entering the box does.
-        If SearchUC.Visible And Me.Controls.Contains(SearchUC) Then
-        Else
-            SearchUC.Init(Search.EditValue)
-        End If
-        SearchEntered = True
-        ShowSearch(Search.EditValue)
+        RepositoryItemSearchControl1_Enter(sender, e)
     End Sub
 
     Private Sub RepositoryItemSearchControl1_KeyDown(sender As Object, e As KeyEventArgs) Handles RepositoryItemSearchControl1.KeyDown

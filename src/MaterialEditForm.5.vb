@@ -32,9 +32,9 @@ Partial Friend Class MaterialEditForm
         ' has no curve-fit constants.
         If PipeMaterialList(DBIndex).NumCurveFitConsts(PropID) = 0 Or ((Not UnitsExist(PipeMaterialList(DBIndex).PropertyUnits(PropID)))) Then
             units = CMB_GraphPropertyTypes.Text & " not specified. Cannot show graph."
-            Call ShowMessage(units, MsgBoxButtons:=MessageBoxButtons.OK, _
-                             Msg_Box_Icon:=MessageBoxIcon.Exclamation, _
-                             RefForm:=Me)
+            Call ShowMessage(units, ButtonType:=MessageBoxButtons.OK, _
+                             IconType:=MessageBoxIcon.Exclamation, _
+                             Sender:=Me)
             Exit Sub
         End If
 		
@@ -111,7 +111,7 @@ Partial Friend Class MaterialEditForm
                 .Item(0).MarkerVisibility = DevExpress.Utils.DefaultBoolean.False
 				
                 W.GRA_Curve.SetDefaultLinesStyle()
-                Call FormatGraphVisuals(W.GRA_Curve)
+                Call FormatGraphVisuals(W.GRA_Curve, True, True)
                 .AxisX.Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .AxisY.Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .AxisX.Title.Text = TempUnits
@@ -179,9 +179,9 @@ Partial Friend Class MaterialEditForm
 		' ErrMsg stays Nothing unless the source database is read-only, so this branch is taken
 		' only for read-only sources.
 		If Not String.IsNullOrEmpty(ErrMsg) Then
-            Call ShowMessage(ErrMsg, MsgBoxButtons:=MessageBoxButtons.OK, _
-                             Msg_Box_Icon:=MessageBoxIcon.Exclamation, _
-                             RefForm:=Me)
+            Call ShowMessage(ErrMsg, ButtonType:=MessageBoxButtons.OK, _
+                             IconType:=MessageBoxIcon.Exclamation, _
+                             Sender:=Me)
         Else
             W = New MatNameForm
             With W

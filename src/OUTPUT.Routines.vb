@@ -83,4 +83,27 @@ Partial Module OUTPUT
         FORMWorkspace.UndoFlag = editEnum.EditCopy
     End Sub
 
+    ''' <summary>
+    ''' Lays out the output window after its tables are built or changed: the general, pipe and
+    ''' junction areas are shown when they hold pages, their splitters follow, and the areas share
+    ''' the window.
+    ''' </summary>
+    Friend Sub ArrangeFormOutput()
+        If EXE_Mode Then On Error Resume Next
+
+        With FORMOutput
+            .P1.Visible = .TAB_GeneralOutput.TabPages.Count > 0
+            .TAB_GeneralOutput.Visible = .P1.Visible
+            .P2.Visible = .TAB_PipeOutput.TabPages.Count > 0
+            .TAB_PipeOutput.Visible = .P2.Visible
+            .P3.Visible = .TAB_JunctionOutput.TabPages.Count > 0
+            .TAB_JunctionOutput.Visible = .P3.Visible
+            .s1.Visible = .P1.Visible
+            .s2.Visible = .P2.Visible
+            .pnlTabs.Visible = True
+            AFTPanelXpand.ExpandAllPanels(.pnlTabs, False)
+            .RefreshForm()
+        End With
+    End Sub
+
 End Module

@@ -117,7 +117,7 @@ Partial Friend Class OrificeForm
 			Return CMB_InitialTemperatureUnits
 		End Get
 	End Property
-	Public ReadOnly Property cFormJCTObj As CodeBase.CJctCommon Implements iSpecWinCurveData.cFormJctObj
+	Public ReadOnly Property cFormJCTObj As CodeBase.CJctCommon Implements iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
 		Get
 			Return FormJctObj
 		End Get

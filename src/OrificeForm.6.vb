@@ -696,7 +696,7 @@ Err_TXT_R_D:
                 ' Refilling the list drops all checks, so the junction's own alerts are re-checked
                 ' here. An ID not in the list gives a negative index and is skipped. Each
                 ' SetItemChecked raises ItemCheck, which writes True back to the junction again.
-                MI = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertID(DIndex))
+                MI = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(DIndex))
 
                 If MI >= 0 Then LST_DesignAlerts.SetItemChecked(MI, True)
 

@@ -332,7 +332,7 @@ Partial Friend Class PressureJctForm
             ' unused element.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlertID(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next
         End With
 
@@ -343,7 +343,7 @@ Partial Friend Class PressureJctForm
                 ' Only alerts with version 2 or later are checked in the list; older ones are
                 ' still kept in SaveDAIDs.
                 If .DesignAlertVersion(I) >= 2 Then
-                    Jr = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(I))
+                    Jr = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If (Jr >= 0) Then LST_DesignAlerts.SetItemChecked(Jr, True)
                 End If
             Next I

@@ -699,7 +699,7 @@ Partial Friend Class PressureJctForm
         ' An index of 0 or less means there is no stored junction to read checks from.
         If CurrentJctIndex > 0 Then
             For Index = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlert(Index))
+                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(Index))
                 ' An alert no longer present in the list returns a negative index and is skipped.
                 If ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ListIndex, True)
             Next Index

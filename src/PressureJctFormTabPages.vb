@@ -158,7 +158,7 @@ Partial Class PressureJctForm
     ''' Has no Implements clause, so it is reachable only through a PressureJctForm reference, not
     ''' through either interface.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

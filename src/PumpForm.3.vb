@@ -375,7 +375,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJctObj() As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJctObj() As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionTransientform.cFormJCTObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             ' One getter serves both the curve-data interface and the transient interface. Both
             ' kinds of shared code therefore get the same FormJctObj reference.

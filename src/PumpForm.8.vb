@@ -741,14 +741,14 @@ Partial Friend Class PumpForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlertID(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next
             COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 21, True)
             For I = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 or higher are checked in the list. Older ones are kept
                 ' only in SaveDAIDs.
                 If .DesignAlertVersion(I) >= 2 Then
-                    N = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(I))
+                    N = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If N >= 0 Then LST_DesignAlerts.SetItemChecked(N, True)
                 End If
             Next

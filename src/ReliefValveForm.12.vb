@@ -390,7 +390,7 @@ Partial Friend Class ReliefValveForm
 
         If CurrentJctIndex > 0 Then
             For j = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                pos = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlerts(j))
+                pos = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(j))
                 ' Alerts stored on the junction but no longer in the list are skipped.
                 If pos >= 0 Then LST_DesignAlerts.SetItemChecked(pos, True)
             Next j

@@ -372,14 +372,14 @@ Partial Friend Class ReliefValveForm
             ' index 0 is unused.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlert(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
             COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, CheckType.ChecksForJunctions, True)
             For i = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 or later are ticked. Older ones stay in SaveDAIDs but
                 ' appear unchecked.
                 If .DesignAlertVersion(i) >= 2 Then
-                    j = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlert(i))
+                    j = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If j >= 0 Then
                         LST_DesignAlerts.SetItemChecked(j, True)
                     End If

@@ -245,7 +245,7 @@ Partial Module SOLVMOD2
                     PipeIndexAndEndPointForJctKFactor(iPipe, Jct1, StartPipe, EndPipe)
                     ' Junction loss is K times the dynamic pressure. A negative product is a
                     ' pressure gain and is summed, still negative, into AddedTYPressureInLeg.
-                    PressureDropFromKFactor = KJct(Jct1, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct1, StartPipe, LocalMdot, CompressibleFlowInJct:=False, UseStatic:=True)
+                    PressureDropFromKFactor = KJct(Jct1, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct1, StartPipe, LocalMdot, False, True)
                     If PressureDropFromKFactor < 0 Then SolverLegObj(Leg).AddedTYPressureInLeg = SolverLegObj(Leg).AddedTYPressureInLeg + PressureDropFromKFactor
                     InletPres = GlobalMod.JctObj(Jct1).OutputPressureStag - PressureDropFromKFactor
                     ' Any junction loss means the source stagnation state no longer holds at the
@@ -255,7 +255,7 @@ Partial Module SOLVMOD2
                     InletPres = GlobalMod.JctObj(Jct1).OutputPressureStag
                 Else
                     PipeIndexAndEndPointForJctKFactor(iPipe, Jct1, StartPipe, EndPipe)
-                    PressureDropFromKFactor = KJct(Jct1, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct1, StartPipe, LocalMdot, CompressibleFlowInJct:=False, UseStatic:=True)
+                    PressureDropFromKFactor = KJct(Jct1, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct1, StartPipe, LocalMdot, False, True)
                     If PressureDropFromKFactor < 0 Then SolverLegObj(Leg).AddedTYPressureInLeg = SolverLegObj(Leg).AddedTYPressureInLeg + PressureDropFromKFactor
                     InletPres = GlobalMod.JctObj(Jct1).OutputPressureStag - PressureDropFromKFactor
                     If PressureDropFromKFactor <> 0 Then logic4 = False
@@ -454,7 +454,7 @@ Partial Module SOLVMOD2
                     .OutputTemperatureStag = To_Outlet
                     .OutputEnthalpyStag = HPipe
                     PipeIndexAndEndPointForJctKFactor(iPipe, Jct2, StartPipe, EndPipe)
-                    PressureDropFromKFactor = KJct(Jct2, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct2, StartPipe, LocalMdot, CompressibleFlowInJct:=False, UseStatic:=True)
+                    PressureDropFromKFactor = KJct(Jct2, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct2, StartPipe, LocalMdot, False, True)
                     If PressureDropFromKFactor < 0 Then SolverLegObj(Leg).AddedTYPressureInLeg = SolverLegObj(Leg).AddedTYPressureInLeg + PressureDropFromKFactor
                     ' The next junction's stagnation pressure is this pipe's outlet stagnation
                     ' pressure minus the junction K loss.
@@ -479,7 +479,7 @@ Partial Module SOLVMOD2
                 End With
             Else
                 PipeIndexAndEndPointForJctKFactor(iPipe, Jct2, StartPipe, EndPipe)
-                PressureDropFromKFactor = KJct(Jct2, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct2, StartPipe, LocalMdot, CompressibleFlowInJct:=False, UseStatic:=True)
+                PressureDropFromKFactor = KJct(Jct2, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct2, StartPipe, LocalMdot, False, True)
                 If PressureDropFromKFactor < 0 Then SolverLegObj(Leg).AddedTYPressureInLeg = SolverLegObj(Leg).AddedTYPressureInLeg + Abs(PressureDropFromKFactor)
                 Po_Last = GlobalMod.PipeObj(iPipe).OutputPressureStag(mSign) - PressureDropFromKFactor
                 With GlobalMod.JctObj(Jct2)

@@ -19,7 +19,7 @@ Partial Module SOLVMOD2
         For j = 1 To MaxJctIndex
             With GlobalMod.JctObj(j)
                 If .JctType = 8 Then
-                    p0 = .get_PipeIndex(1)
+                    p0 = .PipeIndex(1)
                     ' Only junctions with SpecialLossType set and LossType 0 are updated.
                     If .JValve.SpecialLossType And .JValve.LossType = 0 Then
                         ' For an exit-type junction the reference is the junction's own stagnation
@@ -27,7 +27,7 @@ Partial Module SOLVMOD2
                         If Is_Exit_Type(j) Then
                             p1 = .OutputPressureStag
                         Else
-                            p2 = .get_PipeIndex(2)
+                            p2 = .PipeIndex(2)
                             p1 = PipeObj(p2).get_OutputPressureStag(1)
                         End If
                         With GlobalMod.PipeObj(p0)
@@ -55,7 +55,7 @@ Partial Module SOLVMOD2
                         'calculate k factor
                         SolveMod.JctConstant(j, 0) = FindKFactorOrifice(j, PipeObj(p0).OutputFlowPipe, p0)
                         If Is_Exit_Type(j) Then
-                            FlowLeg = .get_LegsAtJct(1)
+                            FlowLeg = .LegsAtJct(1)
                         Else
                             FlowLeg = .JctInWhichLeg
                         End If
@@ -87,7 +87,7 @@ Partial Module SOLVMOD2
         Dim CompInLeg As Integer
 
         With JctObj(jct).JPump
-            PipeNum = GlobalMod.JctObj(jct).get_PipeIndex(1)
+            PipeNum = GlobalMod.JctObj(jct).PipeIndex(1)
 
             ' Ideal power is computed first because both the curve-power branch and the final
             ' power line divide by or into it.
@@ -177,8 +177,8 @@ Partial Module SOLVMOD2
                         If .JControlValve.ValveType = 2 And .JControlValve.ControlType = 0 And .SpecialConditionSolver = 0 Then JctCompressor = True
                 End Select
                 If JctCompressor Then
-                    StartingLeg = .get_LegsAtJct(1)
-                    EndingLeg = .get_LegsAtJct(2)
+                    StartingLeg = .LegsAtJct(1)
+                    EndingLeg = .LegsAtJct(2)
                     If StartingLeg > 0 Then
                         SolveMod.SolverLegObj(StartingLeg).FlowLeg = _
                             SolveMod.FindKnownFlowInLeg(StartingLeg)
@@ -277,16 +277,16 @@ Partial Module SOLVMOD2
                                     flowVal = 0.0#
                                 End If
                                 For i = 1 To JctObj(Jct).NumLegsAtJct
-                                    JctLeg = JctObj(Jct).get_LegsAtJct(i)
+                                    JctLeg = JctObj(Jct).LegsAtJct(i)
                                     If L = JctLeg Then Continue For
 
                                     ' Legs of type 2 or above count as known flows, unless the
                                     ' junction is a PRV or PSV or its PumpCtrlState is above 4.
                                     If (SolverLegObj(JctLeg).LegType >= 2) And (Not JctIsPRV(Jct) And Not JctIsPSV(Jct) And PumpCtrlState(Jct) <= 4) Then
-                                        flowVal = flowVal + (SolverLegObj(JctLeg).FlowLeg * Math.Sign(JctObj(Jct).get_LegsAtJctSigned(i)))
+                                        flowVal = flowVal + (SolverLegObj(JctLeg).FlowLeg * Math.Sign(JctObj(Jct).LegsAtJctSigned(i)))
                                     ElseIf (SolverLegObj(JctLeg).LegType = CLegObject.legtypeEnum.legtypeVariable) And (SolverLegObj(JctLeg).ChokeStatus >= 1) Then
                                         kount = kount + 1
-                                        flowVal = flowVal + (SolverLegObj(JctLeg).FlowLeg * Math.Sign(JctObj(Jct).get_LegsAtJctSigned(i)))
+                                        flowVal = flowVal + (SolverLegObj(JctLeg).FlowLeg * Math.Sign(JctObj(Jct).LegsAtJctSigned(i)))
                                     Else
                                         ' Any other leg that is neither known nor already choked
                                         ' leaves this end undetermined. kount is zeroed so the end
@@ -447,20 +447,20 @@ Partial Module SOLVMOD2
                         ' suction-pressure pumps. Only the first two legs at that junction are
                         ' considered.
                         If JctIsPRV(.LastJctIndex) Then
-                            TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).get_LegsAtJct(1)
-                            If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).get_LegsAtJct(2)
+                            TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).LegsAtJct(1)
+                            If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).LegsAtJct(2)
                         Else
                             If JctIsPSV(.FirstJctIndex) Then
-                                TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).get_LegsAtJct(1)
-                                If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).get_LegsAtJct(2)
+                                TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).LegsAtJct(1)
+                                If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).LegsAtJct(2)
                             Else
                                 If JctIsControlDischargePressurePump(.LastJctIndex) Then
-                                    TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).get_LegsAtJct(1)
-                                    If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).get_LegsAtJct(2)
+                                    TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).LegsAtJct(1)
+                                    If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.LastJctIndex).LegsAtJct(2)
                                 Else
                                     If JctIsControlSuctionPressurePump(.FirstJctIndex) Then
-                                        TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).get_LegsAtJct(1)
-                                        If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).get_LegsAtJct(2)
+                                        TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).LegsAtJct(1)
+                                        If TransferredFlowLeg = i Then TransferredFlowLeg = GlobalMod.JctObj(.FirstJctIndex).LegsAtJct(2)
                                     Else
                                         TransferredFlowLeg = 0
                                     End If
@@ -516,15 +516,15 @@ Partial Module SOLVMOD2
                                 End If
                                 Sing = 1
                                 For J = 1 To JctObj(JctNum).NumLegsAtJct
-                                    LnumA = JctObj(JctNum).get_LegsAtJct(J)
+                                    LnumA = JctObj(JctNum).LegsAtJct(J)
                                     If i = LnumA Then
-                                        Sing = System.Math.Sign(JctObj(JctNum).get_LegsAtJctSigned(J))
+                                        Sing = System.Math.Sign(JctObj(JctNum).LegsAtJctSigned(J))
                                     ElseIf InterconnectLeg(LnumA) Then
                                         ' Topping legs, unresolved legs, and PRV, PSV or
                                         ' PumpCtrlState-above-4 junctions stop this end from being
                                         ' used.
                                         If (SolverLegObj(LnumA).LegType >= 2) And (SolverLegObj(LnumA).LegType <> CLegObject.legtypeEnum.legtypeTopping) And (JctIsPRV(JctNum) = False And JctIsPSV(JctNum) = False And PumpCtrlState(JctNum) <= 4) Then
-                                            PTEMP = PTEMP + (SolverLegObj(LnumA).FlowLeg * Math.Sign(JctObj(JctNum).get_LegsAtJctSigned(J)))
+                                            PTEMP = PTEMP + (SolverLegObj(LnumA).FlowLeg * Math.Sign(JctObj(JctNum).LegsAtJctSigned(J)))
                                         Else
                                             NeedsCalculation = 0
                                             Exit For
@@ -617,14 +617,14 @@ Partial Module SOLVMOD2
 
         For JctNum = JBEG To JEND
             If JctObj(JctNum).JctType = 15 Then
-                Exittype = JctObj(JctNum).get_PipeIndex(1)
-                Pipe2 = JctObj(JctNum).get_PipeIndex(2)
+                Exittype = JctObj(JctNum).PipeIndex(1)
+                Pipe2 = JctObj(JctNum).PipeIndex(2)
 
                 ' Exittype holds a pipe index. If the first pipe's flow is negative, the two pipes
                 ' swap roles, so Exittype always names the pipe feeding the junction.
                 If PipeObj(Exittype).OutputFlowPipe < 0 Then
-                    Exittype = JctObj(JctNum).get_PipeIndex(2)
-                    Pipe2 = JctObj(JctNum).get_PipeIndex(1)
+                    Exittype = JctObj(JctNum).PipeIndex(2)
+                    Pipe2 = JctObj(JctNum).PipeIndex(1)
                 End If
 
                 FromJctPipeEndNum = CodeBase.SolveMod.FindPipeEndpoint(Exittype, JctNum)

@@ -305,7 +305,7 @@ Partial Friend Class ScreenForm
             cBTN_UpdateGraph = BTN_UpdateGraph
         End Get
     End Property
-    ReadOnly Property cFormJctObj As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj
+    ReadOnly Property cFormJctObj As CJctCommon Implements JUNCTION.iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             cFormJctObj = FormJctObj
         End Get

@@ -82,7 +82,7 @@ Partial Module SolveMod
                     With JctObj(istart)
                         For i = 1 To .NumCostItems
                             'did this so make line shorter --> length of line was limited to 256 characters
-                            s = .get_CostItem(i).CostDBDesc
+                            s = .CostItem(i).CostDBDesc
 
                             ' Don't put fixed energy cost on "Databases used:" line
                             If s = "Fixed Energy Cost" Then foundflag = True Else foundflag = False
@@ -104,8 +104,8 @@ Partial Module SolveMod
                                 ReDim Preserve UniqueCostFileName(numUniqueCostItems)
                                 ReDim Preserve UniqueCostDBIndex(numUniqueCostItems)
                                 UniqueCostDBDesc(numUniqueCostItems) = s
-                                UniqueCostFileName(numUniqueCostItems) = .get_CostItem(i).CostFileName
-                                UniqueCostDBIndex(numUniqueCostItems) = .get_CostItem(i).CostDBIndex
+                                UniqueCostFileName(numUniqueCostItems) = .CostItem(i).CostFileName
+                                UniqueCostDBIndex(numUniqueCostItems) = .CostItem(i).CostDBIndex
                             End If
                         Next i
                     End With

@@ -180,7 +180,7 @@ Partial Module SolveMod
 
 
             For j = 1 To JctObj(JctIndex).NumDesignAlerts   ' All valves' alerts
-                DesignAlertSetIndex = COMPDATA.DesignAlertMgr.GetDAIndexFromSetID(JctObj(JctIndex).DesignAlert(j))
+                DesignAlertSetIndex = COMPDATA.DesignAlertMgr.GetDAIndexFromSetID(JctObj(JctIndex).DesignAlertSetID(j))
                 'Only do alerts for valves
                 If COMPDATA.DesignAlertMgr.DesignAlertSet(DesignAlertSetIndex).DASetObjType = COMPDATA.objtypesEnum.objtypeValveSummary Then
                     ValveRows = COMPDATA.DesignAlertMgr.DesignAlertSet(DesignAlertSetIndex).NumDesignAlertParams

@@ -452,14 +452,14 @@ Partial Friend Class SprayForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlertID(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
             For i = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 or higher are ticked. Every stored ID is still copied
                 ' into SaveDAIDs above.
                 If .DesignAlertVersion(i) >= 2 Then
-                    Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(i))
+                    Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If Row >= 0 Then LST_DesignAlerts.SetItemChecked(Row, True)
                 End If
             Next i

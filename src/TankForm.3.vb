@@ -169,7 +169,7 @@ Partial Class TankForm
     ''' This member implements the transient interface even though it sits in the junction region.
     ''' It hands shared transient code this form's FormJctObj.
     ''' </summary>
-    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj
+    Public ReadOnly Property cFormJCTObj() As CJctCommon Implements JUNCTION.iCommonJunctionTransientform.cFormJCTObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

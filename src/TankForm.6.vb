@@ -499,7 +499,7 @@ Partial Friend Class TankForm
             ReDim SaveDAIDs(NumSaveDAIDs)
 
             For Index = 1 To .NumDesignAlerts
-                SaveDAIDs(Index) = CInt(.DesignAlert(Index))
+                SaveDAIDs(Index) = CInt(.DesignAlertSetID(Index))
             Next Index
 
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 26, True)
@@ -510,7 +510,7 @@ Partial Friend Class TankForm
                 ' kept in SaveDAIDs.
                 If .DesignAlertVersion(Index) >= 2 Then
                     ' Find this one
-                    JunctionID = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, CInt(.DesignAlert(Index)))
+                    JunctionID = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, CInt(.DesignAlertSetID(Index)))
                     If JunctionID >= 0 Then LST_DesignAlerts.SetItemChecked(JunctionID, True)
                 End If
             Next Index

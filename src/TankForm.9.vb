@@ -341,7 +341,7 @@ Partial Friend Class TankForm
 		DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 26, True)
 		If CurrentJctIndex > 0 Then
 			For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-				jctIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DAIndex(i))
+				jctIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 ' A result of -1 means the alert is no longer in the list.
                 If jctIndex >= 0 Then
                     ' SetItemChecked raises ItemCheck, which writes the same usage back to the

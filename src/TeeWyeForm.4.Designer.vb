@@ -164,7 +164,7 @@ Partial Class TeeWyeForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj As CJctCommon
+    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

@@ -162,7 +162,7 @@ Partial Friend Class TeeWyeForm
 			' SaveDAIDs is 1-based. Element 0 is allocated but unused.
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For Index1 = 1 To .NumDesignAlerts
-				SaveDAIDs(Index1) = .DesignAlertID(Index1)
+				SaveDAIDs(Index1) = .DesignAlertSetID(Index1)
 			Next Index1
 			DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
 			
@@ -170,7 +170,7 @@ Partial Friend Class TeeWyeForm
 				' Only version 2 or later alerts are shown as checked. IDs not found in the list
 				' (index below 0) are skipped.
 				If .DesignAlertVersion(Index1) >= 2 Then
-					FMI = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(Index1))
+					FMI = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index1))
 					If FMI >= 0 Then
 						LST_DesignAlerts.SetItemChecked(FMI, True)
 					End If

@@ -51,7 +51,7 @@ Partial Friend Class TransferPipeLayout
                 Dim pp As New PointF(a.X, a.Y)
                 Dim deadend As Boolean = EPA_IsDeadEnd(JunctionArray(i).Number, EPA.EPAInfo)
                 Dim hasflow As Boolean = EPA_IsAssignedFlow(JunctionArray(i).Number, EPA.EPAInfo)
-                Dim newObject As New PCFObject
+                Dim newObject As New PCFObject(PCFObjectTypeEnum.None)
 
                 Select Case JunctionArray(i).Type
                     Case EPANetFile.EPA_JunctionTypes.Jct

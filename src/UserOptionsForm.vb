@@ -4,9 +4,9 @@ Option Explicit On
 ''' <summary>
 ''' The user options dialog. The tree on the left lists the option pages (the Options* user
 ''' controls); the page picked is shown on the right. Each page loads its own values when it is
-''' first shown. OK hands back the values of the general, workspace colour and workspace grid
-''' pages that were shown and stores them; the unit pages change the unit preferences as the user
-''' picks, and OK stores those.
+''' first shown. OK hands back the values of the general, pipe and junction, workspace colour,
+''' workspace grid and sizing pages that were shown and stores them; the unit pages change the unit
+''' preferences as the user picks, and OK stores those.
 ''' </summary>
 Partial Friend Class UserOptionsForm
     Inherits System.Windows.Forms.Form
@@ -162,6 +162,47 @@ Partial Friend Class UserOptionsForm
 
         If Pages.TryGetValue("OptionsWkspColors", Page) Then
             CType(Page, OptionsWkspColors).TransferColorAndFontData(WorkspacePref)
+        End If
+
+        If Pages.TryGetValue("OptionsParamPipeJct", Page) Then
+            With CType(Page, OptionsParamPipeJct)
+                ParameterData.UseLastPipeAsDefault = If(.CHK_UseLastPipeData.Checked, -1, 0)
+                If .CMB_DefaultMaterial.SelectedIndex >= 0 Then ParameterData.DefaultMaterial = .CMB_DefaultMaterial.Text
+                If .CMB_RoughnessType.SelectedIndex >= 0 Then ParameterData.LossType = .CMB_RoughnessType.AFTListSelectedValue
+                If .OPT_ElevationSpecified_Unspecified.Checked Then
+                    ParameterData.ElevationSpecified = 0
+                ElseIf .OPT_ElevationSpecified_UseMostRecent.Checked Then
+                    ParameterData.ElevationSpecified = 2
+                Else
+                    ParameterData.ElevationSpecified = 1
+                    If IsNumeric(.TXT_DefaultElevation.Text) Then ParameterData.DefaultElevation = CommonNumbers.CSingle(.TXT_DefaultElevation.Text)
+                    ParameterData.DefaultElevationUnits = .CMB_DefaultElevationUnits.Text
+                End If
+                ParameterData.TankDefaultUseElevation = If(.OPT_TankDepth.Checked, 0, 1)
+                ParameterData.ControlValveDefaultAlwaysControl = .CHK_CVAlwaysContol.Checked
+                If IsNumeric(.TXT_DesignFactorPipe.Text) Then ParameterData.DesignFactorPipe = CommonNumbers.CSingle(.TXT_DesignFactorPipe.Text)
+                If IsNumeric(.TXT_DesignFactorPipeLosses.Text) Then ParameterData.DesignFactorPipeLosses = CommonNumbers.CSingle(.TXT_DesignFactorPipeLosses.Text)
+                If IsNumeric(.TXT_DesignFactorJct.Text) Then ParameterData.DesignFactorJct = CommonNumbers.CSingle(.TXT_DesignFactorJct.Text)
+                If IsNumeric(.TXT_DesignFactorPump.Text) Then ParameterData.DesignFactorPump = CommonNumbers.CSingle(.TXT_DesignFactorPump.Text)
+                If IsNumeric(.TXT_DesignFactorHeatTransfer.Text) Then ParameterData.DesignFactorHeatTransfer = CommonNumbers.CSingle(.TXT_DesignFactorHeatTransfer.Text)
+            End With
+            Write_INI_ParamPref()
+            Write_INI_TankDefaultUseElevation()
+            Write_INI_ControlValveDefaultAlwaysControl()
+        End If
+
+        If Pages.TryGetValue("OptionsSizingPrefs", Page) Then
+            With CType(Page, OptionsSizingPrefs)
+                ' The colour rows of the page are, in order, sized, cost report only, not sized,
+                ' in a common size group and not in a group.
+                COMPDATA.SizingPrefs.SizingColors(sizingColorsEnum.sizingColorSized) = .SelectedColors(0)
+                COMPDATA.SizingPrefs.SizingColors(sizingColorsEnum.sizingColorCostOnly) = .SelectedColors(1)
+                COMPDATA.SizingPrefs.SizingColors(sizingColorsEnum.sizingColorNotSized) = .SelectedColors(2)
+                COMPDATA.SizingPrefs.SizingColors(sizingColorsEnum.sizingColorCSG) = .SelectedColors(3)
+                COMPDATA.SizingPrefs.SizingColors(sizingColorsEnum.sizingColorNotInGroup) = .SelectedColors(4)
+                COMPDATA.SizingPrefs.ShowCandSetContDiscCol = .CHK_CandSetContinuityCol.Checked
+                If .CMB_SNaP_Pos.SelectedIndex >= 0 Then COMPDATA.SizingPrefs.SNPOrientation = CInt(.CMB_SNaP_Pos.AFTListSelectedValue)
+            End With
         End If
 
         ' The unit pages change the unit preferences as the user picks; OK stores them.

@@ -37,7 +37,7 @@ Partial Friend Class ValveForm
             For i As Integer = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
                 ' Alerts removed in the manager are no longer in the list and come back below
                 ' zero, so they are skipped.
-                NewIndex = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertWarning(i))
+                NewIndex = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 If NewIndex >= 0 Then
                     LST_DesignAlerts.SetItemChecked(NewIndex, True)
                 End If

@@ -383,7 +383,7 @@ Partial Class ValveForm
     ''' through either one are visible to the other, because the reference is returned, not a new
     ''' object.
     ''' </summary>
-    Public ReadOnly Property cFormJctObj As CJctCommon Implements iCommonJunctionTransientform.cFormJctObj, iSpecWinCurveData.cFormJctObj
+    Public ReadOnly Property cFormJctObj As CJctCommon Implements iCommonJunctionTransientform.cFormJctObj, iSpecWinCurveData.cFormJctObj, JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             cFormJctObj = FormJctObj
         End Get

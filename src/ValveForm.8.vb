@@ -651,7 +651,7 @@ Partial Friend Class ValveForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For Index1 = 1 To .NumDesignAlerts
-                SaveDAIDs(Index1) = .DesignAlertID(Index1)
+                SaveDAIDs(Index1) = .DesignAlertSetID(Index1)
             Next Index1
 
             ' The list must be filled before the checks below can find their items.
@@ -663,7 +663,7 @@ Partial Friend Class ValveForm
                 ' kept in SaveDAIDs.
                 If .DesignAlertVersion(ValveIndex) >= 2 Then
                     ' Items are matched by item data, not by display text.
-                    Index1 = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(ValveIndex))
+                    Index1 = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(ValveIndex))
                     If Index1 >= 0 Then
                         LST_DesignAlerts.SetItemChecked(Index1, True)
                     End If

@@ -127,7 +127,7 @@ Partial Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cFormJCTObj As CJctCommon
+    Public ReadOnly Property cFormJCTObj As CJctCommon Implements JUNCTION.iCommonJunctionForm.cFormJCTObj
         Get
             Return FormJctObj
         End Get

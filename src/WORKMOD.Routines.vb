@@ -324,6 +324,23 @@ Partial Module WORKMOD
 
 #End Region
 
+#Region "Pipe handles"
+
+    ''' <summary>
+    ''' Shows the handles of pipe PipeIndex on the workspace. The diagram draws a pipe's handles
+    ''' while its link is selected, so the link is added to the workspace selection when it is
+    ''' not there yet.
+    ''' </summary>
+    Friend Sub ShowPipeHandles(ByVal PipeIndex As Integer)
+        If EXE_Mode Then On Error Resume Next
+        If PipeIndex < 1 Or PipeIndex > MaxPipeIndex Then Exit Sub
+        With FORMWorkspace.DiagramWS.Selection
+            If Not .Contains(PipeObj(PipeIndex).GoPipe) Then .Add(PipeObj(PipeIndex).GoPipe)
+        End With
+    End Sub
+
+#End Region
+
 #Region "Junction property windows"
 
     ''' <summary>

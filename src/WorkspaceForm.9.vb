@@ -408,7 +408,7 @@ Partial Friend Class WorkspaceForm
 
     Private Sub tbZoom_LostFocus(sender As Object, e As EventArgs) Handles tbZoom.LostFocus
         ' A value set with the keyboard is applied when the slider loses the focus.
-        If CStr(tbZoom.Value) <> CStr(CInt(DiagramWS.DocScale * 100)) Then
+        If tbZoom.Value <> CInt(DiagramWS.DocScale * 100) Then
             FORMMenus.DoZoom(CStr(tbZoom.Value), DiagramWS)
         End If
     End Sub

@@ -67,4 +67,33 @@ Partial Friend Class WorkspaceForm
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
+    ''' <summary>
+    ''' Takes the selection of the workspace diagram over into the model: each pipe, junction and
+    ''' workspace annotation is marked selected when the diagram has it selected, and SelectedObjs
+    ''' is rebuilt (SetSelectedArrays). UpdateStatusBar also refreshes the status bar and the
+    ''' properties pane with the selection, UpdateMenus the menus and toolbars.
+    ''' </summary>
+    Friend Sub UpdateSelectionCount(Optional ByVal UpdateStatusBar As Boolean = False, Optional ByVal UpdateMenus As Boolean = False)
+        Dim Index As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For Index = 1 To MaxPipeIndex
+            PipeObj(Index).Selected = DiagramWS.Selection.Contains(PipeObj(Index).GoPipe)
+        Next Index
+        For Index = 1 To MaxJctIndex
+            JctObj(Index).Selected = DiagramWS.Selection.Contains(JctObj(Index).GoJunction.Image) OrElse DiagramWS.Selection.Contains(JctObj(Index).GoJunction)
+        Next Index
+        For Index = 1 To AnnotationMgr.NumAnnotations
+            If AnnotationMgr(Index).IsShownOnWorkspace Then
+                AnnotationMgr(Index).Selected = DiagramWS.Selection.Contains(AnnotationMgr(Index).GoAnnotation)
+            End If
+        Next Index
+
+        SetSelectedArrays()
+
+        If UpdateStatusBar Then FORMMDI.UpdateStatusBarObjectInfo(True)
+        If UpdateMenus Then ChangeMenus(FORMMDI.PrimaryWindowActive)
+    End Sub
+
 End Class
