@@ -400,7 +400,7 @@ Friend Class ActionSet
                                                                                                 NewLocList.Item(Point))
                         End If
                     Next Point
-                    If PipeObj(PipeIndex).Selected() Then
+                    If PipeObj(PipeIndex).Selected Then
                         SelectedObjs.PipeBeginMove(PipeIndex)
                     End If
                     PipeChangeEffect(PipeIndex, False)
@@ -428,7 +428,7 @@ Friend Class ActionSet
                 If JctIndex > 0 Then
                     '..Update junction location
                     JctObj(JctIndex).GoJunction.Location = NewLocList.Item(0)
-                    If JctObj(JctIndex).Selected() Then
+                    If JctObj(JctIndex).Selected Then
                         SelectedObjs.JctBeginMove(JctIndex)
                     End If
                     JctChangeEffect(JctIndex, False)
@@ -461,7 +461,7 @@ Friend Class ActionSet
                     '..Update annotation location
                     AnnotationMgr(ObjTag).GoAnnotation.Location = NewLocList.Item(0)
                     AnnotationMgr(ObjTag).GoAnnotation.Size = New SizeF(NewSize)
-                    If AnnotationMgr(ObjTag).Selected() Then
+                    If AnnotationMgr(ObjTag).Selected Then
                         SelectedObjs.AnnotationBeginMove(ObjTag)
                     End If
 

@@ -334,7 +334,7 @@ Partial Friend Class BranchForm
         End Get
     End Property
 
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             ' The upstream label is exposed through the transient interface and the downstream
             ' label through the common one. Both are absent here, and every read returns a new

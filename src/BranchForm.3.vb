@@ -324,11 +324,11 @@ Partial Friend Class BranchForm
                         ' Cleared before the grid is read, so rows deleted from the grid do not
                         ' linger in the stored table.
                         .ClearAllTransientData(i)
-                        .Item(i).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1)
+                        .TransientData(i).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1)
                         .RepeatTransient(i) = CBool(CHK_RepeatTransient_FirstTransient.CheckState)
                     Case 1
                         .ClearAllTransientData(i)
-                        .Item(i).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1)
+                        .TransientData(i).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1)
                         .RepeatTransient(i) = CBool(CHK_RepeatTransient_SecondTransient.CheckState)
                 End Select
             Next
@@ -356,11 +356,11 @@ Partial Friend Class BranchForm
                 Else
                     BaseUnits = CMB_FlowUnits.Text
                 End If
-                .Item(0).YUnits(1) = BaseUnits
-                .Item(1).YUnits(1) = BaseUnits
+                .TransientData(0).YUnits(1) = BaseUnits
+                .TransientData(1).YUnits(1) = BaseUnits
             Else
-                .Item(0).YUnits(1) = "Percent"
-                .Item(1).YUnits(1) = "Percent"
+                .TransientData(0).YUnits(1) = "Percent"
+                .TransientData(1).YUnits(1) = "Percent"
             End If
 
             For i As Integer = 0 To 1
@@ -436,7 +436,7 @@ Partial Friend Class BranchForm
                 Case Else
                     'Set up special conditions
                     If .TransientSpecialCondition > 0 Then
-                        If .Item(0).NumDataPoints = 0 And .Item(1).NumDataPoints = 0 Then
+                        If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
                             .TransientSpecialCondition = 0
                         End If
                     End If
@@ -711,5 +711,12 @@ Partial Friend Class BranchForm
 
         ChangeJctIcon(IMG_Icon, FormJctObj)
 
+    End Sub
+    'F2 toggles the highlight of the required fields; twice redraws it in the state it had.
+    Private Sub ToggleHighlightTwice()
+        If Not LoadFlag Then
+            OnKeyDown(New KeyEventArgs(Keys.F2))
+            OnKeyDown(New KeyEventArgs(Keys.F2))
+        End If
     End Sub
 End Class

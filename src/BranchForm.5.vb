@@ -123,7 +123,7 @@ Partial Class BranchForm
             ' Junction alerts are stored from 1 to NumDesignAlerts. Each SetItemChecked call
             ' raises ItemCheck, which writes the usage back to the junction again.
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                indx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).Item(i))
+                indx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 ' A stored alert that is no longer in the list gives a negative index and is
                 ' skipped.
                 If indx >= 0 Then LST_DesignAlerts.SetItemChecked(indx, True)

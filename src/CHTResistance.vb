@@ -452,7 +452,7 @@ Friend Class CHTResistance
     ''' <summary>
     ''' Any diaChangeType other than diaInput or diaSolver returns 0.
     ''' </summary>
-    Friend ReadOnly Property ThicknessFeet(Optional ByVal diaChangeType As diaChangeEnum = diaChangeEnum.diaSolver) As Single
+    Default Friend ReadOnly Property ThicknessFeet(ByVal diaChangeType As diaChangeEnum) As Single
         Get
             If diaChangeType = diaChangeEnum.diaInput Then
                 ThicknessFeet = mvarThicknessFeet

@@ -636,7 +636,7 @@ Partial Friend Class CJctControlValve
         End Select 'end select diaChangeType
     End Sub
 
-    Public ReadOnly Property FlowControlVolFlow(Optional ByVal DataType As diaChangeEnum = [diaChangeEnum].diaSolver) As Single
+    Default Public ReadOnly Property FlowControlVolFlow(ByVal DataType As diaChangeEnum) As Single
         Get
             Dim Temp As Single
             Temp = 0

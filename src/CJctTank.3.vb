@@ -182,8 +182,8 @@ Partial Friend Class CJctTank
 							' UnitsExist accepts and they differ from the source data's Y units.
 							' Source data in Percent is always accepted, whatever the model's
 							' units.
-							If TempString <> TempTank.Item(0).YUnits(1) And UnitsExist(TempString) = True And TempTank.Item(0).YUnits(1) <> "Percent" Then
-								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " - New transient data units (" & TempTank.Item(0).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & TempString & ").")
+							If TempString <> TempTank.TransientData(0).YUnits(1) And UnitsExist(TempString) = True And TempTank.TransientData(0).YUnits(1) <> "Percent" Then
+								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " - New transient data units (" & TempTank.TransientData(0).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & TempString & ").")
 								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("  -- Set the transient data units for J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " by selecting the correct Tank Model/Transient Type units")
 								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("  -- on the Model/Transient tabs, or by applying changes to the J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " Reservoir Model and Transient Type.")
 								CopyJctTypeDataFromGrid = True
@@ -193,7 +193,7 @@ Partial Friend Class CJctTank
 								' the whole tank, so copying either data set takes the source's
 								' flag.
 								ClearAllTransientData(0, False)
-								Item(0).CopyMeFrom(TempTank.Item(0))
+								TransientData(0).CopyMeFrom(TempTank.TransientData(0))
 								PctDependentValues = TempTank.PctDependentValues
 							End If
 						End If
@@ -209,8 +209,8 @@ Partial Friend Class CJctTank
 								Case 3 ' Relief Pressure
 									TempString = PressureMaxUnits
 							End Select
-							If TempString <> TempTank.Item(1).YUnits(1) And UnitsExist(TempString) = True And TempTank.Item(1).YUnits(1) <> "Percent" Then
-								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " - New transient data units (" & TempTank.Item(1).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & TempString & ").")
+							If TempString <> TempTank.TransientData(1).YUnits(1) And UnitsExist(TempString) = True And TempTank.TransientData(1).YUnits(1) <> "Percent" Then
+								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " - New transient data units (" & TempTank.TransientData(1).YUnits(1) & ") do not match original Tank Model/Transient Type units (" & TempString & ").")
 								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("  -- Set the transient data units for J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " by selecting the correct Tank Model/Transient Type units")
 								Call GlobalMod.JctObj(ParentJctIndex).AddStringToErrorArray("  -- on the Model/Transient tabs, or by applying changes to the J" & ToSTR(GlobalMod.JctObj(ParentJctIndex).Number) & " Reservoir Model and Transient Type.")
  								CopyJctTypeDataFromGrid = True
@@ -218,7 +218,7 @@ Partial Friend Class CJctTank
 								' Same clear-then-copy order as the first data set, and the
 								' tank-wide percent flag is again taken from the source.
 								ClearAllTransientData(1, False)
-								Item(1).CopyMeFrom(TempTank.Item(1))
+								TransientData(1).CopyMeFrom(TempTank.TransientData(1))
 								PctDependentValues = TempTank.PctDependentValues ' set to 1 to use percent data for any item
 							End If
 						End If

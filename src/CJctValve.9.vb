@@ -369,7 +369,7 @@ Friend Partial Class CJctValve
                         ' the source's Y units are "Percent". Otherwise nothing is copied, three
                         ' lines go to the parent junction's error list and the function returns
                         ' True.
-                        If (Me.LossType <> CopyJct.LossType) And Not (CopyJct.Item(0).YUnits(PressureFlowUnitsOptions.KeepPF) = "Percent") Then
+                        If (Me.LossType <> CopyJct.LossType) And Not (CopyJct.TransientData(0).YUnits(PressureFlowUnitsOptions.KeepPF) = "Percent") Then
 
                             '********************************
                             '*** CHECK FOR DIFFERENT LOSS MODEL TYPE, AND AVOID ***
@@ -414,7 +414,7 @@ Friend Partial Class CJctValve
                                 ' set uses 1. PctDependentValues is copied with either set, so the
                                 ' last ticked transient row decides it.
                                 .ClearAllTransientData(0, False, 1)
-                                .Item(0).CopyMeFrom(CopyJct.Item(0))
+                                .TransientData(0).CopyMeFrom(CopyJct.TransientData(0))
                                 .PctDependentValues = CopyJct.PctDependentValues
                             End With
 
@@ -425,7 +425,7 @@ Friend Partial Class CJctValve
                         'check for attempted pasting of transient data to an incompatible Loss Model type that would cause an error when trying
                         'to calculate the loss
                         '*****************************
-                        If (Me.LossType <> CopyJct.LossType) And Not (CopyJct.Item(1).YUnits(PressureFlowUnitsOptions.KeepPF) = "Percent") Then
+                        If (Me.LossType <> CopyJct.LossType) And Not (CopyJct.TransientData(1).YUnits(PressureFlowUnitsOptions.KeepPF) = "Percent") Then
 
                             '********************************
                             '*** CHECK FOR DIFFERENT LOSS MODEL TYPE, AND AVOID ***
@@ -465,7 +465,7 @@ Friend Partial Class CJctValve
                             With Me
                                 .ClearAllTransientData(1, False, 1)
 
-                                .Item(1).CopyMeFrom(CopyJct.Item(1))
+                                .TransientData(1).CopyMeFrom(CopyJct.TransientData(1))
                                 .PctDependentValues = CopyJct.PctDependentValues
                             End With
 

@@ -972,7 +972,7 @@ End Function
 Public Function CurrentRunTime(ByRef StartTime As Single) As Single
   'Calculate the value of CurrentRunTime
   Dim TempFunctionValue As Single
-  TempFunctionValue = CSng(Timer - StartTime)
+  TempFunctionValue = CSng(DateAndTime.Timer - StartTime)
   ' Timer counts seconds since midnight, so a negative difference means midnight has passed.
   ' Adding 86400 covers one wrap, so runs longer than a day come out short.
   If TempFunctionValue < 0.0# Then TempFunctionValue = TempFunctionValue + 86400
@@ -981,8 +981,8 @@ End Function
 
 Public Sub Delay(ByVal DelayTime As Single)
   'UPGRADE_WARNING: Timer has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
-  Dim Start_Time As Single = Timer
-  Do Until Timer - Start_Time > DelayTime
+  Dim Start_Time As Single = DateAndTime.Timer
+  Do Until DateAndTime.Timer - Start_Time > DelayTime
     ' DoEvents lets other events run during the wait, including ones that re-enter this code.
     System.Windows.Forms.Application.DoEvents()
   Loop

@@ -68,7 +68,8 @@ Friend Class COutputParam
     ''' example, header "Delay" with units "s" gives "Delay", a line break, then "(s)". In EXE_Mode,
     ''' errors are skipped and execution continues.
     ''' </summary>
-    Friend Function HeaderText(ByRef LocalUnits As String) As String
+    Default Friend ReadOnly Property HeaderText(ByVal LocalUnits As String) As String
+        Get
         '--------------------------------------------------------------------------------
         If EXE_Mode Then On Error Resume Next
         '
@@ -77,7 +78,8 @@ Friend Class COutputParam
         Else
             HeaderText = mvarHeaderText
         End If
-    End Function
+        End Get
+    End Property
 
     Friend Sub SetHeaderText(ByRef vdata As String)
         '--------------------------------------------------------------------------------

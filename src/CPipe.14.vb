@@ -797,7 +797,7 @@ Partial Friend Class CPipe
                         If Me.IsAllCostDBsSelected Then
                             GetMDParameterValue = GetString(All)
                         Else
-                            GetMDParameterValue = GetString(Selected)
+                            GetMDParameterValue = GetString(Selected_Renamed)
                         End If
                     Else
                         GetMDParameterValue = GetString(NotApplicable)

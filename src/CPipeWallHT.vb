@@ -24,7 +24,7 @@ Friend Class CPipeWallHT
         End If
     End Function
 
-    Friend Property TempProfile(ByVal RadialNode As Integer, ByVal AxialNode As Integer) As Double
+    Default Friend Property TempProfile(ByVal RadialNode As Integer, ByVal AxialNode As Integer) As Double
         Get
             ' An out-of-range index returns 0 and a Set is ignored.
             If RadialNode < 0 Or RadialNode > mvarMaxRadialNodes Then Exit Property

@@ -13,8 +13,8 @@ Partial Friend Class CScenario
     ''' One record per scenario object, indexed from 0. Records starting with "DELETED" mark parent
     ''' objects removed in this scenario.
     ''' </summary>
-    Private mvarScenarioJctDataList As List(Of String)
-    Private mvarScenarioPipeDataList As List(Of String)
+    Private mvarScenarioJctDataList As New List(Of String)
+    Private mvarScenarioPipeDataList As New List(Of String)
 
 
     'this is used to carry parent db objects to scenario level

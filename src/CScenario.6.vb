@@ -5,8 +5,8 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class CScenario
 
-	Private mvarSysPropData As Dictionary(Of String, String)
-	Private mvarDBConnection As Dictionary(Of String, String)
+	Private mvarSysPropData As New Dictionary(Of String, String)
+	Private mvarDBConnection As New Dictionary(Of String, String)
 	
 	Friend Sub ReadScenarioFluids_Arrow(ByRef FileNum As Integer, ByRef ScenarioNum As Integer, ByRef OrigFileAppNum As GlobalMod.appNumbers, ByRef OrigFileVer As Single, ByRef ErrLocation As String)
         ' In EXE mode errors are skipped line by line. Otherwise they reach the caller with

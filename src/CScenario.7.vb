@@ -15,10 +15,10 @@ Partial Friend Class CScenario
     ''' <summary>
     ''' Tags and data lines are kept in parallel, so index n of the tag list belongs to data line n.
     ''' </summary>
-    Dim mvarScenarioJctTagsList As List(Of Integer)
-    Dim mvarScenarioPipeTagsList As List(Of Integer)
-    Dim mvarSettingsData As Dictionary(Of String, String)
-    Dim mvarOutputData As Dictionary(Of String, String)
+    Dim mvarScenarioJctTagsList As New List(Of Integer)
+    Dim mvarScenarioPipeTagsList As New List(Of Integer)
+    Dim mvarSettingsData As New Dictionary(Of String, String)
+    Dim mvarOutputData As New Dictionary(Of String, String)
     Dim mvarArtificialTransientArchive() As String
 
 #Region "Input/Output"

@@ -8,14 +8,14 @@ Partial Friend Class CScenario
 
 #Region "Variable Declarations - Scenario Group Data"
 
-    Private mvarScenarioJctDataTotal As List(Of String)
-    Private mvarScenarioPipeDataTotal As List(Of String)
+    Private mvarScenarioJctDataTotal As New List(Of String)
+    Private mvarScenarioPipeDataTotal As New List(Of String)
 
     ''' <summary>
     ''' These lists are parallel by file line: entry j of each comes from line j of the
     ''' group-settings section.
     ''' </summary>
-    Private mvarScenarioGroupDataLineTitle As List(Of String)
+    Private mvarScenarioGroupDataLineTitle As New List(Of String)
 
     'System Properties Object
 
@@ -24,24 +24,24 @@ Partial Friend Class CScenario
     'Output Settings Object
 
     'Transient Settings Object
-    Private mvarTransientControlData As Dictionary(Of String, String)
+    Private mvarTransientControlData As New Dictionary(Of String, String)
 
     'Cost Settings Object (scenario)
-    Private mvarCostSettingsData As Dictionary(Of String, String)
+    Private mvarCostSettingsData As New Dictionary(Of String, String)
 
     'Op Cntl Settings Object
-    Private mvarOptCtrlData As Dictionary(Of String, String)
+    Private mvarOptCtrlData As New Dictionary(Of String, String)
 
     'GSC Ctrl Settings Object (saved in junction database and converted to scenario)
-    Private mvarGSCCtrlData As Dictionary(Of String, String)
+    Private mvarGSCCtrlData As New Dictionary(Of String, String)
 
     'Excel Export Apply Info Object
-    Private mvarExcelExportApplyData As Dictionary(Of String, String)
+    Private mvarExcelExportApplyData As New Dictionary(Of String, String)
 
     'Routines to store junction deltas for the child scenario
 
     'Visual Report Setings Objects
-    Private mvarVRData As Dictionary(Of String, String)
+    Private mvarVRData As New Dictionary(Of String, String)
 
     'Database Connection Info
 

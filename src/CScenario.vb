@@ -6,16 +6,16 @@ Partial Friend Class CScenario
 
 	'Holds the total jct and pipe tags and names for the scenario
 	'Keeps the group IDs
-	Private mvarScenarioJctTagsTotal As List(Of Integer)
-	Private mvarScenarioJctNameTotal As List(Of String)
-	Private mvarScenarioJctTypeTotal As List(Of Integer)
-	Private mvarScenarioPipeTagsTotal As List(Of Integer)
-	Private mvarScenarioPipeNameTotal As List(Of String)
+	Private mvarScenarioJctTagsTotal As New List(Of Integer)
+	Private mvarScenarioJctNameTotal As New List(Of String)
+	Private mvarScenarioJctTypeTotal As New List(Of Integer)
+	Private mvarScenarioPipeTagsTotal As New List(Of Integer)
+	Private mvarScenarioPipeNameTotal As New List(Of String)
 	'Holds the data from the scenario groups input
-	Private mvarScenarioGroupDataLine As List(Of String)
-	Private mvarScenarioGroupDataOperation As List(Of String)
-	Private mvarScenarioGroupDataGroupName As List(Of String)
-	Private mvarScenarioGroupDataGroupType As List(Of CGroup.grouptypeEnum)
+	Private mvarScenarioGroupDataLine As New List(Of String)
+	Private mvarScenarioGroupDataOperation As New List(Of String)
+	Private mvarScenarioGroupDataGroupName As New List(Of String)
+	Private mvarScenarioGroupDataGroupType As New List(Of CGroup.grouptypeEnum)
 	'NOTE: The number of lines needs to be the same as for the other scenario group data lists
 	Friend NumScenarioGroups As Integer
 	'For the groups used in the scenario

@@ -339,12 +339,12 @@ UnarchError:  '**************************************************
 
 			With Me.Scenario(ParentIndex)
 				For j = 0 To .NumScenarioJcts - 1
-					ParentDataString = .ScenarioJctListData(j)
+					ParentDataString = .ScenarioJctListData(j, False)
 					Call MergeData(eObjectType.JUNCT, ParentDataString)
 				Next j
 
 				For j = 0 To .NumScenarioPipes - 1
-					ParentDataString = .ScenarioPipeListData(j)
+					ParentDataString = .ScenarioPipeListData(j, False)
 					Call MergeData(eObjectType.Pipe, ParentDataString)
 				Next j
 			End With

@@ -689,7 +689,7 @@ Partial Friend Class CTransientOutput
             GetMaxMinValue = ReturnValue
         Else
             ' The Units argument is used only here, when ReturnInBaseUnits is False.
-            GetMaxMinValue = UNITS.ConvertValue(ObjectType, ReturnValue, Units, "None")
+            GetMaxMinValue = CodeBase.UNITS.ConvertValue(ObjectType, ReturnValue, Units, "None")
         End If
 
     End Function

@@ -104,7 +104,7 @@ Partial Friend Class CheckValveForm
         End Set
     End Property
 
-    Public Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Public Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
         End Get

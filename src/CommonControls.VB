@@ -389,5 +389,13 @@ Partial Module CommonControls
         End If
     End Sub
 
+    Sub DrawCurveOnGraph(ByRef GraphObject As RENVEVIAGraph, ByVal curvetype As GlobalMod.curvefittypeEnums, ByVal NumConstants As Integer, ByVal LocalConst() As Single, ByRef xMax As Single, ByRef XMin As Single, ByRef NumPoints As Integer, Optional ByVal IsOverlay As Boolean = False, Optional ByVal EndOfCurve As Single = 0.0!, Optional ByVal SeriesName As String = "")
+        GraphObject.DrawCurve(curvetype, NumConstants, LocalConst, xMax, XMin, NumPoints, IsOverlay, EndOfCurve, SeriesName)
+    End Sub
+
+    Sub DrawXYDataOnGraph(ByRef GraphObject As RENVEVIAGraph, ByVal RawData As CRawDataSet, Optional ByVal YColumn As Integer = 1, Optional ByVal IsOverlay As Boolean = False, Optional ByVal XFactor As Single = 1.0F, Optional ByVal YFactor As Single = 1.0F, Optional ByVal SeriesName As String = "")
+        GraphObject.DrawXYData(RawData, YColumn, IsOverlay, XFactor, YFactor, SeriesName)
+    End Sub
+
 
 End Module

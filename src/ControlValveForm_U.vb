@@ -305,7 +305,7 @@ Partial Class ControlValveForm
     ''' Unlike the downstream label, this property is not part of the interface. Code working
     ''' through iCommonJunctionForm can reach only the downstream label.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

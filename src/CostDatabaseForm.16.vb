@@ -127,8 +127,8 @@ Partial Friend Class CostDatabaseForm
                        Convert_From_Feet(Units)
 
                 ElseIf CostPer = costperEnum.costperPower Then
-                    CostValue = (CostValue / UNITS.Convert_To_Btu_p_s(NextCostItem.DependentUnits)) * _
-                       UNITS.Convert_From_Btu_p_s(Units)
+                    CostValue = (CostValue / CodeBase.UNITS.Convert_To_Btu_p_s(NextCostItem.DependentUnits)) * _
+                       CodeBase.UNITS.Convert_From_Btu_p_s(Units)
 
                 End If
             End If

@@ -328,7 +328,7 @@ Partial Friend Class DeadendForm
     End Property
 
 
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
         End Get

@@ -39,7 +39,7 @@ Partial Module Dialog
             Try
                 Call WriteXMLModelFile()
                 If ShowStatusMsgs = True Then FORMMDI.displayStatus("Saving File - Header Information")
-                PrintLine(Unitnum, VERSION.GetAppVersionString(5).ToUpperAFT & " " & VERSION.GetAppVersionString(1).ToUpperAFT & " INPUT FILE")
+                PrintLine(Unitnum, ToUpperAFT(VERSION.GetAppVersionString(5)) & " " & ToUpperAFT(VERSION.GetAppVersionString(1)) & " INPUT FILE")
                 PrintLine(Unitnum, "")
                 PrintLine(Unitnum, "[APPLICATION]")
                 PrintLine(Unitnum, "AppName= " & AppName)

@@ -197,27 +197,30 @@ Partial Module Dialog
             Return False
         Else
             ' The header prefixes are matched ordinally in upper case, and each prefix selects the
-            ' app the file came from.
-            If headerFirstLine.StartsWith("RENVEVIA FATHOM VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(18)
+            ' app the file came from. The brand is the one SaveBuildFile writes in front of the app
+            ' name (GetAppVersionString(5)), and the version is read just after the prefix.
+            Dim HeaderBrand As String = CommonStrings.ToUpperAFT(VERSION.GetAppVersionString(5)).Trim
+            HeaderBrand = HeaderBrand.Substring(0, HeaderBrand.Length - AppName.Length).Trim
+            If headerFirstLine.StartsWith(HeaderBrand & " FATHOM VERSION", StringComparison.Ordinal) Then
+                headerFirstLine = headerFirstLine.Substring((HeaderBrand & " FATHOM VERSION").Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberFathom
-            ElseIf headerFirstLine.StartsWith("RENVEVIA MERCURY VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(19)
+            ElseIf headerFirstLine.StartsWith(HeaderBrand & " MERCURY VERSION", StringComparison.Ordinal) Then
+                headerFirstLine = headerFirstLine.Substring((HeaderBrand & " MERCURY VERSION").Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberMercury
-            ElseIf headerFirstLine.StartsWith("RENVEVIA ARROW VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(17)
+            ElseIf headerFirstLine.StartsWith(HeaderBrand & " ARROW VERSION", StringComparison.Ordinal) Then
+                headerFirstLine = headerFirstLine.Substring((HeaderBrand & " ARROW VERSION").Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberArrow
-            ElseIf headerFirstLine.StartsWith("RENVEVIA TITAN VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(17)
+            ElseIf headerFirstLine.StartsWith(HeaderBrand & " TITAN VERSION", StringComparison.Ordinal) Then
+                headerFirstLine = headerFirstLine.Substring((HeaderBrand & " TITAN VERSION").Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberTitan
-            ElseIf headerFirstLine.StartsWith("RENVEVIA IMPULSE VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(19)
+            ElseIf headerFirstLine.StartsWith(HeaderBrand & " IMPULSE VERSION", StringComparison.Ordinal) Then
+                headerFirstLine = headerFirstLine.Substring((HeaderBrand & " IMPULSE VERSION").Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberImpulse
-            ElseIf headerFirstLine.StartsWith("RENVEVIA XSTREAM VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(19)
+            ElseIf headerFirstLine.StartsWith(HeaderBrand & " XSTREAM VERSION", StringComparison.Ordinal) Then
+                headerFirstLine = headerFirstLine.Substring((HeaderBrand & " XSTREAM VERSION").Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberXStream
             ElseIf headerFirstLine.StartsWith("PSIM VERSION", StringComparison.Ordinal) Then
-                headerFirstLine = headerFirstLine.Substring(12)
+                headerFirstLine = headerFirstLine.Substring("PSIM VERSION".Length)
                 OrigFileAppNum = GlobalMod.appNumbers.appNumberPSIM
             Else
                 Cursor.Current = Cursors.Default

@@ -20,7 +20,7 @@ Friend Class ExcelExportData
     ''' <summary>
     ''' Items are exported in the order they are added.
     ''' </summary>
-    Friend Sub AddItem(ByVal itemData As Object())
+    Friend Sub AddItem(ByVal ParamArray itemData As Object())
         Me.Items.Add(itemData)
     End Sub
 End Class

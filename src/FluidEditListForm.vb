@@ -981,7 +981,7 @@ Exit_Place:
 
                             DataList = .RawDataSet.DataList(Column, True, sepTypeEnum.sepTypeTab, True, False, False)
 
-                            AddStringArrayToListBox(LST_Properties, DataList, True)
+                            AddStringArrayToListBox(LST_Properties, String.Join(vbCrLf, DataList), True)
 
                         End If
 
@@ -1041,7 +1041,7 @@ Exit_Place:
 
                                     DataList = .RawDataSet.DataList(Column, True, sepTypeEnum.sepTypeTab, True, False, False)
 
-                                    AddStringArrayToListBox(LST_Properties, DataList, True)
+                                    AddStringArrayToListBox(LST_Properties, String.Join(vbCrLf, DataList), True)
 
                                 End If
 
@@ -1088,7 +1088,7 @@ Exit_Place:
 
                                     DataList = .RawDataSet.DataList(Column, True, sepTypeEnum.sepTypeTab, True, False, False)
 
-                                    AddStringArrayToListBox(LST_Properties, DataList, True)
+                                    AddStringArrayToListBox(LST_Properties, String.Join(vbCrLf, DataList), True)
 
                                 End If
 

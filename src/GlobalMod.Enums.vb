@@ -312,4 +312,40 @@ Partial Module GlobalMod
     Public Enum PumpCurveTypeEnum
         CUBIC
     End Enum
+    ' Reduced-port valve types: the value of the CMB_RedPortType item. ValveForm.11.vb names them by valve
+    ' (redport*) and ValveForm.10.vb by their Crane figures (RedPort_*); both follow the order of
+    ' CJctValve.RedPortTypeEnum (gate 0-1, globe 2-3, angle 4-6, lift check 7-8, stop check 9-14, ball 15,
+    ' plug 16-18), the figures in ascending order.
+    Public Enum RedPortTypeEnum
+        redportGate1 = 0
+        redportGate2 = 1
+        redportGlobe1 = 2
+        redportGlobe2 = 3
+        redportAngle1 = 4
+        redportAngle2 = 5
+        redportAngle3 = 6
+        redportBallValve = 15
+        redportPlug1 = 16
+        redportPlug2 = 17
+        redportPlug3 = 18
+        RedPort_1 = 0
+        RedPort_2 = 1
+        RedPort_3_4_6_7 = 2
+        RedPort_5 = 3
+        RedPort_8_9 = 4
+        RedPort_10_11 = 5
+        RedPort_12_13 = 6
+        RedPort_14_15 = 7
+        RedPort_16_17 = 8
+        RedPort_18_19 = 9
+        RedPort_20_21_22_23_24 = 10
+        RedPort_25_26_27 = 11
+        RedPort_28_29 = 12
+        RedPort_30_31 = 13
+        RedPort_32_33 = 14
+        RedPort_46_47 = 15
+        RedPort_55 = 16
+        RedPort_56 = 17
+        RedPort_57 = 18
+    End Enum
 End Module

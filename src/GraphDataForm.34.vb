@@ -134,7 +134,7 @@ Partial Class GraphDataForm
         Try
             ' UnitType -1 leaves the combo untouched.
             If COMPDATA.PipeTransOutputParams(Index).UnitType <> -1 Then 'IF NOT A TEXT OUTPUT
-                UNITS.LoadUnitsInCombo(Combo, COMPDATA.PipeTransOutputParams(Index).UnitType)
+                CodeBase.UNITS.LoadUnitsInCombo(Combo, COMPDATA.PipeTransOutputParams(Index).UnitType)
                 ' The given units are selected only if they exist. Otherwise the combo keeps
                 ' whatever LoadUnitsInCombo selected.
                 If CommonStrings.UnitsExist(Units) Then
@@ -162,7 +162,7 @@ Partial Class GraphDataForm
         If Params.UnitType = -1 Then 'IF A TEXT OUTPUT THEN EXIT
             Exit Sub
         End If
-        UNITS.LoadUnitsInCombo(Combo, Params.UnitType)
+        CodeBase.UNITS.LoadUnitsInCombo(Combo, Params.UnitType)
         If CommonStrings.UnitsExist(Units) Then
             UpdateFlag = Change_ComboBox_ListIndex(Combo, Units, False, False, False)
         End If

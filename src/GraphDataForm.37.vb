@@ -112,7 +112,7 @@ Partial Friend Class GraphDataForm
             ' The manager's selection is read from index 1 to NumberOfSelectedScenarios, unlike
             ' the 0-based list loop above.
             For i = 1 To COMPDATA.ScenarioMgr.NumberOfSelectedScenarios
-                ScenarioIDXsSelected(FormUsageType).Add(COMPDATA.ScenarioMgr(i))
+                ScenarioIDXsSelected(FormUsageType).Add(COMPDATA.ScenarioMgr.SelectedScenario(i))
             Next
         End If
         ' The count includes the current scenario. A count of 1 means only current, and 0 follows

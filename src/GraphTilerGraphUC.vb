@@ -28,8 +28,6 @@ Friend Class GraphTilerGraphUC
             If mGraph IsNot Nothing AndAlso Me.Controls.Contains(mGraph) Then Me.Controls.Remove(mGraph)
             mGraph = value
             If mGraph Is Nothing Then Return
-            mGraph.TopLevel = False
-            mGraph.FormBorderStyle = FormBorderStyle.None
             mGraph.Dock = DockStyle.Fill
             Me.Controls.Add(mGraph)
         End Set

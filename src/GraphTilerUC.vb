@@ -68,8 +68,6 @@ Friend Class GraphTilerUC
             panel.Dock = If(Stacked, DockingStyle.Bottom, DockingStyle.Right)
             panel.FloatSize = New Size(600, 400)
             panel.Size = If(Stacked, New Size(Me.Width, Math.Max(100, Me.Height \ 3)), New Size(Math.Max(200, Me.Width \ 3), Me.Height))
-            g.TopLevel = False
-            g.FormBorderStyle = FormBorderStyle.None
             g.Dock = DockStyle.Fill
             panel.Controls.Add(g)
             g.DocPanel = panel

@@ -60,12 +60,12 @@ Implements JUNCTION.iSpecWinOptimization
             Load_Diameter_Units(CMB_InnerDiameterUnits)
 			
             ' Shows the preferred diameter units so they match the number written below.
-            IsUnits = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, ParameterData.PreferredUnits.Item(10), False, False, False)
+            IsUnits = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, ParameterData.PreferredUnits(10), False, False, False)
 			
             ' Converts the catalog diameter from its own units to feet, then to the preferred
             ' diameter units. For example, if Convert_To_Feet gives feet per unit: 2 in × (1/12) ×
             ' 304.8 mm/ft = 50.8 mm.
-            ID = myPipeType.ID * Convert_To_Feet((myPipeType.IDUnits)) * Convert_From_Feet(ParameterData.PreferredUnits.Item(10)) 'to and from
+            ID = myPipeType.ID * Convert_To_Feet((myPipeType.IDUnits)) * Convert_From_Feet(ParameterData.PreferredUnits(10)) 'to and from
 			
             TXT_InnerDiameter.Text = ToSTR(ID)
 			
@@ -149,7 +149,7 @@ Implements JUNCTION.iSpecWinOptimization
             TempFlowUnits = .HeatRateFlowUnits
 
             If .HeatRateCurveUnits = "None" Then
-                .HeatRateCurveUnits = ParameterData.PreferredUnits.Item(25)
+                .HeatRateCurveUnits = ParameterData.PreferredUnits(25)
             End If
             TempHeatRateUnits = .HeatRateCurveUnits
         End With
@@ -220,7 +220,7 @@ Implements JUNCTION.iSpecWinOptimization
                         ' The fallback units only affect what is shown; the junction keeps its
                         ' stored units.
                         If Not UnitsExist(TempHeatRateUnits) Then
-                            TempHeatRateUnits = ParameterData.PreferredUnits.Item(25)
+                            TempHeatRateUnits = ParameterData.PreferredUnits(25)
                         End If
                         .AddItem("Heat Rate Parameter" & vbTab & "Heat Rate")
                         .RowData(.Rows - 1) = GridDataType.gridDataTypePowerParameter
@@ -312,9 +312,9 @@ Implements JUNCTION.iSpecWinOptimization
                         FormJctObj.SpecificJunctionType.HeatRateFlowType = NewGridComboIndex
                         Select Case FormJctObj.SpecificJunctionType.HeatRateFlowType
                             Case FlowTypeEnum.TYPE_VOLFLOW
-                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits.Item(4)
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits(4)
                             Case FlowTypeEnum.TYPE_MASSFLOW
-                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits.Item(5)
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits(5)
                         End Select
                         ' For any type other than volumetric or mass flow, the units cell is left
                         ' as it was and that text is saved.
@@ -369,11 +369,11 @@ Implements JUNCTION.iSpecWinOptimization
                         FormJctObj.SpecificJunctionType.FlowType = NewGridComboIndex
                         Select Case FormJctObj.SpecificJunctionType.FlowType
                             Case FlowTypeEnum.TYPE_VOLFLOW
-                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits.Item(4)
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits(4)
                             Case FlowTypeEnum.TYPE_MASSFLOW
-                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits.Item(5)
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits(5)
                             Case FlowTypeEnum.TYPE_VELOCITY
-                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits.Item(3)
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = ParameterData.PreferredUnits(3)
                             Case FlowTypeEnum.TYPE_REYNOLDS
                                 ' A Reynolds number has no units.
                                 .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = "None"

@@ -644,7 +644,7 @@ Partial Friend Class HexForm
   ''' The same label is also exposed through iSpecWinOptimization below. This property carries no
   ''' Implements clause.
   ''' </summary>
-  Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label
+  Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
     Get
 
       Return Me.LBL_ConnectedPipe_Upstream

@@ -408,67 +408,67 @@ Partial Module ImpulseImport
         CheckValveObj.SetLoadFlagForObj(True)
 
         '------------------ LOSS TYPE FOR VALUES ---------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         ' Only values above 1 are changed. Zero and negative values are kept as read.
         If TmpInt > 1 Then TmpInt = 1 'PREVIOUS SYS LOSS CURVE OBSOLETE
         CheckValveObj.LossType = TmpInt
         '------------------ PRESSURE TYPE FOR VALUES -----------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.PressureType = TmpInt
         '------------------ PRESSURE UNITS FOR VALUES ----------------------
-        RetBool = GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
+        GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
         CheckValveObj.PressureUnits = TmpStr
         ''------------------ FLOW TYPE FOR VALUES --------------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.FlowType = TmpInt
         ''------------------ FLOW UNITS FOR VALUES -------------------------------
-        RetBool = GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
+        GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
         CheckValveObj.FlowUnits = TmpStr
         ''------------------ MAXIMUM CURVE FLOW ---------------------------------------
-        RetBool = GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
+        GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
         CheckValveObj.MaxGraphX = TmpSng
         ''------------------ TYPE OF CURVE FIT ----------------------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.CurveFitType = TmpInt
         ''------------------ NUMBER OF CURVE-FIT CONSTANTS----------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.NumCurveFitConsts = TmpInt
         ' The constants are stored 0-based, and the count read just above sets how many follow. A
         ' count of zero reads none.
         For i = 0 To CheckValveObj.NumCurveFitConsts - 1
             '------------------ CURVE FIT CONSTANTS--------------------------------------
-            RetBool = GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
+            GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
             CheckValveObj.CurveFitConstant(i) = TmpSng
         Next i
         '---------------- ACTUAL VALVE STATE -------------------------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.ValveState = TmpInt
         ''----------- TYPE OF DESIGN DELTA P ---------------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.DeltaPressureType = TmpInt
         '------------------ DESIGN CONDITIONS ----------------------------------------
-        RetBool = GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
+        GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
         CheckValveObj.DeltaPressure = TmpSng
         ''------------------ PRESSURE UNITS FOR DESIGN DELTA P -------------------------
-        RetBool = GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
+        GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
         CheckValveObj.DeltaPressureUnits = TmpStr
         ''------------------ BASE Cv ZETA FOR USER DEFINED CURVE -----------
-        RetBool = GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
+        GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
         CheckValveObj.LossValueUser = TmpSng
         '------------------ BASE AREA TYPE -------------------------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.BaseAreaType = TmpInt
         '------------------ BASE AREA VALUES -------------------------------------------
-        RetBool = GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
+        GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
         CheckValveObj.BaseAreaValue = TmpSng
         ''------------------ BASE AREA UNITS -------------------------------------------
-        RetBool = GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
+        GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
         CheckValveObj.BaseAreaUnits = TmpStr
         ''------------------ % DEPENDENT VALUES FOR VALUE TYPE ------------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.PctDependentValues = TmpInt
         '------------------ PLACE HOLDER: SPECIAL JUNCTION OVERRIDE ------------------
-        RetBool = GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
+        GetIntegerData(DataString, IPos, SepType, TmpInt, ErrFlag)
         CheckValveObj.TransientSpecialCondition = TmpInt
 
         ''================== CLOSING TRANSIENT DATA ==========================================
@@ -478,10 +478,10 @@ Partial Module ImpulseImport
         CheckValveObj.ClearAllTransientData(1, False)
         CheckValveObj.TransientData(1).ParseDataSetData(DataString, IPos, True)
         '------------------ VELOCITY AT WHICH VALVE IS CLOSED ------------------
-        RetBool = GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
+        GetSingleData(DataString, IPos, SepType, TmpSng, ErrFlag)
         CheckValveObj.CloseVelocity = TmpSng
         ''------------------ VELOCITY UNITS AT WHICH VALVE IS CLOSED ------------------
-        RetBool = GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
+        GetStringData(DataString, IPos, SepType, TmpStr, ErrFlag)
         CheckValveObj.CloseVelocityUnits = TmpStr
 
         LocalJctObj.JCheckValve.SetLoadFlagForObj(False)
@@ -529,8 +529,8 @@ Partial Module ImpulseImport
 
         '===== CHECK AND BUILD THE JUNCTION TYPE DATA (RAW DATA)
         For LOOPCTR = 1 To 31
-            tmpFlag = GetStringData(ScenarioString, IPos, SepType, tmpStr1, tmpInt1)
-            tmpFlag = GetStringData(ParentString, ParentPos, SepType, tmpStr2, tmpInt2)
+            GetStringData(ScenarioString, IPos, SepType, tmpStr1, tmpInt1)
+            GetStringData(ParentString, ParentPos, SepType, tmpStr2, tmpInt2)
             ' The function's own result is passed in, and the text returned is whatever this call
             ' leaves in it.
             CompareDataString(ActionType, BuildJctTypeScenarioDataFlowKnown, tmpStr1, tmpStr2, MultiScenario, JctTypeDataSource, tmpInt1, tmpInt2)
@@ -566,8 +566,8 @@ Partial Module ImpulseImport
         BuildJctTypeScenarioDataFlowKnown = BuildJctTypeScenarioDataFlowKnown & tmpStr1
 
         For LOOPCTR = 34 To 37
-            tmpFlag = GetStringData(ScenarioString, IPos, SepType, tmpStr1, tmpInt1)
-            tmpFlag = GetStringData(ParentString, ParentPos, SepType, tmpStr2, tmpInt2)
+            GetStringData(ScenarioString, IPos, SepType, tmpStr1, tmpInt1)
+            GetStringData(ParentString, ParentPos, SepType, tmpStr2, tmpInt2)
             CompareDataString(ActionType, BuildJctTypeScenarioDataFlowKnown, tmpStr1, tmpStr2, MultiScenario, JctTypeDataSource, tmpInt1, tmpInt2)
         Next LOOPCTR
 

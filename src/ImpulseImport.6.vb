@@ -99,9 +99,9 @@ Partial Module ImpulseImport
       ' Each state is cleared just before its data set is parsed, closing first, then opening,
       ' matching their order in the string.
       .ClearAllTransientData(eEntranceState_Closing)
-      .VolDataSet(eEntranceState_Closing).ParseDataSetData(DataString, IPos, True)
+      .TransientData(eEntranceState_Closing).ParseDataSetData(DataString, IPos, True)
       .ClearAllTransientData(eEntranceState_Opening)
-      .VolDataSet(eEntranceState_Opening).ParseDataSetData(DataString, IPos, True)
+      .TransientData(eEntranceState_Opening).ParseDataSetData(DataString, IPos, True)
     End With
     ' The reservoir is always made uniform. Its liquid level is copied from the junction's own
     ' elevation, so that elevation must already be loaded.
@@ -256,9 +256,9 @@ Partial Module ImpulseImport
         .EventSecondObject(iTransient) = J
       Next iTransient
       .ClearAllTransientData(eEntranceState_Closing)
-      .VolDataSet(eEntranceState_Closing).ParseDataSetData(DataString, IPos, True)
+      .TransientData(eEntranceState_Closing).ParseDataSetData(DataString, IPos, True)
       .ClearAllTransientData(eEntranceState_Opening)
-      .VolDataSet(eEntranceState_Opening).ParseDataSetData(DataString, IPos, True)
+      .TransientData(eEntranceState_Opening).ParseDataSetData(DataString, IPos, True)
     End With
 
   End Sub

@@ -156,9 +156,9 @@ Partial Module ImpulseImport
             ' Each transient data set is cleared before it is parsed into, set 0 first and then
             ' set 1, matching the record order.
             .ClearAllTransientData(0, False, 1)
-            .RawDataFirstInput(0).ParseDataSetData(DataString, IPos, True)
+            .TransientData(0).ParseDataSetData(DataString, IPos, True)
             .ClearAllTransientData(1, False, 1)
-            .RawDataFirstInput(1).ParseDataSetData(DataString, IPos, True)
+            .TransientData(1).ParseDataSetData(DataString, IPos, True)
 
             'Overrides for first three values which do not allow transients
             Call GetBooleanData(DataString, IPos, SepType, bTmp, ErrFlag)   'VariableUseRawDataFirstInput not allowed to vary
@@ -545,9 +545,9 @@ AddConfigData_Goto1:
                 Next LVL
 
                 .ClearAllTransientData(0, False)
-                .RawDataFirstInput(0).ParseDataSetData(DataString, IPos, True)
+                .TransientData(0).ParseDataSetData(DataString, IPos, True)
                 .ClearAllTransientData(1, False)
-                .RawDataFirstInput(1).ParseDataSetData(DataString, IPos, True)
+                .TransientData(1).ParseDataSetData(DataString, IPos, True)
 
             End If
 

@@ -7,6 +7,7 @@ Partial Module JUNCTION
     ''' </summary>
     Friend Interface iCommonJunctionForm
         ReadOnly Property cFormJCTObj() As CJctCommon
+        ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label
         Sub cSetupFormBeforeLoad()
         ''' <summary>
         ''' ByRef lets the implementation change the caller's index variable.

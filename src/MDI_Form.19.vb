@@ -1188,9 +1188,9 @@ Partial Class MDI_Form
 
 
       Case c Is tb_Help_Examples_English
-        Dim returnCode As Integer = Get_ExamplesHelp(UNITS.unitsystemEnum.unitsystemEnglish, 4001)
+        Get_ExamplesHelp(UNITS.unitsystemEnum.unitsystemEnglish, 4001)
       Case c Is tb_Help_Examples_SI
-        Dim returnCode As Integer = Get_ExamplesHelp(UNITS.unitsystemEnum.unitsystemSI, 4001)
+        Get_ExamplesHelp(UNITS.unitsystemEnum.unitsystemSI, 4001)
 
       Case c Is tb_Help_UserGuides_Quick_Start_English
         FORMMDI.MNU_HelpQuickStartGuide(UNITS.unitsystemEnum.unitsystemEnglish)

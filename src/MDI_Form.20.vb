@@ -323,7 +323,7 @@ Partial Friend Class MDI_Form
             End If
         End If
 
-        For Each G In FORMGraph.GetGraphs
+        For Each G As GraphForm In FORMGraph.GetGraphs
             G.ControlForm.Visible = False
         Next
 

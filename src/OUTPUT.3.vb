@@ -597,7 +597,7 @@ NEXTLOOP:
             'Check for NULL units
             If .UnitType = -1 Then GoTo CLEANUP
             'Load unit strings for pipe
-            UNITS.LoadUnitsInCombo(Combo, .UnitType)
+            CodeBase.UNITS.LoadUnitsInCombo(Combo, .UnitType)
             Combo.BindEnd()
             'Verify and set Units
             If UnitsExist(Units) Then FoundUnits = Change_ComboBox_ListIndex(Combo, Units, False, False, False)

@@ -655,9 +655,9 @@ Partial Module Optimization
                 If CurrentOptimizationStatus = 1 And OptimizationData.OptimizeLevel > 4 Then 'Solution succeeded
                     'Get feasibility from constraints
                     If ConstraintPointerObjType(i) = -1 Then 'Pipe constraint
-                        PipeObj(ConstraintPointer(i)).set_ContinousConstraintStatus(ConstraintPointerObjSetNum(i), ConstraintPointerObjSetParam(i), ConstraintFeasible)
+                        PipeObj(ConstraintPointer(i)).ContinousConstraintStatus(ConstraintPointerObjSetNum(i), ConstraintPointerObjSetParam(i)) = ConstraintFeasible
                     ElseIf ConstraintPointerObjType(i) >= 0 Then 'Junction constraint
-                        JctObj(ConstraintPointer(i)).set_ContinousConstraintStatus(ConstraintPointerObjSetNum(i), ConstraintPointerObjSetParam(i), ConstraintFeasible)
+                        JctObj(ConstraintPointer(i)).ContinousConstraintStatus(ConstraintPointerObjSetNum(i), ConstraintPointerObjSetParam(i)) = ConstraintFeasible
                     End If
                 End If
             Next i

@@ -3,6 +3,8 @@
 ' reason; the others are numbered in order of first use within their family (the routine they are passed to,
 ' or their common prefix).
 Partial Module Optimization
+    ' CostReportOutputParams is ReDim 23 (OutputMain.vb).
+    Private Const NumCostReportParams As Integer = 23
     Private Const priInput As Integer = 0
     Private Const ctlpcSpeed As Integer = 0
     Private Const ctlpcImpellerRatio As Integer = 1

@@ -247,7 +247,7 @@ Partial Friend Class OrificeForm
 		End Get
 	End Property
 
-	Public Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+	Public Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
 		Get
 			Return LBL_ConnectedPipe_Upstream
 		End Get

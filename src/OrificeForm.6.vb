@@ -711,4 +711,10 @@ Err_TXT_R_D:
 
 #End Region
 
+    Private Sub ToggleHighlightTwice()
+        If Not LoadFlag Then
+            Call OrificeForm_KeyDown(Me, New KeyEventArgs(Keys.F2))
+            Call OrificeForm_KeyDown(Me, New KeyEventArgs(Keys.F2))
+        End If
+    End Sub
 End Class

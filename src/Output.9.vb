@@ -174,6 +174,25 @@ Partial Module OUTPUT
 
     End Sub
 
+    ' Marks which parameters of a group stand on its display list: those on DisplayOrder(1 To NumUsed)
+    ' get 1, the other offered ones 0; a negative status (never offered) stays as it is.
+    Friend Sub SetOutputParamDisplayStatus(ByRef OutputParams() As COutputParam, ByVal NumParams As Integer, ByRef DisplayOrder() As COMPDATA.OutputDisplayStruct, ByVal NumUsed As Integer)
+        Dim i As Integer
+        Dim ParamID As Integer
+        If OutputParams Is Nothing Then Exit Sub
+        If NumParams > UBound(OutputParams) Then NumParams = UBound(OutputParams)
+        For i = 1 To NumParams
+            If OutputParams(i) IsNot Nothing AndAlso OutputParams(i).DisplayStatus >= 0 Then OutputParams(i).DisplayStatus = 0
+        Next
+        If DisplayOrder Is Nothing Then Exit Sub
+        For i = 1 To Math.Min(NumUsed, UBound(DisplayOrder))
+            ParamID = DisplayOrder(i).ParamID
+            If ParamID > 0 And ParamID <= NumParams Then
+                If OutputParams(ParamID) IsNot Nothing AndAlso OutputParams(ParamID).DisplayStatus >= 0 Then OutputParams(ParamID).DisplayStatus = 1
+            End If
+        Next
+    End Sub
+
 #End Region 'General Methods
 
 End Module

@@ -24,7 +24,7 @@ Partial Friend Class OutputPreferenceForm
 
         ' Errors are suppressed only when EXE_Mode() is True. In the other mode a failing step
         ' raises instead of being skipped.
-        If EXE_Mode() = True Then
+        If EXE_Mode = True Then
             On Error Resume Next
         End If
 
@@ -449,7 +449,7 @@ Partial Friend Class OutputPreferenceForm
         Dim GridEntryAdd As String
         Dim LocalName As String
 
-        If EXE_Mode() = True Then
+        If EXE_Mode = True Then
             On Error Resume Next
         End If
 

@@ -209,7 +209,7 @@ Friend Class PCFObject
         ' before the failure.
         Try
             For Each PCFPT In PCFPoints
-                s += "  " + PCFPT.PointName.ToString(0) + "     3D: (" + FormatNumber(PCFPT.X, 2) + ", " + FormatNumber(PCFPT.Y, 2) + ", " + FormatNumber(PCFPT.Z, 2) + ")       2D:(" + FormatNumber(PCFPT.pointCartesian.X, 2) + ", " + FormatNumber(PCFPT.pointCartesian.Y, 2) + ")" + vbCrLf
+                s += "  " + PCFPT.PointName.ToString() + "     3D: (" + FormatNumber(PCFPT.X, 2) + ", " + FormatNumber(PCFPT.Y, 2) + ", " + FormatNumber(PCFPT.Z, 2) + ")       2D:(" + FormatNumber(PCFPT.pointCartesian.X, 2) + ", " + FormatNumber(PCFPT.pointCartesian.Y, 2) + ")" + vbCrLf
             Next PCFPT
         Catch ex As Exception
 

@@ -46,9 +46,13 @@ Module PRIMARY
         End If
         HaveOutput = (OutputData.IsThereOutput <> 0)
         ClipHasObjects = False
-        If My.Computer.Clipboard.ContainsText() Then
-            ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
-        End If
+        Try
+            If My.Computer.Clipboard.ContainsText() Then
+                ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
+            End If
+        Catch ex As Exception
+            ' A clipboard held by another program counts as holding no objects.
+        End Try
 
         With FORMMDI
             ' Edit menu: the workspace edits act on the selection, the copy also on the grids of the
@@ -82,32 +86,39 @@ Module PRIMARY
             .tb_File_savegraphdataas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
 
             ' Sizing undo follows the sizing undo list.
-            .tb_Tools_UndoSizing.Enabled = UndoRedoManager.NumUndoSets(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing) > 0
+            If UndoRedoManager IsNot Nothing Then
+                .tb_Tools_UndoSizing.Enabled = UndoRedoManager.NumUndoSets(UndoRedoMgr.actionListArchetypeEnum.listArchetypeSizing) > 0
+            End If
         End With
 
         Call UpdateEditMenus()
 
     End Sub
 
+    ' The lock state itself; the Lock items only show it, since a click on a check item flips
+    ' its pressed state before MNU_ArrangeLock reads the state.
+    Private WorkspaceLockState As Integer = WorkspaceLockStateEnum.WorkspaceUnLocked
+
     ''' <summary>
-    ''' Returns 1 when the Lock items are pressed (the selection is locked), else 0.
+    ''' Returns 1 when the selection is locked, else 0.
     ''' </summary>
     Friend Function GetLockState() As Integer
-        If FORMMenus Is Nothing Then Return WorkspaceLockStateEnum.WorkspaceUnLocked
-        If FORMMenus.tb_Arrange_lock.Pressed Then
-            Return WorkspaceLockStateEnum.WorkspaceLocked
-        Else
-            Return WorkspaceLockStateEnum.WorkspaceUnLocked
-        End If
+        Return WorkspaceLockState
     End Function
 
     ''' <summary>
-    ''' Presses (1) or releases (0) the Lock items of the Arrange menu and the workspace toolbar.
+    ''' Sets the lock state, 1 locked or 0 unlocked, and shows it on the Lock items of the Arrange
+    ''' menu and the workspace toolbar.
     ''' </summary>
     Friend Sub SetLockState(ByVal LockState As Integer)
+        If LockState = WorkspaceLockStateEnum.WorkspaceLocked Then
+            WorkspaceLockState = WorkspaceLockStateEnum.WorkspaceLocked
+        Else
+            WorkspaceLockState = WorkspaceLockStateEnum.WorkspaceUnLocked
+        End If
         If FORMMenus Is Nothing Then Exit Sub
-        FORMMenus.tb_Arrange_lock.Pressed = (LockState = WorkspaceLockStateEnum.WorkspaceLocked)
-        FORMMenus.tb_Workspace_lock.Pressed = (LockState = WorkspaceLockStateEnum.WorkspaceLocked)
+        FORMMenus.tb_Arrange_lock.Pressed = (WorkspaceLockState = WorkspaceLockStateEnum.WorkspaceLocked)
+        FORMMenus.tb_Workspace_lock.Pressed = (WorkspaceLockState = WorkspaceLockStateEnum.WorkspaceLocked)
     End Sub
 
     ''' <summary>

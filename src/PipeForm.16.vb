@@ -248,12 +248,12 @@ Partial Friend Class PipeForm
                                         ' Indexes the source list by the DataSource_None value, so
                                         ' the source list order must match the DataSource
                                         ' constants.
-                                        GRD_HeatTransfer.TextMatrix(4, Col_HT_Source) = CMB_InsulationDataSource.AFTList(DataSource_None)
+                                        GRD_HeatTransfer.TextMatrix(4, Col_HT_Source) = CMB_InsulationDataSource.AFTList(DataSource_None).Name
                                         GRD_HeatTransfer.TextMatrix(4, Col_HT_Insulation) = ""
                                     End If
                                 End If
                             Else
-                                GRD_HeatTransfer.TextMatrix(4, Col_HT_Source) = CMB_InsulationDataSource.AFTList(DataSource_None)
+                                GRD_HeatTransfer.TextMatrix(4, Col_HT_Source) = CMB_InsulationDataSource.AFTList(DataSource_None).Name
                                 GRD_HeatTransfer.TextMatrix(4, Col_HT_Insulation) = ""
                             End If
                         Else
@@ -268,7 +268,7 @@ Partial Friend Class PipeForm
                             If Ret1 > 0 Then
                                 GRD_HeatTransfer.TextMatrix(4, Col_HT_Insulation) = CMB_InsulationDataName.Text
                             Else
-                                GRD_HeatTransfer.TextMatrix(4, Col_HT_Source) = CMB_InsulationDataSource.AFTList(DataSource_None)
+                                GRD_HeatTransfer.TextMatrix(4, Col_HT_Source) = CMB_InsulationDataSource.AFTList(DataSource_None).Name
                                 GRD_HeatTransfer.TextMatrix(4, Col_HT_Insulation) = ""
                             End If
                         Else

@@ -211,7 +211,7 @@ Partial Friend Class PipeForm
   ''' <summary>
   ''' Indexes not listed here return Nothing.
   ''' </summary>
-  Private ReadOnly Property KSourceText(ByVal Index As Integer) As String
+  Default Friend ReadOnly Property KSourceText(ByVal Index As Integer) As String
     Get
       Select Case Index
         Case DATABASE
@@ -506,7 +506,7 @@ Partial Friend Class PipeForm
       TempObj = .IDFeet(diaChangeEnum.diaSolverReduced)
       For i = INSUL_PROP_INDEX To LAST_PROP_INDEX
         If .HTResistance(.HTResistanceOrder(i)).Applied Then
-          TempObj = TempObj + (.HTResistance(.HTResistanceOrder(i)).Thickness(diaChangeEnum.diaSolver) * 2.0#)
+          TempObj = TempObj + (.HTResistance(.HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver) * 2.0#)
         End If
       Next i
     End With

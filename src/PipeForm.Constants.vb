@@ -3,17 +3,22 @@
 ' reason; the others are numbered in order of first use within their family (the routine they are passed to,
 ' or their common prefix).
 Partial Class PipeForm
-    Private Const ResistanceTypeRow As Integer = 0
-    Private Const Row_Number_Units As Integer = 1
-    Private Const ThicknessCol As Integer = 0
-    Private Const KSourceCol As Integer = 1
-    Private Const ConductivityCol As Integer = 2
-    Private Const UCol As Integer = 3
-    Private Const ResistanceTypeCol As Integer = 4
-    Private Const HTAreaRatioCol As Integer = 1
-    Private Const Col_HT_Thickness As Integer = 2
-    Private Const Col_HT_Insulation As Integer = 3
-    Private Const Col_HT_Source As Integer = 4
+    Private Const ResistanceTypeRow As Integer = 5
+    Private Const Row_Number_Units As Integer = 6
+    Private Const FIRST_PROP_ROW As Integer = 1
+    Private Const LAST_PROP_ROW As Integer = 4
+    Private Const WALL_THICKNESS_ROW As Integer = 1
+    Private Const INSULATION_THICKNESS_ROW As Integer = 2
+    Private Const ApplyCol As Integer = 1
+    Private Const ThicknessCol As Integer = 2
+    Private Const HTAreaRatioCol As Integer = 3
+    Private Const KSourceCol As Integer = 4
+    Private Const ConductivityCol As Integer = 5
+    Private Const UCol As Integer = 6
+    Private Const ResistanceTypeCol As Integer = 7
+    Private Const Col_HT_Thickness As Integer = 8
+    Private Const Col_HT_Insulation As Integer = 9
+    Private Const Col_HT_Source As Integer = 10
     Private Const DataSource_Standard As Integer = 0
     Private Const DataSource_Custom As Integer = 1
     Private Const DataSource_None As Integer = 2
@@ -48,10 +53,6 @@ Partial Class PipeForm
     Private Const FREE_CONVECTION As Integer = 3
     Private Const MODIFIED_MURPHREE As Integer = 5
     Private Const STILL_AIR As Integer = 4
-    Private Const FIRST_PROP_ROW As Integer = 1
-    Private Const LAST_PROP_ROW As Integer = 4
-    Private Const WALL_THICKNESS_ROW As Integer = 1
-    Private Const INSULATION_THICKNESS_ROW As Integer = 2
     Private Const NONE_SELECTED As Integer = -1
     Private Const PHYSVAL As Integer = 0
     Private Const DESC As Integer = 0

@@ -1022,9 +1022,9 @@ Partial Friend Class PipeOptimizationForm
                         ReDim Preserve invSizes(n)
                         ' Values are converted from feet into the preferred unit at slot 10, and
                         ' that unit name is appended to the text.
-                        Dim1Inch = dim1Used(i) * GetConversionFactor(10, "feet", ParameterData.PreferredUnits.Item(10))
-                        Dim2Inch = dim2Used(j) * GetConversionFactor(10, "feet", ParameterData.PreferredUnits.Item(10))
-                        invSizes(n) = "Width= " & FormatStandard(Dim1Inch, True) & " x Height= " & FormatStandard(Dim2Inch, True) & " " & ParameterData.PreferredUnits.Item(10)
+                        Dim1Inch = dim1Used(i) * GetConversionFactor(10, "feet", ParameterData.PreferredUnits(10))
+                        Dim2Inch = dim2Used(j) * GetConversionFactor(10, "feet", ParameterData.PreferredUnits(10))
+                        invSizes(n) = "Width= " & FormatStandard(Dim1Inch, True) & " x Height= " & FormatStandard(Dim2Inch, True) & " " & ParameterData.PreferredUnits(10)
                     End If
                 End If
             Next
@@ -1472,7 +1472,7 @@ Partial Friend Class PipeOptimizationForm
                         'Set units cell
                         UnitIndex = PipeConstraints.ConstraintUnitType(ConstraintIndex)
                         If (UnitIndex >= 0) Then
-                            .TextMatrix(e.Row, 3) = ParameterData.PreferredUnits.Item(UnitIndex)
+                            .TextMatrix(e.Row, 3) = ParameterData.PreferredUnits(UnitIndex)
                         Else
                             .TextMatrix(e.Row, 3) = "N/A"
                         End If
@@ -1527,7 +1527,7 @@ Partial Friend Class PipeOptimizationForm
                             ' Unit text that is not a known unit is replaced by the preferred unit
                             ' before editing starts.
                             If Not UnitsExist(GRD_ConstraintParams.TextMatrix(e.Row, e.Col)) Then
-                                PreferredUnits = ParameterData.PreferredUnits.Item(UnitType)
+                                PreferredUnits = ParameterData.PreferredUnits(UnitType)
                                 GRD_ConstraintParams.TextMatrix(e.Row, e.Col) = PreferredUnits
                             End If
                         End If

@@ -338,7 +338,7 @@ Partial Class PressureJctForm
     ''' Has no Implements clause, unlike the downstream label below, so only a PressureJctForm
     ''' reference can reach it.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return Nothing
         End Get

@@ -271,7 +271,7 @@ Partial Friend Class ReliefValveForm
         End Get
     End Property
 
-    Public Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Public Property cLBL_ConnectedPipe_Upstream As Label Implements JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

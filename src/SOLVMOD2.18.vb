@@ -592,7 +592,7 @@ KJctError:
         ' updated.
         KJct = 1E-10
         strErrMsg = "Errror Number: " & Err.Number & ";  Error Message: " & Err.Description & vbCrLf
-        strErrMsg = strErrMsg & "Occured in Function: KJct in SOLVMOD2.vb   Junction: " & JctObj(jct).UniqueJctID
+        strErrMsg = strErrMsg & "Occured in Function: KJct in SOLVMOD2.vb   Junction: " & JctObj(jct).NumberAndName
 
         LogEvent(strErrMsg, CODE_ERROR, , IsIntegratedSolution, True, , , , True)
 

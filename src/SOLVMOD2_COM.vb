@@ -43,7 +43,7 @@ Partial Module SOLVMOD2
                             'form polynomial to root find
                             For n = 0 To 4
                                 ' The curve always has five constants, indices 0 to 4.
-                                CurveFitConsts(n) = .JValve.get_CurveFitConstant(n)
+                                CurveFitConsts(n) = .JValve.CurveFitConstant(n)
                             Next n
                             PolyRoot = CommonNumbers.FindPolynomialRoot(CurveFitConsts, OldPressureRatio)
                             ' Abs keeps CdA non-negative whatever the sign of the root.

@@ -243,7 +243,7 @@ Partial Friend Class ScreenForm
     ''' Setting this reassigns only the form's field. The label control in the form's Controls
     ''' collection is not added, removed or moved here.
     ''' </summary>
-    Property cLBL_ConnectedPipe_Upstream As Windows.Forms.Label Implements JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Property cLBL_ConnectedPipe_Upstream As Windows.Forms.Label Implements JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             cLBL_ConnectedPipe_Upstream = LBL_ConnectedPipe_Upstream
         End Get

@@ -556,4 +556,11 @@ Partial Friend Class ScreenForm
 		If BTN_UpdateGraph.Enabled Then BTN_UpdateGraph_Click(Me.BTN_UpdateGraph, New System.EventArgs())
 	End Sub
 
+    'F2 toggles the highlight of the required fields; twice redraws it in the state it had.
+    Private Sub ToggleHighlightTwice()
+        If Not LoadFlag Then
+            OnKeyDown(New KeyEventArgs(Keys.F2))
+            OnKeyDown(New KeyEventArgs(Keys.F2))
+        End If
+    End Sub
 End Class

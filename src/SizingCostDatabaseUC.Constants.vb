@@ -7,5 +7,5 @@ Partial Class SizingCostDatabaseUC
     Private Const specificEnergyAssignRowStart As Integer = 1
     Private Const specificEnergyAssignColStart As Integer = 2
     Private Const MaxAssignGridGeneralCol As Integer = 1
-    Private Const PipeGridDurCol As Integer = 0
+    Private Const PipeGridDurCol As Integer = 2
 End Class

@@ -272,7 +272,7 @@ Partial Friend Class SolutionControlForm
         ' Errors are skipped only when EXE_Mode is set.
         If EXE_Mode Then On Error Resume Next
 
-        SetFormStyles(Me, UNITS)
+        SetFormStyles(Me, 0)
 
         SSTab_SpecialControls.TabVisible = True
         FRM_HTSectioning.Visible = True

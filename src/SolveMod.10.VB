@@ -135,7 +135,7 @@ Partial Module SolveMod
                                 End If
                                 'now convert this from psi to local units
                                 A1 = CSng(TempArray(jct))
-                                TempArray(jct) = UNITS.ConvertPressure(A1, "", Units, -1)
+                                TempArray(jct) = CodeBase.UNITS.ConvertPressure(A1, "", Units, -1)
                             End If
                         End If
                     End If
@@ -191,7 +191,7 @@ Partial Module SolveMod
                 For jct = StartIndex To StopIndex
                     If VaporDataExists(JctObj(jct).FluidIndex) And JctObj(jct).SpecificJunctionType.JctHasRestrictedArea = 2 Then 'need to be a vapor and tank
                         With JctObj(jct).SpecificJunctionType
-                            A1 = .RestrictedArea * UNITS.Convert_To_Feet_Squared(.RestrictedAreaUnits) 'convert to square feet
+                            A1 = .RestrictedArea * CodeBase.UNITS.Convert_To_Feet_Squared(.RestrictedAreaUnits) 'convert to square feet
                         End With
                         PipeNum = JctObj(jct).PipeIndex(1)
                         If PipeObj(PipeNum).OutputFlowPipe < 0 Then

@@ -85,7 +85,7 @@ Partial Module SolveMod
             'Volumetric Flow and Mass Flow are flow through PUMP. Not system
             Case pumpsumOutputEnum.pumpsumVolumeFlow
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_CFS(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_CFS(Units)
                 End If
                 For j = StartTime To StopTime
                     ' A CompIndex above 0 means the value is computed from the live junction and
@@ -123,7 +123,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumMassFlow
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_from_lbm_s(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -139,13 +139,13 @@ Partial Module SolveMod
                                 If SolutionData.ConcentrationBalance Then
                                     Call Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, objtypesEnum.objtypePipe, SolutionData.ConcentrationBalance)
                                     If ConvertUnits Then
-                                        ScaleFactor = UNITS.Convert_from_lbm_s(Units)
+                                        ScaleFactor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                                     End If
                                 End If
                             ElseIf SystemData.DatabaseSource = mdbConstants.DBSource.DBPETROX And SolutionData.ConcentrationBalance Then
                                 UpdateSTPConditions(PipeIndex, objtypesEnum.objtypePipe)
                                 If ConvertUnits Then
-                                    ScaleFactor = UNITS.Convert_from_lbm_s(Units)
+                                    ScaleFactor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                                 End If
                             End If
                             ' OutputFlowPipe is already a mass flow, so no density is needed here,
@@ -161,7 +161,7 @@ Partial Module SolveMod
                 'OutType = pumpsumOutputEnum.pumpsumDPo = DP to the pipe outlet. Does not add back in entrance and exit K
                 'OutType = pumpsumOutputEnum.pumpsumDP = DP Jct Hydraulic. Does not add back in entrance K.
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_psid(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_psid(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInt(OutType), TimeStep, OutputBool, CompIndex, Temp1)
@@ -177,7 +177,7 @@ Partial Module SolveMod
                         ElseIf jct.JPump.IsFixedFlowPump Or jct.JPump.IsControlFlowPump Then
                             Temp = -DP_Jct(CompIndex)
                             If ConvertUnits Then
-                                TempArray(j) = UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
+                                TempArray(j) = CodeBase.UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
                             Else
                                 TempArray(j) = Temp
                             End If
@@ -192,7 +192,7 @@ Partial Module SolveMod
                             Temp = CompressorDP(CompIndex, PipeObj(PipeIndex).OutputFlowPipe, False, -1, False, False, -1)
                             Temp = Temp * CommonNumbers.Sign(PipeObj(PipeIndex).OutputFlowPipe, True)
                             If ConvertUnits Then
-                                TempArray(j) = UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
+                                TempArray(j) = CodeBase.UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
                             Else
                                 TempArray(j) = Temp
                             End If
@@ -211,7 +211,7 @@ Partial Module SolveMod
                 'OutType = pumpsumOutputEnum.pumpsumDPo = DP to the pipe outlet. Does not add back in entrance and exit K
                 'OutType = pumpsumOutputEnum.pumpsumDP = DP Jct Hydraulic. Does not add back in entrance K.
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_psid(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_psid(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -229,7 +229,7 @@ Partial Module SolveMod
                             If DPBuf > GetSpecialOutputFlags(0, True) Then
                                 Temp = -(DPBuf - DP_JctHydro(CompIndex))
                                 If ConvertUnits Then
-                                    TempArray(j) = UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
+                                    TempArray(j) = CodeBase.UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
                                 Else
                                     TempArray(j) = Temp
                                 End If
@@ -242,7 +242,7 @@ Partial Module SolveMod
                             Temp = CompressorDP(CompIndex, PipeObj(PipeIndex).OutputFlowPipe, False, -1, False, True, -1)
                             Temp = Temp * CommonNumbers.Sign(PipeObj(PipeIndex).OutputFlowPipe, True)
                             If ConvertUnits Then
-                                TempArray(j) = UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
+                                TempArray(j) = CodeBase.UNITS.ConvertPressure(CSng(Temp), "", Units, -1)
                             Else
                                 TempArray(j) = Temp
                             End If
@@ -258,7 +258,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumDH
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_Feet(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_Feet(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInt(OutType), TimeStep, OutputBool, CompIndex, Temp1)
@@ -283,7 +283,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumOverallEff, pumpsumOutputEnum.pumpsumPumpEff, pumpsumOutputEnum.pumpsumMotorEff, pumpsumOutputEnum.pumpsumVFDEff
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_decimal(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_decimal(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -316,7 +316,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumSpeed
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_decimal(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_decimal(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -346,7 +346,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumOverallPower, pumpsumOutputEnum.pumpsumIdealPower, pumpsumOutputEnum.pumpsumShaftPower, pumpsumOutputEnum.pumpsumMotorPower
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_Btu_p_s(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_Btu_p_s(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -378,7 +378,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumBEP
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_CFS(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_CFS(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -398,13 +398,13 @@ Partial Module SolveMod
                                 ' set, so the closed marker is shown.
                                 If localPump.BEP_Flow > 0 Then
                                     If localPump.FlowType = FlowEnum.VolumetricFlow Then
-                                        TempArray(j) = Speed * localPump.BEP_Flow * UNITS.Convert_To_CFS(localPump.FlowUnits) * ScaleFactor
+                                        TempArray(j) = Speed * localPump.BEP_Flow * CodeBase.UNITS.Convert_To_CFS(localPump.FlowUnits) * ScaleFactor
                                     ElseIf localPump.FlowType = FlowEnum.MassFlow Then
                                         ' A mass-based BEP is turned into volume using the static
                                         ' density at station 2 of the first connected pipe. For
                                         ' example, speed 0.8 × 50 lbm/s ÷ 62.4 lbm/ft3 gives about
                                         ' 0.641 ft3/s before ScaleFactor.
-                                        TempArray(j) = Speed * localPump.BEP_Flow / PipeObj(PipeIndex).OutputRhoStatic(2) * UNITS.Convert_To_lbm_s(localPump.FlowUnits) * ScaleFactor
+                                        TempArray(j) = Speed * localPump.BEP_Flow / PipeObj(PipeIndex).OutputRhoStatic(2) * CodeBase.UNITS.Convert_To_lbm_s(localPump.FlowUnits) * ScaleFactor
                                     End If
                                 Else
                                     TempArray(j) = GetSpecialOutputFlags(outputMode_Closed, False)
@@ -429,7 +429,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumBEPMass
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_from_lbm_s(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInt(OutType), TimeStep, OutputBool, CompIndex, Temp1)
@@ -447,9 +447,9 @@ Partial Module SolveMod
                                         ' A volumetric BEP is turned into mass using the same
                                         ' station-2 density. For example, speed 1 × 2 ft3/s × 62.4
                                         ' lbm/ft3 gives 124.8 lbm/s before ScaleFactor.
-                                        TempArray(j) = Speed * localPump.BEP_Flow * PipeObj(PipeIndex).OutputRhoStatic(2) * UNITS.Convert_To_CFS(localPump.FlowUnits) * ScaleFactor
+                                        TempArray(j) = Speed * localPump.BEP_Flow * PipeObj(PipeIndex).OutputRhoStatic(2) * CodeBase.UNITS.Convert_To_CFS(localPump.FlowUnits) * ScaleFactor
                                     ElseIf localPump.FlowType = FlowEnum.MassFlow Then
-                                        TempArray(j) = Speed * localPump.BEP_Flow * UNITS.Convert_To_lbm_s(localPump.FlowUnits) * ScaleFactor
+                                        TempArray(j) = Speed * localPump.BEP_Flow * CodeBase.UNITS.Convert_To_lbm_s(localPump.FlowUnits) * ScaleFactor
                                     End If
                                 Else
                                     TempArray(j) = GetSpecialOutputFlags(outputMode_Closed, False)
@@ -470,7 +470,7 @@ Partial Module SolveMod
             Case pumpsumOutputEnum.pumpsumPctBEP
                 'Scale factor = 1 = gets percent.
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_decimal(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_decimal(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -493,12 +493,12 @@ Partial Module SolveMod
                                         ' Zero density gives a flow of 0 rather than a division by
                                         ' zero.
                                         If PipeObj(PipeIndex).OutputRhoStatic(2) <> 0 Then
-                                            NewFlow = PipeObj(PipeIndex).OutputFlowPipe / PipeObj(PipeIndex).OutputRhoStatic(2) * UNITS.Convert_From_CFS(localPump.FlowUnits)
+                                            NewFlow = PipeObj(PipeIndex).OutputFlowPipe / PipeObj(PipeIndex).OutputRhoStatic(2) * CodeBase.UNITS.Convert_From_CFS(localPump.FlowUnits)
                                         Else
                                             NewFlow = 0
                                         End If
                                     Case FlowEnum.MassFlow
-                                        NewFlow = PipeObj(PipeIndex).OutputFlowPipe * UNITS.Convert_from_lbm_s(localPump.FlowUnits)
+                                        NewFlow = PipeObj(PipeIndex).OutputFlowPipe * CodeBase.UNITS.Convert_from_lbm_s(localPump.FlowUnits)
                                 End Select
                                 ' A speed of zero or less leaves the flow uncorrected, which
                                 ' avoids dividing by zero.
@@ -528,7 +528,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumVolumeFlowAcc
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_Feet_Cubed(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_Feet_Cubed(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -554,7 +554,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumMassFlowAcc
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_lbm(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_lbm(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -579,7 +579,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumOverallPowerAcc
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_kW_hr(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_kW_hr(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -603,7 +603,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumIdealPowerAcc
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_kW_hr(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_kW_hr(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -627,7 +627,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumShaftPowerAcc
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_kW_hr(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_kW_hr(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -651,7 +651,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumMotorPowerAcc
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_kW_hr(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_kW_hr(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -675,7 +675,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumCompRatio
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_decimal(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_decimal(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInt(OutType), TimeStep, OutputBool, CompIndex, Temp1)
@@ -725,7 +725,7 @@ Partial Module SolveMod
                 Next j
             Case pumpsumOutputEnum.pumpsumEnergyCost
                 If ConvertUnits Then
-                    ScaleFactor = UNITS.Convert_From_USDollars(Units)
+                    ScaleFactor = CodeBase.UNITS.Convert_From_USDollars(Units)
                 End If
                 For j = StartTime To StopTime
                     Call GetPumpSumJctIndexOrValueFromOutFile(Index, j, RowPumpIndex, CInteger(OutType, False), TimeStep, OutputBool, CompIndex, Temp1)
@@ -761,12 +761,12 @@ Partial Module SolveMod
                                 ' For gauge units, the ambient pressure at the elevation of that
                                 ' station is passed to ConvertPressure. Absolute units pass 0, so
                                 ' only the unit change applies.
-                                If Not UNITS.IsPressAbsolute(Units) Then
+                                If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                                     ScaleFactor2 = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(CompIndex).JctElevation(StnIndex), 0)
                                 Else
                                     ScaleFactor2 = 0
                                 End If
-                                TempArray(j) = UNITS.ConvertPressure(CSng(Temp1), "psia", Units, ScaleFactor2)
+                                TempArray(j) = CodeBase.UNITS.ConvertPressure(CSng(Temp1), "psia", Units, ScaleFactor2)
                             Else
                                 TempArray(j) = Temp1
                             End If
@@ -779,7 +779,7 @@ Partial Module SolveMod
                         'no compressor
                         If Temp1 > GetSpecialOutputFlags(0, True) Then
                             If ConvertUnits Then
-                                If Not UNITS.IsPressAbsolute(Units) Then
+                                If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                                     Select Case OutType
                                         Case pumpsumOutputEnum.pumpsumPStaticIn : StnIndex = 1
                                         Case pumpsumOutputEnum.pumpsumPStaticOut : StnIndex = 2
@@ -805,7 +805,7 @@ Partial Module SolveMod
                                 Else
                                     ScaleFactor2 = 0
                                 End If
-                                TempArray(j) = UNITS.ConvertPressure(CSng(Temp1), "psia", Units, ScaleFactor2)
+                                TempArray(j) = CodeBase.UNITS.ConvertPressure(CSng(Temp1), "psia", Units, ScaleFactor2)
                             Else
                                 TempArray(j) = Temp1
                             End If

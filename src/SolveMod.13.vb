@@ -82,7 +82,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
     If ConvertUnits = False Then TempValue3 = 1.0
     Select Case OutType
         Case 3 'Flow
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_from_lbm_s(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_from_lbm_s(Units)
             For TypeIndex = FirstObjIndex To LastObjIndex
                 ' A positive JctIndex means this row is taken from the live junction object.
                 ' Otherwise ReturnJctValue already holds the row's value read from the saved
@@ -110,10 +110,10 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                 ' branches so the factor is read after the state changes.
                                 If (COMPDATA.SystemData.DatabaseSource = 2 Or COMPDATA.SystemData.DatabaseSource = 3) And COMPDATA.SolutionData.ConcentrationBalance = True Then
                                     Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
-                                    If ConvertUnits = True Then TempValue3 = UNITS.Convert_from_lbm_s(Units)
+                                    If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_from_lbm_s(Units)
                                 ElseIf COMPDATA.SystemData.DatabaseSource = 6 And COMPDATA.SolutionData.ConcentrationBalance = True Then
                                     UpdateSTPConditions(PipeIndex, COMPDATA.objtypesEnum.objtypePipe)
-                                    If ConvertUnits = True Then TempValue3 = UNITS.Convert_from_lbm_s(Units)
+                                    If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_from_lbm_s(Units)
                                 End If
                                 ' Open type-3 relief valves report the spray mass flow rather than
                                 ' a pipe flow.
@@ -138,10 +138,10 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             End If
                             If (COMPDATA.SystemData.DatabaseSource = 2 Or COMPDATA.SystemData.DatabaseSource = 3) And COMPDATA.SolutionData.ConcentrationBalance = True Then
                                 Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
-                                If ConvertUnits = True Then TempValue3 = UNITS.Convert_from_lbm_s(Units)
+                                If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_from_lbm_s(Units)
                             ElseIf COMPDATA.SystemData.DatabaseSource = 6 And COMPDATA.SolutionData.ConcentrationBalance = True Then
                                 UpdateSTPConditions(PipeIndex, COMPDATA.objtypesEnum.objtypePipe)
-                                If ConvertUnits = True Then TempValue3 = UNITS.Convert_from_lbm_s(Units)
+                                If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_from_lbm_s(Units)
                             End If
                             ' The pipe flow keeps its sign, so reverse flow shows as negative.
                             TempArray(TypeIndex) = TempValue3 * PipeObj(PipeIndex).OutputFlowPipe
@@ -164,7 +164,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
         Case 4 'DP
             ' TempValue3 scales only values read from the saved output. Live drops go through
             ' ConvertPressure instead.
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_psid(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_psid(Units)
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)
                 If JctIndex > 0 Then
@@ -182,7 +182,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                 ' Type-3 relief valve drop: stagnation pressure at the end of pipe
                                 ' 1 that meets this junction, minus P_Exit.
                                 ReturnValue = PipeObj(PipeIndex).OutputPressureStag(PipePtr) - P_Exit(JctIndex)
-                                TempArray(TypeIndex) = UNITS.ConvertPressure(CSng(ReturnValue), "", Units, -1)
+                                TempArray(TypeIndex) = CodeBase.UNITS.ConvertPressure(CSng(ReturnValue), "", Units, -1)
                             Else
                                 TempArray(TypeIndex) = COMMON.GetSpecialOutputFlags(3, False) 'MoValveIsOpen
                             End If
@@ -215,7 +215,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             ' than converted.
                             If ReturnValue > COMMON.GetSpecialOutputFlags(0, True) Then
                                 If ConvertUnits = True Then
-                                    TempArray(TypeIndex) = UNITS.ConvertPressure(ReturnValue, "", Units, -1)
+                                    TempArray(TypeIndex) = CodeBase.UNITS.ConvertPressure(ReturnValue, "", Units, -1)
                                 Else
                                     TempArray(TypeIndex) = ReturnValue
                                 End If
@@ -235,7 +235,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
             Next TypeIndex
 
         Case 18 'DP FromInlet
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_psid(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_psid(Units)
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)
                 If JctIndex > 0 Then
@@ -296,7 +296,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             End If
                             If ReturnValue > COMMON.GetSpecialOutputFlags(0, True) Then
                                 If ConvertUnits = True Then
-                                    TempArray(TypeIndex) = UNITS.ConvertPressure(ReturnValue, "", Units, -1)
+                                    TempArray(TypeIndex) = CodeBase.UNITS.ConvertPressure(ReturnValue, "", Units, -1)
                                 Else
                                     TempArray(TypeIndex) = ReturnValue
                                 End If
@@ -333,12 +333,12 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                         If ConvertUnits = True Then
                             ' Gauge units need the ambient pressure at that side's elevation.
                             ' Absolute units use 0.
-                            If Not UNITS.IsPressAbsolute(Units) Then
+                            If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                                 PressAmbient = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(JctIndex).JctElevation(ReturnMsgIndex), 0)
                             Else
                                 PressAmbient = 0.0
                             End If
-                            TempArray(TypeIndex) = UNITS.ConvertPressure(ReturnJctP, "psia", Units, PressAmbient)
+                            TempArray(TypeIndex) = CodeBase.UNITS.ConvertPressure(ReturnJctP, "psia", Units, PressAmbient)
                         Else
                             TempArray(TypeIndex) = ReturnJctP
                         End If
@@ -354,7 +354,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                 Else
                     If ReturnJctValue > COMMON.GetSpecialOutputFlags(0, True) Then
                         If ConvertUnits = True Then
-                            If Not UNITS.IsPressAbsolute(Units) Then
+                            If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                                 Select Case OutType
                                     Case 6
                                         ReturnMsgIndex = 1
@@ -380,7 +380,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             Else
                                 PressAmbient = 0.0
                             End If
-                            TempArray(TypeIndex) = UNITS.ConvertPressure(ReturnJctValue, "psia", Units, PressAmbient)
+                            TempArray(TypeIndex) = CodeBase.UNITS.ConvertPressure(ReturnJctValue, "psia", Units, PressAmbient)
                         Else
                             TempArray(TypeIndex) = ReturnJctValue
                         End If
@@ -431,7 +431,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                         TempValue4 = Cv_or_Kv_From_ControlValveTable(JctIndex)
                                         ' With LossType 7 the table holds Kv, so it is turned into
                                         ' Cv for this column.
-                                        TempValue1 = UNITS.Kv_To_Cv(TempValue4)
+                                        TempValue1 = CodeBase.UNITS.Kv_To_Cv(TempValue4)
                                         TrimWarning = False
                                     Else
                                         TempValue2 = -1.0
@@ -457,7 +457,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                     TempValue1 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaSolver) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
                                 ElseIf JctObj(JctIndex).JReliefValve.LossType = 7 Then
                                     TempValue4 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaSolver) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
-                                    TempValue1 = UNITS.Kv_To_Cv(TempValue4)
+                                    TempValue1 = CodeBase.UNITS.Kv_To_Cv(TempValue4)
                                 Else
                                     TempValue2 = -1.0
                                     TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
@@ -538,7 +538,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                     TempValue1 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaInput) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
                                 ElseIf JctObj(JctIndex).JReliefValve.LossType = 7 Then
                                     TempValue1 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaInput) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
-                                    TempValue1 = UNITS.Kv_To_Cv(TempValue1)
+                                    TempValue1 = CodeBase.UNITS.Kv_To_Cv(TempValue1)
                                 ElseIf JctObj(JctIndex).JReliefValve.RSpray < 0.0 Then
                                     TempValue1 = COMMON.GetSpecialOutputFlags(3, False) 'NoValue
                                 Else
@@ -607,11 +607,11 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                     TempValue2 = -1.0
                                     TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
                                 End If
-                                TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                             ElseIf .JControlValve.LossType = 7 Then
                                 If .ModelStatus = 2 Or .ModelStatus = 6 Then
                                     TempValue1 = .JControlValve.FullyOpenCV
-                                    TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                    TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                     TrimWarning = False
                                 ElseIf .JControlValve.CvKvFromTable = 1 Then
                                     TempValue4 = Cv_or_Kv_From_ControlValveTable(JctIndex)
@@ -619,7 +619,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                 Else
                                     TempValue2 = -1.0
                                     TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
-                                    TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                    TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                 End If
                             End If
                             If TempValue4 < 0.0 Or TrimWarning = True Then
@@ -631,7 +631,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             If ReliefValveJctIsOpen(JctIndex) = True Then
                                 If JctObj(JctIndex).JReliefValve.LossType = 0 Then
                                     TempValue1 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaSolver) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
-                                    TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                    TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                 ElseIf JctObj(JctIndex).JReliefValve.LossType = 7 Then
                                     TempValue4 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaSolver) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
                                 ElseIf JctObj(JctIndex).JReliefValve.RSpray < 0.0 Or JctObj(JctIndex).JReliefValve.IsChoked = True Then
@@ -639,7 +639,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                 Else
                                     TempValue2 = -1.0
                                     TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
-                                    TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                    TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                 End If
                                 If TempValue4 < 0.0 Or TrimWarning = True Then
                                     TempArray(TypeIndex) = COMMON.GetSpecialOutputFlags(3, False) 'NoValue
@@ -662,7 +662,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             End If
                             ' The Cv is converted to Kv before the closed-state check, and a
                             ' closed junction still reports 0.
-                            TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                            TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                             If .GetJctState() = jctstatusEnum.jctstatusClosed Then
                                 TempArray(TypeIndex) = 0.0
                             ElseIf TempValue4 < 0.0 Or TrimWarning = True Then
@@ -703,7 +703,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             Else
                                 TempValue2 = -1.0
                                 TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
-                                TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                             End If
                             If TrimWarning = True And TempValue4 > 0.0 Then
                                 TempArray(TypeIndex) = TempValue4
@@ -714,7 +714,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                             If ReliefValveJctIsOpen(JctIndex) = True Then
                                 If JctObj(JctIndex).JReliefValve.LossType = 0 Then
                                     TempValue1 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaInput) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
-                                    TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                    TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                 ElseIf JctObj(JctIndex).JReliefValve.LossType = 7 Then
                                     TempValue4 = JctObj(JctIndex).JReliefValve.LossValue(diaChangeEnum.diaSolver) * JctObj(JctIndex).JReliefValve.LossMultiplierValue
                                 ElseIf JctObj(JctIndex).JReliefValve.RSpray < 0.0 Then
@@ -722,7 +722,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                 Else
                                     TempValue2 = -1.0
                                     TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
-                                    TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                    TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                 End If
                                 If TrimWarning = True And TempValue4 > 0.0 Then
                                     TempArray(TypeIndex) = TempValue4
@@ -743,7 +743,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                     TempValue1 = JctObj(JctIndex).JThreeWayValve.Cv2Solver
                                 End If
                             End If
-                            TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                            TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                             If .GetJctState() = jctstatusEnum.jctstatusClosed Then
                                 TempArray(TypeIndex) = 0.0
                             ElseIf TrimWarning = True And TempValue4 > 0.0 Then
@@ -813,7 +813,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
         Case 9
             If ConvertUnits = True Then
                 If CommonStrings.UnitsExist(Units) Then
-                    TempValue3 = UNITS.Convert_From_decimal(Units)
+                    TempValue3 = CodeBase.UNITS.Convert_From_decimal(Units)
                 Else
                     TempValue3 = 100.0
                 End If
@@ -852,7 +852,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                         Case 7
                                             If .ModelStatus = 2 Or .ModelStatus = 6 Then
                                                 TempValue1 = .JControlValve.FullyOpenCV
-                                                TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                                TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                             Else
                                                 ' With LossType 7 the Kv is passed to
                                                 ' GetOpenPctFromCV unconverted.
@@ -897,7 +897,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                             Case 7
                                                 TempValue2 = -1.0
                                                 TempValue1 = Cv_From_K_Arrow(JctIndex, TempValue2, TrimWarning)
-                                                TempValue4 = UNITS.Cv_To_Kv(TempValue1)
+                                                TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                                 If TempValue4 < 0.0 Then
                                                     TempArray(TypeIndex) = COMMON.GetSpecialOutputFlags(3, False) 'NoValue
                                                 Else
@@ -953,7 +953,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
 
         ' Flow-area column, read from the valve's open-percent curve.
         Case 10
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_Feet_Squared(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_Feet_Squared(Units)
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)
                 If JctIndex > 0 Then
@@ -978,7 +978,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                         If .JControlValve.OpenPctInfo.NumDataPoints >= 2 And (CommonStrings.UnitsExist(.JControlValve.OpenPctInfo.YUnits(2))) Then
                                             TempArray(TypeIndex) = .JControlValve.GetAreaFromCV(TempValue1)
                                             If TempArray(TypeIndex) > COMMON.GetSpecialOutputFlags(0, True) Then
-                                                TempArray(TypeIndex) = TempValue3 * TempArray(TypeIndex) * UNITS.Convert_To_Feet_Squared(.JControlValve.OpenPctInfo.YUnits(2))
+                                                TempArray(TypeIndex) = TempValue3 * TempArray(TypeIndex) * CodeBase.UNITS.Convert_To_Feet_Squared(.JControlValve.OpenPctInfo.YUnits(2))
                                             End If
                                         Else
                                             TempArray(TypeIndex) = COMMON.GetSpecialOutputFlags(3, False) 'NoValue
@@ -997,7 +997,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                                 TempArray(TypeIndex) = .JValve.GetAreaFromCV(TempValue4)
                                             End If
                                             If TempArray(TypeIndex) > COMMON.GetSpecialOutputFlags(0, True) Then
-                                                TempArray(TypeIndex) = TempValue3 * TempArray(TypeIndex) * UNITS.Convert_To_Feet_Squared(.JValve.OpenPctInfo.YUnits(2))
+                                                TempArray(TypeIndex) = TempValue3 * TempArray(TypeIndex) * CodeBase.UNITS.Convert_To_Feet_Squared(.JValve.OpenPctInfo.YUnits(2))
                                             End If
                                         Else
                                             TempArray(TypeIndex) = COMMON.GetSpecialOutputFlags(3, False) 'NoValue
@@ -1016,7 +1016,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                         TempArray(TypeIndex) = .JThreeWayValve.GetAreaFromCV(TempValue1, 3, 4)
                                     End If
                                     If TempArray(TypeIndex) > COMMON.GetSpecialOutputFlags(0, True) Then
-                                        TempArray(TypeIndex) = TempArray(TypeIndex) * UNITS.Convert_To_Feet_Squared(.JThreeWayValve.OpenPctInfo.YUnits(2))
+                                        TempArray(TypeIndex) = TempArray(TypeIndex) * CodeBase.UNITS.Convert_To_Feet_Squared(.JThreeWayValve.OpenPctInfo.YUnits(2))
                                         TempArray(TypeIndex) = TempValue3 * TempArray(TypeIndex)
                                     End If
                                 Case Else
@@ -1037,7 +1037,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
         ' Equivalent orifice area from the final K factor, passing 0.6 to FindOrificeEquivArea. A
         ' K of 0 or less gives no value.
         Case 13
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_Feet_Squared(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_Feet_Squared(Units)
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)
                 If JctIndex > 0 Then
@@ -1079,7 +1079,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
             Next TypeIndex
 
         Case 14
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_Feet(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_Feet(Units)
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)
                 If JctIndex > 0 Then
@@ -1122,7 +1122,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
             Next TypeIndex
 
         Case 15
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_Feet_Cubed(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_Feet_Cubed(Units)
 
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)
@@ -1170,7 +1170,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
             Next TypeIndex
 
         Case 16
-            If ConvertUnits = True Then TempValue3 = UNITS.Convert_From_lbm(Units)
+            If ConvertUnits = True Then TempValue3 = CodeBase.UNITS.Convert_From_lbm(Units)
 
             For TypeIndex = FirstObjIndex To LastObjIndex
                 GetValveSumJctIndexOrValueFromOutFile(Index, TypeIndex, RowValveIndex, OutType, TimeStep, UseSolutionData, JctIndex, ReturnJctValue)

@@ -517,17 +517,17 @@ Friend Sub ChempakInitialize(ByRef FluidIndexStart As Integer, ByRef FluidIndexE
     Dim NoMatch As Boolean
     Dim FoundCount As Integer
     Dim mixFluIndex As Integer
-    With COMPDATA
+    With COMPDATA.SystemData
         FoundCount = 0
         For FluIndex = FluidIndexStart To FluidIndexEnd
-            If .SystemData.ProjectFluid(FluIndex).CPNumFluidsInMixture = 0 Then
+            If .ProjectFluid(FluIndex).CPNumFluidsInMixture = 0 Then
                 'No mixtures defined
                 ' ADD PROJECT FLUID, IF NOT ALREADY ADDED
                 NoMatch = True
                 For NewPureFluIndex = FoundCount To 1 Step -1
                     ' Option Compare Text makes this name match case-insensitive, so names that
                     ' differ only in case count as one pure fluid.
-                    If .SystemData.ProjectFluid(FluIndex).FluidName = PureFluidNames(NewPureFluIndex) Then NoMatch = False : Exit For
+                    If .ProjectFluid(FluIndex).FluidName = PureFluidNames(NewPureFluIndex) Then NoMatch = False : Exit For
                 Next NewPureFluIndex
                 If NoMatch Then
                     FoundCount = FoundCount + 1
@@ -535,13 +535,13 @@ Friend Sub ChempakInitialize(ByRef FluidIndexStart As Integer, ByRef FluidIndexE
                     ' from index 1 upward. Element 0 is never filled.
                     ReDim Preserve PureFluidNames(FoundCount)
                     ReDim Preserve PureFluidIR(FoundCount)
-                    PureFluidNames(FoundCount) = .SystemData.ProjectFluid(FluIndex).FluidName
+                    PureFluidNames(FoundCount) = .ProjectFluid(FluIndex).FluidName
                     'Changed for CP_5.11.Updates - START
-                    PureFluidIR(FoundCount) = .SystemData.ProjectFluid(FluIndex).CPFluid_IR
+                    PureFluidIR(FoundCount) = .ProjectFluid(FluIndex).CPFluid_IR
                     'Changed for CP_5.11.Updates - END
                 End If
             Else
-                With .SystemData.ProjectFluid(FluIndex)
+                With .ProjectFluid(FluIndex)
                     'USE MIXTURES IN PROJECT FLUID INSTEAD OF PROJECT FLUID ITSELF
                     For mixFluIndex = 1 To .CPNumFluidsInMixture
                         ' Some of the fluids in the mixture list may not be specified (not all fluids are needed)

@@ -594,7 +594,7 @@ Partial Module SolveMod
             If JctObj(jct).JControlValve.OverrideState = cvoverrideStateEnum.cvoverrideStateNormal Then
                 'Updated DP calc.                         Valve set pressure.                - pressure at the outlet of the JCT.           + pressure boost that may be across a pump leg + nodal pressure difference
                 TempDP = CSng(JctObj(jct).JControlValve.PrSet - JctObj(FromJct).OutputPressureStag + .dPAddLeg - .RLeg * Math.Abs(.FlowLeg) ^ 2.0#)
-            ElseIf JctObj(jct).JControlValve.OverrideFunction() = cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure Then
+            ElseIf JctObj(jct).JControlValve.OverrideFunction = cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure Then
                 'Updated DP calc.                         Valve setting                      - pressure at the outlet of the JCT.           + pressure boost that may be across a pump leg + nodal pressure difference
                 TempDP = CSng(JctObj(jct).JControlValve.OverrideControlSolver - JctObj(FromJct).OutputPressureStag + .dPAddLeg - .RLeg * Math.Abs(.FlowLeg) ^ 2.0#)
             Else

@@ -414,7 +414,7 @@ Partial Module SolveMod
                             FVctr(eqn) = FVctr(eqn) + Sign(ORIFDiam, True) * Sqrt(Math.Abs(ORIFDiam / JctObj(JctInArray).JSpray.RSpray))
                         Else
                             If ORIFDiam < 0 Then
-                                FVctr(eqn) = FVctr(eqn) - JctObj(JctInArray).OutputPressureStag() / JctObj(JctInArray).JSpray.RSpray
+                                FVctr(eqn) = FVctr(eqn) - JctObj(JctInArray).OutputPressureStag / JctObj(JctInArray).JSpray.RSpray
                             Else
                                 FVctr(eqn) = FVctr(eqn) + P_Exit(JctInArray) / JctObj(JctInArray).JSpray.RSpray
                             End If
@@ -428,7 +428,7 @@ Partial Module SolveMod
                         FVctr(eqn) = FVctr(eqn) + Sign(ORIFDiam, True) * Sqrt(Math.Abs(ORIFDiam / JctObj(JctInArray).JReliefValve.RSpray))
                     Else
                         If ORIFDiam < 0 Then
-                            FVctr(eqn) = FVctr(eqn) - JctObj(JctInArray).OutputPressureStag() / JctObj(JctInArray).JReliefValve.RSpray
+                            FVctr(eqn) = FVctr(eqn) - JctObj(JctInArray).OutputPressureStag / JctObj(JctInArray).JReliefValve.RSpray
                         Else
                             FVctr(eqn) = FVctr(eqn) + P_Exit(JctInArray) / JctObj(JctInArray).JReliefValve.RSpray
                         End If

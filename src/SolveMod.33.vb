@@ -747,7 +747,7 @@ Partial Module SolveMod
                         ' threshold is stored as the marker.
                         If PValue > GetSpecialOutputFlags(0, True) Then
                             If ConvertUnits Then
-                                TempArray(i) = UNITS.ConvertPressure(CSng(PValue), "", Units, -1) 'Convert inputs for the device.
+                                TempArray(i) = CodeBase.UNITS.ConvertPressure(CSng(PValue), "", Units, -1) 'Convert inputs for the device.
                             Else
                                 TempArray(i) = PValue
                             End If
@@ -756,7 +756,7 @@ Partial Module SolveMod
                         End If
                     Else
                         If TempVal > GetSpecialOutputFlags(0, True) And ConvertUnits Then  'Yes, it is a special value
-                            TempArray(i) = UNITS.ConvertPressure(CSng(TempVal), "", Units, -1)
+                            TempArray(i) = CodeBase.UNITS.ConvertPressure(CSng(TempVal), "", Units, -1)
                         Else
                             TempArray(i) = TempVal
                         End If
@@ -778,7 +778,7 @@ Partial Module SolveMod
                         End If
                         If TempTStatic > GetSpecialOutputFlags(0, True) Then
                             If ConvertUnits Then
-                                TempArray(i) = UNITS.ConvertTemperature(CSng(TempTStatic), "", Units) 'Convert inputs for the device.
+                                TempArray(i) = CodeBase.UNITS.ConvertTemperature(CSng(TempTStatic), "", Units) 'Convert inputs for the device.
                             Else
                                 TempArray(i) = TempTStatic
                             End If
@@ -787,7 +787,7 @@ Partial Module SolveMod
                         End If
                     Else
                         If TempVal > GetSpecialOutputFlags(0, True) And ConvertUnits Then  'Yes, it is a special value
-                            TempArray(i) = UNITS.ConvertTemperature(CSng(TempVal), "", Units)
+                            TempArray(i) = CodeBase.UNITS.ConvertTemperature(CSng(TempVal), "", Units)
                         Else
                             TempArray(i) = TempVal
                         End If

@@ -102,7 +102,7 @@ Partial Module SolveMod
 
             Case 1 'Flow at Beginning of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_CFS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_CFS(Units)
 
                 For Count = Count2 To Count3
 
@@ -126,7 +126,7 @@ Partial Module SolveMod
 
             Case 2 'Flow at End of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_CFS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_CFS(Units)
 
                 For Count = Count2 To Count3
 
@@ -143,7 +143,7 @@ Partial Module SolveMod
 
             Case 3 'Flow at average of beginning and end of pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_CFS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_CFS(Units)
 
                 For Count = Count2 To Count3
 
@@ -160,7 +160,7 @@ Partial Module SolveMod
 
             Case 4 'Mass Flow Rate in pipes
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_from_lbm_s(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_from_lbm_s(Units)
 
                 For Count = Count2 To Count3
 
@@ -177,13 +177,13 @@ Partial Module SolveMod
                             ' Factor is taken again after the fluid state for this pipe changes.
                             ' Computing it only once before the loop would apply the factor from a
                             ' different fluid state.
-                            If (ConvertUnits) Then Factor = UNITS.Convert_from_lbm_s(Units)
+                            If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                         ElseIf COMPDATA.SystemData.DatabaseSource = DatabaseSourceEnum.General_Fluids And SolutionData.ConcentrationBalance Then
                             ' General Fluids with a concentration balance refreshes this pipe's
                             ' standard conditions before the flow is read. The factor is then
                             ' recomputed for the same reason as above.
                             UpdateSTPConditions(Count2, COMPDATA.objtypesEnum.objtypePipe)
-                            If (ConvertUnits) Then Factor = UNITS.Convert_from_lbm_s(Units)
+                            If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_from_lbm_s(Units)
                         End If
                         ' The mass flow is read after any concentration or standard-condition
                         ' update above.
@@ -195,7 +195,7 @@ Partial Module SolveMod
 
             Case 5 'Velocity at Beginning of pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_FPS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_FPS(Units)
 
                 For Count = Count2 To Count3
 
@@ -210,7 +210,7 @@ Partial Module SolveMod
 
             Case 6 'Velocity at end of pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_FPS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_FPS(Units)
 
                 For Count = Count2 To Count3
                     GetPipeIndexOrValueFromOutFile(Index, Count, OutType, TimeStep, UseOutput, Count2, ReturnValue)
@@ -223,7 +223,7 @@ Partial Module SolveMod
 
             Case 7 'Velocity at average of the beginning and end of pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_FPS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_FPS(Units)
 
                 For Count = Count2 To Count3
                     GetPipeIndexOrValueFromOutFile(Index, Count, OutType, TimeStep, UseOutput, Count2, ReturnValue)
@@ -253,7 +253,7 @@ Partial Module SolveMod
                         ' Gauge units need the ambient pressure at the same end of the pipe.
                         ' Absolute units pass 0 as the ambient offset. Temp1 itself is always in
                         ' internal absolute units ("").
-                        If Not UNITS.IsPressAbsolute(Units) Then
+                        If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                             If Count2 > 0 Then
                                 TempTemp = GetPAmbientAt(PressureAmbientLocationEnum.UsePipeIndex, Count2, 1, 0.0F, 0)
                             Else
@@ -264,7 +264,7 @@ Partial Module SolveMod
                         Else
                             TempTemp = 0.0F
                         End If
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -283,7 +283,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        If Not UNITS.IsPressAbsolute(Units) Then
+                        If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                             If Count2 > 0 Then
                                 TempTemp = GetPAmbientAt(PressureAmbientLocationEnum.UsePipeIndex, Count2, 2, 0.0F, 0)
                             Else
@@ -292,7 +292,7 @@ Partial Module SolveMod
                         Else
                             TempTemp = 0.0F
                         End If
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -313,7 +313,7 @@ Partial Module SolveMod
                     If ConvertUnits Then
                         ' The maximum pressure is converted with no ambient argument, unlike the
                         ' inlet and outlet cases.
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -331,7 +331,7 @@ Partial Module SolveMod
                         Temp1 = ReturnValue
                     End If
                     If ConvertUnits Then
-                        If Not UNITS.IsPressAbsolute(Units) Then
+                        If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                             If Count2 > 0 Then
                                 ' The pipe delta p is converted with the inlet ambient pressure,
                                 ' while the fittings delta p in Case 12 uses the outlet ambient.
@@ -342,7 +342,7 @@ Partial Module SolveMod
                         Else
                             TempTemp = 0.0F
                         End If
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -360,7 +360,7 @@ Partial Module SolveMod
                         Temp1 = ReturnValue
                     End If
                     If ConvertUnits Then
-                        If Not UNITS.IsPressAbsolute(Units) Then
+                        If Not CodeBase.UNITS.IsPressAbsolute(Units) Then
                             If Count2 > 0 Then
                                 TempTemp = GetPAmbientAt(PressureAmbientLocationEnum.UsePipeIndex, Count2, 2, 0.0F, 0)
                             Else
@@ -369,7 +369,7 @@ Partial Module SolveMod
                         Else
                             TempTemp = 0.0F
                         End If
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units, TempTemp)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -388,7 +388,7 @@ Partial Module SolveMod
                         Temp1 = ReturnValue
                     End If
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -407,7 +407,7 @@ Partial Module SolveMod
                         If Not UnitsExist(Units) Then
                             Temp1 = MaxMinPipePress(Count2, 5, False, False)
                         Else
-                            If (UNITS.IsPressAbsolute(Units)) Then
+                            If (CodeBase.UNITS.IsPressAbsolute(Units)) Then
                                 Temp1 = MaxMinPipePress(Count2, 5, False, False)
                             Else
                                 Temp1 = MaxMinPipePress(Count2, 5, False, True)
@@ -418,11 +418,11 @@ Partial Module SolveMod
                     End If
 
                     If (ConvertUnits) Then
-                        If (UNITS.IsPressAbsolute(Units)) Then
+                        If (CodeBase.UNITS.IsPressAbsolute(Units)) Then
                             ' Values at or below the N/A threshold are returned unconverted so the
                             ' flag is not scaled into a plausible-looking pressure.
                             If Temp1 > GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber, True) Then
-                                TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units)
+                                TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units)
                             Else
                                 TempArray(Count) = Temp1
                             End If
@@ -431,13 +431,13 @@ Partial Module SolveMod
                                 ' The value was already fetched as gauge, so it is converted from
                                 ' psig with a zero ambient offset to avoid subtracting ambient
                                 ' twice.
-                                TempArray(Count) = UNITS.ConvertPressure(Temp1, "psig", Units, 0.0F)
+                                TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "psig", Units, 0.0F)
                             Else
                                 ' From the file, the gauge value is a separate stored quantity. It
                                 ' is read with UseOutput forced True, and it replaces ReturnValue
                                 ' and Count2.
                                 GetPipeIndexOrValueFromOutFile(Index, Count, objoutPressSDInletGauge, TimeStep, True, Count2, ReturnValue)
-                                TempArray(Count) = UNITS.ConvertPressure(CSng(ReturnValue), "psig", Units, 0.0F)
+                                TempArray(Count) = CodeBase.UNITS.ConvertPressure(CSng(ReturnValue), "psig", Units, 0.0F)
                             End If
                         End If
                     Else
@@ -456,7 +456,7 @@ Partial Module SolveMod
                         If Not UnitsExist(Units) Then
                             Temp1 = MaxMinPipePress(Count2, 6, False, False)
                         Else
-                            If (UNITS.IsPressAbsolute(Units)) Then
+                            If (CodeBase.UNITS.IsPressAbsolute(Units)) Then
                                 Temp1 = MaxMinPipePress(Count2, 6, False, False)
                             Else
                                 Temp1 = MaxMinPipePress(Count2, 6, False, True)
@@ -467,18 +467,18 @@ Partial Module SolveMod
                     End If
 
                     If (ConvertUnits) Then
-                        If (UNITS.IsPressAbsolute(Units)) Then
+                        If (CodeBase.UNITS.IsPressAbsolute(Units)) Then
                             If (Temp1 > GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber, True)) Then
-                                TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units)
+                                TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units)
                             Else
                                 TempArray(Count) = Temp1
                             End If
                         Else
                             If Count2 > 0 Then
-                                TempArray(Count) = UNITS.ConvertPressure(Temp1, "psig", Units, 0.0F)
+                                TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "psig", Units, 0.0F)
                             Else
                                 GetPipeIndexOrValueFromOutFile(Index, Count, objoutPressSDOutletGauge, TimeStep, True, Count2, ReturnValue)
-                                TempArray(Count) = UNITS.ConvertPressure(CSng(ReturnValue), "psig", Units, 0.0F)
+                                TempArray(Count) = CodeBase.UNITS.ConvertPressure(CSng(ReturnValue), "psig", Units, 0.0F)
                             End If
                         End If
                     Else
@@ -519,7 +519,7 @@ Partial Module SolveMod
 
                 ' Cases 17, 20, 21 and 22 convert as a pressure difference (psid). Cases 18, 19
                 ' and 142 convert from the internal pressure unit ("").
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "psid", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "psid", Units)
 
                 For Count = Count2 To Count3
 
@@ -535,7 +535,7 @@ Partial Module SolveMod
 
             Case 18 'Delta P due to friction in pipe from output file
 
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "", Units)
 
                 For Count = Count2 To Count3
 
@@ -553,7 +553,7 @@ Partial Module SolveMod
 
             Case 19 'Delta P due to velocity from output file
 
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "", Units)
 
                 For Count = Count2 To Count3
 
@@ -569,7 +569,7 @@ Partial Module SolveMod
 
             Case 20 'Delta P due to acceleration from output file
 
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "psid", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "psid", Units)
 
                 For Count = Count2 To Count3
 
@@ -585,7 +585,7 @@ Partial Module SolveMod
 
             Case 142 'Delta P across pump from external calculation
 
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "", Units)
 
                 For Count = Count2 To Count3
 
@@ -601,7 +601,7 @@ Partial Module SolveMod
 
             Case 21 'Change in pressure (psid)
 
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "psid", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "psid", Units)
 
                 For Count = Count2 To Count3
 
@@ -617,7 +617,7 @@ Partial Module SolveMod
 
             Case 22 'Assoc % change in pressure
 
-                If (ConvertUnits) Then Factor = UNITS.ConvertPressure(1, "psid", Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.ConvertPressure(1, "psid", Units)
 
                 For Count = Count2 To Count3
 
@@ -642,7 +642,7 @@ Partial Module SolveMod
 
             Case 23 'Pressure drop in psia/ft
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_psiaPerFt(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_psiaPerFt(Units)
 
                 For Count = Count2 To Count3
 
@@ -665,7 +665,7 @@ Partial Module SolveMod
 
             Case 24 'dP loss due to wall shear per foot
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_psiaPerFt(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_psiaPerFt(Units)
 
                 For Count = Count2 To Count3
 
@@ -683,7 +683,7 @@ Partial Module SolveMod
 
             Case 25 'dP loss due to accel loss per foot
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_psiaPerFt(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_psiaPerFt(Units)
 
                 For Count = Count2 To Count3
 
@@ -715,7 +715,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -740,7 +740,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -764,7 +764,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -787,7 +787,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -810,7 +810,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -835,7 +835,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -854,8 +854,8 @@ Partial Module SolveMod
                                 ' subtracted, so any scale offset cancels. For example, 600 °R in
                                 ' and 580 °R out become 140.33 °F − 120.33 °F = 20 °F. The result
                                 ' is positive when the fluid cools along the pipe.
-                                TempTemp = UNITS.ConvertTemperature(CSng(.OutputTemperatureStag(2)), "", Units)
-                                TempArray(Count) = UNITS.ConvertTemperature(CSng(.OutputTemperatureStag(1)), "", Units) - TempTemp
+                                TempTemp = CodeBase.UNITS.ConvertTemperature(CSng(.OutputTemperatureStag(2)), "", Units)
+                                TempArray(Count) = CodeBase.UNITS.ConvertTemperature(CSng(.OutputTemperatureStag(1)), "", Units) - TempTemp
                             Else
                                 TempArray(Count) = .OutputTemperatureStag(1) - .OutputTemperatureStag(2)
                             End If
@@ -863,7 +863,7 @@ Partial Module SolveMod
                     Else
                         ' A stored file value is already a difference, so it takes a
                         ' delta-temperature factor with no offset.
-                        If ConvertUnits Then Factor = UNITS.Convert_From_DeltaRankine(Units)
+                        If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_DeltaRankine(Units)
                         TempArray(Count) = Factor * ReturnValue
                     End If
                 Next Count
@@ -879,21 +879,21 @@ Partial Module SolveMod
                             If ConvertUnits Then
                                 ' This is the same as Case 38, but it uses static rather than
                                 ' stagnation temperatures.
-                                TempTemp = UNITS.ConvertTemperature(CSng(.OutputTemperatureStatic(2)), "", Units)
-                                TempArray(Count) = UNITS.ConvertTemperature(CSng(.OutputTemperatureStatic(1)), "", Units) - TempTemp
+                                TempTemp = CodeBase.UNITS.ConvertTemperature(CSng(.OutputTemperatureStatic(2)), "", Units)
+                                TempArray(Count) = CodeBase.UNITS.ConvertTemperature(CSng(.OutputTemperatureStatic(1)), "", Units) - TempTemp
                             Else
                                 TempArray(Count) = .OutputTemperatureStatic(1) - .OutputTemperatureStatic(2)
                             End If
                         End With
                     Else
-                        If ConvertUnits Then Factor = UNITS.Convert_From_DeltaRankine(Units)
+                        If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_DeltaRankine(Units)
                         TempArray(Count) = Factor * ReturnValue
                     End If
                 Next Count
 
             Case 39 'Specific Enthalpy at Upstream end of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -908,7 +908,7 @@ Partial Module SolveMod
 
             Case 40 'Specific Enthalpy at Downstream end of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -923,7 +923,7 @@ Partial Module SolveMod
 
             Case 41 'Specific Enthalpy at Average of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -938,7 +938,7 @@ Partial Module SolveMod
 
             Case 42 'Specific Stagnation Enthalpy at Upstream end of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -953,7 +953,7 @@ Partial Module SolveMod
 
             Case 43 'Specific Stagnation Enthalpy at Downstream end of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -968,7 +968,7 @@ Partial Module SolveMod
 
             Case 44 'Specific Stagnation Enthalpy at Average of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -984,7 +984,7 @@ Partial Module SolveMod
 
             Case 45 'Change in Specific Enthalpy
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_lbm(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm(Units)
 
                 For Count = Count2 To Count3
 
@@ -1003,7 +1003,7 @@ Partial Module SolveMod
 
             Case 50 'Density at upstream side of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_ft3(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_ft3(Units)
 
                 For Count = Count2 To Count3
 
@@ -1018,7 +1018,7 @@ Partial Module SolveMod
 
             Case 51 'Density at downstream side of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_ft3(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_ft3(Units)
 
                 For Count = Count2 To Count3
 
@@ -1033,7 +1033,7 @@ Partial Module SolveMod
 
             Case 52 'Density at average of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_ft3(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_ft3(Units)
 
                 For Count = Count2 To Count3
 
@@ -1048,7 +1048,7 @@ Partial Module SolveMod
 
             Case 53 'Density of upstream Control Volume
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_ft3(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_ft3(Units)
 
                 For Count = Count2 To Count3
 
@@ -1065,7 +1065,7 @@ Partial Module SolveMod
 
             Case 54 'Density at downstream side of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_ft3(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_ft3(Units)
 
                 For Count = Count2 To Count3
 
@@ -1080,7 +1080,7 @@ Partial Module SolveMod
 
             Case 55 'Density of downstream Control Volume
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_ft3(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_ft3(Units)
 
                 For Count = Count2 To Count3
 
@@ -1096,7 +1096,7 @@ Partial Module SolveMod
 
             Case 59 'Viscosity at upstream side of Pipe
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_p_sec_ft(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_p_sec_ft(Units)
 
                 For Count = Count2 To Count3
 
@@ -1114,7 +1114,7 @@ Partial Module SolveMod
 
             Case 60
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_p_sec_ft(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_p_sec_ft(Units)
 
                 For Count = Count2 To Count3
 
@@ -1130,7 +1130,7 @@ Partial Module SolveMod
 
             Case 61
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_lbm_p_sec_ft(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_lbm_p_sec_ft(Units)
 
                 For Count = Count2 To Count3
 
@@ -1149,7 +1149,7 @@ Partial Module SolveMod
 
             Case 62 'kt up
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_hr_ft_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_hr_ft_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1177,7 +1177,7 @@ Partial Module SolveMod
 
             Case 63 'kt down
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_hr_ft_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_hr_ft_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1200,7 +1200,7 @@ Partial Module SolveMod
 
             Case 64 'kt ave
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_hr_ft_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_hr_ft_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1223,7 +1223,7 @@ Partial Module SolveMod
 
             Case 65 'Cp up
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_lbm_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1246,7 +1246,7 @@ Partial Module SolveMod
 
             Case 66 'Cp down
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_lbm_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1269,7 +1269,7 @@ Partial Module SolveMod
 
             Case 67 'Cp ave
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_lbm_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_lbm_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1292,7 +1292,7 @@ Partial Module SolveMod
 
             Case 69
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_s(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_s(Units)
 
                 For Count = Count2 To Count3
 
@@ -1316,7 +1316,7 @@ Partial Module SolveMod
 
             Case 70
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_s_ft2(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_s_ft2(Units)
 
                 For Count = Count2 To Count3
 
@@ -1397,7 +1397,7 @@ Partial Module SolveMod
                                     End If
 
                                     If ConvertUnits = True Then
-                                        TempArray(Count) = UNITS.ConvertTemperature(CSng(Temp1), "", Units)
+                                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(CSng(Temp1), "", Units)
                                     Else
                                         TempArray(Count) = Temp1
                                     End If
@@ -1462,7 +1462,7 @@ Partial Module SolveMod
                                         TempArray(Count) = GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber)
                                     Else
                                         If ConvertUnits = True Then
-                                            TempArray(Count) = UNITS.ConvertTemperature(CSng(Temp1), "", Units)
+                                            TempArray(Count) = CodeBase.UNITS.ConvertTemperature(CSng(Temp1), "", Units)
                                         Else
                                             TempArray(Count) = Temp1
                                         End If
@@ -1477,7 +1477,7 @@ Partial Module SolveMod
                         ' File values at or below the N/A threshold are passed through unconverted
                         ' so that the flag value survives.
                         If ReturnValue > GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber, True) Then
-                            TempArray(Count) = UNITS.ConvertTemperature(CSng(ReturnValue), "", Units)
+                            TempArray(Count) = CodeBase.UNITS.ConvertTemperature(CSng(ReturnValue), "", Units)
                         Else
                             TempArray(Count) = ReturnValue
                         End If
@@ -1486,7 +1486,7 @@ Partial Module SolveMod
 
             Case 75 'sonic velocity up
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_FPS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_FPS(Units)
 
                 For Count = Count2 To Count3
 
@@ -1505,7 +1505,7 @@ Partial Module SolveMod
 
             Case 76 'sonic velocity down
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_FPS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_FPS(Units)
 
                 For Count = Count2 To Count3
 
@@ -1522,7 +1522,7 @@ Partial Module SolveMod
 
             Case 77 'sonic velocity ave
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_FPS(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_FPS(Units)
 
                 For Count = Count2 To Count3
 
@@ -1543,7 +1543,7 @@ Partial Module SolveMod
 
             Case 78, 79 'Heat stagnation up, down
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Btu_p_s(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Btu_p_s(Units)
 
                 For Count = Count2 To Count3
 
@@ -1581,7 +1581,7 @@ Partial Module SolveMod
 
             Case 80 'HTC
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_hr_ft2_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_hr_ft2_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1632,7 +1632,7 @@ Partial Module SolveMod
 
             Case 168 'HTC external film
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_hr_ft2_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_hr_ft2_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1669,7 +1669,7 @@ Partial Module SolveMod
 
             Case 81 'u-overall
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_Btu_p_hr_ft2_R(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_Btu_p_hr_ft2_R(Units)
 
                 For Count = Count2 To Count3
 
@@ -1969,7 +1969,7 @@ Partial Module SolveMod
 
             Case 102 'Length
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Feet(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Feet(Units)
 
                 For Count = Count2 To Count3
 
@@ -1984,7 +1984,7 @@ Partial Module SolveMod
 
             Case 103 'I.D.
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Feet(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Feet(Units)
 
                 For Count = Count2 To Count3
 
@@ -2008,9 +2008,9 @@ Partial Module SolveMod
                 ' When Units is not a recognised unit, the area is converted to the preferred unit
                 ' of the pdcFeet family instead.
                 If UnitsExist(Units) Then
-                    If ConvertUnits Then Factor = UNITS.Convert_From_Feet_Squared(Units)
+                    If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_Feet_Squared(Units)
                 Else
-                    If ConvertUnits Then Factor = UNITS.Convert_From_Feet_Squared(COMPDATA.ParameterData.PreferredUnits(pdcFeet))
+                    If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_Feet_Squared(COMPDATA.ParameterData.PreferredUnits(pdcFeet))
                 End If
 
                 For Count = Count2 To Count3
@@ -2039,7 +2039,7 @@ Partial Module SolveMod
                         ' other pipes are N/A.
                         If PipeObj(Count2).HeatTransferModel = HeatTransferModelEnum.htConvect Or PipeObj(Count2).HeatTransferModel = HeatTransferModelEnum.htConvectRad Or PipeObj(Count2).HeatTransferModel = HeatTransferModelEnum.htConductionConvect Or PipeObj(Count2).HeatTransferModel = HeatTransferModelEnum.htConductionConvectRad Then
                             If ConvertUnits Then
-                                TempArray(Count) = UNITS.ConvertTemperature(PipeObj(Count2).AmbientTemperatureDegR, "", Units)
+                                TempArray(Count) = CodeBase.UNITS.ConvertTemperature(PipeObj(Count2).AmbientTemperatureDegR, "", Units)
                             Else
                                 TempArray(Count) = PipeObj(Count2).AmbientTemperatureDegR
                             End If
@@ -2050,7 +2050,7 @@ Partial Module SolveMod
                         If ReturnValue > GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber, True) Then
                             ' File values above the N/A threshold are converted to Units here
                             ' without testing ConvertUnits.
-                            TempArray(Count) = UNITS.ConvertTemperature(CSng(ReturnValue), "", Units)
+                            TempArray(Count) = CodeBase.UNITS.ConvertTemperature(CSng(ReturnValue), "", Units)
                         Else
                             TempArray(Count) = ReturnValue
                         End If
@@ -2086,7 +2086,7 @@ Partial Module SolveMod
                     ' preferred monetary unit instead.
                     If Not IsUnitsInFamily(pdcMonetary, Units) Then
                         If ConvertUnits Then
-                            Factor = UNITS.Convert_From_USDollars(COMPDATA.ParameterData.PreferredUnits(pdcMonetary))
+                            Factor = CodeBase.UNITS.Convert_From_USDollars(COMPDATA.ParameterData.PreferredUnits(pdcMonetary))
                         End If
                         ' Count is used briefly here as a scratch value. The For below
                         ' reinitialises it before the loop.
@@ -2097,7 +2097,7 @@ Partial Module SolveMod
                         COMPDATA.OutputData.DisplayOrderPipe(Count).OutputDisplayUnits = COMPDATA.ParameterData.PreferredUnits(pdcMonetary)
                     Else
                         If ConvertUnits Then
-                            Factor = UNITS.Convert_From_USDollars(Units)
+                            Factor = CodeBase.UNITS.Convert_From_USDollars(Units)
                         End If
                     End If
                 End If
@@ -2140,7 +2140,7 @@ Partial Module SolveMod
                     ' Flagged values skip conversion even when ConvertUnits is True, so the flag
                     ' survives.
                     If ConvertUnits = True And Temps > GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber, True) Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -2163,7 +2163,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits = True And Temps > GetSpecialOutputFlags(SpecialOutputFlagEnum.flagNAReturnNumber, True) Then
-                        TempArray(Count) = UNITS.ConvertTemperature(Temps, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertTemperature(Temps, "", Units)
                     Else
                         TempArray(Count) = Temps
                     End If
@@ -2172,7 +2172,7 @@ Partial Module SolveMod
 
             Case 125 'delta T from sat held
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_DeltaRankine(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_DeltaRankine(Units)
 
                 For Count = Count2 To Count3
 
@@ -2205,7 +2205,7 @@ Partial Module SolveMod
 
             Case 126 'delta T from sat rho
 
-                If ConvertUnits = True Then Factor = UNITS.Convert_From_DeltaRankine(Units)
+                If ConvertUnits = True Then Factor = CodeBase.UNITS.Convert_From_DeltaRankine(Units)
 
                 For Count = Count2 To Count3
 
@@ -2233,7 +2233,7 @@ Partial Module SolveMod
 
             Case 128 'Residence time
 
-                If ConvertUnits Then Factor = UNITS.Convert_From_seconds(Units)
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_seconds(Units)
 
                 For Count = Count2 To Count3
 
@@ -2256,7 +2256,7 @@ Partial Module SolveMod
 
             Case 129 'pseudo loss length
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Feet(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Feet(Units)
 
                 For Count = Count2 To Count3
 
@@ -2290,7 +2290,7 @@ Partial Module SolveMod
 
             Case 130 'Elevation begin
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Feet(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Feet(Units)
 
                 For Count = Count2 To Count3
 
@@ -2305,7 +2305,7 @@ Partial Module SolveMod
 
             Case 131 'Elevation end
 
-                If (ConvertUnits) Then Factor = UNITS.Convert_From_Feet(Units)
+                If (ConvertUnits) Then Factor = CodeBase.UNITS.Convert_From_Feet(Units)
 
                 For Count = Count2 To Count3
 
@@ -2361,7 +2361,7 @@ Partial Module SolveMod
 
             Case 135 'specific volume upstream
 
-                If ConvertUnits Then Factor = UNITS.Convert_From_ft3_lbm(Units)
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_ft3_lbm(Units)
 
 
                 For Count = Count2 To Count3
@@ -2384,7 +2384,7 @@ Partial Module SolveMod
 
             Case 136 'specific volume down
 
-                If ConvertUnits Then Factor = UNITS.Convert_From_ft3_lbm(Units)
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_ft3_lbm(Units)
 
 
                 For Count = Count2 To Count3
@@ -2404,7 +2404,7 @@ Partial Module SolveMod
 
             Case 137 'specific volume average
 
-                If ConvertUnits Then Factor = UNITS.Convert_From_ft3_lbm(Units)
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_ft3_lbm(Units)
 
 
                 For Count = Count2 To Count3
@@ -2423,7 +2423,7 @@ Partial Module SolveMod
 
             Case 138 'volume flowed in a transient case
 
-                If ConvertUnits Then Factor = UNITS.Convert_From_Feet_Cubed(Units)
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_Feet_Cubed(Units)
 
 
                 For Count = Count2 To Count3
@@ -2454,7 +2454,7 @@ Partial Module SolveMod
 
             Case 139 'mass accumulated in a transient case
 
-                If ConvertUnits Then Factor = UNITS.Convert_From_lbm(Units)
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_lbm(Units)
 
 
                 For Count = Count2 To Count3
@@ -2523,7 +2523,7 @@ Partial Module SolveMod
 
                 ' Dividing by 100 treats the stored factor as a percentage, e.g. 80 becomes 0.8 as
                 ' a decimal, which Convert_From_decimal then expresses in Units.
-                If ConvertUnits Then Factor = UNITS.Convert_From_decimal(Units) / 100.0!
+                If ConvertUnits Then Factor = CodeBase.UNITS.Convert_From_decimal(Units) / 100.0!
 
                 For Count = Count2 To Count3
 
@@ -2584,7 +2584,7 @@ Partial Module SolveMod
                     If ConvertUnits Then
                         ' No ambient offset is passed, so the ambient pressure is converted as an
                         ' absolute value.
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -2604,7 +2604,7 @@ Partial Module SolveMod
                     End If
 
                     If ConvertUnits Then
-                        TempArray(Count) = UNITS.ConvertPressure(Temp1, "", Units)
+                        TempArray(Count) = CodeBase.UNITS.ConvertPressure(Temp1, "", Units)
                     Else
                         TempArray(Count) = Temp1
                     End If
@@ -2662,13 +2662,13 @@ Partial Module SolveMod
                     ' is used and the TotalCost display row is updated to match.
                     If Not IsUnitsInFamily(pdcMonetary, Units) Then
                         If ConvertUnits Then
-                            Factor = UNITS.Convert_From_USDollars(COMPDATA.ParameterData.PreferredUnits(pdcMonetary))
+                            Factor = CodeBase.UNITS.Convert_From_USDollars(COMPDATA.ParameterData.PreferredUnits(pdcMonetary))
                         End If
                         Count = GetOutputParameterOrder(COMPDATA.objtypesEnum.objtypePipe, Enum_TotalCost)
                         COMPDATA.OutputData.DisplayOrderPipe(Count).OutputDisplayUnits = COMPDATA.ParameterData.PreferredUnits(pdcMonetary)
                     Else
                         If ConvertUnits Then
-                            Factor = UNITS.Convert_From_USDollars(Units)
+                            Factor = CodeBase.UNITS.Convert_From_USDollars(Units)
                         End If
                     End If
                 End If

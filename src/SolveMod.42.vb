@@ -60,7 +60,7 @@ Partial Module SolveMod
                     End If
 
                     If OutFileIndex = 0 Then
-                        If Not TransOutFile.FileIsOpen() Then
+                        If Not TransOutFile.FileIsOpen Then
                             OutFileIndex = -1
                         End If
                     End If
@@ -128,7 +128,7 @@ Partial Module SolveMod
                     End If
 
                     If OutFileIndex = 0 Then
-                        If Not TransOutFile.FileIsOpen() Then
+                        If Not TransOutFile.FileIsOpen Then
                             OutFileIndex = -1
                         End If
                     End If

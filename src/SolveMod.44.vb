@@ -166,7 +166,7 @@ Partial Module SolveMod
         ' is pushed back by the time already used. For example, Timer 1000 and Exec_Time 12 give
         ' StartTime 988, so the clock carries on from 12 s.
         If RunSolverFlag = runsolverEnum.runsolverResume Then
-            StartTime = CSng(Timer - Exec_Time)
+            StartTime = CSng(DateAndTime.Timer - Exec_Time)
             Select Case CurrentOptimizationStatus
                 Case 0
                     GoTo RunSolverStartSolver
@@ -185,7 +185,7 @@ Partial Module SolveMod
         FlowRelaxLoweredVal = -1
         FlowTolLoweredVal = -1
 
-        StartTime = CSng(Timer) 'Start timer for general use
+        StartTime = CSng(DateAndTime.Timer) 'Start timer for general use
         ProtectCheckTime = StartTime    'timer for doing protection checks every X seconds
 
         If FORMIterate IsNot Nothing Then FORMIterate.Cancelled = False
@@ -240,7 +240,7 @@ RunSolverNewRun:
         If IsAutomatedSizingUsedAny() = True Then
             ' Cost and sizing setup runs only for real runs with a sizing level above 0.
             If OptimizationData.OptimizeLevel > 0 And RunSolverFlag <> runsolverEnum.runsolverGraph Then
-                Dim TimeOpt As Single = CSng(Timer)
+                Dim TimeOpt As Single = CSng(DateAndTime.Timer)
                 Select Case OptimizationData.OptimizeLevel
                     Case 4, 5
                         ' Levels 4 and 5 need at least one objective cost type; level 2 only needs
@@ -273,7 +273,7 @@ RunSolverNewRun:
                 SetUniquePipes()
                 SetPipeCosts()
                 SortOutputByTag()
-                TimeOpt = CSng(Timer)
+                TimeOpt = CSng(DateAndTime.Timer)
                 SolverError = CheckForPipeCosts(PipeIndexFromRow, True)
                 If SolverError <> SolverErrorEnum.NO_ERRORS Then
                     GoTo ErrorHandler
@@ -295,7 +295,7 @@ RunSolverNewRun:
                 CheckCostReportConsistency()
                 ' StartTime is pushed forward by the time spent in these checks, so the reported
                 ' run time leaves them out. StartTime 100 and a 3 s check give 103.
-                StartTime = CSng(StartTime + (Timer - TimeOpt))
+                StartTime = CSng(StartTime + (DateAndTime.Timer - TimeOpt))
             End If
         ElseIf CostSettings.CostLevel >= 2 And RunSolverFlag <> runsolverEnum.runsolverGraph Then
             'We need to make sure costs are OK at this point even if not being included 
@@ -312,7 +312,7 @@ RunSolverNewRun:
             Call SetPipeCosts()     'This needs to be called after ChkSysData calls map Index routines
             Call SortOutputByTag()  'Handy for cost report processing
             Dim TimeOpt As Single
-            TimeOpt = CSng(Timer)
+            TimeOpt = CSng(DateAndTime.Timer)
             SolverError = CheckForPipeCosts(PipeIndexFromRow, True)
             If SolverError <> SolverErrorEnum.NO_ERRORS Then
                 GoTo ErrorHandler
@@ -327,7 +327,7 @@ RunSolverNewRun:
                 GoTo ErrorHandler
             End If
             CheckCostReportConsistency()
-            StartTime = CSng(StartTime + (Timer - TimeOpt))
+            StartTime = CSng(StartTime + (DateAndTime.Timer - TimeOpt))
         End If
 
         If RunSolverFlag <> runsolverEnum.runsolverGraph Then
@@ -341,9 +341,9 @@ RunSolverNewRun:
         Dim TimePipeCurves As Single
 
         If RunSolverFlag <> runsolverEnum.runsolverGraph Then
-            TimePipeCurves = CSng(Timer)
+            TimePipeCurves = CSng(DateAndTime.Timer)
             If ChkPumpCurves() = False Then GoTo ErrorHandlerWithoutOutputFile   'This routine checks to see if there are pumps without pump curves, and if so adds a default pump curve with no head
-            StartTime = CSng(StartTime + (Timer - TimePipeCurves))
+            StartTime = CSng(StartTime + (DateAndTime.Timer - TimePipeCurves))
             If ChkSysPress(True, False, False, False) = False Then
                 ' Marks that there is no output before leaving.
                 OutputData.IsThereOutput = 0
@@ -397,14 +397,14 @@ RunSolverNewRun:
 
             If RunSolverFlag <> runsolverEnum.runsolverGraph Then    'Be sure already circulated at least once  (can happen if IN graph and not out yet
                 Dim TimeSize As Single
-                TimeSize = CSng(Timer)
+                TimeSize = CSng(DateAndTime.Timer)
                 ' Any size-check failure is reported as OPTIMIZATION_SETUP_SIZE.
                 SolverError = CheckModelSize()
                 If SolverError <> SolverErrorEnum.NO_ERRORS Then
                     SolverError = SolverErrorEnum.OPTIMIZATION_SETUP_SIZE
                     GoTo ErrorHandler
                 End If
-                StartTime = CSng(StartTime + (Timer - TimeSize))
+                StartTime = CSng(StartTime + (DateAndTime.Timer - TimeSize))
             End If
         ElseIf GSCFlag Then
             If RunSolverFlag <> runsolverEnum.runsolverGraph Then    'Be sure already circulated at least once  (can happen if IN graph and not out yet

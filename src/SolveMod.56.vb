@@ -427,8 +427,8 @@ Partial Module SolveMod
             'This condition is to control the number of times UpdateFormIterate() is called in case the number
             'of programmatic iterations is really small yet a lot of time is spent solving hydraulic branches
             '(e.g. check valves flapping between open and closed)
-            If PIterations > (fl + 50) Or Timer > fm + 1 Or PIterations = 1 Or PConvergenceFlag Then
-                fm = Timer
+            If PIterations > (fl + 50) Or DateAndTime.Timer > fm + 1 Or PIterations = 1 Or PConvergenceFlag Then
+                fm = DateAndTime.Timer
                 fl = PIterations
                 With [GlobalMod].FORMIterate
                     ' The non-pressure residuals are read back from the form so that the refresh

@@ -67,11 +67,11 @@ Partial Module SolveMod
 						' the curve's X units. For any other flow type it is left unscaled.
 						Select Case Jct.JValve.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					' Values at or below the threshold from GetSpecialOutputFlags(0, True) are not
@@ -102,11 +102,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JCheckValve.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JCheckValve.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -138,11 +138,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JReliefValve.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JReliefValve.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -168,11 +168,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JOrifice.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JOrifice.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -198,11 +198,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JVenturi.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JVenturi.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -228,11 +228,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JScreen.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JScreen.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -258,11 +258,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JHeatExch.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JHeatExch.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -294,11 +294,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JSpray.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JSpray.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then
@@ -325,11 +325,11 @@ Partial Module SolveMod
 						CFactor = FindFlowVariable(JctInd, PipeInd, Jct.JGenComp.FlowType, FlowVal, Area, -1)
 						Select Case Jct.JGenComp.FlowType
 							Case IEComponentClass.FlowVarType.Vol_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_From_CFS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_CFS(Units)
 							Case IEComponentClass.FlowVarType.Mass_Flow_Rate
-								CFactor = CFactor * UNITS.Convert_from_lbm_s(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_from_lbm_s(Units)
 							Case IEComponentClass.FlowVarType.Velocity
-								CFactor = CFactor * UNITS.Convert_From_FPS(Units)
+								CFactor = CFactor * CodeBase.UNITS.Convert_From_FPS(Units)
 						End Select
 					End If
 					If CFactor > COMMON.GetSpecialOutputFlags(0, True) Then

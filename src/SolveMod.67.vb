@@ -59,7 +59,7 @@ Partial Module SolveMod
 					With FORMOutput.LST_GeneralWarnings
 						AddBlankLineIfNeeded(FORMOutput.LST_GeneralWarnings)
 					End With
-					Dim theError As String = GetErrorMessage(SolverError, True)
+					Dim theError As String = GetErrorMessage(SolverError)
 					.Items.Add(Errstr & theError)
 					FORMOutput.LST_GeneralWarnings.Items.Add(Errstr & theError)
 					.Items.Add(ErrorString)

@@ -186,7 +186,7 @@ Partial Module SolveMod
         Dim LineText As String
 
         ' The check runs only while the ATKF method is undefined.
-        If Not COMPDATA.ATKFMethodUndefined() Then Exit Sub
+        If Not COMPDATA.ATKFMethodUndefined Then Exit Sub
 
         ' With constant properties and a system viscosity model other than 0, nothing is checked.
         If COMPDATA.SystemData.VariableProperties = 0 AndAlso COMPDATA.SystemData.ViscosityData.ViscosityModel <> 0 Then Exit Sub

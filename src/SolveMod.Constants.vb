@@ -8,6 +8,9 @@ Partial Module SolveMod
     Private Const JunctionSpecialCondition_Open As Integer = 2
     Private Const outputMode_Closed As Integer = 0
     Private Const outputMode_Error As Integer = 1
+    ' OutputType of COMMON.GetSpecialOutputFlags for a value that does not apply; the code names 0 (error) and 1
+    ' (see general), and 2 is the next sentinel.
+    Private Const GetSpecialData_NA As Integer = 2
     Private Const opSame As Integer = 0
     Private Const opGT As Integer = 1
     Private Const opGE As Integer = 2

@@ -40,8 +40,7 @@ Partial Module SolveMod
             FORMOutput.TAB_GeneralOutput.TabPages.Add(Page)
 
             With FORMOutput.TAB_Warnings
-                .Name = "Warnings"
-                .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Warnings")
+                If String.IsNullOrEmpty(.Text) Then .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Warnings")
                 If Not .Controls.Contains(FORMOutput.LST_GeneralWarnings) Then .Controls.Add(FORMOutput.LST_GeneralWarnings)
             End With
             FORMOutput.LST_GeneralWarnings.Dock = DockStyle.Fill

@@ -297,7 +297,7 @@ Partial Friend Class SprayForm
     ''' Upstream implements the transient interface and Downstream the common one. Both return a new
     ''' Label that is not on the form, so text set on them is never shown.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return New Label
         End Get

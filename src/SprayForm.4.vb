@@ -235,8 +235,8 @@ Partial Friend Class SprayForm
             For Pipe = 0 To 1
                 Select Case Pipe
                     Case 0
-                        ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .SprayTransientData(Pipe).NumDataPoints, 1, True)
-                        With .SprayTransientData(Pipe)
+                        ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .TransientData(Pipe).NumDataPoints, 1, True)
+                        With .TransientData(Pipe)
                             For Row = 1 To .NumDataPoints
                                 If ParameterData.PreferredUnits(24) = .XUnits Then
                                     GRD_TransientData_FirstTransient.set_TextMatrix(Row, 1, ToSTR(.XValue(Row)))
@@ -259,8 +259,8 @@ Partial Friend Class SprayForm
                         CommonControls.SetCheckBox(CHK_RepeatTransient_FirstTransient, .RepeatTransient(Pipe))
 
                     Case 1
-                        ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .SprayTransientData(Pipe).NumDataPoints, 1, True)
-                        With .SprayTransientData(Pipe)
+                        ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .TransientData(Pipe).NumDataPoints, 1, True)
+                        With .TransientData(Pipe)
                             For Row = 1 To .NumDataPoints
                                 If ParameterData.PreferredUnits(24) = .XUnits Then
                                     GRD_TransientData_SecondTransient.set_TextMatrix(Row, 1, ToSTR(.XValue(Row)))

@@ -406,4 +406,11 @@ Partial Friend Class SprayForm
             End If
         End With
     End Sub
+    'F2 toggles the highlight of the required fields; twice redraws it in the state it had.
+    Private Sub ToggleHighlightTwice()
+        If Not LoadFlag Then
+            OnKeyDown(New KeyEventArgs(Keys.F2))
+            OnKeyDown(New KeyEventArgs(Keys.F2))
+        End If
+    End Sub
 End Class

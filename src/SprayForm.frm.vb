@@ -224,7 +224,7 @@ Partial Friend Class SprayForm
             End If
             ' This must be compared before CopyMeFrom, because afterwards both sides hold the same
             ' value.
-            If FormJctObj.JSpray(0).YDataVaries(1) <> .JSpray(0).YDataVaries(1) Then
+            If FormJctObj.JSpray.TransientData(0).YDataVaries(1) <> .JSpray.TransientData(0).YDataVaries(1) Then
                 GraphicsChange = True
             End If
             .CopyMeFrom(FormJctObj, 2)

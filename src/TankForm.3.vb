@@ -328,7 +328,7 @@ Partial Class TankForm
     ''' to the junction interface. Both return new labels, so connected pipe text set by shared code
     ''' is not displayed here.
     ''' </summary>
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream() As System.Windows.Forms.Label Implements JUNCTION.iCommonJunctionTransientform.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return New System.Windows.Forms.Label
         End Get

@@ -393,7 +393,7 @@ Partial Friend Class TankForm
                     Next row
                 End With
                 grd = Nothing
-                newRaw = FormJctObj.JTank.ObjTransientData(Index)
+                newRaw = FormJctObj.JTank.TransientData(Index)
                 With newRaw
                     ' With no valid rows nothing is graphed and the units are left unchanged.
                     If .NumDataPoints > 0 Then
@@ -401,7 +401,7 @@ Partial Friend Class TankForm
                         ' before this runs.
                         .XUnits = GRD_TransientData_FirstTransient.TextMatrix(0, 1)
                         .YUnits(1) = GRD_TransientData_FirstTransient.TextMatrix(0, 2)
-                        DisplayQuickGraphData(Me, FormJctObj.JTank.ObjTransientData(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
+                        DisplayQuickGraphData(Me, FormJctObj.JTank.TransientData(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
                     End If
                 End With
             
@@ -416,12 +416,12 @@ Partial Friend Class TankForm
                     Next row
                 End With
                 grd = Nothing
-                newRaw = FormJctObj.JTank.ObjTransientData(Index)
+                newRaw = FormJctObj.JTank.TransientData(Index)
                 With newRaw
                     If .NumDataPoints > 0 Then
                         .XUnits = GRD_TransientData_SecondTransient.TextMatrix(0, 1)
                         .YUnits(1) = GRD_TransientData_SecondTransient.TextMatrix(0, 2)
-                        DisplayQuickGraphData(Me, FormJctObj.JTank.ObjTransientData(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
+                        DisplayQuickGraphData(Me, FormJctObj.JTank.TransientData(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
                     End If
                 End With
             

@@ -256,7 +256,7 @@ Partial Friend Class TankForm
                             .ClearAllTransientData(xtsevent, False)
 
 
-                            .Item(xtsevent).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
+                            .TransientData(xtsevent).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
                             ' This stores the CheckState, so unchecked gives 0 and checked gives
                             ' 1.
                             .RepeatTransient(xtsevent) = (CHK_RepeatTransient_FirstTransient.CheckState)
@@ -266,7 +266,7 @@ Partial Friend Class TankForm
                             .ClearAllTransientData(xtsevent, False)
 
 
-                            .Item(xtsevent).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
+                            .TransientData(xtsevent).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
                             .RepeatTransient(xtsevent) = (CHK_RepeatTransient_SecondTransient.CheckState)
 
                     End Select
@@ -297,11 +297,11 @@ Partial Friend Class TankForm
 
                 ' Set transient Y units.
                 If .PctDependentValues = 0 Then
-                    .Item(0).YUnits(1) = "None"
-                    .Item(1).YUnits(1) = "None"
+                    .TransientData(0).YUnits(1) = "None"
+                    .TransientData(1).YUnits(1) = "None"
                 Else
-                    .Item(0).YUnits(1) = "Percent"
-                    .Item(1).YUnits(1) = "Percent"
+                    .TransientData(0).YUnits(1) = "Percent"
+                    .TransientData(1).YUnits(1) = "Percent"
                 End If
 
                 For xtsevent = 0 To 1 'Loop to store transientdata for EVENT A & B.
@@ -378,7 +378,7 @@ Partial Friend Class TankForm
                     Case GlobalMod.specwinUsageEnum.specwinUsageGlobalEdit
                     Case Else
                         If .TransientSpecialCondition > 0 Then
-                            If .Item(0).NumDataPoints = 0 And .Item(1).NumDataPoints = 0 Then
+                            If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
                                 .TransientSpecialCondition = 0
                             End If
                         End If
@@ -386,7 +386,7 @@ Partial Friend Class TankForm
 
             End If
             ' With no points in either event, the transient model is turned off.
-            If .Item(0).NumDataPoints = 0 And .Item(1).NumDataPoints = 0 Then
+            If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
                 .TransientModel = 0
             End If
         End With

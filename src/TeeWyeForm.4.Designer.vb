@@ -308,7 +308,7 @@ Partial Class TeeWyeForm
         End Get
     End Property
 
-    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
+    Public ReadOnly Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return New System.Windows.Forms.Label()
         End Get

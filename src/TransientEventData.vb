@@ -84,18 +84,18 @@ Class TransientEventData
 		End If
 
 		If UC.CMB_EventFirstObject.Visible Then
-			Me.EventFirstObject = UC.CMB_EventFirstObject.AFTListSelectedValue()
+			Me.EventFirstObject = CType(UC.CMB_EventFirstObject.AFTListSelectedValue(), Integer?)
 			' The location is read whenever its object combo is visible; the location combo's own
 			' visibility is not checked.
-			Me.EventFirstLocation = UC.CMB_EventFirstLocation.AFTListSelectedValue()
+			Me.EventFirstLocation = CType(UC.CMB_EventFirstLocation.AFTListSelectedValue(), Integer?)
 		Else
 			Me.EventFirstObject = -1
 			Me.EventFirstLocation = -1
 		End If
 
 		If UC.CMB_EventSecondObject.Visible Then
-			Me.EventSecondObject = UC.CMB_EventSecondObject.AFTListSelectedValue()
-			Me.EventSecondLocation = UC.CMB_EventSecondLocation.AFTListSelectedValue()
+			Me.EventSecondObject = CType(UC.CMB_EventSecondObject.AFTListSelectedValue(), Integer?)
+			Me.EventSecondLocation = CType(UC.CMB_EventSecondLocation.AFTListSelectedValue(), Integer?)
 		Else
 			Me.EventSecondObject = -1
 			Me.EventSecondLocation = -1

@@ -5,7 +5,7 @@ Option Explicit On
 ''' The user options dialog. The tree on the left lists the option pages (the Options* user
 ''' controls); the page picked is shown on the right. Each page loads its own values when it is
 ''' first shown. OK hands back the values of the general, pipe and junction, workspace colour,
-''' workspace grid and sizing pages that were shown and stores them; the unit pages change the unit
+''' workspace grid, workspace symbol and sizing pages that were shown and stores them; the unit pages change the unit
 ''' preferences as the user picks, and OK stores those.
 ''' </summary>
 Partial Friend Class UserOptionsForm
@@ -208,10 +208,34 @@ Partial Friend Class UserOptionsForm
         ' The unit pages change the unit preferences as the user picks; OK stores them.
         If Pages.ContainsKey("OptionsUnitSystem") Or Pages.ContainsKey("OptionsUnitItems") Then Write_INI_UnitPref()
 
-        If Pages.ContainsKey("OptionsWkspColors") Or Pages.ContainsKey("OptionsWkspGrid") Then
+        If Pages.TryGetValue("OptionsWkspOther", Page) Then
+            With CType(Page, OptionsWkspOther)
+                ' A symbol row that is not ticked stores a blank symbol.
+                COMPDATA.WorkspacePref.ClosedJctSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowJctSpecCon)
+                COMPDATA.WorkspacePref.ClosedPipeSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowPipeSpecCon)
+                COMPDATA.WorkspacePref.PipeFittingSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowPipeFittings)
+                COMPDATA.WorkspacePref.TransientExistsSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowTransData)
+                COMPDATA.WorkspacePref.TransientSpecialConditionSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowSpecConIgnore)
+                COMPDATA.WorkspacePref.GSCVariable = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowGSCVar)
+                COMPDATA.WorkspacePref.GSCGoal = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowGSCGoal)
+                COMPDATA.WorkspacePref.InflowSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowInflow)
+                COMPDATA.WorkspacePref.OutflowSymbol = SymbolOfRow(.GRD_Symbols, OptionsWkspOther.SymbolRowEnum.SymbolRowOutflow)
+                If IsNumeric(.TXT_BackgroundScaling.Text) AndAlso Val(.TXT_BackgroundScaling.Text) > 0 Then COMPDATA.WorkspacePref.BackgroundPictureScaling = CommonNumbers.CSingle(.TXT_BackgroundScaling.Text)
+            End With
+        End If
+
+        If Pages.ContainsKey("OptionsWkspColors") Or Pages.ContainsKey("OptionsWkspGrid") Or Pages.ContainsKey("OptionsWkspOther") Then
             Write_INI_WorkspacePref()
             FORMWorkspace.DiagramWS.Refresh()
         End If
     End Sub
+
+    ''' <summary>The symbol of a row of the workspace symbol grid, or a blank when its Use box is clear.</summary>
+    Private Shared Function SymbolOfRow(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Row As Integer) As String
+        If Grid.Cell(CellPropertySettings.flexcpChecked, Row, 0, Row, 0) <> CellCheckedSettings.flexChecked Then Return " "
+        Dim Symbol As String = Grid.TextMatrix(Row, 2)
+        If String.IsNullOrEmpty(Symbol) Then Return " "
+        Return Symbol.Substring(0, 1)
+    End Function
 
 End Class

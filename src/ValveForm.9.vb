@@ -450,11 +450,11 @@ Partial Friend Class ValveForm
                 Select Case TransientIndex
                     Case 0
                         .ClearAllTransientData(TransientIndex, False, 1)
-                        .Item(TransientIndex).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
+                        .TransientData(TransientIndex).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
                         .RepeatTransient(TransientIndex) = CHK_RepeatTransient_FirstTransient.CheckState
                     Case 1
                         .ClearAllTransientData(TransientIndex, False, 1)
-                        .Item(TransientIndex).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
+                        .TransientData(TransientIndex).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
                         .RepeatTransient(TransientIndex) = CHK_RepeatTransient_SecondTransient.CheckState
                 End Select
             Next
@@ -480,21 +480,21 @@ Partial Friend Class ValveForm
             ' matching the grid headers.
             If .PctDependentValues = 0 Then
                 ' then use the y units for both
-                .Item(0).set_YUnits(1, "None")
-                .Item(1).set_YUnits(1, "None")
+                .TransientData(0).set_YUnits(1, "None")
+                .TransientData(1).set_YUnits(1, "None")
             Else
                 ' here always use percent
-                .Item(0).set_YUnits(1, "Percent")
-                .Item(1).set_YUnits(1, "Percent")
+                .TransientData(0).set_YUnits(1, "Percent")
+                .TransientData(1).set_YUnits(1, "Percent")
             End If
 
             ' Always make the second transient units in terms of time
             ' for the duration of the transient
             If .GroveFlexflowUsed = True Then
                 ' Just added X units for second transient if Grovewalla used equation
-                .Item(1).XUnits = CMB_GroveFlexFloUnits.Text
+                .TransientData(1).XUnits = CMB_GroveFlexFloUnits.Text
             Else
-                .Item(1).XUnits = COMPDATA.ParameterData.PreferredUnits(24)
+                .TransientData(1).XUnits = COMPDATA.ParameterData.PreferredUnits(24)
             End If
 
             For TransientIndex = 0 To 1
@@ -589,7 +589,7 @@ Partial Friend Class ValveForm
                 Case Else
                     ' Outside global edit, a special condition with no data points in either
                     ' transient is reset to 0.
-                    If .TransientSpecialCondition > 0 AndAlso (.Item(0).NumDataPoints = 0 And .Item(1).NumDataPoints = 0) Then
+                    If .TransientSpecialCondition > 0 AndAlso (.TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0) Then
                         .TransientSpecialCondition = 0
                     End If
 

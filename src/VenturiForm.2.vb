@@ -275,7 +275,7 @@ Partial Class VenturiForm
     End Property
 
 
-    Public Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements CodeBase.JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream
+    Public Property cLBL_ConnectedPipe_Upstream As System.Windows.Forms.Label Implements CodeBase.JUNCTION.iSpecWinOptimization.cLBL_ConnectedPipe_Upstream, JUNCTION.iCommonJunctionForm.cLBL_ConnectedPipe_Upstream
         Get
             Return LBL_ConnectedPipe_Upstream
         End Get

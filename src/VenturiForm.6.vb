@@ -448,7 +448,7 @@ Partial Friend Class VenturiForm
         If CurrentJctIndex > 0 Then
             Dim idx2 As Integer
             For idx2 = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                Dim idx As Integer = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).Item(idx2))
+                Dim idx As Integer = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(idx2))
                 ' A negative result means the alert is not in the rebuilt list, so it is skipped.
                 If idx >= 0 Then LST_DesignAlerts.SetItemChecked(idx, True)
             Next

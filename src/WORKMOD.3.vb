@@ -675,7 +675,7 @@ Partial Module WORKMOD
 		AutoSaveObj = Nothing
 		ConductivityObj = Nothing
 
-		Erase TransOutFile
+		TransOutFile = Nothing
 
 	End Sub
 

@@ -56,6 +56,12 @@ Partial Module WORKMOD
 
         WorkspaceDelete(SetUndo, False, UndoRedoMgr.ActionSetTypeEnum.actionSetCut, True)
 
+        ' The paste preview pastes the clipboard and cuts it again at once (PrePaste); the undo set
+        ' of that paste is taken back with it.
+        If Not SetUndo And Not DupSpecial Then
+            UndoRedoManager.RemoveTopUndoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
+        End If
+
         If SetUndo Then
             FORMWorkspace.UndoString = ClipString
             FORMWorkspace.UndoFlag = editEnum.EditCut
@@ -122,8 +128,9 @@ Partial Module WORKMOD
             End If
         End If
 
-        ' Connections may have changed, so the results no longer fit the model.
-        Call ModelChangeEffect(-1)
+        ' Connections may have changed, so the results no longer fit the model. An undo or redo
+        ' leaves that to CheckForClearOutput.
+        If Not FromUndoAction Then Call ModelChangeEffect(-1)
         If FORMMenus.tb_View_ShowObjectStatus.Pressed Then AutoConnectAll(True)
 
         FORMWorkspace.DiagramWS.Invalidate()
@@ -217,7 +224,7 @@ Partial Module WORKMOD
         If Not OnlyJctType Then
             SwitchAndDeleteLabel(JctIndex)
             WkspGroups.UpdateGroupsOnPipeJctDelete(objtypesEnum.objtypeJct, JctNumber, JctIndex)
-            JctTagRegister.DeleteTag(JctNumber, ScenarioMgr.CurrentPathName)
+            JctTagRegister.DeleteTag(JctNumber, ScenarioMgr.CurrentPathName, True)
             ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).RemoveScenarioJctPipe(1, JctNumber)
             ScenarioMgr.RemoveChildrenTags(1, ScenarioMgr.CurrentPathName, JctNumber)
         End If
@@ -449,9 +456,13 @@ Partial Module WORKMOD
             NumSelected = SelectedObjs.NumSelectedJcts() + SelectedObjs.NumSelectedPipes() + SelectedObjs.NumSelectedAnnotations()
         End If
         ClipHasObjects = False
-        If My.Computer.Clipboard.ContainsText() Then
-            ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
-        End If
+        Try
+            If My.Computer.Clipboard.ContainsText() Then
+                ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
+            End If
+        Catch ex As Exception
+            ' A clipboard held by another program counts as holding no objects.
+        End Try
 
         With FORMMenus
             If .PrimaryWindowActive = PrimaryWindowEnum.WORKSPACE_WINDOW Then

@@ -337,10 +337,10 @@ Partial Module WORKMOD
 
         ' Unselect all presently selected objects (pipes and junctions)
         For Index = 1 To SelectedObjs.NumSelectedPipes
-            PipeObj(SelectedObjs.GetSelectedPipe(Index)).Selected() = False
+            PipeObj(SelectedObjs.GetSelectedPipe(Index)).Selected = False
         Next Index
         For Index = 1 To SelectedObjs.NumSelectedJcts
-            JctObj(SelectedObjs.GetSelectedJct(Index)).Selected() = False
+            JctObj(SelectedObjs.GetSelectedJct(Index)).Selected = False
         Next Index
         For Index = 1 To SelectedObjs.NumSelectedAnnotations
             AnnotationMgr.Annotation(SelectedObjs.GetSelectedAnnotation(Index)).Selected = False
@@ -437,11 +437,11 @@ Partial Module WORKMOD
         ' Color everything red
         FORMWorkspace.DiagramWS.Selection.Clear()
         For Index = 1 To SelectedObjs.NumSelectedPipes()
-            PipeObj(SelectedObjs.GetSelectedPipe(Index)).Selected() = True
+            PipeObj(SelectedObjs.GetSelectedPipe(Index)).Selected = True
             FORMWorkspace.DiagramWS.Selection.Add(PipeObj(SelectedObjs.GetSelectedPipe(Index)).GoPipe)
         Next Index
         For Index = 1 To SelectedObjs.NumSelectedJcts()
-            JctObj(SelectedObjs.GetSelectedJct(Index)).Selected() = True
+            JctObj(SelectedObjs.GetSelectedJct(Index)).Selected = True
             FORMWorkspace.DiagramWS.Selection.Add(JctObj(SelectedObjs.GetSelectedJct(Index)).GoJunction.Image)
         Next Index
         With AnnotationMgr

@@ -496,7 +496,7 @@ Friend Class cGraphTransient
         End If
         ' Timer gives seconds, so the difference added at the end is the elapsed time of this
         ' call.
-        StopTime = Timer
+        StopTime = DateAndTime.Timer
         If FirstPlot Then
             ' Rows run from 1 to plots * groups * axes, with the second-axis rows last. Columns
             ' run from 1 to NumProfilePoints, and column 0 is used only to mark second-axis rows.
@@ -772,7 +772,7 @@ Friend Class cGraphTransient
                 FRMGraph.JunctionLabels.Add(JctLabel)
             Next
         End If
-        TimeTransferringToGraph = TimeTransferringToGraph + Timer - StopTime
+        TimeTransferringToGraph = TimeTransferringToGraph + DateAndTime.Timer - StopTime
         LoadChart(XData, YData, FirstPlot, DictJctLabels, ScenarioIndex)
     End Sub
 
