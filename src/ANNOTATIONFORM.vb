@@ -55,9 +55,9 @@ Partial Friend Class AnnotationForm
                 Dim base As Integer
                 Dim Index As Integer
                 For Index = 1 To mvarEditAnnotList.NumElements
-                    base = CInt(mvarEditAnnotList.item(Index))
+                    base = CInt(mvarEditAnnotList.Element(Index))
                     If base > 0 Then
-                        AnnotationMgr.item(base).CopyDataFromGrid(TempAnnotation, .GRD_SpecificPipeChanges)
+                        AnnotationMgr.Annotation(base).CopyDataFromGrid(TempAnnotation, .GRD_SpecificPipeChanges)
                     End If
                 Next
             End If
@@ -274,8 +274,8 @@ Partial Friend Class AnnotationForm
         Else
             ' Only the single-edit path sets CurrentGoAnnotation. Global edit never reaches the
             ' geometry code in BTN_OK that reads it.
-            CurrentGoAnnotation = AnnotationMgr.Item(ObjIndex).GoAnnotation
-            TempObj = AnnotationMgr.Item(ObjIndex)
+            CurrentGoAnnotation = AnnotationMgr.Annotation(ObjIndex).GoAnnotation
+            TempObj = AnnotationMgr.Annotation(ObjIndex)
             Me.Text = "Edit Annotation"
             mvarFormUsageType = formusageEnum.formUsageManagerEdit
         End If
@@ -560,7 +560,7 @@ Partial Friend Class AnnotationForm
                 TempObj = AnnotationMgr.CreateNew(GoAnnot)
                 ObjIndex = AnnotationMgr.NumAnnotations
             Else
-                TempObj = AnnotationMgr.Item(ObjIndex)
+                TempObj = AnnotationMgr.Annotation(ObjIndex)
             End If
             'OK, at this point we have a good object to put the data into.
 
@@ -635,7 +635,7 @@ Partial Friend Class AnnotationForm
                 End If
             End With
             Call AnnotationMgr.CreateVSDrawObj(ParentFormType, ObjIndex)
-            With AnnotationMgr.Item(ObjIndex)
+            With AnnotationMgr.Annotation(ObjIndex)
                 Select Case .OwnerForm
                     Case 1
                         ' If it is already on the visual report, nothing moves. Otherwise it
@@ -739,7 +739,7 @@ Partial Friend Class AnnotationForm
             ' starting values.
             TempObj = New CAnnotation(Annot)
         Else
-            TempObj = AnnotationMgr.Item(Me.ObjIndex)
+            TempObj = AnnotationMgr.Annotation(Me.ObjIndex)
         End If
 
 

@@ -262,7 +262,7 @@ Partial Friend Class AddLossEditForm
             ' Order matters here. Type is filled from the selected category, and sub type from the
             ' selected type, so the category must be selected before this line and the type before
             ' 901.
-            Call AddLossMgr.Item(CatNum).FillLossTypeCombo(Me.CMB_Type, False)
+            Call AddLossMgr.AddLossCategory(CatNum).FillLossTypeCombo(Me.CMB_Type, False)
             If LossIndex > 0 Then
                 OpResult = Change_ComboBox_ListIndex(Me.CMB_Type, AddLossMgr.AddLossItem(LossIndex).AddLossType, False, False, False)
             End If
@@ -270,7 +270,7 @@ Partial Friend Class AddLossEditForm
 
             'Fill the SubType information
             TypeNum = CMB_Type.SelectedItem.value
-            Call AddLossMgr.Item(CatNum).FillLossSubTypeCombo(Me.CMB_SubType, TypeNum, True)
+            Call AddLossMgr.AddLossCategory(CatNum).FillLossSubTypeCombo(Me.CMB_SubType, TypeNum, True)
             If LossIndex > 0 Then
                 If Not String.IsNullOrEmpty(AddLossMgr.AddLossItem(LossIndex).AddLossSubType) Then
                     OpResult = Change_ComboBox_ListIndex(Me.CMB_SubType, AddLossMgr.AddLossItem(LossIndex).AddLossSubType, False, False, False)
@@ -281,7 +281,7 @@ Partial Friend Class AddLossEditForm
             Call EnableComboBox(Me.CMB_SubType, True, False)
 
             'Fill the Geometry information
-            Call AddLossMgr.Item(CatNum).FillGeometryComboForCategory(Me.CMB_Geometry, False)
+            Call AddLossMgr.AddLossCategory(CatNum).FillGeometryComboForCategory(Me.CMB_Geometry, False)
             Call EnableComboBox(Me.CMB_Geometry, True, False)
 
             If LossIndex > 0 Then
@@ -366,7 +366,7 @@ Partial Friend Class AddLossEditForm
             'Load Each Category Loss
             For CatNum = 1 To 7
                 'This is a little redundant because of data structure
-                Call AddLossMgr.Item(CatNum).FillLossTree(TVW_AddLosses)
+                Call AddLossMgr.AddLossCategory(CatNum).FillLossTree(TVW_AddLosses)
             Next
         End With
 
@@ -572,7 +572,7 @@ Partial Friend Class AddLossEditForm
         ' Resetting to 0 means "nothing selected", which differs from -1, the marker for a new
         ' item.
         WorkingLossIndex = 0
-        AddLossMgr.Item(FittingsCat).SetTypeInfo()
+        AddLossMgr.AddLossCategory(FittingsCat).SetTypeInfo()
 
         ' LoadLossTree clears every node, so the node for the saved item is searched for only
         ' after the reload.
@@ -671,7 +671,7 @@ Partial Friend Class AddLossEditForm
 
             'Add Loss: Leave code in sequence format
             '*********************************************************
-            AddLossMgr.Item(FittingsCat).SetTypeInfo()
+            AddLossMgr.AddLossCategory(FittingsCat).SetTypeInfo()
 
             'Update Form
             '********************************************************
@@ -739,8 +739,8 @@ Partial Friend Class AddLossEditForm
             CategoryNum = CMB_Category.SelectedItem.Value
 
             'Fill the Type information
-            Call AddLossMgr.Item(CategoryNum).FillLossTypeCombo(Me.CMB_Type, False)
-            Call AddLossMgr.Item(CategoryNum).FillGeometryComboForCategory(Me.CMB_Geometry, False)
+            Call AddLossMgr.AddLossCategory(CategoryNum).FillLossTypeCombo(Me.CMB_Type, False)
+            Call AddLossMgr.AddLossCategory(CategoryNum).FillGeometryComboForCategory(Me.CMB_Geometry, False)
         End If
         If CategoryNum = 7 Then
             LBL_LossModel.Visible = False
@@ -798,7 +798,7 @@ Partial Friend Class AddLossEditForm
         If CategoryNum = -1 Or TypeNum = -1 Then Exit Sub
 
         'Fill the SubType information
-        Call AddLossMgr.Item(CategoryNum).FillLossSubTypeCombo(Me.CMB_SubType, TypeNum, True)
+        Call AddLossMgr.AddLossCategory(CategoryNum).FillLossSubTypeCombo(Me.CMB_SubType, TypeNum, True)
 
     End Sub
 

@@ -261,9 +261,9 @@ Partial Friend Class AddLossPipeForm
             LossType = CInteger(RightX(LocalGrid.get_RowData(LocalGrid.Row), 1), False)
             If LossType > 0 Then
                 If LocalGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, LocalGrid.Row, 3) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
-                    AddLossMgr.get_AddLossItem(LossType).IsFavorite = True
+                    AddLossMgr.AddLossItem(LossType).IsFavorite = True
                 Else
-                    AddLossMgr.get_AddLossItem(LossType).IsFavorite = False
+                    AddLossMgr.AddLossItem(LossType).IsFavorite = False
                 End If
             End If
 
@@ -291,13 +291,13 @@ Partial Friend Class AddLossPipeForm
 
                 ' A flow-dependent K cannot be valued here. The row shows a marker, stores 0 and
                 ' adds nothing to the category total.
-                If AddLossMgr.get_AddLossItem(LossType).IsDynamicK Then
+                If AddLossMgr.AddLossItem(LossType).IsDynamicK Then
                     'Darby 3K
                     LocalGrid.set_TextMatrix(LocalGrid.Row, 2, COMMON.GetSpecialOutputText(COMMON.GetSpecialOutputFlags(3, False)))
                     LocalGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, LocalGrid.Row, 2) = 0
 
                 Else
-                    LossK = AddLossMgr.get_AddLossItem(LossType).CalcLossForItem(-1, PipeDiameter, 0)
+                    LossK = AddLossMgr.AddLossItem(LossType).CalcLossForItem(-1, PipeDiameter, 0)
                     ' K per item times quantity, e.g. 0.30 with 4 items gives 1.20.
                     LossK = LossK * CatCount
 
@@ -338,9 +338,9 @@ Partial Friend Class AddLossPipeForm
                 LBL_LossK1_Bends.Visible = True
                 LBL_LossKi_Bends.Visible = True
                 LBL_LossKd_Bends.Visible = True
-                LBL_LossK1_Bends.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue
-                LBL_LossKi_Bends.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue2
-                LBL_LossKd_Bends.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue3
+                LBL_LossK1_Bends.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue
+                LBL_LossKi_Bends.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue2
+                LBL_LossKd_Bends.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue3
             ElseIf LocalTabIndex = TAB_Losses.TabPages.IndexOf(TAB_Valves) Then
                 LBL_K1_Valves.Visible = True
                 LBL_Ki_Valves.Visible = True
@@ -348,9 +348,9 @@ Partial Friend Class AddLossPipeForm
                 LBL_LossK1_Valves.Visible = True
                 LBL_LossKi_Valves.Visible = True
                 LBL_LossKd_Valves.Visible = True
-                LBL_LossK1_Valves.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue
-                LBL_LossKi_Valves.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue2
-                LBL_LossKd_Valves.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue3
+                LBL_LossK1_Valves.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue
+                LBL_LossKi_Valves.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue2
+                LBL_LossKd_Valves.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue3
             ElseIf LocalTabIndex = TAB_Losses.TabPages.IndexOf(TAB_CheckValves) Then
                 LBL_K1_CheckValves.Visible = True
                 LBL_Ki_CheckValves.Visible = True
@@ -358,9 +358,9 @@ Partial Friend Class AddLossPipeForm
                 LBL_LossK1_CheckValves.Visible = True
                 LBL_LossKi_CheckValves.Visible = True
                 LBL_LossKd_CheckValves.Visible = True
-                LBL_LossK1_CheckValves.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue
-                LBL_LossKi_CheckValves.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue2
-                LBL_LossKd_CheckValves.Text = AddLossMgr.get_AddLossItem(LocalLossIndex).LossValue3
+                LBL_LossK1_CheckValves.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue
+                LBL_LossKi_CheckValves.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue2
+                LBL_LossKd_CheckValves.Text = AddLossMgr.AddLossItem(LocalLossIndex).LossValue3
             End If
         Else
             If LocalTabIndex = TAB_Losses.TabPages.IndexOf(TAB_Bends) Then
@@ -452,7 +452,7 @@ Partial Friend Class AddLossPipeForm
         ' The K labels are worked out for the current PipeDiameter. Darby 3K items show their
         ' three constants instead.
         If Edit_K_Flowrate Then
-            With AddLossMgr.get_AddLossItem(LossType)
+            With AddLossMgr.AddLossItem(LossType)
                 Select Case .LossModelType
                     Case lossModelEnum.lossModelKConstant
                         LocalLabel_ItemLoss.Text = "K:"
@@ -485,7 +485,7 @@ Partial Friend Class AddLossPipeForm
             LocalLabel_LossK.Visible = True
 
             ' change image on screen
-            Select Case AddLossMgr.get_AddLossItem(LossType).Source
+            Select Case AddLossMgr.AddLossItem(LossType).Source
                 Case CAddLoss.addlossSourceEnum.addlossSourceCrane, CAddLoss.addlossSourceEnum.addlossSourceIdelchik, CAddLoss.addlossSourceEnum.addlossSourceMiller
                     ChangeImage(AddLossMgr.get_AddLossItem(LossType).ID, LocalTabIndex)
                 Case Else

@@ -46,7 +46,7 @@ Partial Friend Class AnnotationManagerForm
 
 			For Rw As Integer = aCL To R
 
-				TempAnnot = .Item(Rw)
+				TempAnnot = .Annotation(Rw)
 
 				' Flag cells are only ever set to "X" here, never blanked, so SetupGrid must run
 				' before this.
@@ -219,7 +219,7 @@ Partial Friend Class AnnotationManagerForm
 			' rather than hiding all of them.
 			For Rw = 1 To .Rows - 1
 				If .Cell(CellPropertySettings.flexcpChecked, Rw, 0, Rw, 0) = CellCheckedSettings.flexChecked Then
-					TempAnnot = COMPDATA.AnnotationMgr.Item(Rw)
+					TempAnnot = COMPDATA.AnnotationMgr.Annotation(Rw)
 					With TempAnnot
 						If .Hidden Then
 							.Hidden = False
@@ -267,7 +267,7 @@ Partial Friend Class AnnotationManagerForm
 
 			For Rw = 1 To .Rows - 1
 				If .Cell(CellPropertySettings.flexcpChecked, Rw, 0, Rw, 0) = CellCheckedSettings.flexChecked Then
-					TempAnnot = COMPDATA.AnnotationMgr.Item(Rw)
+					TempAnnot = COMPDATA.AnnotationMgr.Annotation(Rw)
 					' The current scenario is removed from the annotation before
 					' SwitchAndDeleteAnnotation is called for that same row.
 					TempAnnot.RemoveScenario(COMPDATA.ScenarioMgr.CurrentPathName)

@@ -50,7 +50,7 @@ Partial Friend Class BatchManagerForm
           LST_Files.BindStart()
           With ScenarioMgr
             For S = 1 To .NumberOfSelectedScenarios
-              LST_Files.AFTListAdd(.Scenario(.SelectedScenarios(S)).FullPath)
+              LST_Files.AFTListAdd(.Scenario(.SelectedScenario(S)).FullPath)
             Next S
           End With
           LST_Files.BindEnd()

@@ -191,7 +191,7 @@ Partial Friend Class CExcelExportManager
                     '    see if any objtypeSummaryTables fits the bill
                     For i = 1 To 29
                         ' Junction grid tags 1 to 29 all map to the generic junction type.
-                        If FORMOutput.JctGridTag(i) = QuickGrid.Tag Then
+                        If FORMOutput.GridTagJctAll(i) = QuickGrid.Tag Then
                             ObjectType = objtypesEnum.objtypeJct
                             Exit For
                         End If

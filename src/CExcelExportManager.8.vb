@@ -215,10 +215,10 @@ Partial Friend Class CExcelExportManager
                         Select Case ExportItem.SourceObjectType
                             Case COMPDATA.objtypesEnum.objtypeSizingPipeDesignReq
 
-                                HeaderStr = PipeConstraints.ConstraintTypeFamilyName(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).Item(1))
+                                HeaderStr = PipeConstraints.ConstraintTypeFamilyName(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                 HeaderStr = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, HeaderStr)
 
-                                ThisConstraint = PipeConstraints.Item(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).Item(1))
+                                ThisConstraint = PipeConstraints.ConstraintIndex(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                 ' A negative type marks a lower limit ("> value") and a positive
                                 ' one an upper limit ("< value"). Zero shows the value with no
                                 ' sign. The set name goes on a third line in brackets.
@@ -251,10 +251,10 @@ Partial Friend Class CExcelExportManager
 
                                     End Select
 
-                                    HeaderStr = Constraint.ConstraintTypeFamilyName(Constraint.ConstraintSet(ParameterList(HeaderCount)).Item(1))
+                                    HeaderStr = Constraint.ConstraintTypeFamilyName(Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                     HeaderStr = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, HeaderStr)
 
-                                    ThisConstraint = Constraint.Item(Constraint.ConstraintSet(ParameterList(HeaderCount)).Item(1))
+                                    ThisConstraint = Constraint.ConstraintIndex(Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                     If ThisConstraint < 0 Then
                                         HeaderStr = HeaderStr & vbCrLf & "> " & Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintValue(1) & " " & Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintUnits(1)
                                     ElseIf ThisConstraint > 0 Then
@@ -341,7 +341,7 @@ Partial Friend Class CExcelExportManager
                                 ' units, parameter and type.
                                 ConstraintValue = PipeConstraints.ConstraintSet(SelectConstraint).ConstraintValue(1)
                                 ConstraintUnits = PipeConstraints.ConstraintSet(SelectConstraint).ConstraintUnits(1)
-                                ConstraintParameterID = PipeConstraints.ConstraintSet(SelectConstraint).Item(1)
+                                ConstraintParameterID = PipeConstraints.ConstraintSet(SelectConstraint).ConstraintIndex(1)
 
                                 ConstraintType = PipeConstraints.ConstraintType(PipeConstraints.ConstraintSet(SelectConstraint)(1))
 
@@ -388,7 +388,7 @@ Partial Friend Class CExcelExportManager
 
                                 ConstraintValue = CC.ConstraintSet(ConstraintIndex).ConstraintValue(1)
                                 ConstraintUnits = CC.ConstraintSet(ConstraintIndex).ConstraintUnits(1)
-                                ConstraintParameterID = CC.ConstraintSet(ConstraintIndex).Item(1)
+                                ConstraintParameterID = CC.ConstraintSet(ConstraintIndex).ConstraintIndex(1)
 
                                 ConstraintType = CC.ConstraintType(CC.ConstraintSet(ConstraintIndex)(1))
 

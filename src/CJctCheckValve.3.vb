@@ -841,7 +841,7 @@ Partial Friend Class CJctCheckValve
             ClearAllJctTypeMDParams()
             With mvarMDStore
                 For i = 1 To .NumElements
-                    Me.SetJctTypeMDParam(.Item(i), True)
+                    Me.SetJctTypeMDParam(.Element(i), True)
                 Next i
             End With
         End If

@@ -24,7 +24,7 @@ Partial Class CJctCommon
         mStr.Append("," & ToSTR(Number))
         mStr.Append("," & ToSTR(CInt(GetAppNumber(""))))
         mStr.Append("," & ToSTR(CInt(SpecificJunctionType.JctTypeVerNum)))
-        mStr.Append("," & Name.Trim)
+        mStr.Append("," & If(Name, "").Trim)
         mStr.Append("," & ToSTR(NumberOfPipes))
         For i = 1 To NumberOfPipes
             mStr.Append("," & ToSTR(PipeNumber(i)))
@@ -40,21 +40,21 @@ Partial Class CJctCommon
         mStr.Append("," & CBooleanWrite(Locked))
         mStr.Append("," & CDecimalWrite(ToSTR(Elevation)))
         mStr.Append("," & CDecimalWrite(ToSTR(ElevationOut)))
-        mStr.Append("," & ElevationUnits.Trim)
+        mStr.Append("," & If(ElevationUnits, "").Trim)
         mStr.Append("," & ToSTR(CInt(SecondElevationUsed)))
         mStr.Append("," & CDecimalWrite(ToSTR(XActual)))
         mStr.Append("," & CDecimalWrite(ToSTR(YActual)))
         mStr.Append("," & CDecimalWrite(ToSTR(ZActual)))
-        mStr.Append("," & ActualXYZUnits.Trim)
+        mStr.Append("," & If(ActualXYZUnits, "").Trim)
         mStr.Append("," & CDecimalWrite(ToSTR(DesignFactor)))
         mStr.Append("," & ToSTR(InitialPressureType))
         mStr.Append("," & CDecimalWrite(ToSTR(InitialPressure)))
-        mStr.Append("," & InitialPressureUnits.Trim)
+        mStr.Append("," & If(InitialPressureUnits, "").Trim)
         mStr.Append("," & CDecimalWrite(ToSTR(InitialTemperature)))
-        mStr.Append("," & InitialTemperatureUnits.Trim)
+        mStr.Append("," & If(InitialTemperatureUnits, "").Trim)
         mStr.Append("," & ToSTR(NumInitialConcentrations))
-        mStr.Append("," & CustomName.Trim)
-        mStr.Append("," & RawDataFileName.Trim)
+        mStr.Append("," & If(CustomName, "").Trim)
+        mStr.Append("," & If(RawDataFileName, "").Trim)
         mStr.Append("," & ToSTR(SpecialCondition))
         mStr.Append("," & ToSTR(ModelStatus))
         ' An empty closed-by marker is written as "None", as ParseData reads it.
@@ -82,7 +82,7 @@ Partial Class CJctCommon
             ' Tagged block 1: workspace label font and transient output.
             mStr.Append(",1")
             mStr.Append("," & CBooleanWrite(WSLabelDefaultLocation))
-            mStr.Append("," & WSLabelFontname)
+            mStr.Append("," & If(WSLabelFontname, ""))
             mStr.Append("," & CDecimalWrite(ToSTR(WSLabelFontSize)))
             mStr.Append("," & ToSTR(WSLabelFontBold))
             mStr.Append("," & ToSTR(WSLabelFontItalic))
@@ -100,7 +100,8 @@ Partial Class CJctCommon
         Next i
         mStr.Append(",-999")
 
-        mStr.Append("," & SpecificJunctionType.BuildJctTypeData(CustomJctDataOnly))
+        ' The type data starts with its own separator.
+        mStr.Append(SpecificJunctionType.BuildJctTypeData(CustomJctDataOnly))
 
         Return mStr.ToString
     End Function
@@ -111,7 +112,7 @@ Partial Class CJctCommon
     ''' OrigJctType is the type stored in the file when the caller knows it (-1: read it from the
     ''' record); the type-specific data is read only when it matches the current type.
     ''' </summary>
-    Public Sub ParseData(ByRef DataString As String, ByRef CommonJctDataOnly As Boolean, Optional ByRef OrigFileAppNum As appNumbers = appNumbers.appNumberCurrent, Optional ByRef OrigFileVer As Single = 0, Optional ByRef OrigJctType As Integer = -1)
+    Public Sub ParseData(ByRef DataString As String, Optional ByRef CommonJctDataOnly As Boolean = False, Optional ByRef OrigFileAppNum As appNumbers = appNumbers.appNumberCurrent, Optional ByRef OrigFileVer As Single = 0, Optional ByRef OrigJctType As Integer = -1)
         Dim IPos As Integer
         Dim SepType As Integer = 0
         Dim ErrFlag As Integer = 0

@@ -1263,7 +1263,7 @@ Friend Class CJctFlowKnown
         With mvarMDStore
             For J = 1 To .NumElements
                 ' SetJctTypeMDParam appends, so the stored order comes back unchanged.
-                SetJctTypeMDParam(.ElementAt(J), True)
+                SetJctTypeMDParam(.Element(J), True)
             Next
         End With
         'don't kill now so that multiple temp states can be saved and restored

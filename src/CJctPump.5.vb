@@ -432,7 +432,7 @@ Partial Friend Class CJctPump
 		
 		With mvarMDStore
 			For j = 1 To .NumElements
-				SetJctTypeMDParam(.Item(j), True)
+				SetJctTypeMDParam(.Element(j), True)
 			Next j
 		End With
 		

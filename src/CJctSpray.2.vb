@@ -370,7 +370,7 @@ End Function
 
         With mvarMDStore
             For I = 1 To .NumElements
-                SetJctTypeMDParam(.Item(I), True)
+                SetJctTypeMDParam(.Element(I), True)
             Next I
         End With
 

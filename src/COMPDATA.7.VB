@@ -332,7 +332,7 @@ ErrorHandler:
             With RawDataManager
                 MsgBox(.ObjectErrorString(.DataSet(TempRawDataObj.TempObjIndex)), MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
                 RawDataManager.ClearAllObjects()
-                ScenarioMgr.CurrentScenario.EmptyScenarioFile = True
+                ScenarioMgr.ActiveScenario.EmptyScenarioFile = True
                 Answer = WriteInitialScenarioDataToFile
                 End
             End With

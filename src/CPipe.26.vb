@@ -714,7 +714,7 @@ Partial Friend Class CPipe
 
         With AddLossObj
             For addLossCount = 1 To .NumAddLosses
-                If .Item(addLossCount) <> eAlternateLossEnum.NONE Then
+                If .LossCategory(addLossCount) <> eAlternateLossEnum.NONE Then
                     If COMPDATA.AddLossMgr.AddLossItem(.LossIndex(addLossCount)) IsNot Nothing Then
                         If COMPDATA.AddLossMgr.AddLossItem(.LossIndex(addLossCount)).IsDynamicK = True Then
                             PipeHasDynamicLosses = True

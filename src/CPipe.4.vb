@@ -517,7 +517,7 @@ Partial Friend Class CPipe
 		With PipeObj(OtherPipeIndex).AddLossObj
 			For I = 1 To .NumAddLosses
 				J = AddLossMgr.GetAddLossIndex(.LossID(I))
-				Call mvarAddLossObj.AddNewLoss(.AddLossCat(I), .LossID(I), .Quantity(I), .Angle(I), .AreaRatio(I), J)
+				Call mvarAddLossObj.AddNewLoss(.LossCategory(I), .LossID(I), .Quantity(I), .Angle(I), .AreaRatio(I), J)
 			Next I
 		End With
 		mvarPipeLossString = mvarAddLossObj.BuildLossString()

@@ -201,7 +201,7 @@ Partial Friend Class CScenario
 
         With ScenarioGSCVariables
             For i = 1 To .NumElements
-                Jctstr = .Value(i)
+                Jctstr = .Element(i)
                 ID = CInt(Jctstr)
                 NumChildren = GSCManager.GetVariableIndexFromID(ID)
                 If NumChildren > 0 Then
@@ -221,7 +221,7 @@ Partial Friend Class CScenario
 
         With ScenarioGSCGoals
             For i = 1 To .NumElements
-                Jctstr = .Value(i)
+                Jctstr = .Element(i)
                 ID = CInt(Jctstr)
                 NumChildren = GSCManager.GetGoalIndexFromID(ID)
                 If NumChildren > 0 Then

@@ -282,4 +282,159 @@ Partial Friend Class CScenario
     End Sub
 #End Region
 
+#Region "Saved results and settings"
+    ' Set when the scenario's file data is empty (nothing stored for the scenario yet).
+    Friend EmptyScenarioFile As Boolean
+
+    ''' <summary>Puts the GSC variable results of archive set ArchiveNum back into the GSC manager.</summary>
+    Friend Sub UnarchiveGSCVariableData(ByVal ArchiveNum As Integer)
+        If EXE_Mode Then On Error Resume Next
+        Dim I As Integer
+        If ArchiveNum < 1 Or ArchiveNum > mvarNumArchiveSets Then Exit Sub
+        For I = 1 To System.Math.Min(mvarNumArchiveGSCVariables, GSCManager.NumVariables)
+            GSCManager.VariableObj(I).UnarchiveOutput(mvarGSCVariableArchiveData(I, ArchiveNum))
+        Next I
+    End Sub
+
+    ''' <summary>Puts the GSC goal results of archive set ArchiveNum back into the GSC manager.</summary>
+    Friend Sub UnarchiveGSCGoalData(ByVal ArchiveNum As Integer)
+        If EXE_Mode Then On Error Resume Next
+        Dim I As Integer
+        If ArchiveNum < 1 Or ArchiveNum > mvarNumArchiveSets Then Exit Sub
+        For I = 1 To System.Math.Min(mvarNumArchiveGSCGoals, GSCManager.NumGoals)
+            GSCManager.GoalObj(I).UnarchiveOutput(mvarGSCGoalArchiveData(I, ArchiveNum))
+        Next I
+    End Sub
+
+    ''' <summary>A renamed group keeps its place in the fluid groups applied to the scenario and its parent.</summary>
+    Friend Sub ChangeFluidGroupsOnGroupRename(ByRef OldName As String, ByRef NewName As String)
+        If EXE_Mode Then On Error Resume Next
+        Dim Groups As CDynArray
+        Dim I As Integer
+        For Each Groups In New CDynArray() {ScenarioFluidGroupApplied, mvarParentFluidGroupApplied}
+            If Groups IsNot Nothing Then
+                For I = 1 To Groups.NumElements
+                    If CStr(Groups(I)) = OldName Then Groups(I) = NewName
+                Next I
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Reads the archived sizing results of the pipes (the lines WriteScenarioArchiveOptPipeData
+    ''' writes). Returns 0, or -1 when the count line cannot be read.
+    ''' </summary>
+    Friend Function ReadScenarioArchiveOptPipeData(ByRef FileNum As Integer) As Integer
+        If EXE_Mode Then On Error Resume Next
+        Dim NumLines, I, j As Integer
+        Dim sdata As String
+
+        ReadScenarioArchiveOptPipeData = 0
+        Call READMOD.NEWReadNumberOfItems(FileNum, "NumberOfArchiveOptPipes", mvarNumArchiveOptPipes, NumLines, False)
+        If NumLines <> 0 Then
+            ReadScenarioArchiveOptPipeData = -1
+            Exit Function
+        End If
+
+        ReDim mvarOptPipeArchiveData(mvarNumArchiveOptPipes, mvarNumArchiveSets)
+        For I = 1 To mvarNumArchiveSets
+            For j = 1 To mvarNumArchiveOptPipes
+                sdata = NewLineInput(FileNum)
+                mvarOptPipeArchiveData(j, I) = sdata.Trim()
+            Next j
+        Next I
+    End Function
+
+    ''' <summary>
+    ''' Reads the scenario's transient control section ("[TRANSIENT CONTROL]" for the base scenario,
+    ''' else "[TRANSIENT CONTROL -- SCENARIO #n -- name]") into its stored lines.
+    ''' </summary>
+    Friend Sub ReadScenarioTransientControl(ByRef FileNum As Integer, ByRef ScenarioNum As Integer, ByRef ErrLocation As String)
+        If EXE_Mode Then On Error Resume Next
+        Dim Terminate As Integer
+
+        ErrLocation = "Scenario Transient Control"
+        Terminate = 0
+        If ScenarioNum = 1 Then
+            NEWLoadHeadingData(FileNum, "[TRANSIENT CONTROL]", Terminate, False, False, True)
+            If Terminate = 0 Then
+                NEWLoadHeadingData(FileNum, "[TRANSIENT CONTROL -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Me.Name & "]", Terminate, True, False, False)
+            End If
+        Else
+            NEWLoadHeadingData(FileNum, "[TRANSIENT CONTROL -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Me.Name & "]", Terminate, True, False, False)
+        End If
+        If Terminate > 0 Then
+            ReturnLinesStoredAsDictionary(mvarTransientControlData)
+        End If
+        ErrLocation = ""
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the stored database connection lines ("Number of Databases", "Database1" ...) from
+    ''' the model's non-static databases, as BuildDBConnects reads them: only connections that
+    ''' differ from the parent's, plus a deleted marker for each parent connection the scenario
+    ''' no longer has; every connection for the base scenario, a disconnected scenario or a forced
+    ''' full build.
+    ''' </summary>
+    Friend Sub UpdateCurrentScenarioDBConnections(Optional ByRef ForceFullBuild As Boolean = False)
+        If EXE_Mode Then On Error Resume Next
+        Dim XBuild As Boolean
+        Dim Loc, I, NumLines As Integer
+        Dim DBStr As String
+        Dim Found As Boolean
+        Dim Lines As New List(Of String)
+
+        mvarDBConnection.Clear()
+        XBuild = ForceFullBuild Or DisconnectedFlag Or ScenarioMgr.GetScenarioIndex(FullPath) = 1
+
+        For Loc = COMPDATA.NumStaticDatabases + 1 To COMPDATA.NumDatabases
+            DBStr = COMPDATA.DatabaseObj(Loc).BuildDBString()
+            Found = False
+            If Not XBuild Then
+                For I = 1 To mvarNumParentDBConnects
+                    If mvarParentDBObjs(I).BuildDBString() = DBStr Then
+                        Found = True
+                        Exit For
+                    End If
+                Next I
+            End If
+            If Not Found Then Lines.Add(DBStr)
+        Next Loc
+
+        If Not XBuild Then
+            For I = 1 To mvarNumParentDBConnects
+                Found = False
+                For Loc = COMPDATA.NumStaticDatabases + 1 To COMPDATA.NumDatabases
+                    If COMPDATA.DatabaseObj(Loc).Description = mvarParentDBObjs(I).Description Then
+                        Found = True
+                        Exit For
+                    End If
+                Next Loc
+                If Not Found Then Lines.Add(DeletedDBString(mvarParentDBObjs(I)))
+            Next I
+        End If
+
+        If Lines.Count = 0 Then Exit Sub
+        mvarDBConnection.Add("Number of Databases", ToSTR(Lines.Count))
+        For NumLines = 1 To Lines.Count
+            mvarDBConnection.Add("Database" & ToSTR(NumLines), Lines(NumLines - 1))
+        Next NumLines
+    End Sub
+
+    ''' <summary>
+    ''' The database string with a negative connection count and no connections, which
+    ''' CDatabaseObject.ParseDBInfo reads as a deleted connection.
+    ''' </summary>
+    Private Function DeletedDBString(ByVal DBObj As CDatabaseObject) As String
+        Dim Full As String = DBObj.BuildDBString()
+        Dim IPos As Integer = 1
+        Dim NumConn, Dummy, ErrFlag, I As Integer
+        GetIntegerData(Full, IPos, sepTypeEnum.SepTypeComma, NumConn, ErrFlag)
+        For I = 1 To 2 * NumConn
+            GetIntegerData(Full, IPos, sepTypeEnum.SepTypeComma, Dummy, ErrFlag)
+        Next I
+        Return "-1," & Full.Substring(IPos - 1)
+    End Function
+#End Region
+
 End Class

@@ -382,7 +382,7 @@ ErrHandler:
             ' parameter. This order must match the tank block layout that GetRecord assumes.
             ' Parameters with a record order of zero take no space.
             For j = 1 To 14
-                g = TankSumOutputParams.Item(j)
+                g = TankSumOutputParams(j)
                 If TankParamRecOrder(j) > 0 Then
                     'need to calculaate this one
                     Call GetTankSumOutputVars(CInteger(NumTanksInFile, False),

@@ -192,4 +192,19 @@ Friend Class CgscVariable
 
 	End Function
 
+	''' <summary>
+	''' Reads back what ArchiveOutput wrote: the VariableID (passed over) and the solver value.
+	''' </summary>
+	Friend Sub UnarchiveOutput(ByRef ArchiveString As String)
+
+		Dim IPos As Integer, TempIndex As Integer, TempValue As Single, ErrFlag As Integer
+
+		If EXE_Mode Then On Error Resume Next
+		IPos = 1
+		GetIntegerData(ArchiveString, IPos, sepTypeEnum.SepTypeComma, TempIndex, ErrFlag)
+		GetSingleData(ArchiveString, IPos, sepTypeEnum.SepTypeComma, TempValue, ErrFlag)
+		If ErrFlag = 0 Then VariableValueSolver = TempValue
+
+	End Sub
+
 End Class

@@ -237,7 +237,7 @@ Partial Friend Class CurveFitConfigurationForm
                 Next j
                 ColCurveFitConstants(iCol).NumConstants = .NumCurveFitConsts(ColPropertyObjIndex(iCol))
                 For j = 0 To .NumCurveFitConsts(ColPropertyObjIndex(iCol)) - 1
-                    ColCurveFitConstants(iCol).ConstVal(j) = .PropertyVal(ColPropertyObjIndex(iCol), j)
+                    ColCurveFitConstants(iCol).ConstVal(j) = .CurveFitConstant(ColPropertyObjIndex(iCol), j)
                 Next j
             End With
             DisplayConstants()
@@ -257,9 +257,9 @@ Partial Friend Class CurveFitConfigurationForm
             CommonControls.EnableTextBox(.TXT_Name, False, False, False)
             .TXT_MaxTemp.Text = mvarInsulationObj.MaxTemp
             .TXT_MinTemp.Text = mvarInsulationObj.MinTemp
-            If mvarInsulationObj.PropertyVal(0, 0) > 0.0# And UnitsExist(mvarInsulationObj.PropertyUnits(0)) Then
+            If mvarInsulationObj.CurveFitConstant(0, 0) > 0.0# And UnitsExist(mvarInsulationObj.PropertyUnits(0)) Then
                 If Change_ComboBox_ListIndex(.CMB_MaterialDensityUnits, mvarInsulationObj.PropertyUnits(0), False, False, False) Then
-                    .TXT_MaterialDensity.Text = mvarInsulationObj.PropertyVal(0, 0)
+                    .TXT_MaterialDensity.Text = mvarInsulationObj.CurveFitConstant(0, 0)
                 End If
             End If
         End With

@@ -98,6 +98,8 @@ Partial Module Dialog
             FORMMDI.displayStatus("Opening File - Header Information")
 
             ' [APPLICATION]: the version the model was first built with and the modules it uses.
+            ' A module the file uses stays on only where it is already enabled (licensed); the file
+            ' never turns on a module by itself.
             NEWLoadHeadingData(FileNum, "[APPLICATION]", NumItems, False, False)
             If NumItems > 0 Then
                 LineNum = 0
@@ -119,7 +121,7 @@ Partial Module Dialog
                 LineNum = 0
                 GetInputLine("ANS Use", LineNum, LineText, ErrString)
                 If LineNum > 0 Then ANSNeeded = CBoolean(LineText)
-                SetupNeededModules(GSCNeeded, XTSNeeded, SSLEnabled, APSNeeded, ANSNeeded, PFAEnabled)
+                SetupNeededModules(GSCNeeded And GSCEnabled, XTSNeeded And XTSEnabled, SSLEnabled, APSNeeded And APSEnabled, ANSNeeded And ANSEnabled, PFAEnabled)
             End If
 
             ' Preference sections: each reader takes the key lines loaded under its header.
@@ -285,6 +287,87 @@ ReadFailed:
         If Not String.IsNullOrEmpty(ErrString) Then Msg = Msg & vbCrLf & "".PadLeft(6) & ErrString
         Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Errnum = -1
+
+    End Sub
+
+    ''' <summary>
+    ''' File > Merge. Adds the junctions and pipes of another model file's first (base) scenario to
+    ''' the given workspace: the records are put in the clipboard layout BuildClipString writes and
+    ''' added by ProcessClipStr, as a paste is, into the available space.
+    ''' </summary>
+    Friend Sub MergeModel(ByVal Diagram As AFTDiagram)
+        Dim FullPath As String = ""
+        Dim FileName As String = ""
+        Dim FileNum As Integer
+        Dim ErrString As String
+        Dim NumItems As Integer
+        Dim LineNum As Integer
+        Dim LineText As String = ""
+        Dim ScenarioName As String = ""
+        Dim IPos As Integer
+        Dim DataErr As Integer
+        Dim ErrFlag As Integer
+        Dim NumberJcts As Integer
+        Dim NumberPipes As Integer
+        Dim I As Integer
+        Dim ClipData As New System.Text.StringBuilder
+        Dim ClipString As String
+        Dim Msg As String
+
+        If BrowseToFile("Merge " & AFTAppNameVer & " Model", FullPath, FileName) <> DialogResult.OK Then Exit Sub
+
+        Cursor.Current = Cursors.WaitCursor
+        FileNum = newFreeFile()
+        ErrString = NewFileOpen(FileNum, FullPath)
+        If Not String.IsNullOrEmpty(ErrString) OrElse Not NewFileOK(FileNum) Then GoTo MergeFailed
+
+        ' The base scenario's name is the first field of "Scenario #1" in the scenario manager.
+        NEWLoadHeadingData(FileNum, "[SCENARIO MANAGER]", NumItems, False, False)
+        If NumItems = 0 Then NEWLoadHeadingData(FileNum, "[SCENARIO  MANAGER]", NumItems, False, False)
+        If NumItems = 0 Then ErrString = "Can't find heading [SCENARIO MANAGER]" : GoTo MergeFailed
+        LineNum = 0
+        GetInputLine("Scenario #1", LineNum, LineText, ErrString)
+        If LineNum = 0 Then GoTo MergeFailed
+        IPos = 1
+        GetStringData(LineText, IPos, sepTypeEnum.SepTypeComma, ScenarioName, DataErr, True)
+        ScenarioName = CommonStrings.AddFluidComma(ScenarioName, True)
+
+        ErrString = "Scenario Junctions"
+        NEWFindHeading(FileNum, "[JUNCTIONS -- SCENARIO #1 -- " & ScenarioName & "]", ErrFlag)
+        If ErrFlag > 0 Then GoTo MergeFailed
+        NEWReadNumberOfItems(FileNum, "NumberOfJunctions", NumberJcts, ErrFlag, False)
+        If ErrFlag <> 0 Then GoTo MergeFailed
+        ClipData.Append("NumberOfJunctions=" & Str(NumberJcts) & vbCrLf)
+        For I = 1 To NumberJcts
+            ClipData.Append(NewLineInput(FileNum).Trim & vbCrLf)
+        Next I
+
+        ErrString = "Scenario Pipes"
+        NEWFindHeading(FileNum, "[PIPES -- SCENARIO #1 -- " & ScenarioName & "]", ErrFlag)
+        If ErrFlag > 0 Then GoTo MergeFailed
+        NEWReadNumberOfItems(FileNum, "NumberOfPipes", NumberPipes, ErrFlag, False)
+        If ErrFlag <> 0 Then GoTo MergeFailed
+        ClipData.Append("NumberOfPipes=" & Str(NumberPipes) & vbCrLf)
+        For I = 1 To NumberPipes
+            ClipData.Append(NewLineInput(FileNum).Trim & vbCrLf)
+        Next I
+
+        ClipData.Append("NumberOfAnnotations=" & Str(0) & vbCrLf)
+        ClipData.Append("NumberOfRawDataSets=" & Str(0) & vbCrLf)
+        NewFileClose(FileNum)
+
+        ClipString = ClipData.ToString
+        ErrFlag = 0
+        ProcessClipStr(ClipString, ErrFlag, Diagram, WORKMOD.ProcessClipStrOffsetEnum.AvailableSpace)
+        Cursor.Current = Cursors.Default
+        Exit Sub
+
+MergeFailed:
+        NewFileClose(FileNum)
+        Cursor.Current = Cursors.Default
+        Msg = "The following file cannot be merged:" & vbCrLf & vbCrLf & "".PadLeft(6) & FullPath
+        If Not String.IsNullOrEmpty(ErrString) Then Msg = Msg & vbCrLf & "".PadLeft(6) & ErrString
+        Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
     End Sub
 

@@ -765,7 +765,7 @@ Partial Friend Class EPANetFile
     ''' <summary>
     ''' Returns the first pipe ending at number, or Nothing.
     ''' </summary>
-    Friend Function FindUpPipe(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As EPA_Pipe
+    Friend Shared Function FindUpPipe(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As EPA_Pipe
         Dim k As Integer
 
         For k = 1 To pipes.Length - 1
@@ -780,7 +780,7 @@ Partial Friend Class EPANetFile
     ''' <summary>
     ''' Returns the first pipe starting at number, or Nothing.
     ''' </summary>
-    Friend Function FindDownPipe(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As EPA_Pipe
+    Friend Shared Function FindDownPipe(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As EPA_Pipe
         Dim k As Integer
 
         For k = 1 To pipes.Length - 1
@@ -809,7 +809,7 @@ Partial Friend Class EPANetFile
     ''' <summary>
     ''' Returns 0 when no pipe has that number.
     ''' </summary>
-    Friend Function FindPipeIndexFromNumber(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As Integer
+    Friend Shared Function FindPipeIndexFromNumber(ByVal number As Integer, ByVal pipes() As EPA_Pipe) As Integer
         Dim k As Integer
 
         For k = 1 To pipes.Length - 1
@@ -825,7 +825,7 @@ Partial Friend Class EPANetFile
     ''' shared across kinds resolves to the junction. Returns 0 when nothing matches, and type then
     ''' keeps whatever value the caller passed in.
     ''' </summary>
-    Friend Function FindJunctionIndexFromNumber(ByVal number As Integer, ByVal jcts() As EPA_Jct, ByVal resvrs() As EPA_Reservoir, ByVal tanks() As EPA_Tank, ByRef type As EPA_JunctionTypes) As Integer
+    Friend Shared Function FindJunctionIndexFromNumber(ByVal number As Integer, ByVal jcts() As EPA_Jct, ByVal resvrs() As EPA_Reservoir, ByVal tanks() As EPA_Tank, ByRef type As EPA_JunctionTypes) As Integer
         Dim k As Integer
 
         ' type is an output variable - hence the byref

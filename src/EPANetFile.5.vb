@@ -119,7 +119,7 @@ Partial Friend Class EPANetFile
     ''' Anything IsNumeric rejects counts as alphabetic, so empty text or punctuation alone also
     ''' returns True. The result is returned as Object.
     ''' </summary>
-    Public Function HasAlphaCharacters(StringToCheck As String)
+    Public Shared Function HasAlphaCharacters(StringToCheck As String)
         If IsNumeric(StringToCheck) Then
             Return False
         Else

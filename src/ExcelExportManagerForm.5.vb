@@ -205,8 +205,8 @@ Partial Friend Class ExcelExportManagerForm
                 If ObjectTag <> -1000 Then
                     'get constraint set from junction objects
                     JctIndex = JctIndexFromTag(ObjectTag)
-                    For q = 1 To JctObj.Item(JctIndex).SpecificJunctionType.NumConstraints
-                        SizingJctDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.JctConstraints.GetConstraintSetIndex(JctObj.Item(JctIndex).SpecificJunctionType.ConstraintName(q)), JctObj.Item(JctIndex).SpecificJunctionType.ConstraintName(q)))
+                    For q = 1 To JctObj(JctIndex).SpecificJunctionType.NumConstraints
+                        SizingJctDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.JctConstraints.GetConstraintSetIndex(JctObj(JctIndex).SpecificJunctionType.ConstraintName(q)), JctObj(JctIndex).SpecificJunctionType.ConstraintName(q)))
                     Next
                 Else
                     For s = 1 To Optimization.JctConstraints.NumConstraintSets
@@ -219,8 +219,8 @@ Partial Friend Class ExcelExportManagerForm
                     'get constraint set from pump objects
                     PumpIndex = JctIndexFromTag(ObjectTag)
 
-                    For i = 1 To JctObj.Item(PumpIndex).SpecificJunctionType.NumConstraints
-                        SizingPumpDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.PumpConstraints.GetConstraintSetIndex(JctObj.Item(PumpIndex).SpecificJunctionType.ConstraintName(i)), JctObj.Item(PumpIndex).SpecificJunctionType.ConstraintName(i)))
+                    For i = 1 To JctObj(PumpIndex).SpecificJunctionType.NumConstraints
+                        SizingPumpDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.PumpConstraints.GetConstraintSetIndex(JctObj(PumpIndex).SpecificJunctionType.ConstraintName(i)), JctObj(PumpIndex).SpecificJunctionType.ConstraintName(i)))
                     Next
                 Else
                     For j = 1 To Optimization.PumpConstraints.NumConstraintSets
@@ -234,8 +234,8 @@ Partial Friend Class ExcelExportManagerForm
                     'get constraint set from control valve objects
                     CVIndex = JctIndexFromTag(ObjectTag)
 
-                    For k = 1 To JctObj.Item(CVIndex).SpecificJunctionType.NumConstraints
-                        SizingControlValveDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.CVConstraints.GetConstraintSetIndex(JctObj.Item(CVIndex).SpecificJunctionType.ConstraintName(k)), JctObj.Item(CVIndex).SpecificJunctionType.ConstraintName(k)))
+                    For k = 1 To JctObj(CVIndex).SpecificJunctionType.NumConstraints
+                        SizingControlValveDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.CVConstraints.GetConstraintSetIndex(JctObj(CVIndex).SpecificJunctionType.ConstraintName(k)), JctObj(CVIndex).SpecificJunctionType.ConstraintName(k)))
                     Next
                 Else
                     For CCycle = 1 To Optimization.CVConstraints.NumConstraintSets

@@ -335,4 +335,42 @@ Partial Module GRAPHICS
     End Function
 #End Region
 
+
+    ' Positions kept in twips (1/1440 inch) are turned into screen pixels and back at the screen's resolution.
+    Private mScreenDpiX As Single
+    Private mScreenDpiY As Single
+
+    Private Sub ReadScreenDpi()
+        If mScreenDpiX > 0 Then Exit Sub
+        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(IntPtr.Zero)
+            mScreenDpiX = g.DpiX
+            mScreenDpiY = g.DpiY
+        End Using
+    End Sub
+
+    Friend Function GetTwipsPerPixelX() As Single
+        ReadScreenDpi()
+        Return 1440.0! / mScreenDpiX
+    End Function
+
+    Friend Function GetTwipsPerPixelY() As Single
+        ReadScreenDpi()
+        Return 1440.0! / mScreenDpiY
+    End Function
+
+    Friend Function ConvertTwipsToPixelsX(ByVal Twips As Double) As Double
+        Return Twips / GetTwipsPerPixelX()
+    End Function
+
+    Friend Function ConvertTwipsToPixelsY(ByVal Twips As Double) As Double
+        Return Twips / GetTwipsPerPixelY()
+    End Function
+
+    Friend Function ConvertPixelsToTwipsX(ByVal Pixels As Double) As Double
+        Return Pixels * GetTwipsPerPixelX()
+    End Function
+
+    Friend Function ConvertPixelsToTwipsY(ByVal Pixels As Double) As Double
+        Return Pixels * GetTwipsPerPixelY()
+    End Function
 End Module

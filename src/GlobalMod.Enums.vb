@@ -122,14 +122,15 @@ Partial Module GlobalMod
         ModifiedYJct = 106
         ModifiedXJct = 107
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' Database categories. The names it shares with CDatabaseObject.dbcategoryEnum take that enum's numbers
+    ' (engineering 1, cost 2, energy cost 5), as the databases store them; the others follow.
     Public Enum DBCategoryEnum
-        dbcategorycustompump
-        dbcategoryEngineering
-        dbcategoryEnergyCost
-        Imported_dataDB
-        Cost_dataDB
-        Cost
+        dbcategoryEngineering = 1
+        Cost = 2
+        Cost_dataDB = 2
+        dbcategoryEnergyCost = 5
+        Imported_dataDB = 6
+        dbcategorycustompump = 7
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum discrcostEnum

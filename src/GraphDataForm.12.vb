@@ -570,7 +570,7 @@ Partial Friend Class GraphDataForm
         If FORMGraph.GraphGrTransObj.NumProfileFlowPaths < 1 Then
         Else
             ' Grid row n maps to flow path n, since row 0 is the header.
-            FlowPath = FORMGraph.GraphGrTransObj.Item(RowNum)
+            FlowPath = FORMGraph.GraphGrTransObj.ProfileFlowPaths(RowNum)
             With FlowPath
                 Select Case ColNum
                     Case 0

@@ -48,7 +48,7 @@ Partial Friend Class GraphDataForm
 				Select Case FormUsageType
 					Case formusageEnum.formusageGraphProfile
 						For count = 1 To FORMGraph.GraphGrTransObj(0).NumPipes
-							pipeidxlist.Add(FORMGraph.GraphGrTransObj(0).Pipe(count))
+							pipeidxlist.Add(FORMGraph.GraphGrTransObj(0).PipeIndex(count))
 						Next
 						For count = 1 To FORMGraph.GraphGrTransObj(0).NumJcts
 							jctidxlist.Add(FORMGraph.GraphGrTransObj(0).JctTag(count))

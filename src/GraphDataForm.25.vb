@@ -263,10 +263,10 @@ Partial Friend Class GraphDataForm
                                 j = 0
                                 ' Names the group "Pipe 12" for one pipe, or "Pipe 3 - 17" for the
                                 ' first and last tags.
-                                If .Item(j).NumPipes = 1 Then
-                                    .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).Item(1))
+                                If .ProfileFlowPaths(j).NumPipes = 1 Then
+                                    .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTag(1))
                                 Else
-                                    .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.Item(j).PipeTagLast)
+                                    .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagLast)
                                 End If
                             Case Else   'max or min or animate
                                 NumGroups += 1
@@ -274,10 +274,10 @@ Partial Friend Class GraphDataForm
                                 i = 1
                                 .ProfileFlowPathIndexForPlot(i) = 0
                                 j = 0
-                                If .Item(j).NumPipes = 1 Then
-                                    .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).Item(1))
+                                If .ProfileFlowPaths(j).NumPipes = 1 Then
+                                    .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTag(1))
                                 Else
-                                    .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.Item(j).PipeTagLast)
+                                    .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagLast)
                                 End If
                         End Select
                     ElseIf opt_ProfileAnimateNone.Checked = False Then
@@ -286,10 +286,10 @@ Partial Friend Class GraphDataForm
                         i = 1
                         .ProfileFlowPathIndexForPlot(i) = 0
                         j = 0
-                        If .Item(j).NumPipes = 1 Then
-                            .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).Item(1))
+                        If .ProfileFlowPaths(j).NumPipes = 1 Then
+                            .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTag(1))
                         Else
-                            .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.Item(j).PipeTagLast)
+                            .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagLast)
                         End If
                     ElseIf chk_ProfileSteadyState.Checked = True Then
                         NumGroups += 1
@@ -297,10 +297,10 @@ Partial Friend Class GraphDataForm
                         i = 1
                         .ProfileFlowPathIndexForPlot(i) = 0
                         j = 0
-                        If .Item(j).NumPipes = 1 Then
-                            .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).Item(1))
+                        If .ProfileFlowPaths(j).NumPipes = 1 Then
+                            .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTag(1))
                         Else
-                            .Item(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.Item(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.Item(j).PipeTagLast)
+                            .ProfileFlowPaths(j).GroupName = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Pipe") & " " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagFirst) & " - " & CommonStrings.ToSTR(.ProfileFlowPaths(j).PipeTagLast)
                         End If
                     End If
 

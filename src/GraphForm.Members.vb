@@ -111,7 +111,7 @@ Partial Class GraphForm
 
     'A new, empty line series for the swift plot diagram; the caller fills and adds it.
     Friend Function GraphSeriesSwiftNew() As Series
-        Dim s As New Series("", ViewType.SwiftPlot)
+        Dim s As New Series("", DevExpress.XtraCharts.ViewType.SwiftPlot)
         s.ShowInLegend = True
         Return s
     End Function

@@ -24,10 +24,10 @@ Partial Module INPUTMOD
 
         With PipeObj(PipeIndex).AddLossObj
             For J = 1 To .NumAddLosses
-                If .LossCat(J) = AddLossCats(Column) Then
+                If .LossCategory(J) = AddLossCats(Column) Then
                     'If we have a custom loss which is being declared as a "special loss",
                     '   we check the addloss manager for the add loss add the item in question type.
-                    If .LossCat(J) = 0 Or .LossIndex(J) = 0 Then
+                    If .LossCategory(J) = 0 Or .LossIndex(J) = 0 Then
                         If COMPDATA.AddLossMgr.GetAddLossCatText(CAddLoss.addlossCatEnum.addlossCatSpecial, .LossID(J)) = AddLossTypes(Column) Then
                             Count = Count + .Quantity(J)
                             SpecK = .CalcSpecialAddLoss(J)
@@ -103,7 +103,7 @@ Partial Module INPUTMOD
                 Dim found As Boolean = False
                 ' The catalog is looked up through the category's numeric text. A category whose
                 ' NumTypes is 0 is loaded first, so that its type names exist.
-                With COMPDATA.AddLossMgr.AddLossCat(CInteger(CStr(category), found))
+                With COMPDATA.AddLossMgr.AddLossCategory(CInteger(CStr(category), found))
                     If .NumTypes = 0 Then .SetTypeInfo()
                     NewRow = NumUniqueAddLoses
                     NumUniqueAddLoses = NumUniqueAddLoses + .NumTypes
@@ -125,7 +125,7 @@ Partial Module INPUTMOD
                             ' A NewRow of 1 means no existing entry sorts below this one, so it
                             ' goes first.
                             NewRow = 1
-                            category = .LossCat(I)
+                            category = .LossCategory(I)
                             If category = CAddLoss.addlossCatEnum.addlossCatSpecial Or (.LossIndex(I) = 0) Then
                                 'If we have as addloss that is specified in the addlosstypemgr for customazation.
                                 TypeName = COMPDATA.AddLossMgr.GetAddLossCatText(CAddLoss.addlossCatEnum.addlossCatSpecial, .LossID(I))

@@ -322,7 +322,7 @@ Partial Module INPUTMOD
             If PipeObj(i).AddLossObj.NumAddLosses > 0 Then
                 With PipeObj(i).AddLossObj
                     For j = 1 To .NumAddLosses
-                        AddLossCatUsed(.AddLossType(j)) = True
+                        AddLossCatUsed(.LossCategory(j)) = True
                     Next j
                 End With
             End If
@@ -370,7 +370,7 @@ Partial Module INPUTMOD
             If PipeObj(i).AddLossObj.NumAddLosses > 0 Then
                 With PipeObj(i).AddLossObj
                     For H = 1 To .NumAddLosses
-                        If .AddLossType(H) = 0 Then
+                        If .LossCategory(H) = 0 Then
 
                             ' A loss with Quantity 3 adds three rows, the same as three junctions.
                             ' A Quantity of 0 adds none.
@@ -448,7 +448,7 @@ Partial Module INPUTMOD
                 If PipeObj(n).AddLossObj.NumAddLosses > 0 Then
                     With PipeObj(n).AddLossObj
                         For H = 1 To .NumAddLosses
-                            If .AddLossType(H) = 1 Then
+                            If .LossCategory(H) = 1 Then
                                 If AddLossMgr.AddLossItem(.LossIndex(H)).AddLossType = LossTypeString Then
                                     For jIndex = 1 To .Quantity(H)
                                         Index = Index + 1
@@ -538,7 +538,7 @@ Partial Module INPUTMOD
                 If PipeObj(n).AddLossObj.NumAddLosses > 0 Then
                     With PipeObj(n).AddLossObj
                         For H = 1 To .NumAddLosses
-                            If .AddLossType(H) = 3 Then
+                            If .LossCategory(H) = 3 Then
                                 If AddLossMgr.AddLossItem(.LossIndex(H)).AddLossType = LossTypeString Then
                                     For jIndex = 1 To .Quantity(H)
                                         Index = Index + 1

@@ -107,7 +107,7 @@ Partial Module INPUTMOD
                 If PipeObj(PipeNum).AddLossObj.NumAddLosses > 0 Then
                     With PipeObj(PipeNum).AddLossObj
                         For LossNum = 1 To .NumAddLosses
-                            LossCode = .LossCode(LossNum)
+                            LossCode = .LossCategory(LossNum)
                             If LossCode = AddLossCodesEnum.GenericCompIndex Then
                                 If AddLossMgr.AddLossItem(.LossIndex(LossNum)).AddLossType = LossTypeString Then
                                     ' Each entry adds one row per unit of Quantity. A quantity of
@@ -263,7 +263,7 @@ Partial Module INPUTMOD
             If PipeObj(PipeNum).AddLossObj.NumAddLosses > 0 Then
                 With PipeObj(PipeNum).AddLossObj
                     For LossNum = 1 To .NumAddLosses
-                        LossCode = .LossCode(LossNum)
+                        LossCode = .LossCategory(LossNum)
                         If LossCode = AddLossCodesEnum.OrificeIndex Then
                             For QuantityNum = 1 To .Quantity(LossNum)
                                 CurrIndex = CurrIndex + 1
@@ -378,7 +378,7 @@ Partial Module INPUTMOD
             If PipeObj(PipeNum).AddLossObj.NumAddLosses > 0 Then
                 With PipeObj(PipeNum).AddLossObj
                     For LossNum = 1 To .NumAddLosses
-                        LossCode = .LossCode(LossNum)
+                        LossCode = .LossCategory(LossNum)
                         If LossCode = AddLossCodesEnum.GenericCompIndex Then
                             If AddLossMgr.AddLossItem(.LossIndex(LossNum)).AddLossType = SearchString Then
                                 For QuantityNum = 1 To .Quantity(LossNum)
@@ -544,7 +544,7 @@ Partial Module INPUTMOD
             If PipeObj(PipeNum).AddLossObj.NumAddLosses > 0 Then
                 With PipeObj(PipeNum).AddLossObj
                     For LossNum = 1 To .NumAddLosses
-                        LossCode = .LossCode(LossNum)
+                        LossCode = .LossCategory(LossNum)
                         If LossCode = AddLossCodesEnum.GenericCompIndex Then
                             If AddLossMgr.AddLossItem(.LossIndex(LossNum)).AddLossType = SearchString Then
                                 For QuantityNum = 1 To .Quantity(LossNum)
@@ -614,7 +614,7 @@ Partial Module INPUTMOD
                 If PipeObj(PipeNum).AddLossObj.NumAddLosses > 0 Then
                     With PipeObj(PipeNum).AddLossObj
                         For LossNum = 1 To .NumAddLosses
-                            LossCode = .LossCode(LossNum)
+                            LossCode = .LossCategory(LossNum)
                             If LossCode = AddLossCodesEnum.ValveIndex Then
                                 ' Only valve-coded extra losses whose AddLossType matches
                                 ' LossTypeString are added. Other valve extra losses on the same

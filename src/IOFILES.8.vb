@@ -171,7 +171,7 @@ Partial Module IOFILES
             If AllRequired And Found = 0 Then
                 Exit Sub
             ElseIf Found > 0 Then
-                COMPDATA.AddLossMgr.Item(SelElementsByBlocks).ParseFavoriteString(LineValue)
+                COMPDATA.AddLossMgr.AddLossCategory(SelElementsByBlocks).ParseFavoriteString(LineValue)
             End If
         Next
 

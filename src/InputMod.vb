@@ -38,7 +38,7 @@ Partial Module INPUTMOD
                 '(For Pipes) form.
                 'Set the add loss type using the add loss category and ID number
 
-                AddLossCat = CType(.AddLossCat(AddLossIndex), CAddLoss.addlossCatEnum)
+                AddLossCat = CType(.LossCategory(AddLossIndex), CAddLoss.addlossCatEnum)
                 ' Special add losses, and add losses with no assigned loss index, are named from
                 ' the special category and their loss ID, because there is no add loss item to
                 ' read a type from.

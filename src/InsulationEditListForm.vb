@@ -310,20 +310,20 @@ Exit_Button:
                             Case 3
                                 ' 97 is the character 'a', so i = 3 gives 'd'. Only indices 3 and
                                 ' up get a label here.
-                                .LBL_Text_3.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.Constants(PropertyIndex, i))
+                                .LBL_Text_3.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
                             Case 4
-                                .LBL_Text_4.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.Constants(PropertyIndex, i))
+                                .LBL_Text_4.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
                             Case 5
-                                .LBL_Text_5.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.Constants(PropertyIndex, i))
+                                .LBL_Text_5.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
                             Case 6
-                                .LBL_Text_6.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.Constants(PropertyIndex, i))
+                                .LBL_Text_6.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
                             Case 7
-                                .LBL_Text_7.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.Constants(PropertyIndex, i))
+                                .LBL_Text_7.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
                         End Select
 
                         ' These constants feed GetCstmFluidProp in the sweep below. They stay zero
                         ' for any fit type other than polynomial.
-                        PropertyArrayPrev(i) = CurrentInsulationObj.Constants(PropertyIndex, i)
+                        PropertyArrayPrev(i) = CurrentInsulationObj.CurveFitConstant(PropertyIndex, i)
                     Next i
 
 				Case CurveFitTypes.fitInterpData
@@ -543,7 +543,7 @@ Exit_Button:
                                 For K = 0 To .NumCurveFitConsts(J) - 1
                                     ' 97 + K gives the coefficient letter, for example K = 2 gives
                                     ' 'c'.
-                                    Call LST_Properties.AFTListAdd(Convert.ToChar(97 + K) & "= " & vbTab & CommonStrings.ToSTR(.Constants(J, K)))
+                                    Call LST_Properties.AFTListAdd(Convert.ToChar(97 + K) & "= " & vbTab & CommonStrings.ToSTR(.CurveFitConstant(J, K)))
                                 Next K
                             End If
 
@@ -570,7 +570,7 @@ Exit_Button:
 
                     Select Case J
                         Case 0
-                            LST_Properties.AFTListAdd(GetInsulationPropertyText(J, True) & " = " & CommonStrings.ToSTR(.Constants(J, 0)) & " (" & .PropertyUnits(J) & ")")
+                            LST_Properties.AFTListAdd(GetInsulationPropertyText(J, True) & " = " & CommonStrings.ToSTR(.CurveFitConstant(J, 0)) & " (" & .PropertyUnits(J) & ")")
                     End Select
                 End If
             Next J

@@ -853,6 +853,31 @@ ReadError:
 
     End Function
 
+    ' K of an area change in a pipe (loss types 1 to 4 of the pipe's fittings and losses), from its angle in
+    ' degrees (below 1 or above 179: abrupt) and its area ratio. Types 1 (contraction to a smaller area) and
+    ' 2 (expansion to the pipe area) take the smaller over the larger area and give K on the pipe's
+    ' velocity; types 3 (contraction to the pipe area) and 4 (expansion to a larger area) take the larger
+    ' over the pipe area and give K on the velocity of the other area (callers divide by the ratio squared).
+    Public Function Calc_PipeAreaChange_K(ByVal LossType As Integer, ByVal AngleDeg As Integer, ByVal AreaRatio As Single) As Single
+        Dim Abrupt As Boolean = (AngleDeg < 1 Or AngleDeg > 179)
+        Calc_PipeAreaChange_K = 0
+        If AreaRatio <= 0 Then Exit Function
+        Select Case LossType
+            Case 1
+                If Abrupt Then Return K_Contraction_Abrupt(AreaRatio)
+                Return K_Contraction_Conical(AreaRatio, AngleDeg)
+            Case 2
+                If Abrupt Then Return K_Expansion_Abrupt(AreaRatio) / AreaRatio ^ 2
+                Return K_Expansion_Conical(AreaRatio, AngleDeg) / AreaRatio ^ 2
+            Case 3
+                If Abrupt Then Return K_Contraction_Abrupt(1 / AreaRatio)
+                Return K_Contraction_Conical(1 / AreaRatio, AngleDeg)
+            Case 4
+                If Abrupt Then Return K_Expansion_Abrupt(1 / AreaRatio) * AreaRatio ^ 2
+                Return K_Expansion_Conical(1 / AreaRatio, AngleDeg) * AreaRatio ^ 2
+        End Select
+    End Function
+
     ''' <summary>
     ''' Example: AreaRatio 0.5 and Cd 0.6 give 0.5 * 0.75 / 0.36 / 0.25 ≈ 4.17.
     ''' </summary>

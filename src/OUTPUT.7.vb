@@ -25,31 +25,31 @@ Partial Module OUTPUT
 
         Select Case ObjType
             Case COMPDATA.objtypesEnum.objtypePipe
-                OutputParam = COMPDATA.PipeOutputParams.Item(Index)
+                OutputParam = COMPDATA.PipeOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypePipeTransient
-                OutputParam = COMPDATA.PipeTransOutputParams.Item(Index)
+                OutputParam = COMPDATA.PipeTransOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeJct
-                OutputParam = COMPDATA.JctOutputParams.Item(Index)
+                OutputParam = COMPDATA.JctOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeJctTransient
-                OutputParam = COMPDATA.JctTransOutputParams.Item(Index)
+                OutputParam = COMPDATA.JctTransOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypePumpSummary
-                OutputParam = COMPDATA.PumpSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.PumpSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypePumpTransient
-                OutputParam = COMPDATA.PumpTransSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.PumpTransSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeValveSummary
-                OutputParam = COMPDATA.ValveSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.ValveSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeValveTransient
-                OutputParam = COMPDATA.ValveTransSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.ValveTransSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeHexSummary
-                OutputParam = COMPDATA.HexSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.HexSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeHexTransient
-                OutputParam = COMPDATA.HexTransSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.HexTransSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeTankSummary
-                OutputParam = COMPDATA.TankSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.TankSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeTankTransient
-                OutputParam = COMPDATA.TankTransSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.TankTransSumOutputParams(Index)
             Case COMPDATA.objtypesEnum.objtypeForceSet
-                OutputParam = COMPDATA.ForceSumOutputParams.Item(Index)
+                OutputParam = COMPDATA.ForceSumOutputParams(Index)
         End Select
 
         With OutputParam

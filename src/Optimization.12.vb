@@ -69,7 +69,7 @@ Partial Module Optimization
 
                     With PipeConstraints.ConstraintSet(ConstraintSetIndex)
                         For ConstraintSetParamIndex = 1 To .NumConstraintParams
-                            m = .ConstraintParamList(ConstraintSetParamIndex)
+                            m = .ConstraintIndex(ConstraintSetParamIndex)
                             ' Closed pipes (PipeClosedBy not empty) add only the parameters that
                             ' PipeConstraints marks valid when closed, while open pipes add every
                             ' parameter of the set. Because Or does not short-circuit,
@@ -83,7 +83,7 @@ Partial Module Optimization
 
                                 'This part is the link between the constraint in the constraint list, and the constraint it is associated with
                                 ConstraintPointer(NumConstraints) = PipeIndex
-                                ConstraintType(NumConstraints) = PipeConstraints.ConstraintType(.ConstraintParamList(ConstraintSetParamIndex))
+                                ConstraintType(NumConstraints) = PipeConstraints.ConstraintType(.ConstraintIndex(ConstraintSetParamIndex))
 
                                 ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(ConstraintSetParamIndex), .ConstraintUnits(ConstraintSetParamIndex))
 
@@ -133,7 +133,7 @@ Partial Module Optimization
                             'and the constraint it is
                             'associated with
                             ConstraintPointer(NumConstraints) = JctIndex
-                            ConstraintType(NumConstraints) = CVConstraints.ConstraintType(.ConstraintParamList(ConstraintSetParamIndex))
+                            ConstraintType(NumConstraints) = CVConstraints.ConstraintType(.ConstraintIndex(ConstraintSetParamIndex))
                             ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(ConstraintSetParamIndex), .ConstraintUnits(ConstraintSetParamIndex))
                             'This portion of the code stores information to speed writing of optimization batch file
                             ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(ConstraintSetParamIndex)
@@ -165,7 +165,7 @@ Partial Module Optimization
                             'and the constraint it is
                             'associated with
                             ConstraintPointer(NumConstraints) = JctIndex
-                            ConstraintType(NumConstraints) = PumpConstraints.ConstraintType(.ConstraintParamList(ConstraintSetParamIndex))
+                            ConstraintType(NumConstraints) = PumpConstraints.ConstraintType(.ConstraintIndex(ConstraintSetParamIndex))
                             ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(ConstraintSetParamIndex), .ConstraintUnits(ConstraintSetParamIndex))
                             'This portion of the code stores information to speed writing of optimization batch file
                             ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(ConstraintSetParamIndex)
@@ -199,7 +199,7 @@ Partial Module Optimization
                                         'This part is the link between the constraint in the constraint list,
                                         'and the constraint it is associated with
                                         ConstraintPointer(NumConstraints) = JunctionSpecificTypeIndex
-                                        ConstraintType(NumConstraints) = JctConstraints.ConstraintType(.ConstraintParamList(ConstraintSetParamIndex))
+                                        ConstraintType(NumConstraints) = JctConstraints.ConstraintType(.ConstraintIndex(ConstraintSetParamIndex))
                                         ConstraintInputValues(NumConstraints) = GetConstraintInputValue(ConstraintType(NumConstraints), .ConstraintValue(ConstraintSetParamIndex), .ConstraintUnits(ConstraintSetParamIndex))
                                         'This portion of the code stores information to speed writing of optimization batch file
                                         ConstraintInputUserUnits(NumConstraints) = .ConstraintUnits(ConstraintSetParamIndex)

@@ -147,6 +147,19 @@ Partial Module Optimization
         GetObjectiveCostTypeFromID = CommonNumbers.CInteger(IDText, False)
     End Function
 
+    Friend Function GetCostPerFromID(ByRef LocalCostID As Integer) As costperEnum
+        If EXE_Mode Then On Error Resume Next
+
+        Dim IDText As String = CommonStrings.ToSTR(LocalCostID)
+        ' The middle two of the last six digits: 10010301 gives "010301", then "03", cost per length.
+        IDText = IDText.Substring(IDText.Length - 6).Substring(2, 2)
+        GetCostPerFromID = CommonNumbers.CInteger(IDText, False)
+    End Function
+
+    Friend Function GetCostPerTextFromID(ByRef LocalCostID As Integer) As String
+        Return GetCostPerText(GetCostPerFromID(LocalCostID))
+    End Function
+
     Friend Function GetObjectiveCategoryFromName(ByRef ObjCatName As String) As Integer
         If EXE_Mode Then On Error Resume Next
 

@@ -28,10 +28,10 @@ Partial Friend Class OutputForm
         pnlTabs.Dock = DockStyle.Fill
         pnlTabs.BringToFront()
 
-        PrintReference = True
-        PrintIgnoreEmpty = False
-        PrintSectionNewPage = False
-        PrintModelDataExtra = False
+        PrintFormat.PrintReference = True
+        PrintFormat.PrintIgnoreEmpty = False
+        PrintFormat.PrintSectionNewPage = False
+        PrintFormat.PrintModelDataExtra = False
         SetupPrintFormatting()
 
         mvarGridTagPipe = "Pipe Output"

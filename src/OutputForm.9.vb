@@ -242,7 +242,7 @@ Partial Friend Class OutputForm
 		tb_ZoomGlobalTrack.EditValue = 100
 	End Sub
 
-	Private Sub LBL_Directions_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub LBL_Directions_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_Directions.VisibleChanged
 		RefreshForm()
 	End Sub
 
@@ -308,7 +308,7 @@ Partial Friend Class OutputForm
 	End Sub
 #End Region
 
-	Private Sub BTN_AlertText_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub BTN_AlertText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_AlertText.ItemClick
 		FORMMDI.BTN_AlertText_Click(sender, e)
 	End Sub
 

@@ -198,12 +198,12 @@ Partial Friend Class OutputPreferenceForm
         With GRD_ScenarioColors
             Dim colorCurrent As Color
             For J = 1 To COMPDATA.ScenarioMgr.NumMSOutputScenarios
-                .AddItem(COMPDATA.ScenarioMgr.get_MSOutputScenarioName(J, True) & vbTab & vbTab)
+                .AddItem(COMPDATA.ScenarioMgr.MSOutputScenarioName(J, True) & vbTab & vbTab)
                 ' RowData keeps the scenario index. Transfer_OutputData passes it back to the
                 ' scenario manager, so it must survive any reordering of the rows.
-                .set_RowData(.Rows - 1, COMPDATA.ScenarioMgr.get_MSOutputScenarioIndex(J))
+                .set_RowData(.Rows - 1, COMPDATA.ScenarioMgr.MSOutputScenarioIndex(J))
 
-                colorCurrent = COMPDATA.ScenarioMgr.get_MSOutputScenarioColor(J)
+                colorCurrent = COMPDATA.ScenarioMgr.MSOutputScenarioColor(J)
                 ' Row J is the row just added only while the grid starts with exactly one fixed
                 ' row ahead of the scenario rows.
                 .Row = J

@@ -45,14 +45,7 @@ Module PRIMARY
             NumSelected = SelectedObjs.NumSelectedJcts() + SelectedObjs.NumSelectedPipes() + SelectedObjs.NumSelectedAnnotations()
         End If
         HaveOutput = (OutputData.IsThereOutput <> 0)
-        ClipHasObjects = False
-        Try
-            If My.Computer.Clipboard.ContainsText() Then
-                ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
-            End If
-        Catch ex As Exception
-            ' A clipboard held by another program counts as holding no objects.
-        End Try
+        ClipHasObjects = ClipboardHoldsWorkspaceObjects()
 
         With FORMMDI
             ' Edit menu: the workspace edits act on the selection, the copy also on the grids of the

@@ -18,6 +18,7 @@ Friend Class PrintFormatProps
     Friend Special As New Dictionary(Of String, PrintInfo)
     Friend Font As Font = New Font("Arial", 8.25F)
     Friend PrintReference As Boolean
+    Friend PrintIgnoreEmpty As Boolean
     Friend PrintSectionNewPage As Boolean
     Friend PrintModelDataExtra As Boolean
 

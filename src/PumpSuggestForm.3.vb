@@ -523,7 +523,7 @@ ErrHandler:
 
 		' Starts from the special "no value" number, so a pump without NPSH data shows the
 		' placeholder instead of 0.
-		NPSHR = GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False)
+		NPSHR = GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False)
 
 		With PumpObj.JPump
 
@@ -572,7 +572,7 @@ ErrHandler:
 
 		' Stays as the "no value" number when there is no efficiency data or the fit type is not
 		' handled. DisplayValidPumps checks for > 0 before using it.
-		BEPFlow = GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False)
+		BEPFlow = GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False)
 
 		With PumpObj.JPump
 
@@ -706,8 +706,8 @@ ErrHandler:
 						' placeholder.
 						If .CurrentConfig = 0 Then
 
-							RPMText = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
-							ImpDiaText = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
+							RPMText = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
+							ImpDiaText = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
 
 						Else
 
@@ -715,8 +715,8 @@ ErrHandler:
 							' not shown either.
 							If .PumpConfig(.CurrentConfig).RPM < 0 Then
 
-								RPMText = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
-								ImpDiaText = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
+								RPMText = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
+								ImpDiaText = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
 
 							Else
 
@@ -724,7 +724,7 @@ ErrHandler:
 
 								If .PumpConfig(.CurrentConfig).ImpellerDia < 0 Or UnitsExist(.PumpConfig(.CurrentConfig).ImpellerDiaUnits) = False Then
 
-									ImpDiaText = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
+									ImpDiaText = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
 
 								Else
 
@@ -757,9 +757,9 @@ ErrHandler:
 
 						Else
 
-							GRD_Pumps.TextMatrix(X, 5) = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
-							GRD_Pumps.TextMatrix(X, 6) = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
-							GRD_Pumps.TextMatrix(X, 7) = GetSpecialOutputText(GetSpecialOutputFlags(Arrow_Module.COMMON.SpecialOutputEnum.NumericValue, False))
+							GRD_Pumps.TextMatrix(X, 5) = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
+							GRD_Pumps.TextMatrix(X, 6) = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
+							GRD_Pumps.TextMatrix(X, 7) = GetSpecialOutputText(GetSpecialOutputFlags(COMMON.SpecialOutputEnum.NumericValue, False))
 
 						End If
 

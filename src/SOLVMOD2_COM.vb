@@ -28,15 +28,15 @@ Partial Module SOLVMOD2
                             p1 = .OutputPressureStag
                         Else
                             p2 = .PipeIndex(2)
-                            p1 = PipeObj(p2).get_OutputPressureStag(1)
+                            p1 = PipeObj(p2).OutputPressureStag(1)
                         End If
                         With GlobalMod.PipeObj(p0)
                             ' This is the upstream pipe's outlet stagnation pressure over the
                             ' reference pressure; above 1 means pressure drops across the valve.
-                            OldPressureRatio = .get_OutputPressureStag(2) / p1
-                            NewPressureRatio = .get_OutputRg(2)
-                            e = .get_OutputZ(2)
-                            Gamma = .get_OutputGamma(2)
+                            OldPressureRatio = .OutputPressureStag(2) / p1
+                            NewPressureRatio = .OutputRg(2)
+                            e = .OutputZ(2)
+                            Gamma = .OutputGamma(2)
                         End With
                         ' A ratio at or below 1 gives zero CdA.
                         If OldPressureRatio > 1.0 Then
@@ -101,7 +101,7 @@ Partial Module SOLVMOD2
                 Dim Conversion1 As Double
                 If .PumpType = 0 Then
                     CompInLeg = GlobalMod.PipeObj(PipeNum).PipeInWhichLeg
-                    GasDensityPump = GlobalMod.PipeObj(PipeNum).get_OutputRhoStatic(2)
+                    GasDensityPump = GlobalMod.PipeObj(PipeNum).OutputRhoStatic(2)
                     ' A nonpositive outlet density falls back to one from pressure and
                     ' temperature, since it is used as a divisor below.
                     If GasDensityPump <= 0 Then
@@ -633,11 +633,11 @@ Partial Module SOLVMOD2
 
                 If JctIndex = 0 Then
                     mdot1 = PipeObj(Exittype).OutputFlowPipe
-                    Ho1 = PipeObj(Exittype).get_OutputEnthalpyStag(FromJctPipeEndNum)
-                    Po1 = PipeObj(Exittype).get_OutputPressureStag(FromJctPipeEndNum)
-                    P1 = PipeObj(Exittype).get_OutputPressureStatic(FromJctPipeEndNum)
-                    To1 = PipeObj(Exittype).get_OutputTemperatureStag(FromJctPipeEndNum)
-                    T1 = PipeObj(Exittype).get_OutputTemperatureStatic(FromJctPipeEndNum)
+                    Ho1 = PipeObj(Exittype).OutputEnthalpyStag(FromJctPipeEndNum)
+                    Po1 = PipeObj(Exittype).OutputPressureStag(FromJctPipeEndNum)
+                    P1 = PipeObj(Exittype).OutputPressureStatic(FromJctPipeEndNum)
+                    To1 = PipeObj(Exittype).OutputTemperatureStag(FromJctPipeEndNum)
+                    T1 = PipeObj(Exittype).OutputTemperatureStatic(FromJctPipeEndNum)
                 End If
 
                 If JctObj(JctNum).SpecialConditionSolver = 2 Then
@@ -743,7 +743,7 @@ Partial Module SOLVMOD2
                             ' Although named as a temperature, this holds the outlet pipe's
                             ' stagnation pressure at the junction end, and it is passed in the Po
                             ' position below.
-                            StagnationTemperature = PipeObj(Pipe2).get_OutputPressureStag(toJctPipeEndNum)
+                            StagnationTemperature = PipeObj(Pipe2).OutputPressureStag(toJctPipeEndNum)
 
                             'Set up at T[i-1] & p[i-1]
 
@@ -814,7 +814,7 @@ Partial Module SOLVMOD2
                     If PipeObj(Pipe).HeatTransferModel = 1 Then
                         'Thermosyphon model (by definition is isothermal pipe).
                         'See routine for code (IsothermalHT.bpl)
-                        hdia = PipeObj(Pipe).get_OutputRg(1)
+                        hdia = PipeObj(Pipe).OutputRg(1)
                         ' The isothermal model overrides the outlet state, using the pipe's end-1
                         ' OutputRg as hdia.
                         IsothermalPipeInlet(Pipe, T1, Po1, To1, mdot1, P1, M1, Z1, hdia, CX, GAMMA)

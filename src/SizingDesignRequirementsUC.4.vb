@@ -33,7 +33,7 @@ Partial Friend Class SizingDesignRequirementsUC
                     ' Only the first constraint of each set, index 1, is shown in the header.
                     For i = 1 To .Cols - 1 'put labels in of constraint set name and constraint using DR app for the set
                         setConstraintName = PipeConstraints.ConstraintSet(i).SetName
-                        setIndex = PipeConstraints.ConstraintSet(i).Constraint(1)
+                        setIndex = PipeConstraints.ConstraintSet(i).ConstraintIndex(1)
                         ' Single.MinValue marks a first constraint with no value. Those sets take
                         ' the "Undefined" label below.
                         If PipeConstraints.ConstraintSet(i).ConstraintValue(1) <> Single.MinValue Then
@@ -86,7 +86,7 @@ Partial Friend Class SizingDesignRequirementsUC
                     ' set i - 1. Column 2 shows set 1, column 3 shows set 2, and so on.
                     For i = 2 To .Cols - 1 'put labels in of constraint set name and constraint using DR app for the set
                         setConstraintName = JctConstraints.ConstraintSet(i - 1).SetName
-                        setIndex = JctConstraints.ConstraintSet(i - 1).Constraint(1)
+                        setIndex = JctConstraints.ConstraintSet(i - 1).ConstraintIndex(1)
                         If JctConstraints.ConstraintSet(i - 1).ConstraintValue(1) <> Single.MinValue Then
                             setString = CommonStrings.ToSTR(JctConstraints.ConstraintSet(i - 1).ConstraintValue(1))
 
@@ -129,7 +129,7 @@ Partial Friend Class SizingDesignRequirementsUC
 
                     For i = 1 To .Cols - 1 'put labels in of constraint set name and constraint using DR app for the set
                         setConstraintName = PumpConstraints.ConstraintSet(i).SetName
-                        setIndex = PumpConstraints.ConstraintSet(i).Constraint(1)
+                        setIndex = PumpConstraints.ConstraintSet(i).ConstraintIndex(1)
                         If PumpConstraints.ConstraintSet(i).ConstraintValue(1) <> Single.MinValue Then
                             setString = CommonStrings.ToSTR(PumpConstraints.ConstraintSet(i).ConstraintValue(1))
 
@@ -171,7 +171,7 @@ Partial Friend Class SizingDesignRequirementsUC
 
                     For i = 1 To .Cols - 1 'put labels in of constraint set name and constraint using DR app for the set
                         setConstraintName = CVConstraints.ConstraintSet(i).SetName
-                        setIndex = CVConstraints.ConstraintSet(i).Constraint(1)
+                        setIndex = CVConstraints.ConstraintSet(i).ConstraintIndex(1)
                         If CVConstraints.ConstraintSet(i).ConstraintValue(1) <> Single.MinValue Then
                             setString = CommonStrings.ToSTR(CVConstraints.ConstraintSet(i).ConstraintValue(1))
 

@@ -28,7 +28,7 @@ Public Class SkyfallPhysics
         Jcts = New List(Of CJctCommon)
         For J As Integer = 1 To MaxJctIndex
             Dim JctItem As CJctCommon
-            JctItem = JctObj.Item(J)
+            JctItem = JctObj(J)
             ' Every link is taken off the junction's port and its port end cleared, so moving a
             ' junction no longer drags pipe ends with it and pipe points can be set freely.
             For Each Link As AFTDiagramPipe In CType(JctItem.GoJunction, GoNode).SourceLinks

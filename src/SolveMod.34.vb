@@ -21,7 +21,7 @@ Partial Module SolveMod
                                               ByRef GetDataFromTransientFile As Boolean, ByRef JctIndex As Integer, ByRef TransValue As Double)
         Dim TransFileIndex As Integer
         If Index = -1 Then
-            JctIndex = MSJctOutput.MSOutID(OutputRow)
+            JctIndex = MSJctOutput.ObjIndex(OutputRow)
             ' The row's scenario picks its transient file; 0 stands for the main TransOutFile.
             TransFileIndex = MSOutputTransFileIndex(MSJctOutput.MSOutScenIndex(OutputRow))
             ' The junction is looked up by its Number in that file's own numbering only when
@@ -98,7 +98,7 @@ Partial Module SolveMod
                                                      ByRef GetDataFromTransientFile As Boolean, ByRef JctIndex As Integer, ByRef TransValue As Double)
         Dim TransFileIndex As Integer, ObjIndex As Integer
         If Index = -1 Then
-            JctIndex = MSPumpSumOutput.MSOutID(OutputRow)
+            JctIndex = MSPumpSumOutput.ObjIndex(OutputRow)
             ' For a multi-scenario row, ObjIndex is taken from the row as stored, with no lookup
             ' by Number.
             ObjIndex = MSPumpSumOutput.ObjTypeIndex(OutputRow)
@@ -161,7 +161,7 @@ Partial Module SolveMod
         ByRef GetDataFromTransientFile As Boolean, ByRef JctIndex As Integer, ByRef TransValue As Double)
         Dim TransFileIndex As Integer, ObjIndex As Integer
         If Index = -1 Then
-            JctIndex = MSTankSumOutput.MSOutID(OutputRow)
+            JctIndex = MSTankSumOutput.ObjIndex(OutputRow)
             ObjIndex = MSTankSumOutput.ObjTypeIndex(OutputRow)
             TransFileIndex = MSOutputTransFileIndex(MSTankSumOutput.MSOutScenIndex(OutputRow))
         Else

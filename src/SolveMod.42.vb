@@ -29,7 +29,7 @@ Partial Module SolveMod
         ' both the junction and its scenario's file. Otherwise OutputRow is the junction index
         ' itself.
         If Index = -1 Then
-            JctIndex = MSJctOutput.MSOutputObjIndex(OutputRow)
+            JctIndex = MSJctOutput.ObjIndex(OutputRow)
             OutFileIndex = MSOutputTransFileIndex(MSJctOutput.MSOutScenIndex(OutputRow))
         Else
             JctIndex = CInt(OutputRow)
@@ -102,7 +102,7 @@ Partial Module SolveMod
         Dim OutFileIndex As Integer
 
         If Index = -1 Then
-            PipeIndex = MSPipeOutput.MSOutputObjIndex(OutputRow)
+            PipeIndex = MSPipeOutput.ObjIndex(OutputRow)
             OutFileIndex = MSOutputTransFileIndex(MSPipeOutput.MSOutScenIndex(OutputRow))
         Else
             PipeIndex = CInt(OutputRow)

@@ -386,7 +386,7 @@ Partial Module SolveMod
                     For jj = 1 To .NumItems
                         ' Only rows of the current scenario are written back, so each pipe points
                         ' to its own grid row and not to another scenario's copy.
-                        If .ScenIndex(jj) = CurrScenIndex Then PipeObj(.Item(jj)).OutputGridRow = jj
+                        If .ScenIndex(jj) = CurrScenIndex Then PipeObj(.ObjIndex(jj)).OutputGridRow = jj
                     Next
                 End With
 
@@ -396,7 +396,7 @@ Partial Module SolveMod
                 With MSJctOutput
                     For jj = 1 To .NumItems
                         ' This follows the same rule as for pipes, applied to junction rows.
-                        If .ScenIndex(jj) = CurrScenIndex Then JctObj(.Item(jj)).OutputGridRow = jj
+                        If .ScenIndex(jj) = CurrScenIndex Then JctObj(.ObjIndex(jj)).OutputGridRow = jj
                     Next
                 End With
 

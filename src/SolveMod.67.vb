@@ -376,25 +376,25 @@ Partial Module SolveMod
 				' element and the loop does not run.
 				ReDim RowIndexArray(NumDataObjs)
 				For Index = 1 To NumDataObjs
-					RowIndexArray(Index) = MSPumpSumOutput.Item(Index)
+					RowIndexArray(Index) = MSPumpSumOutput.ObjIndex(Index)
 				Next
 			Case OutputForm.summarygridEnum.summarygridValve, OutputForm.summarygridEnum.summarygridValveTrans
 				NumDataObjs = MSValveSumOutput.NumItems
 				ReDim RowIndexArray(NumDataObjs)
 				For Index = 1 To NumDataObjs
-					RowIndexArray(Index) = MSValveSumOutput.Item(Index)
+					RowIndexArray(Index) = MSValveSumOutput.ObjIndex(Index)
 				Next
 			Case OutputForm.summarygridEnum.summarygridHex, OutputForm.summarygridEnum.summarygridHexTrans
 				NumDataObjs = MSHexSumOutput.NumItems
 				ReDim RowIndexArray(NumDataObjs)
 				For Index = 1 To NumDataObjs
-					RowIndexArray(Index) = MSHexSumOutput.Item(Index)
+					RowIndexArray(Index) = MSHexSumOutput.ObjIndex(Index)
 				Next
 			Case OutputForm.summarygridEnum.summarygridTank, OutputForm.summarygridEnum.summarygridTankTrans
 				NumDataObjs = MSTankSumOutput.NumItems
 				ReDim RowIndexArray(NumDataObjs)
 				For Index = 1 To NumDataObjs
-					RowIndexArray(Index) = MSTankSumOutput.Item(Index)
+					RowIndexArray(Index) = MSTankSumOutput.ObjIndex(Index)
 				Next
 		End Select
 

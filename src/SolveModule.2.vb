@@ -541,6 +541,7 @@ Partial Module SolveMod
                 If IsAutomatedSizingUsedAny() Then
                     'Only retrieve general optimization information if optimization is available
                     If OptimizationData.OptimizeLevel > 0 Then
+                        FileLine = ArchiveSB.ToString
                         Call UnarchiveGeneralOptInfo(FileLine)
                     End If
                 End If

@@ -413,4 +413,15 @@ Partial Friend Class SprayForm
             OnKeyDown(New KeyEventArgs(Keys.F2))
         End If
     End Sub
+    Private Sub CheckDesignAlertsOnTab()
+        With TAB_DesignAlerts
+            .Text = TAB_DesignAlerts.Text.Trim
+            ' Image 3 marks the tab while any alert is checked, and -1 shows no image.
+            If LST_DesignAlerts.CheckedItems.Count > 0 Then
+                .ImageIndex = 3
+            Else
+                .ImageIndex = -1
+            End If
+        End With
+    End Sub
 End Class

@@ -68,7 +68,7 @@ Partial Friend Class TransferEPA
                                     For i = 0 To s.Length - 1
                                         s(i) = s(i).Trim
                                     Next
-                                    If HasAlphaCharacters(s(0)) Then
+                                    If EPANetFile.HasAlphaCharacters(s(0)) Then
                                         reservoirNames.Add(s(0))
                                     Else
                                         ' The string ID is compared numerically, so only the
@@ -93,7 +93,7 @@ Partial Friend Class TransferEPA
                                     For i = 0 To s.Length - 1
                                         s(i) = s(i).Trim
                                     Next
-                                    If HasAlphaCharacters(s(0)) Then
+                                    If EPANetFile.HasAlphaCharacters(s(0)) Then
                                         pipeNames.Add(s(0))
                                     Else
                                         If s(0) > pipeCount Then pipeCount = CInt(s(0))
@@ -153,7 +153,7 @@ Partial Friend Class TransferEPA
                                     For i = 0 To s.Length - 1
                                         s(i) = s(i).Trim
                                     Next
-                                    If HasAlphaCharacters(s(0)) Then    '   the node has a name, not a value
+                                    If EPANetFile.HasAlphaCharacters(s(0)) Then    '   the node has a name, not a value
                                         ' A last field longer than two characters becomes the
                                         ' label without its first character, so ";Main" gives
                                         ' "Main". Otherwise the label is "Branch " and the ID,
@@ -199,7 +199,7 @@ Partial Friend Class TransferEPA
                                     ' Numeric reservoir IDs are used as their numbers, and named
                                     ' ones take the first-pass number. Only the second field, the
                                     ' head, is stored.
-                                    If Not HasAlphaCharacters(s(0)) Then    '   reservoir has no name, add it with its number
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   reservoir has no name, add it with its number
                                         epa.AddReservoir(CInt(s(0)), CDbl(s(1)), 0)
                                     Else    '   reservoir has a name so find its number
                                         resID = junctionNameToNumber.Item(s(0))
@@ -229,7 +229,7 @@ Partial Friend Class TransferEPA
                                         If s(7) <> "" Then tankValueName = s(7)
                                     End If
 
-                                    If Not HasAlphaCharacters(s(0)) Then    '   tank has no name, add it with its number
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   tank has no name, add it with its number
                                         epa.AddTank(CInt(s(0)), CDbl(s(1)), CDbl(s(2)), CDbl(s(3)), CDbl(s(4)), CDbl(s(5)), CDbl(s(6)), tankValueName)
                                     Else    '   tank has a name so find its number
                                         resID = junctionNameToNumber.Item(s(0))
@@ -287,18 +287,18 @@ Partial Friend Class TransferEPA
 
                                     Dim intFrom As Integer
                                     Dim intTo As Integer
-                                    If HasAlphaCharacters(s(1)) Then
+                                    If EPANetFile.HasAlphaCharacters(s(1)) Then
                                         intFrom = junctionNameToNumber.Item(s(1))
                                     Else
                                         intFrom = CInt(s(1))
                                     End If
-                                    If HasAlphaCharacters(s(2)) Then
+                                    If EPANetFile.HasAlphaCharacters(s(2)) Then
                                         intTo = junctionNameToNumber.Item(s(2))
                                     Else
                                         intTo = CInt(s(2))
                                     End If
 
-                                    If Not HasAlphaCharacters(s(0)) Then    '   pump has no name, add it with its number
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   pump has no name, add it with its number
                                         epa.AddPump(CInt(s(0)), intFrom, intTo, pumpCurveName, s(0), s(1), s(2))
                                     Else    '   pump has a name, add it with its number (for AUTOCAD) and name (for user)
                                         ' A named pump is numbered from the same counter as the
@@ -346,12 +346,12 @@ Partial Friend Class TransferEPA
 
                                     Dim intFrom As Integer
                                     Dim intTo As Integer
-                                    If HasAlphaCharacters(s(1)) Then
+                                    If EPANetFile.HasAlphaCharacters(s(1)) Then
                                         intFrom = junctionNameToNumber.Item(s(1))
                                     Else
                                         intFrom = CInt(s(1))
                                     End If
-                                    If HasAlphaCharacters(s(2)) Then
+                                    If EPANetFile.HasAlphaCharacters(s(2)) Then
                                         intTo = junctionNameToNumber.Item(s(2))
                                     Else
                                         intTo = CInt(s(2))
@@ -361,7 +361,7 @@ Partial Friend Class TransferEPA
                                     ' pipe IDs are used as their numbers, and named pipes take the
                                     ' number given in the first pass.
                                     strSnap = "Pipe " & s(0)
-                                    If Not HasAlphaCharacters(s(0)) Then    '   pipe has a number name
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   pipe has a number name
                                         resID = CInt(s(0))
                                         epa.AddPipe(resID, intFrom, intTo, CDbl(s(3)), CDbl(s(4)), CDbl(s(5)), CDbl(s(6)), pipeStatus, False, False, strSnap, s(0), s(1), s(2))
                                     Else    '   pipe has a name, assign a number to it
@@ -412,12 +412,12 @@ Partial Friend Class TransferEPA
 
                                     Dim intFrom As Integer
                                     Dim intTo As Integer
-                                    If HasAlphaCharacters(s(1)) Then    '   NODE1
+                                    If EPANetFile.HasAlphaCharacters(s(1)) Then    '   NODE1
                                         intFrom = junctionNameToNumber.Item(s(1))
                                     Else
                                         intFrom = CInt(s(1))
                                     End If
-                                    If HasAlphaCharacters(s(2)) Then    '   NODE2
+                                    If EPANetFile.HasAlphaCharacters(s(2)) Then    '   NODE2
                                         intTo = junctionNameToNumber.Item(s(2))
                                     Else
                                         intTo = CInt(s(2))
@@ -428,7 +428,7 @@ Partial Friend Class TransferEPA
                                     '   Valve.Name2 = From Jct
                                     '   Valve.Name3 = To Jct
                                     '
-                                    If Not HasAlphaCharacters(s(0)) Then    '   valve has no name, add it with its number
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   valve has no name, add it with its number
                                         epa.AddValve(CInt(s(0)), intFrom, intTo, CDbl(s(3)), CDbl(s(5)), valveType, s(0), s(1), s(2))
                                     Else    '   valve has a name, add it with its number (for AUTOCAD) and name (for user)
                                         ' A named valve is numbered and mapped the same way as a
@@ -456,7 +456,7 @@ Partial Friend Class TransferEPA
                                     For i = 0 To s.Length - 1
                                         s(i) = s(i).Trim
                                     Next
-                                    If Not HasAlphaCharacters(s(0)) Then    '   emitter has no name, add it with its number
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   emitter has no name, add it with its number
                                         '
                                         '   Emitter.Number = position (CInt() where correct)
                                         '   Emitter.Name1 = name of junction (A10 only)
@@ -552,7 +552,7 @@ Partial Friend Class TransferEPA
                                         s(i) = s(i).Trim
                                     Next
 
-                                    If Not HasAlphaCharacters(s(0)) Then    '   junction has no name
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   junction has no name
                                         epa.AddCoord(CInt(s(0)), CDbl(s(1)), CDbl(s(2)), s(0))
                                     Else    '   junction has a name, so find its number
                                         ' A named coordinate that matches no node, pump or valve
@@ -677,7 +677,7 @@ Partial Friend Class TransferEPA
                                         s(i) = s(i).Trim
                                     Next
 
-                                    If Not HasAlphaCharacters(s(0)) Then    '   junction has no name
+                                    If Not EPANetFile.HasAlphaCharacters(s(0)) Then    '   junction has no name
                                         epa.AddVertex(CInt(s(0)), CDbl(s(1)), CDbl(s(2)))
                                     Else    '   junction has a name, so find its number
                                         ' A vertex name is looked up among the pipes first and
@@ -716,7 +716,7 @@ Partial Friend Class TransferEPA
             Dim idx As Integer, n As Integer
             ' The loop starts at index 1, so verts(0) is never attached to a pipe.
             For idx = 1 To verts.Length - 1
-                n = FindPipeIndexFromNumber(verts(idx).Number, epa.GetPipes)
+                n = EPANetFile.FindPipeIndexFromNumber(verts(idx).Number, epa.GetPipes)
                 ' n is an Integer tested as a Boolean. Any non-zero index attaches the vertex, and
                 ' 0 skips it.
                 If n Then

@@ -77,31 +77,31 @@ Partial Friend Class TransferEPA
             If pumps(loop1).PumpCoordinatesSet Then
                 import.AddCommonJct("Pump", pumps(loop1).Number, pumps(loop1).XCoord, pumps(loop1).YCoord, EPA_JunctionTypes.Pump, loop1, 0, False)
             Else
-                upindex = FindJunctionIndexFromNumber(pumps(loop1).StartNode, jcts, resvrs, tanks, uptype)
+                upindex = EPANetFile.FindJunctionIndexFromNumber(pumps(loop1).StartNode, jcts, resvrs, tanks, uptype)
 
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
                         start = FindCoord(jcts(upindex).Number, import)
-                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         start = FindCoord(resvrs(upindex).Number, import)
-                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         start = FindCoord(tanks(upindex).Number, import)
-                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
-                downindex = FindJunctionIndexFromNumber(pumps(loop1).EndNode, jcts, resvrs, tanks, downtype)
+                downindex = EPANetFile.FindJunctionIndexFromNumber(pumps(loop1).EndNode, jcts, resvrs, tanks, downtype)
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
-                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         en = FindCoord(resvrs(downindex).Number, import)
-                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         en = FindCoord(tanks(downindex).Number, import)
-                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
 
@@ -110,7 +110,7 @@ Partial Friend Class TransferEPA
                 ' renumbering. An alphabetic key is resolved through the pump's Name instead,
                 ' and Item throws if that name is not a key.
                 If jctcorrections.ContainsValue(pumps(loop1).Number) Then
-                    If HasAlphaCharacters(GetKeyFromValue(jctcorrections, pumps(loop1).Number)) Then   ' pump with no vertices
+                    If EPANetFile.HasAlphaCharacters(GetKeyFromValue(jctcorrections, pumps(loop1).Number)) Then   ' pump with no vertices
                         vertInd = GetLastVertexForPump_or_ValveFromID(import, jctcorrections.Item(pumps(loop1).Name))
                     Else  ' pump with vertices
                         vertInd = GetLastVertexForPump_or_ValveFromID(import, CInt(GetKeyFromValue(jctcorrections, pumps(loop1).Number)))
@@ -207,36 +207,36 @@ Partial Friend Class TransferEPA
             If valves(loop1).ValveCoordinatesSet Then
                 import.AddCommonJct("Valve", valves(loop1).Number, valves(loop1).XCoord, valves(loop1).YCoord, EPA_JunctionTypes.Valve, loop1, 0, False)
             Else
-                upindex = FindJunctionIndexFromNumber(valves(loop1).StartNode, jcts, resvrs, tanks, uptype)
+                upindex = EPANetFile.FindJunctionIndexFromNumber(valves(loop1).StartNode, jcts, resvrs, tanks, uptype)
 
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
                         start = FindCoord(jcts(upindex).Number, import)
-                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         start = FindCoord(resvrs(upindex).Number, import)
-                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         start = FindCoord(tanks(upindex).Number, import)
-                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
-                downindex = FindJunctionIndexFromNumber(valves(loop1).EndNode, jcts, resvrs, tanks, downtype)
+                downindex = EPANetFile.FindJunctionIndexFromNumber(valves(loop1).EndNode, jcts, resvrs, tanks, downtype)
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
-                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         en = FindCoord(resvrs(downindex).Number, import)
-                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         en = FindCoord(tanks(downindex).Number, import)
-                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
 
                 If jctcorrections.ContainsValue(valves(loop1).Number) Then
-                    If HasAlphaCharacters(GetKeyFromValue(jctcorrections, valves(loop1).Number)) Then   ' valve with no vertices
+                    If EPANetFile.HasAlphaCharacters(GetKeyFromValue(jctcorrections, valves(loop1).Number)) Then   ' valve with no vertices
                         vertInd = GetLastVertexForPump_or_ValveFromID(import, jctcorrections.Item(valves(loop1).Name))
                     Else  ' valve with vertices
                         vertInd = GetLastVertexForPump_or_ValveFromID(import, CInt(GetKeyFromValue(jctcorrections, valves(loop1).Number)))
@@ -320,31 +320,31 @@ Partial Friend Class TransferEPA
             ' keeping the pipe's number, and is joined to both end nodes by new pipes. The
             ' final True sets it apart from ordinary valves, which pass False.
             If pipes(loop1).Status = EPA_PipeStatus.CV Then
-                upindex = FindJunctionIndexFromNumber(pipes(loop1).UpstreamNumber, jcts, resvrs, tanks, uptype)
+                upindex = EPANetFile.FindJunctionIndexFromNumber(pipes(loop1).UpstreamNumber, jcts, resvrs, tanks, uptype)
 
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
                         start = FindCoord(jcts(upindex).Number, import)
-                        uppipe = FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(jcts(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         start = FindCoord(resvrs(upindex).Number, import)
-                        uppipe = FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(resvrs(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         start = FindCoord(tanks(upindex).Number, import)
-                        uppipe = FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        uppipe = EPANetFile.FindUpPipe(tanks(upindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
-                downindex = FindJunctionIndexFromNumber(pipes(loop1).DownstreamNumber, jcts, resvrs, tanks, downtype)
+                downindex = EPANetFile.FindJunctionIndexFromNumber(pipes(loop1).DownstreamNumber, jcts, resvrs, tanks, downtype)
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
-                        downpipe = FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(jcts(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Reservoir
                         en = FindCoord(resvrs(downindex).Number, import)
-                        downpipe = FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(resvrs(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
                     Case EPA_JunctionTypes.Tank
                         en = FindCoord(tanks(downindex).Number, import)
-                        downpipe = FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
+                        downpipe = EPANetFile.FindDownPipe(tanks(downindex).Number, CType(import.GetPipes, EPANetFile.EPA_Pipe()))
 
                 End Select
 
@@ -524,5 +524,13 @@ Partial Friend Class TransferEPA
     End Sub
 
 #End Region
+
+    ' The coordinate (x,y) of the junction with this number in the export, or Nothing.
+    Private Function FindCoord(ByVal JunctionNum As Integer, ByVal import As EPA_Info) As EPANetFile.EPA_Coordinate
+        For Each eJct As EPANetFile.EPA_Coordinate In CType(import.GetCoords, EPANetFile.EPA_Coordinate())
+            If eJct IsNot Nothing AndAlso eJct.Number = JunctionNum Then Return eJct
+        Next
+        Return Nothing
+    End Function
 
 End Class

@@ -236,7 +236,7 @@ Partial Friend Class UnitChangeForm
                         If w2 > w1 Then
                             .Text = COMPDATA.JctOutputParams(OutputParameter).HeaderText3Lines(DisplayUnits)
                         Else
-                            .Text = COMPDATA.JctOutputParams(OutputParameter).Header(DisplayUnits)
+                            .Text = COMPDATA.JctOutputParams(OutputParameter).HeaderText(DisplayUnits)
                         End If
                     End If
 
@@ -334,7 +334,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COMPDATA.PipeOutputParams(OutputParameter).HeaderText3Lines(PipeDisplayUnits)
                 Else
-                    .Text = COMPDATA.PipeOutputParams(OutputParameter).Header(PipeDisplayUnits)
+                    .Text = COMPDATA.PipeOutputParams(OutputParameter).HeaderText(PipeDisplayUnits)
                 End If
 
             End If
@@ -588,7 +588,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COP.HeaderText3Lines(DisplayUnits)
                 Else
-                    .Text = COP.Header(DisplayUnits)
+                    .Text = COP.HeaderText(DisplayUnits)
                 End If
 
             End If
@@ -944,7 +944,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COMPDATA.PipeTransOutputParams(OutputParameter).HeaderText3Lines(PipeDisplayUnits)
                 Else
-                    .Text = COMPDATA.PipeTransOutputParams(OutputParameter).Header(PipeDisplayUnits)
+                    .Text = COMPDATA.PipeTransOutputParams(OutputParameter).HeaderText(PipeDisplayUnits)
                 End If
             End If
 
@@ -1055,7 +1055,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COMPDATA.JctTransOutputParams(OutputParameter).HeaderText3Lines(JctDisplayUnits)
                 Else
-                    .Text = COMPDATA.JctTransOutputParams(OutputParameter).Header(JctDisplayUnits)
+                    .Text = COMPDATA.JctTransOutputParams(OutputParameter).HeaderText(JctDisplayUnits)
                 End If
 
             End If
@@ -1165,7 +1165,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COMPDATA.PipeInternalParams(OutputParameter).HeaderText3Lines(DisplayUnits)
                 Else
-                    .Text = COMPDATA.PipeInternalParams(OutputParameter).Header(DisplayUnits)
+                    .Text = COMPDATA.PipeInternalParams(OutputParameter).HeaderText(DisplayUnits)
                 End If
 
             End If
@@ -1259,7 +1259,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COMPDATA.PipeOptOutputParams(OutputParameter).HeaderText3Lines(PipeDisplayUnits)
                 Else
-                    .Text = COMPDATA.PipeOptOutputParams(OutputParameter).Header(PipeDisplayUnits)
+                    .Text = COMPDATA.PipeOptOutputParams(OutputParameter).HeaderText(PipeDisplayUnits)
                 End If
 
             End If
@@ -1349,7 +1349,7 @@ Partial Friend Class UnitChangeForm
                 If w2 > w1 Then
                     .Text = COMPDATA.PipeHTOutputParams(OutputParameter).HeaderText3Lines(PipeDisplayUnits)
                 Else
-                    .Text = COMPDATA.PipeHTOutputParams(OutputParameter).Header(PipeDisplayUnits)
+                    .Text = COMPDATA.PipeHTOutputParams(OutputParameter).HeaderText(PipeDisplayUnits)
                 End If
 
             End If

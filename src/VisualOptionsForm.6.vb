@@ -517,7 +517,7 @@ Partial Friend Class VisualOptionsForm
                 lzDescr = COMPDATA.PipeOutputParams(NdxV)
             ElseIf InOutType <= VisFormType.vrInputTransient Then
                 NdxV = Math.Abs(NdxV)
-                lzDescr = COMPDATA.PipeTransOutputParams.Item(NdxV)
+                lzDescr = COMPDATA.PipeTransOutputParams(NdxV)
             End If
 
 

@@ -212,7 +212,7 @@ Partial Module WORKMOD
     End Sub
 
     Friend Sub RemoveAnnotationFromSelectedGroup(ByRef AnnotationIndex As Integer)
-        AnnotationMgr.Item(AnnotationIndex).Selected = False
+        AnnotationMgr.Annotation(AnnotationIndex).Selected = False
         ' Annotations are deselected through AnnotationMgr and the selection arrays are rebuilt,
         ' rather than being removed from SelectedObjs directly.
         SetSelectedArrays()

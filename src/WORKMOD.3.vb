@@ -258,20 +258,20 @@ Partial Module WORKMOD
 				Dim sp As PointF
 				P = AnnotArray(A)
 				If ScaleFlipVertical Then
-					sp = AnnotationMgr.Item(P).GoAnnotation.Center
+					sp = AnnotationMgr.Annotation(P).GoAnnotation.Center
 					NewPoint.Y = sp.Y * ScaleFactor
 				Else
-					sp = AnnotationMgr.Item(P).GoAnnotation.Center
+					sp = AnnotationMgr.Annotation(P).GoAnnotation.Center
 					NewPoint.Y = sp.Y
 				End If
 				If ScaleFlipHorizontal Then
-					sp = AnnotationMgr.Item(P).GoAnnotation.Center
+					sp = AnnotationMgr.Annotation(P).GoAnnotation.Center
 					NewPoint.X = sp.X * ScaleFactor
 				Else
-					sp = AnnotationMgr.Item(P).GoAnnotation.Center
+					sp = AnnotationMgr.Annotation(P).GoAnnotation.Center
 					NewPoint.X = sp.X
 				End If
-				AnnotationMgr.Item(P).GoAnnotation.Center = NewPoint
+				AnnotationMgr.Annotation(P).GoAnnotation.Center = NewPoint
 			Next A
 		ElseIf (ActionFlag = 1) Then
 			'flipping horizontal and vertical only
@@ -329,18 +329,18 @@ Partial Module WORKMOD
 				Dim sp As PointF
 				P = AnnotArray(A)
 				If ScaleFlipVertical Then
-					sp = AnnotationMgr.Item(P).GoAnnotation.Center
-					NewPoint.Y = sp.Y + 2.0F * (Ypipe - AnnotationMgr.Item(P).GoAnnotation.Center.Y)
+					sp = AnnotationMgr.Annotation(P).GoAnnotation.Center
+					NewPoint.Y = sp.Y + 2.0F * (Ypipe - AnnotationMgr.Annotation(P).GoAnnotation.Center.Y)
 				Else
-					NewPoint.Y = AnnotationMgr.Item(P).GoAnnotation.Center.Y
+					NewPoint.Y = AnnotationMgr.Annotation(P).GoAnnotation.Center.Y
 				End If
 				If ScaleFlipHorizontal Then
-					sp = AnnotationMgr.Item(P).GoAnnotation.Center
-					NewPoint.X = AnnotationMgr.Item(P).GoAnnotation.Center.X + 2.0F * (Xpipe - sp.X)
+					sp = AnnotationMgr.Annotation(P).GoAnnotation.Center
+					NewPoint.X = AnnotationMgr.Annotation(P).GoAnnotation.Center.X + 2.0F * (Xpipe - sp.X)
 				Else
-					NewPoint.X = AnnotationMgr.Item(P).GoAnnotation.Center.X
+					NewPoint.X = AnnotationMgr.Annotation(P).GoAnnotation.Center.X
 				End If
-				AnnotationMgr.Item(P).GoAnnotation.Center = NewPoint
+				AnnotationMgr.Annotation(P).GoAnnotation.Center = NewPoint
 			Next A
 
 		End If
@@ -445,7 +445,7 @@ Partial Module WORKMOD
 				If NumAnnots > 0 Then
 					ReDim AnnotArray(NumAnnots)
 					For Index = 1 To NumAnnots
-						If AnnotationMgr.Item(Index).IsShownOnWorkspace Then
+						If AnnotationMgr.Annotation(Index).IsShownOnWorkspace Then
 							Count = Count + 1
 							AnnotArray(Count) = Index
 						End If
@@ -467,7 +467,7 @@ Partial Module WORKMOD
 				If NumAnnots > 0 Then
 					ReDim AnnotArray(NumAnnots)
 					For Index = 1 To NumAnnots
-						If AnnotationMgr.Item(Index).IsShownOnVR Then
+						If AnnotationMgr.Annotation(Index).IsShownOnVR Then
 							Count = Count + 1
 							AnnotArray(Count) = Index
 						End If

@@ -549,7 +549,7 @@ Partial Module WORKMOD
             If AnnotationMgr IsNot Nothing Then
                 With AnnotationMgr
                     For Inx = 1 To .NumAnnotations
-                        If .Annot(Inx).Selected Then .Annot(Inx).Selected = False
+                        If .Annotation(Inx).Selected Then .Annotation(Inx).Selected = False
                     Next Inx
                 End With
             End If

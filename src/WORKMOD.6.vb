@@ -378,7 +378,7 @@ Partial Module WORKMOD
 
         With AnnotationMgr
             For i = 1 To .NumAnnotations
-                With .Item(i)
+                With .Annotation(i)
                     If (.Selected) Then
                         ' A selected annotation that is not shown on the workspace is deselected
                         ' rather than added, so hidden annotations never end up in SelectedObjs.
@@ -418,7 +418,7 @@ Partial Module WORKMOD
 
         With AnnotationMgr
             For i = 1 To .NumAnnotations
-                With .Item(i)
+                With .Annotation(i)
                     If (.Selected) Then
                         FORMWorkspace.DiagramWS.Selection.Add(.GoAnnotation)
                     End If
@@ -599,8 +599,8 @@ Partial Module WORKMOD
             AnnotationIndex = SelectedObjs.GetSelectedAnnotation(Index)
             ' An annotation entry may be Nothing and is skipped. Exit For leaves only the current
             ' loop, so the later loops still run, but the answer stays True.
-            If Not AnnotationMgr.Item(AnnotationIndex) Is Nothing Then
-                If AnnotationMgr.Item(AnnotationIndex).Locked Then
+            If Not AnnotationMgr.Annotation(AnnotationIndex) Is Nothing Then
+                If AnnotationMgr.Annotation(AnnotationIndex).Locked Then
                     Answer = True
                     Exit For
                 End If

@@ -85,6 +85,9 @@ Partial Module WORKMOD
         Dim TempIndex As Integer
         Dim NeedToReset As Integer
         Dim AnnotationIndex As Integer
+        Dim JctTags As New List(Of Integer)
+        Dim PipeTags As New List(Of Integer)
+        Dim AnnotationIndices As New List(Of Integer)
 
         If (EXE_Mode) Then
             On Error Resume Next
@@ -100,22 +103,34 @@ Partial Module WORKMOD
             UndoRedoManager.AddAction_WorkspaceDelete(ClipString, OriginalActionSetType)
         End If
 
-        ' Junctions first, then pipes, then annotations, each walked from the end, as
-        ' WorkspaceUndoPaste deletes.
-        For Index = SelectedObjs.NumSelectedJcts() To 1 Step -1
-            TempIndex = SelectedObjs.GetSelectedJct(Index)
-            SwitchAndDelJct(TempIndex, NeedToReset, False, True)
+        ' Junctions first, then pipes, then annotations, as WorkspaceUndoPaste deletes. A deletion
+        ' moves the last object into the freed slot, so junctions and pipes are found again by
+        ' their numbers, and annotations are deleted from the highest index down.
+        For Index = 1 To SelectedObjs.NumSelectedJcts()
+            JctTags.Add(JctObj(SelectedObjs.GetSelectedJct(Index)).Number)
         Next Index
-
-        For Index = SelectedObjs.NumSelectedPipes() To 1 Step -1
-            TempIndex = SelectedObjs.GetSelectedPipe(Index)
-            SwitchAndDelPipe(TempIndex, NeedToReset, True)
+        For Index = 1 To SelectedObjs.NumSelectedPipes()
+            PipeTags.Add(PipeObj(SelectedObjs.GetSelectedPipe(Index)).Number)
         Next Index
+        For Index = 1 To SelectedObjs.NumSelectedAnnotations()
+            AnnotationIndices.Add(SelectedObjs.GetSelectedAnnotation(Index))
+        Next Index
+        AnnotationIndices.Sort()
+        AnnotationIndices.Reverse()
 
-        For Index = SelectedObjs.NumSelectedAnnotations() To 1 Step -1
-            AnnotationIndex = SelectedObjs.GetSelectedAnnotation(Index)
+        For Each Tag As Integer In JctTags
+            TempIndex = JctIndexFromTag(Tag)
+            If TempIndex > 0 Then SwitchAndDelJct(TempIndex, NeedToReset, False, True)
+        Next
+
+        For Each Tag As Integer In PipeTags
+            TempIndex = PipeIndexFromTag(Tag)
+            If TempIndex > 0 Then SwitchAndDelPipe(TempIndex, NeedToReset, True)
+        Next
+
+        For Each AnnotationIndex In AnnotationIndices
             AnnotationMgr.SwitchAndDeleteAnnotation(AnnotationIndex, False, True)
-        Next Index
+        Next
 
         NoItemsSelected(False)
         SelectedObjs.ClearAllSelections()
@@ -455,14 +470,7 @@ Partial Module WORKMOD
         If SelectedObjs IsNot Nothing Then
             NumSelected = SelectedObjs.NumSelectedJcts() + SelectedObjs.NumSelectedPipes() + SelectedObjs.NumSelectedAnnotations()
         End If
-        ClipHasObjects = False
-        Try
-            If My.Computer.Clipboard.ContainsText() Then
-                ClipHasObjects = My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
-            End If
-        Catch ex As Exception
-            ' A clipboard held by another program counts as holding no objects.
-        End Try
+        ClipHasObjects = ClipboardHoldsWorkspaceObjects()
 
         With FORMMenus
             If .PrimaryWindowActive = PrimaryWindowEnum.WORKSPACE_WINDOW Then
@@ -483,6 +491,21 @@ Partial Module WORKMOD
             LoadUndoRedoMenus(FORMMenus.tb_Workspace_Undo, FORMMenus.ts_Undo, FORMMenus.tb_Workspace_Redo, FORMMenus.ts_Redo, UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
         End If
     End Sub
+
+    ''' <summary>
+    ''' True when the clipboard holds a clip string of workspace objects (as WorkspaceCopy puts
+    ''' there), so Paste has something to paste. A clipboard held by another program counts as
+    ''' holding none.
+    ''' </summary>
+    Friend Function ClipboardHoldsWorkspaceObjects() As Boolean
+        Try
+            If My.Computer.Clipboard.ContainsText() Then
+                Return My.Computer.Clipboard.GetText().StartsWith("NumberOfJunctions")
+            End If
+        Catch ex As Exception
+        End Try
+        Return False
+    End Function
 
     ''' <summary>
     ''' Enables the undo and redo buttons when their lists of ListArchetype hold action sets, and

@@ -22,7 +22,7 @@ Namespace DevExpress.XtraBars.Docking2010
         Private _enabled As Boolean = True
         Private _visible As Boolean = True
 
-        Public Property Caption As String
+        Public Property Caption As String Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Caption
             Get
                 Return _caption
             End Get
@@ -54,7 +54,7 @@ Namespace DevExpress.XtraBars.Docking2010
             End Set
         End Property
 
-        Public Property Enabled As Boolean
+        Public Property Enabled As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Enabled
             Get
                 Return _enabled
             End Get
@@ -64,7 +64,7 @@ Namespace DevExpress.XtraBars.Docking2010
             End Set
         End Property
 
-        Public Property Visible As Boolean
+        Public Property Visible As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Visible
             Get
                 Return _visible
             End Get
@@ -75,6 +75,7 @@ Namespace DevExpress.XtraBars.Docking2010
         End Property
 
         Public Property Tag As Object Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Tag
+        Public ReadOnly Property Appearance As New DevExpress.Utils.AppearanceObject() Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Appearance
         Public Property ToolTip As String = ""
         Public Property Style As ButtonStyle = ButtonStyle.PushButton
         Public Property GroupIndex As Integer = -1
@@ -86,6 +87,12 @@ Namespace DevExpress.XtraBars.Docking2010
     ''' <summary>A button of a WindowsUIButtonPanel.</summary>
     Public Class WindowsUIButton
         Implements DevExpress.XtraEditors.ButtonPanel.IBaseButton
+
+        Public ReadOnly Property IsChecked As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IBaseButton.IsChecked
+            Get
+                Return Properties.Checked
+            End Get
+        End Property
 
         Private ReadOnly _properties As New WindowsUIButtonProperties()
         Friend Panel As WindowsUIButtonPanel
@@ -178,6 +185,12 @@ Namespace DevExpress.XtraBars.Docking2010
     ''' <summary>A gap with a line between groups of buttons.</summary>
     Public Class WindowsUISeparator
         Implements DevExpress.XtraEditors.ButtonPanel.IBaseButton
+
+        Public ReadOnly Property IsChecked As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IBaseButton.IsChecked
+            Get
+                Return Properties.Checked
+            End Get
+        End Property
 
         Private ReadOnly _properties As New WindowsUIButtonProperties()
         Friend Control As Label

@@ -12,11 +12,16 @@ Namespace DevExpress.XtraEditors.ButtonPanel
         Property Image As Image
         Property Checked As Boolean
         Property Tag As Object
+        Property Caption As String
+        Property Enabled As Boolean
+        Property Visible As Boolean
+        ReadOnly Property Appearance As DevExpress.Utils.AppearanceObject
     End Interface
 
     ''' <summary>A button of a button panel or of a group header.</summary>
     Public Interface IBaseButton
         ReadOnly Property Properties As IButtonProperties
+        ReadOnly Property IsChecked As Boolean
     End Interface
 
 End Namespace
@@ -73,8 +78,9 @@ Namespace DevExpress.XtraEditors.ButtonsPanelControl
         End Property
 
         Public Property Tag As Object Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Tag
+        Public ReadOnly Property Appearance As New DevExpress.Utils.AppearanceObject() Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Appearance
 
-        Friend Property Caption As String
+        Public Property Caption As String Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Caption
             Get
                 Return _caption
             End Get
@@ -84,7 +90,7 @@ Namespace DevExpress.XtraEditors.ButtonsPanelControl
             End Set
         End Property
 
-        Friend Property Enabled As Boolean
+        Public Property Enabled As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Enabled
             Get
                 Return _enabled
             End Get
@@ -94,7 +100,7 @@ Namespace DevExpress.XtraEditors.ButtonsPanelControl
             End Set
         End Property
 
-        Friend Property Visible As Boolean
+        Public Property Visible As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IButtonProperties.Visible
             Get
                 Return _visible
             End Get

@@ -10,6 +10,12 @@ Namespace DevExpress.XtraEditors.ButtonsPanelControl
     Public Class GroupBoxButton
         Implements DevExpress.XtraEditors.ButtonPanel.IBaseButton
 
+        Public ReadOnly Property IsChecked As Boolean Implements DevExpress.XtraEditors.ButtonPanel.IBaseButton.IsChecked
+            Get
+                Return Properties.Checked
+            End Get
+        End Property
+
         Private ReadOnly _properties As New GroupBoxButtonProperties()
 
         Public Sub New()
