@@ -487,7 +487,7 @@ Partial Friend Class AddLossPipeForm
             ' change image on screen
             Select Case AddLossMgr.AddLossItem(LossType).Source
                 Case CAddLoss.addlossSourceEnum.addlossSourceCrane, CAddLoss.addlossSourceEnum.addlossSourceIdelchik, CAddLoss.addlossSourceEnum.addlossSourceMiller
-                    ChangeImage(AddLossMgr.get_AddLossItem(LossType).ID, LocalTabIndex)
+                    ChangeImage(AddLossMgr.AddLossItem(LossType).ID, LocalTabIndex)
                 Case Else
                     LocalImage.Visible = False
             End Select

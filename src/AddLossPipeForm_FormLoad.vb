@@ -112,9 +112,9 @@ Partial Class AddLossPipeForm
                                         End If
                                         ' The "###0.00" format always gives two decimals and at
                                         ' least one integer digit; for example 0.5 becomes "0.50".
-                                        DataStr &= vbTab & Format(SourceStr, "###0.00")
+                                        DataStr &= vbTab & Strings.Format(SourceStr, "###0.00")
                                         DataStr &= vbTab & CStr(DataIdx)
-                                        DataStr &= vbTab & Format(GRD_AddLoss_CheckValves.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
+                                        DataStr &= vbTab & Strings.Format(GRD_AddLoss_CheckValves.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
                                     ' The four leading spaces indent items under their header; the
                                     ' row tag is the item ID.
@@ -153,9 +153,9 @@ Partial Class AddLossPipeForm
                                         Else
                                             SourceStr = 0
                                         End If
-                                        DataStr &= vbTab & Format(SourceStr, "###0.00")
+                                        DataStr &= vbTab & Strings.Format(SourceStr, "###0.00")
                                         DataStr &= vbTab & CStr(DataIdx)
-                                        DataStr &= vbTab & Format(GRD_AddLoss_Bends.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
+                                        DataStr &= vbTab & Strings.Format(GRD_AddLoss_Bends.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
                                     .AFTListAdd("    " & DataStr, AddLossID)
 
@@ -189,9 +189,9 @@ Partial Class AddLossPipeForm
                                         Else
                                             SourceStr = 0
                                         End If
-                                        DataStr &= vbTab & Format(SourceStr, "###0.00")
+                                        DataStr &= vbTab & Strings.Format(SourceStr, "###0.00")
                                         DataStr &= vbTab & CStr(DataIdx)
-                                        DataStr &= vbTab & Format(GRD_AddLoss_EntranceExits.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
+                                        DataStr &= vbTab & Strings.Format(GRD_AddLoss_EntranceExits.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
                                     .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
@@ -242,9 +242,9 @@ Partial Class AddLossPipeForm
                                         Else
                                             SourceStr = 0
                                         End If
-                                        DataStr &= vbTab & Format(SourceStr, "###0.00")
+                                        DataStr &= vbTab & Strings.Format(SourceStr, "###0.00")
                                         DataStr &= vbTab & CStr(DataIdx)
-                                        DataStr &= vbTab & Format(GRD_AddLoss_Orifices.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
+                                        DataStr &= vbTab & Strings.Format(GRD_AddLoss_Orifices.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
                                     .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
@@ -279,9 +279,9 @@ Partial Class AddLossPipeForm
                                         Else
                                             SourceStr = 0
                                         End If
-                                        DataStr &= vbTab & Format(SourceStr, "###0.00")
+                                        DataStr &= vbTab & Strings.Format(SourceStr, "###0.00")
                                         DataStr &= vbTab & CStr(DataIdx)
-                                        DataStr &= vbTab & Format(GRD_AddLoss_Others.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
+                                        DataStr &= vbTab & Strings.Format(GRD_AddLoss_Others.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
                                     .AFTListAdd("    " & DataStr, AddLossID)
                                 End If
@@ -310,9 +310,9 @@ Partial Class AddLossPipeForm
                                         Else
                                             SourceStr = 0
                                         End If
-                                        DataStr &= vbTab & Format(SourceStr, "###0.00")
+                                        DataStr &= vbTab & Strings.Format(SourceStr, "###0.00")
                                         DataStr &= vbTab & CStr(DataIdx)
-                                        DataStr &= vbTab & Format(GRD_AddLoss_Valves.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
+                                        DataStr &= vbTab & Strings.Format(GRD_AddLoss_Valves.Cell(CellPropertySettings.flexcpData, rowIdx, 2), "###0.00")
                                     End If
                                     .AFTListAdd("    " & DataStr, AddLossID)
 
@@ -341,7 +341,7 @@ Partial Class AddLossPipeForm
                     SourceStr = Me.Get_K(LST_PipeLosses, Index) * DataIdx
                     ' The row tag is ACStartTag + position + 1, so the first pipe loss is tagged
                     ' -9998, the second -9997, and so on.
-                    .AFTListAdd("    " & LST_PipeLosses.AFTList(Index).Name & vbTab & Format(SourceStr, "###0.00"), ACStartTag + Index + 1)
+                    .AFTListAdd("    " & LST_PipeLosses.AFTList(Index).Name & vbTab & Strings.Format(SourceStr, "###0.00"), ACStartTag + Index + 1)
                 Next Index
             End If
 

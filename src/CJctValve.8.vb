@@ -237,7 +237,7 @@ Partial Class CJctValve
 					' because the transient X values are stored in those units (see the X units
 					' set in InitializeJctType).
 					Time = TransientControl.StartTimeSeconds * GetConversionFactor(24, "seconds", PARAMETERDATA.PreferredUnits(24))
-					InitialTransientValue = Item(0).GetInterpolatedValue(Time, 1, True, False, 0)
+					InitialTransientValue = mvarTransientData(0).GetInterpolatedValue(Time, 1, True, False, 0)
 					
 					If Not NearRealNumbers(SteadyValue, InitialTransientValue, 0.999) Then
 						Inconsistent = True
@@ -246,7 +246,7 @@ Partial Class CJctValve
 				' time zero rather than at the simulation start.
 				Case Is >= 1
 					Time = 0
-					InitialTransientValue = Item(0).GetInterpolatedValue(Time, 1, True, False, 0)
+					InitialTransientValue = mvarTransientData(0).GetInterpolatedValue(Time, 1, True, False, 0)
 					If Not NearRealNumbers(SteadyValue, InitialTransientValue, 0.999) Then
 						Inconsistent = True
 					End If
@@ -300,8 +300,8 @@ Partial Class CJctValve
 					Time = TransientControl.StartTimeSeconds * GetConversionFactor(24, "seconds", PARAMETERDATA.PreferredUnits(24))
 					' The note is added only when the simulation start time is nonzero and differs
 					' from the first X point of the junction data.
-					If (Time <> Item(0).XValue(0)) And (Time <> 0) Then
-						ErrorMessage = ErrorMessage + vbNewLine + "Note: The junction transient start time (" + Item(0).XValue(0).ToString + " " + PARAMETERDATA.PreferredUnits(24) + ") is different than simulation start time (" + Time.ToString + " " + PARAMETERDATA.PreferredUnits(24) + ")."
+					If (Time <> mvarTransientData(0).XValue(0)) And (Time <> 0) Then
+						ErrorMessage = ErrorMessage + vbNewLine + "Note: The junction transient start time (" + mvarTransientData(0).XValue(0).ToString + " " + PARAMETERDATA.PreferredUnits(24) + ") is different than simulation start time (" + Time.ToString + " " + PARAMETERDATA.PreferredUnits(24) + ")."
 					End If
 				End If
 				'End of Determining Initial Transient Data Value vs. Simulation Time------------------
@@ -310,8 +310,8 @@ Partial Class CJctValve
 			ElseIf RepeatTransient(0) Then
 				' Y values are indexed from 1, so index 1 is the first point and NumDataPoints is
 				' the last.
-				InitialTransientValue = Item(0).YValue(1, 1)
-				FinalValue = Item(0).YValue(Item(0).NumDataPoints, 1)
+				InitialTransientValue = mvarTransientData(0).YValue(1, 1)
+				FinalValue = mvarTransientData(0).YValue(mvarTransientData(0).NumDataPoints, 1)
 				If Not NearRealNumbers(InitialTransientValue, FinalValue, 0.999) Then
 					Inconsistent = True
 					ErrorMessage = "The first transient is specified to repeat, but the first and last data points are different."

@@ -785,15 +785,15 @@ Partial Friend Class CPipe
                 End If
                 Select Case fittingtype
                     Case equivLengthFittingTypeEnum.equivLengthFittingTypeElbow
-                        Call Me.JUNCTION.EquivLengthLossTypeValues_Elbows(SystemData.AltLossFactorMethod, counter, diameter, IDEOnly_Renamed, kfactor, roughness)
+                        Call JUNCTION.EquivLengthLossTypeValues_Elbows(SystemData.AltLossFactorMethod, counter, diameter, IDEOnly_Renamed, kfactor, roughness)
                         ' Each fitting's value is multiplied by its count, so three elbows at 2.5
                         ' each add 7.5.
                         totalfittings = totalfittings + kfactor * Me.PipeEquivLengthTableQuantities(ctr)
                     Case equivLengthFittingTypeEnum.equivLengthFittingTypeTee
-                        Call Me.JUNCTION.EquivLengthLossTypeValues_Tees(SystemData.AltLossFactorMethod, counter, diameter, IDEOnly_Renamed, kfactor, roughness)
+                        Call JUNCTION.EquivLengthLossTypeValues_Tees(SystemData.AltLossFactorMethod, counter, diameter, IDEOnly_Renamed, kfactor, roughness)
                         totalfittings = totalfittings + kfactor * Me.PipeEquivLengthTableQuantities(ctr)
                     Case equivLengthFittingTypeEnum.equivLengthFittingTypeValve
-                        Call Me.JUNCTION.EquivLengthLossTypeValues_Valves(SystemData.AltLossFactorMethod, counter, diameter, IDEOnly_Renamed, kfactor, roughness)
+                        Call JUNCTION.EquivLengthLossTypeValues_Valves(SystemData.AltLossFactorMethod, counter, diameter, IDEOnly_Renamed, kfactor, roughness)
                         totalfittings = totalfittings + kfactor * Me.PipeEquivLengthTableQuantities(ctr)
                     Case equivLengthFittingTypeEnum.equivLengthFittingTypeUserAdded
                         ' A user-added entry is a length, not a count, so it is added without a

@@ -668,6 +668,27 @@ CatchErrFileWrite:
 
   End Sub
 
+  ' Reports a run-time error that an On Error handler caught (Err), with the routine it happened in, and
+  ' clears it.
+  Friend Sub HandleError(ByVal ErrObj As ErrObject, ByVal Source As String)
+    Dim ex As Exception = ErrObj.GetException()
+    If ex Is Nothing Then ex = New Exception(ErrObj.Description)
+    ErrObj.Clear()
+    COMMON.ShowMessage(ex, Nothing, Source)
+  End Sub
+
+  Friend Sub HandleRoutineError(ByVal RoutineName As String, ByVal ClassName As String)
+    HandleError(Err, ClassName & "::" & RoutineName)
+  End Sub
+
+  Friend Sub LocalErrorHandler(ByVal Source As String)
+    HandleError(Err, Source)
+  End Sub
+
+  Friend Sub ResumeSafely(ByVal Source As String)
+    HandleError(Err, Source)
+  End Sub
+
   Friend Function ReturnValid(ByVal sText As String) As String
     'Purpose : Replace the 1st character if not valid with a C and all other invalid characters with an _ .
     Dim nValid As Boolean

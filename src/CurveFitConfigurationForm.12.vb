@@ -542,6 +542,33 @@ Partial Friend Class CurveFitConfigurationForm
 
     End Function
 
+    ' Shows the equation of the fit in IMG_Equation: for a polynomial fit only the terms up
+    ' to the chosen order (order 2: a + bX + cX^2).
+    Private Sub UpdateEqn()
+        Dim Eqn As String = EquationString()
+        Dim Parts() As String = Strings.Split(Eqn, " = ", 2)
+        If Parts.Length = 2 And IsNumeric(CMB_CurveOrder.Text) And LST_CurveFitType.SelectedIndex >= 0 Then
+            Select Case CInt(LST_CurveFitType.AFTListSelectedValue())
+                Case curvefittypeEnums.curvefittypePolynomial
+                    Dim Terms() As String = Strings.Split(Parts(1), " + ")
+                    Dim Order As Integer = Math.Max(0, Math.Min(CInt(CMB_CurveOrder.Text), Terms.Length - 1))
+                    ReDim Preserve Terms(Order)
+                    Eqn = Parts(0) & " = " & Strings.Join(Terms, " + ")
+            End Select
+        End If
+        Dim TextSize As SizeF
+        Using g As System.Drawing.Graphics = IMG_Equation.CreateGraphics()
+            TextSize = g.MeasureString(Eqn, IMG_Equation.Font)
+        End Using
+        Dim bmp As New Bitmap(CInt(Math.Ceiling(TextSize.Width)) + 4, CInt(Math.Ceiling(TextSize.Height)) + 2)
+        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
+            g.Clear(IMG_Equation.BackColor)
+            g.DrawString(Eqn, IMG_Equation.Font, Brushes.Black, 2, 1)
+        End Using
+        If IMG_Equation.Image IsNot Nothing Then IMG_Equation.Image.Dispose()
+        IMG_Equation.Image = bmp
+    End Sub
+
     Private Sub CMB_CurveOrder_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_CurveOrder.SelectedIndexChanged
 
         ' Only a status of NONE changes here, and it becomes Editing. This sets

@@ -1120,4 +1120,16 @@ Partial Friend Class ElbowForm
             OnKeyDown(New KeyEventArgs(Keys.F2))
         End If
     End Sub
+
+    ' Shows the picture of the bend chosen (smooth, mitre or standard; at 90 degrees or, for any other angle,
+    ' the 45 degree one) and hides the others. Other types show none.
+    Private Sub ChangeGraphic()
+        Dim Is90 As Boolean = OPT_Angle_90.Checked
+        IMG_Smooth90.Visible = OPT_Type_Smooth.Checked And Is90
+        IMG_Smooth45.Visible = OPT_Type_Smooth.Checked And Not Is90
+        IMG_Mitre90.Visible = OPT_Type_Mitre.Checked And Is90
+        IMG_Mitre45.Visible = OPT_Type_Mitre.Checked And Not Is90
+        IMG_Standard90.Visible = OPT_Type_Standard.Checked And Is90
+        IMG_Standard45.Visible = OPT_Type_Standard.Checked And Not Is90
+    End Sub
 End Class

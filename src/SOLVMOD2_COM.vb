@@ -109,12 +109,12 @@ Partial Module SOLVMOD2
                     End If
                     If .FlowType = 1 Then
                         MdotPump = SolveMod.SolverLegObj(CompInLeg).FlowLeg _
-                                    * UNITS.Convert_from_lbm_s(.FlowUnits)
+                                    * CodeBase.UNITS.Convert_from_lbm_s(.FlowUnits)
 
                     Else
                         MdotPump = (SolveMod.SolverLegObj(CompInLeg).FlowLeg _
                                     / GasDensityPump _
-                                    * UNITS.Convert_From_CFS(.FlowUnits))
+                                    * CodeBase.UNITS.Convert_From_CFS(.FlowUnits))
                     End If
                     'divide by speed
                     If CurrentSpeed > 0 Then MdotPump = MdotPump / CurrentSpeed
@@ -128,7 +128,7 @@ Partial Module SOLVMOD2
                     Else
                         'calc power based on current speed
                         .PowerBtups = CSng(.CalcPower(.CurrentConfig, MdotPump, GasDensityPump) _
-                            * UNITS.Convert_To_Btu_p_s(.PowerUnits))
+                            * CodeBase.UNITS.Convert_To_Btu_p_s(.PowerUnits))
 
                         ' Curve power scales with the cube of speed; for example, speed 0.8
                         ' multiplies it by 0.512.

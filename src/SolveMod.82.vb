@@ -409,10 +409,10 @@ Partial Module SolveMod
             ' Layers are tried as gap, steel, shell, then the inner wall as the fallback; each
             ' counts only when applied and its HTResistanceOrder is above that of the layer named
             ' after it.
-            If .HTResistance(HTResistanceModelEnum.apiinsGAP).Applied <> 0 AndAlso .HTResistanceOrder(HTResistanceModelEnum.apiinsGAP) > .HTResistanceOrder(HTResistanceModelEnum.apiinsSTEEL) Then TSurface = .PipeWallHT.TSurfaceGap(SurfaceIndex)
-            If TSurface < 0 AndAlso .HTResistance(HTResistanceModelEnum.apiinsSTEEL).Applied <> 0 AndAlso .HTResistanceOrder(HTResistanceModelEnum.apiinsSTEEL) > .HTResistanceOrder(HTResistanceModelEnum.apiinsSHELL) Then TSurface = .PipeWallHT.TSurfaceSteel(SurfaceIndex)
-            If TSurface < 0 AndAlso .HTResistance(HTResistanceModelEnum.apiinsSHELL).Applied <> 0 AndAlso .HTResistanceOrder(HTResistanceModelEnum.apiinsSHELL) > .HTResistanceOrder(HTResistanceModelEnum.pipepipe) Then TSurface = .PipeWallHT.TSurfaceInsShell(SurfaceIndex)
-            If TSurface < 0 Then TSurface = .PipeWallHT.TSurfaceInnerWall(SurfaceIndex)
+            If .HTResistance(HTResistanceModelEnum.apiinsGAP).Applied <> 0 AndAlso .HTResistanceOrder(HTResistanceModelEnum.apiinsGAP) > .HTResistanceOrder(HTResistanceModelEnum.apiinsSTEEL) Then TSurface = .PipeWallHT.TempProfile(.HTResistanceOrder(HTResistanceModelEnum.apiinsGAP), SurfaceIndex)
+            If TSurface < 0 AndAlso .HTResistance(HTResistanceModelEnum.apiinsSTEEL).Applied <> 0 AndAlso .HTResistanceOrder(HTResistanceModelEnum.apiinsSTEEL) > .HTResistanceOrder(HTResistanceModelEnum.apiinsSHELL) Then TSurface = .PipeWallHT.TempProfile(.HTResistanceOrder(HTResistanceModelEnum.apiinsSTEEL), SurfaceIndex)
+            If TSurface < 0 AndAlso .HTResistance(HTResistanceModelEnum.apiinsSHELL).Applied <> 0 AndAlso .HTResistanceOrder(HTResistanceModelEnum.apiinsSHELL) > .HTResistanceOrder(HTResistanceModelEnum.pipepipe) Then TSurface = .PipeWallHT.TempProfile(.HTResistanceOrder(HTResistanceModelEnum.apiinsSHELL), SurfaceIndex)
+            If TSurface < 0 Then TSurface = .PipeWallHT.TempProfile(0, SurfaceIndex)
         End With
         GetOuterSurfaceTemp = TSurface
     End Function

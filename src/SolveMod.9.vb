@@ -75,7 +75,7 @@ Partial Module SolveMod
                                 ' the layer's own point is negative. The later check on
                                 ' SectionIndex alone would miss that.
                                 SectionIndex = .HTResistanceOrder(3) - 1
-                                If .PipeWallHT.Points(SectionIndex + 1, RegionIndex) < 0 Then SectionIndex = -1
+                                If .PipeWallHT.TempProfile(SectionIndex + 1, RegionIndex) < 0 Then SectionIndex = -1
                             Else
                                 SectionIndex = -1
                             End If
@@ -85,7 +85,7 @@ Partial Module SolveMod
                             If .HTResistance(.HTResistanceOrder(4)).Applied Then
                                 ' Same rule as the fouling layer, for HTResistanceOrder(4).
                                 SectionIndex = .HTResistanceOrder(4) - 1
-                                If .PipeWallHT.Points(SectionIndex + 1, RegionIndex) < 0 Then SectionIndex = -1
+                                If .PipeWallHT.TempProfile(SectionIndex + 1, RegionIndex) < 0 Then SectionIndex = -1
                             Else
                                 SectionIndex = -1
                             End If
@@ -95,7 +95,7 @@ Partial Module SolveMod
                             If .HTResistance(.HTResistanceOrder(5)).Applied Then
                                 ' Same rule as the fouling layer, for HTResistanceOrder(5).
                                 SectionIndex = .HTResistanceOrder(5) - 1
-                                If .PipeWallHT.Points(SectionIndex + 1, RegionIndex) < 0 Then SectionIndex = -1
+                                If .PipeWallHT.TempProfile(SectionIndex + 1, RegionIndex) < 0 Then SectionIndex = -1
                             Else
                                 SectionIndex = -1
                             End If
@@ -120,7 +120,7 @@ Partial Module SolveMod
                             TempArray(j) = GetSpecialOutputFlags(4, False)
                         ' A negative wall point means no temperature is stored there, so flag 3 is
                         ' reported instead of using it.
-                        ElseIf .PipeWallHT.Points(SectionIndex, RegionIndex) >= 0 Then
+                        ElseIf .PipeWallHT.TempProfile(SectionIndex, RegionIndex) >= 0 Then
                             Select Case OutType
                                 Case 21 'heat flux 
                                     GetPipeOutputVars(TempArray, GlobalMod.ePipeOutputVariables.evHeatFluxBasedOnID, Units, j, False, True, -1, False, 3)
@@ -134,16 +134,16 @@ Partial Module SolveMod
                                     With PipeObj(j).PipeWallHT
                                         ' This reads the point one below SectionIndex, so the
                                         ' layer's order index must be at least 1.
-                                        Temp = .Points(SectionIndex - 1, RegionIndex)
+                                        Temp = .TempProfile(SectionIndex - 1, RegionIndex)
 
-                                        Point1 = .Points(SectionIndex, RegionIndex)
+                                        Point1 = .TempProfile(SectionIndex, RegionIndex)
 
                                         ' Conductivity is evaluated at the average of the two wall
                                         ' points that bound the layer.
                                         AvgValue = Avg_D(Temp, Point1)
 
-                                        .Points(SectionIndex, RegionIndex) = Point1
-                                        .Points(SectionIndex - 1, RegionIndex) = Temp
+                                        .TempProfile(SectionIndex, RegionIndex) = Point1
+                                        .TempProfile(SectionIndex - 1, RegionIndex) = Temp
                                     End With
                                     ' Argument 3 matches HTResistanceOrder(3), the layer chosen
                                     ' for these OutTypes. The result is scaled from Btu/hr-ft-R to
@@ -152,30 +152,30 @@ Partial Module SolveMod
                                 Case 26, 29
                                     'mindt metal
                                     With PipeObj(j).PipeWallHT
-                                        Temp = .Points(SectionIndex - 1, RegionIndex)
-                                        Point1 = .Points(SectionIndex, RegionIndex)
+                                        Temp = .TempProfile(SectionIndex - 1, RegionIndex)
+                                        Point1 = .TempProfile(SectionIndex, RegionIndex)
 
                                         AvgValue = Avg_D(Temp, Point1)
 
-                                        .Points(SectionIndex, RegionIndex) = Point1
-                                        .Points(SectionIndex - 1, RegionIndex) = Temp
+                                        .TempProfile(SectionIndex, RegionIndex) = Point1
+                                        .TempProfile(SectionIndex - 1, RegionIndex) = Temp
                                     End With
                                     TempArray(j) = PipeObj(j).WallConductivity(4, AvgValue) * Convert_From_Btu_p_hr_ft_R(Units)
                                 Case 27, 30
                                     'mindt metal
                                     With PipeObj(j).PipeWallHT
-                                        Temp = .Points(SectionIndex - 1, RegionIndex)
-                                        Point1 = .Points(SectionIndex, RegionIndex)
+                                        Temp = .TempProfile(SectionIndex - 1, RegionIndex)
+                                        Point1 = .TempProfile(SectionIndex, RegionIndex)
 
                                         AvgValue = Avg_D(Temp, Point1)
 
-                                        .Points(SectionIndex, RegionIndex) = Point1
-                                        .Points(SectionIndex - 1, RegionIndex) = Temp
+                                        .TempProfile(SectionIndex, RegionIndex) = Point1
+                                        .TempProfile(SectionIndex - 1, RegionIndex) = Temp
                                     End With
                                     TempArray(j) = PipeObj(j).WallConductivity(5, AvgValue) * Convert_From_Btu_p_hr_ft_R(Units)
                                 Case Else
 
-                                    ElementValue = .PipeWallHT.Points(SectionIndex, RegionIndex)
+                                    ElementValue = .PipeWallHT.TempProfile(SectionIndex, RegionIndex)
                                     ' Source units "" means the stored internal temperature units.
                                     TempArray(j) = ConvertTemperature(ElementValue, "", Units) 'temporarily original temp units need to fix so stores orig temps
                             End Select

@@ -533,4 +533,13 @@ Partial Friend Class TransferEPA
         Return Nothing
     End Function
 
+    ' The index of the emitter with this number in the export, or 0.
+    Private Function FindEmitterIndex(ByVal number As Integer, ByVal import As EPA_Info) As Integer
+        Dim emitters() As EPANetFile.EPA_Emitter = CType(import.GetEmitters, EPANetFile.EPA_Emitter())
+        For i As Integer = 1 To emitters.Length - 1
+            If emitters(i).Number = number Then Return i
+        Next
+        Return 0
+    End Function
+
 End Class

@@ -239,7 +239,7 @@ Partial Module WORKMOD
         If Not OnlyJctType Then
             SwitchAndDeleteLabel(JctIndex)
             WkspGroups.UpdateGroupsOnPipeJctDelete(objtypesEnum.objtypeJct, JctNumber, JctIndex)
-            JctTagRegister.DeleteTag(JctNumber, ScenarioMgr.CurrentPathName, True)
+            JctTagRegister.DeleteTag(JctNumber, ScenarioMgr.CurrentPathName)
             ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).RemoveScenarioJctPipe(1, JctNumber)
             ScenarioMgr.RemoveChildrenTags(1, ScenarioMgr.CurrentPathName, JctNumber)
         End If
