@@ -323,8 +323,8 @@ Partial Class CJctValve
 				'
 				'Determing Second Data if Repeated
 			ElseIf RepeatTransient(1) And AbsoluteTime >= 2 Then 
-				InitialTransientValue = Item(1).YValue(1, 1)
-				FinalValue = Item(1).YValue(Item(1).NumDataPoints, 1)
+				InitialTransientValue = mvarTransientData(1).YValue(1, 1)
+				FinalValue = mvarTransientData(1).YValue(mvarTransientData(1).NumDataPoints, 1)
 				If Not NearRealNumbers(InitialTransientValue, FinalValue, 0.999) Then
 					Inconsistent = True
 					ErrorMessage = "The second transient is specified to repeat, but the first and last data points are different."

@@ -119,4 +119,27 @@ Partial Friend Class CPipe
         Return Result
     End Function
 
+    ''' <summary>
+    ''' Adds a vertex at X, Y, Z: before vertex Position (1-based), or before the end point when
+    ''' Position is 0 or out of range, so the pipe keeps its two end points.
+    ''' </summary>
+    Friend Sub AddVertex(ByVal Position As Integer, ByVal X As Single, ByVal Y As Single, ByVal Z As Single)
+        If EXE_Mode Then On Error Resume Next
+        Dim Count As Integer = NumVerticies
+        If Position < 2 Or Position > Count Then Position = Count
+        DirectCast(mGoPipe.RealLink, Northwoods.Go.GoStroke).InsertPoint(Position - 1, New System.Drawing.PointF(X, Y))
+        ReDim Preserve mvarXactual(NumVerticies)
+        ReDim Preserve mvarYactual(NumVerticies)
+        ReDim Preserve mvarZactual(NumVerticies)
+        SetVertex(Position, X, Y, Z)
+    End Sub
+
+    ''' <summary>Moves vertex Index (1-based) to X, Y, Z on the workspace.</summary>
+    Friend Sub SetVertex(ByVal Index As Integer, ByVal X As Single, ByVal Y As Single, ByVal Z As Single)
+        If EXE_Mode Then On Error Resume Next
+        Xwksp(Index) = X
+        Ywksp(Index) = Y
+        Zwksp(Index) = Z
+    End Sub
+
 End Class

@@ -66,7 +66,7 @@ Partial Class CScenario
         ' ScenarioChecklist must have an upper bound of at least 8 to take these nine entries.
         For i = 0 To 8
             'update the checklist array
-            ScenarioChecklist(i) = FORMMDI.Checklist(i)
+            ScenarioChecklist(i) = FORMMDI.CheckList_Status(i)
         Next i
 
         ScenarioAnalysisType = FORMMDI.AnalysisType

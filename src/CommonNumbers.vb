@@ -1826,4 +1826,92 @@ Function dbgGetGraphMaxPointForGivenOpPoint(ByVal P As Single, ByVal x1 As Singl
     Return x2
 End Function
 
+
+' The linear solvers: A(1..N, 1..N) x = B(1..N); the solution is left in B. A is overwritten.
+Friend Sub GaussElimStandard(ByRef A(,) As Double, ByRef B() As Double, ByVal N As Integer)
+    Dim i, j, k As Integer
+    Dim Factor As Double
+    For k = 1 To N - 1
+        For i = k + 1 To N
+            Factor = A(i, k) / A(k, k)
+            For j = k To N
+                A(i, j) = A(i, j) - Factor * A(k, j)
+            Next j
+            B(i) = B(i) - Factor * B(k)
+        Next i
+    Next k
+    BackSubstitute(A, B, N)
+End Sub
+
+' As GaussElimStandard, with the row of the largest pivot swapped up at each step.
+Friend Sub GaussElimWithPivoting(ByRef A(,) As Double, ByRef B() As Double, ByVal N As Integer)
+    Dim i, j, k, p As Integer
+    Dim Factor, Temp As Double
+    For k = 1 To N - 1
+        p = k
+        For i = k + 1 To N
+            If Math.Abs(A(i, k)) > Math.Abs(A(p, k)) Then p = i
+        Next i
+        If p <> k Then
+            For j = 1 To N
+                Temp = A(k, j) : A(k, j) = A(p, j) : A(p, j) = Temp
+            Next j
+            Temp = B(k) : B(k) = B(p) : B(p) = Temp
+        End If
+        For i = k + 1 To N
+            Factor = A(i, k) / A(k, k)
+            For j = k To N
+                A(i, j) = A(i, j) - Factor * A(k, j)
+            Next j
+            B(i) = B(i) - Factor * B(k)
+        Next i
+    Next k
+    BackSubstitute(A, B, N)
+End Sub
+
+' Solves through an LU decomposition of A (Doolittle, with partial pivoting); A holds L and U afterwards.
+Friend Sub LUD(ByRef A(,) As Double, ByRef B() As Double, ByVal N As Integer)
+    Dim i, j, k, p As Integer
+    Dim Temp, Sum As Double
+    For k = 1 To N
+        p = k
+        For i = k + 1 To N
+            If Math.Abs(A(i, k)) > Math.Abs(A(p, k)) Then p = i
+        Next i
+        If p <> k Then
+            For j = 1 To N
+                Temp = A(k, j) : A(k, j) = A(p, j) : A(p, j) = Temp
+            Next j
+            Temp = B(k) : B(k) = B(p) : B(p) = Temp
+        End If
+        For i = k + 1 To N
+            A(i, k) = A(i, k) / A(k, k)
+            For j = k + 1 To N
+                A(i, j) = A(i, j) - A(i, k) * A(k, j)
+            Next j
+        Next i
+    Next k
+    ' L y = B (unit diagonal), then U x = y
+    For i = 2 To N
+        Sum = B(i)
+        For j = 1 To i - 1
+            Sum = Sum - A(i, j) * B(j)
+        Next j
+        B(i) = Sum
+    Next i
+    BackSubstitute(A, B, N)
+End Sub
+
+Private Sub BackSubstitute(ByRef A(,) As Double, ByRef B() As Double, ByVal N As Integer)
+    Dim i, j As Integer
+    Dim Sum As Double
+    For i = N To 1 Step -1
+        Sum = B(i)
+        For j = i + 1 To N
+            Sum = Sum - A(i, j) * B(j)
+        Next j
+        B(i) = Sum / A(i, i)
+    Next i
+End Sub
+
 End Module

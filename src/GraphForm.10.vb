@@ -288,7 +288,7 @@ Partial Friend Class GraphForm
           'Set difference between Max and 3 to be equal for both Y and Y2
           GraphAxisY2.WholeRange.MaxValue = ConvAxis2Max
           GraphAxisY2.WholeRange.MinValue = ConvAxis2Min
-          SetMinMaxVals(ConvAxis2Min, ConvAxis2Max, AxisMinYValDummy, AxisMaxYValDummy) 'Cal gridlines that yield nice axis values
+          RENVEVIAGraph.SetMinMaxVals(ConvAxis2Min, ConvAxis2Max, AxisMinYValDummy, AxisMaxYValDummy) 'Cal gridlines that yield nice axis values
           MajorGrid = RoundNumber(AxisMaxYValDummy, 1, 2) 'get a nice number
           GraphAxisY2.NumericScaleOptions.GridSpacing = MajorGrid
           GraphAxisY2.MinorCount = 1 'this results in 2 gridlines per max.

@@ -657,7 +657,7 @@ Partial Class RENVEVIAGraph
     ''' Each value v is sized by its signed decade magnitude 10^Int(log10|v|) * Sign(v), then
     ''' rounded along the ladder 1, 1.2, 1.5, 2, 3, 4, 5, 6, 8, 10 times that magnitude.
     ''' </summary>
-    Friend Sub SetMinMaxVals(ByRef minVal As Double, ByRef maxVal As Double, ByRef minT As Double, ByRef maxTick As Double)
+    Friend Shared Sub SetMinMaxVals(ByRef minVal As Double, ByRef maxVal As Double, ByRef minT As Double, ByRef maxTick As Double)
 
         Dim maxAxis As Double
         Dim minAxis As Double

@@ -164,7 +164,7 @@ Partial Friend Class SizingSummary
                                 End If
 
                                 'Check Pumps
-                                If .JctType = COMPDATA.JunctionTypeEnum.Pump Then
+                                If .JctType = JunctionTypeEnum.Pump Then
                                     ' Only a pump of this type with more than one configuration
                                     ' gets a second lookup, keyed as the plain key, a space, then
                                     ' the text of its current configuration.
@@ -276,7 +276,7 @@ Partial Friend Class SizingSummary
                                 ' ElseIf keeps the same order as CheckJctCostsDBLinks: the
                                 ' configuration-specific key is tried only when the plain
                                 ' type-and-name key has no cost data.
-                                ElseIf .JctType = COMPDATA.JunctionTypeEnum.Pump Then
+                                ElseIf .JctType = JunctionTypeEnum.Pump Then
                                     If .JPump.NumConfigs > 1 And .JPump.PumpType = PumpTypeEnum.GoulardsPumpType Then
 
                                         Dependents = Dependents & " " & CommonStrings.BuildPumpConfigReferToText(.JPump.PumpConfig(.JPump.CurrentConfig))
@@ -290,8 +290,8 @@ Partial Friend Class SizingSummary
                                 ' control valves get their own kinds, and all other types are
                                 ' general junctions.
                                 Select Case .JctType
-                                    Case COMPDATA.JunctionTypeEnum.Pump : JctNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CStr(JctIndex), True)
-                                    Case COMPDATA.JunctionTypeEnum.ControlValve : JctNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CStr(JctIndex), True)
+                                    Case JunctionTypeEnum.Pump : JctNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CStr(JctIndex), True)
+                                    Case JunctionTypeEnum.ControlValve : JctNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CStr(JctIndex), True)
                                     Case Else : JctNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CStr(JctIndex), True)
                                 End Select
 
@@ -322,8 +322,8 @@ Partial Friend Class SizingSummary
                                 NodeKey = SectionKey & "-j" & CommonStrings.ToSTR(JctIndex)
 
                                 Select Case .JctType
-                                    Case COMPDATA.JunctionTypeEnum.Pump : ReliabilityNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CStr(JctIndex), True)
-                                    Case COMPDATA.JunctionTypeEnum.ControlValve : ReliabilityNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CStr(JctIndex), True)
+                                    Case JunctionTypeEnum.Pump : ReliabilityNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CStr(JctIndex), True)
+                                    Case JunctionTypeEnum.ControlValve : ReliabilityNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CStr(JctIndex), True)
                                     Case Else : ReliabilityNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CStr(JctIndex), True)
                                 End Select
 
@@ -354,8 +354,8 @@ Partial Friend Class SizingSummary
                                                 NodeKey = SectionKey & "-j" & CommonStrings.ToSTR(JctIndex)
 
                                                 Select Case JctObj(JctIndex).JctType
-                                                    Case COMPDATA.JunctionTypeEnum.Pump : RangeSetNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CStr(JctIndex), True)
-                                                    Case COMPDATA.JunctionTypeEnum.ControlValve : RangeSetNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CStr(JctIndex), True)
+                                                    Case JunctionTypeEnum.Pump : RangeSetNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CStr(JctIndex), True)
+                                                    Case JunctionTypeEnum.ControlValve : RangeSetNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CStr(JctIndex), True)
                                                     Case Else : RangeSetNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CStr(JctIndex), True)
                                                 End Select
 

@@ -99,11 +99,11 @@ Partial Module SolveMod
                     ' maximum external wall temperature.
                     .AmbientConvectionCoef = 0.0
                     Tnew_Air_Temp = .Hc_calc(.AmbientConvectionCoef, .MaxExternalWallTemp,
-                                             .AmbientTemp)
+                                             .AmbientTemperatureDegR)
                 Else
                     'Heat flux.  
                     'Total heat flux must already be supplied either by user or through constant
-                    Tnew_Air_Temp = .AmbientTemp
+                    Tnew_Air_Temp = .AmbientTemperatureDegR
                 End If
             End If
 

@@ -216,7 +216,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		' When this item is set, the model is only ever marked undefined here, never marked
 		' defined. In the two-or-more-fluid path FluidToChangeTo is never assigned and is still
 		' Nothing when it reaches this test.
-		If MDI_Form.Item(3) Then
+		If MDI_Form.CheckList_Status(3) Then
 			'Let the MDI Parent Void Modeldefined
 			If EmptyString(FluidToChangeTo) Or DifferentFluidFlag = True Then
 				' The parentheses pass a copy of MDefinedStatus, so the call cannot change the

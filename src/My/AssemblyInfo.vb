@@ -6,3 +6,4 @@ Imports System.Reflection
 <Assembly: AssemblyCompany("Contoso")>
 <Assembly: AssemblyVersion("8.0.115.0")>
 <Assembly: AssemblyFileVersion("8.0.115.0")>
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("CodeBase.Tests")>
