@@ -402,4 +402,14 @@ Partial Module SolveMod
 
 #End Region
 
+    ' The name of a matrix method of Solution Control (GlobalMod.mtrxEnum).
+    Friend Function GetMatrixMethodText(ByVal MatrixMethod As Integer) As String
+        Select Case MatrixMethod
+            Case mtrxEnum.mtrxGaussElim : Return "Gaussian Elimination"
+            Case mtrxEnum.mtrxGaussElimWithPivoting : Return "Gaussian Elimination with Pivoting"
+            Case mtrxEnum.mtrxLUDecomp : Return "LU Decomposition"
+        End Select
+        Return ""
+    End Function
+
 End Module
