@@ -11,6 +11,10 @@ Imports Northwoods.Go
         Point
         All
         SelectionNoRescale
+        ' Other names the callers use: recentre on the selection keeping the zoom, fit the selection, centre on the point passed.
+        oncenter = SelectionNoRescale
+        Center = Selection
+        CenterUpperLeft = Point
     End Enum
 
     <Serializable()> Public Enum AFTPipeDrawStyleEnum

@@ -740,6 +740,79 @@ Partial Public Class AFTToolTip
         End Function
 
         ''' <summary>
+        ''' The three placements of AFTToolTip.show: at the pointer, at a point in the control's
+        ''' client coordinates, or below a rectangle of the control. Each draws the tip into its
+        ''' bitmaps, shows it at that place and fades it in when AnimationSpeed is above 0.
+        ''' </summary>
+        Public Sub New(ByVal popup As AFTToolTip, ByVal size As Size)
+            InitTip(popup, size)
+            ReLocate()
+            ShowTip()
+        End Sub
+
+        Public Sub New(ByVal popup As AFTToolTip, ByVal size As Size, ByVal location As Point)
+            InitTip(popup, size)
+            ReLocate(location)
+            ShowTip()
+        End Sub
+
+        Public Sub New(ByVal popup As AFTToolTip, ByVal size As Size, ByVal rect As Rectangle)
+            InitTip(popup, size)
+            _rect = rect
+            ReLocate(rect)
+            ShowTip()
+        End Sub
+
+        Private Sub InitTip(ByVal popup As AFTToolTip, ByVal size As Size)
+            mPopup = popup
+            FormBorderStyle = FormBorderStyle.None
+            ShowInTaskbar = False
+            StartPosition = FormStartPosition.Manual
+            TopMost = True
+            Me.Size = size
+            bgBitmap = New Bitmap(Math.Max(size.Width, 1), Math.Max(size.Height, 1), Imaging.PixelFormat.Format32bppArgb)
+            tBitmap = New Bitmap(bgBitmap.Width, bgBitmap.Height, Imaging.PixelFormat.Format32bppArgb)
+            drawBitmap()
+            If mPopup._animationSpeed > 0 Then
+                _timer = New Timer With {.Interval = mPopup._animationSpeed}
+                AddHandler _timer.Tick, AddressOf Me.Showing
+            End If
+            If mPopup._enableAutoClose AndAlso mPopup._autoClose > 0 Then
+                _tmrClose = New Timer With {.Interval = mPopup._autoClose}
+                AddHandler _tmrClose.Tick, AddressOf Me.AutoClosing
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Shows the window without taking the focus, owned by the control's form (invokeClose
+        ''' detaches it again), fully drawn or at alpha 0 for the fade-in.
+        ''' </summary>
+        Private Sub ShowTip()
+            Location = mNormalPos
+            Dim frm As Form = Nothing
+            If mPopup._parent IsNot Nothing Then frm = mPopup._parent.FindForm()
+            If frm Is Nothing AndAlso mPopup._control IsNot Nothing Then frm = mPopup._control.FindForm()
+            If frm IsNot Nothing Then frm.AddOwnedForm(Me)
+            Show()
+            If _timer IsNot Nothing Then
+                _alpha = 0
+                drawTransparentBitmap()
+                setBitmap(tBitmap)
+                _timer.Start()
+            Else
+                _alpha = 100
+                setBitmap(bgBitmap)
+            End If
+            If _tmrClose IsNot Nothing Then _tmrClose.Start()
+        End Sub
+
+        Protected Overrides ReadOnly Property ShowWithoutActivation() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
+        ''' <summary>
         ''' Copies bgBitmap with each pixel's alpha scaled by _alpha percent. Example: _alpha 30 and
         ''' pixel alpha 200 gives 60. This runs per pixel on every fade tick, so cost grows with tip
         ''' area.

@@ -99,7 +99,7 @@ Partial Friend Class AnnotationForm
                 OPT_ShowOnlyIn_These.Checked = True
                 ' List positions line up with AFTList positions, so one index serves both.
                 For MgrIndex = 0 To LST_ShowInScenario.AFTList.Count - 1
-                    If .Scenario(ParentFormType, LST_ShowInScenario.AFTList(MgrIndex).Name) Then
+                    If .IsAnnotationInScenario(ParentFormType, LST_ShowInScenario.AFTList(MgrIndex).Name) Then
                         LST_ShowInScenario.SetItemChecked(MgrIndex, True)
                     End If
                 Next
@@ -623,7 +623,7 @@ Partial Friend Class AnnotationForm
                 ' well.
                 If .ImageIndex(ParentFormType) > 0 Then
                     If .OwnerForm = ParentFormType Then
-                        If Not .Scenario(ParentFormType, ScenarioMgr.CurrentPathName) Then
+                        If Not .IsAnnotationInScenario(ParentFormType, ScenarioMgr.CurrentPathName) Then
                             Call AnnotationMgr.SwitchAndDeleteAnnotation(ObjIndex, True, True)
                             Select Case .OwnerForm
                                 Case 1

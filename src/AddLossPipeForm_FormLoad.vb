@@ -50,7 +50,7 @@ Partial Class AddLossPipeForm
         With LST_Summary
             .BindStart()
 
-            Dim Index As addlossCatEnum
+            Dim Index As CAddLoss.addlossCatEnum
             Dim DataIdx As Integer
             ' SourceStr holds a Single K value, not text; it is formatted only when appended.
             Dim SourceStr As Single

@@ -81,8 +81,8 @@ Partial Friend Class AnnotationManagerForm
 					GRD_Annotations.TextMatrix(Rw, 6) = "Hidden"
 				ElseIf TempAnnot.ShowInAllScenarios Then
 					GRD_Annotations.TextMatrix(Rw, 6) = "All"
-				ElseIf (TempAnnot.NumScenariosShown = 1) And (TempAnnot.GetScenarioShown(1, COMPDATA.ScenarioMgr.CurrentPathName) Or _
-				  TempAnnot.GetScenarioShown(2, COMPDATA.ScenarioMgr.CurrentPathName)) Then
+				ElseIf (TempAnnot.NumScenariosShown = 1) And (TempAnnot.IsAnnotationInScenario(1, COMPDATA.ScenarioMgr.CurrentPathName) Or _
+				  TempAnnot.IsAnnotationInScenario(2, COMPDATA.ScenarioMgr.CurrentPathName)) Then
 					  GRD_Annotations.TextMatrix(Rw, 6) = "Current"
 				ElseIf TempAnnot.NumScenariosShown > 0 Then
 					  GRD_Annotations.TextMatrix(Rw, 6) = "Some"

@@ -7,7 +7,7 @@ Imports System.Text
 ''' One fitting or loss of the additional losses database (CAddLossMgr): where it comes from
 ''' (Source, DBSourceNum), its category, type, sub-type and geometry, and its loss model. A
 ''' database or model line is BuildData: database number, ID, source, category, type, sub-type,
-''' geometry, geometry value, loss model, loss value, reference. CalcLossForItem gives the K of one
+''' geometry, geometry value, loss model, loss value, reference, second and third 3-K constants. CalcLossForItem gives the K of one
 ''' item for a pipe diameter in feet. The nested enums are in CAddLoss.Enums.vb.
 ''' </summary>
 Partial Friend Class CAddLoss
@@ -22,17 +22,16 @@ Partial Friend Class CAddLoss
     Public AddLossGeometryValue As Single
     Public LossModelType As lossModelEnum = lossModelEnum.lossModelKConstant
     Public LossValue As Single
+    ' The second and third constants of a 3-K item (Ki, Kd); LossValue is its K1.
+    Public LossValue2 As Single
+    Public LossValue3 As Single
     Public Reference As String = ""
     Public IsFavorite As Boolean
     ' Set while the item's data comes from the model file rather than from a database.
     Public OrigFromModelFile As Boolean
 
-    ''' <summary>Items from the product's own databases (not user entered) can't be edited.</summary>
-    Public ReadOnly Property ReadOnly_AddLoss() As Boolean
-        Get
-            ReadOnly_AddLoss = (Source <> addlossSourceEnum.addlossSourceUser)
-        End Get
-    End Property
+    ''' <summary>Set when the item is read from an engineering database, whose items can't be edited.</summary>
+    Public Property ReadOnly_AddLoss() As Boolean
 
     ''' <summary>The loss depends on the flow, so it is worked out again during the solution.</summary>
     Public ReadOnly Property IsDynamicK() As Boolean
@@ -102,6 +101,8 @@ Partial Friend Class CAddLoss
         Data.Append("," & CDecimalWrite(ToSTR(CInt(LossModelType))))
         Data.Append("," & CDecimalWrite(ToSTR(LossValue)))
         Data.Append("," & RemoveFluidComma(Reference, "", True))
+        Data.Append("," & CDecimalWrite(ToSTR(LossValue2)))
+        Data.Append("," & CDecimalWrite(ToSTR(LossValue3)))
         BuildData = Data.ToString
     End Function
 
@@ -130,6 +131,8 @@ Partial Friend Class CAddLoss
         Text = ""
         GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, Text, ErrFlag, True)
         Reference = AddFluidComma(Text, True)
+        GetSingleData(DataString, IPos, sepTypeEnum.SepTypeComma, LossValue2, ErrFlag)
+        GetSingleData(DataString, IPos, sepTypeEnum.SepTypeComma, LossValue3, ErrFlag)
     End Sub
 
     ''' <summary>True when Other holds different data (the database number aside).</summary>

@@ -202,7 +202,7 @@ Friend Class CAnnotateMgr
             With Me.mvarAnnotate(Annot)
                 If .OwnerForm = ActiveFormIndex Or .ShowOnVR Then
 
-                    If Not .ShowThisScenario(ActiveFormIndex, COMPDATA.ScenarioMgr.CurrentPathName) Then
+                    If Not .IsAnnotationInScenario(ActiveFormIndex, COMPDATA.ScenarioMgr.CurrentPathName) Then
                         ShowAnnotation = False
                     ElseIf Not .ShowText And Not .ShowTextBox Then
                         ShowAnnotation = False

@@ -60,6 +60,15 @@ Friend Class CDatabaseObject
         dbcategoryKBaseCostData = 4
         dbcategoryEnergyCost = 5
         dbcategoryLast = 5
+        dbcategoryBaseCost = 6
+        dbcategoryCostParameters = 7
+        dbcategoryCustomMaterial = 8
+        dbcategoryEng = dbcategoryEngineering
+        dbcategoryEnvironmentalCost = 10
+        dbcategoryKBase = dbcategoryKBaseCostData
+        dbcategoryKInformation = 12
+        dbcategoryMeansCost = dbcategoryMeansCostData
+        dbcategoryPumpMaterial = 14
     End Enum
     '
     Friend Enum dbsourcetypeEnum As Integer
@@ -70,6 +79,17 @@ Friend Class CDatabaseObject
         dbsourcetypeExternal = 5
         dbsourcetypeKBase = 6
         dbsourcetypeAFTPipeMat = 7
+        dbsourceCurrentModel = 8
+        dbsourceFile = 9
+        dbsourceUserDefined = 10
+        dbsourcetypeArrowAddLoss = 11
+        dbsourcetypeArrowCustomMaterial = 12
+        dbsourcetypeArrowEnergyCost = 13
+        dbsourcetypeCFG = 14
+        dbsourcetypeCustomized = 15
+        dbsourcetypeInput = 16
+        dbsourcetypeMaterialHandling = 17
+        dbsourcetypeRENVEVIAArrowEngineering = 18
     End Enum
     '
     Private mvarDBCategory As Integer 'database category

@@ -30,6 +30,15 @@ Partial Friend Class CExcelExportManager
         grdExportTypeTable
         grdExportTypeGraph
         grdExportTypeOther
+        Column = grdExportTypeColumn
+        Graph = grdExportTypeGraph
+        Other = grdExportTypeOther
+        Row = grdExportTypeRow
+        SingleValue = grdExportTypeSingleValue
+        Table = grdExportTypeTable
+        GraphImage = grdExportTypeGraph
+        GraphsAsImage = grdExportTypeGraph
+        Comments = grdExportTypeOther
     End Enum
     Private Enum WhatDataIsOverwritten
         Data

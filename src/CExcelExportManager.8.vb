@@ -218,7 +218,7 @@ Partial Friend Class CExcelExportManager
                                 HeaderStr = PipeConstraints.ConstraintTypeFamilyName(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                 HeaderStr = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, HeaderStr)
 
-                                ThisConstraint = PipeConstraints.ConstraintIndex(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
+                                ThisConstraint = PipeConstraints.Item(PipeConstraints.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                 ' A negative type marks a lower limit ("> value") and a positive
                                 ' one an upper limit ("< value"). Zero shows the value with no
                                 ' sign. The set name goes on a third line in brackets.
@@ -254,7 +254,7 @@ Partial Friend Class CExcelExportManager
                                     HeaderStr = Constraint.ConstraintTypeFamilyName(Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                     HeaderStr = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, HeaderStr)
 
-                                    ThisConstraint = Constraint.ConstraintIndex(Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
+                                    ThisConstraint = Constraint.Item(Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintIndex(1))
                                     If ThisConstraint < 0 Then
                                         HeaderStr = HeaderStr & vbCrLf & "> " & Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintValue(1) & " " & Constraint.ConstraintSet(ParameterList(HeaderCount)).ConstraintUnits(1)
                                     ElseIf ThisConstraint > 0 Then

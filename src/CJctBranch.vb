@@ -118,12 +118,12 @@ Friend Class CJctBranch
 	''' replaces it with the solver-derived one.
 	''' </summary>
 	Public Sub TransferSolverValuesToUser(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ResetFlag As Boolean = False)
-		If solverValueType = solverValueTypeAll Or solverValueType = solverValueTypeGSC Then
+		If solverValueType = GlobalMod.solverValueTypeEnum.solverValueTypeAll Or solverValueType = GlobalMod.solverValueTypeEnum.solverValueTypeGSC Then
 			Select Case GSCParameter
 				Case 0 'boundary flow
 					If Not ResetFlag Then
 						mvarStoredBoundaryFlow = BoundaryFlow
-						BoundaryFlow = GetSolverValueInUserUnits(solverValueTypeGSC, GSCParameter)
+						BoundaryFlow = GetSolverValueInUserUnits(GlobalMod.solverValueTypeEnum.solverValueTypeGSC, GSCParameter)
 					Else
 						BoundaryFlow = mvarStoredBoundaryFlow
 					End If
@@ -135,7 +135,7 @@ Friend Class CJctBranch
 	''' ValueToSet is taken as lbm/s, the unit GetSolverValueInUserUnits converts from.
 	''' </summary>
 	Public Sub TransferXTSAndGSCValuesToSolver(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ValueToSet As Single = 0)
-		If solverValueType = solverValueTypeAll Or solverValueType = solverValueTypeGSC Then
+		If solverValueType = GlobalMod.solverValueTypeEnum.solverValueTypeAll Or solverValueType = GlobalMod.solverValueTypeEnum.solverValueTypeGSC Then
 			Select Case GSCParameter
 				Case 0 'boundary flow
 					BoundaryFlowSolver = ValueToSet
@@ -151,7 +151,7 @@ Friend Class CJctBranch
 	Public Function GetSolverValueInUserUnits(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ReturnUnits As String = "", Optional ByRef SolverValue As Single = 0) As Single
 		ReturnUnits = ""
 		Select Case solverValueType
-			Case solverValueTypeXTS
+			Case GlobalMod.solverValueTypeEnum.solverValueTypeXTS
 				If TransientExists Then
 					Select Case BoundaryFlowType
 						Case flowTypeVolume
@@ -161,7 +161,7 @@ Friend Class CJctBranch
 					End Select
 					ReturnUnits = BoundaryFlowUnits
 				End If
-			Case solverValueTypeGSC
+			Case GlobalMod.solverValueTypeEnum.solverValueTypeGSC
 				Select Case GSCParameter
 					Case 0 'boundary flow
 						Select Case BoundaryFlowType
@@ -686,7 +686,7 @@ Friend Class CJctBranch
 		' data points.
 		If Not UnitsExist(BoundaryFlowUnits) Or mvarTransientData(0).NumDataPoints = 0 Then GoTo CheckExit
 		If Not ShowTransientFeatures() Then GoTo CheckExit
-		If FORMMDI.AnalysisType = analysisTypeSteady Then GoTo CheckExit
+		If FORMMDI.AnalysisType = GlobalMod.analysisTypeEnum.analysisTypeSteady Then GoTo CheckExit
 		ErrorMessage = ""
 		If TransientSpecialCondition = transbcTempTransientNone Then
 			If ParentObj.SpecialCondition = specjctClose Then
@@ -884,40 +884,40 @@ CheckExit:
 		Dim NewSingle As Single
 		Dim IntValue As Integer
 		Dim TempSingle As Single
-		ChangeError = chngerrNone
+		ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrNone
 		Select Case PrameterID
-			Case prmPipeSpecialCond
+			Case COMPDATA.ChangeParamsEnum.prmPipeSpecialCond
 				' Only checks the value. This class does not store a special condition.
 				Select Case NewIntParam
 					Case specjctNone, specjctClose
-						ChangeError = chngerrNone
+						ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrNone
 					Case Else
-						ChangeError = chngerrParamValueInvalid
+						ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
 				End Select
-			Case prmPipeOptLevel
+			Case COMPDATA.ChangeParamsEnum.prmPipeOptLevel
 				' OptimizeFlag -1 blocks any change.
 				If OptimizeFlag <> -1 Then
 					IntValue = OptimizeFlag
 					ChangeIntegerValue(ChangeCode, NewIntParam, IntValue, ChangeError)
-					If ChangeError = chngerrNone Then
+					If ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrNone Then
 						Select Case IntValue
 							Case optimizeNone, optimizeCostReportOnly, optimizeCostUsed
 								OptimizeFlag = IntValue
 								GoTo ChangeJctSpecificParamsExit
 						End Select
-						ChangeError = chngerrParamValueInvalid
+						ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
 					End If
 				Else
-					ChangeError = chngerrParamValueInvalid
+					ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
 				End If
 ' Target of the GoTo above, so a valid sizing level skips the invalid-value assignment.
 ChangeJctSpecificParamsExit:
 			' A zero result removes the imposed flow completely, units included, so UnitsExist
 			' then reports none.
-			Case prmJctBranchImposedFlow
+			Case COMPDATA.ChangeParamsEnum.prmJctBranchImposedFlow
 				NewSingle = BoundaryFlow
 				ChangeSingleValue(ChangeCode, NewSingleParam, NewSingle, ChangeError)
-				If ChangeError = chngerrNone Then
+				If ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrNone Then
 					If NewSingle <> 0.0# Then
 						BoundaryFlow = NewSingle
 						' A first nonzero flow with no units takes the preferred units: parameter
@@ -934,11 +934,11 @@ ChangeJctSpecificParamsExit:
 						BoundaryFlowUnits = NONE_DEFINED
 					End If
 				End If
-			Case prmJctBranchImposedTemp
+			Case COMPDATA.ChangeParamsEnum.prmJctBranchImposedTemp
 				If IsHeatTransferModeled() Then
 					NewSingle = BoundaryTemperature
 					ChangeSingleValue(ChangeCode, NewSingleParam, NewSingle, ChangeError)
-					If ChangeError = chngerrNone Then
+					If ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrNone Then
 						' A positive value is always accepted. A zero or negative value is
 						' accepted only if it is above absolute zero in deg. R. For example, -40
 						' deg. F is 419.67 deg. R and is accepted.
@@ -949,15 +949,15 @@ ChangeJctSpecificParamsExit:
 							If TempSingle > 0 Then
 								BoundaryTemperature = NewSingle
 							Else
-								ChangeError = chngerrParamValueInvalid
+								ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
 							End If
 						End If
 					End If
 				Else
-					ChangeError = chngerrParamConflict
+					ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrParamConflict
 				End If
 			Case Else
-				ChangeError = chngerrInvalidParamID
+				ChangeError = COMPDATA.ChangeObjErrorEnum.chngerrInvalidParamID
 		End Select
 		ChangeJctSpecificParams = ChangeError
 	End Function
@@ -966,7 +966,7 @@ ChangeJctSpecificParamsExit:
 		Dim StartPos As Integer
 		RemoveNonCustomData = InString
 		StartPos = 8
-		RemoveNonCustomData = NullFieldInString(RemoveNonCustomData, StartPos, SepTypeComma)
+		RemoveNonCustomData = NullFieldInString(RemoveNonCustomData, StartPos, GlobalMod.sepTypeEnum.SepTypeComma)
 	End Function
 	Public Sub GetPropertyDefinedString(ByRef PrevLineNumber As Integer, ByRef ReturnStatus As Integer, ByRef DefinitionOnly As Boolean, ByRef DefinedString As String)
 		If EXE_Mode Then On Error Resume Next
@@ -2240,7 +2240,7 @@ ChangeJctSpecificParamsExit:
 			End If
 			CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioDataString, ParentDataString, CompareDataSource, JctTypeDataSource, _
 					ScenarioSpecialCondition, ParentSpecialCondition, 0)
-			If ActionType = compareActionView And CompareDataSource = datasourceScenario Then SetDataOrigin(LoopCnt, ScenarioName)
+			If ActionType = compareActionView And CompareDataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(LoopCnt, ScenarioName)
 		Next LoopCnt
 
 		If ActionType <> compareActionNew Then
@@ -2254,7 +2254,7 @@ ChangeJctSpecificParamsExit:
 				CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioDataString, ParentDataString, CompareDataSource, _
 						JctTypeDataSource, ScenarioSpecialCondition, ParentSpecialCondition, 0)
 
-				If ActionType = compareActionView And CompareDataSource = datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
+				If ActionType = compareActionView And CompareDataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
 			Next SlotProcessing
 		End If
 		If ActionType <> compareActionNew Then
@@ -2268,7 +2268,7 @@ ChangeJctSpecificParamsExit:
 				CompareDataString(ActionType, BuildJctTypeScenarioData, ScenarioDataString, ParentDataString, CompareDataSource, _
 						JctTypeDataSource, ScenarioSpecialCondition, ParentSpecialCondition, 0)
 
-				If ActionType = compareActionView And CompareDataSource = datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
+				If ActionType = compareActionView And CompareDataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
 			Next SlotProcessing
 		End If
 
@@ -2278,13 +2278,13 @@ ChangeJctSpecificParamsExit:
 			SlotProcessing = 33
 			LocalStr = COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, CompareDataSource, JctTypeDataSource, ScenarioName)
 			BuildJctTypeScenarioData = BuildJctTypeScenarioData & LocalStr
-			If ActionType = compareActionView And CompareDataSource = datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
+			If ActionType = compareActionView And CompareDataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
 		End If
 		If ActionType <> compareActionNew Then
 			SlotProcessing = 34
 			LocalStr = COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, CompareDataSource, JctTypeDataSource, ScenarioName)
 			BuildJctTypeScenarioData = BuildJctTypeScenarioData & LocalStr
-			If ActionType = compareActionView And CompareDataSource = datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
+			If ActionType = compareActionView And CompareDataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(SlotProcessing, ScenarioName)
 		End If
 
 	End Function

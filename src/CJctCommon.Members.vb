@@ -192,4 +192,130 @@ Partial Class CJctCommon
         End If
     End Sub
 
+    ''' <summary>
+    ''' The text of the junction's popup (1-based; NumPopUpLines gives the count): its number and
+    ''' name, name, type and elevation, then the lines of its junction type.
+    ''' </summary>
+    Public Function FillPopUp(ByVal TypeFlag As Integer) As String()
+        If EXE_Mode Then On Error Resume Next
+        Dim Lines As New List(Of String)
+        Dim TypeLines As Object
+        Dim I As Integer
+
+        Lines.Add("")
+        Lines.Add(NumberAndName())
+        Lines.Add("Name: " & mvarName)
+        If mvarInternalType IsNot Nothing Then Lines.Add("Type: " & mvarInternalType.JctTypeName)
+        If UnitsExist(mvarElevationUnits) Then Lines.Add("Elevation: " & ToSTR(mvarElevation) & " " & mvarElevationUnits)
+        If mvarInternalType IsNot Nothing Then
+            TypeLines = mvarInternalType.FillJctTypePopUp(TypeFlag, Me)
+            For I = 1 To mvarInternalType.NumJctTypePopUpLines
+                Lines.Add(CStr(TypeLines(I)))
+            Next I
+        End If
+        NumPopUpLines = Lines.Count - 1
+        Return Lines.ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Writes the junction's row of the model data grid for junction type LocalJctType: the number
+    ''' (and scenario name), then the cells of each selected parameter in the order and widths
+    ''' LoadMDHeader gives the columns; the type's own parameters come from its FillJctTypeMDGrid.
+    ''' The row goes to GridRow, or is added when the grid has no such row.
+    ''' </summary>
+    Public Sub FillMDGrid(ByVal LocalJctType As Integer, ByVal GridRow As Integer, ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal RowFill As Integer, Optional ByVal ScenarioName As String = "")
+        If EXE_Mode Then On Error Resume Next
+        Dim TypeObj As Object = JctTypeObjFor(LocalJctType)
+        Dim RowString As String
+        Dim I, K, ParamID As Integer
+        Dim Items As String
+
+        If TypeObj Is Nothing Then Exit Sub
+        TypeObj.TransferMDSettings()
+
+        If EmptyString(ScenarioName) Then
+            RowString = ToSTR(mvarNumber)
+        Else
+            RowString = ToSTR(mvarNumber) & " - " & ScenarioName
+        End If
+
+        For I = 1 To TypeObj.NumMDParams
+            ParamID = TypeObj.MDParam(I)
+            Select Case ParamID
+                Case enumJ_MDParams.JctName
+                    RowString &= vbTab & mvarName
+                Case enumJ_MDParams.ElevPresent
+                    RowString &= vbTab & If(Defined, "Yes", "No")
+                Case enumJ_MDParams.Elev
+                    If UnitsExist(mvarElevationUnits) Then
+                        RowString &= vbTab & ToSTR(mvarElevation) & vbTab & mvarElevationUnits
+                    Else
+                        RowString &= vbTab & vbTab
+                    End If
+                Case enumJ_MDParams.ExitElev
+                    If UnitsExist(mvarElevationUnits) Then
+                        RowString &= vbTab & ToSTR(mvarElevationOut) & vbTab & mvarElevationUnits
+                    Else
+                        RowString &= vbTab & vbTab
+                    End If
+                Case enumJ_MDParams.DesignFactor
+                    RowString &= vbTab & ToSTR(DesignFactor)
+                Case enumJ_MDParams.InitPres
+                    If UnitsExist(mvarInitialPressureUnits) Then
+                        RowString &= vbTab & ToSTR(mvarInitialPressure) & vbTab & mvarInitialPressureUnits
+                    Else
+                        RowString &= vbTab & vbTab
+                    End If
+                Case enumJ_MDParams.InitTemp
+                    If UnitsExist(mvarInitialTemperatureUnits) Then
+                        RowString &= vbTab & ToSTR(mvarInitialTemperature) & vbTab & mvarInitialTemperatureUnits
+                    Else
+                        RowString &= vbTab & vbTab
+                    End If
+                Case enumJ_MDParams.Connections
+                    Items = ""
+                    For K = 1 To mvarNumberOfPipes
+                        If Items <> "" Then Items &= ", "
+                        Items &= ToSTR(mvarPipeNumber(K))
+                    Next K
+                    RowString &= vbTab & Items
+                Case enumJ_MDParams.jct_CostDBUsed
+                    Items = ""
+                    For K = 1 To mvarNumCostDBsUsed
+                        If Items <> "" Then Items &= ", "
+                        Items &= mvarCostDBDesc(K)
+                    Next K
+                    RowString &= vbTab & Items
+                Case enumJ_MDParams.jct_SpecialCond
+                    RowString &= vbTab & ToSTR(SpecialCondition)
+                Case enumJ_MDParams.jct_NumDesignAlerts
+                    RowString &= vbTab & ToSTR(NumDesignAlerts)
+                Case enumJ_MDParams.ShowNumberName
+                    RowString &= vbTab & ToSTR(ShowNameNum)
+                Case enumJ_MDParams.ShowOnWorkspace
+                    RowString &= vbTab & ToSTR(ShowOnWorkspace)
+                Case enumJ_MDParams.jct_ShowInOutput
+                    RowString &= vbTab & If(ShowInOutput <> 0, "Yes", "No")
+                Case enumJ_MDParams.ShowOnVisRep
+                    RowString &= vbTab & If(ShowOnVR <> 0, "Yes", "No")
+                Case Else
+                    TypeObj.FillJctTypeMDGrid(Me, LocalGrid, ParamID, RowString)
+            End Select
+        Next I
+
+        With LocalGrid
+            If GridRow <= 0 Or GridRow >= .Rows Then
+                .AddItem(RowString)
+                .RowData(.Rows - 1) = JctIndex
+            Else
+                .RowSel = GridRow
+                .Row = GridRow
+                .Col = 0
+                .ColSel = .Cols - 1
+                .Clip = RowString
+                .RowData(GridRow) = JctIndex
+            End If
+        End With
+    End Sub
+
 End Class

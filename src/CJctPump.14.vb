@@ -235,7 +235,7 @@ Partial Friend Class CJctPump
                     For I = 0 To LocalPump.NumNPSHCurveFitConsts - 1
                         ' The polynomial sum is c0 + c1·Q + c2·Q² and so on. Constants 10 and 0.5
                         ' at Q = 4 give 12.
-                        RetVal = RetVal + LocalPump.NPSHCurveFitConst(I) * Flowrate ^ I
+                        RetVal = RetVal + LocalPump.NPSHCurveFitConstant(I) * Flowrate ^ I
                     Next I
                 Case 2
                     RDVal = CSng(Flowrate)

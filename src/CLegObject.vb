@@ -158,6 +158,12 @@ Friend Class CLegObject
         legtypeClosed = 8
         'added for Jct Operator modeling
         legtypeTopping = 9
+        VaporOutlet = 10
+        legtypeAttachToFivePlus = 11
+        legtypeCompressor = 12
+        legtypeJunction = 13
+        legtypeLastBranchType = 14
+        legtypeMaxRegularBranch = 15
     End Enum
 
     Friend Enum leggroupEnum

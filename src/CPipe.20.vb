@@ -110,7 +110,7 @@ Partial Friend Class CPipe
       For K = 0 To 7
         PipeEquivLengthTableQuantities(K) = .PipeEquivLengthTableQuantities(K)
       Next K
-      DesignFactor(diaInput) = .DesignFactor(diaInput)
+      DesignFactor(GlobalMod.diaChangeEnum.diaInput) = .DesignFactor(GlobalMod.diaChangeEnum.diaInput)
       DesignFactorLosses = .DesignFactorLosses
       DesignFactorHeatTransfer = .DesignFactorHeatTransfer
       NumParallelPipes = .NumParallelPipes
@@ -239,7 +239,7 @@ Partial Friend Class CPipe
       NumTurnsPerLen = .NumTurnsPerLen
       NumTurnsPerLenUnits = .NumTurnsPerLenUnits
       NoSnap = .NoSnap
-      ScalingFactor(diaInput) = .ScalingFactor(diaInput)
+      ScalingFactor(GlobalMod.diaChangeEnum.diaInput) = .ScalingFactor(GlobalMod.diaChangeEnum.diaInput)
       ClearAllDesignAlerts()
       For K = 1 To .NumDesignAlerts
         AddDesignAlert(.DesignAlertSetID(K), .DesignAlertVersion(K))
@@ -289,8 +289,8 @@ Partial Friend Class CPipe
 
     ' Area is computed before the wall thickness and heat-transfer update, and convection
     ' coefficients come last, matching the order of dependence noted on each line.
-    CalcPipeArea(diaInput, False)
-    UpdateHTWallThickness(diaInput) 'also calcs hcresist()
+    CalcPipeArea(GlobalMod.diaChangeEnum.diaInput, False)
+    UpdateHTWallThickness(GlobalMod.diaChangeEnum.diaInput) 'also calcs hcresist()
     Call UpdateConvCoefficients(0) 'calcs hc()
     LoadFlag = TempLoadFlag
 

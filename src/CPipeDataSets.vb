@@ -134,15 +134,52 @@ Friend Class CPipeDataSets
         RemoveFriction = True
     End Function
 
-    Friend Function RemoveInsulation(ByVal Description As String) As Boolean
+    Friend Function RemoveInsulation(ByVal Description As String, Optional ByVal SourceDBIndex As Integer = -1) As Boolean
         Dim Index As Integer = InsulationIndex(Description)
         RemoveInsulation = False
         If Index < 1 Then Exit Function
+        If SourceDBIndex >= 0 And Insulation(Index - 1).SourceDBIndex <> SourceDBIndex Then Exit Function
         Insulation.RemoveAt(Index - 1)
         If String.Equals(InsulationDefault, Description, StringComparison.OrdinalIgnoreCase) Then
             InsulationDefault = If(Insulation.Count > 0, Insulation(0).Description, "")
         End If
         RemoveInsulation = True
+    End Function
+
+    ''' <summary>
+    ''' The friction fields (description, model, value, units) and insulation fields (description,
+    ''' thickness, units) of a material database line, as AddFrictionFromLine and
+    ''' AddInsulationFromLine read them: from the sets of level Level that came from database
+    ''' SourceNumber, the default set before others. "" when there is none; empty fields for the
+    ''' kind that has none.
+    ''' </summary>
+    Friend Function BuildSetFields(ByVal SourceNumber As Integer, ByVal Level As Integer) As String
+        Dim F As FrictionSet = Nothing
+        Dim I As InsulationSet = Nothing
+        Dim FItem As FrictionSet
+        Dim IItem As InsulationSet
+        BuildSetFields = ""
+        For Each FItem In Friction
+            If FItem.SourceDBIndex = SourceNumber And FItem.Origin = Level Then
+                If F Is Nothing OrElse String.Equals(FItem.Description, FrictionDefault, StringComparison.OrdinalIgnoreCase) Then F = FItem
+            End If
+        Next
+        For Each IItem In Insulation
+            If IItem.SourceDBIndex = SourceNumber And IItem.Origin = Level Then
+                If I Is Nothing OrElse String.Equals(IItem.Description, InsulationDefault, StringComparison.OrdinalIgnoreCase) Then I = IItem
+            End If
+        Next
+        If F Is Nothing And I Is Nothing Then Exit Function
+        If F Is Nothing Then
+            BuildSetFields = ",,,"
+        Else
+            BuildSetFields = F.Description & "," & ToSTR(F.Model) & "," & CDecimalWrite(ToSTR(F.Value)) & "," & F.Units
+        End If
+        If I Is Nothing Then
+            BuildSetFields &= ",,,"
+        Else
+            BuildSetFields &= "," & I.Description & "," & CDecimalWrite(ToSTR(I.Thickness)) & "," & I.Units
+        End If
     End Function
 
 End Class

@@ -89,9 +89,15 @@ Friend Class CPipeMaterial
         AddNewSize = mvarSizes.Count
     End Function
 
-    Public Sub RemoveSize(ByVal Index As Integer)
-        If Index >= 1 And Index <= mvarSizes.Count Then mvarSizes.RemoveAt(Index - 1)
-    End Sub
+    ''' <summary>
+    ''' Removes the size named SizeName, with its types and its data from every database, for the
+    ''' material list that database SourceDBIndex is rewritten from. Returns the index it had; 0 when
+    ''' the material has no such size.
+    ''' </summary>
+    Public Function RemoveSize(ByVal SizeName As String, ByVal SourceDBIndex As Integer) As Integer
+        RemoveSize = GetSizeIndex(SizeName)
+        If RemoveSize > 0 Then mvarSizes.RemoveAt(RemoveSize - 1)
+    End Function
 #End Region
 
 #Region "Physical properties"
@@ -276,19 +282,62 @@ Friend Class CPipeMaterial
         End If
     End Sub
 
-    ''' <summary>Writes the material, its sizes and their types to the debug file, one line each.</summary>
-    Public Sub PrintAllElements()
-        Dim i As Integer, j As Integer
-        WriteDebugLineToFile("Material " & mvarName & " (" & ToSTR(mvarSizes.Count) & " sizes)", 0, "", 1, 0, False)
+    ''' <summary>
+    ''' Writes to file FileNum the material database lines that PutMatInDB reads back, one for the
+    ''' material, each size and each type whose BuildData for database SourceNumber is not empty (the
+    ''' lines NumMatEntries counts): geometry, material, size, type, inner diameter and wall
+    ''' thickness with units, for non-cylindrical geometry the shape and two dimensions with units,
+    ''' the friction and insulation fields, and on the material's line its physical properties as
+    ''' ParsePhysicalProperties reads them.
+    ''' </summary>
+    Public Sub PrintAllElements(ByVal FileNum As Integer, ByVal SourceNumber As Integer)
+        Dim i As Integer, j As Integer, k As Integer
+        Dim Fields As String
+        Dim Line As String
+        Fields = BuildData(SourceNumber, DATA_ORIGIN)
+        If Len(Fields) Then
+            Line = MatLineStart("", "", Nothing) & "," & Fields
+            If mvarMSTSourceDBIndex = SourceNumber And UnitsExist(TemperatureUnits) Then
+                Line &= "," & TemperatureUnits & "," & CDecimalWrite(ToSTR(MaxTemp)) & "," & CDecimalWrite(ToSTR(MinTemp))
+                For i = 0 To NUM_PROPERTIES - 1
+                    Line &= "," & mvarPropertyUnits(i) & "," & ToSTR(mvarCurveFitType(i)) & "," & ToSTR(mvarNumCurveFitConsts(i))
+                    For k = 0 To mvarNumCurveFitConsts(i) - 1
+                        Line &= "," & CDecimalWrite(ToSTR(mvarCurveFitConstant(i, k)))
+                    Next k
+                Next i
+                If mvarNumRawDataSets > 0 And mvarRawDataSet IsNot Nothing Then
+                    Line &= ",1," & mvarRawDataSet.BuildDataSetData(True)
+                Else
+                    Line &= ",0"
+                End If
+            End If
+            PrintLine(FileNum, Line)
+        End If
         For i = 1 To mvarSizes.Count
-            WriteDebugLineToFile("  Size " & PipeSize(i).Name & " (" & ToSTR(PipeSize(i).NumTypes) & " types)", 0, "", 1, 0, False)
-            For j = 1 To PipeSize(i).NumTypes
-                With PipeSize(i).PipeType(j)
-                    WriteDebugLineToFile("    Type " & .Name & ", ID " & ToSTR(.ID) & " " & .IDUnits, 0, "", 1, 0, False)
-                End With
-            Next j
+            With mvarSizes(i - 1)
+                Fields = .BuildData(SourceNumber, 1)
+                If Len(Fields) Then PrintLine(FileNum, MatLineStart(.Name, "", Nothing) & "," & Fields)
+                For j = 1 To .NumTypes
+                    Fields = .PipeType(j).BuildData(SourceNumber, 2)
+                    If Len(Fields) Then PrintLine(FileNum, MatLineStart(.Name, .PipeType(j).Name, .PipeType(j)) & "," & Fields)
+                Next j
+            End With
         Next i
     End Sub
+
+    ''' <summary>The fields of a material database line before its friction set; zero dimensions on a material or size line.</summary>
+    Private Function MatLineStart(ByVal SizeName As String, ByVal TypeName As String, ByVal PipeType As CPipeType) As String
+        MatLineStart = ToSTR(mvarGeometry) & "," & mvarName & "," & SizeName & "," & TypeName
+        If PipeType Is Nothing Then
+            MatLineStart &= ",0,None,0,None"
+            If mvarGeometry <> 0 Then MatLineStart &= "," & ToSTR(mvarGeometry) & ",0,None,0,None"
+        Else
+            With PipeType
+                MatLineStart &= "," & CDecimalWrite(ToSTR(.ID)) & "," & .IDUnits & "," & CDecimalWrite(ToSTR(.WallThickness)) & "," & .WallThicknessUnits
+                If mvarGeometry <> 0 Then MatLineStart &= "," & ToSTR(mvarGeometry) & "," & CDecimalWrite(ToSTR(.NonCylinder1)) & "," & .NonCylinder1Units & "," & CDecimalWrite(ToSTR(.NonCylinder2)) & "," & .NonCylinder2Units
+            End With
+        End If
+    End Function
 #End Region
 
 #Region "Friction and insulation data sets"
@@ -421,23 +470,19 @@ Friend Class CPipeMaterial
         End Get
     End Property
 
-    Public Function RemoveInsulationDataSet(ByVal Description As String) As Boolean
-        RemoveInsulationDataSet = mvarSets.RemoveInsulation(Description)
+    ''' <summary>Removes the insulation set named Description when it came from database SourceDBIndex (any with -1); True when one was removed.</summary>
+    Public Function RemoveInsulationDataSet(ByVal Description As String, Optional ByVal SourceDBIndex As Integer = -1) As Boolean
+        RemoveInsulationDataSet = mvarSets.RemoveInsulation(Description, SourceDBIndex)
     End Function
 
-    ''' <summary>The friction and insulation sets as lines: description, model or thickness, value, units.</summary>
-    Public Function BuildData() As String
-        Dim Data As New System.Text.StringBuilder
-        Dim F As CPipeDataSets.FrictionSet
-        Dim I As CPipeDataSets.InsulationSet
-        Data.Append(RemoveFluidComma(Name, "", True))
-        For Each F In mvarSets.Friction
-            Data.Append("," & RemoveFluidComma(F.Description, "", True) & "," & CDecimalWrite(ToSTR(F.Model)) & "," & CDecimalWrite(ToSTR(F.Value)) & "," & F.Units)
-        Next
-        For Each I In mvarSets.Insulation
-            Data.Append("," & RemoveFluidComma(I.Description, "", True) & "," & CDecimalWrite(ToSTR(I.Thickness)) & "," & I.Units)
-        Next
-        BuildData = Data.ToString
+    ''' <summary>
+    ''' The friction and insulation fields of this entry's material database line for database
+    ''' SourceNumber (CPipeDataSets.BuildSetFields); empty fields when the material came from that database with neither sizes nor sets of it, or with its physical properties; "" when it has nothing from it.
+    ''' CPipeMaterial.PrintAllElements writes the line around them.
+    ''' </summary>
+    Public Function BuildData(ByVal SourceNumber As Integer, ByVal Level As Integer) As String
+        BuildData = mvarSets.BuildSetFields(SourceNumber, Level)
+        If BuildData = "" And mvarMSTSourceDBIndex = SourceNumber And (mvarSizes.Count = 0 Or UnitsExist(TemperatureUnits)) Then BuildData = ",,,,,,"
     End Function
 #End Region
 

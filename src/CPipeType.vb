@@ -267,23 +267,19 @@ Friend Class CPipeType
         End Get
     End Property
 
-    Public Function RemoveInsulationDataSet(ByVal Description As String) As Boolean
-        RemoveInsulationDataSet = mvarSets.RemoveInsulation(Description)
+    ''' <summary>Removes the insulation set named Description when it came from database SourceDBIndex (any with -1); True when one was removed.</summary>
+    Public Function RemoveInsulationDataSet(ByVal Description As String, Optional ByVal SourceDBIndex As Integer = -1) As Boolean
+        RemoveInsulationDataSet = mvarSets.RemoveInsulation(Description, SourceDBIndex)
     End Function
 
-    ''' <summary>The friction and insulation sets as lines: description, model or thickness, value, units.</summary>
-    Public Function BuildData() As String
-        Dim Data As New System.Text.StringBuilder
-        Dim F As CPipeDataSets.FrictionSet
-        Dim I As CPipeDataSets.InsulationSet
-        Data.Append(RemoveFluidComma(Name, "", True))
-        For Each F In mvarSets.Friction
-            Data.Append("," & RemoveFluidComma(F.Description, "", True) & "," & CDecimalWrite(ToSTR(F.Model)) & "," & CDecimalWrite(ToSTR(F.Value)) & "," & F.Units)
-        Next
-        For Each I In mvarSets.Insulation
-            Data.Append("," & RemoveFluidComma(I.Description, "", True) & "," & CDecimalWrite(ToSTR(I.Thickness)) & "," & I.Units)
-        Next
-        BuildData = Data.ToString
+    ''' <summary>
+    ''' The friction and insulation fields of this entry's material database line for database
+    ''' SourceNumber (CPipeDataSets.BuildSetFields); empty fields when the type came from that database without sets of it; "" when it has nothing from it.
+    ''' CPipeMaterial.PrintAllElements writes the line around them.
+    ''' </summary>
+    Public Function BuildData(ByVal SourceNumber As Integer, ByVal Level As Integer) As String
+        BuildData = mvarSets.BuildSetFields(SourceNumber, Level)
+        If BuildData = "" And mvarMSTSourceDBIndex = SourceNumber Then BuildData = ",,,,,,"
     End Function
 #End Region
 

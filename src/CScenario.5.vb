@@ -526,7 +526,7 @@ Partial Friend Class CScenario
         For i = 1 To AnnotationMgr.NumAnnotations
             ' Visibility is checked against this scenario's FullPath. The line is added before the
             ' annotation, and SetZorders then sets the final stacking.
-            If AnnotationMgr.Annotation(i).AnnotationVisibilityStatus(1, FullPath) = True Then
+            If AnnotationMgr.Annotation(i).IsAnnotationInScenario(1, FullPath) = True Then
                 FORMWorkspace.DiagramWS.Document.Add(AnnotationMgr.Annotation(i).GoAnnotation.Line)
                 FORMWorkspace.DiagramWS.Document.Add(AnnotationMgr.Annotation(i).GoAnnotation)
             End If

@@ -108,14 +108,14 @@ Partial Friend Class CScenario
 
             StartPosition = 1
             If DBConnectionType = 1 Then 'database
-                GetStringData(mvarSysPropData.Item(SearchKey), StartPosition, SepTypeComma, FluidDesc, Mode, True)
+                GetStringData(mvarSysPropData.Item(SearchKey), StartPosition, GlobalMod.sepTypeEnum.SepTypeComma, FluidDesc, Mode, True)
                 ' Reads and discards fields 2 to 11. After FluidDesc (field 1), StateModel is
                 ' field 12 and EnthalpyModel is field 13.
                 For DisplayDecimals = 2 To 11
-                    GetStringData(mvarSysPropData.Item(SearchKey), StartPosition, SepTypeComma, ConversionToUsed, Mode, True)
+                    GetStringData(mvarSysPropData.Item(SearchKey), StartPosition, GlobalMod.sepTypeEnum.SepTypeComma, ConversionToUsed, Mode, True)
                 Next
-                GetIntegerData(mvarSysPropData.Item(SearchKey), StartPosition, SepTypeComma, StateModel, Mode)
-                GetIntegerData(mvarSysPropData.Item(SearchKey), StartPosition, SepTypeComma, EnthalpyModel, Mode)
+                GetIntegerData(mvarSysPropData.Item(SearchKey), StartPosition, GlobalMod.sepTypeEnum.SepTypeComma, StateModel, Mode)
+                GetIntegerData(mvarSysPropData.Item(SearchKey), StartPosition, GlobalMod.sepTypeEnum.SepTypeComma, EnthalpyModel, Mode)
                 Fluid = Nothing
                 Fluid = New CFluid
                 ' A positive index means FluidDesc names a custom fluid. Any other result falls
@@ -133,7 +133,7 @@ Partial Friend Class CScenario
             ElseIf DBConnectionType = 2 Then
                 mvarSysPropData.Item(SearchKey) = RemoveFluidComma(mvarSysPropData.Item(SearchKey), "", True)
                 mvarSysPropData.Item(SearchKey) = ReplaceStringWithString(mvarSysPropData.Item(SearchKey), Chr(9), ",", False)
-                GetStringData(mvarSysPropData.Item(SearchKey), StartPosition, SepTypeComma, FluidNameKey, Mode, True)
+                GetStringData(mvarSysPropData.Item(SearchKey), StartPosition, GlobalMod.sepTypeEnum.SepTypeComma, FluidNameKey, Mode, True)
                 mvarSysPropData.Item(SearchKey) = RightX(mvarSysPropData.Item(SearchKey), FluidNameKey.Length + 1)
                 key = FluidNameKey
                 key = key & "," & ToSTR(2)
@@ -307,10 +307,10 @@ SkipOldFluidConversion:
                                             CurrentLine = 1
                                             ' CurrentLine is a 1-based position that each Get call
                                             ' advances past one comma-separated field.
-                                            GetIntegerData(workSTR, CurrentLine, SepTypeComma, EngIndex2, ParseStatus)
-                                            GetStringData(workSTR, CurrentLine, SepTypeComma, OldPipeMaterial, ParseStatus, True)
-                                            GetStringData(workSTR, CurrentLine, SepTypeComma, OldFluidType, ParseStatus, True)
-                                            GetStringData(workSTR, CurrentLine, SepTypeComma, OldPointType, ParseStatus, True)
+                                            GetIntegerData(workSTR, CurrentLine, GlobalMod.sepTypeEnum.SepTypeComma, EngIndex2, ParseStatus)
+                                            GetStringData(workSTR, CurrentLine, GlobalMod.sepTypeEnum.SepTypeComma, OldPipeMaterial, ParseStatus, True)
+                                            GetStringData(workSTR, CurrentLine, GlobalMod.sepTypeEnum.SepTypeComma, OldFluidType, ParseStatus, True)
+                                            GetStringData(workSTR, CurrentLine, GlobalMod.sepTypeEnum.SepTypeComma, OldPointType, ParseStatus, True)
                                             'HoldString contains the conversion values if needbe.
                                             HoldString = workSTR
                                             NewPipeMaterial = OldPipeMaterial

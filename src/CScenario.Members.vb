@@ -435,6 +435,39 @@ Partial Friend Class CScenario
         Next I
         Return "-1," & Full.Substring(IPos - 1)
     End Function
+
+    ''' <summary>
+    ''' Gives the scenario its parent's goal seek and control settings, variables and goals, and
+    ''' applies them to the GSC manager. SelectType returns 0: variables, goals and parameters all
+    ''' changed and are to be reloaded.
+    ''' </summary>
+    Friend Sub SetGSCSameAsParent(ByRef SelectType As Integer)
+        If EXE_Mode Then On Error Resume Next
+        Dim i, Index As Integer
+
+        ScenarioGSCCtrl.CopyMeFrom(mvarParentGSCCtrl)
+        GSCData.CopyMeFrom(mvarParentGSCCtrl)
+        ScenarioGSCVariables.CopyArrayFrom(mvarParentGSCVariables)
+        ScenarioGSCGoals.CopyArrayFrom(mvarParentGSCGoals)
+
+        With GSCManager
+            For i = 1 To .NumVariables
+                .VariableObj(i).Apply = False
+            Next i
+            For i = 1 To ScenarioGSCVariables.NumElements
+                Index = .GetVariableIndexFromID(CInt(ScenarioGSCVariables.Element(i)))
+                If Index > 0 Then .VariableObj(Index).Apply = True
+            Next i
+            For i = 1 To .NumGoals
+                .GoalObj(i).Apply = False
+            Next i
+            For i = 1 To ScenarioGSCGoals.NumElements
+                Index = .GetGoalIndexFromID(CInt(ScenarioGSCGoals.Element(i)))
+                If Index > 0 Then .GoalObj(Index).Apply = True
+            Next i
+        End With
+        SelectType = 0
+    End Sub
 #End Region
 
 End Class

@@ -336,7 +336,7 @@ Partial Friend Class CTransientOutput
         ' position lands on the right record.
         OutRecord = StartingTransRecord - 1
         ' For these files the time step adds no offset at all, so localTimeStep is ignored.
-        If OrigFileAppNum = appNumberImpulse Or OrigFileAppNum = appNumberXStream Then
+        If OrigFileAppNum = GlobalMod.appNumbers.appNumberImpulse Or OrigFileAppNum = GlobalMod.appNumbers.appNumberXStream Then
             'XStream/Impulse files have 1 result per step not 1 per second
         Else
             ' Example: 500 points per calculation step, Frequency 2 and localTimeStep 6 add 1500.

@@ -145,27 +145,27 @@ Read_Error:
         Dim CDBType() As dbcategoryEnum
         Dim CDBEngLinkFilename() As String
         Dim CDBEngLinkDesc() As String
-        Dim CDBSourceType() As dbsourcetypeEnum
+        Dim CDBSourceType() As CDatabaseObject.dbsourcetypeEnum
 
         Dim NumEnergyCostDBs As Integer
         Dim ECDBFileName() As String
         Dim ECDBDescription() As String
-        Dim ECDBSourceType() As dbsourcetypeEnum
+        Dim ECDBSourceType() As CDatabaseObject.dbsourcetypeEnum
 
         Dim NumEngDB As Integer
         Dim DBFileName() As String
         Dim DBDescription() As String
-        Dim DBSourceType() As dbsourcetypeEnum
+        Dim DBSourceType() As CDatabaseObject.dbsourcetypeEnum
         Dim DBUseControlFlag() As Boolean
 
         Dim i As Integer
 
         ' load existing databases
-        LoadAvailableEngDBs(dbsourcetypeEnum.dbsourcetypeInternal, NumEngDB, DBFileName, DBDescription,
+        LoadAvailableEngDBs(CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal, NumEngDB, DBFileName, DBDescription,
                             DBSourceType, DBUseControlFlag)
         LoadAvailableCostDBs(NumCostDB, CDBFileName, CDBType, CDBDescription, CDBEngLinkFilename,
                          CDBEngLinkDesc, CDBSourceType)
-        LoadAvailableEnergyCostDBs(dbsourcetypeEnum.dbsourcetypeLocalUser, NumEnergyCostDBs,
+        LoadAvailableEnergyCostDBs(CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser, NumEnergyCostDBs,
                                    ECDBFileName, ECDBDescription, ECDBSourceType)
 
         ' add new databases to lists
@@ -186,7 +186,7 @@ Read_Error:
                 DBFileName(NumEngDB) = NewDBFileName(i) ' Set the new data
                 DBDescription(NumEngDB) = NewDBDescription(i)
                 ' Browsed files are always registered as network user databases.
-                DBSourceType(NumEngDB) = dbsourcetypeEnum.dbsourcetypeNetworkUser
+                DBSourceType(NumEngDB) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser
                 DBUseControlFlag(NumEngDB) = False
             ElseIf NewDBType(i) = dbcategoryEnum.dbcategoryEnergyCost Then
                 ' add it to the available energy cost databases
@@ -197,7 +197,7 @@ Read_Error:
 
                 ECDBFileName(NumEnergyCostDBs) = NewDBFileName(i) ' Set the new data
                 ECDBDescription(NumEnergyCostDBs) = NewDBDescription(i)
-                ECDBSourceType(NumEnergyCostDBs) = dbsourcetypeEnum.dbsourcetypeNetworkUser
+                ECDBSourceType(NumEnergyCostDBs) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser
             Else
                 ' add it to the available cost databases
                 NumCostDB += 1
@@ -213,7 +213,7 @@ Read_Error:
                 CDBDescription(NumCostDB) = NewDBDescription(i)
                 CDBEngLinkFilename(NumCostDB) = NewDBEngLinkFilename(i)
                 CDBEngLinkDesc(NumCostDB) = NewDBEngLinkDesc(i)
-                CDBSourceType(NumCostDB) = dbsourcetypeEnum.dbsourcetypeNetworkUser
+                CDBSourceType(NumCostDB) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser
             End If
         Next i
 
@@ -309,8 +309,8 @@ Read_Error:
             For DBIndex = 1 To NumDatabases
                 ' Only user databases, local or network, of the engineering category are offered.
                 If (DatabaseObj(DBIndex).DBCategory = dbcategoryEnum.dbcategoryEngineering) _
-            And (((DatabaseObj(DBIndex).DBSourceType = dbsourcetypeEnum.dbsourcetypeLocalUser) _
-            Or (DatabaseObj(DBIndex).DBSourceType = dbsourcetypeEnum.dbsourcetypeNetworkUser))) Then
+            And (((DatabaseObj(DBIndex).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser) _
+            Or (DatabaseObj(DBIndex).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser))) Then
                     ' If forcing the list to include local databases
                     If ItemType = 0 Then
                         ' The item value is DBIndex, so a selection maps straight back to
@@ -323,7 +323,7 @@ Read_Error:
                         Else
                             ' Unconnected databases are still listed when ForceLocalUser is set,
                             ' but only local user ones.
-                            If (ForceLocalUser And (DatabaseObj(DBIndex).DBSourceType = dbsourcetypeEnum.dbsourcetypeLocalUser)) Then
+                            If (ForceLocalUser And (DatabaseObj(DBIndex).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser)) Then
                                 .AFTListAdd(DatabaseObj(DBIndex).Description, DBIndex)
                             End If
                         End If
@@ -347,8 +347,8 @@ Read_Error:
             For DBIndex = 1 To NumDatabases
                 ' Only user databases, local or network, of the energy cost category are offered.
                 If (DatabaseObj(DBIndex).DBCategory = dbcategoryEnum.dbcategoryEnergyCost) _
-            And (((DatabaseObj(DBIndex).DBSourceType = dbsourcetypeEnum.dbsourcetypeLocalUser) _
-            Or (DatabaseObj(DBIndex).DBSourceType = dbsourcetypeEnum.dbsourcetypeNetworkUser))) Then
+            And (((DatabaseObj(DBIndex).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser) _
+            Or (DatabaseObj(DBIndex).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser))) Then
                     ' If forcing the list to include local databases
                     If ItemType = 0 Then
                         ' The item value is DBIndex, so a selection maps straight back to
@@ -362,7 +362,7 @@ Read_Error:
                         Else
                             ' Unconnected databases are still listed when ForceLocalUser is set,
                             ' but only local user ones.
-                            If (ForceLocalUser And (DatabaseObj(DBIndex).DBSourceType = dbsourcetypeEnum.dbsourcetypeLocalUser)) Then
+                            If (ForceLocalUser And (DatabaseObj(DBIndex).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser)) Then
                                 .AFTListAdd(DatabaseObj(DBIndex).Description, DBIndex)
                             End If
                         End If

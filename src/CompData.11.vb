@@ -95,6 +95,27 @@ Partial Module COMPDATA
         ''' new higher code.
         ''' </summary>
         objtypeLast = 58
+        [error] = 59
+        objtypeBends = 60
+        objtypeCtrlVlv = 61
+        objtypeForce = 62
+        objtypeGenHexTransient = 63
+        objtypeJctConstraint1 = 64
+        objtypeJctConstraint2 = 65
+        objtypeJctOptimization = 66
+        objtypeJctPump = 67
+        objtypeNodes = 68
+        objtypeNonTransient = 69
+        objtypePipeAddLoss = objtypeAddLoss
+        objtypePipeConstraint1 = 71
+        objtypePipeConstraint2 = 72
+        objtypePipeOptimization = 73
+        objtypePointState = 74
+        objtypeProfileDatum = 75
+        objtypePump = 76
+        objtypeSlurryTrans = objtypeSlurryTransient
+        objtypeSpecialJunctions = 78
+        objtypeSumOutput = objtypeSummaryTables
     End Enum
 
     Friend Enum MDDisplayTypeEnum

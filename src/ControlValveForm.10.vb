@@ -39,8 +39,8 @@ Partial Friend Class ControlValveForm
             FormJctObj.SpecificJunctionType.ParentJctIndex = -CurrentJctIndex
         End If
         Call LoadUnits()
-        Call LoadCustomData(CMB_CustomList, objtypeJct)
-        Call LoadJctsIntoCombo(CMB_SameAs, objtypeJct, False, FormJctObj.Number, False, False, True, False)
+        Call LoadCustomData(CMB_CustomList, COMPDATA.objtypesEnum.objtypeJct)
+        Call LoadJctsIntoCombo(CMB_SameAs, COMPDATA.objtypesEnum.objtypeJct, False, FormJctObj.Number, False, False, True, False)
         Dim NewSame As Integer
         NewSame = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If NewSame > 0 Then
@@ -302,7 +302,7 @@ Partial Friend Class ControlValveForm
         ' With no control valve list selected or optimisation off, the full custom list is
         ' restored and nothing else is done. This exit skips the tab restore below.
         If LST_CVList.SelectedIndex = -1 Or OPT_Optimize_Optimize.Checked = False Then
-            Call LoadCustomData(CMB_CustomList, objtypeJct)
+            Call LoadCustomData(CMB_CustomList, COMPDATA.objtypesEnum.objtypeJct)
             Call SetCustomCombo(Me)
             Exit Sub
         End If

@@ -94,4 +94,57 @@ Partial Friend Class ControlValveForm
         ControlValveForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
     End Sub
 
+    Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
+        ChangeJctIcon(IMG_Icon, FormJctObj)
+    End Sub
+
+    Private Sub CHK_ElevationSame_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_ElevationSame.CheckStateChanged
+        Select Case CHK_ElevationSame.CheckState
+            Case System.Windows.Forms.CheckState.Checked
+                ' While checked, the outlet box takes the form's cursor and colour so it reads as
+                ' inactive, and its text is cleared.
+                TXT_ElevationOut.Enabled = False
+                TXT_ElevationOut.Cursor = Cursor
+                TXT_ElevationOut.BackColor = BackColor
+                TXT_ElevationOut.Text = ""
+            Case System.Windows.Forms.CheckState.Unchecked
+                TXT_ElevationOut.Enabled = True
+                TXT_ElevationOut.Cursor = System.Windows.Forms.Cursors.IBeam
+                TXT_ElevationOut.BackColor = TXT_Elevation.BackColor
+                ' Unchecking seeds the outlet elevation with the inlet value as a starting point.
+                TXT_ElevationOut.Text = TXT_Elevation.Text
+                With TXT_ElevationOut
+                    If .Enabled And .Visible Then .Focus()
+                End With
+        End Select
+    End Sub
+
+    Private Sub CMB_CustomList_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_CustomList.SelectedIndexChanged
+        Try
+            Dim CustomCompIndex As Integer
+            Dim Msg As String
+
+            If CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then Exit Sub
+            ' Reselecting the type already applied does nothing.
+            If FormJctObj.CustomName = CMB_CustomList.Text Then Exit Sub
+            If LoadFlag Then Exit Sub
+
+            ' LoadFlag is raised before loading, so change events raised while controls are
+            ' refilled return early. Only the failure path lowers it again here.
+            LoadFlag = True
+            CustomCompIndex = GetCustomCompIndex(CMB_CustomList.Text)
+            ' Zero or less means the name was not found in the user database.
+            If CustomCompIndex <= 0 Then
+                Msg = "Could not find specified custom junction type in user database."
+                COMMON.ShowMessage(Msg, 0, 48, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+                LoadFlag = False
+                Exit Sub
+            End If
+
+            LoadDataFromCustomObj(CustomCompIndex)
+        Catch ex As Exception
+            COMMON.ShowMessage(ex, Me, "")
+        End Try
+    End Sub
+
 End Class

@@ -30,6 +30,18 @@ Partial Friend Class CostDatabaseForm
         ''' Must follow the last row; update it when a row is added after the time table.
         ''' </summary>
         grdRowMax = grdRowTimeTable
+        ' The same rows under other names the code uses.
+        grdRowCostPerUnits = grdRowPerUnits
+        grdRowCostPerUnits2 = grdRowPerUnits2
+        grdRowCostUnits = grdRowPerUnits
+        grdRowMaterial = grdRowCostMaterial
+        grdRowSize = grdRowCostMaterialSize
+        grdRowType = grdRowCostMaterialType
+        grdRowSizeScalingTable = grdRowSizeTable
+        grdRowTimeScalingTable = grdRowTimeTable
+        grdRowMultiplierTable = grdRowMultiplier
+        grdRowUseSizeTables = grdRowCostTableUsage
+        grdRowNumber = grdRowFixed
     End Enum
     Private Enum GridTypeEnum As Integer
         gridTypePipe

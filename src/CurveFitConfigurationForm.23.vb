@@ -30,6 +30,7 @@ Partial Friend Class CurveFitConfigurationForm
             statusCurveDone
             statusOtherData
             statusView
+            statusEmpty = 5
         End Enum
 
         Friend Structure CurveFitConstStruct
@@ -114,6 +115,8 @@ Partial Friend Class CurveFitConfigurationForm
             colDataTypeKvVariable
             colDataTypeVelocity
             colDataTypeAcceleration
+            colDataEff = colDataTypeEffPower
+            colDataHead = colDataTypeHeadPressure
         End Enum
 
         ''' <summary>

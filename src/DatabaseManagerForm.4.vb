@@ -111,7 +111,7 @@ Partial Friend Class DatabaseManagerForm
             SectionNum = 0
             ' Other section headers come from the first connected database's header text for this
             ' item type.
-            SourceDBSectionHeader = DatabaseObj.Item(1).GetDBSectionHeader(SourceDBItemType, False)
+            SourceDBSectionHeader = DatabaseObj(1).GetDBSectionHeader(SourceDBItemType, False)
         End If
 
         ItemFound = False
@@ -637,7 +637,7 @@ Partial Friend Class DatabaseManagerForm
 
         'first make sure we aren't trying to connect a database that is already connected
         For i = 1 To NumDatabases
-            If DBDescription = DatabaseObj.Item(i).Description Then
+            If DBDescription = DatabaseObj(i).Description Then
                 ErrMsg = "That database is already connected."
                 ShowMessage(ErrMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 Exit Sub
@@ -714,7 +714,7 @@ Partial Friend Class DatabaseManagerForm
                 ' A cost database is connected only if the engineering database named in its link
                 ' is already connected, matched by exact description.
                 For i = 1 To NumDatabases
-                    If CostDBEngLinkDesc(NewDBIndex) = DatabaseObj.Item(i).Description Then
+                    If CostDBEngLinkDesc(NewDBIndex) = DatabaseObj(i).Description Then
                         EngDBConnected = True
                         Exit For
                     End If

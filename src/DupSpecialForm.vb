@@ -243,10 +243,10 @@ Partial Friend Class DupSpecialForm
                 BaseIndex = PipeIndexFromTag(.SourcePipeNumber)
                 Select Case PipeObj(BaseIndex).OptimizeFlag
                     Case optlevelSizingTransition
-                        .OptimizeFlag = optlevelDependentDesignCase
+                        .OptimizeFlag = GlobalMod.optlevelEnum.optlevelDependentDesignCase
                         .LinkData = .SourcePipeNumber
                     Case optlevelActivated, optlevelSizeThisPipe
-                        .OptimizeFlag = optlevelDependentDesignCase
+                        .OptimizeFlag = GlobalMod.optlevelEnum.optlevelDependentDesignCase
                         .LinkData = .SourcePipeNumber
                 End Select
             End With
@@ -644,7 +644,7 @@ Partial Friend Class DupSpecialForm
             End If
 
             If AreAllObjDefined() Then
-                FORMMDI.Setup_Panels(SizingPanel) = True
+                FORMMDI(ChecklistEnum.checkListDefinePipesJcts) = True
             End If
 
         End If

@@ -1132,4 +1132,11 @@ Partial Friend Class ElbowForm
         IMG_Standard90.Visible = OPT_Type_Standard.Checked And Is90
         IMG_Standard45.Visible = OPT_Type_Standard.Checked And Not Is90
     End Sub
+
+    ' Takes the entries into FormJctObj and lists what is still undefined.
+    Private Sub UpdateStatusList()
+        If EXE_Mode Then On Error Resume Next
+        Call Transfer_Elbow_Data(False)
+        Call FormJctObj.ShowSpecWindowStatus(LST_Undefined)
+    End Sub
 End Class

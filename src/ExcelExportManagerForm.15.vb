@@ -26,6 +26,14 @@ Partial Friend Class ExcelExportManagerForm
         ''' This is the last column index, not a count, so the grid has Max + 1 columns.
         ''' </summary>
         grdExportObjsColMax = 13
+        ' The same columns under other names the code uses.
+        grdExportObjsColComment = grdExportObjsColExcelComments
+        grdExportObjsColCustomSheet = grdExportObjsColExcelSheet
+        grdExportObjsColEndCell = grdExportObjsColexcelEndCell
+        grdExportObjsColStartCell = grdExportObjsColExcelStartCell
+        grdExportObjsColQualifier = grdExportObjsColParameter
+        grdExportObjsColSourceObjType = grdExportObjsColSource
+        grdExportObjsColTypeOfExport = grdExportObjsColExportType
     End Enum
 
     Private Sub CMB_ComponentEditor_KeyDown(sender As Object, e As KeyEventArgs) Handles CMB_ComponentEditor.KeyDown

@@ -187,11 +187,11 @@ Partial Friend Class ExcelExportManagerForm
                 If ObjectTag <> -1000 Then
                     'get constraint set from pipes
                     PipeIndex = PipeIndexFromTag(ObjectTag)
-                    For k = 1 To PipeObj.Item(PipeIndex).NumConstraints
+                    For k = 1 To PipeObj(PipeIndex).NumConstraints
                         ' The ParameterID stored here is the global constraint set index found by
                         ' name, so a set gets the same ID whether listed per object or globally.
                         ' GetSizingUnitString relies on this to index ConstraintSet directly.
-                        SizingPipeDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.PipeConstraints.GetConstraintSetIndex(PipeObj.Item(PipeIndex).ConstraintName(k)), PipeObj.Item(PipeIndex).ConstraintName(k)))
+                        SizingPipeDesignRequirementsParameterList.Add(New ExcelExportParameterInformation(Optimization.PipeConstraints.GetConstraintSetIndex(PipeObj(PipeIndex).ConstraintName(k)), PipeObj(PipeIndex).ConstraintName(k)))
 
                     Next
                 Else

@@ -4,6 +4,9 @@ Partial Friend Class GlobalJctForm
     Inherits System.Windows.Forms.Form
 
     Private LoadFlag As Boolean
+    Private ChangesMade As Boolean      'Whether any change was made while the form was open (as in GlobalPipeForm)
+    Private ColOnFocusGEJct As Integer   'The grid cell that keeps focus while values are updated (as in GlobalPipeForm)
+    Private RowOnFocusGEJct As Integer
     Private StepNumber
     Private EnabledNumberImages As List(Of Bitmap)
     Private DisabledNumberImages As List(Of Bitmap)

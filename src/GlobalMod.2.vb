@@ -1389,6 +1389,13 @@ Partial Module GlobalMod
         modelIsSaved
         modelNotSavedDoNotEraseOutput 'used to indicate model is modified but output does not need to be erased
         modelNotSavedEraseOutputRequired 'indicates we must erase the output before running and save as modified.
+        ModelSaved_Undeterminable = 3
+        CancelClose = 4
+        ClearOutput = 5
+        ClearOutputAndAnyOutputSensitiveData = 6
+        ERROR_RETURN = 7
+        UserCanceledDataSaveAtClearOutputPrompt = 8
+        msUndefined = 9
     End Enum
 
     ''' <summary>
@@ -1443,6 +1450,8 @@ Partial Module GlobalMod
         equivLengthLossTypeValveSwingCheck
         equivLengthLossTypeValveUser
         equivLengthLossTypeValveMax = equivLengthLossTypeValveUser
+        valveEquivLengthLossTypeUser = equivLengthLossTypeValveUser
+        user_Leq_Adjust = equivLengthLossTypeValveUser
     End Enum
     Friend Enum equivLengthLossTypeElbowEnum
         equivLengthLossTypeElbow45
@@ -1501,6 +1510,7 @@ Partial Module GlobalMod
         ''' </summary>
         datasourceScenario = 1
         datasourceParent = 2
+        datasourceCustomJunction = 3
     End Enum
 
     Friend Enum operatorEnum
@@ -1920,6 +1930,7 @@ Partial Module GlobalMod
         GraphProfileResidenceTime
         GraphProfileTemperatureOuterSurf
         GraphProfileConvectionCoefficientExternal
+        ProfileNone = 25
     End Enum
 
     ''' <summary>
@@ -2065,6 +2076,7 @@ Partial Module GlobalMod
         pipeMaterialPropertyBulkModulus
         pipeMaterialPropertyPoissonRatio
         pipeMaterialMax = pipeMaterialPropertyPoissonRatio
+        pmpYieldStress = 5
     End Enum
 
     Friend Enum pipeMaterialDensityEnum
@@ -2076,6 +2088,9 @@ Partial Module GlobalMod
         kSourceUserSpecified
         kSourceMSTDatabase
         kSourceInsulationDatabase
+        Database = kSourceMSTDatabase
+        Custom = kSourceUserSpecified
+        Typical = 3
     End Enum
 
     Friend Enum paramValEnum
@@ -2122,6 +2137,11 @@ Partial Module GlobalMod
         costcalcDoNotCalc
         costcalcPumpEnergy
         costcalcFullCost
+        CostCalcModeExtended = 3
+        costcalcAlways = 4
+        costcalcMonetaryOnly = 5
+        costcalcNoIcons = 6
+        costcalcmodeAnalysisError = 7
     End Enum
 
     'Costing related constants
@@ -2251,6 +2271,24 @@ Partial Module GlobalMod
         geJctGridComboRemove
         geJctGridComboDivider
         geJctMax = geJctGridComboDivider
+        ' The choices of each junction field in the global edit grid, as GetGEJctGridComboListEnum reads them
+        ' back (0 Replace With, 2 Add, 3 Update, 4 Remove); the design alerts' "no change" arm does nothing.
+        geJctCostDBCompleteListAdd = geJctGridComboAdd
+        geJctCostDBCompleteListOverwrite = geJctGridComboReplace
+        geJctCostDBCompleteListRemove = geJctGridComboRemove
+        geJctDesignLimitsAddNew = geJctGridComboAdd
+        geJctDesignLimitsDelete = geJctGridComboRemove
+        geJctDesignLimitsNoChange = 6
+        geJctDesignLimitsOverwrite = geJctGridComboReplace
+        geJctInitialPressureOverwrite = geJctGridComboReplace
+        geJctInitialPressureSpecifiedOnes = geJctGridComboUpdate
+        geJctInitialTemperatureOverwrite = geJctGridComboReplace
+        geJctInitialTemperatureSpecifiedOnes = geJctGridComboUpdate
+        geJctNotesAppend = geJctGridComboAdd
+        geJctNotesOverwrite = geJctGridComboReplace
+        geJctShowAdd = geJctGridComboAdd
+        geJctShowOverwrite = geJctGridComboReplace
+        geJctShowRemove = geJctGridComboRemove
     End Enum
 
     'Simulation button flag state
@@ -2303,6 +2341,9 @@ Partial Module GlobalMod
         scaletablePower 'Motor scale factor
         scaletableCv 'Cv scale factor
         scaletableMax = scaletableCv
+        CvScaleTable = scaletableCv
+        CompScaleTable = 5
+        DiscScaleTable = 6
     End Enum
 
     'VISUAL REPORT
@@ -2380,6 +2421,22 @@ Partial Module GlobalMod
         optlevelCostInObjective = 3
         optlevelContinous = 4
         optlevelDiscrete = 5
+        optDiscrete = optlevelDiscrete
+        optlevelDesignCase = optlevelDependentDesignCase
+        enumOptimizeGlobal = 6
+        optlevelAchieveGoal = 7
+        optlevelAchievePropDiameter = 8
+        optlevelAutoSize = 9
+        optlevelByLabelAndSize = 10
+        optlevelByLabelTypeSizeAndBendPt = 11
+        optlevelCandidatePlus = 12
+        optlevelCostOptionChoice = 13
+        optlevelOptimize = 14
+        optlevelPredictPerformance = 15
+        optlevelSetSinglePipeFixedDiameter = 16
+        optlevelSizeDiameters = 17
+        optlevelSizeVelocities = 18
+        optlevelSkipStrategy = 19
     End Enum
 
     Friend Enum curvefittypeEnums
@@ -2400,6 +2457,8 @@ Partial Module GlobalMod
         ''' The literal 3, one above curvefittypeXYInterpolation (2).
         ''' </summary>
         curvefittypeLast = 3
+        PERF = curvefittypePolynomial
+        curvefittypeExponential = 4
     End Enum
     ''' <summary>
     ''' Explicit jumps set Operation to 9 and FlowVolume to 11. The aliases resolve to
@@ -2418,6 +2477,11 @@ Partial Module GlobalMod
         optobjCostTypePipeFluidWeight
         optobjCostTypeMaxEngineering = optobjCostTypePipeWeight
         optobjCostTypeLastValue = optobjCostTypePipeFluidWeight
+        optobjCostTypeNone = 0
+        None = 0
+        optobjCostTypeConstruction = 15
+        optobjCostTypeDesignVariable = 16
+        optobjCostTypeObjective = 17
     End Enum
 
     ''' <summary>
@@ -2573,6 +2637,9 @@ Partial Module GlobalMod
         ListSelectWorkspacePipes
         ListSelectWorkspaceJcts
         ListSelectSpecial
+        EListSelectAll = ListSelectAll
+        EListSelectInvert = ListSelectInvert
+        EListSelectNone = ListSelectNone
     End Enum
 
     ''' <summary>
@@ -2691,6 +2758,7 @@ Partial Module GlobalMod
         PumpCtrlTypePressureDischarge
         PumpCtrlTypeHeadSuction
         PumpCtrlTypePressureSuction
+        pumpctrltypeVariableSpeed = 7
     End Enum
     'Pump control exceedence types.
     Friend Enum PumpExceedCtrlEnum
@@ -2705,6 +2773,21 @@ Partial Module GlobalMod
         PumpTypeFixedHeadRise
         PumpTypeFixedPressureRise
         PumpTypeFixedCompressionRatio
+        PumpTypeVFR = PumpTypeVolFlow
+        PumpTypeMFR = PumpTypeMassFlow
+        PumpTypeDeltaH = PumpTypeFixedHeadRise
+        PumpTypeDeltaP = PumpTypeFixedPressureRise
+        PumpTypeCompressor = PumpTypeFixedCompressionRatio
+        CENTRIFUGAL = 6
+        Data = 7
+        GoulardsPumpType = 8
+        IsCentrifugal = 9
+        PUMP_TYPE_POLYNOMIAL = 10
+        PumpTypeRPM = 11
+        discharge = 12
+        ptBasic = 13
+        pumptypeConstSpeed = 14
+        suction = 15
     End Enum
     Friend Enum FlowTypeEnum
         TYPE_VOLFLOW = 0
@@ -2713,6 +2796,15 @@ Partial Module GlobalMod
         TYPE_REYNOLDS
         TYPE_8VD
         FlowTypeMax = TYPE_8VD
+        MassFlow = TYPE_MASSFLOW
+        Mass = TYPE_MASSFLOW
+        TYPE_MASS = TYPE_MASSFLOW
+        Volumetric = TYPE_VOLFLOW
+        VolumetricFlow = TYPE_VOLFLOW
+        TYPE_VOLUMETRIC = TYPE_VOLFLOW
+        NORMAL = 5
+        TYPE_STANDARD = 6
+        TYPE_OTHER = 7
     End Enum
     Friend Enum DiameterTypeEnum
         TYPE_AREA = 0
@@ -2730,6 +2822,13 @@ Partial Module GlobalMod
         TYPE_SHEARSTRESS_TAU
         TYPE_COMPRESSION_RATIO
         PressureTypeMax = TYPE_COMPRESSION_RATIO
+        TYPE_COMPRESSIONRATIO = TYPE_COMPRESSION_RATIO
+        TYPE_HEADGRADIENT = TYPE_HEAD_GRADIENT
+        TYPE_PRESSUREGRADIENT = TYPE_PRESSURE_GRADIENT
+        TYPE_SHEARSTRESS = TYPE_SHEARSTRESS_TAU
+        TYPE_HEAD = TYPE_HGL
+        pressureStatic = TYPE_PRESSURE
+        PUMP_ELEVATION_HEAD = 9
     End Enum
     Friend Enum PowerTypeEnum
         TYPE_EFFICIENCY = 0
@@ -2836,6 +2935,7 @@ Partial Module GlobalMod
         fluidPropertyEnthalpy
         fluidPropertyDensityTable
         fluidPropertyMax = fluidPropertyDensityTable
+        fluidPropertyVaporPressure2 = 10
     End Enum
 
     Friend Enum LangGroupEnum
@@ -2944,6 +3044,14 @@ Partial Module GlobalMod
         CHOKED_REGULAR
         CHOKE_UNIQUE
         SET_FLOW_EXCEEDS_CHOKED_FLOW
+        BLOCKED_CHECK_VALVE = 5
+        CHOKED = 6
+        CHOKED_DIFFUSER = 7
+        CHOKED_NOZZLE = 8
+        CHOKED_SONIC_KNOWN = 9
+        CHOKED_SONIC_UNKNOWN = 10
+        CHOKE_DEP = 11
+        CHOKE_EXCEEDED = 12
     End Enum
 
     Friend Enum solidsPropertyEnum
@@ -2981,6 +3089,22 @@ Partial Module GlobalMod
         septypeColon
         septypeNone
         septypeCRLF
+        COMMA = SepTypeComma
+        commaSep = SepTypeComma
+        isComma = SepTypeComma
+        sepComma = SepTypeComma
+        symComma = SepTypeComma
+        TAB = sepTypeTab
+        sepTab = sepTypeTab
+        sepTabChar = sepTypeTab
+        SPACE = septypeBlank
+        sepspace = septypeBlank
+        DEFSEPCHAR = 9
+        DirName = 10
+        DollarSep = 11
+        FullName = 12
+        Normal = 13
+        Stars = 14
     End Enum
 
     ''' <summary>
@@ -3008,6 +3132,9 @@ Partial Module GlobalMod
         MultistageWithTakeoff
         Fan
         PAT
+        PUMP = Centifugal
+        interstagebleed = MultistageWithTakeoff
+        pcTakeoff = MultistageWithTakeoff
     End Enum
     Friend Enum outputControlTypeEnum
         outputControlTypeText
@@ -3132,6 +3259,7 @@ Partial Module GlobalMod
         eventReservoirLiquidVolume
         eventMultiCondition
         eventEnumMax = eventMultiCondition
+        eventDummy = 32
     End Enum
     Friend Enum magnitudeValueTypeEnum
         magnitudeGreaterThanOrEqualTo = 0
@@ -3145,6 +3273,73 @@ Partial Module GlobalMod
         magnitudeEqualOrLessThan = 0
         magnitudeLessThan = 1
         magnitudeNoMaximum = 2
+        ' Other spellings the code uses. CheckParameterMagnitudeAsValue tests 0 as an inclusive bound, 1 as an
+        ' exclusive bound; any other value is not checked (2).
+        GE = magnitudeGreaterThanOrEqualTo
+        GTE_Value = magnitudeGreaterThanOrEqualTo
+        GT_EQ = magnitudeGreaterThanOrEqualTo
+        GreaterThanOrEqual = magnitudeGreaterThanOrEqualTo
+        GreaterThanOrEqualTo = magnitudeGreaterThanOrEqualTo
+        MAG_GREATERTHANEQUAL = magnitudeGreaterThanOrEqualTo
+        magGreaterThanOrEqualTo = magnitudeGreaterThanOrEqualTo
+        magValueGreaterOrEqual = magnitudeGreaterThanOrEqualTo
+        magnitudeValueIsGreaterThanOrEqual = magnitudeGreaterThanOrEqualTo
+        ValuesMustBe_EQGT = magnitudeGreaterThanOrEqualTo
+        valueTypeGreaterOrEqualThan = magnitudeGreaterThanOrEqualTo
+        Inclusive = magnitudeGreaterThanOrEqualTo
+        MinimumLimitInclusive = magnitudeGreaterThanOrEqualTo
+        Zero_And_Above = magnitudeGreaterThanOrEqualTo
+        VALID_GREATER_THAN_OR_EQUAL_TO_ZERO = magnitudeGreaterThanOrEqualTo
+        NONNEGATIVE = magnitudeGreaterThanOrEqualTo
+        mvFloatNonNegative = magnitudeGreaterThanOrEqualTo
+        LE = magnitudeGreaterThanOrEqualTo
+        LTE_Value = magnitudeGreaterThanOrEqualTo
+        LT_EQ = magnitudeGreaterThanOrEqualTo
+        LessThanOrEqualTo = magnitudeGreaterThanOrEqualTo
+        magLessThanOrEqualTo = magnitudeGreaterThanOrEqualTo
+        magValueLessOrEqual = magnitudeGreaterThanOrEqualTo
+        ValuesMustBe_EQLT = magnitudeGreaterThanOrEqualTo
+        UnsignedMin = magnitudeGreaterThanOrEqualTo
+        NumberValue = magnitudeGreaterThanOrEqualTo
+        GT = magnitudeGreaterThan
+        GT_Value = magnitudeGreaterThan
+        GreaterThan = magnitudeGreaterThan
+        MAG_GREATERTHAN = magnitudeGreaterThan
+        magValueGreaterThan = magnitudeGreaterThan
+        magnitudeValueIsGreaterThan = magnitudeGreaterThan
+        magnitudeValueTypeGreaterThan = magnitudeGreaterThan
+        ValuesMustBe_GTValue = magnitudeGreaterThan
+        valueTypeStrictGreaterThan = magnitudeGreaterThan
+        Exclusive = magnitudeGreaterThan
+        ExclusiveValue = magnitudeGreaterThan
+        magnitudeValueTypeExclusive = magnitudeGreaterThan
+        minValueIsExclusive = magnitudeGreaterThan
+        NumberValueExclusive = magnitudeGreaterThan
+        Above_Zero = magnitudeGreaterThan
+        VALID_GREATER_THAN_ZERO = magnitudeGreaterThan
+        mvFloatPositive = magnitudeGreaterThan
+        MinimumLimit = magnitudeGreaterThan
+        LT_Value = magnitudeGreaterThan
+        GeneralMin = magnitudeGreaterThan
+        LIMT_0_1 = magnitudeGreaterThan
+        MagnitudeValueTypeInteger = magnitudeGreaterThan
+        None = magnitudeNoMinimum
+        MAG_NONE = magnitudeNoMinimum
+        NoLimit = magnitudeNoMinimum
+        NO_BOUND_CHECK = magnitudeNoMinimum
+        Unrestricted = magnitudeNoMinimum
+        magnitudeValueIsAnything = magnitudeNoMinimum
+        magnitudeValueTypeNone = magnitudeNoMinimum
+        magnitudeValueTypeUnbounded = magnitudeNoMinimum
+        maxValueIsNone = magnitudeNoMinimum
+        valueTypeNoCheck = magnitudeNoMinimum
+        valuetypeNone = magnitudeNoMinimum
+        DT = magnitudeNoMinimum
+        FlowThruPipeMin = magnitudeNoMinimum
+        MagnitudeValueTypeFloat = magnitudeNoMinimum
+        ProgramDefaultValue = magnitudeNoMinimum
+        mvFloatNonZeroNegInf = magnitudeNoMinimum
+        valuetypeSingle = magnitudeNoMinimum
     End Enum
 
     Friend Enum aftHASPKeyType
@@ -3564,6 +3759,8 @@ Partial Module GlobalMod
         GridDataTypeLossConstants = 100
         GridDataTypeNPSHConstants = 200
         GridDataTypeEfficiencyConstants = 300
+        gridDataTypeEfficiencyParameter = 301
+        gridDataTypeNPSHParameter = 302
     End Enum
 
     Friend Enum HT
@@ -3656,6 +3853,9 @@ Partial Module GlobalMod
         OUT_JCT_PAMBIENT_IN
         OUT_JCT_PAMBIENT_OUT
         OUT_JCT_EQIV_LEN
+        OUT_JCT_ELEVATION = 67
+        OUT_JCT_HGRADE = 68
+        OUT_JCT_HPIEZ = 69
     End Enum
 
     ''' <summary>
@@ -3693,6 +3893,130 @@ Partial Module GlobalMod
         WEIR
         TURBINE
         MaxJctType = TURBINE
+        ' Other spellings the code uses: a junction kind takes the value of its type above; 0 is no junction;
+        ' kinds that are no junction type of their own are numbered from 101.
+        AFT_JUNCTION_NONE = 0
+        AREACHANGE = AREA_CHANGE
+        All_Jct = 101
+        BASE = 102
+        CHECKVALVE = CHECK_VALVE
+        CONTROLVALVE = CONTROL_VALVE
+        ComputeCoolerObj = 103
+        ComputeFlowObj = 104
+        ComputeFurnaceObj = 105
+        ComputeHeaderObj = 106
+        ComputePumpObj = PUMP
+        ComputeTransferObj = 107
+        ComputeWellObj = 108
+        CoolerObj = 109
+        DEADEND = DEAD_END
+        EMPTY = 0
+        Entrance = 110
+        FLOWKNOWN = FLOW_KNOWN
+        FurnaceObj = 111
+        GENERAL = GENCOMP
+        GSC = 112
+        GateValve = VALVE
+        HEATEXCHANGER = HEAT_EXCH
+        HeaderObj = 113
+        JUNCTION = BRANCH
+        JctObj = 114
+        JctTypeCheckValve = CHECK_VALVE
+        JctTypeCombinedGC = 115
+        JctTypeControlValve = CONTROL_VALVE
+        JctTypeHeatExch = HEAT_EXCH
+        JctTypeKnownFlow = FLOW_KNOWN
+        JctTypeKnownPressure = PRESSURE_KNOWN
+        JctTypeNozzleSpray = SPRAY
+        JctTypeNull = 0
+        JctTypeOrifice = ORIFICE
+        JctTypePump = PUMP
+        JctTypeReliefValve = RELIEF_VALVE
+        JctTypeScreen = SCREEN_LOSS
+        JctTypeTee = TEE_AND_WYE
+        JctTypeValve = VALVE
+        JctTypeVenturi = VENTURI
+        JctTypeVolumeBalance = VOLUME_BALANCE
+        JctTypeWeir = WEIR
+        None = 0
+        PRESSUREKNOWN = PRESSURE_KNOWN
+        PhaseSourceSink = 116
+        PipeMerge = 117
+        PipeObj = 118
+        PumpObj = PUMP
+        PumpWCompObj = PUMP
+        PumpWYECEObj = PUMP
+        RELIEFVALVE = RELIEF_VALVE
+        ReservoirObj = TANK
+        SCREEN = SCREEN_LOSS
+        SplitObj = BRANCH
+        Sudden = 119
+        SysDefObj = 120
+        THREEWAYVALVE = THREE_WAY_VALVE
+        TYPE_CONTROLVALVE = CONTROL_VALVE
+        TYPE_ENERGY_MDOT = 121
+        TYPE_FLOWINLET = 122
+        TYPE_FLOWOUTLET = 123
+        TYPE_GENERICLOSS_XN = GENCOMP
+        TYPE_INLETCONNECT = 124
+        TYPE_MAJORLOSS = 125
+        TYPE_NPUMP = PUMP
+        TYPE_ORIFICE = ORIFICE
+        TYPE_SPHERICALNOZZLE = SPRAY
+        TankDrain = TANK
+        Tee = TEE_AND_WYE
+        TeeObj = TEE_AND_WYE
+        TransferObj = 126
+        Unknown = 127
+        VTeeObj = TEE_AND_WYE
+        ValveObj = VALVE
+        WellObj = 128
+        anodeGround = 129
+        flowcontrolinput = CONTROL_VALVE
+        globalentry = 130
+        gschx = HEAT_EXCH
+        heatexch = HEAT_EXCH
+        imposedflowinput = 131
+        ishower = 132
+        jTypeAutomatic_Pressure_Valve = VALVE
+        jTypeCheck_Valve = CHECK_VALVE
+        jTypeChoking_Restriction = 133
+        jTypeControlling = 134
+        jTypeExit = 135
+        jTypeFlow_Balancing_Valve = VALVE
+        jTypeGeneral_Pressure_Valve = VALVE
+        jTypeGeneral_User_Specified = GENCOMP
+        jTypeMotor_Control_Valve = CONTROL_VALVE
+        jTypeNotLabeled = 136
+        jTypePipe_Entrance = 137
+        jTypeReducer = AREA_CHANGE
+        jTypeRelief = RELIEF_VALVE
+        jTypeSudden_Chng_Diam = 138
+        jTypeUnion_Coupling = 139
+        jTypeVacuum_Breaker_Check = VACUUM_VALVE
+        jTypeWye_Or_Tee = TEE_AND_WYE
+        jctCheckValve = CHECK_VALVE
+        jctControlValve = CONTROL_VALVE
+        jctHeatExch = HEAT_EXCH
+        jctReliefValve = RELIEF_VALVE
+        jctTypeAreaChange = AREA_CHANGE
+        jctTypeBend = ELBOW
+        jctTypeBranch = BRANCH
+        jctTypeCheck = CHECK_VALVE
+        jctTypeControl = CONTROL_VALVE
+        jctTypeRotatingCmpnt = 140
+        jcttypeCOMPRESSOR = PUMP
+        jcttypeCONTROL_VALVE = CONTROL_VALVE
+        jcttypeFlow = FLOW_KNOWN
+        jcttypeFromTo = 141
+        jcttypeMultiPath = 142
+        jcttypePhaseSep = SEPARATOR_JCT
+        jcttypeRELIEF_VALVE = RELIEF_VALVE
+        jungschx = HEAT_EXCH
+        pipeentry = 144
+        regulator = CONTROL_VALVE
+        storagejun = 145
+        svrec = 146
     End Enum
 
     Friend Enum ModuleEnum
@@ -3951,11 +4275,13 @@ Partial Module GlobalMod
         popupSelectData
         popupGlobalEdit
         popupAllData
+        popupMoreData = 3
     End Enum
 
     Friend Enum PressureAmbientLocationEnum
         UsePipeIndex
         UseElevation
+        UseJctIndexElevation = 2
     End Enum
 
     Friend Enum TankKnownEnum
@@ -3968,6 +4294,8 @@ Partial Module GlobalMod
         TankTypeInfinite
         TankTypeFiniteOpen
         TankTypeFiniteClosed
+        RESERVOIR = TankTypeInfinite
+        TANK = TankTypeFiniteClosed
     End Enum
 
     ''' <summary>
@@ -3985,6 +4313,7 @@ Partial Module GlobalMod
         appNumberTitan = 16
         appNumberPSIM = 18
         appNumberXStream = 20
+        appNumberEnvironment = 21
     End Enum
 
     Friend Enum diaChangeEnum
@@ -4012,6 +4341,11 @@ Partial Module GlobalMod
         elbowTypeUserSpecified
         elbowType3K
         elbowTypeEquivLength
+        BORDA_TERM = elbowTypeSmooth
+        RADIUS90 = elbowTypeStandard
+        MITER90_RAN = elbowTypeMitre
+        elbowTypeDarby3K = elbowType3K
+        elbowTypeR_D = elbowTypeStandard
     End Enum
 
     ''' <summary>
@@ -4040,6 +4374,11 @@ Partial Module GlobalMod
         globalmultAddLossInstallation
         globalmultAddLossMaintenance
         globalmultMax = globalmultAddLossMaintenance
+        globalmultAddLossUnitCost = 11
+        globalmultCoatingMaterial = 12
+        globalmultJctRedTo = 13
+        globalmultRoughness = 14
+        globalmultSurgeEquipCost = 15
     End Enum
 
     Friend Enum gscAccessEnum
@@ -4180,6 +4519,7 @@ Partial Module GlobalMod
         pumpsumPStagOut
         pumpsumSteadyCurveType
         pumpsumPDAccHead
+        pumpsumVolFlow = pumpsumVolumeFlow
     End Enum
 
     ''' <summary>

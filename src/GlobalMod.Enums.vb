@@ -308,6 +308,7 @@ Partial Module GlobalMod
         lossCurve
         SPRAY_VALVE
         HEAD_LOSS
+        pipeSprayLinear = 6
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpCurveTypeEnum

@@ -48,6 +48,8 @@ Partial Friend Class GraphDataForm
         ''' Comes after the Max alias and gets 11, outside the graph range.
         ''' </summary>
         formusageAll
+        formusageSystemCurves = formusageGraphSystemCurve
+        empty = 12
     End Enum
 
     Private Structure InternalPipeResultsInfo

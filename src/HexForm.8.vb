@@ -8,7 +8,7 @@ Partial Friend Class HexForm
 
     'to avoid the selected index changed event firing in some cases
 
-    Private Sub OPT_Loss_KVariable_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OPT_Loss_KVariable_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_Loss_KConstant.CheckedChanged
         ' With EXE_Mode off there is no handler, so errors go to the caller instead of a message
         ' box.
         If EXE_Mode Then On Error GoTo ERR1

@@ -108,4 +108,18 @@ Partial Friend Class HexForm
         End If
     End Sub
 
+    Private Sub OPT_FrictionDatabase_Unspecified_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_FrictionDatabase_Unspecified.CheckedChanged
+        ' Friction typed in by hand: the value and its units are open, the database list locked.
+        EnableTextBox(TXT_Friction, True, False, False)
+        CMB_FrictionUnits.Enabled = True
+        CMB_FrictionDatabase.Enabled = False
+    End Sub
+
+    Private Sub OPT_FrictionDatabase_Database_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_FrictionDatabase_Database.CheckedChanged
+        ' The database list opens; the roughness of its entry is loaded only when this option
+        ' becomes checked.
+        CMB_FrictionDatabase.Enabled = True
+        If OPT_FrictionDatabase_Database.Checked Then CMB_FrictionDatabase_SelectedIndexChanged(CMB_FrictionDatabase, New System.EventArgs())
+    End Sub
+
 End Class

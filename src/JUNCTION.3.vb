@@ -295,10 +295,10 @@ Partial Module JUNCTION
 
         Select Case LocalEvent
 
-            Case eventTime
+            Case GlobalMod.eventEnum.eventTime
                 GetEventText = "Time Absolute"
 
-            Case eventTimeDiff
+            Case GlobalMod.eventEnum.eventTimeDiff
                 GetEventText = "Time Difference"
 
             Case eventPressureS
@@ -307,19 +307,19 @@ Partial Module JUNCTION
             Case eventPressureT
                 GetEventText = "Pressure Stagnation at Pipe"
 
-            Case eventMassFlow
+            Case GlobalMod.eventEnum.eventMassFlow
                 GetEventText = "Mass Flow Rate in Pipe"
 
             Case eventVolumeFlow
                 GetEventText = "Volumetric Flow Rate in Pipe"
 
-            Case eventVelocity
+            Case GlobalMod.eventEnum.eventVelocity
                 GetEventText = "Velocity in Pipe"
 
-            Case eventHGL
+            Case GlobalMod.eventEnum.eventHGL
                 GetEventText = "HGL at Pipe"
 
-            Case eventEGL
+            Case GlobalMod.eventEnum.eventEGL
                 GetEventText = "EGL at Pipe"
 
             Case eventCompressorSpeed
@@ -540,7 +540,7 @@ Partial Module JUNCTION
             Dim LoopEvent As Integer
             ' Walks every integer from eventTime to eventMulti. Values with no True Case in
             ' EventValidForApp are skipped.
-            For LoopEvent = eventTime To eventMulti
+            For LoopEvent = GlobalMod.eventEnum.eventTime To eventMulti
                 If EventValidForApp(LoopEvent) Then
                     Dim LocalText As String
                     ' The qualified text only filters here. It is empty when the model has none of
@@ -568,25 +568,25 @@ Partial Module JUNCTION
 	Friend Function EventValidForApp(ByRef LocalEvent As Integer) As Boolean
 		EventValidForApp = False
         Select Case LocalEvent
-            Case eventTime
+            Case GlobalMod.eventEnum.eventTime
                 EventValidForApp = True
-            Case eventTimeDiff
+            Case GlobalMod.eventEnum.eventTimeDiff
                 EventValidForApp = True
             Case eventPressureS
                 EventValidForApp = True
             Case eventPressureT
                 EventValidForApp = True
-            Case eventMassFlow
+            Case GlobalMod.eventEnum.eventMassFlow
                 EventValidForApp = True
             Case eventVolumeFlow
                 EventValidForApp = True
-            Case eventVelocity
+            Case GlobalMod.eventEnum.eventVelocity
                 EventValidForApp = True
             ' A Case with no statements does not fall through in Visual Basic. eventHGL and the
             ' other empty cases here therefore leave the result False, and the event picker never
             ' offers them.
-            Case eventHGL
-            Case eventEGL
+            Case GlobalMod.eventEnum.eventHGL
+            Case GlobalMod.eventEnum.eventEGL
             Case eventCompressorSpeed
                 EventValidForApp = True
             Case eventCheck

@@ -83,7 +83,7 @@ Partial Friend Class MDI_Form
                             ' Readies the arrays before the parent data is parsed into scratch
                             ' slot PipeObj(0).
                             StartArray()
-                            PipeObj(0).ParseData(ParseData, appNumberCurrent, 0)
+                            PipeObj(0).ParseData(ParseData, GlobalMod.appNumbers.appNumberCurrent, 0)
                             PipeObj(i).WSLabelDefaultLocation = PipeObj(0).WSLabelDefaultLocation
                             PipeObj(i).WSLabelDefaultLocation = True
                             PipeObj(i).UpdateLabel(True)
@@ -109,7 +109,7 @@ Partial Friend Class MDI_Form
                             ' Sets the junction type first so the parent data is parsed against
                             ' the same type as this junction.
                             ErrorFlag = AllJctTypeObj.SetInteralToJctType(JctObj(i).JctType, True)
-                            Call AllJctTypeObj.ParseData(ParseData, True, appNumberCurrent)
+                            Call AllJctTypeObj.ParseData(ParseData, True, GlobalMod.appNumbers.appNumberCurrent)
                             JctObj(i).WSLabelDefaultLocation = AllJctTypeObj.WSLabelDefaultLocation
                             JctObj(i).LabelX = AllJctTypeObj.LabelX
                             JctObj(i).LabelY = AllJctTypeObj.LabelY
@@ -128,7 +128,7 @@ Partial Friend Class MDI_Form
                         If ParentPipeIndex > 0 Then
                             ScenarioMgr.GetParentPipeInfo(ParentPipeIndex, OldPipeNumber, ParseData)
                             StartArray()
-                            PipeObj(0).ParseData(ParseData, appNumberCurrent, 0)
+                            PipeObj(0).ParseData(ParseData, GlobalMod.appNumbers.appNumberCurrent, 0)
                             PipeObj(i).WSLabelDefaultLocation = PipeObj(0).WSLabelDefaultLocation
                             PipeObj(i).WSLabelDefaultLocation = True
                             PipeObj(i).UpdateLabel(True)
@@ -155,7 +155,7 @@ Partial Friend Class MDI_Form
                         If ParentPipeIndex > 0 Then
                             ScenarioMgr.GetParentJctInfo(ParentPipeIndex, OldPipeNumber, ParseData)
                             ErrorFlag = AllJctTypeObj.SetInteralToJctType(JctObj(i).JctType, True)
-                            Call AllJctTypeObj.ParseData(ParseData, True, appNumberCurrent)
+                            Call AllJctTypeObj.ParseData(ParseData, True, GlobalMod.appNumbers.appNumberCurrent)
                             JctObj(i).WSLabelDefaultLocation = AllJctTypeObj.WSLabelDefaultLocation
                             JctObj(i).LabelX = AllJctTypeObj.LabelX
                             JctObj(i).LabelY = AllJctTypeObj.LabelY

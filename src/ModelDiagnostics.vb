@@ -21,6 +21,13 @@ Partial Public Class ModelDiagnostics
         UserOptionsGeneral
         Pipes
         Junctions
+        LinkSegments = 7
+        LinkViewInfo = 8
+        NodeSegments = 9
+        NodeViewInfo = 10
+        ShapeFileInfo = 11
+        ShapeFile_DEM_Info = 12
+        Zones = 13
     End Enum
 
     ''' <summary>

@@ -541,7 +541,7 @@ Partial Module Optimization
                                     Case GSCHead
                                         .HeadRiseSolver = value
                                     Case GSCImpSizeRatio
-                                        If .ImpellerVariationType = ImpellerRatio Then
+                                        If .ImpellerVariationType = ImpellerSelectTypeEnum.ImpellerRatio Then
                                             .ImpellerRatioSolver = CType(value, Single)
                                         ElseIf .ImpellerVariationType = ImpellerDiameter Then
                                             .ImpellerSizeSolver = CType(value, Single)

@@ -538,6 +538,8 @@ Partial Module Optimization
         ''' appended, move this alias and NumDOTCtrlData along with it.
         ''' </summary>
         LastEnumMember = DOTCtrlDiscMultOnAdditionalIter
+        DOTCtrlCDIJ = 30
+        DOTCtrlIDEBUG = 31
     End Enum
 
     'New 4/13/06 checked

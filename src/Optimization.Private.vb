@@ -127,6 +127,21 @@ Partial Module Optimization
         ''' </summary>
         optMethodMin = optMethodMMFD
         optMethodMax = optMethodParticleSwarm
+        OptimizationMethodMMFD = optMethodMMFD
+        OptimizationMethodSLP = optMethodSLP
+        OptimizationMethodSQP = optMethodSQP
+        OptimizationMethodGA = optMethodGA
+        OptimizationMethodGAMMFD = optMethodGAWithContinuousMMFD
+        OptimizationMethodGASQP = optMethodGAWithContinuousSQP
+        OptimizationMethodGASLP = optMethodGAWithContinuousSLP
+        OptimizationMethodPSO = optMethodParticleSwarm
+        CPcapBasedOF = 11
+        CostAndCPCap = 12
+        EscalationAndCPCapBasedOF = 13
+        EscalationBasedMDOF = 14
+        MDNL = 15
+        OptimizationMethodGASU = 16
+        OptimizationMethodSU = 17
     End Enum
     Friend Enum optDifferenceEnum
         ''' <summary>
@@ -253,6 +268,7 @@ Partial Module Optimization
         tableUsageNone
         tableUsageMultiplier
         tableUsageCost
+        tableUsageScaleUnit = 3
     End Enum
 
     'Enumeration added for V7 UI Form changes 4/17/2012
@@ -261,6 +277,9 @@ Partial Module Optimization
         optobjCatEngineering = 11
         optobjCatNonMonetary = 12
         optobjCatLastValue = 11
+        optobjcatLifeCycCosts = optobjCatMonetary
+        optobjCatNoValue = 13
+        optobjCostCalculations = 14
     End Enum
 
 

@@ -762,7 +762,7 @@ Partial Friend Module Optimization
             For JunctionCtr = 1 To .NumTagsUsed
                 ' The loop counter is one-based, but the Tag array is zero-based, so junction 1 is
                 ' Tag(0).
-                TypeJct = .Tag(JunctionCtr - 1).ObjJctType
+                TypeJct = .TagNode(JunctionCtr - 1).ObjJctType
                 ' A maximum index of 0 still means one GSC variable, so only a negative result
                 ' counts as none. The And evaluates both calls for every junction.
                 If IsJctTypeValidForApp(TypeJct) And GetGSCVarMaxIndex(TypeJct) >= 0 Then

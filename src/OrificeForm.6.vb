@@ -717,4 +717,11 @@ Err_TXT_R_D:
             Call OrificeForm_KeyDown(Me, New KeyEventArgs(Keys.F2))
         End If
     End Sub
+
+    ' Takes the entries into FormJctObj and lists what is still undefined.
+    Private Sub UpdateStatusList()
+        If EXE_Mode Then On Error Resume Next
+        Call Transfer_Orifice_Data(False)
+        Call FormJctObj.ShowSpecWindowStatus(LST_Undefined)
+    End Sub
 End Class

@@ -382,6 +382,14 @@ Partial Friend Class OutputForm
         ''' will skip the new grid.
         ''' </summary>
         summarygridMax = 11
+        PumpSum = summarygridPump
+        PumpTransSum = summarygridPumpTrans
+        ValveSum = summarygridValve
+        ValveTransSum = summarygridValveTrans
+        ExchSum = summarygridHex
+        ExchTransSum = summarygridHexTrans
+        TankSum = summarygridTank
+        TankTransSum = summarygridTankTrans
     End Enum
     Friend Class JunctionConstraintsGrid
         Inherits RENVEVIAGrid

@@ -18,6 +18,11 @@ Module PIPEMod
         TypeIndex = COMPDATA.PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).GetTypeIndex(TypeName)
     End Sub
 
+    ' The key of a pipe's material, size and type (the pipes sharing it share one unique pipe).
+    Friend Function BuildMSTString(ByVal MaterialName As String, ByVal SizeName As String, ByVal TypeName As String) As String
+        Return MaterialName & vbTab & SizeName & vbTab & TypeName
+    End Function
+
     Friend Function IsPipeDefined(ByVal PipeIndex As Integer) As Boolean
         If PipeIndex < 1 Or PipeIndex > GlobalMod.MaxPipeIndex Then Return False
         Return GlobalMod.PipeObj(PipeIndex).IsPipeDefined
@@ -118,6 +123,38 @@ Module PIPEMod
         LST_Pipes.SelectedIndex = -1
     End Sub
 
+
+    ' A pipe loss list item reads "description<tab>K<tab>quantity"; the quantity is its last field.
+    Friend Function GetQuantity(ByRef List1 As AFTListBox, ByVal Index As Integer) As Single
+        If Index < 0 Then Return 0
+        Dim Fields() As String = List1.AFTList(Index).Name.Trim.Split(vbTab)
+        If Fields.Length < 3 Then Return 0
+        Return CommonNumbers.CSingle(Fields(Fields.Length - 1).Trim, False, False)
+    End Function
+
+    ' The angle of an area change in a loss description ("..., Angle=30 deg., ..."); "Abrupt" is 180
+    ' degrees, as the area change list passes it; 0 when the description has neither.
+    Friend Function GetAngleInStr(ByVal LossName As String) As Single
+        Dim Pos As Integer = LossName.IndexOf("Angle=")
+        If Pos >= 0 Then
+            Dim Rest As String = LossName.Substring(Pos + 6)
+            Dim EndPos As Integer = Rest.IndexOf(" deg")
+            If EndPos >= 0 Then Rest = Rest.Substring(0, EndPos)
+            Return CommonNumbers.CSingle(Rest.Trim, False, False)
+        End If
+        If LossName.Contains("Abrupt") Then Return 180
+        Return 0
+    End Function
+
+    ' The area ratio in a loss description ("..., AR=0.50<tab>..."); 0 when it has none.
+    Friend Function GetARInStr(ByVal LossName As String) As Single
+        Dim Pos As Integer = LossName.IndexOf("AR=")
+        If Pos < 0 Then Return 0
+        Dim Rest As String = LossName.Substring(Pos + 3)
+        Dim EndPos As Integer = Rest.IndexOfAny(New Char() {ControlChars.Tab, ","c})
+        If EndPos >= 0 Then Rest = Rest.Substring(0, EndPos)
+        Return CommonNumbers.CSingle(Rest.Trim, False, False)
+    End Function
 
     ' Where a transient event reads its parameter: 0 time, -1 a pipe location, -2 two pipe locations,
     ' 1 a junction value, 2 a difference across a junction, 3 a junction state (no value), 4 a set of

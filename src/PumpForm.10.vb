@@ -101,11 +101,11 @@ Partial Friend Class PumpForm
             ElseIf OPT_Type_MassFlowFixed.Checked = True Then
                 .PumpType = pumptypeFixedMassFlow
             ElseIf OPT_Type_HeadRiseFixed.Checked = True Then
-                .PumpType = pumptypeFixedHeadRise
+                .PumpType = GlobalMod.PumpTypeEnum.pumptypeFixedHeadRise
             ElseIf OPT_Type_PressureRiseFixed.Checked = True Then
-                .PumpType = pumptypeFixedPressureRise
+                .PumpType = GlobalMod.PumpTypeEnum.pumptypeFixedPressureRise
             ElseIf OPT_Type_FixedCompressionRatio.Checked = True Then
-                .PumpType = pumptypeFixedCompressionRatio
+                .PumpType = GlobalMod.PumpTypeEnum.pumptypeFixedCompressionRatio
             End If
 
             Select Case .PumpType
@@ -198,7 +198,7 @@ Partial Friend Class PumpForm
                         .NominalEfficiency = 0
                     End If
 
-                Case pumptypeFixedPressureRise, pumptypeFixedHeadRise, pumptypeFixedCompressionRatio
+                Case GlobalMod.PumpTypeEnum.pumptypeFixedPressureRise, GlobalMod.PumpTypeEnum.pumptypeFixedHeadRise, GlobalMod.PumpTypeEnum.pumptypeFixedCompressionRatio
 
                     .ControlType = controltypeNone : .ControlValue = 0 : .ControlUnits = "None"
                     ' -1 speed marks the fixed head, pressure and ratio modes, where speed is not
@@ -448,7 +448,7 @@ Partial Friend Class PumpForm
         If Not EmptyString(FormJctObj.CustomName) Then
             TempText = FormJctObj.JPump.BuildJctTypeData(True)
             TempText = FormJctObj.JPump.BuildJctTypeScenarioData(objPump, PumpPerformanceData, TempText, 0, 2, OriginalCustomData, 0, 0, DataSource, "", -1, 0, 0, 0, -1)
-            If Not FormUsage = specwinUsageCustomJctEdit Then TempText = FormJctObj.JPump.RemoveNonCustomData(TempText)
+            If Not FormUsage = GlobalMod.specwinUsageEnum.specwinUsageCustomJctEdit Then TempText = FormJctObj.JPump.RemoveNonCustomData(TempText)
             If Not AreAllFieldsNull(TempText, 1) Then FormJctObj.CustomName = "None"
         End If
 
@@ -458,7 +458,7 @@ Partial Friend Class PumpForm
             .ClearAllDesignAlerts()
             Dim ControlListItem As AFTListItem
             For Each ControlListItem In Me.LST_DesignAlerts.CheckedItems
-                .AddDesignAlert(ControlListItem.Value, AlertCategoryEnum.AlertCategoryDataEntry, objtypeJct)
+                .AddDesignAlert(ControlListItem.Value, AlertCategoryEnum.AlertCategoryDataEntry, COMPDATA.objtypesEnum.objtypeJct)
             Next
         End With
 

@@ -228,6 +228,27 @@ Partial Friend Class PumpForm
         hoverTank = False
     End Sub
 
+    ' The check boxes of the three frames share these two handlers (AddHandler in PumpForm.7.vb).
+    Private Sub SpecwinCheckbox_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
+        If sender Is FRM_CloseVelocity.RENVEVIACheckBox Then
+            FRM_CloseVelocityCHK_MouseEnter()
+        ElseIf sender Is FRM_ImpellerRatio.RENVEVIACheckBox Then
+            FRM_ImpellerRatioCHK_MouseEnter()
+        ElseIf sender Is FRM_SubmergedPump.RENVEVIACheckBox Then
+            FRM_SubmergedCHK_MouseEnter()
+        End If
+    End Sub
+
+    Private Sub SpecwinCheckbox_MouseLeave(ByVal sender As Object, ByVal e As EventArgs)
+        If sender Is FRM_CloseVelocity.RENVEVIACheckBox Then
+            FRM_CloseVelocityCHK_MouseLeave()
+        ElseIf sender Is FRM_ImpellerRatio.RENVEVIACheckBox Then
+            FRM_ImpellerRatioCHK_MouseLeave()
+        ElseIf sender Is FRM_SubmergedPump.RENVEVIACheckBox Then
+            FRM_SubmergedCHK_MouseLeave()
+        End If
+    End Sub
+
     Private Sub TXT_Elevation_MouseEnter(sender As Object, e As EventArgs) Handles TXT_Elevation.MouseEnter
         hoverInletElev = True
     End Sub
@@ -568,7 +589,7 @@ Partial Friend Class PumpForm
             If SystemData.VariableProperties = 1 Then
                 'Fluid is stored with each pipe.
                 If PipeIdx > 0 Then
-                    With PipeObj.Item(PipeIdx)
+                    With PipeObj(PipeIdx)
                         If .FluidDensity < 0 Or Not UnitsExist(.FluidDensityUnits) Then
                             Msg = Msg & vbNewLine & i.ToString & ". System fluid must be defined."
                             i += 1

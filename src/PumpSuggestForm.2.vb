@@ -713,21 +713,21 @@ Partial Friend Class PumpSuggestForm
 		'Operating Point Pressure Rise
 		DispUnits = COMPDATA.ParameterData.PreferredUnits(11)
 		RiseKPA = ConvertPressure(Me.OperatingPressurePSID, "psid", DispUnits, -1)
-		Me.LBL_OperatingHead.Text = FormattedNumber(RiseKPA, RiseKPA, RiseKPA, Me.COMPDATA.OutputData.Digits) & " " & DispUnits
+		Me.LBL_OperatingHead.Text = FormattedNumber(RiseKPA, RiseKPA, RiseKPA, COMPDATA.OutputData.Digits) & " " & DispUnits
 		
 		
 		'Operating Point Volume Flow
-		DispUnits = Me.COMPDATA.ParameterData.PreferredUnits(4)
+		DispUnits = COMPDATA.ParameterData.PreferredUnits(4)
 		DeliveryFlowCFS = Me.OperatingFlowCFS * Convert_From_CFS(DispUnits)
-		Me.LBL_OperatingFlow.Text = FormattedNumber(DeliveryFlowCFS, DeliveryFlowCFS, DeliveryFlowCFS, Me.COMPDATA.OutputData.Digits) & " " & DispUnits
+		Me.LBL_OperatingFlow.Text = FormattedNumber(DeliveryFlowCFS, DeliveryFlowCFS, DeliveryFlowCFS, COMPDATA.OutputData.Digits) & " " & DispUnits
 		
 		'Operating Point Mass Flow
-		DispUnits = Me.COMPDATA.ParameterData.PreferredUnits(5)
+		DispUnits = COMPDATA.ParameterData.PreferredUnits(5)
 		' Mass flow is volume flow times density. For example, 2 ft3/s at 0.075 lbm/ft3 gives 0.15
 		' lbm/s, before conversion to the display units.
 		DeliveryFlowCFS = Me.OperatingFlowCFS * Me.OperatingDensity * Convert_from_lbm_s(DispUnits)
 		' The mass flow is appended to the volume flow text, so both appear in one label.
-		Me.LBL_OperatingFlow.Text = Me.LBL_OperatingFlow.Text & ", " & FormattedNumber(DeliveryFlowCFS, DeliveryFlowCFS, DeliveryFlowCFS, Me.COMPDATA.OutputData.Digits) & " " & DispUnits
+		Me.LBL_OperatingFlow.Text = Me.LBL_OperatingFlow.Text & ", " & FormattedNumber(DeliveryFlowCFS, DeliveryFlowCFS, DeliveryFlowCFS, COMPDATA.OutputData.Digits) & " " & DispUnits
 		
 		
 		Call Me.ClearGrid(True, True)

@@ -716,7 +716,7 @@ Partial Friend Class PumpSuggestForm
                     .NumEffCurveFitConsts = 5
                     For LineIndex = 0 To 4
                         .CurveFitConstant(LineIndex) = HeadCoefficients(LineIndex)
-                        .NPSHCurveFitConst(LineIndex) = NPSHCoefficients(LineIndex)
+                        .NPSHCurveFitConstant(LineIndex) = NPSHCoefficients(LineIndex)
                         .EffCurveFitConstant(LineIndex) = EffCoefficients(LineIndex)
 
 

@@ -42,6 +42,8 @@ Partial Friend Class SizingCostAssignmentsUC
         sizecostPumps
         sizecostCVs
         sizecostJcts
+        sizecostMaxCostGroup = 4
+        sizecostMaxCostPriceGroup = 5
     End Enum
 
     Private Enum groupNameListUseType

@@ -150,6 +150,17 @@ Partial Friend Class SizingCostDatabaseUC
         colDurPartial = 8
         colDurStart = 9
         colDurEnd = 10
+        ' The same columns under the names SetModifyGridGroupRowFields uses.
+        colExcludeCol = colApplyAllMultipliers
+        UpstreamCol = colMultMaterial
+        DownStreamCol = colMultInstallation
+        GeoMeanCol = colMultMaintenance
+        NomMinCol = colMultLosses
+        DurStartCol = colApplyAllDuration
+        FullDurCol = colDurFull
+        SpecDurCol = colDurPartial
+        StartCol = colDurStart
+        EndCol = colDurEnd
     End Enum
 
     Public Delegate Function Edit(childRow As Integer) As Object
@@ -172,6 +183,13 @@ Partial Friend Class SizingCostDatabaseUC
         colMultipliersEndCol = 10
         colDurationStartCol = 11
         colDurationEndCol = 12
+        ' Columns of the pipe tab (dbGRDModifyPipeColEnum) as the cell-click code names them: group, apply-all
+        ' multipliers, first and last multiplier, apply-all duration.
+        colCostGroup = 0
+        colMults = 1
+        colLabFactors = 2
+        colRestFactors = 5
+        colServiceType = 6
     End Enum
     Private Enum unitChangeType 'Flags to indicate when a modify multiplier units have been updated
         unitChangeMultipliers = 0  'Multiplier units have been modified

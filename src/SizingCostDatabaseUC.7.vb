@@ -322,9 +322,8 @@ Partial Friend Class SizingCostDatabaseUC
             ' across row 0 from the start to the end duration column. Otherwise only the start
             ' cell is centred and its text is left as it is.
             If AllModifyObjectsUsingFullDuration() Then
-                With .GetCellRange(0, GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colDurationStartCol), 0, GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colDurationEndCol))
-                    .Data = "Service Duration"
-                End With
+                Dim DurationRange As C1.Win.C1FlexGrid.CellRange = .GetCellRange(0, GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colDurationStartCol), 0, GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colDurationEndCol))
+                DurationRange.Data = "Service Duration"
             Else
                 SetGridCellAlignment(GRD_DBModify, TextAlignEnum.CenterCenter, 0, GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colDurationStartCol))
             End If

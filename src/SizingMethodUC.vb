@@ -78,12 +78,12 @@ Partial Friend Class SizingMethodUC
         If (LST_OptimizationMethod.Items.Count = 0 Or LST_OptimizationMethod.Items.Count = NumExpectedMethods) And OPT_Continuous.Checked = True Then
             With LST_OptimizationMethod
                 .BindStart()
-                .AFTListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodMMFD)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodMMFD) & " (MMFD)", Optimization.optMethodEnum.optMethodMMFD)
                 If ShowOnlyCommonMethods = False Then
-                    .AFTListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodSLP)
+                    .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodSLP) & " (SLP)", Optimization.optMethodEnum.optMethodSLP)
                 End If
-                .AFTListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodSQP)
-                .AFTListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodPenalty)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodSQP) & " (SQP)", Optimization.optMethodEnum.optMethodSQP)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodPenalty) & " (SU)", Optimization.optMethodEnum.optMethodPenalty)
                 .BindEnd()
             End With
 
@@ -91,13 +91,13 @@ Partial Friend Class SizingMethodUC
         ElseIf (LST_OptimizationMethod.Items.Count = 0 Or LST_OptimizationMethod.Items.Count = NumExpectedMethods) And OPT_Discrete.Checked = True Then
             With LST_OptimizationMethod
                 .BindStart()
-                .AFTListAdd(GetOptimizationMethodText(optMethodGA) & " (GA)", optMethodGA)
-                .AFTListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodMMFD)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodGA) & " (GA)", Optimization.optMethodEnum.optMethodGA)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodMMFD) & " (MMFD)", Optimization.optMethodEnum.optMethodMMFD)
                 If ShowOnlyCommonMethods = False Then
-                    .AFTListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodSLP)
+                    .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodSLP) & " (SLP)", Optimization.optMethodEnum.optMethodSLP)
                 End If
-                .AFTListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodSQP)
-                .AFTListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodPenalty)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodSQP) & " (SQP)", Optimization.optMethodEnum.optMethodSQP)
+                .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodPenalty) & " (SU)", Optimization.optMethodEnum.optMethodPenalty)
                 .BindEnd()
                 ' The starter list is filled only while empty, so later calls keep its first
                 ' contents.
@@ -106,12 +106,12 @@ Partial Friend Class SizingMethodUC
                         .BindStart()
                         ' Items show the continuous method names but carry the combined
                         ' GA-with-continuous values, so picking one stores the combined method.
-                        .AFTListAdd(GetOptimizationMethodText(optMethodMMFD) & " (MMFD)", optMethodGAWithContinuousMMFD)
+                        .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodMMFD) & " (MMFD)", Optimization.optMethodEnum.optMethodGAWithContinuousMMFD)
                         If ShowOnlyCommonMethods = False Then
-                            .AFTListAdd(GetOptimizationMethodText(optMethodSLP) & " (SLP)", optMethodGAWithContinuousSLP)
+                            .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodSLP) & " (SLP)", Optimization.optMethodEnum.optMethodGAWithContinuousSLP)
                         End If
-                        .AFTListAdd(GetOptimizationMethodText(optMethodSQP) & " (SQP)", optMethodGAWithContinuousSQP)
-                        .AFTListAdd(GetOptimizationMethodText(optMethodPenalty) & " (SU)", optMethodGAWithContinuousMPM)
+                        .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodSQP) & " (SQP)", Optimization.optMethodEnum.optMethodGAWithContinuousSQP)
+                        .AFTListAdd(GetOptimizationMethodText(Optimization.optMethodEnum.optMethodPenalty) & " (SU)", Optimization.optMethodEnum.optMethodGAWithContinuousMPM)
                         .BindEnd()
                     End With
                 End If
@@ -120,27 +120,27 @@ Partial Friend Class SizingMethodUC
 
         End If
         Select Case Meth
-            Case optMethodGA
+            Case Optimization.optMethodEnum.optMethodGA
                 ' GA is not in the continuous list, so MMFD is selected in its place.
                 If OPT_Discrete.Checked = False And CHK_StartWithContinuous.Checked = False Then
-                    LST_OptimizationMethod.AFTListSetSelectedItem(optMethodMMFD, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(Optimization.optMethodEnum.optMethodMMFD, True)
                 Else
                     LST_OptimizationMethod.AFTListSetSelectedItem(Meth, True)
                 End If
 
             ' A combined method shows as GA in the main list, with its starter selected in the
             ' second list. Continuous sizing falls back to MMFD.
-            Case optMethodGAWithContinuousMMFD, optMethodGAWithContinuousSQP, optMethodGAWithContinuousSLP,
-                optMethodGAWithContinuousMPM
+            Case Optimization.optMethodEnum.optMethodGAWithContinuousMMFD, Optimization.optMethodEnum.optMethodGAWithContinuousSQP, Optimization.optMethodEnum.optMethodGAWithContinuousSLP,
+                Optimization.optMethodEnum.optMethodGAWithContinuousMPM
 
                 If OPT_Discrete.Checked = False Then
-                    LST_OptimizationMethod.AFTListSetSelectedItem(optMethodMMFD, True)
+                    LST_OptimizationMethod.AFTListSetSelectedItem(Optimization.optMethodEnum.optMethodMMFD, True)
                 Else
                     If CHK_StartWithContinuous.Checked Then
-                        LST_OptimizationMethod.AFTListSetSelectedItem(optMethodGA, True)
+                        LST_OptimizationMethod.AFTListSetSelectedItem(Optimization.optMethodEnum.optMethodGA, True)
                         LST_InitialContinuousMethod.AFTListSetSelectedItem(Meth, True)
                     Else
-                        LST_OptimizationMethod.AFTListSetSelectedItem(optMethodGA, True)
+                        LST_OptimizationMethod.AFTListSetSelectedItem(Optimization.optMethodEnum.optMethodGA, True)
                     End If
                 End If
             Case Else
@@ -172,10 +172,10 @@ Partial Friend Class SizingMethodUC
         LoadOptMethods()
 
         Select Case OptimizationData.Method
-            Case optMethodGAWithContinuousMMFD, optMethodGAWithContinuousSQP, optMethodGAWithContinuousSLP,
-                optMethodGAWithContinuousMPM
+            Case Optimization.optMethodEnum.optMethodGAWithContinuousMMFD, Optimization.optMethodEnum.optMethodGAWithContinuousSQP, Optimization.optMethodEnum.optMethodGAWithContinuousSLP,
+                Optimization.optMethodEnum.optMethodGAWithContinuousMPM
 
-                LST_OptimizationMethod.AFTListSetSelectedItem(optMethodGA, True)
+                LST_OptimizationMethod.AFTListSetSelectedItem(Optimization.optMethodEnum.optMethodGA, True)
                 CHK_StartWithContinuous.Visible = True
                 CHK_StartWithContinuous.Checked = True
                 LST_InitialContinuousMethod.Enabled = True
@@ -190,7 +190,7 @@ Partial Friend Class SizingMethodUC
 
             Case Else
                 ' Plain GA keeps room below the starter list for the checkbox and second list.
-                If OptimizationData.Method = optMethodGA Then
+                If OptimizationData.Method = Optimization.optMethodEnum.optMethodGA Then
                     LST_OptimizationMethod.AFTListSetSelectedItem(OptimizationData.Method, True)
                     BTN_SuggestMethod.Top = LST_InitialContinuousMethod.Bottom + 10
                     FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
@@ -233,7 +233,7 @@ Partial Friend Class SizingMethodUC
     Private Sub LST_OptimizationMethod_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LST_OptimizationMethod.SelectedIndexChanged
         ' SelectedIndex is -1 after a rebuild or ClearSelected, and that case is ignored.
         If LoadFlag = False AndAlso LST_OptimizationMethod.SelectedIndex <> -1 Then
-            If LST_OptimizationMethod.SelectedIndex >= 0 And Not LST_OptimizationMethod.AFTListSelectedValue = optMethodGA Then
+            If LST_OptimizationMethod.SelectedIndex >= 0 And Not LST_OptimizationMethod.AFTListSelectedValue = Optimization.optMethodEnum.optMethodGA Then
                 CHK_StartWithContinuous.Enabled = False
                 LST_InitialContinuousMethod.Enabled = False
                 CHK_StartWithContinuous.Visible = False
@@ -241,7 +241,7 @@ Partial Friend Class SizingMethodUC
                 BTN_SuggestMethod.Top = LST_OptimizationMethod.Bottom + 10
                 FRM_SearchMethod.Height = BTN_SuggestMethod.Bottom + 10
                 OptimizationData.Method = LST_OptimizationMethod.AFTListSelectedValue
-            ElseIf LST_OptimizationMethod.AFTListSelectedValue = optMethodGA Then
+            ElseIf LST_OptimizationMethod.AFTListSelectedValue = Optimization.optMethodEnum.optMethodGA Then
                 LST_InitialContinuousMethod.Enabled = False
                 CHK_StartWithContinuous.Enabled = True
                 CHK_StartWithContinuous.Visible = True
@@ -300,7 +300,7 @@ Partial Friend Class SizingMethodUC
             OptimizationData.OptLevelIsDiscrete = False
             LoadOptMethods()
             ' Removes GA in case the list was not rebuilt and still holds the discrete items.
-            LST_OptimizationMethod.AFTDeleteItem(optMethodGA)
+            LST_OptimizationMethod.AFTDeleteItem(Optimization.optMethodEnum.optMethodGA)
             ' Called directly so the starter controls are hidden and the method is stored for the
             ' new selection. It does nothing while loading.
             LST_OptimizationMethod_SelectedIndexChanged(Nothing, Nothing)
@@ -373,13 +373,13 @@ Partial Friend Class SizingMethodUC
 
     Private Sub BTN_SuggestMethod_Click(sender As Object, e As EventArgs) Handles BTN_SuggestMethod.Click
         Dim MethodName As String = "Modified Method of Feasible Directions"
-        Dim SuggestedMethod As optMethodEnum = optMethodMMFD
+        Dim SuggestedMethod As optMethodEnum = Optimization.optMethodEnum.optMethodMMFD
         Dim sMsg As String
 
         ' More than 10 design variables suggests SU; 10 or fewer suggests MMFD.
         If GetNumberOfDesignVariables() > 10 Then
             MethodName = "Sequential Unconstrained"
-            SuggestedMethod = optMethodPenalty
+            SuggestedMethod = Optimization.optMethodEnum.optMethodPenalty
         End If
 
         ' A combined GA method never equals the suggestion, so it always prompts.

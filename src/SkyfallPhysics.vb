@@ -20,7 +20,7 @@ Public Class SkyfallPhysics
         Pipes = New List(Of CPipe)
         For P As Integer = 1 To MaxPipeIndex
             Dim PObj As CPipe
-            PObj = PipeObj.Item(P)
+            PObj = PipeObj(P)
             Pipes.Add(PObj)
             'below we don't need an index to check if the new pipe actually got added or not (still should be, but doesn't matter)
         Next

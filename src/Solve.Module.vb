@@ -339,6 +339,8 @@ Partial Module SolveMod
     GASTRAN_STEADY_RESULTS_PROBLEM = -534
     CHEMPAK_TEMP_ITERATION_ERROR = 320
     IGNORE_LOCAL_ITERATION_ERROR = -999
+        FAILED_TO_COMPUTE_ERROR = 321
+        MAJOR_ERROR_EXISTS = 322
     End Enum 'SolverErrorEnum
 
     ''' <remarks>Enumerated list defining the types of pipes available in Grade. 
@@ -374,6 +376,8 @@ Partial Module SolveMod
     PumpCtrlStateFlow
     PumpCtrlStatePressureExceeded
     PumpCtrlStatePressureAlways
+      off = PumpCtrlStateOff
+      pumpOutOfService = 7
   End Enum 'PumpCtrlStateEnum
 
 #End Region

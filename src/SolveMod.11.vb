@@ -52,7 +52,7 @@ Partial Module SolveMod
                 For istart = 1 To COMPDATA.UniquePipeSet.NumUniquePipes
                     With COMPDATA.UniquePipeSet(istart)
                         For i = 1 To .NumCostItems
-                            s = .get_CostItem(i).CostDBDesc
+                            s = .CostItem(i).CostDBDesc
                             foundflag = False
                             For iend = 1 To numUniqueCostItems
                                 If UniqueCostDBDesc(iend) = s Then
@@ -70,8 +70,8 @@ Partial Module SolveMod
                                 ReDim Preserve UniqueCostFileName(numUniqueCostItems)
                                 ReDim Preserve UniqueCostDBIndex(numUniqueCostItems)
                                 UniqueCostDBDesc(numUniqueCostItems) = s
-                                UniqueCostFileName(numUniqueCostItems) = .get_CostItem(i).CostFileName
-                                UniqueCostDBIndex(numUniqueCostItems) = .get_CostItem(i).CostDBIndex
+                                UniqueCostFileName(numUniqueCostItems) = .CostItem(i).CostFileName
+                                UniqueCostDBIndex(numUniqueCostItems) = .CostItem(i).CostDBIndex
                             End If
                         Next i
                     End With

@@ -575,7 +575,7 @@ Partial Module SolveMod
                             End Select
 
                             'initialize the output pressure other option is done in the solver if it is not table driven and it is open
-                            If .ValveType = ReliefValveType.rvValveType2 AndAlso (JctObj(JctTypeLoop).SpecialConditionSolver = 2 Or .ValveState = ReliefValveState.rvValveStateClosed) Then 'if valve
+                            If .ValveType = CJctReliefValve.ReliefValveType.rvValveType2 AndAlso (JctObj(JctTypeLoop).SpecialConditionSolver = 2 Or .ValveState = ReliefValveState.rvValveStateClosed) Then 'if valve
 
                                 ' Only the stagnation pressure is set here, and only for type 2
                                 ' valves that are closed or have special condition 2.

@@ -11,12 +11,12 @@ Class TransientEventMultiCondition
 	Dim EventVersion As Integer = 1
 
 	Friend Property Name As String
-	Friend Property EventID As String
+	Friend Property EventID As String Implements ITransientEvent.EventID
 	Friend Property Oper As TransientEventOperatorEnum
 	Friend Property Events As List(Of String)
 	Friend Property ParentList As TransientEventMultiConditionCollection
 
-	Friend ReadOnly Property Type As TransientEventType
+	Friend ReadOnly Property Type As TransientEventType Implements ITransientEvent.Type
 		Get
 			Return TransientEventType.MultiCondition
 		End Get

@@ -9,11 +9,11 @@ Class TransientEventSimple
     Friend Const Prefix As String = "S"
     Dim EventVersion As Integer = 1
     Friend Property Name As String
-    Friend Property EventID As String
+    Friend Property EventID As String Implements ITransientEvent.EventID
     Friend Property Data As TransientEventData
     Friend Property ParentList As TransientEventSimpleCollection
 
-    Friend ReadOnly Property Type As TransientEventType
+    Friend ReadOnly Property Type As TransientEventType Implements ITransientEvent.Type
         Get
             Return TransientEventType.Simple
         End Get

@@ -65,6 +65,11 @@ Friend Class UndoRedoMgr
         actionSetSplitPipeIntermediateElev
         actionSetJoinPipesJcts
         actionSetSnapToGrid
+        actionRotatePipeCurved270 = 30
+        actionRotatePipeCurved90 = 31
+        actionSetAlign = 32
+        actionSetJctAlign = 33
+        actionSetPipeAlign = 34
     End Enum
     Friend Enum actiontypeEnum As Integer
         actiontypeCSGSetting

@@ -424,9 +424,9 @@ Partial Module UNITS
 
         ' The SI string is returned only when UnitSystem is 0 and ForceMetricIfBoth is set.
         If UnitSystem = 0 And ForceMetricIfBoth = True Then
-            Return UnitFamily(FamilyType).UnitString(UNITS.unitsystemEnum.unitsystemSI)
+            Return UnitFamily(FamilyType).DefaultUnits(UNITS.unitsystemEnum.unitsystemSI)
         Else
-            Return UnitFamily(FamilyType).UnitString(UnitSystem)
+            Return UnitFamily(FamilyType).DefaultUnits(UnitSystem)
         End If
 
     End Function

@@ -296,9 +296,9 @@ Partial Friend Class VisualOptionsForm
                     If DBDefault = 2 Or ResetDBFlag = TURNONFLAG Then
                         Call BTN_RecallOptions_Click(BTN_RecallOptions, New System.EventArgs())
                     End If
-                    DatabaseObj(CInteger(.Tag)).Value(PARAMDBCOLORMAPS / 10) = DATABASEON
+                    DatabaseObj(CInteger(.Tag)).DBField(PARAMDBCOLORMAPS / 10) = DATABASEON
                 Else
-                    DatabaseObj(CInteger(.Tag)).Value(PARAMDBCOLORMAPS / 10) = DATABASEOFF
+                    DatabaseObj(CInteger(.Tag)).DBField(PARAMDBCOLORMAPS / 10) = DATABASEOFF
                 End If
             End If
         End With

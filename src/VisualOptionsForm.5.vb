@@ -64,9 +64,9 @@ Partial Friend Class VisualOptionsForm
                 End If
                 ' The check box's Tag holds the DatabaseObj index. DB_TSTEP is stored as 1 for
                 ' checked and 2 for unchecked.
-                DatabaseObj(CInteger(CHK_DB.Tag)).ValueAsInt(OutputTimeControlEnum.DB_TSTEP) = 1  'check box checked
+                DatabaseObj(CInteger(CHK_DB.Tag)).DBField(OutputTimeControlEnum.DB_TSTEP) = 1  'check box checked
             Else
-                DatabaseObj(CInteger(CHK_DB.Tag)).ValueAsInt(OutputTimeControlEnum.DB_TSTEP) = 2  'check box unchecked
+                DatabaseObj(CInteger(CHK_DB.Tag)).DBField(OutputTimeControlEnum.DB_TSTEP) = 2  'check box unchecked
             End If
         End If
 

@@ -111,7 +111,7 @@ Partial Friend Class WorkspaceForm
         rowData.Add({LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Split Pipe:", "", "", "", ""), LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "SHIFT", "", "", "", "")})
 
         ' One toolbox setting, item 1, decides whether any of these shortcut tooltips appear.
-        If ToolboxData.Item(1).ShowShortcutLabel = True Then
+        If ToolboxData(1).ShowShortcutLabel = True Then
             ttShow(ToHTMLTable(rowData, "1", "Cellpadding=""2""", ""), 215)
         End If
 
@@ -148,7 +148,7 @@ Partial Friend Class WorkspaceForm
             rowData.Add({LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "New Vertex (if at endpoint)", "", "", "", ""), LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "SHIFT", "", "", "", "")})
         End If
 
-        If ToolboxData.Item(1).ShowShortcutLabel = True Then
+        If ToolboxData(1).ShowShortcutLabel = True Then
             ttShow(ToHTMLTable(rowData, "1", "Cellpadding=""2""", ""), 220)
         End If
     End Sub
@@ -168,7 +168,7 @@ Partial Friend Class WorkspaceForm
             rowData.Add({LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Select Partially Inside Box:", "", "", "", ""), LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Drag Left", "", "", "", "")})
         End If
 
-        If ToolboxData.Item(1).ShowShortcutLabel = True Then
+        If ToolboxData(1).ShowShortcutLabel = True Then
             ttShow(ToHTMLTable(rowData, "1", "Cellpadding=""2""", ""), 200)
         End If
     End Sub

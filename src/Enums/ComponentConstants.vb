@@ -12,4 +12,7 @@ Public Enum ComponentConstants
     CompTeeBullHead
     CompWyeUser
     CompWyeStandard
+    CompBranch = 12
+    CompConfig = 13
+    CompWye = 14
 End Enum

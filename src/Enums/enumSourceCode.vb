@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' A unit's Source (CUnitType): 0 an original unit, 1 a derived (custom) unit, as CustomUnitForm and CUnitFamily write and test it.
 Public Enum enumSourceCode
-    SourceCustomUnit
+    SourceCustomUnit = 1
 End Enum

@@ -408,10 +408,14 @@ Namespace Northwoods.Go
             End Set
         End Property
 
-        Public ReadOnly Property TopLeft As PointF
+        ''' <summary>The top left corner of the document area; setting it moves the area, keeping its size.</summary>
+        Public Property TopLeft As PointF
             Get
                 Return myBounds.Location
             End Get
+            Set(ByVal value As PointF)
+                Bounds = New RectangleF(value, myBounds.Size)
+            End Set
         End Property
 
         Public Property UndoManager As GoUndoManager

@@ -152,15 +152,16 @@ Namespace C1.Win.C1FlexGrid.Classic
             End Get
         End Property
 
-        ''' <summary>Adds a row (at the end, or before index); tabs in item spread its text over the columns from 0.</summary>
-        Public Sub AddItem(item As String, Optional index As Integer = -1)
+        ''' <summary>Adds a row (at the end, or before index) and returns it; tabs in item spread its text over the columns from 0.</summary>
+        Public Function AddItem(item As String, Optional index As Integer = -1) As Row
             Dim r As Row = InsertRowAt(If(index < 0, RowCount, index))
             Dim parts() As String = If(item, "").Split(ChrW(9))
             For c As Integer = 0 To Math.Min(parts.Length, ColCount) - 1
                 If parts(c).Length > 0 OrElse parts.Length > 1 Then r.GetCell(ColList(c), True).Value = parts(c)
             Next
             Invalidate()
-        End Sub
+            Return r
+        End Function
 
         Public Sub RemoveItem(index As Integer)
             RemoveRowAt(index)
@@ -799,6 +800,25 @@ Namespace C1.Win.C1FlexGrid.Classic
             AutoSizeColumns(col1, col2, extraSpace)
         End Sub
 
+        ''' <summary>Fits columns col1..col2 to their text in rows row1..row2.</summary>
+        Public Sub AutoSizeCols(row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer, extraSpace As Integer, Optional flags As AutoSizeFlags = AutoSizeFlags.None)
+            AutoSizeColumns(row1, col1, row2, col2, extraSpace)
+        End Sub
+
+        ''' <summary>
+        ''' Fits columns col1..col2 to their text (all of them to the widest with equal) or, with AutoSizeMode
+        ''' set to flexAutoSizeRowHeight, fits every row's height to its text in those columns. It hides the
+        ''' control's AutoSize property, which the grid does not use.
+        ''' </summary>
+        Public Shadows Sub AutoSize(col1 As Integer, Optional col2 As Integer = -1, Optional equal As Boolean = False, Optional extraSpace As Integer = 0)
+            If col2 < 0 Then col2 = col1
+            If AutoSizeMode = AutoSizeSettings.flexAutoSizeRowHeight Then
+                AutoSizeRowRange(0, Math.Min(col1, col2), RowCount - 1, Math.Max(col1, col2), extraSpace)
+            Else
+                AutoSizeColumns(0, Math.Min(col1, col2), RowCount - 1, Math.Max(col1, col2), extraSpace, equal)
+            End If
+        End Sub
+
         Public Sub AutoSizeRow(row As Integer)
             AutoSizeRowRange(row, 0, row, ColCount - 1, 0)
         End Sub
@@ -831,6 +851,12 @@ Namespace C1.Win.C1FlexGrid.Classic
                 GridComboList = value
             End Set
         End Property
+
+        ''' <summary>Puts the text of the selection on the clipboard: tab between cells, CR between rows.</summary>
+        Public Sub Copy()
+            Dim text As String = SelectionText()
+            If text.Length > 0 Then Clipboard.SetText(text)
+        End Sub
 
         Public Function ComboItem(index As Integer) As String
             Return ListItem(index)

@@ -988,6 +988,11 @@ Namespace C1.Win.C1FlexGrid
             Clear(ClearFlags.All)
         End Sub
 
+        ''' <summary>Clears content, styles and/or user data of the cells from (row1, col1) to (row2, col2).</summary>
+        Public Overridable Sub Clear(flags As ClearFlags, row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer)
+            ClearRange(Math.Min(row1, row2), Math.Min(col1, col2), Math.Max(row1, row2), Math.Max(col1, col2), flags)
+        End Sub
+
         Friend Sub ClearRange(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer, flags As ClearFlags)
             If IsEditing Then FinishEdit(True)
             For r As Integer = Math.Max(0, r1) To Math.Min(r2, RowList.Count - 1)
@@ -1055,15 +1060,28 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>Sets the width of columns col1..col2 to fit their widest shown cell plus extra pixels.</summary>
         Friend Sub AutoSizeColumns(col1 As Integer, col2 As Integer, extra As Integer)
+            AutoSizeColumns(0, col1, RowList.Count - 1, col2, extra)
+        End Sub
+
+        ''' <summary>Sets the width of columns col1..col2 to fit their widest shown cell in rows row1..row2 plus extra pixels.</summary>
+        Friend Sub AutoSizeColumns(row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer, extra As Integer, Optional equal As Boolean = False)
+            Dim widest As Integer = 0
             Using g As Graphics = CreateGraphics()
                 For c As Integer = Math.Max(0, col1) To Math.Min(col2, ColList.Count - 1)
                     Dim w As Integer = 0
-                    For r As Integer = 0 To RowList.Count - 1
+                    For r As Integer = Math.Max(0, row1) To Math.Min(row2, RowList.Count - 1)
                         If RowShown(r) Then w = Math.Max(w, MeasureCell(g, r, c).Width)
                     Next
                     ColList(c)._width = w + 6 + extra
+                    widest = Math.Max(widest, ColList(c)._width)
                 Next
             End Using
+            ' With equal, every column of the range takes the width of the widest.
+            If equal Then
+                For c As Integer = Math.Max(0, col1) To Math.Min(col2, ColList.Count - 1)
+                    ColList(c)._width = widest
+                Next
+            End If
             LayoutChanged()
         End Sub
 
@@ -1272,6 +1290,15 @@ Namespace C1.Win.C1FlexGrid
 
         Public Overloads Sub [Select](row As Integer, col As Integer)
             [Select](row, col, row, col)
+        End Sub
+
+        ''' <summary>Selects the range; with show the grid scrolls so that the range, from its cursor cell, is in view.</summary>
+        Public Overloads Sub [Select](row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer, show As Boolean)
+            [Select](row1, col1, row2, col2)
+            If show Then
+                ScrollIntoView(row2, col2)
+                ScrollIntoView(row1, col1)
+            End If
         End Sub
 #End Region
 

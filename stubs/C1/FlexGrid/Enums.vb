@@ -173,6 +173,8 @@ Namespace C1.Win.C1FlexGrid.Util.BaseControls
         FixedSingle = 1
         Fixed3D = 2
         [Single] = FixedSingle
+        ' A thin raised border; WinForms has no such style.
+        Light3D = 3
     End Enum
 
 End Namespace

@@ -23,6 +23,10 @@ Namespace C1.Win.C1FlexGrid
         Public Sub New(row As Integer, col As Integer)
             MyBase.New(row, col)
         End Sub
+        Public Sub New(row As Integer, col As Integer, cancel As Boolean)
+            MyBase.New(row, col)
+            Me.Cancel = cancel
+        End Sub
     End Class
 
     ''' <summary>Arguments of KeyDownEdit: the key pressed in the active editor, with its cell.</summary>

@@ -53,15 +53,31 @@ Namespace C1.Win.C1FlexGrid
         End Function
     End Class
 
+    ''' <summary>What the callers reach of a column through the RowCol type: its drop-down list.</summary>
+    Public MustInherit Class RowCol
+        Friend Grid As C1FlexGridBase
+        Friend _comboList As String = ""
+
+        ''' <summary>Drop-down list used when a cell of this column is edited (same format as the grid's ComboList).</summary>
+        Public Property ComboList As String
+            Get
+                Return _comboList
+            End Get
+            Set(value As String)
+                _comboList = If(value, "")
+                If Grid IsNot Nothing Then Grid.Invalidate()
+            End Set
+        End Property
+    End Class
+
     ''' <summary>One grid column with its width, alignment, edit settings and optional custom editor.</summary>
     Public Class Column
-        Friend Grid As C1FlexGridBase
+        Inherits RowCol
         Friend _index As Integer
         Friend _width As Integer = -1
         Friend _visible As Boolean = True
         Friend UserData As Object
         Friend _allowEditing As Boolean = True
-        Friend _comboList As String = ""
         Friend _editor As Control
         Friend TextAlign As TextAlignEnum? = Nothing
         Friend TextAlignFixed As TextAlignEnum? = Nothing
@@ -101,17 +117,6 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(value As Boolean)
                 _allowEditing = value
-            End Set
-        End Property
-
-        ''' <summary>Drop-down list used when a cell of this column is edited (same format as the grid's ComboList).</summary>
-        Public Property ComboList As String
-            Get
-                Return _comboList
-            End Get
-            Set(value As String)
-                _comboList = If(value, "")
-                If Grid IsNot Nothing Then Grid.Invalidate()
             End Set
         End Property
 
@@ -202,8 +207,8 @@ Namespace C1.Win.C1FlexGrid
     Public Class CellStyle
         Public Property Name As String
         Public Property Font As Font
-        Friend Property BackColor As Color = Color.Empty
-        Friend Property ForeColor As Color = Color.Empty
+        Public Property BackColor As Color = Color.Empty
+        Public Property ForeColor As Color = Color.Empty
         Friend Property TextAlign As TextAlignEnum? = Nothing
         Public Property ImageAlign As ImageAlignEnum = ImageAlignEnum.LeftCenter
         Friend Sub New(name As String)
@@ -304,6 +309,17 @@ Namespace C1.Win.C1FlexGrid
             Return row >= TopRow AndAlso row <= BottomRow AndAlso col >= LeftCol AndAlso col <= RightCol
         End Function
 
+        Public Function ContainsRow(row As Integer) As Boolean
+            Return row >= TopRow AndAlso row <= BottomRow
+        End Function
+
+        ''' <summary>True when the range is one cell.</summary>
+        Public ReadOnly Property IsSingleCell As Boolean
+            Get
+                Return r1 = r2 AndAlso c1 = c2
+            End Get
+        End Property
+
         Public Property Data As Object
             Get
                 If Grid Is Nothing Then Return Nothing
@@ -351,6 +367,15 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(value As Boolean)
                 If _row.Grid IsNot Nothing AndAlso _row.Index >= 0 Then _row.Grid.SetCollapsed(_row.Index, Not value)
+            End Set
+        End Property
+        ''' <summary>True while the rows under the node are hidden.</summary>
+        Public Property Collapsed As Boolean
+            Get
+                Return _row.Collapsed
+            End Get
+            Set(value As Boolean)
+                If _row.Grid IsNot Nothing AndAlso _row.Index >= 0 Then _row.Grid.SetCollapsed(_row.Index, value)
             End Set
         End Property
     End Class

@@ -21,6 +21,11 @@ Namespace DevExpress.Utils
 
     Public Class ToolTipItemCollection
         Inherits System.Collections.ObjectModel.Collection(Of BaseToolTipItem)
+
+        ''' <summary>Adds a text item with the text.</summary>
+        Public Overloads Sub Add(ByVal text As String)
+            Add(New ToolTipItem With {.Text = text})
+        End Sub
     End Class
 
     ''' <summary>A tooltip made of title and text items; its text is the items' texts, one per line.</summary>

@@ -590,6 +590,7 @@ Namespace DevExpress.XtraCharts
 
     ''' <summary>Every annotation of a chart, wherever it is held. Adding puts an annotation on the chart.</summary>
     Public Class AnnotationRepository
+        Implements IEnumerable
         Private ReadOnly _chart As ChartControl
 
         Friend Sub New(ByVal chart As ChartControl)
@@ -608,6 +609,11 @@ Namespace DevExpress.XtraCharts
 
         Public Function Add(ByVal annotation As Annotation) As Integer
             Return _chart.Annotations.Add(annotation)
+        End Function
+
+        ''' <summary>Goes over a snapshot of every annotation (see All).</summary>
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return All().GetEnumerator()
         End Function
 
         ''' <summary>Removes every annotation from the chart and from its series points.</summary>

@@ -299,7 +299,7 @@ Namespace DevExpress.XtraCharts
             Owner = axis
         End Sub
 
-        Friend Property AutoGrid As Boolean
+        Public Property AutoGrid As Boolean
             Get
                 Return _auto
             End Get

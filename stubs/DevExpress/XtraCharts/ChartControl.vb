@@ -1889,6 +1889,13 @@ Namespace DevExpress.XtraCharts
             End Using
         End Sub
 
+        ''' <summary>Draws the chart into an image of the control's size and writes it to the file.</summary>
+        Public Sub ExportToImage(ByVal filePath As String, ByVal format As Imaging.ImageFormat)
+            Using bmp = RenderImage()
+                bmp.Save(filePath, format)
+            End Using
+        End Sub
+
         Private Function RenderImage() As Bitmap
             Dim w = Math.Max(1, Width), h = Math.Max(1, Height)
             Dim bmp As New Bitmap(w, h)

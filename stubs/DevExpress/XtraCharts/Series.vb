@@ -31,10 +31,13 @@ Namespace DevExpress.XtraCharts
             End Get
         End Property
 
-        Public ReadOnly Property NumericalArgument As Double
+        Public Property NumericalArgument As Double
             Get
                 Return _argument
             End Get
+            Set(ByVal value As Double)
+                SetField(_argument, value)
+            End Set
         End Property
 
         ''' <summary>The values; the array is the point's own, so a value changed in it shows at the next repaint.</summary>

@@ -1,5 +1,0 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
-Public Enum QuarticSolution
-    QUADRATIC
-    CUBIC
-End Enum
