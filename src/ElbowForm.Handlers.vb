@@ -206,4 +206,69 @@ Partial Friend Class ElbowForm
         ElbowForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
     End Sub
 
+    Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' The form closes only when the data unloads successfully.
+        If Not UnloadJctData() Then Exit Sub
+        MyBase.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+
+    End Sub
+
+    ''' <summary>
+    ''' Stores the elbow's data and closes with the jump target set (JumpToJctIndex or
+    ''' JumpToPipeIndex), which the window's caller opens next. A target preset by a connected pipe
+    ''' label is used as it is; otherwise the user picks one in the search window.
+    ''' </summary>
+    Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
+
+        Dim SourceJctIndex As Integer
+        Dim AnotherFrm As New FindFrm
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' Data must unload before leaving. On failure, any preset target is cleared.
+        If Not UnloadJctData() Then
+            JumpToJctIndex = 0
+            JumpToPipeIndex = 0
+            Exit Sub
+        End If
+
+        SourceJctIndex = CurrentJctIndex
+
+        If JumpToPipeIndex = 0 And JumpToJctIndex = 0 Then
+            AnotherFrm.ShowJump(Me)
+            AnotherFrm.ShowDialog(Me)
+        ElseIf JumpToPipeIndex > 0 Then
+            AnotherFrm.JumpToPipeIndex = JumpToPipeIndex
+            AnotherFrm.JumpToJctIndex = 0
+        ElseIf JumpToJctIndex > 0 Then
+            AnotherFrm.JumpToPipeIndex = 0
+            AnotherFrm.JumpToJctIndex = JumpToJctIndex
+        End If
+
+        ' Choosing the current junction is treated as a cancel.
+        If AnotherFrm.DialogResult = System.Windows.Forms.DialogResult.Cancel Or (AnotherFrm.JumpToJctIndex = SourceJctIndex) Then
+            BTN_Cancel.Enabled = False
+            JumpToPipeIndex = 0
+            JumpToJctIndex = 0
+            Exit Sub
+        End If
+
+        JumpToJctIndex = AnotherFrm.JumpToJctIndex
+        JumpToPipeIndex = AnotherFrm.JumpToPipeIndex
+        If JumpToJctIndex > 0 Then
+            FORMInput.JumpToJctIndex = JumpToJctIndex
+            SelectObjectGraphics(JumpToJctIndex, False)
+        Else
+            FORMInput.JumpToPipeIndex = JumpToPipeIndex
+            ' Pipe indexes go to SelectObjectGraphics negated, junction indexes positive.
+            SelectObjectGraphics(-JumpToPipeIndex, False)
+        End If
+        MyBase.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
 End Class

@@ -128,16 +128,31 @@ Partial Module GRAPHICS
 
     ''' <summary>
     ''' Shows or hides the text labels of the pipes and junctions on the visual report (the pattern
-    ''' label 0 always stays hidden).
+    ''' label 0 always stays hidden). Shown, a label appears only with its object, that is when bit
+    ''' 5 of the object's ShowOnVR puts it on the report.
     ''' </summary>
     Friend Sub ChangeVisualReportLabelVisibility(ByVal Visible As Boolean)
         Dim Index As Integer
+        Dim ObjIndex As Integer
+        Dim Shown As Boolean
+        Dim LBL As AFTDiagramLabel
 
         If EXE_Mode Then On Error Resume Next
         If FORMVisual Is Nothing Then Exit Sub
 
         For Index = 1 To FORMVisual.LBL_ObjText.Count - 1
-            FORMVisual.LBL_ObjText(Index).Visible = Visible
+            LBL = FORMVisual.LBL_ObjText(Index)
+            Shown = Visible
+            If Visible And IsNumeric(LBL.Tag) Then
+                ObjIndex = CInt(LBL.Tag)
+                If ObjIndex < 0 Then
+                    Shown = (GetBit(5, PipeObj(-ObjIndex).ShowOnVR) = 1)
+                Else
+                    Shown = (GetBit(5, JctObj(ObjIndex).ShowOnVR) = 1)
+                End If
+            End If
+            LBL.Visible = Shown
+            LBL.Printable = Shown
         Next Index
     End Sub
 

@@ -2779,10 +2779,10 @@ Partial Module GlobalMod
         PumpTypeDeltaP = PumpTypeFixedPressureRise
         PumpTypeCompressor = PumpTypeFixedCompressionRatio
         CENTRIFUGAL = 6
-        Data = 7
+        Data = PumpTypeCurve
         GoulardsPumpType = 8
         IsCentrifugal = 9
-        PUMP_TYPE_POLYNOMIAL = 10
+        PUMP_TYPE_POLYNOMIAL = PumpTypeCurve
         PumpTypeRPM = 11
         discharge = 12
         ptBasic = 13
@@ -4295,7 +4295,7 @@ Partial Module GlobalMod
         TankTypeFiniteOpen
         TankTypeFiniteClosed
         RESERVOIR = TankTypeInfinite
-        TANK = TankTypeFiniteClosed
+        TANK = TankTypeFiniteOpen
     End Enum
 
     ''' <summary>

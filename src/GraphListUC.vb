@@ -2576,7 +2576,7 @@ Partial Friend Class GraphListUC
                     NewParams.Y1SteadyState = False
                     Try
                         ' Any lookup failure leaves the units blank.
-                        NewParams.Y1Units = UnitFamily(JctTransGraphOutputParams(e.DefaultUnits.ImageIndex).UnitType).DefaultUnits(ParameterData.UnitSystem)
+                        NewParams.Y1Units = UnitFamily(JctTransGraphOutputParams(e.Item.ImageIndex).UnitType).DefaultUnits(ParameterData.UnitSystem)
 
                         NewParams.Y1Units = ParameterData.PreferredUnits(JctTransGraphOutputParams(e.Item.ImageIndex).UnitType)
                     Catch ex As Exception
