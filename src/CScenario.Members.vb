@@ -470,4 +470,58 @@ Partial Friend Class CScenario
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Writes the stored transient control lines under "[TRANSIENT CONTROL]" for the base scenario,
+    ''' else "[TRANSIENT CONTROL -- SCENARIO #n -- name]", as ReadScenarioTransientControl reads them.
+    ''' </summary>
+    Friend Sub WriteScenarioTransientControl(ByRef FileNum As Integer, ByRef ScenarioNum As Integer)
+        Dim SectionHeader As String
+        Dim kvPair As KeyValuePair(Of String, String)
+
+        If EXE_Mode Then On Error Resume Next
+
+        If NumTransientControlLines = 0 Then Exit Sub
+
+        If ScenarioNum = 1 Then
+            SectionHeader = "[TRANSIENT CONTROL]"
+        Else
+            SectionHeader = "[TRANSIENT CONTROL -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Name & "]"
+        End If
+
+        PrintLine(FileNum, "")
+        PrintLine(FileNum, SectionHeader)
+
+        For Each kvPair In mvarTransientControlData
+            PrintLine(FileNum, kvPair.Key & "=" & kvPair.Value)
+        Next kvPair
+
+    End Sub
+
+    ''' <summary>
+    ''' Writes the stored cost settings lines under "[COST SETTINGS]" for the base scenario,
+    ''' else "[COST SETTINGS -- SCENARIO #n -- name]", as ReadScenarioCostSettings reads them.
+    ''' </summary>
+    Friend Sub WriteScenarioCostSettings(ByRef FileNum As Integer, ByRef ScenarioNum As Integer)
+        Dim SectionHeader As String
+        Dim kvPair As KeyValuePair(Of String, String)
+
+        If EXE_Mode Then On Error Resume Next
+
+        If NumCostSettingsLines = 0 Then Exit Sub
+
+        If ScenarioNum = 1 Then
+            SectionHeader = "[COST SETTINGS]"
+        Else
+            SectionHeader = "[COST SETTINGS -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Name & "]"
+        End If
+
+        PrintLine(FileNum, "")
+        PrintLine(FileNum, SectionHeader)
+
+        For Each kvPair In mvarCostSettingsData
+            PrintLine(FileNum, kvPair.Key & "=" & kvPair.Value)
+        Next kvPair
+
+    End Sub
+
 End Class

@@ -7,13 +7,14 @@
 ''' <summary>The USB key module: the product numbers the licence checks are asked about.</summary>
 Public Module USBKeyMod
 
+    ' Product numbers as GlobalMod.appNumbers numbers the applications.
     Public Enum aftHASPProdNumEnum
-        aftHASPProdNumArrow = 1
-        aftHASPProdNumFathom
-        aftHASPProdNumImpulse
-        aftHASPProdNumXStream
-        aftHASPProdNumMercury
-        aftHASPProdNumTitan
+        aftHASPProdNumFathom = 1
+        aftHASPProdNumArrow = 6
+        aftHASPProdNumImpulse = 9
+        aftHASPProdNumMercury = 11
+        aftHASPProdNumTitan = 16
+        aftHASPProdNumXStream = 20
     End Enum
 
     ''' <summary>The product's name, from its number (aftHASPProdNumArrow gives "Arrow").</summary>
