@@ -11,7 +11,6 @@ Partial Friend Class CJctTank
 
     ' Junction type number of the tank (GlobalMod.JunctionTypeEnum.TANK).
     Private Const TANK_JUNCTION As Integer = 2
-    Private Const compareActionNew As Integer = 0
     ' Number of type fields written after the per-pipe block (DepthUnits through TankDensity).
     Private Const NUM_TANK_FIELDS As Integer = 34
 
@@ -53,18 +52,18 @@ Partial Friend Class CJctTank
         ReDim mvarEventFirstLocation(1), mvarEventFirstObject(1), mvarEventSecondLocation(1), mvarEventSecondObject(1)
         ReDim mvarEventFirstObjectIndex(1), mvarEventSecondObjectIndex(1)
 
-        DepthUnits = NONE_DEFINED
-        SurfacePressureUnits = NONE_DEFINED
-        DensityUnits = NONE_DEFINED
-        TemperatureUnits = NONE_DEFINED
-        LiquidElevationUnits = NONE_DEFINED
-        TankElevationBottomUnits = NONE_DEFINED
-        TankHeightUnits = NONE_DEFINED
-        PressureMaxUnits = NONE_DEFINED
-        PressureMinUnits = NONE_DEFINED
-        TankAreaUnits = NONE_DEFINED
-        TankVolume_Constant_Units = NONE_DEFINED
-        FluidName = NONE_DEFINED
+        DepthUnits = "None"
+        SurfacePressureUnits = "None"
+        DensityUnits = "None"
+        TemperatureUnits = "None"
+        LiquidElevationUnits = "None"
+        TankElevationBottomUnits = "None"
+        TankHeightUnits = "None"
+        PressureMaxUnits = "None"
+        PressureMinUnits = "None"
+        TankAreaUnits = "None"
+        TankVolume_Constant_Units = "None"
+        FluidName = "None"
         TransientModel = Transient_None
 
         mvarTankVolumeData = New CRawDataSet
@@ -75,12 +74,12 @@ Partial Friend Class CJctTank
             With mvarTransientData(LoopCnt)
                 .ResetNumYGroups(1)
                 .XUnits = ParameterData.PreferredUnits(24)
-                .set_YUnits(1, NONE_DEFINED)
+                .set_YUnits(1, "None")
             End With
             ' -1 marks an event field as undefined.
             mvarEventParameter(LoopCnt) = -1
             mvarEventOperator(LoopCnt) = -1
-            mvarEventValueUnits(LoopCnt) = NONE_DEFINED
+            mvarEventValueUnits(LoopCnt) = "None"
             mvarEventFirstLocation(LoopCnt) = -1
             mvarEventFirstObject(LoopCnt) = -1
             mvarEventSecondLocation(LoopCnt) = -1
@@ -286,7 +285,8 @@ Partial Friend Class CJctTank
 
     ''' <summary>
     ''' Compares the scenario's fields with the parent's field by field, in BuildJctTypeData order,
-    ''' and returns the merged fields. compareActionNew covers only the tank's own fields.
+    ''' and returns the merged fields. ActionType 3 covers only the fields written
+    ''' with CustomJctDataOnly.
     ''' </summary>
     Public Function BuildJctTypeScenarioData(ByRef ActionType As Integer, ByRef IPos As Integer, ByRef ScenarioString As String,
         ByRef NumScenarioPipes As Integer, ByRef ParentPos As Integer, ByRef ParentString As String,
@@ -307,7 +307,7 @@ Partial Friend Class CJctTank
 
         BuildJctTypeScenarioData = ""
 
-        If ActionType <> compareActionNew Then
+        If ActionType <> 3 Then
             SlotProcessing = 1
             ' A negative pipe count whose magnitude equals the parent's count is treated as the
             ' parent's count.
@@ -320,9 +320,9 @@ Partial Friend Class CJctTank
             Call CompareVariableDataString(ActionType, 1, SlotProcessing, 5, BuildJctTypeScenarioData, TempInt, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
         End If
 
-        ' The tank's own fields, then (not for compareActionNew) the cost and transient fields.
+        ' The tank's own fields, then (not for ActionType 3) the cost and transient fields.
         Dim NumFields As Integer = NUM_TANK_FIELDS
-        If ActionType <> compareActionNew Then NumFields = NUM_TANK_FIELDS + 2 + 21
+        If ActionType <> 3 Then NumFields = NUM_TANK_FIELDS + 2 + 21
         For LoopCnt = 1 To NumFields
             GetStringData(ScenarioString, IPos, SepType, ScenarioDataString, ScenarioSpecialCondition)
             GetStringData(ParentString, ParentPos, SepType, ParentDataString, ParentSpecialCondition)
@@ -330,7 +330,7 @@ Partial Friend Class CJctTank
                     ScenarioSpecialCondition, ParentSpecialCondition, 0)
         Next LoopCnt
 
-        If ActionType <> compareActionNew Then
+        If ActionType <> 3 Then
             ' The two transient data sets and the volume data, each read whole.
             For LoopCnt = 1 To 3
                 LocalStr = COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, CompareDataSource, JctTypeDataSource, ScenarioName)

@@ -98,8 +98,8 @@ Partial Friend Module COMPDATA
         End If
         ' Err was cleared at the start, so any error here comes from the file dialog.
         If Err.Number <> 0 Then
-            Dim sb As Text.StringBuilder
-            sb = New Text.StringBuilder
+            Dim sb As System.Text.StringBuilder
+            sb = New System.Text.StringBuilder
             sb.AppendLine("The following error occurred while opening the file:")
             sb.AppendLine()
             sb.Append(" "c, 6).AppendLine(CMDialogErrorCheck(Err.Number))

@@ -107,7 +107,7 @@ Partial Module CommonControls
         Dim MinYVal As Double
         Dim TitleLegendString As String
         If LocalRawDataObj.NumDataPoints > 0 Then OverlayData = True
-        Dim NewGraph As New ArrowViewer.QuickGraphForm
+        Dim NewGraph As New QuickGraphForm
         With NewGraph.GRA_Curve
             .Series.Clear()
             .SetDefaultStyle()

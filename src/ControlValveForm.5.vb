@@ -13,7 +13,7 @@ Partial Friend Class ControlValveForm
 #Region "Windows Form Designer generated code "
     Private Sub InitializeComponentPart4()
 
-        Dim resources As ComponentModel.ComponentResourceManager = New ComponentModel.ComponentResourceManager(GetType(ControlValveForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ControlValveForm))
         '
         'LBL_EventFirstObject_SecondEvent
         '

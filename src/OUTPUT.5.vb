@@ -7,15 +7,15 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Module OUTPUT
 
     Private Sub PrintParametersToFile()
-        Dim i As OUTPUT.COutputParam
+        Dim i As COutputParam
         ' The array order sets the block order in the file.
-        Dim OutputArrayList = New OUTPUT.COutputParam()() {COMPDATA.PipeOutputParams, COMPDATA.JctOutputParams,
+        Dim OutputArrayList = New COutputParam()() {COMPDATA.PipeOutputParams, COMPDATA.JctOutputParams,
                                                            COMPDATA.PipeInternalParams, COMPDATA.PipeOptOutputParams,
                                                            COMPDATA.PumpSumOutputParams, COMPDATA.ValveSumOutputParams,
                                                            COMPDATA.HexSumOutputParams, COMPDATA.TankSumOutputParams,
                                                            COMPDATA.CostReportOutputParams, COMPDATA.PipeHTOutputParams,
                                                            COMPDATA.SlurryOutputParams, COMPDATA.ForceSumOutputParams}
-        Dim loopOutputArray As OUTPUT.COutputParam()
+        Dim loopOutputArray As COutputParam()
         Dim WriteTo As StreamWriter
         ' The relative path writes into the current working directory and replaces any existing
         ' file of that name.

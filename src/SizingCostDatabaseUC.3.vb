@@ -17,7 +17,7 @@ Partial Friend Class SizingCostDatabaseUC
 
             Case dbObjectTypeEnum.dbPipes
 
-                Dim pipeobject As GoGraph.CPipe
+                Dim pipeobject As CPipe
                 For Each pipeobject In PipeObj
 
                     If Not pipeobject Is Nothing Then

@@ -99,3 +99,12 @@ Namespace Global.AKSHASP
     Public Interface IHasp2
     End Interface
 End Namespace
+
+''' <summary>
+''' Stand-in for the licence library's virtual-machine probe: it finds no virtual machine.
+''' </summary>
+Public Class VirtualMachine
+    Public Function GetVMInfo() As String
+        Return "NONE"
+    End Function
+End Class
