@@ -112,6 +112,23 @@ Partial Public Class AFTToolTip
     Private _images As Hashtable
     Private _orientations As Hashtable
 
+    ''' <summary>
+    ''' Creates the per-extendee tables and gives the properties the defaults their DefaultValue
+    ''' attributes declare.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        _texts = New Hashtable
+        _titles = New Hashtable
+        _images = New Hashtable
+        _orientations = New Hashtable
+        _animationSpeed = 20
+        _delay = 100
+        _showShadow = True
+        _autoClose = 3000
+        _enableAutoClose = True
+    End Sub
+
     Overloads Sub show(ByVal control As Control)
         ' The field is Shared on TooltipForm, so it is copied from this component on every show,
         ' before the new form is constructed.

@@ -68,4 +68,41 @@ Partial Friend Class CJctCheckValve
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Adds display names for the model data parameters FillJctTypeMDGrid fills for a check valve;
+    ''' transient and sizing entries appear only when those features are on.
+    ''' </summary>
+    Friend Sub GetJctTypeMDParamDictionary(ByRef LocalDictionary As System.Collections.Generic.Dictionary(Of Integer, String))
+        If EXE_Mode Then On Error Resume Next
+        With LocalDictionary
+            .Add(106, "Restricted Area")
+            .Add(102, "Loss Model")
+            .Add(103, "Loss Factor")
+            .Add(104, "Flow Type")
+            .Add(105, "Curve Fit Data")
+            .Add(115, "Valve Diameter")
+            .Add(121, "Density Correction Type")
+            .Add(107, "Back Pressure Type")
+            .Add(112, "Delta Pressure")
+            .Add(120, "Closing Velocity")
+            .Add(122, "Force Open Allowed")
+            .Add(123, "Inertia Model")
+            .Add(135, "Close On Deceleration Data")
+            .Add(139, "Swing Check Valve Data")
+            .Add(151, "Loss vs Theta Curve")
+            .Add(141, "Translation Travel")
+            .Add(152, "Loss vs Translation Curve")
+            If ShowTransientFeatures() Then
+                .Add(118, "Pre-Deceleration Transient Data Exists")
+                .Add(119, "Force Open Transient Data Exists")
+                .Add(116, "Absolute Transient Data")
+                .Add(117, "Transient Special Condition")
+            End If
+            If IsAutomatedSizingUsedAny() Then
+                .Add(108, "Sizing Level")
+                .Add(110, "Design Requirement List")
+            End If
+        End With
+    End Sub
+
 End Class

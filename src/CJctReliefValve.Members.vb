@@ -48,4 +48,47 @@ Partial Friend Class CJctReliefValve
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Adds display names for the model data parameters FillJctTypeMDGrid fills for a relief valve;
+    ''' transient and sizing entries appear only when those features are on.
+    ''' </summary>
+    Friend Sub GetJctTypeMDParamDictionary(ByRef LocalDictionary As System.Collections.Generic.Dictionary(Of Integer, String))
+        If EXE_Mode Then On Error Resume Next
+        With LocalDictionary
+            .Add(106, "Valve Type")
+            .Add(107, "Cracking Pressure")
+            .Add(108, "Back Pressure")
+            .Add(127, "Overpressure")
+            .Add(128, "Blowdown Pressure")
+            .Add(130, "Remote Sensing")
+            .Add(102, "Loss Model")
+            .Add(103, "Loss Factor")
+            .Add(132, "Orifice")
+            .Add(109, "Restricted Area")
+            .Add(115, "Darcy Friction Factor")
+            .Add(116, "K Loss")
+            .Add(117, "Valve Inside Diameter")
+            .Add(104, "Loss Data Type")
+            .Add(105, "Loss Data")
+            .Add(122, "Reference Density")
+            .Add(110, "Base Area")
+            If ShowTransientFeatures() Then
+                .Add(123, "Opening Type")
+                .Add(124, "Closing Type")
+                .Add(125, "Balanced Type")
+                .Add(126, "Time Data Type")
+                .Add(131, "Apply User-Defined Rates")
+                .Add(133, "Cv/Kv/K vs Travel")
+                .Add(120, "First Transient Data Exists")
+                .Add(121, "Second Transient Data Exists")
+                .Add(118, "Absolute Transient Data")
+                .Add(119, "Transient Special Condition")
+            End If
+            If IsAutomatedSizingUsedAny() Then
+                .Add(111, "Sizing Level")
+                .Add(113, "Design Requirement List")
+            End If
+        End With
+    End Sub
+
 End Class

@@ -524,4 +524,380 @@ Partial Friend Class CScenario
 
     End Sub
 
+    ''' <summary>
+    ''' Rebuilds the stored output lines from ScenarioOutputData and the junction deltas, with the
+    ''' keys and value forms BuildOutputData and BuildOutputDataAndJctDeltas read: the base scenario
+    ''' or a forced full build stores every line, other scenarios only lines that differ from the
+    ''' parent's.
+    ''' </summary>
+    Friend Sub UpdateCurrentScenarioOutputData(Optional ByRef ForceFullBuild As Boolean = False)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim XBuild As Boolean
+        Dim ScenarioLines As Dictionary(Of String, String)
+        Dim ParentLines As Dictionary(Of String, String)
+        Dim ParentValue As String = ""
+
+        mvarOutputData.Clear()
+
+        XBuild = False
+        If ScenarioMgr.GetScenarioIndex(FullPath) = 1 Then
+            XBuild = True
+        ElseIf ForceFullBuild = True Then
+            XBuild = True
+        End If
+
+        ScenarioLines = OutputDataLines(ScenarioOutputData, NumScenarioJctDeltas, ScenarioJctDeltas)
+        ParentLines = OutputDataLines(mvarParentOutputData, NumParentJctDeltas, ParentJctDeltas)
+
+        For Each kvPair As KeyValuePair(Of String, String) In ScenarioLines
+            If XBuild = True OrElse Not ParentLines.TryGetValue(kvPair.Key, ParentValue) OrElse ParentValue <> kvPair.Value Then
+                mvarOutputData.Add(kvPair.Key, kvPair.Value)
+            End If
+        Next kvPair
+
+    End Sub
+
+    ''' <summary>
+    ''' The output section's lines for one set of output settings, in reading order.
+    ''' </summary>
+    Private Function OutputDataLines(ByRef LocalOutputUDT As OutputStyle, ByVal NumDeltas As Integer, ByRef DeltaArray() As JctDeltaType) As Dictionary(Of String, String)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim Lines As New Dictionary(Of String, String)
+        Dim I As Integer
+        Dim S As String
+
+        With LocalOutputUDT
+            AddOutputTableLines(Lines, "Pipe Data", .NumPipeParamsUsed, .DisplayOrderPipe)
+            AddOutputTableLines(Lines, "Junction Data", .NumJctParamsUsed, .DisplayOrderJct)
+            AddOutputTableLines(Lines, "Pump Summary", .NumPumpSumParamsUsed, .DisplayOrderPumpSum)
+            AddOutputTableLines(Lines, "Valve Summary", .NumValveSumParamsUsed, .DisplayOrderValveSum)
+            AddOutputTableLines(Lines, "Hex Summary", .NumHexSumParamsUsed, .DisplayOrderHexSum)
+            AddOutputTableLines(Lines, "Tank Summary", .NumTankSumParamsUsed, .DisplayOrderTankSum)
+            AddOutputTableLines(Lines, "Pipe Sizing", .NumPipeOptParamsUsed, .DisplayOrderPipeOpt)
+            AddOutputTableLines(Lines, "Pipe HT Data", .NumPipeHTParamsUsed, .DisplayOrderPipeHT)
+            AddOutputTableLines(Lines, "Cost Report", .NumCostReportParamsUsed, .DisplayOrderCostReport)
+
+            Lines.Add("Show Optimized Only", ToSTR(.ShowOptOnly))
+            Lines.Add("Highlight Optimized", ToSTR(.HighlightOpt))
+            Lines.Add("Dont Show Zero Cost", ToSTR(.DontShowZeroCost))
+            Lines.Add("Group Pipe Costs", ToSTR(.GroupPipeCosts))
+            Lines.Add("Show Subtotals Only", ToSTR(.ShowSubTotalsOnly))
+            Lines.Add("Unit Style", ToSTR(.UnitStyle))
+            Lines.Add("SubtotalNumDecimal", ToSTR(.SubtotalNumDecimal))
+            Lines.Add("ItemsNumDecimal", ToSTR(.ItemsNumDecimal))
+
+            ' Positional, as SaveOutputPref writes it: seven empty fields, the flags at 8 to 13, an
+            ' empty fourteenth field and ShowThreeWayValves at 15.
+            S = ",,,,,,,"
+            S = S & ToSTR(.BalanceDetail) & ","
+            S = S & ToSTR(.ShowControlValves) & ","
+            S = S & ToSTR(.ShowReliefValves) & ","
+            S = S & ToSTR(.ShowCheckValves) & ","
+            S = S & ToSTR(.ShowRegularValves) & ","
+            S = S & ToSTR(.DetailedOptControls) & ","
+            S = S & ","
+            S = S & ToSTR(.ShowThreeWayValves)
+            Lines.Add("General Section Options", S)
+
+            Lines.Add("Wrap Headers", ToSTR(.WrapHeaders))
+            Lines.Add("Digits", ToSTR(.Digits))
+            Lines.Add("Use Exponential", ToSTR(.Exponential))
+            Lines.Add("Column Alignment", ToSTR(.DecAlign))
+            Lines.Add("Magnitude Limit", ToSTR(.Limit))
+            Lines.Add("Output To Printer", ToSTR(.OutputToPrinter))
+            Lines.Add("Output To File", ToSTR(.OutputToFile))
+            Lines.Add("Auto Transfer Results", ToSTR(.AutoTransfer))
+            Lines.Add("Transfer Valve State", ToSTR(.XferValveState))
+            Lines.Add("Save Model After Transfer", ToSTR(.SaveModel))
+            Lines.Add("Analysis Title", .Title)
+            Lines.Add("Analysis Reference", RemoveNotesCRLF(.OutputReference))
+            Lines.Add("TimeFormat", .TimeFormat)
+            Lines.Add("MultiScenOutput", ToSTR(.MultiScenDisplay))
+            Lines.Add("DAReverseColors", CBooleanWrite(.DesignAlertReverseColors))
+            Lines.Add("DABackColor", ToSTR(System.Drawing.ColorTranslator.ToOle(.DesignAlertBackColor)))
+            Lines.Add("DAForeColor", ToSTR(System.Drawing.ColorTranslator.ToOle(.DesignAlertForeColor)))
+            Lines.Add("GridHeaderColor", ToSTR(System.Drawing.ColorTranslator.ToOle(.HeaderColor)))
+            Lines.Add("GridFixedColumnColor", ToSTR(System.Drawing.ColorTranslator.ToOle(.FixedColColor)))
+            Lines.Add("ShowGridsBW", CBooleanWrite(.ShowGridsBW))
+            Lines.Add("ShowResultsDiagCol", ToSTR(.ShowResultsDiagCol))
+            Lines.Add("NFPAGroupName", RemoveFluidComma(.NFPAGroupName, "", True))
+        End With
+
+        'Jct Deltas
+        Lines.Add("Num Jct Deltas", ToSTR(NumDeltas))
+        If NumDeltas > 0 Then
+            Dim TypeLine As String = "", UnitsLine As String = "", UpLine As String = "", DownLine As String = ""
+            For I = 1 To NumDeltas
+                If I > 1 Then
+                    TypeLine = TypeLine & ","
+                    UnitsLine = UnitsLine & ","
+                    UpLine = UpLine & ","
+                    DownLine = DownLine & ","
+                End If
+                TypeLine = TypeLine & ToSTR(DeltaArray(I).DeltaType)
+                UnitsLine = UnitsLine & DeltaArray(I).JctDeltaUnits
+                UpLine = UpLine & ToSTR(DeltaArray(I).UpJct)
+                DownLine = DownLine & ToSTR(DeltaArray(I).DownJct)
+            Next I
+            Lines.Add("Jct Delta Type", TypeLine)
+            Lines.Add("Jct Delta Units", UnitsLine)
+            Lines.Add("Jct Delta Upstream", UpLine)
+            Lines.Add("Jct Delta Downstream", DownLine)
+        End If
+
+        OutputDataLines = Lines
+    End Function
+
+    ''' <summary>Adds a report table's "... Order" and "... Units" lines, paired by position.</summary>
+    Private Sub AddOutputTableLines(ByVal Lines As Dictionary(Of String, String), ByVal TableName As String, ByVal NumUsed As Integer, ByRef DisplayOrder() As OutputDisplayStruct)
+        Dim I As Integer
+        Dim OrderLine As String = ""
+        Dim UnitsLine As String = ""
+        For I = 1 To NumUsed
+            If I > 1 Then
+                OrderLine = OrderLine & ","
+                UnitsLine = UnitsLine & ","
+            End If
+            OrderLine = OrderLine & ToSTR(DisplayOrder(I).ParamID)
+            UnitsLine = UnitsLine & DisplayOrder(I).OutputDisplayUnits
+        Next I
+        Lines.Add(TableName & " Order", OrderLine)
+        Lines.Add(TableName & " Units", UnitsLine)
+    End Sub
+
+    ''' <summary>
+    ''' Sets one group of the current output settings (OutputData, JctDeltas) back to the parent
+    ''' scenario's. SelectType follows the output control's menu: 1 pipe, 2 junction, 3 pipe
+    ''' transient, 4 junction transient, 5 pump, 6 valve, 7 heat exchanger and 8 tank summaries,
+    ''' 9 pipe sizing, 10 cost report, 11 general sections, 12 format and action, 13 junction
+    ''' deltas, 14 slurry; 0 copies everything.
+    ''' </summary>
+    Friend Sub SetOutputDataSameAsParent(ByRef SelectType As Integer)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim I As Integer
+
+        With mvarParentOutputData
+            Select Case SelectType
+                Case 0
+                    OutputData.CopyMeFrom(mvarParentOutputData)
+                    OutputData.NeedToCheckChildOutput = True
+                Case 1
+                    OutputData.NumPipeParamsUsed = .NumPipeParamsUsed
+                    OutputData.DisplayOrderPipe = CopyDisplayOrder(.DisplayOrderPipe, .NumPipeParamsUsed)
+                Case 2
+                    OutputData.NumJctParamsUsed = .NumJctParamsUsed
+                    OutputData.DisplayOrderJct = CopyDisplayOrder(.DisplayOrderJct, .NumJctParamsUsed)
+                Case 3
+                    OutputData.NumPipeTransParamsUsed = .NumPipeTransParamsUsed
+                    OutputData.DisplayOrderPipeTrans = CopyDisplayOrder(.DisplayOrderPipeTrans, .NumPipeTransParamsUsed)
+                Case 4
+                    OutputData.NumJctTransParamsUsed = .NumJctTransParamsUsed
+                    OutputData.DisplayOrderJctTrans = CopyDisplayOrder(.DisplayOrderJctTrans, .NumJctTransParamsUsed)
+                Case 5
+                    OutputData.NumPumpSumParamsUsed = .NumPumpSumParamsUsed
+                    OutputData.DisplayOrderPumpSum = CopyDisplayOrder(.DisplayOrderPumpSum, .NumPumpSumParamsUsed)
+                Case 6
+                    OutputData.NumValveSumParamsUsed = .NumValveSumParamsUsed
+                    OutputData.DisplayOrderValveSum = CopyDisplayOrder(.DisplayOrderValveSum, .NumValveSumParamsUsed)
+                Case 7
+                    OutputData.NumHexSumParamsUsed = .NumHexSumParamsUsed
+                    OutputData.DisplayOrderHexSum = CopyDisplayOrder(.DisplayOrderHexSum, .NumHexSumParamsUsed)
+                Case 8
+                    OutputData.NumTankSumParamsUsed = .NumTankSumParamsUsed
+                    OutputData.DisplayOrderTankSum = CopyDisplayOrder(.DisplayOrderTankSum, .NumTankSumParamsUsed)
+                Case 9
+                    OutputData.NumPipeOptParamsUsed = .NumPipeOptParamsUsed
+                    OutputData.DisplayOrderPipeOpt = CopyDisplayOrder(.DisplayOrderPipeOpt, .NumPipeOptParamsUsed)
+                Case 10
+                    OutputData.NumCostReportParamsUsed = .NumCostReportParamsUsed
+                    OutputData.DisplayOrderCostReport = CopyDisplayOrder(.DisplayOrderCostReport, .NumCostReportParamsUsed)
+                    OutputData.ShowOptOnly = .ShowOptOnly
+                    OutputData.HighlightOpt = .HighlightOpt
+                    OutputData.DontShowZeroCost = .DontShowZeroCost
+                    OutputData.GroupPipeCosts = .GroupPipeCosts
+                    OutputData.ShowSubTotalsOnly = .ShowSubTotalsOnly
+                    OutputData.UnitStyle = .UnitStyle
+                    OutputData.SubtotalNumDecimal = .SubtotalNumDecimal
+                    OutputData.ItemsNumDecimal = .ItemsNumDecimal
+                Case 11
+                    OutputData.BalanceDetail = .BalanceDetail
+                    OutputData.ShowControlValves = .ShowControlValves
+                    OutputData.ShowReliefValves = .ShowReliefValves
+                    OutputData.ShowCheckValves = .ShowCheckValves
+                    OutputData.ShowRegularValves = .ShowRegularValves
+                    OutputData.DetailedOptControls = .DetailedOptControls
+                    OutputData.ShowThreeWayValves = .ShowThreeWayValves
+                Case 12
+                    OutputData.WrapHeaders = .WrapHeaders
+                    OutputData.Digits = .Digits
+                    OutputData.Exponential = .Exponential
+                    OutputData.DecAlign = .DecAlign
+                    OutputData.Limit = .Limit
+                    OutputData.OutputToPrinter = .OutputToPrinter
+                    OutputData.OutputToFile = .OutputToFile
+                    OutputData.AutoTransfer = .AutoTransfer
+                    OutputData.XferValveState = .XferValveState
+                    OutputData.SaveModel = .SaveModel
+                    OutputData.TimeFormat = .TimeFormat
+                Case 14
+                    OutputData.NumSlurryParamsUsed = .NumSlurryParamsUsed
+                    OutputData.DisplayOrderSlurry = CopyDisplayOrder(.DisplayOrderSlurry, .NumSlurryParamsUsed)
+                    OutputData.NumSlurryTransParamsUsed = .NumSlurryTransParamsUsed
+                    OutputData.DisplayOrderSlurryTrans = CopyDisplayOrder(.DisplayOrderSlurryTrans, .NumSlurryTransParamsUsed)
+            End Select
+        End With
+
+        If SelectType = 0 Or SelectType = 13 Then
+            ' JctDeltas is used from index 1; with no deltas six elements are still allocated.
+            NumJctDeltas = NumParentJctDeltas
+            If NumJctDeltas > 0 Then
+                ReDim JctDeltas(NumJctDeltas)
+            Else
+                ReDim JctDeltas(5)
+            End If
+            For I = 1 To NumJctDeltas
+                JctDeltas(I) = ParentJctDeltas(I)
+            Next I
+        End If
+
+    End Sub
+
+    ''' <summary>A new array holding entries 1 to NumUsed of Source.</summary>
+    Private Function CopyDisplayOrder(ByVal Source() As OutputDisplayStruct, ByVal NumUsed As Integer) As OutputDisplayStruct()
+        Dim Result(NumUsed) As OutputDisplayStruct
+        Dim I As Integer
+        For I = 1 To NumUsed
+            Result(I) = Source(I)
+        Next I
+        CopyDisplayOrder = Result
+    End Function
+
+    ''' <summary>
+    ''' Rebuilds the stored visual report lines from ScenarioVRData with the keys and value forms
+    ''' BuildVRControlData reads: the base scenario or a forced full build stores every line, other
+    ''' scenarios only lines that differ from the parent's.
+    ''' </summary>
+    Friend Sub UpdateCurrentScenarioVRControl(Optional ByRef ForceFullBuild As Boolean = False)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim XBuild As Boolean
+        Dim ScenarioLines As Dictionary(Of String, String)
+        Dim ParentLines As Dictionary(Of String, String)
+        Dim ParentValue As String = ""
+
+        mvarVRData.Clear()
+
+        XBuild = False
+        If ScenarioMgr.GetScenarioIndex(FullPath) = 1 Then
+            XBuild = True
+        ElseIf ForceFullBuild = True Then
+            XBuild = True
+        End If
+
+        ScenarioLines = VRDataLines(ScenarioVRData)
+        ParentLines = VRDataLines(mvarParentVRData)
+
+        For Each kvPair As KeyValuePair(Of String, String) In ScenarioLines
+            If XBuild = True OrElse Not ParentLines.TryGetValue(kvPair.Key, ParentValue) OrElse ParentValue <> kvPair.Value Then
+                mvarVRData.Add(kvPair.Key, kvPair.Value)
+            End If
+        Next kvPair
+
+    End Sub
+
+    ''' <summary>
+    ''' The visual report section's lines for one set of settings, in reading order.
+    ''' </summary>
+    Private Function VRDataLines(ByRef LocalUDT As VisualPrefInfo) As Dictionary(Of String, String)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim Lines As New Dictionary(Of String, String)
+        Dim MapNum As Integer
+        Dim I As Integer
+        Dim S As String
+
+        With LocalUDT
+            Lines.Add("VRShowOptions", BuildFullVRShowString(LocalUDT))
+            Lines.Add("AutoRefresh", ToSTR(.AutoRefresh))
+            Lines.Add("VRNumDigits", ToSTR(.Digits))
+            AddVRFontLines(Lines, "VRFont", .Font)
+            AddVRFontLines(Lines, "VRTitleFont", .TitleFont)
+            AddVRFontLines(Lines, "VRLegendFont", .LegendFont)
+            Lines.Add("VRColorMapOptions", ToSTR(.VRColorMapOptions))
+
+            For MapNum = 0 To 2
+                Lines.Add("VRNumColorMaps" & ToSTR(MapNum), ToSTR(.VRColorMaps(MapNum)))
+                If .VRColorMaps(MapNum) > 0 Then
+                    Lines.Add("VRColorMapParam" & ToSTR(MapNum), CDecimalWrite(ToSTR(.VRColorMapParam(MapNum))) & "," & .VRColorMapUnits(MapNum))
+                    Lines.Add("VRColorMapAbsolute" & ToSTR(MapNum), ToSTR(.VRColorMapAbs(MapNum)))
+                    S = ""
+                    For I = 1 To .VRColorMaps(MapNum)
+                        If I > 1 Then S = S & ","
+                        S = S & CDecimalWrite(ToSTR(.VRColorMapValue(MapNum, I)))
+                    Next I
+                    Lines.Add("VRColorMapValue" & ToSTR(MapNum), S)
+                    S = ""
+                    For I = 1 To .VRColorMaps(MapNum)
+                        If I > 1 Then S = S & ","
+                        S = S & ToSTR(.VRColorMapOper(MapNum, I))
+                    Next I
+                    Lines.Add("VRColorMapOperation" & ToSTR(MapNum), S)
+                    S = ""
+                    For I = 1 To .VRColorMaps(MapNum)
+                        If I > 1 Then S = S & ","
+                        S = S & ToSTR(.VRColorMapColor(MapNum, I))
+                    Next I
+                    Lines.Add("VRColorMapColor" & ToSTR(MapNum), S)
+                End If
+            Next MapNum
+
+            Lines.Add("InOutType", ToSTR(.CurrentVRImage))
+            Lines.Add("VROutputFilter", ToSTR(.VRParamFilter(1)))
+            Lines.Add("VRInputFilter", ToSTR(.VRParamFilter(0)))
+            Lines.Add("VRTitleLocation", ToSTR(.VRTitleX) & "," & ToSTR(.VRTitleY))
+            Lines.Add("VRLegendLocation", ToSTR(.VRLegendX) & "," & ToSTR(.VRLegendY))
+            Lines.Add("AnimateOn", CBooleanWrite(.AnimateOn))
+            Lines.Add("AnimateDataType", ToSTR(.AnimateDataType))
+            Lines.Add("AnimateParameter", ToSTR(.AnimateParameter))
+            Lines.Add("AnimateParameterUnits", .AnimateParameterUnits)
+            Lines.Add("AnimateScaleMax", CDecimalWrite(ToSTR(.AnimateScaleMax)))
+            Lines.Add("AnimateScaleMin", CDecimalWrite(ToSTR(.AnimateScaleMin)))
+            Lines.Add("AnimateShowSmoothColors", CBooleanWrite(.AnimateShowSmoothColors))
+            Lines.Add("AnimateShowBorders", CBooleanWrite(.AnimateShowBorders))
+            Lines.Add("AnimatePipeThickness", ToSTR(.AnimatePipeThickness))
+            S = ""
+            If .AnimatePipeTagsDisabled IsNot Nothing Then
+                For Each Tag As Integer In .AnimatePipeTagsDisabled
+                    If S.Length > 0 Then S = S & ","
+                    S = S & ToSTR(Tag)
+                Next Tag
+            End If
+            Lines.Add("AnimatePipeTagsDisabled", S)
+            Lines.Add("AnimateLabelTimeLocation", CDecimalWrite(ToSTR(.AnimateLabelTimeLocation.X)) & "," & CDecimalWrite(ToSTR(.AnimateLabelTimeLocation.Y)))
+            Lines.Add("AnimateLabelScaleLocation", CDecimalWrite(ToSTR(.AnimateLabelScaleLocation.X)) & "," & CDecimalWrite(ToSTR(.AnimateLabelScaleLocation.Y)))
+            Lines.Add("AnimateAutoScale", CBooleanWrite(.AnimateAutoScale))
+            Lines.Add("AnimateJunctionSize", ToSTR(.AnimateJunctionSize))
+            Lines.Add("AnimateJunctionLines", ToSTR(.AnimateJunctionLines))
+            ' An empty colour is written as -1, which the reader turns back into Color.Empty.
+            If .VRBackColor.IsEmpty Then
+                Lines.Add("VRBackColor", "-1")
+            Else
+                Lines.Add("VRBackColor", ToSTR(System.Drawing.ColorTranslator.ToOle(.VRBackColor)))
+            End If
+            Lines.Add("AnimateUseInvertedScale", CBooleanWrite(.AnimateUseInvertedScale))
+        End With
+
+        VRDataLines = Lines
+    End Function
+
+    ''' <summary>Adds a font's name line and its "size,bold,italic" style line.</summary>
+    Private Sub AddVRFontLines(ByVal Lines As Dictionary(Of String, String), ByVal KeyName As String, ByVal LocalFont As System.Drawing.Font)
+        If LocalFont Is Nothing Then Exit Sub
+        Lines.Add(KeyName, LocalFont.Name)
+        Lines.Add(KeyName & "Style", CDecimalWrite(ToSTR(LocalFont.Size)) & "," & If(LocalFont.Bold, "1", "0") & "," & If(LocalFont.Italic, "1", "0"))
+    End Sub
+
 End Class

@@ -100,6 +100,14 @@ Partial Friend Class ElbowForm
         LBL_ConnectedPipe_Downstream.Enabled = False
     End Sub
 
+    ''' <summary>Gives the form a new temporary elbow junction object (type 6), as OrificeForm and ScreenForm do for theirs.</summary>
+    Private Sub SetFormObj()
+        FormJctObj = Nothing
+        FormJctObj = New CJctCommon
+        FormJctObj.ThisIsATempObj = True
+        FormJctObj.InitializeJctType(6)
+    End Sub
+
     ''' <summary>
     ''' Checks the entries before the form closes, as the sibling junction forms do (VenturiForm,
     ''' FlowJctForm). Returns -1 when every check passes and 0 when any check fails.

@@ -1,5 +1,6 @@
 ' The controls that InitializeComponent creates and no piece of GlobalJctForm declared.
 Partial Class GlobalJctForm
+    Private components As System.ComponentModel.IContainer
     Friend WithEvents BTN_ApplyChanges As System.Windows.Forms.Button
     Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
     Friend WithEvents BTN_Help As System.Windows.Forms.Button

@@ -108,7 +108,7 @@ Partial Friend Class MaterialEditForm
                 Next Temperature
 				
                 .Series.Add(TSS)
-                .Item(0).MarkerVisibility = DevExpress.Utils.DefaultBoolean.False
+                .SeriesView(0).MarkerVisibility = DevExpress.Utils.DefaultBoolean.False
 				
                 W.GRA_Curve.SetDefaultLinesStyle()
                 Call FormatGraphVisuals(W.GRA_Curve, True, True)

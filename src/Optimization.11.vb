@@ -320,7 +320,7 @@ Partial Module Optimization
                                             If .ControlType = 1 Then
                                                 DesignVariableValue(NumDesignVariables) = .FlowControlSolver
                                             Else
-                                                DesignVariableValue(NumDesignVariables) = .LossValue(diaChangeEnum.diaSolver)
+                                                DesignVariableValue(NumDesignVariables) = .FlowControlVolFlow(diaChangeEnum.diaSolver)
                                             End If
                                         Else
                                             DesignVariableValue(NumDesignVariables) = .PressureControlSolver
@@ -663,12 +663,12 @@ Partial Module Optimization
                     ' DVScaleValue holds S divided by its unscaled start. For example, S = 1 and a
                     ' start of 250 give a scale of 0.004, so a bound of 500 becomes 2. A zero
                     ' start cannot be divided, so the value stays 0 and the scale is S itself.
-                    If DOTCtrlData(eDOT.DOTScalingFactor).ParamVal > 0 Then
+                    If OptimizationData.DOTCtrlData(eDOT.DOTScalingFactor).ParamVal > 0 Then
                         If DesignVariableValue(NumDesignVariables) = 0.0# Then
-                            DVScaleValue(NumDesignVariables) = DOTCtrlData(eDOT.DOTScalingFactor).ParamVal
+                            DVScaleValue(NumDesignVariables) = OptimizationData.DOTCtrlData(eDOT.DOTScalingFactor).ParamVal
                         Else
-                            DVScaleValue(NumDesignVariables) = DOTCtrlData(eDOT.DOTScalingFactor).ParamVal / DesignVariableValue(NumDesignVariables)
-                            DesignVariableValue(NumDesignVariables) = DOTCtrlData(eDOT.DOTScalingFactor).ParamVal
+                            DVScaleValue(NumDesignVariables) = OptimizationData.DOTCtrlData(eDOT.DOTScalingFactor).ParamVal / DesignVariableValue(NumDesignVariables)
+                            DesignVariableValue(NumDesignVariables) = OptimizationData.DOTCtrlData(eDOT.DOTScalingFactor).ParamVal
                         End If
                     Else
                         DVScaleValue(NumDesignVariables) = 1.0#

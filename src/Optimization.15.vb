@@ -465,9 +465,9 @@ Partial Module Optimization
             ' Only non-negative IPRM(19) values count as a function call.
             If IPRM(19) >= 0 Then
                 FunctionCalls = FunctionCalls + 1
-                OptIterIsFunctionCall = True
+                OptimizationData.OptIterIsFunctionCall = True
             Else
-                OptIterIsFunctionCall = False
+                OptimizationData.OptIterIsFunctionCall = False
             End If
 
             ' Only IPRM(18) values above 5 become a solver error, mapped below -205 (7 gives

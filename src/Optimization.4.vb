@@ -34,28 +34,28 @@ Partial Module Optimization
         Position = 1
 
         'Get First 3 Preference Settings
-        GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+        GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
         LocalUDT.OptimizeLevel = CInteger(CDecimalRead(TempString), False)
-        GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+        GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
         LocalUDT.GeneralStrategy = CInteger(CDecimalRead(TempString), False)
-        GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+        GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
         LocalUDT.Method = CInteger(CDecimalRead(TempString), False)
 
         Dim NumDotVariables As Integer
         Dim NumGAVariables As Integer
-        GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+        GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
         NumDotVariables = CInteger(CDecimalRead(TempString), False)
-        GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+        GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
         NumGAVariables = CInteger(CDecimalRead(TempString), False)
 
         ' DOTCtrlData and GACtrlData are filled from index 1, with counts taken from the file.
         For LocalCount = 1 To NumDotVariables
-            GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+            GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
             LocalUDT.DOTCtrlData(LocalCount).ParamVal = CDecimalRead(TempString)
         Next
 
         For LocalCount = 1 To NumGAVariables
-            GetStringData(TempLine, Position, sepChar, TempString, Dummy, True)
+            GetStringData(TempLine, Position, sepTypeEnum.SepTypeComma, TempString, Dummy, True)
             LocalUDT.GACtrlData(LocalCount).ParamVal = CDecimalRead(TempString)
         Next
 

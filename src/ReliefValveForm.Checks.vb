@@ -78,4 +78,70 @@ PROC_ERR:
         End With
     End Sub
 
+    ''' <summary>
+    ''' Copies data from another junction (or, with CopyParentData, from the parent junction) into
+    ''' the form through the same-as form, as ValveForm and FlowJctForm do.
+    ''' </summary>
+    Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, Optional ByRef CopyParentData As Boolean = False)
+        Dim f As PipeSameAsForm
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJctIndex = 0 Then
+            Exit Sub
+        End If
+
+        ' Copying from the parent is not possible when the junction being edited is slot 0 itself.
+        If CopyParentData = True And CurrentJctIndex = 0 Then
+            Exit Sub
+        End If
+
+        ' Slot 0 is a scratch junction for the same-as form when a real junction is edited.
+        If CurrentJctIndex > 0 Or JctObj(0) Is Nothing Then
+            JctObj(0) = Nothing
+            JctObj(0) = New CJctCommon
+            JctObj(0).InitializeJctType(21)
+        End If
+        ' Current edits are pulled from the controls first, so the same-as form starts from what
+        ' is on screen.
+        Transfer_ReliefValve_Data(False)
+        JctObj(0).CopyMeFrom(FormJctObj, 5)
+
+        f = New PipeSameAsForm
+        With f
+            .OtherObjTag = OtherJctTag
+            .OtherObjIndex = OtherJctIndex
+            If CopyParentData Then
+                .OtherJctType = FormJctObj.JctType
+                .ShowJctSameAsParent(Me)
+            Else
+                .ShowJctSameAs(Me)
+            End If
+            If .Cancelled Then
+                If CurrentJctIndex > 0 Then
+                    JctObj(0) = Nothing
+                End If
+                f = Nothing
+                Exit Sub
+            End If
+        End With
+
+        f = Nothing
+
+        FormJctObj.CopyMeFrom(JctObj(0), 5)
+        ' LoadFlag keeps the change handlers from reacting while the controls are refilled.
+        LoadFlag = True
+        Load_ReliefValveData()
+        LoadFlag = False
+
+        'clear out temporary junction object
+        If CurrentJctIndex > 0 Then
+            JctObj(0) = Nothing
+        End If
+
+        If HighlightOn = True Then
+            ToggleHighlightTwice()
+        End If
+
+    End Sub
+
 End Class

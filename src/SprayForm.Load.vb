@@ -77,4 +77,24 @@ Partial Friend Class SprayForm
         BTN_Jump.Enabled = False
     End Sub
 
+    ''' <summary>
+    ''' Moves the cost choice of the Sizing tab into the form's junction object, as ScreenForm does:
+    ''' do not include 0, cost report only 2, all 3.
+    ''' </summary>
+    Private Sub TransferOptimizationData()
+        Dim JSpray As CJctSpray
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+        JSpray = FormJctObj.JSpray
+        If OPT_IncludeCost_DoNotInclude.Checked = True Then
+            JSpray.OptimizeFlag = 0
+        ElseIf OPT_IncludeCost_CostReportOnly.Checked Then
+            JSpray.OptimizeFlag = 2
+        ElseIf OPT_IncludeCost_All.Checked = True Then
+            JSpray.OptimizeFlag = 3
+        End If
+        JSpray = Nothing
+    End Sub
+
 End Class

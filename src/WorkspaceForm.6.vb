@@ -298,6 +298,20 @@ Private Sub cmToolbar_Opening(ByVal sender As System.Object, ByVal e As System.C
 
 End Sub
 
+''' <summary>
+''' Switches the junction icons between the classic and the transparent style; the main toolbar's
+''' Alternate Icons item calls it too. The toolbox and the workspace icons are redrawn in the new
+''' style.
+''' </summary>
+Friend Sub mnu_AlternateIconsToolStripMenuItem() Handles AlternateIconsToolStripMenuItem.Click
+    If WorkspacePref.JctIconStyle = JctIconStyleEnum.jcticonstyleClassic Then
+        WorkspacePref.JctIconStyle = JctIconStyleEnum.jcticonstyleTransparent
+    Else
+        WorkspacePref.JctIconStyle = JctIconStyleEnum.jcticonstyleClassic
+    End If
+    UpdateJctImages()
+End Sub
+
     Friend Sub IconRotations(Old As Boolean)
         Dim frm As New IconRotateSet()
         frm.StartPosition = FormStartPosition.CenterScreen

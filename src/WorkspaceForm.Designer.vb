@@ -71,6 +71,7 @@ Partial Class WorkspaceForm
     Friend WithEvents FathomDefaultsToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents tbsepColor As ToolStripSeparator
     Friend WithEvents SetAllJunctionColorsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AlternateIconsToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents pnlUndefined As Panel
     Friend WithEvents pnlDiagram As AFTPanel
 End Class

@@ -66,6 +66,7 @@ Partial Class WorkspaceForm
         Me.FathomDefaultsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.tbsepColor = New System.Windows.Forms.ToolStripSeparator()
         Me.SetAllJunctionColorsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AlternateIconsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.pnlDiagram = New AFTPanel()
         Me.DiagramWS = New AFTDiagram()
         Me.DiagramRenumber = New Northwoods.Go.GoOverview()
@@ -501,7 +502,7 @@ Partial Class WorkspaceForm
         '
         'cmToolbar
         '
-        Me.cmToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SetAsDefaultToolStripMenuItem, Me.ToolStripMenuItem1, Me.UserDefaultsToolStripMenuItem, Me.FathomDefaultsToolStripMenuItem, Me.tbsepColor, Me.SetAllJunctionColorsToolStripMenuItem})
+        Me.cmToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SetAsDefaultToolStripMenuItem, Me.ToolStripMenuItem1, Me.UserDefaultsToolStripMenuItem, Me.FathomDefaultsToolStripMenuItem, Me.tbsepColor, Me.SetAllJunctionColorsToolStripMenuItem, Me.AlternateIconsToolStripMenuItem})
         Me.cmToolbar.Name = "cmToolbar"
         '
         'SetAsDefaultToolStripMenuItem
@@ -523,6 +524,11 @@ Partial Class WorkspaceForm
         '
         Me.SetAllJunctionColorsToolStripMenuItem.Name = "SetAllJunctionColorsToolStripMenuItem"
         Me.SetAllJunctionColorsToolStripMenuItem.Text = "Set All Junction Colors..."
+        '
+        'AlternateIconsToolStripMenuItem
+        '
+        Me.AlternateIconsToolStripMenuItem.Name = "AlternateIconsToolStripMenuItem"
+        Me.AlternateIconsToolStripMenuItem.Text = "Alternate Icons"
         '
         'ToolStripMenuItem1
         '

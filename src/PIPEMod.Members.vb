@@ -1,0 +1,60 @@
+Option Strict Off
+Option Explicit On
+
+' Routines of PIPEMod that the pipe class, the pipe and heat exchanger forms and the importers use
+' and no file of the first commit declares.
+Partial Module PIPEMod
+
+    ''' <summary>
+    ''' Name of a friction model (pipe RoughnessType), as the material form's combo names them;
+    ''' the grid and pop-up show it for the models that have no value of their own to show.
+    ''' </summary>
+    Friend Function GetRoughText(ByVal RoughType As Integer) As String
+        Select Case RoughType
+            Case RoughnessTypes.roughTypeAbsoluteHW
+                GetRoughText = "Absolute Roughness"
+            Case RoughnessTypes.roughTypeIncrementalHW
+                GetRoughText = "Relative Roughness"
+            Case RoughnessTypes.roughTypeC_HazenW
+                GetRoughText = "Hazen-Williams C"
+            Case RoughnessTypes.roughtype_FF
+                GetRoughText = "Explicit Friction Factor"
+            Case RoughnessTypes.roughtype_FL
+                GetRoughText = "Frictionless"
+            Case RoughnessTypes.roughtype_R
+                GetRoughText = "Resistance"
+            Case RoughnessTypes.roughTypeCustomVsCompDataHW
+                GetRoughText = "Custom vs Component Data"
+            Case RoughnessTypes.roughTypeMultiValueWH
+                GetRoughText = "Multi-Value"
+            Case RoughnessTypes.roughTypeMultiSlopeWH
+                GetRoughText = "Multi-Slope"
+            Case Else
+                GetRoughText = ""
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Fills a friction model combo with the models a user picks (name and RoughnessType value).
+    ''' </summary>
+    Friend Sub Load_Roughness_Text(ByVal LocalCombo As AFTComboBox)
+        Dim RoughType As RoughnessTypes
+        With LocalCombo
+            .BindStart()
+            For Each RoughType In New RoughnessTypes() {RoughnessTypes.roughTypeAbsoluteHW, RoughnessTypes.roughTypeIncrementalHW, RoughnessTypes.roughTypeC_HazenW, RoughnessTypes.roughtype_FF, RoughnessTypes.roughtype_FL, RoughnessTypes.roughtype_R}
+                .AFTListAdd(GetRoughText(RoughType), CInt(RoughType))
+            Next RoughType
+            .BindEnd()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' True when the pipe at PipeIndex has additional losses (fittings) listed.
+    ''' </summary>
+    Friend Function AddnlLossExist(ByVal PipeIndex As Integer) As Boolean
+        If EXE_Mode Then On Error Resume Next
+        AddnlLossExist = False
+        AddnlLossExist = PipeObj(PipeIndex).AddLossObj.NumAddLosses > 0
+    End Function
+
+End Module
