@@ -35,6 +35,9 @@ Public Class AFTListBox
         mBinding = False
         BeginUpdate()
         Items.Clear()
+        For Each Item As AFTListItem In mAFTList
+            Item.ListBox = Me
+        Next
         Items.AddRange(mAFTList.ToArray())
         EndUpdate()
         SelectedIndex = -1
@@ -44,13 +47,13 @@ Public Class AFTListBox
     ''' Adds an entry; outside a BindStart/BindEnd fill it shows at once.
     ''' </summary>
     Public Sub AFTListAdd(ByVal Name As Object, Optional ByVal Value As Object = Nothing)
-        Dim Item As New AFTListItem(CStr(Name), Value)
+        Dim Item As New AFTListItem(CStr(Name), Value) With {.ListBox = Me}
         mAFTList.Add(Item)
         If Not mBinding Then Items.Add(Item)
     End Sub
 
     Public Sub AFTListInsert(ByVal Index As Integer, ByVal Name As Object, Optional ByVal Value As Object = Nothing)
-        Dim Item As New AFTListItem(CStr(Name), Value)
+        Dim Item As New AFTListItem(CStr(Name), Value) With {.ListBox = Me}
         mAFTList.Insert(Index, Item)
         If Not mBinding Then Items.Insert(Index, Item)
     End Sub

@@ -7,6 +7,11 @@ Public Class AFTListItem
     Public Property Name As String = ""
     Public Property Value As Object
 
+    ''' <summary>
+    ''' The list control that shows the entry.
+    ''' </summary>
+    Public Property ListBox As Object
+
     Public Sub New()
     End Sub
 

@@ -418,7 +418,7 @@ NoError:
         Exit Sub
 
 BTN_Constants_Click_Error:
-        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Caption)
+        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Me.Text)
         Resume Next
 
     End Sub
@@ -574,7 +574,7 @@ BTN_Constants_Click_Error:
         Exit Sub
 
 BTN_Jump_Click_err:
-        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Caption)
+        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Me.Text)
         Resume Next
 
     End Sub
@@ -590,7 +590,7 @@ BTN_Jump_Click_err:
         Exit Sub
 
 BTN_OK_Click_Error:
-        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Caption)
+        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Me.Text)
         Resume Next
 
     End Sub
@@ -611,7 +611,7 @@ BTN_OK_Click_Error:
         Exit Sub
 
 ShowCustomJctEdit_Error:
-        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Caption)
+        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Me.Text)
         Resume Next
 
     End Sub

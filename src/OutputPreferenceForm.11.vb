@@ -314,7 +314,7 @@ Partial Friend Class OutputPreferenceForm
 
         LST_ShowJcts.SelectedIndex = -1
         ' The count is shown against MaxJctIndex, not against the number of rows.
-        LBL_JctCount.Text = RENVEVIAFittings_NET.CommonControls.BuildSelectedItemCountDescription(LST_ShowJcts, MaxJctIndex, "Selected:")
+        LBL_JctCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_ShowJcts, MaxJctIndex, "Selected:")
 
     End Sub
 
@@ -330,7 +330,7 @@ Partial Friend Class OutputPreferenceForm
         Next
 
         LST_ShowPipes.SelectedIndex = -1
-        LBL_PipeCount.Text = RENVEVIAFittings_NET.CommonControls.BuildSelectedItemCountDescription(LST_ShowPipes, MaxPipeIndex, "Selected:")
+        LBL_PipeCount.Text = CommonControls.BuildSelectedItemCountDescription(LST_ShowPipes, MaxPipeIndex, "Selected:")
 
     End Sub
 

@@ -57,4 +57,26 @@ Partial Module PIPEMod
         AddnlLossExist = PipeObj(PipeIndex).AddLossObj.NumAddLosses > 0
     End Function
 
+    ''' <summary>
+    ''' Sets the workspace's largest and smallest pipe diameter (WorkspacePref.MaxDiameter and
+    ''' MinDiameter, in feet) from the defined pipes; with none they keep their starting values
+    ''' (-999999 and 999999).
+    ''' </summary>
+    Friend Sub FindMaxMinDia()
+        Dim i As Integer
+        Dim Dia As Single
+
+        If EXE_Mode Then On Error Resume Next
+
+        WorkspacePref.MaxDiameter = -999999
+        WorkspacePref.MinDiameter = 999999
+        For i = 1 To MaxPipeIndex
+            If IsPipeDefined(i) Then
+                Dia = CSng(PipeObj(i).IDFeet(diaChangeEnum.diaInput))
+                If Dia > WorkspacePref.MaxDiameter Then WorkspacePref.MaxDiameter = Dia
+                If Dia < WorkspacePref.MinDiameter Then WorkspacePref.MinDiameter = Dia
+            End If
+        Next i
+    End Sub
+
 End Module

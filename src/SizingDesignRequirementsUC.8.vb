@@ -29,7 +29,7 @@ Partial Friend Class SizingDesignRequirementsUC
 			Exit Sub
 		End If
 		
-        If PanelLockStatus(pnlDesignReqObj) Then Exit Sub
+        If OptimizationData.PanelLockStatus(3) Then Exit Sub
 
         ' The cursor is only changed after the early exits above, so those exits leave the
         ' caller's cursor as it was.
