@@ -28,4 +28,7 @@ Partial Class CExcelExportManager
     Private Const optobjVelocityTerminal As Integer = 9
     Private Const optobjSizeMass As Integer = 10
     Private Const optobjSizeVolume As Integer = 11
+    ' Source key "All" of the Excel export grid: ExcelExportManagerForm.6.vb's GetKeyFromSource and
+    ' GetObjectFromKey map ALL_STRING to and from -1000.
+    Friend Const ALL_COMPONENTS As Integer = -1000
 End Class

@@ -254,12 +254,12 @@ Partial Friend Class CJctCheckValve
 			' the raw points.
 			If DecelCurveFitType = 1 Then
 				' a curve fit.  use the coefficients
-                TempYValue = get_DecelCurveFitConstant(0)
+                TempYValue = DecelCurveFitConstant(0)
                 For ConstIndex As Integer = 1 To (DecelNumCurveFitConsts - 1)
                     ' The coefficients are in the user's x units, so each power of x is divided by
                     ' the same power of XFiddleFactor. This gives c0 + c1*(x/f) + c2*(x/f)^2, and
                     ' so on.
-                    TempYValue = TempYValue + (get_DecelCurveFitConstant(ConstIndex) * (YValue ^ ConstIndex)) / (XFiddleFactor ^ ConstIndex)
+                    TempYValue = TempYValue + (DecelCurveFitConstant(ConstIndex) * (YValue ^ ConstIndex)) / (XFiddleFactor ^ ConstIndex)
                 Next
             Else
                 ' x is converted back into the user's units before the lookup.

@@ -105,4 +105,167 @@ Partial Friend Class CJctCheckValve
         End With
     End Sub
 
+    ''' <summary>
+    ''' Loss multipliers use eight Y groups, as AddLossMultiplier_Arrow fills them. Both scalar
+    ''' multipliers reset to 1 whether or not the table is released.
+    ''' </summary>
+    Public Sub ClearAllLossMultipliers(Optional ByRef TerminateObject As Boolean = False)
+        If TerminateObject Then
+            mvarLossMultipliers = Nothing
+        Else
+            With mvarLossMultipliers
+                .ClearAllXYData()
+                .ResetNumYGroups(8)
+                .XUnits = "None"
+                .YUnits(1) = "None"
+                .YUnits(2) = "None"
+                .YUnits(3) = "None"
+                .YUnits(4) = "None"
+                .YUnits(5) = "None"
+                .YUnits(6) = "None"
+                .YUnits(7) = "None"
+                .YUnits(8) = "None"
+            End With
+        End If
+        mvarLossMultiplierValue = 1
+        mvarCdAMultiplierValue = 1
+    End Sub
+
+    ''' <summary>
+    ''' Reads the fields in the order BuildJctTypeData writes them (CustomJctDataOnly leaves out the
+    ''' same blocks). Data sets are cleared before they are parsed.
+    ''' </summary>
+    Public Sub ParseJctTypeData(ByRef DataString As String, ByRef IPos As Integer, ByRef SepType As Integer, ByRef CustomJctDataOnly As Boolean, ByRef DataStringVersion As Integer, ByRef ErrFlag As Integer, Optional ByRef OrigFileAppNum As GlobalMod.appNumbers = GlobalMod.appNumbers.appNumberCurrent, Optional ByRef ConvertFromVer As Single = 0)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim I As Integer
+        Dim NumConstraints As Integer
+        Dim iT As Integer
+        Dim sT As Single
+        Dim tT As String = ""
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : LossType = iT
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : PressureType = iT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : PressureUnits = tT
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : FlowType = iT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : FlowUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : MaxGraphX = sT
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : CurveFitType = iT
+        READMOD.GetIntegerData(DataString, IPos, SepType, NumCurveFitConsts, ErrFlag)
+        If NumCurveFitConsts > 0 Then ReDim mvarCurveFitConstant(NumCurveFitConsts - 1)
+        For I = 0 To NumCurveFitConsts - 1
+            READMOD.GetSingleData(DataString, IPos, SepType, mvarCurveFitConstant(I), ErrFlag)
+        Next I
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : ValveState = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : RestrictedArea = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : RestrictedAreaUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, mvarUserLossValue, ErrFlag)
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : mvarBaseAreaType = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : mvarBaseAreaValue = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : mvarBaseAreaUnits = tT
+
+        ClearAllLossMultipliers(False)
+        mvarLossMultipliers.ParseDataSetData(DataString, IPos, True)
+
+        If Not CustomJctDataOnly Then
+            READMOD.GetIntegerData(DataString, IPos, SepType, mvarOptimizeFlag, ErrFlag)
+            READMOD.GetIntegerData(DataString, IPos, SepType, NumConstraints, ErrFlag)
+            ClearConstraints()
+            For I = 1 To NumConstraints
+                READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True)
+                tT = CommonStrings.AddFluidComma(tT, True)
+                AddConstraint(tT)
+            Next I
+            READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True)
+            JctCostDBDesc = CommonStrings.AddFluidComma(tT, True)
+        End If
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : DeltaPressureType = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DeltaPressure = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : DeltaPressureUnits = tT
+
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : FD = sT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : FL = sT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : ID = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : IDUnits = tT
+
+        If Not CustomJctDataOnly Then
+            READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : PctDependentValues = iT
+            READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : TransientSpecialCondition = iT
+            ClearAllTransientData(0)
+            mvarTransientData(0).ParseDataSetData(DataString, IPos, True)
+            ClearAllTransientData(1)
+            mvarTransientData(1).ParseDataSetData(DataString, IPos, True)
+            READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : CloseVelocity = sT
+            READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : CloseVelocityUnits = tT
+        End If
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : RefDensityType = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : RefDensityUserValue = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : RefDensityUserUnits = tT
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : AllowOpenInTransient = iT
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : ValveInertiaModel = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DiskInertiaUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : DiskInertiaUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : LengthToCGUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : LengthToCGUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DiskAreaUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : DiskAreaUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DiskWeightUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : DiskWeightUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : SpringConstantUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : SpringConstantUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : ValveClosedTorqueUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : ValveClosedTorqueUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : ThetaMin = sT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : ThetaMax = sT
+        With mvarValveLossVsTheta
+            .ClearAllXYData()
+            .ParseDataSetData(DataString, IPos, True)
+        End With
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : DynamicPerformanceDataSource = iT
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : ValveOrientationType = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : ValveOrientationAngle = sT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DiskWeightUser_Trans = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : DiskWeightUserUnits_Trans = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DiskAreaUser_Trans = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : DiskAreaUserUnits_Trans = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : MaxTravelLengthUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : MaxTravelLengthUserUnits = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : SpringConstantUser_Trans = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : SpringConstantUserUnits_Trans = tT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : ValveClosedForceUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : ValveClosedForceUserUnits = tT
+        With mvarValveLossVsTranslation
+            .ClearAllXYData()
+            .ParseDataSetData(DataString, IPos, True)
+        End With
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : FluidMassType = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : FluidMassUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : FluidMassUserUnits = tT
+
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : PerformanceDataType = iT
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : MinFullOpenVelocityUser = sT
+        READMOD.GetStringData(DataString, IPos, SepType, tT, ErrFlag, True) : MinFullOpenVelocityUserUnits = tT
+
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DecelMaxGraphX = sT
+        READMOD.GetIntegerData(DataString, IPos, SepType, iT, ErrFlag) : DecelCurveFitType = iT
+        READMOD.GetIntegerData(DataString, IPos, SepType, DecelNumCurveFitConsts, ErrFlag)
+        If DecelNumCurveFitConsts > 0 Then ReDim mvarDecelCurveFitConstant(DecelNumCurveFitConsts - 1)
+        For I = 0 To DecelNumCurveFitConsts - 1
+            READMOD.GetSingleData(DataString, IPos, SepType, mvarDecelCurveFitConstant(I), ErrFlag)
+        Next I
+        With mvarDecelUserRawData
+            .ClearAllXYData()
+            .ParseDataSetData(DataString, IPos, True)
+        End With
+
+        READMOD.GetSingleData(DataString, IPos, SepType, sT, ErrFlag) : DecelWindowSize = sT
+
+    End Sub
+
 End Class

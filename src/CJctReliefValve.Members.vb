@@ -91,4 +91,9 @@ Partial Friend Class CJctReliefValve
         End With
     End Sub
 
+    ' Slots of mvarTransientData: the opening rate table is read and written first (slot 0), the
+    ' closing rate table second (slot 1), as BuildJctTypeData writes mvarTransientData(0) and (1).
+    Private Const MaxUserOpeningRateFcn As Integer = 0
+    Private Const MaxUserClosingRateFcn As Integer = 1
+
 End Class

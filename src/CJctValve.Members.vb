@@ -110,4 +110,11 @@ Partial Friend Class CJctValve
         TempStorage = TempStorage & COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
     End Sub
 
+    ''' <summary>Unselects every model data parameter of the valve.</summary>
+    Public Sub ClearAllJctTypeMDParams()
+        If EXE_Mode Then On Error Resume Next
+        mvarNumMDParameters = 0
+        ReDim mvarMDParameters(1)
+    End Sub
+
 End Class

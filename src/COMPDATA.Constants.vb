@@ -46,4 +46,10 @@ Partial Module COMPDATA
     Private Const SeparatorJct As Integer = 26
     Private Const WeirJct As Integer = 28
     Private Const TurbineJct As Integer = 29
+    ' Integer cell data of the Excel export grid (ExcelExportManagerForm): GetObjectFromKey maps -1 to None
+    ' and -999, -9999 and -99999 (CExcelExportManager.DOES_NOT_EXIST_VALUE) to N/A; the N/A marker takes
+    ' -999, the undefined parameter -9999.
+    Friend Const NoneType As Integer = -1
+    Friend Const NA_INTEGER As Integer = -999
+    Friend Const UNDEFINEDPARAM As Integer = -9999
 End Module

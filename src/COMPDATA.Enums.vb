@@ -276,4 +276,11 @@ Partial Module COMPDATA
         SPECIFIED_FLOW = 111
         REAL_GAS_COMPRESSIBLE = 112
     End Enum
+    ' Indices of a control valve's control transients in its TransientData: ControlValveForm.9.vb loads
+    ' transient 0 into the first grid and repeat box and 1 into the second; ControlValveForm.6.vb's arms for
+    ' 2 and 3 are the failure transients.
+    Public Enum JctInfo
+        InletControlTransIndex = 0
+        OutletControlTransIndex = 1
+    End Enum
 End Module
