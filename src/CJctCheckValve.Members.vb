@@ -268,4 +268,20 @@ Partial Friend Class CJctCheckValve
 
     End Sub
 
+    ''' <summary>
+    ''' Copies another check valve's type data by writing it and reading it back
+    ''' (BuildJctTypeData, ParseJctTypeData).
+    ''' </summary>
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+        Dim Data As String
+        Dim IPos As Integer = 2
+        Dim ErrFlag As Integer
+
+        If EXE_Mode Then On Error Resume Next
+        If Not TypeOf OtherJct.SpecificJunctionType Is CJctCheckValve Then Exit Sub
+
+        Data = OtherJct.JCheckValve.BuildJctTypeData(False)
+        ParseJctTypeData(Data, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
+    End Sub
+
 End Class

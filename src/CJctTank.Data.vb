@@ -340,4 +340,24 @@ Partial Friend Class CJctTank
 
     End Function
 
+    ''' <summary>
+    ''' Copies another tank's type data by writing it and reading it back (BuildJctTypeData,
+    ''' ParseJctTypeData); the per-pipe block follows the other tank's pipe count.
+    ''' </summary>
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+        Dim Data As String
+        Dim IPos As Integer = 2
+        Dim ErrFlag As Integer
+        Dim SavedNumPipes As Integer
+
+        If EXE_Mode Then On Error Resume Next
+        If OtherJct.JctType <> TANK_JUNCTION Then Exit Sub
+
+        Data = OtherJct.JTank.BuildJctTypeData(False)
+        SavedNumPipes = NumJctTypePipes
+        NumJctTypePipes = OtherJct.JTank.NumJctTypePipes
+        ParseJctTypeData(Data, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
+        NumJctTypePipes = SavedNumPipes
+    End Sub
+
 End Class

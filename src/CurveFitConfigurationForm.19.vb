@@ -281,7 +281,7 @@ Partial Friend Class CurveFitConfigurationForm
         LoadCurveFitComponents()
 
         'THIS IS TO FORCE RECALCULATION OF THE AREAS
-        set_ItemSelectedToFitCurve(ColDataType(2), True)
+        ItemSelectedToFitCurve(ColDataType(2)) = True
 
         LoadFlag = False
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor

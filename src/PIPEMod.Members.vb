@@ -11,23 +11,23 @@ Partial Module PIPEMod
     ''' </summary>
     Friend Function GetRoughText(ByVal RoughType As Integer) As String
         Select Case RoughType
-            Case RoughnessTypes.roughTypeAbsoluteHW
+            Case Global.CodeBase.RoughnessTypes.roughTypeAbsoluteHW
                 GetRoughText = "Absolute Roughness"
-            Case RoughnessTypes.roughTypeIncrementalHW
+            Case Global.CodeBase.RoughnessTypes.roughTypeIncrementalHW
                 GetRoughText = "Relative Roughness"
-            Case RoughnessTypes.roughTypeC_HazenW
+            Case Global.CodeBase.RoughnessTypes.roughTypeC_HazenW
                 GetRoughText = "Hazen-Williams C"
-            Case RoughnessTypes.roughtype_FF
+            Case Global.CodeBase.RoughnessTypes.roughtype_FF
                 GetRoughText = "Explicit Friction Factor"
-            Case RoughnessTypes.roughtype_FL
+            Case Global.CodeBase.RoughnessTypes.roughtype_FL
                 GetRoughText = "Frictionless"
-            Case RoughnessTypes.roughtype_R
+            Case Global.CodeBase.RoughnessTypes.roughtype_R
                 GetRoughText = "Resistance"
-            Case RoughnessTypes.roughTypeCustomVsCompDataHW
+            Case Global.CodeBase.RoughnessTypes.roughTypeCustomVsCompDataHW
                 GetRoughText = "Custom vs Component Data"
-            Case RoughnessTypes.roughTypeMultiValueWH
+            Case Global.CodeBase.RoughnessTypes.roughTypeMultiValueWH
                 GetRoughText = "Multi-Value"
-            Case RoughnessTypes.roughTypeMultiSlopeWH
+            Case Global.CodeBase.RoughnessTypes.roughTypeMultiSlopeWH
                 GetRoughText = "Multi-Slope"
             Case Else
                 GetRoughText = ""
@@ -38,10 +38,10 @@ Partial Module PIPEMod
     ''' Fills a friction model combo with the models a user picks (name and RoughnessType value).
     ''' </summary>
     Friend Sub Load_Roughness_Text(ByVal LocalCombo As AFTComboBox)
-        Dim RoughType As RoughnessTypes
+        Dim RoughType As Global.CodeBase.RoughnessTypes
         With LocalCombo
             .BindStart()
-            For Each RoughType In New RoughnessTypes() {RoughnessTypes.roughTypeAbsoluteHW, RoughnessTypes.roughTypeIncrementalHW, RoughnessTypes.roughTypeC_HazenW, RoughnessTypes.roughtype_FF, RoughnessTypes.roughtype_FL, RoughnessTypes.roughtype_R}
+            For Each RoughType In New Global.CodeBase.RoughnessTypes() {Global.CodeBase.RoughnessTypes.roughTypeAbsoluteHW, Global.CodeBase.RoughnessTypes.roughTypeIncrementalHW, Global.CodeBase.RoughnessTypes.roughTypeC_HazenW, Global.CodeBase.RoughnessTypes.roughtype_FF, Global.CodeBase.RoughnessTypes.roughtype_FL, Global.CodeBase.RoughnessTypes.roughtype_R}
                 .AFTListAdd(GetRoughText(RoughType), CInt(RoughType))
             Next RoughType
             .BindEnd()
@@ -78,5 +78,26 @@ Partial Module PIPEMod
             End If
         Next i
     End Sub
+
+    ''' <summary>
+    ''' Name of a pipe cross-section (CPipe.Geometry, eGeometryType), for the grid, the pop-up and
+    ''' the geometry combos; the names follow the material form's geometry combo.
+    ''' </summary>
+    Friend Function GeometryText(ByVal Geometry As Integer) As String
+        Select Case Geometry
+            Case eGeometryType.PipeGeom_Cylinder
+                GeometryText = "Cylindrical Pipe"
+            Case eGeometryType.PipeGeom_Annulus
+                GeometryText = "Annulus"
+            Case eGeometryType.PipeGeom_FlowArea
+                GeometryText = "Non-Cylindrical Conduit"
+            Case eGeometryType.PipeGeom_Coil
+                GeometryText = "Coiled Pipe"
+            Case eGeometryType.PipeGeom_Duct
+                GeometryText = "Rectangular Conduit"
+            Case Else
+                GeometryText = ""
+        End Select
+    End Function
 
 End Module
