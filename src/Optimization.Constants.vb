@@ -79,10 +79,13 @@ Partial Module Optimization
     Private Const CdAType As Integer = 0
     Private Const ptHydraulicPump As Integer = 0
     Private Const ptCompressor As Integer = 1
-    Private Const ImpellerDiameter As Integer = 0
-    Private Const DeltaP As Integer = 0
+    ' CJctPump codes the impeller variation as 0 base, 1 ratio, 2 diameter.
+    Private Const ImpellerDiameter As Integer = 2
+    ' Pump ControlType (CJctPump.15): 0 speed, 1 vol. flow, 2 mass flow, 3 disch. head, 4 disch. pressure,
+    ' 5 suction head, 6 suction pressure. The suction controls are the ones Optimization.13 cannot design.
+    Private Const DeltaP As Integer = 5
     Private Const VarSpeedCtrl As Integer = 0
-    Private Const PressureCtrl As Integer = 0
+    Private Const PressureCtrl As Integer = 4
     Private Const optCostCatEngineer As Integer = 1
     Private Const optCostCatMonetary As Integer = 23
     ' As OptimizationCostReportItems.
@@ -100,4 +103,6 @@ Partial Module Optimization
     Private Const optparamCodeSPMANUF As Integer = 0
     Private Const optparamCodeJCTMANUFACTURER As Integer = 0
     Private Const optlevelContinuous As Integer = 0
+    ' Pump ControlType 6, suction pressure (CJctPump.15.vb names types 0 to 6; 6 is "Suction Pressure").
+    Private Const Pressure06 As Integer = 6
 End Module

@@ -34,4 +34,12 @@ Partial Module Optimization
         NLPQL
         ParticleSwarm
     End Enum
+
+    ' Energy cost source of the cost settings (CostInfoType.EnergyCostSource): DiagramTreeNodeDetailItem.vb
+    ' shows the "Fixed Energy Cost" line when it is 1, as SolveMod.11.vb does for fixedcostvalue.
+    Partial Friend Structure CostInfoType
+        Public Enum EnergyCostSourceEnum
+            fixedcostvalue = 1
+        End Enum
+    End Structure
 End Module

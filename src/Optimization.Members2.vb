@@ -9,45 +9,52 @@ Partial Module Optimization
     ''' (CalcConstraintValue_Arrow gets ConstraintInputUserUnits beside it), so the limit is kept
     ''' in those same units, as entered.
     ''' </summary>
-    Friend Function GetConstraintInputValue(ByVal LocalConstraintType As Integer, ByVal ConstraintValue As Double,
+    Friend Function GetConstraintInputValue(ByVal LocalConstraintType As Integer, ByVal InputValue As Double,
                                             ByVal ConstraintUnits As String) As Double
 
         If EXE_Mode Then On Error Resume Next
 
-        GetConstraintInputValue = ConstraintValue
+        GetConstraintInputValue = InputValue
 
     End Function
 
     ''' <summary>
-    ''' Rates every active constraint of the current design. MaxViolation returns the largest
-    ''' normalized margin (positive means a limit is crossed). The result is True when any
-    ''' constraint is violated, that is when CalcConstraintValue_Arrow gives it status 2 (margin
-    ''' above CTMIN(AddPad)).
+    ''' Reads the constraint values of the current design as UpdateConstraintValues last left them
+    ''' (positive means a limit is crossed). MaxViolation returns the largest of them. The result is
+    ''' True when any exceeds the constraint tolerance CTMIN(AddPad).
     ''' </summary>
     Friend Function ConstraintViolated(ByRef MaxViolation As Single, Optional ByRef AddPad As Boolean = True) As Boolean
 
         Dim i As Integer
-        Dim Margin As Double
-        Dim Status As Integer
         Dim Violated As Boolean
+        Dim Tolerance As Single
 
         If EXE_Mode Then On Error Resume Next
 
         Violated = False
         MaxViolation = 0
+        Tolerance = CTMIN(AddPad)
 
         For i = 1 To NumConstraints
-            Margin = 0
-            Status = 0
-            CalcConstraintValue_Arrow(ConstraintType(i), ConstraintPointer(i), ConstraintInputValues(i), ConstraintInputUserUnits(i),
-                                      True, -1, "None", Margin, Status, AddPad)
-            If i = 1 Or Margin > MaxViolation Then MaxViolation = CSng(Margin)
-            If Status = 2 Then Violated = True
+            If i = 1 Or ConstraintValue(i) > MaxViolation Then MaxViolation = CSng(ConstraintValue(i))
+            If ConstraintValue(i) > Tolerance Then Violated = True
         Next i
 
         ConstraintViolated = Violated
 
     End Function
+
+    ''' <summary>
+    ''' After a solver run: brings the constraint values up to date with the latest results, then the
+    ''' objective function (and with SetObjectiveScale its scale factor), which rates the design
+    ''' against those constraint values.
+    ''' </summary>
+    Friend Sub UpdateOptimizationParameters(ByVal SetObjectiveScale As Boolean)
+
+        UpdateConstraintValues()
+        UpdateObjectiveFunction(SetObjectiveScale)
+
+    End Sub
 
     ''' <summary>
     ''' Checks Value of design variable DV against the discrete sizes of its pipe's size range, with
@@ -126,6 +133,49 @@ Partial Module Optimization
         If NumSizes > 0 Then
             If Not FoundUpper Then NearUpper = MaxSize
             If Not FoundLower Then NearLower = MinSize
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds UniquePipeSet, one entry per material/size/type, from every pipe in the model and
+    ''' every discrete size of every pipe size range, so that SetPipeCosts finds the cost data per
+    ''' unique pipe. Each pipe keeps the index of its entry in UniquePipeIndex and each discrete size
+    ''' in its own UniquePipeIndex. A size range enters with the negative of its index as the pipe
+    ''' number, which is how CUniquePipeManager.AddPipe takes its cost databases from the range.
+    ''' </summary>
+    Friend Sub SetUniquePipes()
+
+        Dim PipeIndex As Integer
+        Dim RangeIndex As Integer
+        Dim SizeIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        If UniquePipeSet Is Nothing Then
+            UniquePipeSet = New CUniquePipeManager
+        Else
+            UniquePipeSet.Clear()
+        End If
+
+        For PipeIndex = 1 To MaxPipeIndex
+            If PipeObj(PipeIndex) IsNot Nothing Then
+                With PipeObj(PipeIndex)
+                    .UniquePipeIndex = UniquePipeSet.AddPipe(.Material, .Size, .MaterialType, .Number, PipeIndex)
+                End With
+            End If
+        Next PipeIndex
+
+        If PipeSizeRange IsNot Nothing Then
+            For RangeIndex = 1 To PipeSizeRange.Length - 1
+                For SizeIndex = 1 To PipeSizeRange(RangeIndex).NumDiscreteSizes
+                    PipeSizeRange(RangeIndex).DiscreteSizeList(SizeIndex).UniquePipeIndex =
+                        UniquePipeSet.AddPipe(PipeSizeRange(RangeIndex).Material,
+                                              PipeSizeRange(RangeIndex).DiscreteSizeList(SizeIndex).MSize,
+                                              PipeSizeRange(RangeIndex).DiscreteSizeList(SizeIndex).MType,
+                                              -RangeIndex, 0)
+                Next SizeIndex
+            Next RangeIndex
         End If
 
     End Sub

@@ -51,4 +51,6 @@ Partial Class PumpForm
     Private Const PMP_FANBLOWER As Integer = 3
     Private Const PMP_PAT As Integer = 4
     Private Const PRESSURE_STAGNATION As Integer = 1
+    ' SystemData.VariableProperties: 0 (False) keeps the system density (SolveMod.58.vb tests it = False).
+    Private Const DensityConstant As Integer = 0
 End Class

@@ -71,7 +71,7 @@ Partial Module SolveMod
             TempValue = 1.0#
             ' On this branch UnitStr gets no other value, so the case 1 text below relies on this
             ' call filling it. The converted value of 1.0 is not read afterwards.
-            UnitConversion.CnvToAbsPress(TempValue, ParameterData.PreferredUnits(6), _
+            UNITS.CnvToAbsPress(TempValue, ParameterData.PreferredUnits(6), _
                                          ConvertedValue, UnitStr)
         End If
 

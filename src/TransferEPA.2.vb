@@ -38,7 +38,7 @@ Partial Friend Class TransferEPA
         ' Space and tab separate fields. With RemoveEmptyEntries, a run of either counts as one
         ' separator.
         Dim delimiters(1) As Char
-        delimiters(0) = ControlChars.Space
+        delimiters(0) = " "c
         delimiters(1) = ControlChars.Tab
 
         Try
