@@ -180,4 +180,61 @@ Partial Module Optimization
 
     End Sub
 
+    ''' <summary>
+    ''' For each pipe listed (the keys of PipesInError are pipe indexes) whose material, size or type
+    ''' lies outside its candidate set, takes the set's material and the discrete size whose true
+    ''' diameter lies closest to the pipe's inner diameter, then the inner diameter of that catalog
+    ''' entry, in the pipe's own diameter units.
+    ''' </summary>
+    Friend Sub SetPipeMSTsToClosestEquivalentCandSetMST(ByVal PipesInError As Collections.Generic.SortedList(Of Integer, Integer))
+
+        Dim PipeIndex As Integer
+        Dim PSRIndex As Integer
+        Dim j As Integer
+        Dim Closest As Integer
+        Dim PipeID As Double
+        Dim Distance As Double
+        Dim BestDistance As Double
+        Dim PipeMaterialBox As Integer
+        Dim PipeSizeBox As Integer
+        Dim PipeTypeBox As Integer
+        Dim ou As String
+
+        If EXE_Mode Then On Error Resume Next
+
+        For Each PipeKVP As Collections.Generic.KeyValuePair(Of Integer, Integer) In PipesInError
+            PipeIndex = PipeKVP.Key
+            PSRIndex = GetPipeSizeRangeNumber(PipeObj(PipeIndex).PipeSizeRangeName)
+            If PSRIndex > 0 Then
+                If PipeSizeRange(PSRIndex).NumDiscreteSizes > 0 Then
+                    PipeID = PipeObj(PipeIndex).IDFeet(GlobalMod.diaChangeEnum.diaInput)
+                    Closest = 1
+                    BestDistance = Math.Abs(PipeSizeRange(PSRIndex).DiscreteSizeList(1).TrueDiameter - PipeID)
+                    For j = 2 To PipeSizeRange(PSRIndex).NumDiscreteSizes
+                        Distance = Math.Abs(PipeSizeRange(PSRIndex).DiscreteSizeList(j).TrueDiameter - PipeID)
+                        If Distance < BestDistance Then
+                            BestDistance = Distance
+                            Closest = j
+                        End If
+                    Next j
+
+                    With PipeObj(PipeIndex)
+                        .Material = PipeSizeRange(PSRIndex).Material
+                        .Size = PipeSizeRange(PSRIndex).DiscreteSizeList(Closest).MSize
+                        .MaterialType = PipeSizeRange(PSRIndex).DiscreteSizeList(Closest).MType
+
+                        GetPipeMST(.Material, .Size, .MaterialType, PipeMaterialBox, PipeSizeBox, PipeTypeBox)
+                        If PipeTypeBox > 0 Then
+                            ou = .IDUnits
+                            With COMPDATA.PipeMaterialList(PipeMaterialBox).PipeSize(PipeSizeBox).PipeType(PipeTypeBox)
+                                PipeObj(PipeIndex).ID = CSng(.ID * UNITS.Convert_To_Feet(.IDUnits) * UNITS.Convert_From_Feet(ou))
+                            End With
+                        End If
+                    End With
+                End If
+            End If
+        Next
+
+    End Sub
+
 End Module
