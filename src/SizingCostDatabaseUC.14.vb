@@ -117,7 +117,7 @@ Partial Friend Class SizingCostDatabaseUC
             Dim minVal As Single = Single.MinValue
             Dim maxVal As Single = Single.MaxValue
 
-            ApplyEditToChildPipes(row, Sub(r) CalculateRangeOfGridCellVal(r, myCol, minVal, maxVal, GRD_DBModify))
+            ApplyEditToChildPipes(row, Function(r) CalculateRangeOfGridCellVal(r, myCol, minVal, maxVal, GRD_DBModify))
 
 
             ' If either sentinel is unchanged, no range was found and the unit default is returned
