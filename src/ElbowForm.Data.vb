@@ -151,6 +151,7 @@ Partial Friend Class ElbowForm
         End With
 
         Call LoadCommonJctData(Me)
+        If CurrentJctIndex > 0 Then SetPipeLabels(CType(Me, JUNCTION.iCommonJunctionForm), True)
         Call CheckOptionalDataOnTab()
         Call CheckDesignAlertsOnTab()
     End Sub

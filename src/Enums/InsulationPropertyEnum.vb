@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The insulation property numbers of GlobalMod.pipeInsulationPropertyEnum (0 density, 1 conductivity, 2 specific heat).
 Public Enum InsulationPropertyEnum
-    ipThermalConductivity
+    ipThermalConductivity = GlobalMod.pipeInsulationPropertyEnum.pipeInsulationPropertyConductivity
 End Enum
