@@ -91,7 +91,7 @@ Partial Friend Class SizingCostDatabaseUC
                         SetGridCellItalic(GRD_DBModify, False, mouseRow, dbGRDModifyGeneralColEnum.colLabFactors, mouseRow, dbGRDModifyGeneralColEnum.colRestFactors)
                         ' Each child pipe is set to the same default, replacing its own
                         ' multipliers as the prompt warns.
-                        Dim pipeMultModifier As New Edit(Sub(childRow) SetChildPipeMultipliers(childRow, defaultVal))
+                        Dim pipeMultModifier As New Edit(Function(childRow) SetChildPipeMultipliers(childRow, defaultVal))
                         ApplyEditToChildPipes(mouseRow, pipeMultModifier)
                     Else
                         ApplyAllMultCheckStates(GetGridCellDataInteger(GRD_DBModify, mouseRow, dbGRDModifyGeneralColEnum.colCostGroup)) = C1.Win.C1FlexGrid.CheckEnum.Unchecked

@@ -57,4 +57,55 @@ Partial Module SolveMod
         Return PipeFlow
     End Function
 
+    ''' <summary>
+    ''' Puts the final temperature change added at the inflow junction of each pipe, as CalcFinalDH
+    ''' does for enthalpy: valves (PRV, FCV) not in the inadequate state and pumps or sources at
+    ''' the pipe's upstream junction. Both arrays are reallocated with zeros on each call.
+    ''' </summary>
+    Friend Sub CalcFinalDT()
+        Dim PipeIndex, UpJctIndex, JctIndex As Integer
+
+        ReDim DT_In(MaxPipeIndex)
+        ReDim DT_Out(MaxPipeIndex)
+
+        For PipeIndex = 1 To MaxPipeIndex
+            GetPipeUpDownJcts(PipeIndex, UpJctIndex, JctIndex)
+            If PipeObj(PipeIndex).OutputFlowPipe <> 0 Then
+                DT_In(PipeIndex) = 0
+                DT_Out(PipeIndex) = 0
+                If JctObj(UpJctIndex).JctType = CJctCommon.jnctypeEnum.jTypeControlValve And JctObj(UpJctIndex).GetJctState <> GlobalMod.jctstatusEnum.jctstatusInadequate Then
+                    If JctIsPRV(UpJctIndex) Then
+                        DT_In(PipeIndex) = CSng(JctObj(UpJctIndex).OutputTemperatureStag - PipeObj(PipeIndex).OutputTemperatureStag(1))
+                    ElseIf JctIsPSV(UpJctIndex) Then
+                        DT_In(PipeIndex) = 0
+                    ElseIf JctIsFCV(UpJctIndex) Then
+                        DT_In(PipeIndex) = CSng(JctObj(UpJctIndex).OutputTemperatureStag - PipeObj(PipeIndex).OutputTemperatureStag(1))
+                    End If
+                ElseIf JctObj(UpJctIndex).JctType = CJctCommon.jnctypeEnum.jTypePump Or JctObj(UpJctIndex).JctType = CJctCommon.jnctypeEnum.jTypeSource Then
+                    DT_In(PipeIndex) = CSng(JctObj(UpJctIndex).OutputTemperatureStag - PipeObj(PipeIndex).OutputTemperatureStag(1))
+                End If
+            End If
+        Next PipeIndex
+
+    End Sub
+
+    ''' <summary>
+    ''' The hydrostatic pressure difference across a junction: from its outlet elevation
+    ''' (JctElevation(2), the side of its second pipe) to its inlet elevation (JctElevation(1)),
+    ''' with the density of the outlet pipe. The pressure at the junction is the outlet pipe's inlet
+    ''' pressure plus this value.
+    ''' </summary>
+    Friend Function DP_JctHydro(ByRef JctIndex As Integer) As Single
+        Dim PipeIdx As Integer
+        With JctObj(JctIndex)
+            If .NumberOfPipes >= 2 Then
+                PipeIdx = .PipeIndex(2)
+            ElseIf .NumberOfPipes = 1 Then
+                PipeIdx = .PipeIndex(1)
+            End If
+            If PipeIdx <= 0 Then Return 0
+            Return HToP(PipeIdx, G, True, False) * (.JctElevation(2) - .JctElevation(1))
+        End With
+    End Function
+
 End Module
