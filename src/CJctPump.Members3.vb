@@ -46,7 +46,7 @@ Partial Friend Class CJctPump
                     If Me.ControlType = 2 Then
                         ControlValueSolver = Me.ControlValue * Convert_To_lbm_s(Me.ControlUnits) * NumberParallelPumps
                     End If
-                    If SlurryFlowMultiplier > 0 Then ControlValueSolver = ControlValueSolver * SlurryFlowMultiplier
+                    ControlValueSolver = ControlValueSolver * SlurryFlowMultiplier
                 End If
             Case 5, 6
                 If ParentJctIndex > 0 AndAlso Not JctObj(ParentJctIndex).IsGSCVariableTypeUsed(4) Then
