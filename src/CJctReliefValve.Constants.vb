@@ -21,4 +21,6 @@ Partial Class CJctReliefValve
     Private Const Yindex1 As Integer = 0
     Private Const Yindex2 As Integer = 1
     Private Const Yindex3 As Integer = 2
+    ' RemoteLocationType's initial value: the code writes 1 (inlet) and 2 (outlet) and shows no value for this name, so it takes 0, which selects neither.
+    Private Const CurrentProperty As Integer = 0
 End Class

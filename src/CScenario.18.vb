@@ -379,7 +379,7 @@ Partial Friend Class CScenario
                 Call SetupObjectLabel(JctObj(NewJctIndex).GoJunction)
                 JctObj(NewJctIndex).GoJunction.AFTLabel.Text = JctObj(NewJctIndex).LabelText
 
-                Call JctObj(NewJctIndex).GoJunction.AFTAlignLabel(Go.AFTDiagramAlign.TopCenter)
+                Call JctObj(NewJctIndex).GoJunction.AFTAlignLabel(AFTDiagramAlign.TopCenter)
                 Call JctObj(NewJctIndex).UpdateJctLabel(True)
 
                 ' The old junction is morphed into the new one only after the icon and label are

@@ -27,7 +27,7 @@ Partial Friend Class CostDatabaseForm
     ' item is neither kind, the loop still stops and no unit text is set.
     For i = 1 To CostDB.NumberOfCostItems
 
-      If CostDB.CostItem(i).RefersToType = ProjectLibrary.COMPDATA.CCost.RefersTo_ENUM.Material Then
+      If CostDB.CostItem(i).RefersToType = COMPDATA.objtypesEnum.objtypePipe Then
         If CostDB.CostItem(i).CostPer = Optimization.costperEnum.costperLength Then
           CurMaterialCostType = Optimization.costperEnum.costperLength
           testpretoexcel = COMPDATA.ParameterData.PreferredUnits(0)

@@ -37,10 +37,10 @@ Partial Module JUNCTION
         PressureClose
         NeverClose
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' Values from the code: ReliefValveForm.7.vb writes 1 for the inlet and 2 for the outlet, and CJctReliefValve.6.vb reads them so.
     Public Enum remotelocationtypeEnum
-        remoteinlet
-        remoteoutlet
+        remoteinlet = 1
+        remoteoutlet = 2
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum losstypeEnum

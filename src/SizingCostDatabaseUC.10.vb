@@ -8,7 +8,7 @@ Partial Friend Class SizingCostDatabaseUC
 
     Private Sub GRD_DBModify_BeforeEdit(ByVal eventSender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_DBModify.BeforeEdit
         ' A locked panel cancels every edit before any column or row rule is looked at.
-        If OptimizationData.PanelLockStatus(OptimizationInfoForm.CDatabasePanelIndex) = True Then
+        If OptimizationData.PanelLockStatus(SizingConfigPanelForm.sizingpanelButtonsEnum.sizingpanelCostDB) = True Then
             e.Cancel = True
             Exit Sub
         End If
@@ -21,7 +21,7 @@ Partial Friend Class SizingCostDatabaseUC
         End If
 
         'check if this is a new type of cost group (for pipes only and when not optimizing)
-        If selectedTab = dbObjectTypeEnum.dbPipes And OptimizationData.OptimizeLevel <> OptimizationInfoForm.OptimizationLevel.Rulebased Then
+        If selectedTab = dbObjectTypeEnum.dbPipes And OptimizationData.OptimizeLevel <> 2 Then
             'he user can't edit the group name
             If GRD_DBModify.RowData(mouseRow) = dbGRDModifyPipeRowTypeEnum.rowCostGroup AndAlso GRD_DBModify.RowData(mouseRow + 1) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
                 ' A group header directly followed by a "no pipes in group" row is an empty group
@@ -274,7 +274,7 @@ Partial Friend Class SizingCostDatabaseUC
 
     Private Sub GRD_DBAssignments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_DBAssignments.Click
         ' A locked panel ignores clicks entirely, including the right-click menu.
-        If OptimizationData.PanelLockStatus(OptimizationInfoForm.CDatabasePanelIndex) = True Then
+        If OptimizationData.PanelLockStatus(SizingConfigPanelForm.sizingpanelButtonsEnum.sizingpanelCostDB) = True Then
             Exit Sub
         End If
 

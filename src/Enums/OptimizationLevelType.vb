@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Value from the code: SizingCostDatabaseUC.6.vb compares OptimizeLevel with Components where SizingCostDatabaseUC.9.vb and .10.vb make the same pipe-group test against 2.
 Public Enum OptimizationLevelType
-    Components
+    Components = 2
 End Enum
