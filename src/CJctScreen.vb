@@ -3,9 +3,9 @@ Option Explicit On
 
 ''' <summary>
 ''' Screen junction (JctType 14). ScreenType below 4 computes the loss factor from the screen's
-''' open area: 0 wire mesh (JUNCTION.K_Screen_WireMesh), 1 silk thread mesh
-''' (K_Screen_SilkThreadMesh), 2 and 3 perforated plate taken as a sharp-edged orifice of the
-''' open area; 4 and above take the user's K. FlowAreaSolver is the open area in ft2, which sizing
+''' open area through JUNCTION.CalcScreen_K (0 square-edged orifice, 1 round-edged orifice,
+''' 2 wire mesh, 3 woven silk, the order of the form's standard type list); the junction holds no
+''' r/d, so a round-edged screen is taken with r/d 0; 4 and above take the user's K. FlowAreaSolver is the open area in ft2, which sizing
 ''' may change; the ratio is taken against the upstream pipe.
 ''' </summary>
 Friend Class CJctScreen
@@ -110,14 +110,7 @@ Friend Class CJctScreen
             PipeArea = ConnectedPipeAreaFt2(diaChangeType, 1)
             If PipeArea <= 0 Or mvarFlowAreaSolver <= 0 Then Exit Property
             AreaRatio = Math.Min(mvarFlowAreaSolver / PipeArea, 1.0!)
-            Select Case mvarScreenType
-                Case 0
-                    LossValue = JUNCTION.K_Screen_WireMesh(AreaRatio)
-                Case 1
-                    LossValue = JUNCTION.K_Screen_SilkThreadMesh(AreaRatio)
-                Case Else
-                    LossValue = JUNCTION.K_Orifice_SquareEdged(AreaRatio, AreaRatio)
-            End Select
+            LossValue = CSng(JUNCTION.CalcScreen_K(mvarScreenType, AreaRatio, AreaRatio, 0.0!))
         End Get
     End Property
 
