@@ -84,3 +84,66 @@ Friend Module AFTListShared
     End Function
 
 End Module
+
+''' <summary>
+''' The entries of one list control and its fill rules; AFTComboBox, AFTListBox and AFTCheckedListBox
+''' hand their calls to it.
+''' </summary>
+Friend Class AFTListCore
+
+    Friend ReadOnly List As New List(Of AFTListItem)
+    Private mBinding As Boolean
+    Private ReadOnly mOwner As Object
+    Private ReadOnly mItems As IList
+
+    Friend Sub New(ByVal Owner As Object, ByVal Items As IList)
+        mOwner = Owner
+        mItems = Items
+    End Sub
+
+    Friend Sub BindStart()
+        mBinding = True
+        List.Clear()
+        mItems.Clear()
+    End Sub
+
+    Friend Sub BindEnd()
+        mBinding = False
+        mItems.Clear()
+        For Each Item As AFTListItem In List
+            Item.ListBox = mOwner
+            mItems.Add(Item)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Adds an entry at Index (-1: at the end); outside a BindStart/BindEnd fill it shows at once.
+    ''' </summary>
+    Friend Sub Add(ByVal Index As Integer, ByVal Name As Object, ByVal Value As Object)
+        Dim Item As New AFTListItem(CStr(Name), Value) With {.ListBox = mOwner}
+        If Index < 0 Then Index = List.Count
+        List.Insert(Index, Item)
+        If Not mBinding Then mItems.Insert(Index, Item)
+    End Sub
+
+    ''' <summary>
+    ''' The position of the entry whose value (else name) is Key; throws when the list has none.
+    ''' </summary>
+    Friend Function IndexToSelect(ByVal Key As Object) As Integer
+        Dim Index As Integer = FindIndex(List, Key)
+        If Index < 0 Then Throw New ArgumentException("No list entry for " & CStr(Key))
+        Return Index
+    End Function
+
+    Friend Sub ChangeName(ByVal Index As Integer, ByVal NewText As String)
+        List(Index).Name = NewText
+        If Index < mItems.Count Then mItems(Index) = List(Index)
+    End Sub
+
+    Friend Sub Remove(ByVal Index As Integer)
+        If Index < 0 Then Exit Sub
+        List.RemoveAt(Index)
+        If Index < mItems.Count Then mItems.RemoveAt(Index)
+    End Sub
+
+End Class
