@@ -332,4 +332,37 @@ Partial Friend Class CJctCommon
 #End Region
 
     'Added to make sure that junctions don't access the wrong specific type object after misc. addtype functions call objcreate
+
+    ''' <summary>
+    ''' Copies the loss model (loss type and value, loss curve and base area) from OtherJct when both
+    ''' junction types carry one (CJctLossBase); otherwise nothing is copied.
+    ''' </summary>
+    Private Sub CopyPressureDropData(ByRef OtherJct As CJctCommon)
+        Dim ThisLoss As CJctLossBase
+        Dim OtherLoss As CJctLossBase
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        ThisLoss = TryCast(SpecificJunctionType, CJctLossBase)
+        OtherLoss = TryCast(OtherJct.SpecificJunctionType, CJctLossBase)
+        If ThisLoss Is Nothing Or OtherLoss Is Nothing Then Exit Sub
+
+        ThisLoss.LossType = OtherLoss.LossType
+        ThisLoss.LossValueUser = OtherLoss.LossValueUser
+        ThisLoss.BaseAreaType = OtherLoss.BaseAreaType
+        ThisLoss.BaseAreaUnits = OtherLoss.BaseAreaUnits
+        ThisLoss.BaseAreaValue = OtherLoss.BaseAreaValue
+        ThisLoss.CurveFitType = OtherLoss.CurveFitType
+        ThisLoss.NumCurveFitConsts = OtherLoss.NumCurveFitConsts
+        For i = 0 To OtherLoss.NumCurveFitConsts - 1
+            ThisLoss.CurveFitConstant(i) = OtherLoss.CurveFitConstant(i)
+        Next i
+        ThisLoss.MaxGraphX = OtherLoss.MaxGraphX
+        ThisLoss.FlowType = OtherLoss.FlowType
+        ThisLoss.FlowUnits = OtherLoss.FlowUnits
+        ThisLoss.PressureType = OtherLoss.PressureType
+        ThisLoss.PressureUnits = OtherLoss.PressureUnits
+    End Sub
+
 End Class

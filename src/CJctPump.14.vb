@@ -750,4 +750,40 @@ Partial Friend Class CJctPump
         GetImpellerRatio = Ratio
     End Function
 
+    ''' <summary>
+    ''' Returns the pump summary efficiency (decimal) or power (Btu/s) that OutType names, from the
+    ''' solved ideal power, shaft power and pump efficiency and the motor and VFD efficiency curves
+    ''' (taken as 1 where the pump has none).
+    ''' </summary>
+    Public Function GetPowerEffValueAt(ByVal OutType As Integer, ByVal PipeIndex As Integer, ByVal ViscDataExist As Boolean, ByVal UseKnownSpeed As Boolean, ByVal IsEfficiency As Boolean, ByVal AsDecimal As Boolean) As Double
+        Dim MotorEff As Double
+        Dim VFDEff As Double
+
+        MotorEff = CalcMotorEfficiency(PowerBtups)
+        If MotorEff <= COMMON.GetSpecialOutputFlags(0, True) Then MotorEff = 1.0#
+        VFDEff = CalcVFDEfficiency(PowerBtups)
+        If VFDEff <= COMMON.GetSpecialOutputFlags(0, True) Then VFDEff = 1.0#
+
+        Select Case OutType
+            Case pumpsumOutputEnum.pumpsumPumpEff
+                GetPowerEffValueAt = EfficiencyDecimal
+            Case pumpsumOutputEnum.pumpsumMotorEff
+                GetPowerEffValueAt = MotorEff
+            Case pumpsumOutputEnum.pumpsumVFDEff
+                GetPowerEffValueAt = VFDEff
+            Case pumpsumOutputEnum.pumpsumOverallEff
+                GetPowerEffValueAt = EfficiencyDecimal * MotorEff * VFDEff
+            Case pumpsumOutputEnum.pumpsumIdealPower
+                GetPowerEffValueAt = IdealPower
+            Case pumpsumOutputEnum.pumpsumShaftPower
+                GetPowerEffValueAt = PowerBtups
+            Case pumpsumOutputEnum.pumpsumMotorPower
+                GetPowerEffValueAt = PowerBtups / MotorEff
+            Case pumpsumOutputEnum.pumpsumOverallPower
+                GetPowerEffValueAt = PowerBtups / (MotorEff * VFDEff)
+            Case Else
+                GetPowerEffValueAt = COMMON.GetSpecialOutputFlags(3, False)
+        End Select
+    End Function
+
 End Class

@@ -669,4 +669,22 @@ Partial Friend Class CJctTank
         Next i
 
     End Sub
+
+    ''' <summary>
+    ''' Sets each connection's pipe depth in feet (from PipeDepth) and its elevation, the parent
+    ''' junction's first elevation less that depth.
+    ''' </summary>
+    Private Sub SetInitialElevationData()
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For i = 1 To NumJctTypePipes
+            mvarPipeDepthFt(i) = PipeDepth(i)
+            If ParentJctIndex > 0 Then
+                mvarPipeElevFt(i) = JctObj(ParentJctIndex).JctElevation(1) - mvarPipeDepthFt(i)
+            End If
+        Next i
+    End Sub
+
 End Class

@@ -826,5 +826,25 @@ Partial Friend Module COMPDATA
 
 #End Region
 
+    ''' <summary>
+    ''' Applies one parameter change to the pipe or junction numbered ID in the loaded scenario, through
+    ''' the object's own ChangePipeParams or ChangeJctParams.
+    ''' </summary>
+    Friend Function ChangeObjectParams(ByVal ObjType As objtypesEnum, ByVal ID As Integer, ByVal PrameterID As ChangeParamsEnum, ByVal ChangeCode As ChangeCodeEnum, ByVal NewSingleParam As Single, ByVal NewIntParam As Integer, ByVal NewStringParam As String) As ChangeObjErrorEnum
+        Dim ObjIndex As Integer
+
+        Select Case ObjType
+            Case objtypesEnum.objtypePipe
+                ObjIndex = PipeIndexFromTag(ID)
+                If ObjIndex <= 0 Then Return ChangeObjErrorEnum.chngerrObjNotFound
+                Return PipeObj(ObjIndex).ChangePipeParams(PrameterID, ChangeCode, NewSingleParam, NewIntParam, NewStringParam)
+            Case objtypesEnum.objtypeJct
+                ObjIndex = JctIndexFromTag(ID)
+                If ObjIndex <= 0 Then Return ChangeObjErrorEnum.chngerrObjNotFound
+                Return JctObj(ObjIndex).ChangeJctParams(PrameterID, ChangeCode, NewSingleParam, NewIntParam, NewStringParam)
+            Case Else
+                Return ChangeObjErrorEnum.chngerrObjTypeInvalid
+        End Select
+    End Function
 
 End Module

@@ -755,4 +755,14 @@ Partial Module COMPDATA
 
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' The default grid header and fixed column colours for the output and model data grids: the
+    ''' control colour that fixed grid cells take (RENVEVIAGrid's BackColorFixed).
+    ''' </summary>
+    Friend Sub SetGridHeaderColorDefaults(ByRef HeaderColor As Color, ByRef FixedColColor As Color)
+        HeaderColor = SystemColors.Control
+        FixedColColor = SystemColors.Control
+    End Sub
+
 End Module

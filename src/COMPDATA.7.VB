@@ -699,4 +699,16 @@ ErrorHandler:
 
     End Function
 
+    ''' <summary>
+    ''' Raw data error path, just before the program ends: the raw data sets are cleared and the
+    ''' scenario marked empty, so what remains of the model can still be written to a file. Offers
+    ''' the save dialog (not in the Viewer, which cannot save) and returns the user's answer.
+    ''' </summary>
+    Friend Function WriteInitialScenarioDataToFile() As DialogResult
+        Dim Cancel_Op As Boolean
+        If ViewerVersion Then Return DialogResult.No
+        WriteInitialScenarioDataToFile = ShowMessage("Save the model without its raw data sets before closing?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        If WriteInitialScenarioDataToFile = DialogResult.Yes Then SaveProjectDialog(Cancel_Op)
+    End Function
+
 End Module

@@ -69,4 +69,99 @@ Partial Friend Class CPipe
 		LocalGrid.Cols = newGridSize
 		
 	End Sub
+
+	''' <summary>
+	''' Writes the column headers of the model data pipe grid (row 0), one per cell that FillMDGrid
+	''' writes for each parameter, in the order of mvarMDParameters. Column 0 holds the pipe number.
+	''' </summary>
+	Friend Sub LoadMDHeader(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
+		Dim ParamNames As Dictionary(Of Integer, String)
+		Dim Heads As New List(Of String)
+		Dim ParamName As String
+		Dim i, iCol As Integer
+
+		If EXE_Mode Then On Error Resume Next
+
+		' FillMDGrid takes the parameter list from the settings first; the header follows it.
+		TransferMDSettings()
+		ParamNames = GetMDParamDictionary()
+
+		Heads.Add("Pipe")
+		For i = 1 To mvarNumMDParameters
+			ParamName = ""
+			If ParamNames IsNot Nothing AndAlso ParamNames.ContainsKey(mvarMDParameters(i)) Then ParamName = ParamNames(mvarMDParameters(i))
+			Select Case mvarMDParameters(i)
+				Case 14 : ParamName = "Fluid"
+				Case 15 : ParamName = "Fluid Pressure"
+				Case 16 : ParamName = "Fluid Temperature"
+				Case 17 : ParamName = "Fluid Density"
+				Case 18 : ParamName = "Fluid Viscosity"
+				Case 19 : ParamName = "Fluid Vapor Pressure"
+				Case 20 : ParamName = "Fluid Bulk Modulus"
+				Case 121 : ParamName = "Percent Full"
+				Case 130 : ParamName = "Wall Thickness"
+				Case 131 : ParamName = "Modulus of Elasticity"
+				Case 132 : ParamName = "Poisson Ratio"
+				Case 133 : ParamName = "Restraint Type"
+				Case 134 : ParamName = "Restraint Value"
+				Case 135 : ParamName = "Wavespeed"
+				Case 136 : ParamName = "Wavespeed Source"
+				Case 137 : ParamName = "Impedance"
+				Case 139 : ParamName = "Reference Pressure"
+				Case 145 : ParamName = "Rock/Soil Rigidity"
+			End Select
+
+			' The cell counts are those of the matching Case of FillMDGrid.
+			Select Case mvarMDParameters(i)
+				Case 7, 9, 105, 135, 137, 28, 26, 141, 27, 144, 147, 148, 15, 16, 17, 18, 19, 20, 55, 56, 66, 67, 57, 58, 59, 130, 131, 145
+					Heads.Add(ParamName)
+					Heads.Add(ParamName & vbCrLf & "Units")
+				Case 13
+					Heads.Add(ParamName)
+					Select Case COMPDATA.SystemData.AltLossFactorMethod
+						Case GlobalMod.alternateLossMethodEnum.alternateLossMethodEquivLength_English, GlobalMod.alternateLossMethodEnum.alternateLossMethodEquivLength_Metric
+							Heads.Add(ParamName & vbCrLf & "Units")
+					End Select
+				Case 11
+					Heads.Add(ParamName & vbCrLf & "Data Set")
+					Heads.Add(ParamName)
+					Heads.Add(ParamName & vbCrLf & "Units")
+				Case 143
+					Heads.Add("Soil" & vbCrLf & "Conductivity")
+					Heads.Add("Conductivity" & vbCrLf & "Units")
+					Heads.Add("Pipe" & vbCrLf & "Depth")
+					Heads.Add("Depth" & vbCrLf & "Units")
+				Case 70
+					Heads.Add("Resistance" & vbCrLf & "Geometry")
+					Heads.Add("Convection" & vbCrLf & "Units")
+					Heads.Add("Conductivity" & vbCrLf & "Units")
+					Heads.Add("Thickness" & vbCrLf & "Units")
+					Heads.Add("Fluid Internal" & vbCrLf & "Applied")
+					Heads.Add("Fluid Internal" & vbCrLf & "Area Ratio")
+					Heads.Add("Fluid Internal" & vbCrLf & "Convection")
+					Heads.Add("Pipe Wall" & vbCrLf & "Applied")
+					Heads.Add("Pipe Wall" & vbCrLf & "Area Ratio")
+					Heads.Add("Pipe Wall" & vbCrLf & "Conductivity")
+					For iCol = 1 To 3
+						Heads.Add("Insulation #" & ToSTR(iCol) & vbCrLf & "Applied")
+						Heads.Add("Insulation #" & ToSTR(iCol) & vbCrLf & "Location")
+						Heads.Add("Insulation #" & ToSTR(iCol) & vbCrLf & "Area Ratio")
+						Heads.Add("Insulation #" & ToSTR(iCol) & vbCrLf & "Thickness")
+						Heads.Add("Insulation #" & ToSTR(iCol) & vbCrLf & "Conductivity")
+					Next iCol
+					Heads.Add("External" & vbCrLf & "Applied")
+					Heads.Add("External" & vbCrLf & "Area Ratio")
+					Heads.Add("External" & vbCrLf & "Convection")
+				Case Else
+					Heads.Add(ParamName)
+			End Select
+		Next i
+
+		With LocalGrid
+			If .Cols < Heads.Count Then .Cols = Heads.Count
+			For iCol = 0 To Heads.Count - 1
+				.TextMatrix(0, iCol) = Heads(iCol)
+			Next iCol
+		End With
+	End Sub
 End Class

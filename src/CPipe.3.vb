@@ -1045,4 +1045,36 @@ Partial Friend Class CPipe
             End If
         End Set
     End Property
+    ''' <summary>
+    ''' Ambient convection coefficient from this pipe's correlation (HTResistance(6).ConvectionCoeff)
+    ''' for an outer surface at TSurface and ambient at TAmbient, without the design factor. The
+    ''' coefficient is written to hCoef and returned; a user-input coefficient is returned as given.
+    ''' </summary>
+    Friend Function Hc_calc(ByRef hCoef As Single, ByVal TSurface As Double, ByVal TAmbient As Double) As Single
+        If HTResistance(6).ConductivitySourceType = ConvectionCoeffSourceEnum.nUserInput Then Return hCoef
+        Dim PipeIndex As Integer = PipeIndexFromTag(Number)
+        Select Case CommonNumbers.NearInteger(CObj(HTResistance(6).ConvectionCoeff), True)
+            Case AmbientHeatTransferTypeEnum.Horizontal_Cylinder_Churchill
+                hCoef = hc_correlation_ChurchillChu_Horizontal(PipeIndex, TSurface, TAmbient)
+            Case AmbientHeatTransferTypeEnum.Vertical_Cylinder_Churchill
+                hCoef = hc_correlation_ChurchillChu_Vertical(PipeIndex, TSurface, TAmbient)
+            Case AmbientHeatTransferTypeEnum.Forced_External_Pipes_ChurchillBerstein
+                hCoef = hc_correlation_ChurchillBerstein(PipeIndex, TSurface, TAmbient)
+        End Select
+        Return hCoef
+    End Function
+
+    ''' <summary>
+    ''' Highest outer surface temperature along the pipe's wall sections (nodes 0 to NumSections).
+    ''' </summary>
+    Friend ReadOnly Property MaxExternalWallTemp() As Double
+        Get
+            Dim PipeIndex As Integer = PipeIndexFromTag(Number)
+            Dim TMax As Double = GetOuterSurfaceTemp(PipeIndex, 0, 0)
+            For i As Integer = 1 To PipeWallHT.NumSections
+                TMax = Math.Max(TMax, GetOuterSurfaceTemp(PipeIndex, 0, i))
+            Next
+            Return TMax
+        End Get
+    End Property
 End Class

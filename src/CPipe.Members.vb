@@ -14,6 +14,31 @@ Partial Friend Class CPipe
         If UnitsExist(mvarNonCylinderDimension2Units) Then mvarDuctHeightFeet = mvarNonCylinderDimension2 * UNITS.Convert_To_Feet(mvarNonCylinderDimension2Units)
     End Sub
 
+    ''' <summary>
+    ''' The absolute roughness in feet (eps) from the roughness value, units and type: type 0 is an
+    ''' absolute roughness in length units, type 1 a relative roughness (eps/D) of the diameter.
+    ''' Other types give no roughness length. The input values set the input eps; when the solver
+    ''' values differ from them (a size chosen by the solver), they set the solver eps.
+    ''' </summary>
+    Friend Sub RoughnessChange()
+        If EXE_Mode Then On Error Resume Next
+        mvareps = RoughnessFeet(mvarRoughnessType, mvarRoughness, mvarRoughnessUnits, mvarIDFeet)
+        If mvarSolverRoughnessType <> mvarRoughnessType Or mvarSolverRoughness <> mvarRoughness Or mvarSolverRoughnessUnits <> mvarRoughnessUnits Or mvarSolverIDFeet <> CSng(mvarIDFeet) Then
+            epsSolver = RoughnessFeet(mvarSolverRoughnessType, mvarSolverRoughness, mvarSolverRoughnessUnits, mvarSolverIDFeet)
+        End If
+    End Sub
+
+    Private Function RoughnessFeet(ByVal RoughType As Integer, ByVal Value As Single, ByVal RoughUnits As String, ByVal DiameterFeet As Single) As Single
+        Select Case RoughType
+            Case 0
+                If UnitsExist(RoughUnits) Then RoughnessFeet = Value * UNITS.Convert_To_Feet(RoughUnits)
+            Case 1
+                RoughnessFeet = Value * DiameterFeet
+            Case Else
+                RoughnessFeet = 0
+        End Select
+    End Function
+
     ''' <summary>Sets the duct width in feet (input or solver value) and recalculates the area.</summary>
     Friend Sub DuctWidthFeetSet(ByVal vdata As Double, Optional ByVal diaChangeType As diaChangeEnum = diaChangeEnum.diaInput)
         If EXE_Mode Then On Error Resume Next

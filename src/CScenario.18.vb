@@ -755,5 +755,93 @@ Partial Friend Class CScenario
 
     End Function
 
+    ''' <summary>
+    ''' Fills LocalCostSettingsUDT from the named values of the scenario's stored cost settings lines,
+    ''' as UpdateCurrentScenarioCostSettings writes them. A name that is absent keeps the current value.
+    ''' </summary>
+    Private Sub BuildCostSettings(ByRef ScenarioIndex As Integer, ByRef LocalCostSettingsUDT As Optimization.CostInfoType, ByRef ErrLocation As String)
+
+        If EXE_Mode Then On Error Resume Next
+
+        Dim GotLine As String
+        Dim CharPos As Integer
+        Dim IPos As Integer
+        Dim ErrFlag As Integer
+        Dim Index As Integer
+        Dim TempInt As Integer
+
+        CharPos = 0
+        ErrLocation = ""
+
+        If ScenarioIndex = 0 Then
+            SendDataToReadMod(-4)
+        Else
+            ScenarioMgr.Scenario(ScenarioIndex).SendDataToReadMod(-4)
+        End If
+
+        GetInputLine("CostLevel", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then LocalCostSettingsUDT.CostLevel = CInteger(GotLine, False)
+
+        GetInputLine("CostDataType", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then LocalCostSettingsUDT.CostDataType = CInteger(GotLine, False)
+
+        GetInputLine("NumberOfCostTypes", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then LocalCostSettingsUDT.NumCostTypes = CInteger(GotLine, False)
+
+        GetInputLine("CostTypes", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then
+            If LocalCostSettingsUDT.CostType Is Nothing Then LocalCostSettingsUDT.Initialize()
+            IPos = 1
+            For Index = 1 To LocalCostSettingsUDT.NumCostTypes
+                GetIntegerData(GotLine, IPos, sepTypeEnum.SepTypeComma, TempInt, ErrFlag)
+                If ErrFlag = 0 Then LocalCostSettingsUDT.CostType(Index) = TempInt
+            Next Index
+        End If
+
+        GetInputLine("SystemLife", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then
+            IPos = 1
+            GetSingleData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.SystemLife, ErrFlag)
+            GetStringData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.SystemLifeUnits, ErrFlag)
+        End If
+
+        GetInputLine("WarnPipeSubCosts", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then LocalCostSettingsUDT.WarnForNoPipeSubCosts = CInteger(GotLine, False)
+
+        GetInputLine("InterestRate", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then
+            IPos = 1
+            GetSingleData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.InterestRate, ErrFlag)
+            GetStringData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.RatePerPeriod, ErrFlag)
+        End If
+
+        GetInputLine("InflationRate", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then
+            IPos = 1
+            GetSingleData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.InflationRate, ErrFlag)
+            GetStringData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.RatePerPeriod, ErrFlag)
+        End If
+
+        GetInputLine("MaxInitialCost", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then
+            IPos = 1
+            GetSingleData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.MaxInitialCost, ErrFlag)
+            GetStringData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.MaxInitialCostUnits, ErrFlag)
+        End If
+
+        GetInputLine("EnergyCostSource", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then LocalCostSettingsUDT.EnergyCostSource = CInteger(GotLine, False)
+
+        GetInputLine("EnergyCost", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then
+            IPos = 1
+            GetSingleData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.EnergyCostValue, ErrFlag)
+            GetStringData(GotLine, IPos, sepTypeEnum.SepTypeComma, LocalCostSettingsUDT.EnergyCostUnits, ErrFlag)
+        End If
+
+        GetInputLine("EnergyCostPerUnits", CharPos, GotLine, ErrLocation)
+        If CharPos > 0 Then LocalCostSettingsUDT.EnergyCostPerUnits = GotLine
+
+    End Sub
 
 End Class

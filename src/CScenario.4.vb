@@ -591,4 +591,78 @@ NextJct:
             DoesOutFileExist = False
         End If
     End Function
+
+    ''' <summary>
+    ''' Lists the pipes whose fittings and losses are not in the loaded fittings and losses data, and
+    ''' asks whether to go on. Returns -1 when the user cancels, else 0. Batch and viewer runs return 0.
+    ''' </summary>
+    Private Function CheckCustomFittingsLosses() As Integer
+        If EXE_Mode Then On Error Resume Next
+
+        Dim PipeIndex As Integer
+        Dim LossCounter As Integer
+        Dim NumErrors As Integer
+        Dim Msg As String
+
+        CheckCustomFittingsLosses = 0
+        If BatchMode = True Or ViewerVersion = True Then Exit Function
+
+        NumErrors = 0
+        Msg = ""
+        For PipeIndex = 1 To MaxPipeIndex
+            With PipeObj(PipeIndex).AddLossObj
+                For LossCounter = 1 To .NumAddLosses
+                    If COMPDATA.AddLossMgr.GetAddLossIndex(.LossID(LossCounter)) = 0 Then
+                        NumErrors = NumErrors + 1
+                        Msg = Msg & vbCrLf & PipeObj(PipeIndex).NumberAndName(True, 2, False)
+                        Exit For
+                    End If
+                Next LossCounter
+            End With
+        Next PipeIndex
+
+        If NumErrors > 0 Then
+            Msg = "The fittings and losses of the following pipes were not found in the databases:" & vbCrLf & Msg & vbCrLf & vbCrLf & "Continue loading?"
+            If ShowMessage(Msg, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation) <> DialogResult.OK Then
+                CheckCustomFittingsLosses = -1
+            End If
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Returns -35 after listing every project fluid taken from a database that the loaded databases
+    ''' no longer hold. Returns 0 otherwise, and always 0 in batch mode without checking.
+    ''' </summary>
+    Private Function CheckProjectFluids() As Integer
+        If EXE_Mode Then On Error Resume Next
+
+        Dim FluidIndex As Integer
+        Dim NumErrors As Integer
+        Dim FluidList() As String
+        Dim infobox As InfoForm
+
+        CheckProjectFluids = 0
+        If BatchMode Then Exit Function
+
+        NumErrors = 0
+        For FluidIndex = 1 To SystemData.NumberOfProjectFluids
+            With SystemData.ProjectFluid(FluidIndex)
+                If .DBSourceNum > 0 And GetCustomFluidIndex(.FluidName) = 0 Then
+                    NumErrors = NumErrors + 1
+                    ReDim Preserve FluidList(NumErrors)
+                    FluidList(NumErrors) = .FluidName
+                End If
+            End With
+        Next FluidIndex
+
+        If NumErrors > 0 Then
+            infobox = New InfoForm
+            With infobox
+                .LBL_Header.Text = "The following project fluids were not found in the databases."
+                .ShowDataWithArray(0, 0, FluidList, NumErrors, True, True)
+            End With
+            infobox.ShowDialog()
+            CheckProjectFluids = -35
+        End If
+    End Function
 End Class

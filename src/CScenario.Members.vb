@@ -811,7 +811,7 @@ Partial Friend Class CScenario
     ''' <summary>
     ''' The visual report section's lines for one set of settings, in reading order.
     ''' </summary>
-    Private Function VRDataLines(ByRef LocalUDT As VisualPrefInfo) As Dictionary(Of String, String)
+    Friend Function VRDataLines(ByRef LocalUDT As VisualPrefInfo) As Dictionary(Of String, String)
         If EXE_Mode Then On Error Resume Next
 
         Dim Lines As New Dictionary(Of String, String)

@@ -324,7 +324,7 @@ CatchErrFileWrite:
     End Select
     ' Adds a "\" only when the folder does not already end with one, so the name is joined with
     ' exactly one separator.
-    If NewPath.Substring(NewPath.Length - 1) <> "\" Then NewPath &= "\"
+    If Not NewPath.EndsWith("\") Then NewPath &= "\"
     NewPath &= FileName.Trim()
     Return NewPath
 

@@ -2414,4 +2414,21 @@ Module CommonStrings
         Return ReturnList
     End Function
 
+    ''' <summary>
+    ''' The text of InString between StartText and the first EndText after it (neither included),
+    ''' or "" when InString does not hold both.
+    ''' </summary>
+    Friend Function RemoveNonDBString(ByVal StartText As String, ByVal EndText As String, ByVal InString As String) As String
+        Dim StartPos As Integer
+        Dim EndPos As Integer
+        RemoveNonDBString = ""
+        If String.IsNullOrEmpty(InString) Then Exit Function
+        StartPos = InString.IndexOf(StartText)
+        If StartPos < 0 Then Exit Function
+        StartPos = StartPos + StartText.Length
+        EndPos = InString.IndexOf(EndText, StartPos)
+        If EndPos < 0 Then Exit Function
+        RemoveNonDBString = InString.Substring(StartPos, EndPos - StartPos)
+    End Function
+
 End Module

@@ -454,6 +454,11 @@ Partial Friend Class ControlValveForm
 		Call Get_Help(603)
 	End Sub
 
+	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
+		' No line of the code gives this window's own help topic number; 0 opens the help at its start, as UserOptionsForm does.
+		Call Get_Help(0)
+	End Sub
+
 	Private Sub BTN_IDInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_IDInfo.Click
 		Dim infostring As New System.Text.StringBuilder
 

@@ -289,5 +289,169 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
-	
+
+	''' <summary>
+	''' The relief valve's loss curve: pressure (column 1) against Cv or Kv (column 2), as the
+	''' valve's variable loss option chooses. Otherwise loaded as ShowJctData loads a junction.
+	''' </summary>
+	Friend Sub ShowReliefValveData(ByRef SourceForm As ReliefValveForm)
+		Dim ColNum As Integer
+		Dim RowNum As Integer
+		Dim ObjIndex As Integer
+		Dim WhichKey As Integer
+		Dim WhichUnits As String
+
+		If EXE_Mode Then On Error Resume Next
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+		HelpContextID = 563
+		LoadFormControls()
+		ClearGraphs()
+		LoadFlag = True
+
+		PumpConfigDataStatus = ConfigStatus.statusNONE
+		OPT_ConfigurationMethod_Simple.Checked = True
+		mvarFormUsageType = formusageEnum.formusageReliefValve
+		mvarConfigType = pumpconfigtype.configOther
+		mvarCurrentConfig = 0
+
+		NumDataCols = 2
+		ReDim ColDataType(NumDataCols)
+		ReDim ColEditType(NumDataCols)
+		ReDim ColUnitFamily(NumDataCols)
+		ReDim ColUnits(NumDataCols)
+		ReDim ColCurveFitConstants(NumDataCols)
+		ReDim ColDependantType(NumDataCols)
+		ReDim ColYRawDataIndex(NumDataCols)
+		ReDim ColPropertyObjIndex(NumDataCols)
+		For ColNum = 1 To NumDataCols
+			ColCurveFitConstants(ColNum).NumConstants = 0
+			ColCurveFitConstants(ColNum).CurveFitType = curvefittypeEnums.curvefittypePolynomial
+			ReDim ColCurveFitConstants(ColNum).ConstVal(4)
+		Next
+
+		ColDataType(0) = colDataTypeEnum.colDataTypeCount
+		ColEditType(0) = colEditTypeEnum.colEditFixed
+		ColUnitFamily(0) = 7
+		ColDependantType(0) = colDependantTypeEnum.colNotCurveFit
+		ColYRawDataIndex(0) = -1
+
+		ColDataType(1) = colDataTypeEnum.colDataTypeHeadPressure
+		ColEditType(1) = colEditTypeEnum.colEditYes
+		ColDependantType(1) = colDependantTypeEnum.colIndependantX
+		ColYRawDataIndex(1) = 0
+
+		If SourceForm.OPT_Loss_KvVariable.Checked Then
+			ColDataType(2) = colDataTypeEnum.colDataTypeKvVariable
+			ColUnitFamily(2) = 40
+		Else
+			ColDataType(2) = colDataTypeEnum.colDataTypeCvVariable
+			ColUnitFamily(2) = 31
+		End If
+		ColEditType(2) = colEditTypeEnum.colEditYes
+		ColDependantType(2) = colDependantTypeEnum.colDependantY
+		ColYRawDataIndex(2) = 1
+
+		NumDataCharts = 1
+		ReDim DataChartDefinition(NumDataCharts - 1)
+		With DataChartDefinition(0)
+			.ChartOrder = 0
+			.NumYCols = 1
+			ReDim .YCol(.NumYCols)
+			ReDim .YOnRight(.NumYCols)
+			ReDim .YDataOnly(.NumYCols)
+			ReDim .ShowYAxisText(.NumYCols)
+			.XCol = 1
+			.YCol(1) = 2
+			.YOnRight(1) = False
+			.YDataOnly(1) = False
+			.ShowYAxisText(1) = True
+			.TabCaption = GetColDataTypeStringForCol(2, False) & " Graph"
+			.Title = ""
+		End With
+
+		Me.Width = 650
+		Me.Height = 525
+		Me.MinimumSize = New System.Drawing.Size(New System.Drawing.Point(485, 400))
+		GRD_Data.FrozenRows = 2
+		FirstDataRowOffset = GRD_Data.FrozenRows
+		SizeGrid(True, True)
+		ArrangeForm()
+
+		PumpConfigDataStatus = ConfigStatus.statusNONE
+		Me.Text = SourceForm.cFormJctObj.SpecificJunctionType.JctTypeName & " Loss Curve Fit"
+
+		' The temporary set is built from the stored data file only on the first call, as in ShowJctData.
+		With SourceForm
+			If .cTempRawDataObj Is Nothing Then
+				.cTempRawDataObj = New CRawDataSet
+				If UnitsExist(.cFormJctObj.RawDataFileName) Then
+					ObjIndex = COMPDATA.RawDataManager.GetDataSetIndex(.cFormJctObj.RawDataFileName)
+					If ObjIndex > 0 Then
+						With .cTempRawDataObj
+							.ParseDataSetData(COMPDATA.RawDataManager(ObjIndex).BuildDataSetData(True), 1, True)
+							.TempObjIndex = ObjIndex
+							.AddRefObj(SourceForm.cFormJctObj.Number, COMPDATA.ScenarioMgr.CurrentNumber, 1)
+						End With
+					End If
+				End If
+			End If
+			RawDataObj = New CRawDataSet
+			RawDataObj.ResetNumYGroups(1)
+			RawDataObj.CopyMeFrom(.cTempRawDataObj)
+		End With
+
+		With SourceForm.cFormJctObj.SpecificJunctionType
+			PressureType = .PressureType
+			ColUnitFamily(1) = PressureParameterUnitType(PressureType)
+			GRD_Data.set_Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, 1, GetColDataTypeStringForCol(1, False))
+			WhichUnits = .PressureUnits
+			If Not UnitsExist(WhichUnits) Then WhichUnits = COMPDATA.ParameterData.PreferredUnits(ColUnitFamily(1))
+			GRD_Data.set_Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 2, 1, WhichUnits)
+			ColUnits(1) = WhichUnits
+
+			GRD_Data.set_Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, 2, GetColDataTypeStringForCol(2, False))
+			WhichUnits = RawDataObj.YUnits(1)
+			If Not UnitsExist(WhichUnits) Then WhichUnits = COMPDATA.ParameterData.PreferredUnits(ColUnitFamily(2))
+			GRD_Data.set_Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 2, 2, WhichUnits)
+			ColUnits(2) = WhichUnits
+
+			ColCurveFitConstants(2).CurveFitType = .CurveFitType
+			LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.CurveFitType)
+			ColCurveFitConstants(2).NumConstants = .NumCurveFitConsts
+			For WhichKey = 0 To .NumCurveFitConsts - 1
+				ColCurveFitConstants(2).ConstVal(WhichKey) = .CurveFitConstant(WhichKey)
+			Next
+			mvarMaxGraphX = .MaxGraphX
+		End With
+
+		' Values at or below the special output flag are shown as blank cells.
+		With GRD_Data
+			For RowNum = 1 To RawDataObj.NumDataPoints
+				.set_TextMatrix(RowNum + FirstDataRowOffset, 1, RawDataObj.XValue(RowNum))
+				If RawDataObj.YValue(RowNum, 1) > GetSpecialOutputFlags(0, True) Then
+					.set_TextMatrix(RowNum + FirstDataRowOffset, 2, RawDataObj.YValue(RowNum, 1))
+				Else
+					.set_TextMatrix(RowNum + FirstDataRowOffset, 2, "")
+				End If
+			Next
+		End With
+
+		DisplayConstants()
+		If mvarMaxGraphX > 0 Then
+			TXT_MaxX_0.Text = CStr(mvarMaxGraphX)
+		Else
+			TXT_MaxX_0.Text = ""
+		End If
+		UpdateGraph(-1)
+		LoadCurveFitComponents()
+		ItemSelectedToFitCurve(ColDataType(2)) = True
+
+		LoadFlag = False
+		UpdateEqn()
+		ColorDataGridOptionalColumns()
+		GRD_Data.Row = 3
+		GRD_Data.Col = 1
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+	End Sub
+
 End Class

@@ -617,4 +617,105 @@ Partial Friend Class CurveFitConfigurationForm
 		End With
 		
 	End Sub
+
+	''' <summary>
+	''' Lays out the fluid property grid: the independent variable in column 1; density, viscosity,
+	''' specific heat, thermal conductivity and vapor pressure in columns 2 to 6 (the order
+	''' ImportFile reads them in); then ten enthalpy table columns and ten density table columns,
+	''' whose raw data groups ShowFluidPropertyData assigns. One graph per property column, and one
+	''' for the enthalpy tables.
+	''' </summary>
+	Private Sub SetupFluidGrid()
+		Dim iCol As Integer
+		Dim i As Integer
+		' Property index (CFluid numbering), data type and unit family of columns 2 to 6.
+		Dim PropIndex() As Integer = {0, 1, 2, 3, 4}
+		Dim PropType() As colDataTypeEnum = {colDataTypeEnum.colDataTypeDensity, colDataTypeEnum.colDataTypeViscosity, colDataTypeEnum.colDataTypeSpecificHeat, colDataTypeEnum.colDataTypeThermalConductivity, colDataTypeEnum.colDataTypeVaporPressure}
+		Dim PropFamily() As Integer = {8, 19, 16, 15, 12}
+
+		If EXE_Mode Then On Error Resume Next
+
+		FirstEnthalpyCol = 2 + PropIndex.Length
+		FirstDensityCol = FirstEnthalpyCol + 10
+		NumDataCols = FirstDensityCol + 9
+		ReDim ColDataType(NumDataCols)
+		ReDim ColEditType(NumDataCols)
+		ReDim ColUnitFamily(NumDataCols)
+		ReDim ColUnits(NumDataCols)
+		ReDim ColCurveFitConstants(NumDataCols)
+		ReDim ColDependantType(NumDataCols)
+		ReDim ColYRawDataIndex(NumDataCols)
+		ReDim ColPropertyObjIndex(NumDataCols)
+		For iCol = 1 To NumDataCols
+			ColCurveFitConstants(iCol).NumConstants = 0
+			ColCurveFitConstants(iCol).CurveFitType = curvefittypeEnums.curvefittypePolynomial
+			ReDim ColCurveFitConstants(iCol).ConstVal(4)
+		Next iCol
+
+		ColDataType(0) = colDataTypeEnum.colDataTypeCount
+		ColEditType(0) = colEditTypeEnum.colEditFixed
+		ColDependantType(0) = colDependantTypeEnum.colNotCurveFit
+		ColYRawDataIndex(0) = -1
+		ColPropertyObjIndex(0) = -1
+
+		' Type 0 is temperature; the other types are a percentage.
+		ColDataType(1) = colDataTypeEnum.colDataTypeTemperature
+		ColEditType(1) = colEditTypeEnum.colEditYes
+		If mvarFluidObj.IndependentVariableType = 0 Then ColUnitFamily(1) = UnitFamilyEnum.UnitsTemperature Else ColUnitFamily(1) = 22
+		ColDependantType(1) = colDependantTypeEnum.colIndependantX
+		ColYRawDataIndex(1) = 0
+		ColPropertyObjIndex(1) = -1
+
+		For i = 0 To PropIndex.Length - 1
+			iCol = 2 + i
+			ColDataType(iCol) = PropType(i)
+			ColEditType(iCol) = colEditTypeEnum.colEditOptional
+			ColUnitFamily(iCol) = PropFamily(i)
+			ColDependantType(iCol) = colDependantTypeEnum.colDependantY
+			ColYRawDataIndex(iCol) = i + 1
+			ColPropertyObjIndex(iCol) = PropIndex(i)
+		Next i
+
+		For i = 0 To 9
+			iCol = FirstEnthalpyCol + i
+			ColDataType(iCol) = colDataTypeEnum.colDataTypeEnthalpyTable
+			ColEditType(iCol) = colEditTypeEnum.colEditOptional
+			ColUnitFamily(iCol) = 21
+			ColDependantType(iCol) = colDependantTypeEnum.colDependantY
+			ColPropertyObjIndex(iCol) = 8
+			iCol = FirstDensityCol + i
+			ColDataType(iCol) = colDataTypeEnum.colDataTypeDensityTable
+			ColEditType(iCol) = colEditTypeEnum.colEditOptional
+			ColUnitFamily(iCol) = 8
+			ColDependantType(iCol) = colDependantTypeEnum.colDependantY
+			ColPropertyObjIndex(iCol) = 9
+		Next i
+
+		NumDataCharts = PropIndex.Length + 1
+		ReDim DataChartDefinition(NumDataCharts - 1)
+		For i = 0 To NumDataCharts - 1
+			With DataChartDefinition(i)
+				.ChartOrder = i
+				If i < PropIndex.Length Then .NumYCols = 1 Else .NumYCols = 10
+				ReDim .YCol(.NumYCols)
+				ReDim .YOnRight(.NumYCols)
+				ReDim .YDataOnly(.NumYCols)
+				ReDim .ShowYAxisText(.NumYCols)
+				.XCol = 1
+				If i < PropIndex.Length Then
+					.YCol(1) = 2 + i
+				Else
+					For iCol = 1 To .NumYCols
+						.YCol(iCol) = FirstEnthalpyCol + iCol - 1
+					Next iCol
+				End If
+				.ShowYAxisText(1) = True
+				.TabCaption = GetColDataTypeStringForCol(.YCol(1), False)
+				.Title = ""
+			End With
+		Next i
+
+		SizeGrid(True, True)
+	End Sub
+
 End Class

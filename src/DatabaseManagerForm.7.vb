@@ -352,7 +352,7 @@ Partial Friend Class DatabaseManagerForm
                         Dim n As TreeNode
                         ' Connected tree nodes are keyed by file name. The disconnect handler acts
                         ' on the selected node, so it must be selected first.
-                        n = TVW_ConnectedDB.Nodes.Find(EngDBFilename(fn), True).Item(0)
+                        n = TVW_ConnectedDB.Nodes.Find(EngDBFilename(fn), True).FirstOrDefault()
                         If Not n Is Nothing Then
                             TVW_ConnectedDB.SelectedNode = n
                             BTN_DisconnectDB_Click(TVW_ConnectedDB, Nothing)

@@ -276,4 +276,16 @@ label_Exit_LoadProject:
 
 #End Region 'Utility Dialog Procedures Group
 
+    ''' <summary>
+    ''' Writes the body of the visual report preferences section (GRAPHICS.VisualOutput), one "Key= value"
+    ''' line each, with the keys and layouts a scenario's visual report section uses; the caller writes
+    ''' the section header (GetDBSectionHeader(10)).
+    ''' </summary>
+    Friend Sub SaveVisualPref(ByVal FileNum As Integer)
+        If EXE_Mode Then On Error Resume Next
+        For Each kvPair As KeyValuePair(Of String, String) In ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).VRDataLines(GRAPHICS.VisualOutput)
+            PrintLine(FileNum, kvPair.Key & "= " & kvPair.Value)
+        Next kvPair
+    End Sub
+
 End Module

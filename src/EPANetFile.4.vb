@@ -596,9 +596,10 @@ Partial Friend Class EPANetFile
 
     ''' <summary>
     ''' Scales the layout so the closest pipe-end pairs under 32 units apart become 32 apart, flips
-    ''' it vertically, then shifts it so its minimum corner sits at 500, 500.
+    ''' it vertically, then shifts it so its minimum corner sits at 500, 500. import is this
+    ''' class's EPA_Info or TransferEPA's, which has the same members.
     ''' </summary>
-    Friend Sub CorrectNodeSpacing(ByVal import As EPA_Info)
+    Friend Shared Sub CorrectNodeSpacing(ByVal import As Object)
         Dim xDist, yDist As Double
         Dim j As EPA_CommonJct
         Dim allJcts As EPA_CommonJct()
@@ -794,7 +795,7 @@ Partial Friend Class EPANetFile
     ''' Returns Object, or Nothing when not found. Callers assign the result to EPA_CommonJct
     ''' through implicit conversion under Option Strict Off.
     ''' </summary>
-    Friend Function FindCommonJunctionFromNumber(ByVal number As Integer, ByVal allJcts() As EPA_CommonJct) As Object
+    Friend Shared Function FindCommonJunctionFromNumber(ByVal number As Integer, ByVal allJcts() As EPA_CommonJct) As Object
         Dim i As Integer
 
         For i = 1 To allJcts.Length - 1

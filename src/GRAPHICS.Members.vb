@@ -38,4 +38,13 @@ Partial Module GRAPHICS
         Return Result
     End Function
 
+    ''' <summary>Line width of a pipe on the workspace: its own thickness, or the workspace default when it is -1.</summary>
+    Friend Function GetPipeThickness(ByVal Pipe As CPipe) As Integer
+        If Pipe.PipeThickness = -1 Then
+            GetPipeThickness = WorkspacePref.PipeLineThickness
+        Else
+            GetPipeThickness = Pipe.PipeThickness
+        End If
+    End Function
+
 End Module

@@ -54,6 +54,31 @@ Partial Module GRAPHICS
         Next CurrentJunctionIndex
     End Sub
 
+    ''' <summary>
+    ''' Drops workspace points that sit on the point before them, so no pipe line keeps a segment
+    ''' of zero length. RemoveVertex keeps the two end points.
+    ''' </summary>
+    Friend Sub RemoveZeroPipeLineLength()
+        Dim CurrentPipeIndex As Integer
+        Dim VertexIndex As Integer
+
+        For CurrentPipeIndex = 1 To MaxPipeIndex
+            With PipeObj(CurrentPipeIndex)
+                ' Walks backwards so a removal never shifts a point still to be checked. At the
+                ' last point the inner point before it is the one removed.
+                For VertexIndex = .NumVerticies To 2 Step -1
+                    If .Xwksp(VertexIndex) = .Xwksp(VertexIndex - 1) And .Ywksp(VertexIndex) = .Ywksp(VertexIndex - 1) Then
+                        If VertexIndex < .NumVerticies Then
+                            .RemoveVertex(VertexIndex)
+                        ElseIf VertexIndex > 2 Then
+                            .RemoveVertex(VertexIndex - 1)
+                        End If
+                    End If
+                Next VertexIndex
+            End With
+        Next CurrentPipeIndex
+    End Sub
+
     Friend Sub CompareAllVRParamsToOutput()
 
         ' In EXE mode a failing comparison is skipped and the remaining groups are still checked.

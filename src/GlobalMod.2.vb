@@ -615,6 +615,9 @@ Partial Module GlobalMod
     ''' Field numbers jump from 4 to 9; 5 through 8 have no constant here.
     ''' </summary>
     Friend Const MSTFrictionStartFlagField As Int32 = 9
+    ' Field numbers of the friction data of an MST database line, from its start-flag field; the
+    ' importer writes (0) as the first field of a friction record.
+    Friend ReadOnly MSTFrictionDataField() As Int32 = {MSTFrictionStartFlagField}
 
     ''' <summary>
     ''' NumFormatMax is an alias of NumFormatYearsDays (3), not a separate format.

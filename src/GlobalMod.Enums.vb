@@ -85,7 +85,7 @@ Partial Module GlobalMod
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeInsulationGeometryTypeEnum
-        externalResistance
+        externalResistance = 1 ' ResistanceTypeEnum.External, the value of the same combo
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeHeatTransferModelTypeEnum

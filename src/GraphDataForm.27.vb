@@ -301,6 +301,10 @@ Partial Friend Class GraphDataForm
             tab_Specs.TabPages(6).PageVisible = False
         End If
     End Sub
+    ''' <summary>The compressor/fan vs. system curve graph (tab 0) needs a compressor or fan in the model; without one its tab is hidden.</summary>
+    Private Sub InitializeGraphTypes()
+        tab_Specs.TabPages(0).PageVisible = (NumberOfComponentTypes(ComponentTypeEnum.JTPUMP) > 0)
+    End Sub
     Private Sub TVW_PipeSections_DblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TVW_TransientPipeSelect.NodeMouseDoubleClick
         ' A double-click goes through the same path as pressing the Add button.
         BTN_AddPipe_Click(btn_TransientPipeSelectAddPipe, New System.EventArgs())

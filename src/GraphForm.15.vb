@@ -404,5 +404,33 @@ Partial Friend Class GraphForm
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Adds a text annotation, asking for its text, in the style of the last annotation chosen
+    ''' (Graph.LastAnnotation) and anchored at the middle of the visible axis ranges; the user can
+    ''' then move, resize and format it. An empty text adds nothing.
+    ''' </summary>
+    Private Sub CreateAnnotation(ByVal Link As DevExpress.XtraBars.BarItemLink)
+        Try
+            Dim AnnotText As String = InputBox("Annotation text:", "Add Annotation")
+            If String.IsNullOrEmpty(AnnotText) Then Exit Sub
+            Dim ant As TextAnnotation = GRA_Data.Annotations.AddTextAnnotation("A" & GRA_Data.Annotations.Count, AnnotText)
+            ant.RuntimeAnchoring = True
+            ant.RuntimeMoving = True
+            ant.RuntimeResizing = True
+            ant.RuntimeRotation = True
+            ant.ShapeKind = Graph.LastAnnotation.ShapeKind
+            ant.ConnectorStyle = Graph.LastAnnotation.ConnectorStyle
+            ant.BackColor = Graph.LastAnnotation.BackColor
+            ant.TextColor = Graph.LastAnnotation.TextColor
+            ant.Border.Color = Graph.LastAnnotation.BorderColor
+            ant.Border.Thickness = Graph.LastAnnotation.BorderThickness
+            ant.TextAlignment = StringAlignment.Near
+            ant.AutoSize = True
+            ant.AnchorPoint = New PaneAnchorPoint()
+            CType(ant.AnchorPoint, PaneAnchorPoint).AxisXCoordinate.AxisValue = (GraphAxisX.VisualRange.MaxValue + GraphAxisX.VisualRange.MinValue) / 2
+            CType(ant.AnchorPoint, PaneAnchorPoint).AxisYCoordinate.AxisValue = (GraphAxisY.VisualRange.MaxValue + GraphAxisY.VisualRange.MinValue) / 2
+        Catch ex As Exception
+        End Try
+    End Sub
 
 End Class

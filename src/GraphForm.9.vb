@@ -569,4 +569,13 @@ Partial Friend Class GraphForm
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Ends the recording BTN_Record_Click started when the animation stops; the frames it took
+    ''' stay in the AFTMovie folder under the temp folder.
+    ''' </summary>
+    Private Sub WriteMovie()
+        RecordAnimation = False
+        If recorder IsNot Nothing Then recorder.RecordStop()
+    End Sub
+
 End Class

@@ -25,7 +25,7 @@ Partial Class HexForm
         LoadDataFromCustomObj(X)
         Exit Sub
 ErrHandler:
-        Station.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 	
 	Private Sub CMB_HeatExchangerType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_HeatExchangerType.SelectedIndexChanged
@@ -282,7 +282,7 @@ ErrHandler:
         DisposeControls(frm)
         Exit Sub
 ErrHandler:
-        Station.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 	
 	Private Sub CMB_SameAs_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CMB_SameAs.KeyPress
@@ -316,7 +316,7 @@ ErrHandler:
         If HighlightOn = -1 Then ToggleHighlightTwice()
         Exit Sub
 ErrHandler:
-        Station.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 
     Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, ByRef CopyParentData As Boolean)
@@ -371,7 +371,7 @@ ErrHandler:
         If HighlightOn = -1 Then ToggleHighlightTwice()
         Exit Sub
 ErrHandler:
-        Station.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 #End Region
 

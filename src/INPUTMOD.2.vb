@@ -550,4 +550,18 @@ Partial Module INPUTMOD
 
         Call SetJctGridToTab(2)
     End Sub
+
+    ''' <summary>
+    ''' True when at least one junction of the type is shown in model data. Every caller passes 2 for
+    ''' the second argument and the code shows nothing that tells values apart, so it is taken and
+    ''' not used.
+    ''' </summary>
+    Private Function IsAtleastOneShown(ByVal JctType As Integer, ByVal ShowKind As Integer) As Boolean
+        Dim i As Integer
+        For i = 1 To MaxJctIndex
+            If JctObj(i).JctType = JctType AndAlso CBool(JctObj(i).ShowInModelData) Then Return True
+        Next i
+        Return False
+    End Function
+
 End Module

@@ -596,4 +596,105 @@ Partial Module INPUTMOD
         Next i
     End Sub
 
+    ''' <summary>
+    ''' Fills the model data bill of materials: the pipes grouped by material, size and type (or by
+    ''' diameter), the junctions of each type in the model, and the pipe fittings of the elbow, valve
+    ''' and check valve categories by loss type. ClearList empties the list first. The last flag is
+    ''' passed False by the one caller and the code shows nothing of what it selects, so it is taken
+    ''' and not used.
+    ''' </summary>
+    Friend Sub LoadBillOfMaterials(ByRef LocalList As ListBox, ByVal ClearList As Boolean, ByVal Flag3 As Boolean)
+        Dim PipeStr() As String
+        Dim PipeInfoIndex As Integer
+        Dim AddLossCatUsed(7) As Boolean
+        Dim InfoString() As String
+        Dim InfoIndex As Integer
+        Dim JctType As Integer
+        Dim i As Integer
+        Dim j As Integer
+        Dim LossTypes As New List(Of String)
+
+        If EXE_Mode Then On Error Resume Next
+
+        If ClearList Then LocalList.Items.Clear()
+
+        ' A group of n pipes takes n + 4 lines, so five lines a pipe are enough.
+        ReDim PipeStr(5 * MaxPipeIndex + 1)
+        ReDim InfoString(10000)
+
+        LocalList.Items.Add("================ PIPES ===============")
+        CreatePipeInfo(PipeStr, PipeInfoIndex, AddLossCatUsed)
+        For i = 1 To PipeInfoIndex
+            LocalList.Items.Add(PipeStr(i))
+        Next i
+
+        LocalList.Items.Add("================ JUNCTIONS ===============")
+        For JctType = 1 To JunctionTypeEnum.MaxJctType
+            InfoIndex = 0
+            Select Case JctType
+                Case JunctionTypeEnum.BRANCH
+                    CreateBranchData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.DEAD_END
+                    CreateDeadEndData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.HEAT_EXCH
+                    CreateHexData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.ORIFICE
+                    CreateOrificeData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.SCREEN_LOSS
+                    CreateScreenData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.SPRAY
+                    CreateSprayData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.THREE_WAY_VALVE
+                    CreateThreeWayValveData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.TEE_AND_WYE
+                    CreateTeeData(InfoString, InfoIndex)
+                Case JunctionTypeEnum.VENTURI
+                    CreateVenturiData(InfoString, InfoIndex)
+                Case Else
+                    CreateMiscData(InfoString, InfoIndex, JctType)
+            End Select
+            If InfoIndex > 0 Then
+                LocalList.Items.Add(COMPDATA.JunctionTypeText(JctType) & "= " & CommonStrings.ToSTR(InfoIndex))
+                For i = 1 To InfoIndex
+                    LocalList.Items.Add("    " & InfoString(i))
+                Next i
+                LocalList.Items.Add("")
+            End If
+        Next JctType
+
+        ' Pipe fittings of the categories that CreatePipeInfo found in use, one group per loss type.
+        For j = 1 To 3
+            If AddLossCatUsed(j) Then
+                LossTypes.Clear()
+                For i = 1 To MaxPipeIndex
+                    With PipeObj(i).AddLossObj
+                        For H As Integer = 1 To .NumAddLosses
+                            If .LossCategory(H) = j And .LossIndex(H) > 0 Then
+                                If Not LossTypes.Contains(AddLossMgr.AddLossItem(.LossIndex(H)).AddLossType) Then LossTypes.Add(AddLossMgr.AddLossItem(.LossIndex(H)).AddLossType)
+                            End If
+                        Next H
+                    End With
+                Next i
+                For Each LossType As String In LossTypes
+                    InfoIndex = 0
+                    Select Case j
+                        Case CAddLoss.addlossCatEnum.addlossCatElbow
+                            CreateBendData(InfoString, InfoIndex, -1, LossType)
+                        Case CAddLoss.addlossCatEnum.addlossCatValve
+                            CreateValveData(InfoString, InfoIndex, 0, LossType)
+                        Case CAddLoss.addlossCatEnum.addlossCatChkValve
+                            CreateCheckValveData(InfoString, InfoIndex, 0, LossType)
+                    End Select
+                    If InfoIndex > 0 Then
+                        LocalList.Items.Add(AddLossMgr.GetAddLossCatText(j) & ": " & LossType & "= " & CommonStrings.ToSTR(InfoIndex))
+                        For i = 1 To InfoIndex
+                            LocalList.Items.Add("    " & InfoString(i))
+                        Next i
+                        LocalList.Items.Add("")
+                    End If
+                Next LossType
+            End If
+        Next j
+    End Sub
+
 End Module

@@ -618,4 +618,28 @@ Partial Module JUNCTION
         End Select
     End Function
 
+    ''' <summary>
+    ''' Factor from the flow the user gives (slurry, solids or clear liquid, SlurryFlowType) to the flow
+    ''' the solver uses. Outside settling slurry mode the given flow is the solver flow, so it is 1.
+    ''' </summary>
+    Friend Function GetSlurryFlowMultiplier(ByVal JctIndex As Integer, ByVal PipeIndex As Integer, ByVal SlurryFlowType As Integer, ByVal FlowType As Integer) As Single
+        ' No file holds solids concentrations and SlurryMode is never settling, so no flow is rescaled.
+        GetSlurryFlowMultiplier = 1
+    End Function
+
+    ''' <summary>
+    ''' Points the junction deltas at a junction's new number. The stored numbers keep their sign
+    ''' (the sign records the side: inlet positive, outlet negative).
+    ''' </summary>
+    Friend Sub ChangeJctDeltas(ByVal OldNumber As Integer, ByVal NewNumber As Integer)
+        Dim i As Integer
+
+        For i = 1 To COMPDATA.NumJctDeltas
+            With COMPDATA.JctDeltas(i)
+                If System.Math.Abs(.UpJct) = OldNumber Then .UpJct = System.Math.Sign(.UpJct) * NewNumber
+                If System.Math.Abs(.DownJct) = OldNumber Then .DownJct = System.Math.Sign(.DownJct) * NewNumber
+            End With
+        Next i
+    End Sub
+
 End Module

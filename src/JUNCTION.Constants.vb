@@ -4,8 +4,8 @@
 ' or their common prefix).
 Partial Module JUNCTION
     ' Item data for a list entry that carries none.
-    Private Const LIST_NOITEMDATA As Integer = -1
-    Private Const DATABASE_FLDCostImport As Integer = 0
+    Friend Const LIST_NOITEMDATA As Integer = -1
+    Friend Const DATABASE_FLDCostImport As Integer = 0
     Private Const DATABASE_FLDEnergyCostImport As Integer = 1
     ' Types that no junction has (JctType is 1 or more).
     Private Const COMPTYPE_ENERGYJUNCTION As Integer = -1

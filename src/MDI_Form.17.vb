@@ -283,7 +283,7 @@ Partial Friend Class MDI_Form
             If IsJctTypeValidForApp(i) Then
                 ' The loop counter is both the junction type number and the toolbox image index.
                 ' Types not valid for this application keep their current tooltip.
-                FORMWorkspace.IMG_Toolbox.Item(i).ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_TYPE, JunctionTypeText(i))
+                FORMWorkspace.IMG_Toolbox(i).ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_TYPE, JunctionTypeText(i))
             End If
         Next
 

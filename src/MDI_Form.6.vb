@@ -97,7 +97,7 @@ Partial Friend Class MDI_Form
                                     CType(PipeObj(i).GoPipe.RealLink, Northwoods.Go.GoStroke).AddPoint(New System.Drawing.PointF(.Xwksp(j), .Ywksp(j)))
                                 Next j
                             End With
-                            AllPipeTypeObj.Erase()
+                            PipeObj(0) = Nothing 'erase the scratch object used for the parent data
                         End If
                     Next i
 
@@ -366,5 +366,13 @@ Partial Friend Class MDI_Form
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Gives the scratch slot PipeObj(0) a fresh CPipe, so no field from an earlier parse carries
+    ''' over into the next parent pipe parsed into it.
+    ''' </summary>
+    Private Sub StartArray()
+        PipeObj(0) = Nothing
+        PipeObj(0) = New CPipe
+    End Sub
 
 End Class

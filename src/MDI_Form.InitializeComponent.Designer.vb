@@ -663,7 +663,7 @@ Partial Class MDI_Form
             Me.tsbMagnifierVR, Me.tb_propView_SC, Me.tb_propViewer_CP, Me.tb_tools_PelsaTix})
         Me.BarManager1.MainMenu = Me.ts_Main
         Me.BarManager1.MaxItemId = 520
-        Me.BarManager1.RepositoryItems.AddRange(New Object() {Me.RepositoryItemSearchControl1})
+        Me.BarManager1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemSearchControl1})
         Me.BarManager1.ToolTipController = Me.ToolTipController1
         '
         'ts_Main

@@ -106,4 +106,53 @@ Partial Module OUTPUT
         End With
     End Sub
 
+    ''' <summary>
+    ''' Fills TempArray(1 To NumSegments + 1) with one pipe internal parameter (a para* ID) at the pipe's
+    ''' section points 0 to NumSegments, converted from solver units into Units.
+    ''' </summary>
+    Friend Sub GetPipeInternalVars(ByRef TempArray() As Double, ByVal VarIndex As Integer, ByVal Units As String, ByVal PipeIndex As Integer, ByRef NumSegments As Long)
+        Dim k As Integer
+        Dim Value As Double
+
+        If EXE_Mode Then On Error Resume Next
+
+        For k = 0 To CInt(NumSegments)
+            With InternalPipeResults(PipeIndex, k)
+                Select Case VarIndex
+                    Case paraLength : Value = .X * Convert_From_Feet(Units)
+                    Case paraMachNum : Value = .M
+                    Case paraTstatic : Value = ConvertTemperature(.T, "", Units)
+                    Case paraTstag : Value = ConvertTemperature(.T_o, "", Units)
+                    Case paraPstatic : Value = ConvertPressure(.p, "", Units)
+                    Case paraPstag : Value = ConvertPressure(.Po, "", Units)
+                    Case paraRHOstatic : Value = .rho * Convert_From_lbm_ft3(Units)
+                    Case paraRHOstag : Value = .Rho_o * Convert_From_lbm_ft3(Units)
+                    Case paraHstatic : Value = .H * Convert_From_Btu_p_lbm(Units)
+                    Case paraHstag : Value = .Ho * Convert_From_Btu_p_lbm(Units)
+                    Case paraCondstatic : Value = .kt * Convert_From_Btu_p_hr_ft_R(Units)
+                    Case paraMu : Value = .mu * Convert_From_lbm_p_sec_ft(Units)
+                    Case paraCpstatic : Value = .cp * Convert_From_Btu_p_lbm_R(Units)
+                    Case paraVstatic : Value = .V * Convert_From_FPS(Units)
+                    Case paraVsonic : Value = .A * Convert_From_FPS(Units)
+                    Case paraRe : Value = .ReNum
+                    Case paraQ : Value = .Q * Convert_From_CFS(Units)
+                    Case paraM : Value = PipeObj(PipeIndex).OutputFlowPipe * Convert_from_lbm_s(Units)
+                    Case paraZ : Value = .Z
+                    Case paraGamma : Value = .GAMMA
+                    Case paraFriz : Value = .F
+                    Case paraUstatic : Value = .U_Total * Convert_From_Btu_p_hr_ft2_R(Units)
+                    Case paraHConvi : Value = .HT_coeff * Convert_From_Btu_p_hr_ft2_R(Units)
+                    Case paraHConvO : Value = .HT_coeff_Ext * Convert_From_Btu_p_hr_ft2_R(Units)
+                    Case paraTw : Value = ConvertTemperature(.wallTemp, "", Units)
+                    Case paraDPgrav : Value = .dp_hydro * ConvertPressure(1, "psid", Units)
+                    Case paraDPStaticAccel : Value = .dp_accel * ConvertPressure(1, "psid", Units)
+                    Case paraDPStaticFric : Value = .dp_friction * ConvertPressure(1, "psid", Units)
+                    Case paraDPStaticTotal : Value = (.dp_hydro + .dp_accel + .dp_friction) * ConvertPressure(1, "psid", Units)
+                    Case Else : Value = GetSpecialOutputFlags(3, False)
+                End Select
+            End With
+            TempArray(k + 1) = Value
+        Next k
+    End Sub
+
 End Module

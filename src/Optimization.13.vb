@@ -717,4 +717,25 @@ Partial Module Optimization
         GetBestObjective = temp
     End Function
 
+    ''' <summary>
+    ''' Gives each linked pipe the solver size of the pipe it is linked to, after the sizing has set the
+    ''' design variables' sizes.
+    ''' </summary>
+    Friend Sub UpdateLinkedParameters()
+        Dim pipe As Integer
+        Dim linkpipe As Integer
+
+        For pipe = 1 To MaxPipeIndex
+            linkpipe = LinkedPipePointer(pipe)
+            If linkpipe > 0 Then
+                If PipeObj(pipe).Geometry <> dtRectangular Then
+                    PipeObj(pipe).IDFeetSet(PipeObj(linkpipe).IDFeet(diaChangeEnum.diaSolver), diaChangeEnum.diaSolver)
+                Else
+                    PipeObj(pipe).DuctWidthFeetSet(PipeObj(linkpipe).DuctWidthFeet(diaChangeEnum.diaSolver), diaChangeEnum.diaSolver)
+                    PipeObj(pipe).DuctHeightFeetSet(PipeObj(linkpipe).DuctHeightFeet(diaChangeEnum.diaSolver), diaChangeEnum.diaSolver)
+                End If
+            End If
+        Next pipe
+    End Sub
+
 End Module

@@ -539,4 +539,43 @@ EXIT_SUB:
         End Select
 
     End Function
+
+    ''' <summary>
+    ''' Sums, for every pipe and junction whose cost is calculated (flag at flgCalcObjective or
+    ''' above), the cost amounts the object holds for the NumCostTypes types in CostTypes(1 To
+    ''' NumCostTypes), into TotalCost. Amounts at or below the special-output flag (not available) are
+    ''' left out.
+    ''' </summary>
+    Friend Sub CalcAllCosts(ByVal NumCostTypes As Integer, ByRef CostTypes() As optobjCostTypeEnum, ByRef TotalCost As Double, ByVal ShowTextOnly As Boolean, ByVal ShowDetail As Boolean)
+        Dim PipeIndex As Integer
+        Dim JctIndex As Integer
+        Dim CostIndex As Integer
+        Dim ObjCost As Double
+        Dim Amount As Double
+
+        If EXE_Mode Then On Error Resume Next
+
+        TotalCost = 0
+        For PipeIndex = 1 To MaxPipeIndex
+            If PipeObj(PipeIndex).OptimizeFlag >= OptimizeFlags.flgCalcObjective Then
+                ObjCost = 0
+                For CostIndex = 1 To NumCostTypes
+                    Amount = PipeObj(PipeIndex).CostTypeAmount(CostTypes(CostIndex))
+                    If Amount > GetSpecialOutputFlags(0, True) Then ObjCost = ObjCost + Amount
+                Next CostIndex
+                TotalCost = TotalCost + ObjCost
+            End If
+        Next PipeIndex
+        For JctIndex = 1 To MaxJctIndex
+            If JctObj(JctIndex).JctOptimizationLevel >= OptimizeFlags.flgCalcObjective Then
+                ObjCost = 0
+                For CostIndex = 1 To NumCostTypes
+                    Amount = JctObj(JctIndex).CostTypeAmount(CostTypes(CostIndex))
+                    If Amount > GetSpecialOutputFlags(0, True) Then ObjCost = ObjCost + Amount
+                Next CostIndex
+                TotalCost = TotalCost + ObjCost
+            End If
+        Next JctIndex
+    End Sub
+
 End Module

@@ -805,4 +805,64 @@ Partial Module Optimization
 
 #End Region
 
+    ''' <summary>
+    ''' Looks for inconsistencies that do not stop the sizing: pipes set to be sized that are closed, so
+    ''' their size has no effect on the flow. Returns the number of such pipes; ShowInfoForm lists them.
+    ''' </summary>
+    Friend Function CheckModelSetupNonCritical(ByRef PipeIndexFromRow() As Integer, _
+                                               ByRef JctIndexFromRow() As Integer, _
+                                               ByRef ShowInfoForm As Boolean) As Integer
+        Dim Count As Integer
+        Dim ErrorCount As Integer
+        Dim ChildForm As InfoForm
+
+        ErrorCount = 0
+        For Count = 1 To GlobalMod.MaxPipeIndex
+            With GlobalMod.PipeObj(PipeIndexFromRow(Count))
+                If .OptimizeFlag <> OptimizeForEnum.OptimizeForNothing And .SpecialCondition = 1 Then
+                    ErrorCount += 1
+                    If ShowInfoForm Then
+                        If ChildForm Is Nothing Then
+                            ChildForm = New InfoForm
+                            ChildForm.LST_Info.AFTListAdd("These pipes are set to be sized but are closed.")
+                            ChildForm.LST_Info.AFTListAdd("Their size does not change the flow.")
+                            ChildForm.LST_Info.AFTListAdd(" ")
+                        End If
+                        ChildForm.LST_Info.AFTListAdd(.NumberAndName(True, 1, False))
+                    End If
+                End If
+            End With
+        Next
+
+        If ErrorCount > 0 And ShowInfoForm Then
+            With ChildForm
+                .Text = "Model Diagnostics"
+                .LBL_Header.Text = "The following items were found with this model:"
+                .ShowData(0, 0, True)
+            End With
+            ChildForm.ShowDialog()
+        End If
+
+        Return ErrorCount
+    End Function
+
+    ''' <summary>
+    ''' Asks whether to go on when the sizing has more design variables than recommended. Returns
+    ''' OPTIMIZATION_SETUP_SIZE when the user declines, else NO_ERRORS. Batch runs go on.
+    ''' </summary>
+    Friend Function CheckModelSize() As SolverErrorEnum
+        ' Recommended largest number of design variables; the code holds no figure, so this stands in for it.
+        Const RecommendedMaxDesignVariables As Integer = 100
+        Dim msg As String
+
+        CheckModelSize = SolverErrorEnum.NO_ERRORS
+        If BatchMode Then Exit Function
+        If GetNumDesignVariables() > RecommendedMaxDesignVariables Then
+            msg = "The model has " & GetNumDesignVariables() & " sizing variables, more than the recommended " & RecommendedMaxDesignVariables & ". Sizing may take a long time. Continue?"
+            If ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
+                CheckModelSize = SolverErrorEnum.OPTIMIZATION_SETUP_SIZE
+            End If
+        End If
+    End Function
+
 End Module

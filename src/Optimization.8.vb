@@ -575,4 +575,67 @@ Partial Module Optimization
 
     End Sub
 
+    ''' <summary>
+    ''' Fills the pipe design requirements grid: one row per pipe (in display order) and requirement
+    ''' parameter, with the limit, the value from the results and whether the limit is met.
+    ''' </summary>
+    Friend Sub DispPipeConstraintOutput(ByRef PipeIndexFromRow() As Integer)
+        Dim Row As Integer
+        Dim PipeIndex As Integer
+        Dim i As Integer
+        Dim ParamIndex As Integer
+        Dim SetIndex As Integer
+        Dim NumRows As Integer
+        Dim ConType As Integer
+        Dim ResultValue As Double
+        Dim ResultStatus As Integer
+        Dim StatusText As String
+
+        If EXE_Mode Then On Error Resume Next
+
+        With FORMOutput.GRD_PipeConstraints
+            .InitRENVEVIAGrid((FORMOutput.Name), True)
+            .Rows = 1
+            .Cols = 6
+            .TextMatrix(0, 0) = "Pipe"
+            .TextMatrix(0, 1) = "Design Requirement"
+            .TextMatrix(0, 2) = "Requirement"
+            .TextMatrix(0, 3) = "Limit"
+            .TextMatrix(0, 4) = "Value"
+            .TextMatrix(0, 5) = "Status"
+
+            NumRows = 0
+            For Row = 1 To MaxPipeIndex
+                PipeIndex = PipeIndexFromRow(Row)
+                For i = 1 To PipeObj(PipeIndex).NumConstraints
+                    SetIndex = PipeConstraints.GetConstraintSetIndex(PipeObj(PipeIndex).ConstraintName(i))
+                    If SetIndex > 0 Then
+                        With PipeConstraints.ConstraintSet(SetIndex)
+                            For ParamIndex = 1 To .NumConstraintParams
+                                ConType = PipeConstraints.ConstraintType(.ConstraintIndex(ParamIndex))
+                                CalcConstraintValue_Arrow(ConType, PipeIndex, .ConstraintValue(ParamIndex), .ConstraintUnits(ParamIndex), False, .ConstraintIndex(ParamIndex), .ConstraintUnits(ParamIndex), ResultValue, ResultStatus, False)
+                                Select Case ResultStatus
+                                    Case 2 : StatusText = "Violated"
+                                    Case 1 : StatusText = "Active"
+                                    Case Else : StatusText = "Met"
+                                End Select
+                                NumRows = NumRows + 1
+                                FORMOutput.GRD_PipeConstraints.Rows = NumRows + 1
+                                FORMOutput.GRD_PipeConstraints.TextMatrix(NumRows, 0) = PipeObj(PipeIndex).NumberAndName(True, 1, False)
+                                FORMOutput.GRD_PipeConstraints.TextMatrix(NumRows, 1) = .SetName
+                                FORMOutput.GRD_PipeConstraints.TextMatrix(NumRows, 2) = PipeConstraints.ConstraintTypeName(.ConstraintIndex(ParamIndex))
+                                FORMOutput.GRD_PipeConstraints.TextMatrix(NumRows, 3) = ToSTR(.ConstraintValue(ParamIndex)) & " " & .ConstraintUnits(ParamIndex)
+                                FORMOutput.GRD_PipeConstraints.TextMatrix(NumRows, 4) = FormattedNumber(ResultValue, ResultValue, ResultValue, COMPDATA.OutputData.Digits) & " " & .ConstraintUnits(ParamIndex)
+                                FORMOutput.GRD_PipeConstraints.TextMatrix(NumRows, 5) = StatusText
+                            Next ParamIndex
+                        End With
+                    End If
+                Next i
+            Next Row
+            For i = 0 To .Cols - 1
+                .AutoSizeCol(i)
+            Next i
+        End With
+    End Sub
+
 End Module

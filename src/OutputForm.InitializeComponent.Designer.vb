@@ -605,7 +605,6 @@ Partial Class OutputForm
         Me.LBL_Directions.Location = New System.Drawing.Point(8, 8)
         Me.LBL_Directions.Name = "LBL_Directions"
         Me.LBL_Directions.Size = New System.Drawing.Size(720, 80)
-        Me.LBL_Directions.Visible = False
         '
         'pnlTabs
         '
@@ -615,6 +614,7 @@ Partial Class OutputForm
         Me.pnlTabs.Controls.Add(Me.s1)
         Me.pnlTabs.Controls.Add(Me.P1)
         Me.pnlTabs.Controls.Add(Me.LBL_Directions)
+        Me.LBL_Directions.Visible = False
         Me.pnlTabs.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlTabs.Name = "pnlTabs"
         '

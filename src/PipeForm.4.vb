@@ -665,7 +665,7 @@ Partial Friend Class PipeForm
     frm.SetupFormBeforeLoad()
     frm.LossDataString = TempLossDataString
     frm.SetInitialInfo()
-    SwitchAddLossTab(LST_Summary)
+    SwitchAddLossTab(LST_Summary, frm)
     frm.ShowDialog(Me)
 
     ' Losses travel as TempLossDataString, which is left alone on cancel. The dialog is disposed

@@ -492,7 +492,7 @@ Partial Friend Class PumpForm
         Dim CurrentJctID As String
         Dim j As Integer
         If LST_PumpList.SelectedIndex = -1 Or Not OPT_Optimize_Optimize.Checked Then
-            LoadCustomData(CMB_CustomList, NumCustomPumpsAny)
+            LoadCustomData(CMB_CustomList, 17)
             SetCustomCombo(Me)
         Else
             If IsAutomatedSizingUsedAny() Then

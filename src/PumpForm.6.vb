@@ -242,7 +242,7 @@ Partial Friend Class PumpForm
                     mvarRawDataFileName(NumTempRawData) = "None"
                 End If
 
-                mvarTempRawDataObj(RawDataSetIndex) = .Item(i)
+                mvarTempRawDataObj(RawDataSetIndex) = .ConfigRawData(i)
                 ' Slots now map to the new configuration numbers. For example, if
                 ' configuration 2 of 3 was deleted, old 3 becomes 2.
                 mvarRawDataConfigIndex(RawDataSetIndex) = i

@@ -426,7 +426,7 @@ Partial Friend Class ReliefValveForm
 		CHK_ElevationSame.Visible = False
 		TXT_Elevation.Left = 18
 		CMB_ElevationUnits.Left = 85
-		FRM_Elevation.Height = ConvertToPixelsUserHeight(765, 8220, 548)
+		FRM_Elevation.Height = ConvertTwipsToPixelsY(765)
 
 		LST_Profiles.Visible = False
 		LBL_TimeDataNote.Visible = False

@@ -598,4 +598,21 @@ KJctError:
 
     End Function
 
+    ''' <summary>
+    ''' Writes a solver event to the application log (as an error when EventCode is CODE_ERROR) and,
+    ''' unless Quiet or running inside another host's solution, shows it to the user.
+    ''' </summary>
+    Private Sub LogEvent(ByVal EventText As String, ByVal EventCode As Integer, Optional ByVal Source As String = "", Optional ByVal IntegratedSolution As Boolean = False, Optional ByVal WriteToLog As Boolean = True, Optional ByVal ObjectType As Integer = 0, Optional ByVal ObjectIndex As Integer = 0, Optional ByVal EventTime As Single = 0, Optional ByVal Quiet As Boolean = False)
+        If WriteToLog Then
+            If EventCode = CODE_ERROR Then
+                My.Application.Log.WriteEntry(EventText, TraceEventType.Error)
+            Else
+                My.Application.Log.WriteEntry(EventText, TraceEventType.Information)
+            End If
+        End If
+        If Not Quiet And Not IntegratedSolution Then
+            ShowMessage(EventText, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End If
+    End Sub
+
 End Module

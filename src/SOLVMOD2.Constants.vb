@@ -10,4 +10,6 @@ Partial Module SOLVMOD2
     Private Const LOSSCALC_Cv_TABLE As Integer = 2
     Private Const LOSSCALC_CVADJ As Integer = 3
     Private Const CODE_ERROR As Integer = 0
+    ' True only where the solver runs inside another host's solution; this program runs it alone.
+    Private Const IsIntegratedSolution As Boolean = False
 End Module

@@ -179,4 +179,19 @@ Partial Friend Class SizingCostDatabaseUC
 
 #End Region 'Functions and Subs
 
+    ''' <summary>
+    ''' Column 0 text of the Index-th common size group row of the pipes tab (row Index + 2), as
+    ''' the assignment grid lists the named size ranges; "" past the last one.
+    ''' </summary>
+    Private Function dbCommonSizeRowNames(ByVal Index As Integer) As String
+        Dim Count As Integer = 0
+        dbCommonSizeRowNames = ""
+        If PipeSizeRange Is Nothing Then Exit Function
+        For Each xx As PipeSizeRangeData In PipeSizeRange
+            If xx.Name = "" Then Continue For
+            If Count = Index Then Return "  " & xx.Name
+            Count += 1
+        Next xx
+    End Function
+
 End Class

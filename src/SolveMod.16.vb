@@ -407,4 +407,11 @@ Partial Module SolveMod
     End Sub
 
 
+    ''' <summary>
+    ''' Called before each valve summary fill. No file of the program holds or reads valve data by
+    ''' month, so there is nothing to build: the summary columns come from GetValveSumTextOnlyVars.
+    ''' </summary>
+    Friend Sub BuildValveSumMonths()
+    End Sub
+
 End Module

@@ -586,4 +586,11 @@ Friend Sub ChempakInitialize(ByRef FluidIndexStart As Integer, ByRef FluidIndexE
     End With
 End Sub
 
+''' <summary>
+''' Recomputes the solver data that depends on the pipe diameters, after the sizing has changed them.
+''' </summary>
+Private Sub SetupSolverOnlyArrays_DiameterDependent()
+    If TVSimpleType <> TVSimpleTypeEnum.ModifiedSwamee_CB4_Method Then SetupCachedFrictionConstants()
+End Sub
+
 End Module

@@ -200,7 +200,8 @@ Partial Module SolveMod
         Select Case COMPDATA.SystemData.DatabaseSource
             Case DatabaseSourceEnum.SrcChempak
                 AFT.AFTSetConcentrations(NumberOfPureFluids, Pipe, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
-                TSat = AFT.RENVEVIAGetChempakPropertyPT(DynamicPropertyEnum.dynPropBubT, PStat, 0.0, -1, z, TempType, True, 1)
+                ' Property 1 is the saturation (bubble point) temperature.
+                TSat = AFT.RENVEVIAGetChempakPropertyPT(1, PStat, 0.0, -1, z, TempType, True, 1)
         End Select
         ' TSat is only set for Chempak. For other sources it stays 0, so only TemperatureLimit
         ' bounds the bulk temperature.
@@ -421,7 +422,7 @@ Partial Module SolveMod
     End Sub
 
     'specifics for churchill/chu for Vertical Cylinder to Air Correlation
-    Private Function hc_correlation_ChurchillChu_Vertical(ByRef PipeIndex As Integer, ByRef TSurf As Double, ByRef TAmb As Double)
+    Friend Function hc_correlation_ChurchillChu_Vertical(ByRef PipeIndex As Integer, ByRef TSurf As Double, ByRef TAmb As Double)
         Dim ThermCondAir As Single
         Dim SpecHeatAir As Single
         Dim DensityAir As Single
@@ -462,7 +463,7 @@ Partial Module SolveMod
 
     End Function
 
-    Private Function hc_correlation_ChurchillChu_Horizontal(ByRef PipeIndex As Integer, ByRef TSurf As Double, ByRef TAmb As Double)
+    Friend Function hc_correlation_ChurchillChu_Horizontal(ByRef PipeIndex As Integer, ByRef TSurf As Double, ByRef TAmb As Double)
         Dim ThermCondAir As Single
         Dim SpecHeatAir As Single
         Dim DensityAir As Single
@@ -498,7 +499,7 @@ Partial Module SolveMod
 
     End Function
 
-    Private Function hc_correlation_ChurchillBerstein(ByRef PipeIndex As Integer, ByRef TSurf As Double, ByRef TAmb As Double)
+    Friend Function hc_correlation_ChurchillBerstein(ByRef PipeIndex As Integer, ByRef TSurf As Double, ByRef TAmb As Double)
         Dim ThermCondAir As Single
         Dim SpecHeatAir As Single
         Dim DensityAir As Single

@@ -1063,4 +1063,11 @@ DoNotWriteToOutputFile:
 
 #End Region
 
+    ''' <summary>
+    ''' Called once the flow groups are mapped and before sizing and the solve. No file says which
+    ''' heads it makes equal, and no routine after it reads anything it could set, so it changes nothing.
+    ''' </summary>
+    Friend Sub AdjHeadsEqual()
+    End Sub
+
 End Module

@@ -659,4 +659,30 @@ QuitSolverRightNow:
 9999:
     End Sub
 
+    ''' <summary>
+    ''' The solver stores a pipe's internal results from the end the flow enters. For pipes with
+    ''' reverse flow this puts them back in the pipe's own direction (point 0 at its inlet), with X
+    ''' measured from that inlet.
+    ''' </summary>
+    Private Sub ReverseResultsForBackflowPipes()
+        Dim PipeIndex As Integer
+        Dim k As Integer
+        Dim NumSegs As Integer
+        Dim Temp As PipeResultsType
+
+        For PipeIndex = 1 To MaxPipeIndex
+            If PipeObj(PipeIndex).OutputFlowPipe < 0 Then
+                NumSegs = CInt(ActualPipeResultsSegments(PipeIndex))
+                For k = 0 To (NumSegs - 1) \ 2
+                    Temp = InternalPipeResults(PipeIndex, k)
+                    InternalPipeResults(PipeIndex, k) = InternalPipeResults(PipeIndex, NumSegs - k)
+                    InternalPipeResults(PipeIndex, NumSegs - k) = Temp
+                Next k
+                For k = 0 To NumSegs
+                    InternalPipeResults(PipeIndex, k).X = CSng(PipeObj(PipeIndex).LengthTotalFeet - InternalPipeResults(PipeIndex, k).X)
+                Next k
+            End If
+        Next PipeIndex
+    End Sub
+
 End Module

@@ -449,6 +449,15 @@ Partial Module SolveMod
         End Select
     End Function
 
+    ''' <summary>
+    ''' Loss coefficient of a pipe at a wye (Y-fitting). The straight-through model above already
+    ''' takes the angle between the main pipes, so a wye is that model at its own angle.
+    ''' </summary>
+    Private Function WyeLoss(ByRef FlowPipeTee() As Double, ByRef Pattern As Integer, ByRef JctIndex As Integer _
+    , ByRef PipeIndex As Integer, ByVal Angle As Single) As Single
+        Return TeeStraightLoss(FlowPipeTee, Pattern, JctIndex, PipeIndex, Angle)
+    End Function
+
 #End Region
 
 End Module

@@ -52,4 +52,29 @@ Partial Module SolveMod
         Return False
     End Function
 
+    ''' <summary>
+    ''' Factor on the loss coefficient of junction JctIndex for a non-Newtonian fluid in PipeIndex:
+    ''' 1 for a Newtonian fluid or a junction type not flagged in KCorrectForNonnewtonianJctsUsed.
+    ''' ReynoldsNumber -1 and the no-value PipeFlow take the Reynolds number from the pipe's flow.
+    ''' LossIndex and IsTransient are passed by the callers and not used.
+    ''' </summary>
+    Friend Function GetKCorrectForNonnewtonian(ByVal JctIndex As Integer, ByVal PipeIndex As Integer, ByVal LossIndex As Integer, ByVal ReynoldsNumber As Single, Optional ByVal PipeFlow As Double = -1.2201901E+20, Optional ByVal IsTransient As Boolean = False) As Single
+        If EXE_Mode Then On Error Resume Next
+        GetKCorrectForNonnewtonian = 1.0F
+        If PipeIndex < 1 Or PipeIndex > MaxPipeIndex Then Exit Function
+        If COMPDATA.SystemData.ViscosityData.ViscosityModel = 0 Then Exit Function
+        If GetBit(JctObj(JctIndex).JctType, COMPDATA.SystemData.KCorrectForNonnewtonianJctsUsed) <> 1 Then Exit Function
+        Dim Re As Double = ReynoldsNumber
+        If Re <= 0 Then
+            With PipeObj(PipeIndex)
+                If PipeFlow <= -1.0E+20 Then PipeFlow = .OutputFlowPipe
+                If .ReynoldsConstant <= 0 Then Exit Function
+                Re = System.Math.Abs(PipeFlow) / .ReynoldsConstant
+            End With
+        End If
+        If Re <= 0 Then Exit Function
+        ' Stands in for the laminar K correction data: K grows as 1 + 1000/Re and tends to the turbulent K.
+        GetKCorrectForNonnewtonian = CSng(1.0 + 1000.0 / Re)
+    End Function
+
 End Module

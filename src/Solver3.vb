@@ -2329,4 +2329,22 @@ NextRegulator:
 
     End Sub
 
+    ''' <summary>
+    ''' Scales the slurry resistance curve measured in a pipe of ScaleIDFeet (velocity, ft/s, against
+    ''' head loss in percent of length) to a pipe of IDFeet and puts it in ResistanceData, as
+    ''' fNSLScaleUp reads it. At equal wall shear and equal 8V/D, V scales with D and the gradient
+    ''' with 1/D.
+    ''' </summary>
+    Friend Sub NSLCalcScaledCurve(ByVal ScaleIDFeet As Single, ByRef ScaleData As CRawDataSet, ByVal IDFeet As Double, ByRef ResistanceData As CRawDataSet, ByVal rho As Single)
+        Dim PointIndex As Integer
+        Dim Ratio As Double
+
+        If ResistanceData Is Nothing Then ResistanceData = New CRawDataSet
+        ResistanceData.ClearAllXYData()
+        Ratio = IDFeet / ScaleIDFeet
+        For PointIndex = 1 To ScaleData.NumDataPoints
+            ResistanceData.AddXYData(CSng(ScaleData.XValueSolverUnits(PointIndex) * Ratio), CSng(ScaleData.YValue(PointIndex) / Ratio))
+        Next PointIndex
+    End Sub
+
 End Module

@@ -449,6 +449,31 @@ Partial Friend Class SprayForm
     End Sub
 
     ' -----------------------------------------------------------------
+    ' Routine: VariableLossControlArrangement
+    ' Arguments: None
+    ' Shows and enables the curve controls and the constants button and
+    ' hides the LBLLoss, LBLFlowArea, TXTLoss, TXTFlowArea, CMBFlowArea
+    ' and sparger controls and the geometry frame.
+    ' -----------------------------------------------------------------
+    Private Sub VariableLossControlArrangement()
+
+        BTN_Constants.Enabled = True
+        TAB_Curve.Visible = True
+        BTN_Constants.Visible = True
+
+        LBL_Loss.Visible = False
+        LBL_FlowArea.Visible = False
+        TXT_Loss.Visible = False
+        TXT_FlowArea.Visible = False
+        CMB_FlowAreaUnits.Visible = False
+        TXT_SpargerHoles.Visible = False
+        LBL_Sparger.Visible = False
+
+        FRM_Geometry.Visible = False
+
+    End Sub
+
+    ' -----------------------------------------------------------------
     ' Routine: DataOnCloseOK
     ' Returns: ErrorCode (0 means failed.  Other values available for 
     ' other junction types)

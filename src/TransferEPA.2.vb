@@ -708,7 +708,7 @@ Partial Friend Class TransferEPA
             epa.AdjustValves()
             FixSpecialJunctionNumbers(epa.GetJcts, epa.GetResvrs, epa.GetTanks, epa.GetValves, epa.GetPumps, junctionNameToNumber, epa)
             MakeAllJunctionList(epa, junctionNameToNumber)
-            CorrectNodeSpacing(epa)
+            EPANetFile.CorrectNodeSpacing(epa)
             '   ---------------------------------------------
             '   Place free vertices onto pipes that they belong to
             '   ---------------------------------------------

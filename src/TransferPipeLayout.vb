@@ -78,6 +78,7 @@ Partial Friend Class TransferPipeLayout
     Private pipemod As Integer
     Private pipeindex As Integer
     Private Origin As PointF
+    Private FlowOrientation As JunctionOrientationTypeEnum
 
     Private brName As SolidBrush
     Private brData As SolidBrush

@@ -445,4 +445,34 @@ Partial Class ValveForm
 
     End Sub
 
+    ''' <summary>The valves of the additional losses database, valued by their manager index (AddLossIndex).</summary>
+    Private Sub Load_GenericValves()
+        Dim LossIndex As Integer
+        With CMB_GenericValves
+            .BindStart()
+            For LossIndex = 1 To AddLossMgr.count
+                If AddLossMgr.AddLossItem(LossIndex).Category = CAddLoss.addlossCatEnum.addlossCatValve Then
+                    .AFTListAdd(AddLossMgr.AddLossItem(LossIndex).GetDisplayName(2, True), LossIndex)
+                End If
+            Next LossIndex
+            .BindEnd()
+            .Enabled = True
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' A handbook valve shows the K of the chosen valve for the base diameter; without a base
+    ''' diameter the generic valve message shows instead.
+    ''' </summary>
+    Private Sub ProcessPipeValve()
+        Dim BaseDiameter As Single
+        If Not OPT_ValveSource_Handbook.Checked Then Exit Sub
+        BaseDiameter = GetBaseDiameter()
+        If BaseDiameter <= 0 Then
+            LBL_GenericValveMessage.Visible = True
+        ElseIf CMB_GenericValves.SelectedIndex >= 0 Then
+            TXT_Loss.Text = ToSTR(AddLossMgr.AddLossItem(CMB_GenericValves.AFTListSelectedValue).CalcLossForItem(0, BaseDiameter, 0))
+        End If
+    End Sub
+
 End Class

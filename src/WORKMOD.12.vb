@@ -550,4 +550,15 @@ Partial Module WORKMOD
         Return tooltipstring
     End Function
 
+    ''' <summary>
+    ''' Sets every pipe's begin and end elevations from its junctions, as the solver set-up does,
+    ''' so pipes that are joined carry the junction elevations.
+    ''' </summary>
+    Friend Sub ResetPipeElevationsToJcts()
+        Dim i As Integer
+        For i = 1 To MaxPipeIndex
+            PipeObj(i).SetEndElevationsToJcts()
+        Next i
+    End Sub
+
 End Module

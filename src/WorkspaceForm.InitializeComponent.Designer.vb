@@ -102,7 +102,7 @@ Partial Class WorkspaceForm
         Me.BarManager1.Form = Me
         Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.SBR_Text, Me.SB_PipeInfo, Me.SB_JunctionInfo, Me.LBL_ColoredPipes, Me.BTN_AlertText, Me.tb_ZoomFit, Me.tb_Zoom100, Me.tb_ZoomGlobalTrack, Me.AftLabelPoweredBy1})
         Me.BarManager1.MaxItemId = 9
-        Me.BarManager1.RepositoryItems.AddRange(New Object() {Me.RepositoryItemZoomTrackBar1})
+        Me.BarManager1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemZoomTrackBar1})
         Me.BarManager1.StatusBar = Me.SBR
         '
         'SBR

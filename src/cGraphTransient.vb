@@ -578,7 +578,7 @@ Friend Class cGraphTransient
                         For nPipe = 1 To ProfileFlowPaths(k).NumPipes
                             temPipeJunc = ProfileFlowPaths(k).PipeIndex(nPipe)
                             j = ProfileFlowPaths(k).JctIndex(nPipe)
-                            temLastTimeStep = ProfileFlowPaths(k).LastTimeStep(nPipe)
+                            temLastTimeStep = ProfileFlowPaths(k).PipeTag(nPipe)
                             SecondJunc = ProfileFlowPaths(k).JctTag(nPipe)
                             numPipesUsed = FindPipeEndpoint(temPipeJunc, j)
                             If FirstPlot Then

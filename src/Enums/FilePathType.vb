@@ -1,6 +1,7 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The root folders that BuildFilePath takes for its RootPathType: each member stands for the
+' PathTypeEnum case of the same folder.
 Public Enum FilePathType
-    LocalData
-    CompiledCode
-    ProgramData
+    LocalData = PathTypeEnum.LocalApplicationFolder
+    CompiledCode = PathTypeEnum.App_Path
+    ProgramData = PathTypeEnum.CommonApplicationData
 End Enum

@@ -1,6 +1,8 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Root folders of BuildFilePath. The literals its callers pass show the numbering: 1 for files beside
+' the program (help, Install.dat), 7 for the project's folder, 8 for Control.aft in the application
+' data, 99 for a path object's own folder; the members between take the numbers in order.
 Public Enum PathTypeEnum
-    App_Path
+    App_Path = 1
     Startup_Path
     SystemType
     Windows
@@ -11,5 +13,5 @@ Public Enum PathTypeEnum
     LocalApplicationFolder
     Startup
     CommonApplicationData
-    Generic
+    Generic = 99
 End Enum

@@ -1,6 +1,5 @@
-' Heat transfer resistances listed by PipeForm.14.vb from NotApplicable To External; the numbers between are
-' those of GlobalMod.HTResistEnum (1 internal film ... 6 external).
+' Resistance geometries PipeForm.14.vb lists from NotApplicable To External; its combo stores them as 0 and 1.
 Public Enum ResistanceTypeEnum
     NotApplicable = 0
-    External = 6
+    External = 1
 End Enum
