@@ -217,7 +217,7 @@ Partial Friend Class CJctCheckValve
     Public ResetCheckValve As Boolean
     Public DecelWindowSize As Single
     Public DecelWindowSizeTimeSteps As Integer
-    Friend DecelData As List(Of Double)
+    Friend DecelData As New List(Of Double)
     Public DiskWeightUser_Trans As Single
     Public DiskWeightUserUnits_Trans As String
     Public DiskMass As Single

@@ -34,7 +34,7 @@ Partial Module COMPDATA
         node_HyGenComp = 20
         node_ReliefValve = 21
         node_ThreeWayValve = 27
-        PCV = 101
+        PCV = 9
     End Enum
     ' Junction kinds, compared with a junction's JctType: each kind takes the number of its type in
     ' GlobalMod.JunctionTypeEnum (1 branch, 2 tank, 3 assigned flow, 4 assigned pressure, 5 area change, 6 elbow, 7 tee,

@@ -37,7 +37,7 @@ Partial Friend Class GeneralTableForm
     ''' Labels of tables left off the chart because their units differ from the basis table; the
     ''' warning label lists them.
     ''' </summary>
-    Private UnchartedGraphTitles As List(Of String)
+    Private UnchartedGraphTitles As New List(Of String)
     ''' <summary>
     ''' The table-tab size saved on entering the chart tab. A Width of 0 means nothing has been
     ''' saved yet.

@@ -8,8 +8,8 @@ Partial Friend Class GlobalJctForm
     Private ColOnFocusGEJct As Integer   'The grid cell that keeps focus while values are updated (as in GlobalPipeForm)
     Private RowOnFocusGEJct As Integer
     Private StepNumber
-    Private EnabledNumberImages As List(Of Bitmap)
-    Private DisabledNumberImages As List(Of Bitmap)
+    Private EnabledNumberImages As New List(Of Bitmap)
+    Private DisabledNumberImages As New List(Of Bitmap)
     Private FlashOn As Boolean
     Private NumFlashes As Integer
     Private CurrentStepColorLabel As Color

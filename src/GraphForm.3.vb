@@ -58,16 +58,16 @@ Partial Class GraphForm
     ''' <summary>
     ''' Auto-property that starts as Nothing. A list must be assigned before messages can be added.
     ''' </summary>
-    Friend Property ErrorMessages As List(Of String)
+    Friend Property ErrorMessages As New List(Of String)
 
     ''' <summary>Reference to <see cref="CGraphTransient"/> that can be used to access annotations.</summary>
-    Friend Property GraphGrTransObj As cGraphTransient
+    Friend Property GraphGrTransObj As New cGraphTransient
 
     ''' <summary>All graphs.</summary>
-    Friend Property GraphsAll As List(Of GraphForm)
+    Friend Property GraphsAll As New List(Of GraphForm)
 
     ''' <summary>Graphs that are part of the animation.</summary>
-    Friend Property GraphsToAnimate As List(Of GraphForm)
+    Friend Property GraphsToAnimate As New List(Of GraphForm)
 
 
     ''' <summary>
@@ -110,7 +110,7 @@ Partial Class GraphForm
     ''' <summary>
     ''' Starts as Nothing until a list is assigned.
     ''' </summary>
-    Friend Property GraphFormatIndexes As List(Of Integer)
+    Friend Property GraphFormatIndexes As New List(Of Integer)
 
     ''' <summary>Determines whether graph should be print-previewed or printed.</summary>
     Friend Property PrintPReview As Boolean

@@ -379,8 +379,8 @@ Partial Friend Class GraphForm
         End Select
         SkipSteps = CalcSkipSteps()
     End Sub
-    Friend Property ScenarioIDXsExisting As List(Of Integer)
-    Friend Property SeriesScenarioIDX As Dictionary(Of Integer, Integer)
+    Friend Property ScenarioIDXsExisting As New List(Of Integer)
+    Friend Property SeriesScenarioIDX As New Dictionary(Of Integer, Integer)
     Friend Sub SLD_AnimateTime_Change(eventSender As Object, eventArgs As EventArgs) Handles sld_AnimateTime.ValueChanged
         Dim Cntr = 0
         For Each ScenarioIDX As Integer In ScenarioIDXsExisting

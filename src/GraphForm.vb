@@ -141,10 +141,7 @@ Partial Friend Class GraphForm
 
     Private _AnnotationMode As Boolean
 
-    ''' <summary>
-    ''' The list starts as Nothing until created.
-    ''' </summary>
-    Private _JunctionLabels As List(Of JunctionLabelData)
+    Private _JunctionLabels As New List(Of JunctionLabelData)
 
 #End Region
 
@@ -155,12 +152,9 @@ Partial Friend Class GraphForm
     ''' </summary>
     Private Jseries As Series
     Private currentGraphObject As Object
-    Private _SeriesPipesAndSections As List(Of PipeAndSection)
-    ''' <summary>
-    ''' Both lists start as Nothing until created.
-    ''' </summary>
-    Private _PFARecords As List(Of SeriesAndPointIndex)
-    Private _MSPRecords As List(Of SeriesAndPointIndex)
+    Private _SeriesPipesAndSections As New List(Of PipeAndSection)
+    Private _PFARecords As New List(Of SeriesAndPointIndex)
+    Private _MSPRecords As New List(Of SeriesAndPointIndex)
     Private TimerRightMouseDownIdx As String
     ''' <summary>
     ''' Point, PointF and RectangleF are value types and start at zero rather than Nothing. An unset

@@ -78,7 +78,6 @@ Friend Class GraphTilerUC
             g.Show()
             SetPanelCaption(panel, g)
         End If
-        If mActiveGraph Is Nothing Then SetActiveGraph(g)
     End Sub
 
     ''' <summary>

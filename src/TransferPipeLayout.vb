@@ -52,11 +52,11 @@ Partial Friend Class TransferPipeLayout
     'the go objects. The TempObjects variable holds the new go objects. The TempGrp
     'holds the go objects from the same imported file. SavedChanges holds the
     'user's junction type choices by object number.
-    Private TempObjects As SortedDictionary(Of Integer, Northwoods.Go.GoObject)
+    Private TempObjects As New SortedDictionary(Of Integer, Northwoods.Go.GoObject)
     Private TempGrp As TempGroup
-    Private SavedChanges As SortedDictionary(Of Integer, JunctionTypeEnum)
+    Private SavedChanges As New SortedDictionary(Of Integer, JunctionTypeEnum)
     '===============================================================================
-    Private SavedSelected As List(Of Integer)
+    Private SavedSelected As New List(Of Integer)
 
     Private lastloc As PointF
     Private lastzoom As Single
@@ -64,8 +64,8 @@ Partial Friend Class TransferPipeLayout
     Private ObjectsExist As Boolean
 
     Private CurrentAppNumber As Integer
-    Private TempSelectedJunctions As List(Of CJctCommon)
-    Private TempSelectedPipes As List(Of CPipe)
+    Private TempSelectedJunctions As New List(Of CJctCommon)
+    Private TempSelectedPipes As New List(Of CPipe)
     Private LastFile As String
     Private frmProps As System.Windows.Forms.Form
 
@@ -74,7 +74,7 @@ Partial Friend Class TransferPipeLayout
     ''' each must use that map's own key type.
     ''' </summary>
     Private nodes As Dictionary(Of String, Cnode)
-    Private NodePoints As Dictionary(Of Integer, PCFPoint)
+    Private NodePoints As New Dictionary(Of Integer, PCFPoint)
     Private pipemod As Integer
     Private pipeindex As Integer
     Private Origin As PointF
