@@ -278,6 +278,9 @@ Partial Friend Class MDI_Form
         FORMWorkspace.ToolboxAnnotation.ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Annotation Tool")
         FORMWorkspace.ToolboxPipe.ToolTipText = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe Drawing Tool")
 
+        ' Under Mono the workspace's Load runs only once the main window shows: the toolbox buttons
+        ' must exist before IMG_Toolbox is used below.
+        If Not FORMWorkspace.ToolboxInitialized Then FORMWorkspace.initializeToolbox()
         For i As Integer = 1 To 29
             ' need the 29 to be the last new object added
             If IsJctTypeValidForApp(i) Then
