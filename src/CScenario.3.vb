@@ -7,7 +7,7 @@ Partial Friend Class CScenario
 	Private ScenarioLastWorkspaceXValue As Single 'define the current location of the users view on the workspace
 	Private ScenarioLastWorkspaceYValue As Single 'define the current location of the users view on the workspace
 	Private ScenarioLastZoom As Single 'define last zoom level for this scenario
-	Private ScenarioChecklist() As Integer	'stores what is checked in the info checklist for each scenario
+	Private ScenarioChecklist(8) As Integer	'stores what is checked in the info checklist for each scenario
 	Private mvarScenarioOutputFileName As String 'output file name for this scenario
 
 	Private ScenarioAnalysisType As Integer '1=Net Present Value, 2=Life Cycle Costing, 3= Both
