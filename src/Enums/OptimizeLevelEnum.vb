@@ -1,8 +1,10 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Values from the code: the sizing method options set OptimizeLevel to 4 for continuous sizes and 5 for
+' discrete ones (SizingMethodUC.vb, MDI_Form.8.vb, GlobalMod's optlevelEnum); the other members have no
+' value in the code and follow in order of first use.
 Public Enum OptimizeLevelEnum
-    Continuous
+    Continuous = 4
+    Discrete = 5
     BestDiscrete
-    Discrete
     LevelSystem
     Catenary
 End Enum
