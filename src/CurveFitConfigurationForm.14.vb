@@ -595,4 +595,20 @@ Partial Friend Class CurveFitConfigurationForm
 
     End Sub
 
+    ''' <summary>
+    ''' Closes the dialog with OK once the property data this usage needs is complete (each check
+    ''' tells the user what is missing); the caller then transfers the data from the form.
+    ''' </summary>
+    Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
+        Select Case mvarFormUsageType
+            Case formusageEnum.formusageFluidProperties
+                If Not CheckFluidPropsComplete() Then Exit Sub
+            Case formusageEnum.formusageInsulationProperties
+                If Not CheckInsulationPropsComplete() Then Exit Sub
+            Case formusageEnum.formusagePipeProperties
+                If Not CheckMaterialPropsComplete() Then Exit Sub
+        End Select
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+    End Sub
+
 End Class
