@@ -90,10 +90,11 @@ Public Class AFTComboBox
     End Function
 
     ''' <summary>
-    ''' Selects the entry whose value (else name) is Key; throws when the list has none.
+    ''' Selects the entry whose value (else name) is Key; throws when the list has none. A sorted
+    ''' combo shows its entries in another order than AFTList, so the entry itself is selected.
     ''' </summary>
     Public Sub AFTListSetSelectedItem(ByVal Key As Object, Optional ByVal Exact As Boolean = True)
-        SelectedIndex = Core.IndexToSelect(Key)
+        SelectedItem = Core.List(Core.IndexToSelect(Key))
     End Sub
 
     Public Sub AFTListChangeNameText(ByVal Index As Integer, ByVal NewText As String)

@@ -32,13 +32,13 @@ Partial Module COMPDATA
     Private Const JetPumpJct As Integer = 18
     Private Const ReliefValveJct As Integer = 21
     Private Const OrificeJct As Integer = 12
-    Private Const PumpJct As Integer = 0
-    Private Const TankJct As Integer = 0
+    Private Const PumpJct As Integer = 17
+    Private Const TankJct As Integer = 2
     Private Const ScreenJct As Integer = 14
     Private Const SprayDischargeJct As Integer = 16
     Private Const SurgeTankJct As Integer = 24
     Private Const TeeWyeJct As Integer = 7
-    Private Const ThreeWayValveJct As Integer = 0
+    Private Const ThreeWayValveJct As Integer = 27
     Private Const VacuumBreakerJct As Integer = 25
     Private Const ValveJct As Integer = 8
     Private Const VenturiJct As Integer = 13

@@ -60,6 +60,7 @@ Partial Friend Class CScenarioManager
 
 		UNITS.UnitsConversionMessageForm = Nothing
 		CurrentPathName = ScenarioPathName
+		mvarCurrentNumber = ScenarioIndex
 
 		FORMMDI.displayStatus("Loading Scenario -- Setting Up Parent Data")
 		' Parent data is rebuilt before LoadScenario, so the merged parent state is ready when the

@@ -3,13 +3,13 @@ Partial Module FLUID
     Public Enum FluidTypes
         Mixture
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The fluid type of a Chempak project fluid (CFluid.FluidType, SystemPropertiesForm_Arrow.2.vb:263).
     Public Enum BuiltInChemPakFluid
-        Air
+        Air = 2
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The fluid type of a REFPROP project fluid (CFluid.FluidType, SystemPropertiesForm_Arrow.2.vb:263).
     Public Enum BuiltInRefpropFluid
-        Air
+        Air = 6
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FluidKeyType

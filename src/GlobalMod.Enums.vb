@@ -238,12 +238,13 @@ Partial Module GlobalMod
         rohsenBulk
         HEATMODEL_ADIABATIC
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The values are the ones the literal tests in the solver read (DatabaseSource = 1 user fluids,
+    ' 2 Chempak, 4 steam, 6 REFPROP, SOLVMOD2.26.vb, SOLVMOD2.24.vb, CScenario.16.vb).
     Public Enum DatabaseSourceTypeEnum
-        Database_AFTStandard
-        Database_RefProp
-        Database_Chempak
-        Database_ASME
+        Database_AFTStandard = 1
+        Database_RefProp = 6
+        Database_Chempak = 2
+        Database_ASME = 4
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinReferenceEnumeration

@@ -180,7 +180,7 @@ Partial Friend Class GraphForm
     ''' </summary>
     Private _PumpColorIndexes As SortedList(Of String, SortedList(Of String, Integer))
     Private CurrentPointAnnotation As TextAnnotation
-    Private _ControlForm As Form
+    Private _ControlForm As New Form
     Private RangeChanged As Boolean
     Private drag As Boolean
     Private mousex As Integer

@@ -111,11 +111,10 @@ ErrHandler:
         Try
             Dim RelativeIndex As Integer = ScenarioMgr.GetScenarioIndex(e.Node.FullPath)
             If RelativeIndex > 0 Then
-                If ScenarioMgr.Scenario(RelativeIndex).DoesOutFileExist And e.State <> TreeNodeStates.Selected Then
-                    e.Node.ForeColor = Color.Blue
-                Else
-                    e.Node.ForeColor = SystemColors.ControlText
-                End If
+                ' Setting a node's colour repaints it (Mono), so it is set only when it changes.
+                Dim NodeColor As Color = SystemColors.ControlText
+                If ScenarioMgr.Scenario(RelativeIndex).DoesOutFileExist And e.State <> TreeNodeStates.Selected Then NodeColor = Color.Blue
+                If e.Node.ForeColor <> NodeColor Then e.Node.ForeColor = NodeColor
                 If e.Node.FullPath = ScenarioMgr.CurrentPathName Then
                     If e.Node.NodeFont Is Nothing OrElse Not e.Node.NodeFont.Bold Then e.Node.NodeFont = New Font(TVW_Scenarios.Font, FontStyle.Bold)
                 ElseIf e.Node.NodeFont IsNot Nothing Then

@@ -1119,11 +1119,12 @@ ErrHandler:
                 NormalColorToUse = SystemColors.ControlText
             End If
 
+            ' Setting a node's colour repaints it (Mono), so it is set only when it changes.
             If RelativeIndex > 0 Then
                 If ScenarioMgr.Scenario(CInt(RelativeIndex)).DoesOutFileExist Then
-                    e.Node.ForeColor = NormalColorToUse
+                    If Not e.Node.ForeColor.Equals(NormalColorToUse) Then e.Node.ForeColor = NormalColorToUse
                 Else
-                    e.Node.ForeColor = SystemColors.ControlText
+                    If Not e.Node.ForeColor.Equals(SystemColors.ControlText) Then e.Node.ForeColor = SystemColors.ControlText
                 End If
             End If
 

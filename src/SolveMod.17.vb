@@ -238,8 +238,8 @@ Private Sub SetupInitialSolverData(ByRef SolverType As analysisTypeEnum, Optiona
     Dim endFluIndex As Integer
 
     Select Case COMPDATA.SystemData.ProjectFluid(1).FluidType
-        ' ChempakInitialize runs only when the first project fluid is Air in either library, but
-        ' it then covers every project fluid.
+        ' ChempakInitialize runs only when the first project fluid comes from Chempak or REFPROP,
+        ' but it then covers every project fluid.
         Case FLUID.BuiltInChemPakFluid.Air, FLUID.BuiltInRefpropFluid.Air
             startFluIndex = 1
             endFluIndex = COMPDATA.SystemData.NumberOfProjectFluids

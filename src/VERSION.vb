@@ -138,8 +138,9 @@ Module VERSION
 
         ElseIf VersionType = 5 Then
 
-            ' This uses the bare AppName, without the Viewer or Student suffix.
-            Temp = "Contoso " & AppName
+            ' This uses the bare AppName of GlobalMod, without the Viewer or Student suffix (the local
+            ' APPNAME above is the version text).
+            Temp = "Contoso " & GlobalMod.AppName
 
         ElseIf VersionType = 6 Then
 

@@ -581,7 +581,8 @@ Partial Module WORKMOD
         ' "C:\Models\Plant.fth", which is used as given.
         If ProjectName.Substring(1, 2) = ":\" Then
             ProjectPathName = ProjectName
-        ElseIf ProjectName.Substring(0, 2) = "\\" Then
+        ElseIf ProjectName.Substring(0, 2) = "\\" Or ProjectName.StartsWith("/") Then
+            ' A network path, or under Mono a path from the root ("/home/user/Plant.fth").
             ProjectPathName = ProjectName
         Else
             ' Any other name is treated as relative and is turned into a full path by
@@ -589,10 +590,10 @@ Partial Module WORKMOD
             ProjectPathName = BuildFilePath(ProjectName, 2)
         End If
 
-        ' Scan back from the last character to the final backslash so ProjectName keeps only the
+        ' Scan back from the last character to the final backslash (or slash) so ProjectName keeps only the
         ' file name, e.g. "C:\Models\Plant.fth" gives "Plant.fth".
         Inx = ProjectPathName.Length - 1
-        Do While ProjectPathName.Substring(Inx, 1) <> "\"
+        Do While ProjectPathName.Substring(Inx, 1) <> "\" And ProjectPathName.Substring(Inx, 1) <> "/"
             Inx = Inx - 1
         Loop
 

@@ -57,7 +57,14 @@ Namespace DevExpress.Utils
     ''' <summary>A panel that pops up next to its owner control.</summary>
     Public Class FlyoutPanel
         Inherits Panel
-        Implements IMessageFilter
+        Implements IMessageFilter, ISupportInitialize
+
+        ' The designer brackets its settings with BeginInit/EndInit; the panel applies each at once.
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Private ReadOnly _appearance As New AppearanceObject()
         Private ReadOnly _lookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Me)
@@ -215,6 +222,13 @@ Namespace DevExpress.Utils
     ''' <summary>The content panel of a FlyoutPanel.</summary>
     Public Class FlyoutPanelControl
         Inherits Panel
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Private ReadOnly _appearance As New AppearanceObject()
         Private ReadOnly _lookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Me)

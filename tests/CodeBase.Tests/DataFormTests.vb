@@ -1,0 +1,128 @@
+Imports System.Drawing
+
+' Editing a junction's data: the program, set up as its start sets it up behind its checks, gets
+' junctions of several types placed as the workspace places them; each one's property window is
+' opened as the workspace double-click opens it (OpenSpecWindow, read-only review in the Viewer),
+' shows the junction's name, number and elevation, and is closed.
+Public Class DataFormTests
+
+    ' The set-up StartForm_Load runs after its version check, as far as the property windows need it.
+    Private Shared Sub SetUpProgram()
+        EXE_Mode = True
+        IO.Directory.SetCurrentDirectory(IO.Path.GetDirectoryName(GetType(StartForm).Assembly.Location))
+        Call SetVersionInfo()
+        Call SetRegionalSettings()
+        Call SetupGlobalPaths()
+        CallStartFormRoutine("SetInitialFileNames")
+        FormGlobalMesssage = New CancelForm
+        SetupMillerElbowKFactors(MillerElbowKFactorStructs)
+        LoadModuleStartDefaults()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        AutoSaveObj = New CAutoSave
+        UndoRedoManager = New UndoRedoMgr
+        Call COMPDATA.Initialize()
+        SetUpUnitArray()
+        Call SetUpOutputParamObjects()
+        AllJctTypeObj = New CJctCommon
+        Call AllJctTypeObj.SetObjWithAllJctTypes()
+        AllJctTypeObj.ThisIsATempObj = True
+        GeneralPipeDataObj = New CPipe
+        GeneralPipeDataObj.ThisIsATempObj = True
+        PipeObj = New CPipe(0) {}
+        PipeObj(0) = New CPipe
+        LanguageObj = New CLanguage(languageNames.English, True, "")
+        FORMMDI = New MDI_Form
+        FORMMenus = FORMMDI
+        CallStartFormRoutine("InitialInfo")
+        FORMMDI.Initiialize()
+        Call InitializeCallTree()
+        Call ReadApplicationInitializationFile()
+        Call InitializeProjectObjects()
+        Call SetupNewProject()
+        FORMMDI.Show()
+        FORMMDI.ScenarioMgrControl1.initialize()
+        FORMMDI.SetActiveForm(FORMWorkspace)
+        FORMWorkspace.Show()
+        FORMMDI.SetAppEnabled(True)
+        Application.DoEvents()
+    End Sub
+
+    ' Runs one of the start form's own (Private) set-up routines, as StartForm_Load calls it.
+    Private Shared Sub CallStartFormRoutine(ByVal Name As String)
+        Using start As New StartForm
+            GetType(StartForm).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(start, Nothing)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub JunctionWindowsShowTheirJunction()
+        SetUpProgram()
+
+        ' Junctions dropped on the workspace as from the toolbox.
+        Dim types As JunctionTypeEnum() = {JunctionTypeEnum.TANK, JunctionTypeEnum.BRANCH, JunctionTypeEnum.VALVE, JunctionTypeEnum.PUMP}
+        Dim x As Single = 100
+        For Each t In types
+            FORMWorkspace.JunctionDragEnd(t, x, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+            x += 150
+        Next
+        Dim FormNames As String() = {"TankForm", "BranchForm", "ValveForm", "PumpForm"}
+        Assert.Equal(types.Length, MaxJctIndex)
+        Dim faults As New List(Of String)
+
+        For j = 1 To MaxJctIndex
+            JctObj(j).Name = "Jct Test " & j
+            JctObj(j).ElevationUnits = "feet"
+            JctObj(j).Elevation = 12.5 + j
+            Dim texts As List(Of String) = OpenAndClose(j, 0)
+            Dim expected As String = FormNames(Array.IndexOf(types, CType(JctObj(j).JctType, JunctionTypeEnum)))
+            If texts.Count = 0 OrElse texts(0) <> expected OrElse Not texts.Contains(JctObj(j).Name) OrElse Not texts.Contains(CStr(JctObj(j).Number)) OrElse Not texts.Contains(CStr(12.5 + j)) Then
+                faults.Add(expected & ": " & String.Join("|", texts))
+            End If
+        Next
+
+        Assert.True(faults.Count = 0, String.Join(vbLf & vbLf, faults))
+    End Sub
+
+    ' Opens the property window of junction JctIndex or pipe PipeIndex as the workspace
+    ' double-click in the Viewer does, and returns the texts the window shows; the window is
+    ' closed from a timer, as the user closes it.
+    Private Shared Function OpenAndClose(ByVal JctIndex As Integer, ByVal PipeIndex As Integer) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim shown As Form = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   ' A window is read and closed on the tick after it is seen, when its load is over.
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   If texts.Count = 0 Then
+                                       texts.Add(f.GetType().Name)
+                                       AddTexts(f, texts)
+                                   End If
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub
+        FORMWorkspace.WorkspaceJctIndex = JctIndex
+        FORMWorkspace.WorkspacePipeIndex = PipeIndex
+        timer.Start()
+        Try
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
+        Catch ex As Exception
+            texts.Add(ex.ToString())
+        End Try
+        timer.Stop()
+        timer.Dispose()
+        Return texts
+    End Function
+
+    Private Shared Sub AddTexts(ByVal c As Control, ByVal texts As List(Of String))
+        texts.Add(c.Text.Trim())
+        For Each child As Control In c.Controls
+            AddTexts(child, texts)
+        Next
+    End Sub
+
+End Class

@@ -1,0 +1,107 @@
+Imports System.IO
+Imports System.Reflection
+
+' File > New from the main menu: the program, set up as its start sets it up behind its checks, holds a
+' saved model with a tank in it; the menu item is clicked as the menu bar clicks it (Command_Click, which
+' runs MNU_FileNew). The model becomes an untitled, empty one with its base scenario, and the closed
+' model's lock file is gone.
+Public Class MenuTests
+
+    ' The set-up StartForm_Load runs after its version check.
+    Private Shared Sub SetUpProgram()
+        Directory.SetCurrentDirectory(Path.GetDirectoryName(GetType(StartForm).Assembly.Location))
+        EXE_Mode = True
+        Dim start As New StartForm
+        Call SetVersionInfo()
+        Call SetRegionalSettings()
+        Call SetupGlobalPaths()
+        CallStart(start, "SetInitialFileNames")
+        Call Read_INI_INIControls()
+        FormGlobalMesssage = New CancelForm
+        SetupMillerElbowKFactors(MillerElbowKFactorStructs)
+        LoadModuleStartDefaults()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        AutoSaveObj = New CAutoSave
+        UndoRedoManager = New UndoRedoMgr
+        Read_INI_GeneralPref(1)
+        Call COMPDATA.Initialize()
+        SetUpUnitArray()
+        Call SetUpOutputParamObjects()
+        AllJctTypeObj = New CJctCommon
+        Call AllJctTypeObj.SetObjWithAllJctTypes()
+        AllJctTypeObj.ThisIsATempObj = True
+        GeneralPipeDataObj = New CPipe
+        GeneralPipeDataObj.ThisIsATempObj = True
+        PipeObj = New CPipe(0) {}
+        PipeObj(0) = New CPipe
+        LanguageObj = New CLanguage(languageNames.English, True, "")
+        FORMMDI = New MDI_Form
+        FORMMenus = FORMMDI
+        CallStart(start, "InitialInfo")
+        FORMMDI.Initiialize()
+        Call InitializeCallTree()
+        FORMMDI.ShowMainForms()
+        PipeConstraints = New CConstraintManager
+        PipeConstraints.InitializeConstraintTypes(-1)
+        PumpConstraints = New CConstraintManager
+        PumpConstraints.InitializeConstraintTypes(17)
+        CVConstraints = New CConstraintManager
+        CVConstraints.InitializeConstraintTypes(9)
+        JctConstraints = New CConstraintManager
+        JctConstraints.InitializeConstraintTypes(0)
+        TransOutFile = New CTransientOutput
+        Call ReadApplicationInitializationFile()
+        Call InitializeProjectObjects()
+        Call SetupNewProject()
+        FORMMDI.Show()
+        FORMMDI.ScenarioMgrControl1.initialize()
+        FORMMDI.SetActiveForm(FORMWorkspace)
+        FORMWorkspace.Show()
+        FORMMDI.SetAppEnabled(True)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub CallStart(ByVal start As StartForm, ByVal Name As String)
+        GetType(StartForm).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(start, Nothing)
+    End Sub
+
+    ' A click on a main menu item, as the menu bar hands it to the main window's dispatcher.
+    Private Shared Sub ClickMenu(ByVal Item As DevExpress.XtraBars.BarItem)
+        Dim dispatch As MethodInfo = GetType(MDI_Form).GetMethod("Command_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Try
+            dispatch.Invoke(FORMMDI, New Object() {Item, New DevExpress.XtraBars.ItemClickEventArgs(Item, Item.Links(0))})
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub FileNewGivesAnUntitledEmptyModel()
+        SetUpProgram()
+
+        ' A saved model "Tank model.aro", locked while open, with a tank placed as the workspace places it.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "MenuTests")
+        Directory.CreateDirectory(folder)
+        ProjectPathName = Path.Combine(folder, "Tank model.aro")
+        ProjectName = ProjectPathName
+        Dim lockFile As String = ProjectPathNameLocked(ProjectPathName)
+        File.WriteAllText(lockFile, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Assert.Equal(1, MaxJctIndex)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+
+        ClickMenu(FORMMDI.tb_File_new)
+
+        Assert.Equal(0, MaxJctIndex)
+        Assert.Equal(0, MaxPipeIndex)
+        Assert.Equal("Untitled", ProjectName)
+        Assert.EndsWith(" - Untitled", FORMMDI.Text)
+        Assert.Equal(1, ScenarioMgr.NumScenarios)
+        Assert.Equal("Base Scenario", ScenarioMgr.CurrentPathName)
+        Assert.Equal("Base Scenario", FORMMDI.ScenarioMgrControl1.TVW_Scenarios.Nodes(0).Text)
+        Assert.False(File.Exists(lockFile), "the closed model's lock file was left")
+        FORMMDI.Close()
+    End Sub
+
+End Class
