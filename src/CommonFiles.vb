@@ -398,7 +398,7 @@ CatchErrFileWrite:
     ' separator. "C:\A\" gives "A\", "C:\A\b.txt" gives "b.txt", "C:b.txt" gives "b.txt", and a
     ' name with no separator comes back whole.
     For IdxPos = PathLen - 2 To 0 Step -1
-      If FullPath.Substring(IdxPos, 1) = "\" Or FullPath.Substring(IdxPos, 1) = ":" Then
+      If FullPath.Substring(IdxPos, 1) = "\" Or FullPath.Substring(IdxPos, 1) = ":" Or FullPath.Substring(IdxPos, 1) = "/" Then
         SlashPos = IdxPos
         Exit For
       End If
@@ -412,13 +412,13 @@ CatchErrFileWrite:
     Dim FolderPath As String
 
     FileName = GetFileNameOnly(FullPath)
-    ' Removes the file name and then at most one trailing "\". "C:\A\b.txt" gives "C:\A", and
-    ' "C:\b.txt" gives "C:".
+    ' Removes the file name and then at most one trailing "\" (or "/" under Mono). "C:\A\b.txt"
+    ' gives "C:\A", and "C:\b.txt" gives "C:".
     FolderPath = FullPath.Substring(0, FullPath.Length - FileName.Length)
     If FolderPath = "" Then
       Return FolderPath
     End If
-    If FolderPath.Substring(FolderPath.Length - 1) = "\" Then
+    If FolderPath.Substring(FolderPath.Length - 1) = "\" Or FolderPath.Substring(FolderPath.Length - 1) = "/" Then
       FolderPath = FolderPath.Substring(0, FolderPath.Length - 1)
     End If
     Return FolderPath

@@ -3,14 +3,39 @@ Imports System.IO
 Imports System.Threading
 
 ' The real start: the program, run as the user runs it (mono CodeBase.exe on the test's display), sets
-' itself up behind its checks and shows its main window with a new, untitled model.
+' itself up behind its checks and shows its main window with a new, untitled model or the model named
+' on its command line.
 Public Class StartTests
 
     <Fact>
     Public Sub StartShowsTheMainWindow()
-        Dim dir As String = Path.GetDirectoryName(GetType(StartForm).Assembly.Location)
-        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(dir, "CodeBase.exe") & """")
-        info.WorkingDirectory = dir
+        Assert.True(RunUntilWindow("", " - Untitled"), "the main window was not shown")
+    End Sub
+
+    ' Opening a model: the program started with a model file on its command line reads it and
+    ' shows its name in the main window's title; a file it cannot read leaves the model untitled.
+    <Fact>
+    Public Sub StartWithAModelOpensIt()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "CodeBaseOpen" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(folder)
+        Dim model As String = Path.Combine(folder, "Two tanks.aro")
+        File.Copy(Path.Combine(ProgramFolder(), "Data", "Two tanks.aro"), model, True)
+        Try
+            Assert.True(RunUntilWindow("""" & model & """", " - Two tanks.aro"), "the model was not opened")
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    Private Shared Function ProgramFolder() As String
+        Return Path.GetDirectoryName(GetType(StartForm).Assembly.Location)
+    End Function
+
+    ' Runs mono CodeBase.exe with the arguments until a window whose name ends with the text shows,
+    ' the program ends or three minutes pass; then ends the program.
+    Private Shared Function RunUntilWindow(ByVal arguments As String, ByVal nameEnd As String) As Boolean
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(ProgramFolder(), "CodeBase.exe") & """ " & arguments)
+        info.WorkingDirectory = ProgramFolder()
         info.UseShellExecute = False
         Dim program As Process = Process.Start(info)
         Try
@@ -18,14 +43,17 @@ Public Class StartTests
             Dim until As Date = Now.AddSeconds(180)
             Do While Now < until AndAlso Not program.HasExited AndAlso Not shown
                 Thread.Sleep(2000)
-                shown = WindowNames().Any(Function(n) n.EndsWith(" - Untitled"))
+                shown = WindowNames().Any(Function(n) n.EndsWith(nameEnd))
             Loop
             Assert.False(program.HasExited, "the program ended during its start")
-            Assert.True(shown, "the main window was not shown")
+            Return shown
         Finally
-            If Not program.HasExited Then program.Kill()
+            If Not program.HasExited Then
+                program.Kill()
+                program.WaitForExit()
+            End If
         End Try
-    End Sub
+    End Function
 
     ' The names of the windows on the display, as the X server lists them.
     Private Shared Function WindowNames() As List(Of String)
