@@ -101,7 +101,6 @@ Public Class MenuTests
         Assert.Equal("Base Scenario", ScenarioMgr.CurrentPathName)
         Assert.Equal("Base Scenario", FORMMDI.ScenarioMgrControl1.TVW_Scenarios.Nodes(0).Text)
         Assert.False(File.Exists(lockFile), "the closed model's lock file was left")
-        FORMMDI.Close()
     End Sub
 
 End Class
