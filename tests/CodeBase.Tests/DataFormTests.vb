@@ -6,57 +6,9 @@ Imports System.Drawing
 ' shows the junction's name, number and elevation, and is closed.
 Public Class DataFormTests
 
-    ' The set-up StartForm_Load runs after its version check, as far as the property windows need it.
-    Private Shared Sub SetUpProgram()
-        EXE_Mode = True
-        IO.Directory.SetCurrentDirectory(IO.Path.GetDirectoryName(GetType(StartForm).Assembly.Location))
-        Call SetVersionInfo()
-        Call SetRegionalSettings()
-        Call SetupGlobalPaths()
-        CallStartFormRoutine("SetInitialFileNames")
-        FormGlobalMesssage = New CancelForm
-        SetupMillerElbowKFactors(MillerElbowKFactorStructs)
-        LoadModuleStartDefaults()
-        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
-        AutoSaveObj = New CAutoSave
-        UndoRedoManager = New UndoRedoMgr
-        Call COMPDATA.Initialize()
-        SetUpUnitArray()
-        Call SetUpOutputParamObjects()
-        AllJctTypeObj = New CJctCommon
-        Call AllJctTypeObj.SetObjWithAllJctTypes()
-        AllJctTypeObj.ThisIsATempObj = True
-        GeneralPipeDataObj = New CPipe
-        GeneralPipeDataObj.ThisIsATempObj = True
-        PipeObj = New CPipe(0) {}
-        PipeObj(0) = New CPipe
-        LanguageObj = New CLanguage(languageNames.English, True, "")
-        FORMMDI = New MDI_Form
-        FORMMenus = FORMMDI
-        CallStartFormRoutine("InitialInfo")
-        FORMMDI.Initiialize()
-        Call InitializeCallTree()
-        Call ReadApplicationInitializationFile()
-        Call InitializeProjectObjects()
-        Call SetupNewProject()
-        FORMMDI.Show()
-        FORMMDI.ScenarioMgrControl1.initialize()
-        FORMMDI.SetActiveForm(FORMWorkspace)
-        FORMWorkspace.Show()
-        FORMMDI.SetAppEnabled(True)
-        Application.DoEvents()
-    End Sub
-
-    ' Runs one of the start form's own (Private) set-up routines, as StartForm_Load calls it.
-    Private Shared Sub CallStartFormRoutine(ByVal Name As String)
-        Using start As New StartForm
-            GetType(StartForm).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(start, Nothing)
-        End Using
-    End Sub
-
     <Fact>
     Public Sub JunctionWindowsShowTheirJunction()
-        SetUpProgram()
+        TestProgram.SetUpProgram()
 
         ' Junctions dropped on the workspace as from the toolbox.
         Dim types As JunctionTypeEnum() = {JunctionTypeEnum.TANK, JunctionTypeEnum.BRANCH, JunctionTypeEnum.VALVE, JunctionTypeEnum.PUMP}
