@@ -2,9 +2,10 @@ Option Strict Off
 Option Explicit On
 
 ' The branch window's transient tabs (graph buttons, event parameter lists, transient grids, the
-' event and transient data tabs and the start transient options), its initial pressure options,
-' icon size check box, cost options, pipe grid, undefined list, tab strip and flow box, as the
-' other junction windows with the same controls (the assigned flow window first) have them.
+' event and transient data tabs and the start and absolute/relative transient options), its flow
+' type and initial pressure options, icon size check box, cost options, pipe grid, undefined list,
+' tab strip and flow box, as the other junction windows with the same controls (the assigned flow
+' window first) have them.
 Partial Class BranchForm
 
     Private Sub BTN_ShowGraph_FirstTransient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_ShowGraph_FirstTransient.Click
@@ -252,6 +253,31 @@ Partial Class BranchForm
         If OPT_Temperature_Enthalpy.Checked = False Then Exit Sub
         LBL_BoundaryTemperature.Text = "Source/Sin&k Enthalpy:"
         Load_Enthalpy_Units(CMB_BoundaryTemperatureUnits)
+    End Sub
+
+    Private Sub OPT_Flow_Mass_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Flow_Mass.CheckedChanged
+        ' As in the assigned flow window, the units list follows the flow type (1 mass, 0
+        ' volumetric) and the transient grid headers follow the units. Unchecking also raises
+        ' CheckedChanged; only the newly checked option loads its list.
+        If OPT_Flow_Mass.Checked = False Then Exit Sub
+        LoadFlowRateUnits(1, CMB_FlowUnits)
+        LoadTransientGridHeaders()
+    End Sub
+
+    Private Sub OPT_Flow_Volumetric_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Flow_Volumetric.CheckedChanged
+        If OPT_Flow_Volumetric.Checked = False Then Exit Sub
+        LoadFlowRateUnits(0, CMB_FlowUnits)
+        LoadTransientGridHeaders()
+    End Sub
+
+    Private Sub OPT_AbsoluteTransient_Absolute_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_AbsoluteTransient_Absolute.CheckedChanged
+        ' The grid headers show the flow units for absolute values and a percent of the steady
+        ' flow for relative ones.
+        LoadTransientGridHeaders()
+    End Sub
+
+    Private Sub OPT_AbsoluteTransient_Relative_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_AbsoluteTransient_Relative.CheckedChanged
+        LoadTransientGridHeaders()
     End Sub
 
 End Class

@@ -14,6 +14,10 @@ Partial Friend Class CheckValveForm
     Public Sub cSetupFormBeforeLoad() Implements JUNCTION.iCommonJunctionForm.cSetupFormBeforeLoad
         JumpToJctIndex = 0
         JumpToPipeIndex = 0
+        FormJctObj = New CJctCommon
+        FormJctObj.ThisIsATempObj = True
+        FormJctObj.InitializeJctType(10)
+        FormJctObj.CopyMeFrom(JctObj(CurrentJctIndex), 1)
         Call JUNCTION.LoadCommonJctData(Me)
         RawDataFileName = FormJctObj.RawDataFileName
     End Sub

@@ -493,8 +493,8 @@ Partial Module CommonControls
 
     ''' <summary>
     ''' Reads the control's non-public Events property and the private head, handler, key and next
-    ''' fields of its EventHandlerList through reflection, so it depends on those .NET Framework
-    ''' internal names.
+    ''' fields of its EventHandlerList through reflection, so it depends on those internal names
+    ''' (.NET Framework's, or Mono's with a leading underscore).
     ''' </summary>
     Public Sub RemoveAllHandlers(ByVal ctrl As Control)
         If ctrl Is Nothing Then Exit Sub
@@ -507,7 +507,7 @@ Partial Module CommonControls
         Dim evlist As System.ComponentModel.EventHandlerList = DirectCast(eventsPropInfo.GetValue(ctrl, Nothing), System.ComponentModel.EventHandlerList)
         Dim evListType As Type = evlist.[GetType]()
         'GetField
-        Dim fieldInfo As Reflection.FieldInfo = evListType.GetField("head", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim fieldInfo As Reflection.FieldInfo = If(evListType.GetField("head", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic), evListType.GetField("_head", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic))
 
         ' All delegates are gathered into this dictionary before any are removed, because
         ' RemoveHandler changes the linked entries that are being walked.
@@ -518,9 +518,9 @@ Partial Module CommonControls
         If eventEntry IsNot Nothing Then
             Dim entryType As Type = eventEntry.[GetType]()
 
-            Dim handlerFI As Reflection.FieldInfo = entryType.GetField("handler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            Dim keyFI As Reflection.FieldInfo = entryType.GetField("key", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            Dim nextFI As Reflection.FieldInfo = entryType.GetField("next", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim handlerFI As Reflection.FieldInfo = If(entryType.GetField("handler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic), entryType.GetField("_handler", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic))
+            Dim keyFI As Reflection.FieldInfo = If(entryType.GetField("key", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic), entryType.GetField("_key", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic))
+            Dim nextFI As Reflection.FieldInfo = If(entryType.GetField("next", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic), entryType.GetField("_next", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic))
 
             'this method minimizes the number of variables needed
             HelpAddEntry(dic, eventEntry, handlerFI, keyFI, nextFI)

@@ -7,14 +7,33 @@ Imports DevExpress.XtraCharts
 Partial Module Dialog
 
     Friend Sub SaveBuildFile(ByVal SuperfileNum As Integer, ByVal StartingScenarioIndex As Integer, ByVal IncludeChildren As Boolean, ByVal ShowStatusMsgs As Boolean, Optional ByVal WriteBackup As Boolean = True)
-        Dim Errname, LogData As String
-        Dim Unitnum As Integer
+        Dim LogData As String
 
         Try
             SaveProcessStart(False)
 
-            Errname = ""
             If CheckDemoFileSave() = False Then Exit Sub
+            WriteBuildFile(SuperfileNum, StartingScenarioIndex, IncludeChildren, ShowStatusMsgs, WriteBackup)
+        Catch ex As Exception
+            LogData = ex.ToString
+            ShowMessage(LogData, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            ' Runs on every exit path, including the early Exit Sub for the demo check and after a
+            ' successful save.
+            SaveProcessEnd(False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' What SaveBuildFile does once CheckDemoFileSave lets the save go ahead: the backup, the model
+    ''' file's header, preference sections, scenario manager and scenarios, the lock and the check of
+    ''' the written file.
+    ''' </summary>
+    Friend Sub WriteBuildFile(ByVal SuperfileNum As Integer, ByVal StartingScenarioIndex As Integer, ByVal IncludeChildren As Boolean, ByVal ShowStatusMsgs As Boolean, ByVal WriteBackup As Boolean)
+        Dim Errname As String
+        Dim Unitnum As Integer
+
+            Errname = ""
             ' Backups are made only when at least one is configured, never during batch file
             ' conversion, and only when the caller asks for one.
             If (GeneralPref.NumBackups > 0 And BatchFlagConvertFiles = False) Then
@@ -227,14 +246,6 @@ Partial Module Dialog
             If ShowStatusMsgs = True Then
                 FORMMDI.displayStatus(CommonStrings.GetTrimmedScenarioName(ScenarioMgr.CurrentPathName, "Scenario: "))
             End If
-        Catch ex As Exception
-            LogData = ex.ToString
-            ShowMessage(LogData, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
-        Finally
-            ' Runs on every exit path, including the early Exit Sub for the demo check and after a
-            ' successful save.
-            SaveProcessEnd(False)
-        End Try
     End Sub
 
     ''' <summary>

@@ -12,7 +12,7 @@ Partial Friend Class EPANetFile
     ''' Builds an EPA_Info from the pipe and junction arrays and writes it to the VB file number
     ''' given, which the caller has already opened.
     ''' </summary>
-    Private Sub Export(ByVal file As Integer)
+    Friend Sub Export(ByVal file As Integer)
         Errortext = ""
 
         Dim PPV As Integer

@@ -6,6 +6,11 @@ Partial Friend Class EPANetFile
     Private _Errortext As String = ""
     Private _EPAInfo As EPANetFile.EPA_Info
 
+    ' The export's instance (TransferEPA's Export button): no file is read; Export writes the model
+    ' to the file the caller has opened.
+    Friend Sub New()
+    End Sub
+
     Sub New(ByVal path As String)
 
         ' A missing file gives total 0 instead of throwing.

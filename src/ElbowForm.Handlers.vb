@@ -2,8 +2,9 @@ Option Strict Off
 Option Explicit On
 
 ' The elbow window's notes box and its clear button, the cost, design requirement and sizing
-' summary buttons, the design requirement list, the icon size check box, the "same as" list, the
-' user base area units and the window's closing, as the other junction windows have them.
+' summary buttons, the design requirement list, the icon size check box, the Help button, the
+' "same as" list, the user base area units and the window's closing, as the other junction windows
+' have them.
 Partial Friend Class ElbowForm
 
     Private Sub TXT_Notes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Notes.Leave
@@ -269,6 +270,93 @@ Partial Friend Class ElbowForm
         End If
         MyBase.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
+    End Sub
+
+    Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
+        ' No line of the code gives this window's own help topic number; 0 opens the help at its start, as ControlValveForm does.
+        Call Get_Help(0)
+    End Sub
+
+    Private Sub CMB_SameAs_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_SameAs.SelectedIndexChanged
+        Dim Msg As String
+        Dim InputIndex, InputTag As Integer
+        If EXE_Mode Then On Error Resume Next
+        If LoadFlag Then Exit Sub
+        Msg = CMB_SameAs.Text
+        If String.IsNullOrEmpty(Msg) Then Exit Sub
+
+        ' The first entry means the parent junction; it is copied with tag 0.
+        If Msg = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
+            InputIndex = CMB_SameAs.AFTListSelectedValue()
+            CopyOtherJct(InputIndex, 0, True)
+        Else
+            InputIndex = CMB_SameAs.AFTListSelectedValue()
+            InputTag = JctObj(InputIndex).Number
+
+            ' Copying a junction onto itself is skipped.
+            If InputIndex = CurrentJctIndex Then Exit Sub
+
+            CopyOtherJct(InputIndex, InputTag, False)
+        End If
+
+        ' The selection is cleared so the list acts as a command and the same junction can be
+        ' picked again.
+        CMB_SameAs.SelectedIndex = -1
+
+        If HighlightOn = True Then ToggleHighlightTwice()
+    End Sub
+
+    ''' <summary>
+    ''' Copies the data the user picks in the "same as" window from another junction (or the parent
+    ''' scenario's junction) into the form junction and reloads the controls. Slot 0 of JctObj is
+    ''' the scratch junction the "same as" window works on.
+    ''' </summary>
+    Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, ByRef CopyParentData As Boolean)
+        Dim f As PipeSameAsForm
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJctIndex = 0 Then Exit Sub
+        ' Copying from the parent needs a real junction, so slot 0 itself is refused.
+        If CopyParentData = True And CurrentJctIndex = 0 Then Exit Sub
+
+        If CurrentJctIndex > 0 Or JctObj(0) Is Nothing Then
+            JctObj(0) = Nothing
+            JctObj(0) = New CJctCommon
+            JctObj(0).InitializeJctType(6)
+        End If
+        ' The controls' values go into FormJctObj first, so the scratch copy holds unsaved edits.
+        Transfer_Elbow_Data(False)
+        JctObj(0).CopyMeFrom(FormJctObj, 5)
+
+        f = New PipeSameAsForm
+        With f
+            .OtherObjTag = OtherJctTag
+            .OtherObjIndex = OtherJctIndex
+            If CopyParentData Then
+                .OtherJctType = FormJctObj.JctType
+                .ShowJctSameAsParent(Me)
+            Else
+                .ShowJctSameAs(Me)
+            End If
+            ' Cancelling leaves FormJctObj as it was.
+            If .Cancelled Then
+                If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+                f = Nothing
+                Exit Sub
+            End If
+        End With
+        f = Nothing
+
+        FormJctObj.CopyMeFrom(JctObj(0), 5)
+        ' LoadFlag keeps the change handlers from reacting while the controls are refilled.
+        LoadFlag = True
+        Load_ElbowData()
+        LoadFlag = False
+
+        ' Slot 0 is released only when it was scratch.
+        If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+
+        If HighlightOn = True Then ToggleHighlightTwice()
     End Sub
 
 End Class

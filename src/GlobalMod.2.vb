@@ -3107,7 +3107,7 @@ Partial Module GlobalMod
         DollarSep = 11
         FullName = 12
         Normal = 13
-        Stars = 14
+        Stars = septypeBlank ' the separator of CPipeAddLoss.BuildLossString, the one string parsed with it
     End Enum
 
     ''' <summary>

@@ -222,6 +222,20 @@ Partial Friend Class GraphForm
         End If
     End Sub
 
+    Private Sub GRA_Data_MouseDown(sender As Object, e As MouseEventArgs) Handles GRA_Data.MouseDown
+        ' A right press on a junction label keeps its tag pending: held past the timer it shows the
+        ' junction's tooltip (TimerRightMouseDown_Tick), released first it opens the label menu (GRA_Data_MouseClick).
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            For Each rct As Jrect In JCTrects
+                If rct.rect.Contains(e.Location) AndAlso rct.text <> "" Then
+                    TimerRightMouseDownIdx = rct.text
+                    TimerRightMouseDown.Start()
+                    Exit For
+                End If
+            Next
+        End If
+    End Sub
+
     Private Sub cmJunctionsi_CloseUp(sender As Object, e As EventArgs) Handles cmJunctionsi.CloseUp
         globalToolTip.Hide()
     End Sub

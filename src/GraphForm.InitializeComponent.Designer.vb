@@ -743,8 +743,6 @@ Partial Friend Class GraphForm
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
-        AddHandler Me.GRA_Data.MouseDown, AddressOf tsb_Graph_Results_MouseDown
-
     End Sub
 
 End Class

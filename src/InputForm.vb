@@ -43,6 +43,24 @@ Partial Friend Class InputForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ' Junction grids, one per junction type valid for the application. They are made here, not
+        ' in Load, because the model data fill can run before the window is first shown.
+        GRDLST_JunctionInput.Clear()
+        For eJctIndex As Int32 = 0 To 29
+            If eJctIndex > 0 AndAlso IsJctTypeValidForApp(eJctIndex) Then
+                Dim newGrid As New RENVEVIAGrid
+                newGrid.Name = "GRD_JctInput" & ToSTR(eJctIndex)
+                newGrid.Tag = ToSTR(eJctIndex)
+                newGrid.FixedCols = 1
+                newGrid.FixedRows = 1
+                newGrid.Visible = False
+                AddHandler newGrid.DoubleClick, AddressOf JunctionInputGrid_DoubleClick
+                AddHandler newGrid.Enter, AddressOf InputControl_Enter
+                GRDLST_JunctionInput.Add(newGrid)
+            Else
+                GRDLST_JunctionInput.Add(Nothing)
+            End If
+        Next eJctIndex
         _PrintFormat = New PrintFormatProps(Me)
     End Sub
 
@@ -65,24 +83,6 @@ Partial Friend Class InputForm
         AFTPanelXpand.ExpandAllPanels(pnlTabs, False)
         pnlTabs.Dock = DockStyle.Fill
         pnlTabs.BringToFront()
-
-        ' Junction grids, one per junction type valid for the application.
-        GRDLST_JunctionInput.Clear()
-        For eJctIndex As Int32 = 0 To 29
-            If eJctIndex > 0 AndAlso IsJctTypeValidForApp(eJctIndex) Then
-                Dim newGrid As New RENVEVIAGrid
-                newGrid.Name = "GRD_JctInput" & ToSTR(eJctIndex)
-                newGrid.Tag = ToSTR(eJctIndex)
-                newGrid.FixedCols = 1
-                newGrid.FixedRows = 1
-                newGrid.Visible = False
-                AddHandler newGrid.DoubleClick, AddressOf JunctionInputGrid_DoubleClick
-                AddHandler newGrid.Enter, AddressOf InputControl_Enter
-                GRDLST_JunctionInput.Add(newGrid)
-            Else
-                GRDLST_JunctionInput.Add(Nothing)
-            End If
-        Next eJctIndex
 
         Me.Tag = PrimaryWindowEnum.MODEL_DATA_WINDOW
 

@@ -12,8 +12,8 @@ Partial Friend Class PipeForm
         Cancelled = False
         JumpToJctIndex = 0
         JumpToPipeIndex = 0
-        ArrangeForm()
         SetFormObj()
+        ArrangeForm()
         NewPipeLoad()
     End Sub
 

@@ -31,7 +31,7 @@ Partial Module SOLVMOD2
         If ErrorTrap Then On Error GoTo Err_Trap
 
         If ShowIterateFormMessages Then
-            With IterateForm.LST_Message
+            With FORMIterate.LST_Message
                 .Items.Add("Setting up input...")
                 .TopIndex = .Items.Count - 1
             End With

@@ -2,8 +2,8 @@ Option Strict Off
 Option Explicit On
 
 ' The screen window's constants button flash (the timer, the button leaving focus and the
-' ButtonFlash helper the window's code calls), its "same as" list, icon size check box, design
-' requirement list and flow area box, as the other junction windows have them.
+' ButtonFlash helper the window's code calls), its Help button, "same as" list, icon size check
+' box, design requirement list and flow area box, as the other junction windows have them.
 Partial Friend Class ScreenForm
 
     Private Sub TIM_ButtonFlash_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TIM_ButtonFlash.Tick
@@ -174,6 +174,93 @@ Partial Friend Class ScreenForm
     Private Sub ScreenForm_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.DoubleClick
         ' A double-click toggles highlighting, the same as F2.
         ScreenForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+    End Sub
+
+    Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
+        ' No line of the code gives this window's own help topic number; 0 opens the help at its start, as ControlValveForm does.
+        Call Get_Help(0)
+    End Sub
+
+    Private Sub CMB_SameAs_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_SameAs.SelectedIndexChanged
+        Dim Msg As String
+        Dim InputIndex, InputTag As Integer
+        If EXE_Mode Then On Error Resume Next
+        If LoadFlag Then Exit Sub
+        Msg = CMB_SameAs.Text
+        If String.IsNullOrEmpty(Msg) Then Exit Sub
+
+        ' The first entry means the parent junction; it is copied with tag 0.
+        If Msg = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
+            InputIndex = CMB_SameAs.AFTListSelectedValue()
+            CopyOtherJct(InputIndex, 0, True)
+        Else
+            InputIndex = CMB_SameAs.AFTListSelectedValue()
+            InputTag = JctObj(InputIndex).Number
+
+            ' Copying a junction onto itself is skipped.
+            If InputIndex = CurrentJctIndex Then Exit Sub
+
+            CopyOtherJct(InputIndex, InputTag, False)
+        End If
+
+        ' The selection is cleared so the list acts as a command and the same junction can be
+        ' picked again.
+        CMB_SameAs.SelectedIndex = -1
+
+        If HighlightOn = True Then ToggleHighlightTwice()
+    End Sub
+
+    ''' <summary>
+    ''' Copies the data the user picks in the "same as" window from another junction (or the parent
+    ''' scenario's junction) into the form junction and reloads the controls. Slot 0 of JctObj is
+    ''' the scratch junction the "same as" window works on.
+    ''' </summary>
+    Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, ByRef CopyParentData As Boolean)
+        Dim f As PipeSameAsForm
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJctIndex = 0 Then Exit Sub
+        ' Copying from the parent needs a real junction, so slot 0 itself is refused.
+        If CopyParentData = True And CurrentJctIndex = 0 Then Exit Sub
+
+        If CurrentJctIndex > 0 Or JctObj(0) Is Nothing Then
+            JctObj(0) = Nothing
+            JctObj(0) = New CJctCommon
+            JctObj(0).InitializeJctType(14)
+        End If
+        ' The controls' values go into FormJctObj first, so the scratch copy holds unsaved edits.
+        Transfer_Screen_Data(False)
+        JctObj(0).CopyMeFrom(FormJctObj, 5)
+
+        f = New PipeSameAsForm
+        With f
+            .OtherObjTag = OtherJctTag
+            .OtherObjIndex = OtherJctIndex
+            If CopyParentData Then
+                .OtherJctType = FormJctObj.JctType
+                .ShowJctSameAsParent(Me)
+            Else
+                .ShowJctSameAs(Me)
+            End If
+            ' Cancelling leaves FormJctObj as it was.
+            If .Cancelled Then
+                If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+                f = Nothing
+                Exit Sub
+            End If
+        End With
+        f = Nothing
+
+        FormJctObj.CopyMeFrom(JctObj(0), 5)
+        ' LoadFlag keeps the change handlers from reacting while the controls are refilled.
+        LoadFlag = True
+        Load_ScreenData()
+        LoadFlag = False
+
+        ' Slot 0 is released only when it was scratch.
+        If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+
+        If HighlightOn = True Then ToggleHighlightTwice()
     End Sub
 
 End Class

@@ -17,14 +17,15 @@ Partial Module SolveMod
     Private Const opEQ As Integer = 3
     Private Const opLE As Integer = 4
     Private Const opLT As Integer = 5
-    Private Const jcttypeREQFLOW As Integer = 0
-    Private Const jcttypeTANK As Integer = 1
-    Private Const jcttypeVALVE As Integer = 2
-    Private Const jcttypeORIFICE As Integer = 3
-    Private Const jcttypeControlVALVE As Integer = 4
-    Private Const jcttypeRELIEFVALVE As Integer = 5
-    Private Const jcttypeCheckVALVE As Integer = 6
-    Private Const jcttypePUMP As Integer = 7
+    ' Junction types, from the junction type table (the known-flow junction is the REQ flow one: it holds JFlowKnown).
+    Private Const jcttypeREQFLOW As Integer = GlobalMod.JunctionTypeEnum.FLOW_KNOWN
+    Private Const jcttypeTANK As Integer = GlobalMod.JunctionTypeEnum.TANK
+    Private Const jcttypeVALVE As Integer = GlobalMod.JunctionTypeEnum.VALVE
+    Private Const jcttypeORIFICE As Integer = GlobalMod.JunctionTypeEnum.ORIFICE
+    Private Const jcttypeControlVALVE As Integer = GlobalMod.JunctionTypeEnum.CONTROL_VALVE
+    Private Const jcttypeRELIEFVALVE As Integer = GlobalMod.JunctionTypeEnum.RELIEF_VALVE
+    Private Const jcttypeCheckVALVE As Integer = GlobalMod.JunctionTypeEnum.CHECK_VALVE
+    Private Const jcttypePUMP As Integer = GlobalMod.JunctionTypeEnum.PUMP
     Private Const jctcontrolvalvesubCLOSED As Integer = 0
     Private Const jctcontrolvalvesubOPEN As Integer = 1
     Private Const jctcontrolvalvesubCUSTOMLEG As Integer = 2

@@ -14,10 +14,12 @@ Partial Module UNITS
         Ethylene_Glycol
         Propylene_Glycol
         HeatTransfer
-        Pure
         VaporLiquid
         MixtureSolution
         NonCondensing
+        ' A project fluid of the standard database is stored as type 1 (the system properties window, the null
+        ' fluid of a scenario), and the solver takes it as one pure fluid.
+        Pure = 1
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum MeasuredVariable

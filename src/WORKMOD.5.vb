@@ -308,7 +308,11 @@ Partial Module WORKMOD
 
                     End If
                     CreateJctObject(TempStr, MaxJctIndex, JctIndex, False, NewJctIndex)
-                    JctObj(MaxJctIndex).Number = JctObj(MaxJctIndex).Number
+                    ' The junction keeps its copied number where that is free (a cut, an undo), else it
+                    ' takes the next free one; set while the junction is still empty, so it is registered.
+                    arsplit = TempStr.Split(","c)
+                    If Not JctTagRegister.IsTagOKToUse(CInt(arsplit(1))) Then arsplit(1) = CStr(FindAvailJctNum()) : TempStr = String.Join(",", arsplit)
+                    JctObj(MaxJctIndex).Number = CInt(arsplit(1))
                     JctObj(MaxJctIndex).ParseData(TempStr, False, appNumbers.appNumberCurrent, 0, -1)
                     JctTagRegister.UnDeleteTag(JctObj(MaxJctIndex).Number, ScenarioMgr.CurrentPathName)
                     WkspGroups.UnDeleteObj(objtypesEnum.objtypeJct, JctObj(MaxJctIndex).Number)
@@ -365,9 +369,12 @@ Partial Module WORKMOD
                         With PipeObj(MaxPipeIndex)
                             .PipeIndex = MaxPipeIndex
                             .ScenarioName = ScenarioMgr.CurrentPathName
+                            ' As for the junctions: the copied number where it is free, else the next free one.
+                            Dim PipeFields() As String = TempStr.Split(","c)
+                            If Not PipeTagRegister.IsTagOKToUse(CInt(PipeFields(0))) Then PipeFields(0) = CStr(FindAvailPipeNum()) : TempStr = String.Join(",", PipeFields)
+                            .Number = CInt(PipeFields(0))
                             .ParseData(TempStr, appNumbers.appNumberCurrent, 0)
                         End With
-                        PipeObj(MaxPipeIndex).Number = PipeObj(MaxPipeIndex).Number
                         PipeTagRegister.UnDeleteTag(PipeObj(MaxPipeIndex).Number, ScenarioMgr.CurrentPathName)
                         WkspGroups.UnDeleteObj(objtypesEnum.objtypePipe, PipeObj(MaxPipeIndex).Number)
                         PipeObj(MaxPipeIndex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex)

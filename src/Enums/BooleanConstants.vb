@@ -1,6 +1,8 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them. The flags they set read 1 as true and 0 as false (a CheckState is stored in
+' OutputData.WrapHeaders; "TemperatureEnthalpyType = 1 'boolean convert to true"), and ElevationSpecified's
+' third choice is 2.
 Public Enum BooleanConstants
-    BC_TRUE
-    BC_FALSE
-    BC_TRUE2
+    BC_TRUE = 1
+    BC_FALSE = 0
+    BC_TRUE2 = 2
 End Enum

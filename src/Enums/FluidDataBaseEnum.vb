@@ -1,11 +1,12 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The values are the ones SystemData.DatabaseSource holds (DatabaseSourceTypeEnum: 1 standard database,
+' 2 Chempak, 4 steam, 6 REFPROP), which SystemPropertiesForm_Arrow.4.vb and OUTPUT.2.vb compare them with.
 Public Enum FluidDataBaseEnum
-    AFTFluid
-    ChemPakFluid
-    ASMEFluid
-    REFPROP
-    dbAFT_STD_API
-    dbREFPROP
-    dbChempak
-    dbSteam
+    AFTFluid = 1
+    ChemPakFluid = 2
+    ASMEFluid = 4
+    REFPROP = 6
+    dbAFT_STD_API = 1
+    dbREFPROP = 6
+    dbChempak = 2
+    dbSteam = 4
 End Enum

@@ -1,6 +1,7 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them. StandardProgramDatabase is stored in SystemData.DatabaseSource
+' (COMPDATA.5.vb LoadSysDataDefaults), where 1 is the standard database; no line shows the others' values.
 Public Enum fluidSourceEnum
     fluidSourceREFPROP9
     fluidSourceREFPROP10
-    StandardProgramDatabase
+    StandardProgramDatabase = 1
 End Enum

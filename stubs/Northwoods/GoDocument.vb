@@ -562,7 +562,17 @@ Namespace Northwoods.Go
                 Next
                 Return s.PointsCount = 1 AndAlso rect.Contains(s.GetPoint(0))
             End If
-            Return rect.Contains(b)
+            If rect.Contains(b) Then Return True
+            ' Any with Contained: a link also counts when one of its points lies in rect (the program
+            ' finds the pipes that end at a junction this way).
+            If (style And GoPickInRectangleStyle.Any) = 0 Then Return False
+            Dim ls As GoStroke = TryCast(o, GoStroke)
+            If ls Is Nothing AndAlso TypeOf o Is GoLabeledLink Then ls = DirectCast(o, GoLabeledLink).RealLink
+            If ls Is Nothing Then Return False
+            For i As Integer = 0 To ls.PointsCount - 1
+                If rect.Contains(ls.GetPoint(i)) Then Return True
+            Next
+            Return False
         End Function
 
         Private Shared Function SegmentHitsRect(ByVal a As PointF, ByVal b As PointF, ByVal r As RectangleF) As Boolean

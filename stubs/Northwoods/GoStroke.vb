@@ -198,6 +198,7 @@ Namespace Northwoods.Go
                 Return myToArrow
             End Get
             Set(ByVal value As Boolean)
+                If myToArrow = value Then Return
                 myToArrow = value
                 InvalidateViews()
             End Set
@@ -208,6 +209,7 @@ Namespace Northwoods.Go
                 Return myFromArrow
             End Get
             Set(ByVal value As Boolean)
+                If myFromArrow = value Then Return
                 myFromArrow = value
                 InvalidateViews()
             End Set

@@ -3,7 +3,8 @@ Imports System.Drawing
 ' Editing a junction's data: the program, set up as its start sets it up behind its checks, gets
 ' junctions of several types placed as the workspace places them; each one's property window is
 ' opened as the workspace double-click opens it (OpenSpecWindow, read-only review in the Viewer),
-' shows the junction's name, number and elevation, and is closed.
+' shows the junction's name, number and elevation, and is closed. A pipe's window, opened the same
+' way, shows the pipe's name, number, length and connected junctions.
 Public Class DataFormTests
 
     <Fact>
@@ -11,13 +12,15 @@ Public Class DataFormTests
         TestProgram.SetUpProgram()
 
         ' Junctions dropped on the workspace as from the toolbox.
-        Dim types As JunctionTypeEnum() = {JunctionTypeEnum.TANK, JunctionTypeEnum.BRANCH, JunctionTypeEnum.VALVE, JunctionTypeEnum.PUMP}
-        Dim x As Single = 100
-        For Each t In types
-            FORMWorkspace.JunctionDragEnd(t, x, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
-            x += 150
+        Dim types As JunctionTypeEnum() = {JunctionTypeEnum.TANK, JunctionTypeEnum.BRANCH, JunctionTypeEnum.VALVE, JunctionTypeEnum.PUMP,
+            JunctionTypeEnum.ORIFICE, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.SPRAY, JunctionTypeEnum.RELIEF_VALVE,
+            JunctionTypeEnum.FLOW_KNOWN, JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.DEAD_END, JunctionTypeEnum.VENTURI, JunctionTypeEnum.GENCOMP}
+        For i = 0 To types.Length - 1
+            FORMWorkspace.JunctionDragEnd(types(i), 100 + 150 * (i Mod 5), 100 + 150 * (i \ 5), WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         Next
-        Dim FormNames As String() = {"TankForm", "BranchForm", "ValveForm", "PumpForm"}
+        Dim FormNames As String() = {"TankForm", "BranchForm", "ValveForm", "PumpForm",
+            "OrificeForm", "HexForm", "SprayForm", "ReliefValveForm",
+            "FlowJctForm", "TeeWyeForm", "DeadendForm", "VenturiForm", "GeneralComponentForm"}
         Assert.Equal(types.Length, MaxJctIndex)
         Dim faults As New List(Of String)
 
@@ -31,8 +34,43 @@ Public Class DataFormTests
                 faults.Add(expected & ": " & String.Join("|", texts))
             End If
         Next
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
 
         Assert.True(faults.Count = 0, String.Join(vbLf & vbLf, faults))
+    End Sub
+
+    <Fact>
+    Public Sub PipeWindowShowsItsPipe()
+        TestProgram.SetUpProgram()
+
+        ' A tank and a branch, and a pipe drawn from one to the other as the workspace draws it; its
+        ' window shows its name, number, length and connected junctions.
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        MaxPipeIndex = MaxPipeIndex + 1
+        ReDim Preserve PipeObj(MaxPipeIndex)
+        PipeObj(MaxPipeIndex) = New CPipe
+        With PipeObj(MaxPipeIndex)
+            .PipeIndex = MaxPipeIndex
+            .ScenarioName = COMPDATA.ScenarioMgr.CurrentPathName
+            .Number = FindAvailPipeNum(-1)
+            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+            .GoPipe.RealLink.AddPoint(New PointF(JctObj(1).CenterX, JctObj(1).CenterY))
+            .GoPipe.RealLink.AddPoint(New PointF(JctObj(2).CenterX, JctObj(2).CenterY))
+            .Name = "Pipe Test"
+            .AddLengthSegment(120, 0)
+            .LengthUnits = "feet"
+        End With
+        AutoConnectAll(False)
+
+        Dim texts As List(Of String) = OpenAndClose(0, MaxPipeIndex)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
+        ' Pipe 1 runs from junction 1 to junction 2.
+        Dim expected As String() = {"PipeForm", "Pipe Test", "1", "120", "2"}
+        Assert.True(expected.All(Function(t) texts.Contains(t)) AndAlso texts(0) = "PipeForm", String.Join("|", texts))
     End Sub
 
     ' Opens the property window of junction JctIndex or pipe PipeIndex as the workspace

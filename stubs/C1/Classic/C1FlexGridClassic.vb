@@ -188,6 +188,16 @@ Namespace C1.Win.C1FlexGrid.Classic
 #End Region
 
 #Region "Cells"
+        ''' <summary>Text of the current cell (Row, Col); a cursor outside the grid reads "" and sets nothing.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return GetCellText(Row, Col)
+            End Get
+            Set(value As String)
+                If Row >= 0 AndAlso Col >= 0 AndAlso Row < RowCount AndAlso Col < ColCount Then SetCellValue(Row, Col, value)
+            End Set
+        End Property
+
         Public Property TextMatrix(row As Integer, col As Integer) As String
             Get
                 Return GetCellText(row, col)

@@ -384,7 +384,8 @@ Namespace DevExpress.XtraTab
             End Get
             Set(value As DefaultBoolean)
                 If _showTabHeader = value Then Return
-                If _showTabHeader <> DefaultBoolean.False Then
+                Dim wasHidden As Boolean = (_showTabHeader = DefaultBoolean.False)
+                If Not wasHidden Then
                     _normalItemSize = ItemSize
                     _normalSizeMode = SizeMode
                 End If
@@ -393,10 +394,11 @@ Namespace DevExpress.XtraTab
                     MyBase.Appearance = TabAppearance.FlatButtons
                     SizeMode = TabSizeMode.Fixed
                     ItemSize = New Size(0, 1)
-                Else
+                ElseIf wasHidden Then
                     MyBase.Appearance = TabAppearance.Normal
                     SizeMode = _normalSizeMode
-                    ItemSize = _normalItemSize
+                    ' Mono reads ItemSize as 0 x 0 before the headers are laid out, and 0 x 0 set back hides them.
+                    ItemSize = If(_normalItemSize.Height > 0, _normalItemSize, New Size(0, Font.Height + 7))
                 End If
             End Set
         End Property

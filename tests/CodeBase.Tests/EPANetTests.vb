@@ -1,0 +1,107 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+
+' Exporting the model to EPANET: the program, set up as its start sets it up behind its checks, gets
+' two branches placed as the workspace places them and a pipe between them. The EPANET export window
+' is opened as File > Export to EPANET opens it (MNU_File_ExportEPA); a file is named in it as its
+' browse button names one and its Export button is clicked. The .inp file written holds both
+' junctions and the pipe between them.
+Public Class EPANetTests
+
+    <Fact>
+    Public Sub ExportWritesTheJunctionsAndPipeToAnInpFile()
+        TestProgram.SetUpProgram()
+
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        JctObj(1).Elevation = 10
+        JctObj(1).ElevationUnits = "feet"
+        JctObj(2).Elevation = 4
+        JctObj(2).ElevationUnits = "feet"
+        AddPipe(JctObj(1), JctObj(2))
+        AutoConnectAll(False)
+
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetTests" & Process.GetCurrentProcess().Id & ".inp")
+        Dim messages As New List(Of String)
+        Dim exported As Boolean = False
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal OrElse o.GetType().Name.Contains("MessageBox"))
+                                   If f Is Nothing Then Return
+                                   If TypeOf f Is TransferEPA Then
+                                       If exported Then Return
+                                       exported = True
+                                       Dim w As TransferEPA = CType(f, TransferEPA)
+                                       ' What the browse button does once a file is chosen.
+                                       w.TXT_Path.Text = file
+                                       w.BTN_Export.Enabled = True
+                                       ' Clicked after this tick returns, so the timer keeps ticking under the message the export shows.
+                                       w.BeginInvoke(New MethodInvoker(AddressOf w.BTN_Export.PerformClick))
+                                   Else
+                                       ' The message the export ends with is read and closed.
+                                       messages.Add(String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & f.Text)
+                                       f.Close()
+                                   End If
+                               End Sub
+        timer.Start()
+        Try
+            GetType(MDI_Form).GetMethod("MNU_File_ExportEPA", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, Nothing)
+            timer.Stop()
+
+            Assert.True(exported, "the EPANET export window did not open")
+            Assert.True(System.IO.File.Exists(file), "no .inp file was written; messages: " & String.Join(vbLf, messages))
+            Dim lines As String() = System.IO.File.ReadAllLines(file)
+            Dim jcts As List(Of String()) = Section(lines, "[JUNCTIONS]")
+            Dim pipes As List(Of String()) = Section(lines, "[PIPES]")
+
+            Assert.Equal({CStr(JctObj(1).Number), CStr(JctObj(2).Number)}, jcts.Select(Function(r) r(0)).OrderBy(Function(n) CInt(n)).ToArray())
+            Assert.Equal("10", jcts.First(Function(r) r(0) = CStr(JctObj(1).Number))(1))
+            Assert.Single(pipes)
+            Assert.Equal({CStr(PipeObj(1).Number), CStr(JctObj(1).Number), CStr(JctObj(2).Number)}, pipes(0).Take(3).ToArray())
+        Finally
+            timer.Stop()
+            timer.Dispose()
+            ' File > New without its save prompt: the test's model is dropped.
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            FORMMDI.MNU_FileNew()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ' The data rows of one section of the .inp file (not its ";" heading), split at the tabs.
+    Private Shared Function Section(ByVal lines As String(), ByVal Header As String) As List(Of String())
+        Dim rows As New List(Of String())
+        Dim i As Integer = Array.IndexOf(lines, Header) + 1
+        Assert.True(i > 0, Header & " is missing from the file")
+        While i < lines.Length AndAlso lines(i).Trim() <> "" AndAlso Not lines(i).StartsWith("[")
+            If Not lines(i).StartsWith(";") Then rows.Add(lines(i).Split(ControlChars.Tab).Select(Function(s) s.Trim()).ToArray())
+            i += 1
+        End While
+        Return rows
+    End Function
+
+    ' A pipe drawn from the centre of one junction to the centre of the other.
+    Private Shared Sub AddPipe(ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
+        MaxPipeIndex = MaxPipeIndex + 1
+        ReDim Preserve PipeObj(MaxPipeIndex)
+        PipeObj(MaxPipeIndex) = New CPipe
+        With PipeObj(MaxPipeIndex)
+            .PipeIndex = MaxPipeIndex
+            .ScenarioName = ScenarioMgr.CurrentPathName
+            .Number = FindAvailPipeNum(-1)
+            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+            .GoPipe.RealLink.AddPoint(New PointF(FromJct.CenterX, FromJct.CenterY))
+            .GoPipe.RealLink.AddPoint(New PointF(ToJct.CenterX, ToJct.CenterY))
+            .AddLengthSegment(100, 0)
+            .LengthUnits = "feet"
+            .ID = 2
+            .IDUnits = "inches"
+            .Roughness = 0.0018
+            .RoughnessUnits = "inches"
+        End With
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+Imports System.Reflection
+
+' The model's fluid in the System Properties window: the program, set up as its start sets it up behind
+' its checks, holds a model whose fluid is air from the standard database with the ideal gas model; the
+' window is opened as its menu item opens it (Command_Click, which runs MNU_AnalysisFluid). In the Viewer
+' it is review-only (no OK, Cancel reads Close): it shows the standard database chosen, air as the model's
+' fluid and its equation of state, and closing it leaves the model's fluid as it was.
+Public Class FluidTests
+
+    <Fact>
+    Public Sub SystemPropertiesWindowShowsTheModelsFluid()
+        TestProgram.SetUpProgram()
+
+        ' The model's fluid, as the window's OK stores a standard database fluid (TransferFluid).
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "Air"
+        SystemData.NumberOfProjectFluids = 1
+        SystemData.DatabaseSource = DatabaseSourceTypeEnum.Database_AFTStandard
+        SystemData.StateModel = StateModelEnum.StateModelIdealGas
+        SystemData.EnthalpyModel = EnthalpyModelEnum.EnthalpyModelReference
+
+        Dim seen As String = Nothing
+        Dim shown As Form = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f = TryCast(Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal), SystemPropertiesForm_Arrow)
+                                   If f Is Nothing Then Return
+                                   ' Read and closed on the tick after it is seen, when its load is over.
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   seen = String.Join("|", f.OPT_Database_RENVEVIAStandard.Checked, f.BTN_OK.Visible, f.BTN_Cancel.Text,
+                                                      String.Join(",", f.TVW_ProjectFluids.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text)),
+                                                      f.CMB_EquationOfState.Visible, f.CMB_EquationOfState.Text)
+                                   f.BTN_Cancel.PerformClick()
+                               End Sub
+        timer.Start()
+        Try
+            Dim Item As DevExpress.XtraBars.BarItem = FORMMDI.tb_Analysis_SystemProperties
+            GetType(MDI_Form).GetMethod("Command_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, New Object() {Item, New DevExpress.XtraBars.ItemClickEventArgs(Item, Item.Links(0))})
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+
+        Assert.Equal("True|False|Close|Air|True|Ideal Gas", seen)
+        Assert.Equal(1, SystemData.NumberOfProjectFluids)
+        Assert.Equal("Air", SystemData.ProjectFluid(1).FluidName)
+        Assert.Equal(CInt(DatabaseSourceTypeEnum.Database_AFTStandard), CInt(SystemData.DatabaseSource))
+    End Sub
+
+End Class
