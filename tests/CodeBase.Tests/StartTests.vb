@@ -37,13 +37,20 @@ Public Class StartTests
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(ProgramFolder(), "CodeBase.exe") & """ " & arguments)
         info.WorkingDirectory = ProgramFolder()
         info.UseShellExecute = False
+        ' Windows already on the display (the program other tests run in this process) do not count.
+        Dim before As List(Of String) = Windows().Select(Function(w) w.Key).ToList()
         Dim program As Process = Process.Start(info)
         Try
             Dim shown As Boolean
             Dim until As Date = Now.AddSeconds(180)
             Do While Now < until AndAlso Not program.HasExited AndAlso Not shown
-                Thread.Sleep(2000)
-                shown = WindowNames().Any(Function(n) n.EndsWith(nameEnd))
+                ' This process keeps answering the display (its clipboard, which the started program asks for).
+                Dim pause As Date = Now.AddSeconds(2)
+                Do While Now < pause
+                    Application.DoEvents()
+                    Thread.Sleep(50)
+                Loop
+                shown = Windows().Any(Function(w) Not before.Contains(w.Key) AndAlso w.Value.EndsWith(nameEnd))
             Loop
             Assert.False(program.HasExited, "the program ended during its start")
             Return shown
@@ -55,15 +62,15 @@ Public Class StartTests
         End Try
     End Function
 
-    ' The names of the windows on the display, as the X server lists them.
-    Private Shared Function WindowNames() As List(Of String)
+    ' The windows on the display (id and name), as the X server lists them.
+    Private Shared Function Windows() As List(Of KeyValuePair(Of String, String))
         Dim info As New ProcessStartInfo("xwininfo", "-root -tree")
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         Using p As Process = Process.Start(info)
             Dim text As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
-            Return text.Split(ControlChars.Lf).Where(Function(l) l.Contains("""")).Select(Function(l) l.Split(""""c)(1)).ToList()
+            Return text.Split(ControlChars.Lf).Where(Function(l) l.Contains("""")).Select(Function(l) New KeyValuePair(Of String, String)(l.Trim().Split(" "c)(0), l.Split(""""c)(1))).ToList()
         End Using
     End Function
 
