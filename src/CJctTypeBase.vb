@@ -122,7 +122,7 @@ Friend MustInherit Class CJctTypeBase
             Count += 1
             Select Case Mode
                 Case 0
-                    SB.Append("," & Value.BuildDataSetData())
+                    SB.Append("," & Value.BuildDataSetData(True))
                 Case 1
                     Value.ParseDataSetData(Line, IPos, True)
             End Select

@@ -228,7 +228,7 @@ Partial Module COMPDATA
         IsJunction = 1
         FixedSolverJunction = 1
         TANKJCT = 2
-        Receiver = 2
+        Receiver = 113
         Tank = 2
         TankVolumeHgt = 2
         SPECIFIED_TANK = 2
@@ -236,13 +236,13 @@ Partial Module COMPDATA
         FlowKnown = 3
         FlowVar = 3
         IsMeterJct = 3
-        PressureBoundary = 4
+        PressureBoundary = 2 ' the property (pressure and temperature) boundary of SolveMod.7, a tank
         PressureKnown = 4
         AreaChange = 5
         Tee = 7
         Valve = 8
         ValveType = 8
-        RelValve = 8
+        RelValve = 114
         ValveL = 8
         MCVJCT = 9
         PSVJCT = 9

@@ -19,6 +19,8 @@ Partial Friend Class CheckValveForm
         FormJctObj.InitializeJctType(10)
         FormJctObj.CopyMeFrom(JctObj(CurrentJctIndex), 1)
         Call JUNCTION.LoadCommonJctData(Me)
+        TXT_JctNumber.Text = ToSTR(FormJctObj.Number)
+        JUNCTION.SetupJctName(Me)
         RawDataFileName = FormJctObj.RawDataFileName
     End Sub
 

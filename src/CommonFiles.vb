@@ -175,10 +175,10 @@ CatchErrFileWrite:
 
     If Path1.Substring(Path1.Length - 1, 1) = "\" Then Path1 = Path1.Substring(0, Path1.Length - 1)
     SlashPos = Path1.Length() - 1
-    ' Scans back from the end for the last "\". If the scan reaches index 0, the result is "\".
+    ' Scans back from the end for the last "\" (or "/", the separator under Mono). If the scan reaches index 0, the result is "\".
     ' Example with StripDrive False: "C:\A\B\file.txt" gives "C:\A\B", and "C:\A\B\" gives "C:\A"
     ' because the trailing "\" was removed first.
-    Do Until Path1.Substring(SlashPos, 1) = "\"
+    Do Until Path1.Substring(SlashPos, 1) = "\" Or Path1.Substring(SlashPos, 1) = "/"
       SlashPos = SlashPos - 1
       If SlashPos = 0 Then Exit Do
     Loop

@@ -97,7 +97,8 @@ Partial Module COMPDATA
         objtypeLast = 58
         [error] = 59
         objtypeBends = 60
-        objtypeCtrlVlv = 61
+        ' Counts control valves in NumberOfComponentTypes, which is indexed by junction type (9 control valve).
+        objtypeCtrlVlv = 9
         objtypeForce = 62
         objtypeGenHexTransient = 63
         objtypeJctConstraint1 = 64

@@ -22,16 +22,18 @@ Partial Module GlobalMod
     Public Enum eDisplayControlLevels
         Student
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' Junction types (indexes of COMPDATA.NumberOfComponentTypes) whose counts size the output file's
+    ' sections; the output writer writes tags for pumps (17), heat exchangers (15), tanks (2), the valves
+    ' 8, 9, 10 and 21, and type 27 twice.
     Public Enum typeEnum
-        typePump
-        typeReliefValve
-        typeMisc
-        typeQCV
-        typeRegulatingTCV
-        typeRegulatingPCV
-        typeHEX
-        typeTank
+        typePump = 17
+        typeReliefValve = 27
+        typeMisc = 21
+        typeQCV = 10
+        typeRegulatingTCV = 8
+        typeRegulatingPCV = 9
+        typeHEX = 15
+        typeTank = 2
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum archivevalOutputParamEnum

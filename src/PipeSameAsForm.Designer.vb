@@ -42,6 +42,9 @@ Partial Class PipeSameAsForm
         Me.GRD_SpecificPipeChanges.Location = New System.Drawing.Point(8, 44)
         Me.GRD_SpecificPipeChanges.Size = New System.Drawing.Size(444, 320)
         Me.GRD_SpecificPipeChanges.Name = "GRD_SpecificPipeChanges"
+        Me.GRD_SpecificPipeChanges.Cols = 5
+        Me.GRD_SpecificPipeChanges.FixedCols = 0
+        Me.GRD_SpecificPipeChanges.FixedRows = 0
         Me.GRD_SpecificPipeChanges.TabIndex = 0
         '
         'BTN_All

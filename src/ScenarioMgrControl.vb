@@ -123,6 +123,8 @@ ErrHandler:
             End If
         Catch ex As Exception
         End Try
+        ' Mono draws the focused selected node's text in the highlight text colour but leaves out its highlight background.
+        If (e.State And TreeNodeStates.Selected) <> 0 AndAlso TVW_Scenarios.Focused Then e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Node.Bounds)
         e.DrawDefault = True
     End Sub
 

@@ -249,6 +249,7 @@ Partial Class WorkspaceForm
         '
         Me.ToolboxPipe.AutoSize = False
         Me.ToolboxPipe.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolboxPipe.Image = Global.CodeBase.My.Resources.Resources.toolboxDrawpipe
         Me.ToolboxPipe.Name = "ToolboxPipe"
         Me.ToolboxPipe.Size = New System.Drawing.Size(36, 36)
         Me.ToolboxPipe.Text = "Pipe Drawing Tool"

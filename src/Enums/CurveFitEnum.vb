@@ -1,10 +1,12 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' A fluid's curve fit types hold these and CurveFitParamsEnum alike (SpecificHeatCurveFitType is read with both):
+' the polynomial is GasCp's 0, the default of a new fluid, and the X-Y data RawDataSet's 1. The other members are
+' used without a line that shows their values, so they take VB's numbering after them.
 Public Enum CurveFitEnum
-    CurveFitEquationInterpXY
+    CurveFitEquationInterpXY = 1
     UserDefinedVaporPressure
     UserDefinedPolynomialViscosity
     Awk_Equation
     Awk_Equation_Dyn
     Awk_Equation_Log
-    CurveFitEquationPolynomial
+    CurveFitEquationPolynomial = 0
 End Enum

@@ -1,9 +1,12 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The sources take the numbers SystemData.DatabaseSource holds (DatabaseSourceTypeEnum: standard 1, Chempak 2,
+' ASME steam 4, REFPROP 6; the From names are read where the solver makes the same Chempak, steam and REFPROP
+' calls as GammaInPipe's arms 2, 4 and 6); the other members are used without a line that shows their values,
+' so they take VB's numbering after them.
 Public Enum DatabaseSourceEnum
-    ARROW_Library
-    CHEMPAK
-    REFPROP
-    ASH_Steam
+    ARROW_Library = 1
+    CHEMPAK = 2
+    ASH_Steam = 4
+    REFPROP = 6
     ChemPak_Binary
     ChemPak_ASCII
     General_Fluids
@@ -11,9 +14,9 @@ Public Enum DatabaseSourceEnum
     ChempakAFT
     ChempakGUMP
     Mathpak
-    FromCHEMPAK
-    FromSTMCALC
-    FromREFPROP
+    FromCHEMPAK = 2
+    FromSTMCALC = 4
+    FromREFPROP = 6
     defDataSourceTHERMO
     defDataSourceREFPROP
     defDataSourceREFPROP70

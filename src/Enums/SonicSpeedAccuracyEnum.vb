@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Standard sonic speed is 2 (SystemPropertiesForm_Arrow's standard option, COMPDATA's default); high is 1.
 Public Enum SonicSpeedAccuracyEnum
-    StandardCalculation
+    StandardCalculation = 2
 End Enum

@@ -1,6 +1,7 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' A junction's SpecialCondition: 0 is none (the None option of the junction windows, JUNCTION.7), 1 closes the
+' junction (LegClosedByInternalJct), so it is no boundary, and 2 is the relief valve's other option (JUNCTION.7).
 Public Enum SpecialConditionType
-    Ignore
-    FROpen
-    Normal
+    Ignore = 1
+    FROpen = 2
+    Normal = 0
 End Enum

@@ -1,5 +1,6 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' REFPROP takes the number SystemData.DatabaseSource holds for it (DatabaseSourceTypeEnum.Database_RefProp); no line
+' shows NIST_WTMC's value, so it takes VB's numbering after it.
 Public Enum eDatabaseSource
-    REFPROP
+    REFPROP = 6
     NIST_WTMC
 End Enum

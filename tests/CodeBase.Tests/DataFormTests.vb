@@ -14,13 +14,15 @@ Public Class DataFormTests
         ' Junctions dropped on the workspace as from the toolbox.
         Dim types As JunctionTypeEnum() = {JunctionTypeEnum.TANK, JunctionTypeEnum.BRANCH, JunctionTypeEnum.VALVE, JunctionTypeEnum.PUMP,
             JunctionTypeEnum.ORIFICE, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.SPRAY, JunctionTypeEnum.RELIEF_VALVE,
-            JunctionTypeEnum.FLOW_KNOWN, JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.DEAD_END, JunctionTypeEnum.VENTURI, JunctionTypeEnum.GENCOMP}
+            JunctionTypeEnum.FLOW_KNOWN, JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.DEAD_END, JunctionTypeEnum.VENTURI, JunctionTypeEnum.GENCOMP,
+            JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.PRESSURE_KNOWN}
         For i = 0 To types.Length - 1
             FORMWorkspace.JunctionDragEnd(types(i), 100 + 150 * (i Mod 5), 100 + 150 * (i \ 5), WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         Next
         Dim FormNames As String() = {"TankForm", "BranchForm", "ValveForm", "PumpForm",
             "OrificeForm", "HexForm", "SprayForm", "ReliefValveForm",
-            "FlowJctForm", "TeeWyeForm", "DeadendForm", "VenturiForm", "GeneralComponentForm"}
+            "FlowJctForm", "TeeWyeForm", "DeadendForm", "VenturiForm", "GeneralComponentForm",
+            "CheckValveForm", "PressureJctForm"}
         Assert.Equal(types.Length, MaxJctIndex)
         Dim faults As New List(Of String)
 

@@ -1,0 +1,107 @@
+Imports System.Drawing
+Imports System.IO
+
+' A steady run, as the batch run makes it (RunBatch → StartSolver): a tank at high pressure, one
+' pipe and a tank at low pressure, filled with air from the program's fluid data. The run ends
+' with no solver error, gives output, and the pipe's flow goes from the high tank to the low one.
+Public Class SolverTests
+
+    <Fact>
+    Public Sub SteadyRunFlowsFromHighToLowPressure()
+        TestProgram.SetUpProgram()
+
+        ' The model: two tanks joined by one pipe, placed and connected as on the workspace.
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SetTank(JctObj(1), 50)
+        SetTank(JctObj(2), 20)
+        AddPipe(JctObj(1), JctObj(2))
+        AutoConnectAll(False)
+        SetFluidAir()
+
+        ' The batch run: a saved model (not "Untitled"), BatchMode on, then StartSolver.
+        ProjectPathName = Path.Combine(Path.GetTempPath(), "SolverTests.aro")
+        ProjectName = Path.GetFileName(ProjectPathName)
+        BatchMode = True
+        StartSolver()
+
+        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+        Assert.True(File.Exists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath.Replace("\", "/")), "the run wrote no output file")
+        Dim flow As Double = PipeObj(1).OutputFlowPipe
+        Assert.True(flow > 0, "the flow does not go from the 50 psia tank to the 20 psia tank: " & flow)
+
+        BatchMode = False
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ' File > New through the menu's own dispatch, so the next test starts from a clean model.
+        Dim dispatch As Reflection.MethodInfo = GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        dispatch.Invoke(FORMMDI, New Object() {FORMMDI.tb_File_new, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_File_new, FORMMDI.tb_File_new.Links(0))})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub SetTank(ByVal Jct As CJctCommon, ByVal Psia As Single)
+        With Jct.JTank
+            .SurfacePressure = Psia
+            .SurfacePressureUnits = "psia"
+            .Temperature = 70
+            .TemperatureUnits = "deg. F"
+        End With
+        Jct.Elevation = 0
+        Jct.ElevationUnits = "feet"
+    End Sub
+
+    ' A pipe drawn from the centre of one junction to the centre of the other.
+    Private Shared Sub AddPipe(ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
+        MaxPipeIndex = MaxPipeIndex + 1
+        ReDim Preserve PipeObj(MaxPipeIndex)
+        PipeObj(MaxPipeIndex) = New CPipe
+        With PipeObj(MaxPipeIndex)
+            .PipeIndex = MaxPipeIndex
+            .ScenarioName = ScenarioMgr.CurrentPathName
+            .Number = FindAvailPipeNum(-1)
+            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+            .GoPipe.RealLink.AddPoint(New PointF(FromJct.CenterX, FromJct.CenterY))
+            .GoPipe.RealLink.AddPoint(New PointF(ToJct.CenterX, ToJct.CenterY))
+            .AddLengthSegment(100, 0)
+            .LengthUnits = "feet"
+            .ID = 2
+            .IDUnits = "inches"
+            .Roughness = 0.0018
+            .RoughnessUnits = "inches"
+        End With
+    End Sub
+
+    ' Air as a user fluid of the program's standard database, with the program's own air data (the
+    ' constants SetupDemoFluidProps loads): molecular weight, reference enthalpy, specific heat,
+    ' viscosity and conductivity fits in deg. R.
+    Private Shared Sub SetFluidAir()
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.NumberOfProjectFluids = 1
+        SystemData.DatabaseSource = DatabaseSourceTypeEnum.Database_AFTStandard
+        SystemData.StateModel = StateModelEnum.StateModelIdealGas
+        SystemData.EnthalpyModel = EnthalpyModelEnum.EnthalpyModelReference
+        With SystemData.ProjectFluid(1)
+            .FluidName = "Air"
+            .FluidType = 1
+            .MolecularWeight = 28.97
+            .TemperatureUnits = "deg. R"
+            .MaxTemp = 1000
+            .MinTemp = 200
+            .RefTemp = 540
+            .RefEnthalpy = 197.83
+            .RefEnthalpyUnits = "Btu/lbm"
+            .SpecificHeatUnits = "Btu/lbm-R"
+            .SpecificHeatConstant(0) = 0.23878
+            .SpecificHeatConstant(1) = 0.000015376
+            .ViscosityUnits = "lbm/s-ft"
+            .ViscosityConstant(0) = 0.0000106959348
+            .ViscosityConstant(1) = 0.000000022659834
+            .ViscosityConstant(2) = -0.000000000018025164
+            .ThermalConductivityUnits = "Btu/hr-ft-R"
+            .ThermalConductivityConstant(0) = 0.013395
+            .ThermalConductivityConstant(1) = 0.00001954
+        End With
+    End Sub
+
+End Class
