@@ -1155,6 +1155,7 @@ Partial Class MDI_Form
         Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL.Caption = "&Remove All Segments"
         Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL.Id = 59
         Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL.Name = "TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL"
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL.UserData = 0
         '
         'tb_AlignLeft
         '
@@ -2227,6 +2228,7 @@ Partial Class MDI_Form
         Me.TB_ARRANGE_SEGMENTPIPE_ADD_ONE.Caption = "&Add Segment"
         Me.TB_ARRANGE_SEGMENTPIPE_ADD_ONE.Id = 236
         Me.TB_ARRANGE_SEGMENTPIPE_ADD_ONE.Name = "TB_ARRANGE_SEGMENTPIPE_ADD_ONE"
+        Me.TB_ARRANGE_SEGMENTPIPE_ADD_ONE.UserData = 1
         '
         'SegmentTop
         '
@@ -2245,30 +2247,35 @@ Partial Class MDI_Form
         Me.Segment2.Caption = "Segment 2"
         Me.Segment2.Id = 239
         Me.Segment2.Name = "Segment2"
+        Me.Segment2.UserData = 2
         '
         'Segment4
         '
         Me.Segment4.Caption = "Segment 4"
         Me.Segment4.Id = 240
         Me.Segment4.Name = "Segment4"
+        Me.Segment4.UserData = 4
         '
         'Segment3
         '
         Me.Segment3.Caption = "Segment 3"
         Me.Segment3.Id = 241
         Me.Segment3.Name = "Segment3"
+        Me.Segment3.UserData = 3
         '
         'Segment5
         '
         Me.Segment5.Caption = "Segment 5"
         Me.Segment5.Id = 242
         Me.Segment5.Name = "Segment5"
+        Me.Segment5.UserData = 5
         '
         'TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE
         '
         Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE.Caption = "Remove Segment"
         Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE.Id = 243
         Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE.Name = "TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE"
+        Me.TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE.UserData = -1
         '
         'TB_OPENSPEC
         '
@@ -2768,24 +2775,28 @@ Partial Class MDI_Form
         Me.Remove2.Caption = "Remove 2"
         Me.Remove2.Id = 326
         Me.Remove2.Name = "Remove2"
+        Me.Remove2.UserData = -2
         '
         'Remove3
         '
         Me.Remove3.Caption = "Remove 3"
         Me.Remove3.Id = 327
         Me.Remove3.Name = "Remove3"
+        Me.Remove3.UserData = -3
         '
         'Remove4
         '
         Me.Remove4.Caption = "Remove 4"
         Me.Remove4.Id = 328
         Me.Remove4.Name = "Remove4"
+        Me.Remove4.UserData = -4
         '
         'Remove5
         '
         Me.Remove5.Caption = "Remove 5"
         Me.Remove5.Id = 329
         Me.Remove5.Name = "Remove5"
+        Me.Remove5.UserData = -5
         '
         'TB_ARRANGE_SEGMENTPIPE_REMOVE
         '

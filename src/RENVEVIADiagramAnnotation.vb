@@ -27,6 +27,13 @@ Friend Class RENVEVIADiagramAnnotation
 
     Private mtext As String
 
+    Public Sub New()
+        mLine = New AFTDiagramAnnotationLine
+        mLine.parentAnnotation = Me
+        mLine.AddPoint(0, 0)
+        mLine.AddPoint(0, 0)
+    End Sub
+
     Friend Property Line() As AFTDiagramAnnotationLine
         Get
             Line = mLine

@@ -1,4 +1,5 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The window an annotation belongs to: its OwnerForm and the annotation form's ParentFormType are 1 for the
+' workspace and 2 for the visual report (ANNOTATIONFORM.vb, GRAPHICS.VisualReport.vb, AnnotationManagerForm.vb).
 Public Enum WinEnum
-    WndVR
+    WndVR = 2
 End Enum

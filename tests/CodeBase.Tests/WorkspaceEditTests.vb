@@ -75,6 +75,24 @@ Public Class WorkspaceEditTests
         ClickMenu(FORMMDI.tb_File_new)
     End Sub
 
+    ' The segment buttons add or remove the count their item carries: 3 added, 2 removed, then all.
+    <Fact>
+    Public Sub SegmentButtonsAddAndRemovePipeSegments()
+        TestProgram.SetUpProgram()
+        BuildModel()
+        SelectObjects(New Integer() {}, {1})
+
+        ClickMenu(FORMMDI.Segment3)
+        Assert.Equal(5, PipeObj(1).GoPipe.RealLink.PointsCount)
+        ClickMenu(FORMMDI.Remove2)
+        Assert.Equal(3, PipeObj(1).GoPipe.RealLink.PointsCount)
+        ClickMenu(FORMMDI.TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL)
+        Assert.Equal(2, PipeObj(1).GoPipe.RealLink.PointsCount)
+
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ClickMenu(FORMMDI.tb_File_new)
+    End Sub
+
     ' Two tanks joined by a pipe and a branch on its own, placed as the workspace places them.
     Private Shared Sub BuildModel()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
