@@ -30,12 +30,13 @@ Partial Class BranchForm
         End If
     End Sub
 
-    Private Sub GRD_TransientData_FirstTransient_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_FirstTransient.BeforeEdit
-        ' Column 0 never enters edit mode; only columns 1 and up take values.
+    Private Sub GRD_TransientData_FirstTransient_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_FirstTransient.BeforeEdit, GRD_TransientData_FirstTransient.StartEdit
+        ' Column 0 never enters edit mode, whether the edit is asked for (BeforeEdit) or started
+        ' (StartEdit); only columns 1 and up take values.
         If e.Col < 1 Then e.Cancel = True
     End Sub
 
-    Private Sub GRD_TransientData_SecondTransient_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_SecondTransient.BeforeEdit
+    Private Sub GRD_TransientData_SecondTransient_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_SecondTransient.BeforeEdit, GRD_TransientData_SecondTransient.StartEdit
         If e.Col < 1 Then e.Cancel = True
     End Sub
 

@@ -1,10 +1,15 @@
 Option Strict Off
 Option Explicit On
 
-' The grid edit menu of the curve fit window: paste, clear, import, copy and the change of the
+' The curve fit window's load, and its grid edit menu: paste, clear, import, copy and the change of the
 ' maximum number of data points, acting on the grid whose edit button opened the menu
 ' (CurrentEditGrid), as the other windows' grid edit menus do.
 Partial Friend Class CurveFitConfigurationForm
+
+    Private Sub CurveFitConfigurationForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' As the program's other windows on load: the fonts follow the screen's DPI.
+        SetFonts(Me)
+    End Sub
 
     Private Sub mEditGrid_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mEditGrid.ItemClicked
         Dim EditGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic

@@ -1,4 +1,5 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The along-pipe (axial point) parameter IDs the code names: the Mach number is ID 2 of
+' PipeInternalParams (OUTPUT's paraMachNum).
 Public Enum PipeParamEnum
-    PipeParamMachNumber
+    PipeParamMachNumber = 2
 End Enum

@@ -9,8 +9,20 @@ Public Class SolverTests
     <Fact>
     Public Sub SteadyRunFlowsFromHighToLowPressure()
         TestProgram.SetUpProgram()
+        BuildTwoTanksModel()
+        RunAsBatch("SolverTests.aro")
 
-        ' The model: two tanks joined by one pipe, placed and connected as on the workspace.
+        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+        Assert.True(File.Exists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath.Replace("\", "/")), "the run wrote no output file")
+        Dim flow As Double = PipeObj(1).OutputFlowPipe
+        Assert.True(flow > 0, "the flow does not go from the 50 psia tank to the 20 psia tank: " & flow)
+
+        NewModel()
+    End Sub
+
+    ' The model: two tanks (50 and 20 psia) joined by one pipe, placed and connected as on the
+    ' workspace, with air.
+    Friend Shared Sub BuildTwoTanksModel()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
         SetTank(JctObj(1), 50)
@@ -18,21 +30,24 @@ Public Class SolverTests
         AddPipe(JctObj(1), JctObj(2))
         AutoConnectAll(False)
         SetFluidAir()
+    End Sub
 
-        ' The batch run: a saved model (not "Untitled"), BatchMode on, then StartSolver.
-        ProjectPathName = Path.Combine(Path.GetTempPath(), "SolverTests.aro")
+    ' The batch run: a saved model (not "Untitled"), BatchMode on, then StartSolver.
+    Friend Shared Sub RunAsBatch(ByVal ModelFileName As String)
+        ProjectPathName = Path.Combine(Path.GetTempPath(), ModelFileName)
         ProjectName = Path.GetFileName(ProjectPathName)
         BatchMode = True
-        StartSolver()
+        Try
+            StartSolver()
+        Finally
+            BatchMode = False
+        End Try
+    End Sub
 
-        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
-        Assert.True(File.Exists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath.Replace("\", "/")), "the run wrote no output file")
-        Dim flow As Double = PipeObj(1).OutputFlowPipe
-        Assert.True(flow > 0, "the flow does not go from the 50 psia tank to the 20 psia tank: " & flow)
-
+    ' File > New through the menu's own dispatch, so the next test starts from a clean model.
+    Friend Shared Sub NewModel()
         BatchMode = False
         ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
-        ' File > New through the menu's own dispatch, so the next test starts from a clean model.
         Dim dispatch As Reflection.MethodInfo = GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         dispatch.Invoke(FORMMDI, New Object() {FORMMDI.tb_File_new, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_File_new, FORMMDI.tb_File_new.Links(0))})
         Application.DoEvents()
