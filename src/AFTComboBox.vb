@@ -90,11 +90,13 @@ Public Class AFTComboBox
     End Function
 
     ''' <summary>
-    ''' Selects the entry whose value (else name) is Key; throws when the list has none. A sorted
-    ''' combo shows its entries in another order than AFTList, so the entry itself is selected.
+    ''' Selects the entry whose value (else name) is Key; when the list has none, nothing is selected
+    ''' (a graph's "(none)" Y2 leaves its units list empty). A sorted combo shows its entries in
+    ''' another order than AFTList, so the entry itself is selected.
     ''' </summary>
     Public Sub AFTListSetSelectedItem(ByVal Key As Object, Optional ByVal Exact As Boolean = True)
-        SelectedItem = Core.List(Core.IndexToSelect(Key))
+        Dim Index As Integer = AFTListShared.FindIndex(Core.List, Key)
+        If Index < 0 Then SelectedIndex = -1 Else SelectedItem = Core.List(Index)
     End Sub
 
     Public Sub AFTListChangeNameText(ByVal Index As Integer, ByVal NewText As String)

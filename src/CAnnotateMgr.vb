@@ -232,6 +232,8 @@ Friend Class CAnnotateMgr
         If EXE_Mode Then
             On Error Resume Next
         End If
+        ' A double-clicked annotation opens in the annotation form.
+        EditAnnotation(OwnerForm, Me.GetAnnotationIndex(annot))
 
     End Sub
     Public Sub SetZorders()

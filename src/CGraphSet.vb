@@ -29,7 +29,8 @@ Friend Class CGraphSet
     Friend ScenarioData As New CGraphScenario
 
     '   -- Choices of the Select Graph Data window --
-    Friend GraphType As Integer
+    ' -1: a new graph with nothing chosen yet.
+    Friend GraphType As Integer = -1
     Friend AnalysisType As Integer = -1
     Friend AutoRun As Boolean
     Friend Converted As Boolean
@@ -118,12 +119,13 @@ Friend Class CGraphSet
     End Function
 
     ''' <summary>
-    ''' "Key=value" fields separated by ";"; values are escaped, lists are comma-separated.
+    ''' The graph type first (so a new graph's text starts with "-1"), then "Key=value" fields,
+    ''' separated by ";"; values are escaped, lists are comma-separated.
     ''' </summary>
     Friend Function GetProperties() As String
         Dim Fields As New List(Of String)
 
-        Fields.Add("GraphType=" & GraphType.ToString)
+        Fields.Add(GraphType.ToString)
         Fields.Add("AnalysisType=" & AnalysisType.ToString)
         Fields.Add("AutoRun=" & AutoRun.ToString)
         Fields.Add("PathType=" & PathType.ToString)
@@ -171,6 +173,7 @@ Friend Class CGraphSet
         If String.IsNullOrEmpty(Properties) Then Exit Sub
         For Each Field As String In Properties.Split(FieldSep)
             Pos = Field.IndexOf("="c)
+            If Pos < 0 AndAlso IsNumeric(Field) Then GraphType = CInt(Field)
             If Pos <= 0 Then Continue For
             Key = Field.Substring(0, Pos)
             Value = Field.Substring(Pos + 1)

@@ -597,7 +597,8 @@ Partial Friend Class EPANetFile
     ''' <summary>
     ''' Scales the layout so the closest pipe-end pairs under 32 units apart become 32 apart, flips
     ''' it vertically, then shifts it so its minimum corner sits at 500, 500. import is this
-    ''' class's EPA_Info or TransferEPA's, which has the same members.
+    ''' class's EPA_Info or TransferEPA's, which has the same members; they are read late-bound, so
+    ''' the ones used here are Public.
     ''' </summary>
     Friend Shared Sub CorrectNodeSpacing(ByVal import As Object)
         Dim xDist, yDist As Double

@@ -564,7 +564,7 @@ Partial Friend Class EPANetFile
             End Get
         End Property
 
-        Friend ReadOnly Property GetCommonJcts() As EPA_CommonJct()
+        Public ReadOnly Property GetCommonJcts() As EPA_CommonJct()
             Get
                 ' This returns the live array. Add and Remove calls replace arrays through ReDim
                 ' Preserve, so a reference taken earlier does not see later changes.
@@ -586,7 +586,7 @@ Partial Friend Class EPANetFile
             End Get
         End Property
 
-        Friend ReadOnly Property GetPipes() As EPA_Pipe()
+        Public ReadOnly Property GetPipes() As EPA_Pipe()
             Get
                 GetPipes = pipes
             End Get

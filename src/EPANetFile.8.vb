@@ -26,7 +26,7 @@ Partial Class EPANetFile
         ''' <summary>
         ''' A factor of 1 leaves drawing coordinates unscaled.
         ''' </summary>
-        Friend ScalingFactor As Single = 1
+        Public ScalingFactor As Single = 1
 
 
         ''' <summary>
@@ -52,7 +52,7 @@ Partial Class EPANetFile
         End Property
 
 
-        Friend ReadOnly Property GetVertices As EPA_Vertex()
+        Public ReadOnly Property GetVertices As EPA_Vertex()
             Get
                 GetVertices = vertices
             End Get

@@ -137,6 +137,9 @@ Partial Friend Class GraphDataForm
             SizeGridGeneric(GRD_ProfilePipes, 10, 0, False, False)
 
             Load_ListBoxes()
+            LoadPipeProfileParameters()
+            LoadPipeProfileParametersIntoList()
+            PIPEMod.LoadPipesIntoList(chklst_ProfilePipes, True, True, False)
 
             DirtySet = False
 

@@ -1,8 +1,8 @@
 Partial Module GRAPHICS
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The visual report images as IOFILES.ReadVRGroupParametersFromFileAndLoadVRObj indexes them: 0 input, 1 steady, 2 transient.
     Public Enum VRModeEnum
-        ModeSteadyOutput
-        ModeInput
-        ModeTransientOutput
+        ModeSteadyOutput = 1
+        ModeInput = 0
+        ModeTransientOutput = 2
     End Enum
 End Module

@@ -794,7 +794,8 @@ Partial Module GRAPHICS
             Font = Other.Font
             LegendFont = Other.LegendFont
             TitleFont = Other.TitleFont
-            MaxVRImages = Other.MaxVRImages
+            ' MaxVRImages stays: it is the program's limit (StartForm.InitialInfo, the application INI file),
+            ' which the scenarios' copies do not hold.
             ShowBackgroundPicture = Other.ShowBackgroundPicture
             ShowComment = Other.ShowComment
             ShowFilename = Other.ShowFilename

@@ -945,6 +945,12 @@ RunSolverPostProcess:
             SaveResultsAsInitialGuess(False)
         End If
 
+        ' A finished run's results are kept in the current scenario and shown from there.
+        If SolverError = SolverErrorEnum.NO_ERRORS And Not FORMIterate.Cancelled Then
+            ScenarioMgr.ActiveScenario.ArchiveData(False)
+            DisplayArchiveData()
+        End If
+
         '------------------------------------------
         CurrentOptimizationStatus = 0
         With FORMIterate.BTN_ViewOutput

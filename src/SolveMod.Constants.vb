@@ -44,28 +44,31 @@ Partial Module SolveMod
     Private Const jctlossvalveOPEN As Integer = 0
     Private Const jctlossvalveCLOSED As Integer = 1
     Private Const gcEmptyString As String = ""
-    Private Const objoutPressAmbientAtInlet As Integer = 0
-    Private Const objoutPressAmbientAtOutlet As Integer = 1
-    Private Const objoutPressSDInletGauge As Integer = 2
-    Private Const objoutPressSDOutletGauge As Integer = 3
+    ' Pipe output IDs as GetPipeOutputVars' cases and GetPipeInternalOutputVar number them (157/158
+    ' ambient pressure, 160/161 the gauge pressures, 18 friction and 20 acceleration loss, 50-52
+    ' density, 71-73 wall and 165-167 outer surface temperature, 78 inlet flow energy).
+    Private Const objoutPressAmbientAtInlet As Integer = 157
+    Private Const objoutPressAmbientAtOutlet As Integer = 158
+    Private Const objoutPressSDInletGauge As Integer = 160
+    Private Const objoutPressSDOutletGauge As Integer = 161
     Private Const objoutDeltaPAnnularFlow As Integer = 4
-    Private Const objoutDeltaPFriction As Integer = 5
+    Private Const objoutDeltaPFriction As Integer = 18
     Private Const objoutDeltaPVel As Integer = 6
-    Private Const objoutDeltaPAccel As Integer = 7
+    Private Const objoutDeltaPAccel As Integer = 20
     Private Const objoutDeltaPPump As Integer = 8
     Private Const objoutPipeDeltaPSDCalc As Integer = 9
     Private Const objoutK_vs_L_L_D As Integer = 10
     Private Const objoutK_vs_FittingsOnly As Integer = 11
-    Private Const objoutDensity_Up As Integer = 12
-    Private Const objoutDensity_Down As Integer = 13
-    Private Const objoutDensity_Ave As Integer = 14
-    Private Const Enum_HTOuterSurfaceTempUp_Pipe As Integer = 0
-    Private Const Enum_HTWallTempUp_Pipe As Integer = 1
-    Private Const Enum_HTOuterSurfaceTempDown_Pipe As Integer = 2
-    Private Const Enum_HTWallTempDown_Pipe As Integer = 3
-    Private Const Enum_HTOuterSurfaceTempAve_Pipe As Integer = 4
-    Private Const Enum_HTWallTempAve_Pipe As Integer = 5
-    Private Const Enum_HeatStagnationUp As Integer = 6
+    Private Const objoutDensity_Up As Integer = 50
+    Private Const objoutDensity_Down As Integer = 51
+    Private Const objoutDensity_Ave As Integer = 52
+    Private Const Enum_HTOuterSurfaceTempUp_Pipe As Integer = 165
+    Private Const Enum_HTWallTempUp_Pipe As Integer = 71
+    Private Const Enum_HTOuterSurfaceTempDown_Pipe As Integer = 166
+    Private Const Enum_HTWallTempDown_Pipe As Integer = 72
+    Private Const Enum_HTOuterSurfaceTempAve_Pipe As Integer = 167
+    Private Const Enum_HTWallTempAve_Pipe As Integer = 73
+    Private Const Enum_HeatStagnationUp As Integer = 78
     Private Const Enum_TotalCost As Integer = 7
     Private Const pdcFeet As Integer = 0
     Private Const pdcMonetary As Integer = 0

@@ -24,6 +24,18 @@ Partial Module SolveMod
         Application.DoEvents()
 
         If SetupOutput Then
+            ' The tables list the current scenario's pipes and junctions in the order of their numbers.
+            SortOutputByTag()
+            MSOutputNumScenarios = 1
+            ReDim MSOutputScenarioIndex(1), MSOutputScenarioColor(1), MSOutputTransFileIndex(1)
+            MSOutputScenarioIndex(1) = ScenarioMgr.CurrentNumber
+            MSPipeOutput = New CMSOutput
+            MSPipeOutput.GridType = COMPDATA.objtypesEnum.objtypePipe
+            ResetOutputGridInformation(MSPipeOutput)
+            MSJctOutput = New CMSOutput
+            MSJctOutput.GridType = COMPDATA.objtypesEnum.objtypeJct
+            ResetOutputGridInformation(MSJctOutput)
+
             FORMOutput.ClearFormOutputCtrls(0)
             If ShowAllResults Then FORMOutput.ClearWarningLevel()
             FORMOutput.TAB_GeneralOutput.TabPages.Clear()
@@ -60,8 +72,13 @@ Partial Module SolveMod
         End If
 
         DispPipeResults(SetupOutput, TimeStep)
+        If SetupOutput Then DispJctResults()
 
         With FORMOutput
+            If .TAB_JunctionOutput.TabPages.Count > 0 Then
+                .P3.Visible = True
+                .TAB_JunctionOutput.Visible = True
+            End If
             .P1.Visible = True
             .TAB_GeneralOutput.Visible = True
             .LST_GeneralOutput.Visible = True
@@ -77,6 +94,89 @@ Partial Module SolveMod
 
         FORMMDI.displayStatus("")
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' The junction table of the output window, as DispPipeResults makes the pipe table: one row per
+    ''' junction shown in output (MSJctOutput, in the order of the junction numbers), one column per
+    ''' junction parameter chosen (OutputData.DisplayOrderJct), on the first junction page (tag 0,
+    ''' the grid GRDLST_JunctionOutput(0) that SetJctGridToTab shows and the design alerts colour).
+    ''' </summary>
+    Private Sub DispJctResults()
+        Dim Grid As OutputForm.JunctionOutputGrid
+        Dim Page As WeltaRenPage
+        Dim NumRows As Integer = MSJctOutput.NumItems
+        Dim Col As Integer
+        Dim Row As Integer
+        Dim ParamID As Integer
+        Dim Units As String
+        Dim Values() As Double
+        Dim Texts() As String
+        Dim RowLine() As String
+        Dim MaxAbsValue As Double
+        Dim MinAbsValue As Double
+
+        FORMOutput.TAB_JunctionOutput.TabPages.Clear()
+        FORMOutput.GRDLST_JunctionOutput.Clear()
+        If OutputData.NumJctParamsUsed = 0 Or NumRows = 0 Then Exit Sub
+        FORMMDI.displayStatus("Preparing Output -- Junction Results")
+
+        ReDim RowLine(NumRows)
+        For Col = 1 To OutputData.NumJctParamsUsed
+            ParamID = OutputData.DisplayOrderJct(Col).ParamID
+            Units = OutputData.DisplayOrderJct(Col).OutputDisplayUnits
+            OutputData.DisplayOrderJct(Col).GridColumn = Col
+            If JctOutputParams(ParamID).TextOnlyOutput Then
+                ReDim Texts(NumRows)
+                GetJctInputVars(Texts, ParamID, -1)
+                For Row = 1 To NumRows
+                    RowLine(Row) &= vbTab & Texts(Row)
+                Next
+            Else
+                ReDim Values(NumRows)
+                GetJctOutputVars(Values, ParamID, Units, -1)
+                CommonNumbers.Find_MaxMin_AbsoluteValues_In_Array(Values, NumRows, MaxAbsValue, MinAbsValue)
+                For Row = 1 To NumRows
+                    ' Values at or below the special flag threshold are status codes, shown as text.
+                    If Values(Row) > COMMON.GetSpecialOutputFlags(0, True) Then
+                        RowLine(Row) &= vbTab & CommonNumbers.FormattedNumber(Values(Row), MaxAbsValue, MinAbsValue, OutputData.Digits)
+                    Else
+                        RowLine(Row) &= vbTab & COMMON.GetSpecialOutputText(Values(Row))
+                    End If
+                Next
+            End If
+        Next
+
+        Grid = New OutputForm.JunctionOutputGrid
+        FORMOutput.GRDLST_JunctionOutput.Add(Grid)
+        With Grid
+            .Tag = FORMOutput.GridTagJct
+            .Dock = DockStyle.Fill
+            .InitRENVEVIAGrid(FORMOutput.Name, True)
+            .Rows = 1
+            .Cols = OutputData.NumJctParamsUsed + 1
+            For Row = 1 To NumRows
+                .AddItem(GetRowTextWithSpclCondSymbol(COMPDATA.objtypesEnum.objtypeJct, Row, False, -1) & RowLine(Row))
+                .RowData(Row) = MSJctOutput.CurrentScenarioObjIndex(Row)
+            Next
+            .TextMatrix(0, 0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Jct", "", "", "", "")
+            For Col = 1 To OutputData.NumJctParamsUsed
+                With OutputData.DisplayOrderJct(Col)
+                    Grid.TextMatrix(0, Col) = JctOutputParams(.ParamID).HeaderText(.OutputDisplayUnits)
+                End With
+            Next
+            .AutoSizeCols()
+        End With
+
+        Page = New WeltaRenPage
+        With Page
+            .Name = "Junction_Output_Table"
+            .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "All Junctions", "", "", "", "")
+            .Tag = ToSTR(0)
+            .Controls.Add(Grid)
+            .BackColor = System.Drawing.SystemColors.Control
+        End With
+        FORMOutput.TAB_JunctionOutput.TabPages.Add(Page)
     End Sub
 
 End Module

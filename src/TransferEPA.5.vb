@@ -643,7 +643,7 @@ Partial Friend Class TransferEPA
         ''' The getters return the live arrays. Any add or remove here uses ReDim Preserve, which
         ''' swaps in a new array, so a reference held by a caller goes stale.
         ''' </summary>
-        Friend ReadOnly Property GetCommonJcts() As Object
+        Public ReadOnly Property GetCommonJcts() As Object
             Get
                 Return allJcts
             End Get
@@ -662,7 +662,7 @@ Partial Friend Class TransferEPA
                 Return jcts.Length
             End Get
         End Property
-        Friend ReadOnly Property GetPipes() As Object
+        Public ReadOnly Property GetPipes() As Object
             Get
                 Return pipes
             End Get
@@ -710,7 +710,7 @@ Partial Friend Class TransferEPA
                 Return curves
             End Get
         End Property
-        Friend ReadOnly Property GetVertices() As Object
+        Public ReadOnly Property GetVertices() As Object
             Get
                 Return vertices
             End Get

@@ -16,7 +16,7 @@ Partial Class TransferEPA
         Friend allJcts(0) As EPANetFile.EPA_CommonJct
         Friend timeInfo As New EPANetFile.EPA_TimeInfo
         Friend options As New EPANetFile.EPA_Options
-        Friend ScalingFactor As Single = 1
+        Public ScalingFactor As Single = 1
         Friend Property cancel As Boolean = False
         ''' <summary>
         ''' No type is given, so the Double bound comes back as Object.

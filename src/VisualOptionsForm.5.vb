@@ -90,10 +90,11 @@ Partial Friend Class VisualOptionsForm
                 Continue For
             End If
             If (GRD_PipeResults.GetCellCheck(i, 0) = CheckEnum.TSChecked) Then
-                ' With the output control filter in transient mode, the row's display order index
+                ' With the output control filter in an output mode (the grid then lists the rows by
+                ' display order, LoadParamGridGroupFromOutputDataObject), the row's display order index
                 ' selects the ParamID and display units from OutputData. Otherwise the ParamID
                 ' comes from the row data and the units are stored as "None".
-                If (InOutType = VRModeEnum.ModeTransientOutput And VisualOutput.VRParamFilter(InOutType) = CommonParamFilterEnum.ParamFilterOutputControl) Then
+                If (InOutType <> VRModeEnum.ModeInput And VisualOutput.VRParamFilter(InOutType) = CommonParamFilterEnum.ParamFilterOutputControl) Then
                     'Check to see if from Control List
                     ThisTransParameterGroup = GetParamGroupEnumFromRowData(GRD_PipeResults, i)
                     ThisRowOutputDisplayOrderIndex = GetOutputDataDisplayOrderIndexFromRowData(GRD_PipeResults, i)
@@ -191,7 +192,7 @@ Partial Friend Class VisualOptionsForm
             ' Junction grid rows also carry pump, valve, HEX and reservoir parameters and their
             ' design requirements, chosen by the same two branches as the pipe grid.
             If (GRD_JctResults.GetCellCheck(i, 0) = CheckEnum.TSChecked) Then
-                If (InOutType = VRModeEnum.ModeTransientOutput And VisualOutput.VRParamFilter(InOutType) = CommonParamFilterEnum.ParamFilterOutputControl) Then
+                If (InOutType <> VRModeEnum.ModeInput And VisualOutput.VRParamFilter(InOutType) = CommonParamFilterEnum.ParamFilterOutputControl) Then
                     'Check to see if from Output Control List
                     ThisTransParameterGroup = GetParamGroupEnumFromRowData(GRD_JctResults, i)
                     ThisRowOutputDisplayOrderIndex = GetOutputDataDisplayOrderIndexFromRowData(GRD_JctResults, i)

@@ -730,7 +730,13 @@ Partial Module WORKMOD
 	End Sub
 
 	Friend Sub EditAnnotation(ByRef ActiveFormIndex As Integer, ByRef AnnotationIndex As Integer)
-
+		' Opens the annotation form on a manager annotation of the workspace (1) or the visual report (2).
+		With New AnnotationForm
+			.ParentFormType = ActiveFormIndex
+			.ShowAnnotation(If(ActiveFormIndex = 1, FORMWorkspace.DiagramWS, FORMVisual.DiagramVR), AnnotationMgr.Annotation(AnnotationIndex).GoAnnotation)
+			.ShowDialog()
+		End With
+		AnnotationMgr.SetZorders()
 	End Sub
 
 #Region "Modifier Routines----------------------------------"

@@ -264,24 +264,24 @@ Partial Friend Class WorkspaceForm
         ' The colour (255, 174, 201) is made transparent in each bitmap before it becomes a
         ' cursor; the two move cursors below skip this step.
         DefaultImage.MakeTransparent(Color.FromArgb(255, 174, 201))
-        CursorHandOpen = New Cursor(DefaultImage.GetHicon)
+        CursorHandOpen = IconCursor(DefaultImage)
 
         imgH = My.Resources.Resources.aft16_handclosed
         imgH.MakeTransparent(Color.FromArgb(255, 174, 201))
-        CursorHandGrab = New Cursor(imgH.GetHicon)
+        CursorHandGrab = IconCursor(imgH)
 
         DefaultImage = My.Resources.Resources.RenumberJunction
         DefaultImage.MakeTransparent(Color.FromArgb(255, 174, 201))
-        CursorRenumberJct = New Cursor(DefaultImage.GetHicon)
+        CursorRenumberJct = IconCursor(DefaultImage)
 
         DefaultImage = My.Resources.Resources.RenumberPipe
         DefaultImage.MakeTransparent(Color.FromArgb(255, 174, 201))
-        CursorRenumberPipe = New Cursor(DefaultImage.GetHicon)
+        CursorRenumberPipe = IconCursor(DefaultImage)
 
         imgH = My.Resources.Resources.aft16_Move
-        CursorMove = New Cursor(imgH.GetHicon)
+        CursorMove = IconCursor(imgH)
         imgH = My.Resources.Resources.aft16_MoveEmpty
-        CursorEmpty = New Cursor(imgH.GetHicon)
+        CursorEmpty = IconCursor(imgH)
 
         ' tbLoaded keeps the toolbar from being added a second time if the form loads again.
         If Not tbLoaded Then

@@ -334,6 +334,17 @@ Partial Friend Class WorkspaceForm
 
     End Sub
 
+    ''' <summary>
+    ''' A cursor from a bitmap, made from the bitmap's icon written to a stream: under Mono a cursor
+    ''' made from the GetHicon handle is no X cursor, and setting it ends the program (BadCursor).
+    ''' </summary>
+    Private Shared Function IconCursor(ByVal Img As Bitmap) As Cursor
+        Dim ms As New IO.MemoryStream
+        System.Drawing.Icon.FromHandle(Img.GetHicon).Save(ms)
+        ms.Position = 0
+        Return New Cursor(ms)
+    End Function
+
 #Region " Workspace diagram, toolbox and zoom panel events "
 
     Private Sub DiagramWS_KeyDown(sender As Object, e As KeyEventArgs) Handles DiagramWS.KeyDown
@@ -356,6 +367,19 @@ Partial Friend Class WorkspaceForm
         For Each JCT As AFTDiagramJunction In TempJunctions
             JCT.AFTPaintSelected = False
         Next
+
+        ' The box dragged with the annotation tool becomes a new annotation through the edit form,
+        ' as on the visual report; its OK adds it to the manager and the workspace (owner 1).
+        If e.Button = MouseButtons.Left AndAlso WorkspaceMode = workspaceModeEnum.workspaceModeAnnotate AndAlso GoCurrentAnnotation IsNot Nothing Then
+            With New AnnotationForm
+                .ParentFormType = 1
+                DiagramWS.Document.Remove(GoCurrentAnnotation)
+                .ShowAnnotation(DiagramWS, GoCurrentAnnotation)
+                .ShowDialog()
+            End With
+            AnnotationMgr.SetZorders()
+            DiagramWS.AllowSelect = True
+        End If
     End Sub
 
     Private Sub DiagramWS_ObjectSingleClicked(sender As Object, e As GoObjectEventArgs) Handles DiagramWS.ObjectSingleClicked

@@ -1,8 +1,8 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The values of the visual report text options, as VisualOptionsForm.TransferVisOpt and LoadVisualControlOptions read them.
 Public Enum APVDBVisTextOpt1
-    APVDBSHOWTITLE
-    APVDBINPUTFILE
-    APVDBSHOWSCEN
-    APVDBUNITSINLEGEND
-    APVDBSHOWTIME
+    APVDBSHOWTITLE = 0
+    APVDBINPUTFILE = 1
+    APVDBSHOWSCEN = 4
+    APVDBUNITSINLEGEND = 3
+    APVDBSHOWTIME = 9
 End Enum

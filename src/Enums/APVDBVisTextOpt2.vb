@@ -1,7 +1,7 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The values of the visual report text options, as VisualOptionsForm.TransferVisOpt and LoadVisualControlOptions read them.
 Public Enum APVDBVisTextOpt2
-    APVDBSHOWGRID
-    APVDBPICTURE
-    APVDBCLOSEDSYMBOLS
-    APVDBCLOSEDSTYLE
+    APVDBSHOWGRID = 5
+    APVDBPICTURE = 6
+    APVDBCLOSEDSYMBOLS = 7
+    APVDBCLOSEDSTYLE = 8
 End Enum

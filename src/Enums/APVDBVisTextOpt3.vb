@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The values of the visual report text options, as VisualOptionsForm.TransferVisOpt and LoadVisualControlOptions read them.
 Public Enum APVDBVisTextOpt3
-    APVDBOTHERSYMBOLS
+    APVDBOTHERSYMBOLS = 11
 End Enum

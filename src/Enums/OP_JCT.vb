@@ -1,5 +1,7 @@
-' Junction output parameter IDs: the index into JctOutputParams. 59-63 and 66 are literal cases in
-' OutputMain.SetUpOutputParamObjects.
+' Junction output parameter IDs: the index into JctOutputParams (1 to 66). Each value is the ID whose literal
+' case computes that quantity in SolveMod.GetJctOutputVars (31 and 32 in GetFluidPipeJctOutputVars; 37 and
+' 39-41 are the text columns of GetJctInputVars, 40 the name as in VisualOptionsForm). 59-63 and 66 are
+' literal cases in OutputMain.SetUpOutputParamObjects.
 Public Enum OP_JCT
     PStaticIn = 1
     PStaticOut = 2
@@ -7,42 +9,42 @@ Public Enum OP_JCT
     PStagOut = 4
     PLossStaticTotal = 5
     PLossStagTotal = 6
-    TempStaticIn = 7
-    TempStaticOut = 8
-    TempStagIn = 9
-    TempStagOut = 10
-    TempLossStag = 11
-    EnthalpyStaticIn = 12
-    EnthalpyStaticOut = 13
-    EnthalpyStagIn = 14
-    EnthalpyStagOut = 15
-    EnthalpyLossStag = 16
-    MassFlowRateNetAtJunc = 17
-    MassFlowRateThruJct = 18
-    ConcMass = 19
-    ConcMole = 20
-    AOutlet = 21
-    HeatRateNetIn = 22
-    ElevInlet = 23
-    typeNumber = 24
-    K = 25
-    PipeIDArray = 26
-    nameIn = 27
-    statuss = 28
-    PStaticRestriction = 29
-    TStaticRestriction = 30
-    EnthalpyStaticRestriction = 31
-    RhoStaticRestriction = 32
-    VelRestriction = 33
-    MachRestriction = 34
-    ElevOutlet = 35
-    PLossFriction = 36
-    CostNoOut = 37
-    FrictionDF = 38
-    MassFlowAccumNetIn = 39
-    VolFlowAccumNetIn = 40
-    TotalMassFlowThruAccum = 41
-    TotalVolFlowThruAccum = 42
+    TempStaticIn = 12
+    TempStaticOut = 13
+    TempStagIn = 14
+    TempStagOut = 15
+    TempLossStag = 16
+    EnthalpyStaticIn = 17
+    EnthalpyStaticOut = 18
+    EnthalpyStagIn = 19
+    EnthalpyStagOut = 20
+    EnthalpyLossStag = 21
+    MassFlowRateNetAtJunc = 27
+    MassFlowRateThruJct = 29
+    ConcMass = 31
+    ConcMole = 32
+    AOutlet = 34
+    HeatRateNetIn = 35
+    ElevInlet = 36
+    typeNumber = 37
+    K = 38
+    PipeIDArray = 39
+    nameIn = 40
+    statuss = 41
+    PStaticRestriction = 45
+    TStaticRestriction = 46
+    EnthalpyStaticRestriction = 47
+    RhoStaticRestriction = 48
+    VelRestriction = 49
+    MachRestriction = 50
+    ElevOutlet = 51
+    PLossFriction = 52
+    CostNoOut = 43
+    FrictionDF = 54
+    MassFlowAccumNetIn = 55
+    VolFlowAccumNetIn = 56
+    TotalMassFlowThruAccum = 57
+    TotalVolFlowThruAccum = 58
     PAmbIn = 64
     PAmbOut = 65
 End Enum

@@ -1,7 +1,11 @@
-' Transient pipe output parameter IDs, from 1; NumOutputParams is one past the last ID.
+' Pipe output parameter IDs that SetPipeInternalOutputs maps onto along-pipe columns. PipeID is the
+' first along-pipe column, the length x (PipeInternalParams ID 1), so it takes its units from the
+' pipe length output (ID 102, GetPipeOutputVars' "Length") when that is shown. The others are no
+' pipe output of this program (PipeOutputParams holds IDs 1 to 172), so they are numbered past that
+' table; NumOutputParams is one past the last ID.
 Public Enum PIPE_OUTPUTPARAM_ID
-    PipeID = 1
-    FlowOthMinPres
+    PipeID = 102
+    FlowOthMinPres = 173
     FlowOthMaxVel
     FlowOthMaxPres
     FlowLflMinPres

@@ -1,47 +1,47 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' A pipe output parameter as an index of PipeOutputParams: each member is the OP_PIPE parameter it names.
 Public Enum PipeOutputType
-    CompressibleFactorPipeIn
-    CompressibleFactorPipeOut
-    ConductivityPipeIn
-    ConductivityPipeOut
-    ConvectionCoefficientExternalPipeIn
-    ConvectionCoefficientPipeIn
-    ConvectionCoefficientOverallPipeIn
-    DensityStagnationPipeIn
-    DensityStagnationPipeOut
-    DensityStaticPipeIn
-    DensityStaticPipeOut
-    EnthalpyStagnationPipeIn
-    EnthalpyStagnationPipeOut
-    EnthalpyStaticPipeIn
-    EnthalpyStaticPipeOut
-    FrictionPipeIn
-    MachNumberPipeIn
-    MachNumberPipeOut
-    PressureStagnationPipeIn
-    PressureStagnationPipeOut
-    PressureStaticPipeIn
-    PressureStaticPipeOut
-    ReynoldsNumberPipeIn
-    ReynoldsNumberPipeOut
-    SoundVelocityPipeIn
-    SoundVelocityPipeOut
-    SpecificHeatConstPressurePipeIn
-    SpecificHeatConstPressurePipeOut
-    TempStagnationPipeIn
-    TempStagnationPipeOut
-    TempStaticPipeIn
-    TempStaticPipeOut
-    VelocityIn
-    VelocityOut
-    ViscosityPipeIn
-    ViscosityPipeOut
-    VolumetricFlowPipeIn
-    VolumetricFlowPipeOut
-    WallTemperaturePipeIn
-    WallTemperaturePipeOut
-    TemperatureOuterSurfaceIn
-    TemperatureOuterSurfaceOut
-    MassFlowRate
-    ResidenceTimeIn
+    CompressibleFactorPipeIn = OP_PIPE.ZinIn
+    CompressibleFactorPipeOut = OP_PIPE.ZoutOut
+    ConductivityPipeIn = OP_PIPE.CondIn
+    ConductivityPipeOut = OP_PIPE.CondOut
+    ConvectionCoefficientExternalPipeIn = OP_PIPE.overalltConvCoefO
+    ConvectionCoefficientPipeIn = OP_PIPE.overalltConvCoefInt
+    ConvectionCoefficientOverallPipeIn = OP_PIPE.overalltConvCoef
+    DensityStagnationPipeIn = OP_PIPE.DensityStagIn
+    DensityStagnationPipeOut = OP_PIPE.DensityStagOut
+    DensityStaticPipeIn = OP_PIPE.DensityStaticIn
+    DensityStaticPipeOut = OP_PIPE.DensityStaticOut
+    EnthalpyStagnationPipeIn = OP_PIPE.EnthalpyStagIn
+    EnthalpyStagnationPipeOut = OP_PIPE.EnthalpyStagOut
+    EnthalpyStaticPipeIn = OP_PIPE.EnthalpyStaticIn
+    EnthalpyStaticPipeOut = OP_PIPE.EnthalpyStaticOut
+    FrictionPipeIn = OP_PIPE.FrictionFactor
+    MachNumberPipeIn = OP_PIPE.MachInlet
+    MachNumberPipeOut = OP_PIPE.MachOutlet
+    PressureStagnationPipeIn = OP_PIPE.PStagIn
+    PressureStagnationPipeOut = OP_PIPE.PStagOut
+    PressureStaticPipeIn = OP_PIPE.PStaticIn
+    PressureStaticPipeOut = OP_PIPE.PStaticOut
+    ReynoldsNumberPipeIn = OP_PIPE.ReINOUT
+    ReynoldsNumberPipeOut = OP_PIPE.ReOUTOUT
+    SoundVelocityPipeIn = OP_PIPE.VelSonicIn
+    SoundVelocityPipeOut = OP_PIPE.VelSonicOut
+    SpecificHeatConstPressurePipeIn = OP_PIPE.cpIn
+    SpecificHeatConstPressurePipeOut = OP_PIPE.cpOut
+    TempStagnationPipeIn = OP_PIPE.TempStagIn
+    TempStagnationPipeOut = OP_PIPE.TempStagOut
+    TempStaticPipeIn = OP_PIPE.TempStaticIn
+    TempStaticPipeOut = OP_PIPE.TempStaticOut
+    VelocityIn = OP_PIPE.VelIn
+    VelocityOut = OP_PIPE.VelOut
+    ViscosityPipeIn = OP_PIPE.ViscIn
+    ViscosityPipeOut = OP_PIPE.ViscOut
+    VolumetricFlowPipeIn = OP_PIPE.VFlowRateIn
+    VolumetricFlowPipeOut = OP_PIPE.VFlowRateOut
+    WallTemperaturePipeIn = OP_PIPE.TempWalIn
+    WallTemperaturePipeOut = OP_PIPE.TempWalOut
+    TemperatureOuterSurfaceIn = OP_PIPE.TempOuterSurfIn
+    TemperatureOuterSurfaceOut = OP_PIPE.TempOuterSurfOut
+    MassFlowRate = OP_PIPE.MassFlowRate
+    ResidenceTimeIn = OP_PIPE.TravelTime
 End Enum

@@ -1,6 +1,6 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The visual report images as the code indexes them (VisualOptionsForm sets InOutType = 1 for output; 0 input, 2 transient).
 Public Enum VisFormType
-    vrOutput
-    vrInputTransient
-    vrInput
+    vrOutput = 1
+    vrInputTransient = 2
+    vrInput = 0
 End Enum

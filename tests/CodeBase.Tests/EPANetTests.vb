@@ -70,6 +70,94 @@ Public Class EPANetTests
         End Try
     End Sub
 
+    ' Importing from EPANET: a model of two branches and a pipe is exported with the program's own
+    ' export (as above), File > New empties the workspace, and the .inp file written is imported
+    ' through the EPANET import window as File > Import from EPANET opens it (MNU_File_ImportEPA):
+    ' its path is named as its browse button names one and its Import button is clicked. Both
+    ' junctions and the pipe between them come back on the workspace, with the file's numbers,
+    ' length and diameter.
+    <Fact>
+    Public Sub ImportPlacesTheJunctionsAndPipeOfAnInpFile()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        JctObj(1).Elevation = 10
+        JctObj(1).ElevationUnits = "feet"
+        JctObj(2).Elevation = 4
+        JctObj(2).ElevationUnits = "feet"
+        AddPipe(JctObj(1), JctObj(2))
+        AutoConnectAll(False)
+        Dim jctNumbers As Integer() = {JctObj(1).Number, JctObj(2).Number}
+        Dim pipeNumber As Integer = PipeObj(1).Number
+
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetImport" & Process.GetCurrentProcess().Id & ".inp")
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ExportEPA", file, messages), "the EPANET export window did not open")
+            Assert.True(System.IO.File.Exists(file), "no .inp file was written; messages: " & String.Join(vbLf, messages))
+            SolverTests.NewModel()
+            Assert.Equal(0, MaxJctIndex)
+            messages.Clear()
+
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+
+            Dim msg As String = "messages: " & String.Join(vbLf, messages)
+            Assert.True(MaxJctIndex = 2, "junctions imported: " & MaxJctIndex & "; " & msg)
+            Assert.True(MaxPipeIndex = 1, "pipes imported: " & MaxPipeIndex & "; " & msg)
+            Assert.Equal(jctNumbers, {JctObj(1).Number, JctObj(2).Number})
+            Assert.Equal(10.0, CDbl(JctObj(1).Elevation), 3)
+            ' The pipe is drawn from junction centre to junction centre; the program joins pipe ends to
+            ' junctions when it connects the model (as a run does).
+            AutoConnectAll(False)
+            ' Pipe number, its end junctions, length (feet) and diameter (inches), as the file holds them.
+            With PipeObj(1)
+                Assert.Equal(pipeNumber & "|1|2|100|2", .Number & "|" & .UpstreamJctIndex & "|" & .DownstreamJctIndex & "|" & Math.Round(.LengthTotal, 3) & "|" & Math.Round(.ID, 3))
+                Assert.Same(FORMWorkspace.DiagramWS.Document, .GoPipe.Document)
+            End With
+        Finally
+            ' File > New without its save prompt: the imported model is dropped.
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ' Opens the EPANET transfer window through the given MDI_Form routine; a timer names the file
+    ' in it as its browse button names one, clicks its Export or Import button, and reads and
+    ' closes every message and list the program shows after it. True when the window opened.
+    Private Shared Function RunTransferWindow(ByVal Routine As String, ByVal file As String, ByVal messages As List(Of String)) As Boolean
+        Dim opened As Boolean = False
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal OrElse o.GetType().Name.Contains("MessageBox"))
+                                   If f Is Nothing Then Return
+                                   If TypeOf f Is TransferEPA Then
+                                       If opened Then Return
+                                       opened = True
+                                       Dim w As TransferEPA = CType(f, TransferEPA)
+                                       w.TXT_Path.Text = file
+                                       Dim button As Button = If(w.BTN_Export.Visible, w.BTN_Export, w.Btn_Import)
+                                       button.Enabled = True
+                                       ' Clicked after this tick returns, so the timer keeps ticking under what the click shows.
+                                       w.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+                                   Else
+                                       messages.Add(String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & f.Text)
+                                       f.Close()
+                                   End If
+                               End Sub
+        timer.Start()
+        Try
+            GetType(MDI_Form).GetMethod(Routine, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, Nothing)
+            Application.DoEvents()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return opened
+    End Function
+
     ' The data rows of one section of the .inp file (not its ";" heading), split at the tabs.
     Private Shared Function Section(ByVal lines As String(), ByVal Header As String) As List(Of String())
         Dim rows As New List(Of String())

@@ -1,0 +1,81 @@
+Imports DevExpress.XtraCharts
+
+' A profile graph after a steady run: the two tanks' model is run as the batch run runs it, the
+' Graph Results window is opened from its menu, and in its Graph Control the Profile page gets pipe
+' 1 and, from the graph row's menu, static pressure in psia; the graph is generated as Generate
+' generates it (the Viewer shows that button read-only, so the test calls what it runs). The graph
+' holds one series along the pipe whose points are the pipe's section positions and static
+' pressures from the run.
+Public Class GraphResultsTests
+
+    <Fact>
+    Public Sub ProfileGraphShowsPressureAlongThePipe()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        ' Any message box of the run or the graph is answered as the user answers it, and noted; the
+        ' run's own progress window closes itself.
+        Dim dialogs As New List(Of String)
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing OrElse TypeOf f Is IterateForm Then Return
+                                   dialogs.Add(f.GetType().Name & ": " & f.Text)
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub
+        timer.Start()
+        Dim pressures As Series = Nothing
+        Try
+            SolverTests.RunAsBatch("GraphResultsTests.aro")
+
+            ' Window > Graph Results.
+            Dim dispatch As Reflection.MethodInfo = GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            dispatch.Invoke(FORMMDI, New Object() {FORMMDI.tb_Window_GraphResults, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_Window_GraphResults, FORMMDI.tb_Window_GraphResults.Links(0))})
+            Application.DoEvents()
+
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_Profile
+                Dim pipe As Integer = .chklst_ProfilePipes.AFTListGetIndex(PipeObj(1).Number)
+                Assert.True(pipe >= 0, "the Graph Control lists no pipe 1 (output: " & OutputData.IsThereOutput & ")")
+                .chklst_ProfilePipes.SetItemChecked(pipe, True)
+                Dim pressureName As String = CStr(.tvw_ProfileParameters.ParametersAndUnits.Tables(0).Select("ID = " & CInt(GraphProfileEnum.GraphProfilePressureStatic))(0)("Name"))
+                PickFromGraphRowMenu(0, pressureName)
+                PickFromGraphRowMenu(1, "psia")
+                Assert.True(.Generate(True), String.Join(vbLf, dialogs))
+            End With
+            Application.DoEvents()
+            pressures = FORMGraph.GRA_Data.Series.Cast(Of Series)().FirstOrDefault(Function(s) s.Points.Count > 0 AndAlso s.Points(0).Values.Length > 0)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+
+        Try
+            Assert.True(pressures IsNot Nothing, "the graph holds no series: " & String.Join(vbLf, dialogs))
+            Dim sections As Integer = PipeObj(1).NumCompSections
+            Assert.Equal(sections + 1, pressures.Points.Count)
+            For n = 0 To sections
+                Assert.Equal(CDbl(InternalPipeResults(1, n).X), CDbl(pressures.Points(n).NumericalArgument), 2)
+                Assert.Equal(CDbl(InternalPipeResults(1, n).P), pressures.Points(n).Values(0), 2)
+            Next
+            Assert.Equal(PipeObj(1).OutputPressureStatic(1), pressures.Points(0).Values(0), 2)
+            Assert.Equal(PipeObj(1).OutputPressureStatic(2), pressures.Points(sections).Values(0), 2)
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
+    ' Opens the context menu of the profile page's first graph row, as a right click does, and
+    ' clicks Text under its Parameter (0) or Units (1) item.
+    Private Shared Sub PickFromGraphRowMenu(ByVal MenuItem As Integer, ByVal Text As String)
+        Dim rows As DevExpress.XtraTreeList.TreeList = FORMGraphData.tvw_ProfileParameters.tvw_Params
+        rows.FocusedNode = rows.Nodes(0)
+        Dim menu As ContextMenuStrip = rows.ContextMenuStrip
+        menu.Show(rows, New Drawing.Point(5, 5))
+        Application.DoEvents()
+        CType(menu.Items(MenuItem), ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = Text).PerformClick()
+        menu.Close()
+        Application.DoEvents()
+    End Sub
+
+End Class

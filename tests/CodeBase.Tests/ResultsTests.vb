@@ -1,0 +1,30 @@
+' The output window after a steady run (the run archives its results in the scenario and shows them
+' from there): the pipe table lists the run's pipe with its mass flow, and the junction table both
+' tanks.
+Public Class ResultsTests
+
+    <Fact>
+    Public Sub OutputWindowShowsTheRunsResults()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("ResultsTests.aro")
+
+        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+        Assert.True(CBool(OutputData.IsThereOutput), "the run left no output")
+        With FORMOutput.GRD_PipeOutput
+            Assert.Equal(2, .Rows)
+            Assert.Equal("1", .TextMatrix(1, 0).Trim())
+            ' Headers wrap over lines ("Mass Flow", "Rate", "(lbm/sec)").
+            Dim FlowCol As Integer = Enumerable.Range(1, .Cols - 1).First(Function(c) .TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith("Mass Flow Rate"))
+            Assert.Equal(PipeObj(1).OutputFlowPipe, CDbl(.TextMatrix(1, FlowCol)), 3)
+        End With
+        With FORMOutput.GRDLST_JunctionOutput(0)
+            Assert.Equal(3, .Rows)
+            Assert.Equal("1", .TextMatrix(1, 0).Trim())
+            Assert.Equal("2", .TextMatrix(2, 0).Trim())
+        End With
+
+        SolverTests.NewModel()
+    End Sub
+
+End Class

@@ -1,0 +1,86 @@
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+
+' The visual report after a steady run: View > Visual Report opens the display options window; the
+' user picks the Output mode, four digits and the pipe output "Mass Flow Rate" in the pipe results
+' list, and shows the report. The report's diagram then has a label for the pipe with its mass
+' flow in the units the list names (lbm/sec, the solver's own), and one for each junction.
+Public Class VisualReportTests
+
+    <Fact>
+    Public Sub VisualReportShowsPipeMassFlow()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+
+        Dim picked As String = ""
+        Dim fault As String = ""
+        Dim shown As Form = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   ' A unit conversion notice of the run's output is closed as the user closes it.
+                                   Dim notice As Form = Application.OpenForms.OfType(Of GeneralOptionsForm)().FirstOrDefault(Function(o) o.Modal)
+                                   If notice IsNot Nothing Then
+                                       notice.DialogResult = DialogResult.Cancel
+                                       Return
+                                   End If
+                                   Dim f As VisualOptionsForm = Application.OpenForms.OfType(Of VisualOptionsForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse picked <> "" Then Return
+                                   ' The window is used on the tick after it is seen, when its load is over.
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   Try
+                                       f.OPT_InputOutput_Output.PerformClick()
+                                       f.CMB_Digits.SelectedIndex = f.CMB_Digits.FindStringExact("4")
+                                       picked = PickPipeParameter(f, "Mass Flow Rate")
+                                       ' This build's window hides and disables Show (ArrangeForm, read-only); the test
+                                       ' calls past it into the routine the Show button runs.
+                                       GetType(VisualOptionsForm).GetMethod("BTN_Show_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.BTN_Show, EventArgs.Empty})
+                                   Catch ex As Exception
+                                       fault = ex.ToString()
+                                   End Try
+                                   If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                               End Sub
+        timer.Start()
+        SolverTests.RunAsBatch("VisualReportTests.aro")
+        FORMMDI.MNU_ViewVisualReport()
+        timer.Stop()
+        timer.Dispose()
+
+        Dim flow As Double = PipeObj(1).OutputFlowPipe
+        Dim tags As New List(Of String)
+        Dim texts As New List(Of String)
+        For Each LBL As AFTDiagramLabel In FORMVisual.LBL_ObjText
+            tags.Add(CStr(LBL.Tag))
+            texts.Add(LBL.Text)
+        Next
+        Dim pipeText As String = If(PipeObj(1).VRIndex > 0, FORMVisual.LBL_ObjText(PipeObj(1).VRIndex).Text, "")
+        SolverTests.NewModel()
+
+        Assert.True(fault = "", fault)
+        Assert.Equal("Mass Flow Rate (lbm/sec)", picked)
+        Assert.True(flow > 0, "no flow after the run: " & flow)
+        ' The pattern label, then pipe 1 (tag -1) and junctions 1 and 2.
+        Assert.Equal(New String() {"", "-1", "1", "2"}, tags.ToArray())
+        Assert.True(texts(2).StartsWith("J1") AndAlso texts(3).StartsWith("J2"), String.Join("|", texts))
+        Dim value As Match = Regex.Match(pipeText, "^P1\r\nm'=([-0-9.E+]+) lbm/sec")
+        Assert.True(value.Success, pipeText)
+        Assert.Equal(flow, Double.Parse(value.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), 3)
+    End Sub
+
+    ' Ticks the row of the pipe results list whose text starts with Name, as a click on its check
+    ' box does, and returns the row's text.
+    Private Shared Function PickPipeParameter(ByVal f As VisualOptionsForm, ByVal Name As String) As String
+        Dim GRD As RENVEVIAGrid = f.GRD_PipeResults
+        For Row As Integer = 0 To GRD.Rows - 1
+            If GRD.RowData(Row) <> "0" AndAlso CStr(GRD.TextMatrix(Row, 1)).StartsWith(Name & " (") Then
+                GetType(VisualOptionsForm).GetMethod("Grid_Results_Clicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {GRD, Row, 0})
+                Return GRD.TextMatrix(Row, 1)
+            End If
+        Next
+        Return ""
+    End Function
+
+End Class
