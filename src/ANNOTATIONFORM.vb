@@ -141,8 +141,9 @@ Partial Friend Class AnnotationForm
             'load into GoView
             GoAnnot = TempAnnotObj.GoAnnotation.Copy
             ' The preview gets its own copy of the line, so moving its points below does not move
-            ' the original's line.
+            ' the original's line; the copy is anchored to the preview box, which OK keeps for a new note.
             GoAnnot.Line = TempAnnotObj.GoAnnotation.Line.Copy
+            GoAnnot.Line.parentAnnotation = GoAnnot
             ' The preview box spans x 32 to 288 and y 32 to 192. Its bottom centre is therefore
             ' (160, 192).
             GoAnnot.Top = 32

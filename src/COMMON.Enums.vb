@@ -1,11 +1,13 @@
 Partial Module COMMON
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' A defined junction is True (-1) and an undefined one False (0), as DoFinalJctSpecXfer reads the
+    ' result ("a Boolean stored as an Integer") and the junction windows test it (= 0 is not
+    ' defined); the other results are neither.
     Public Enum IsJctDefinedEnum
-        IsJctDefinedground
-        IsJctDefinedexit
-        IsJctDefinedpossibleexit
-        IsJctDefinednotdefined
-        IsJctDefinedgeometryerror
+        IsJctDefinedground = -1
+        IsJctDefinedexit = 1
+        IsJctDefinedpossibleexit = 2
+        IsJctDefinednotdefined = 0
+        IsJctDefinedgeometryerror = 3
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CheckListItems

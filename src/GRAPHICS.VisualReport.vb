@@ -534,15 +534,17 @@ Partial Module GRAPHICS
     End Function
 
     ''' <summary>
-    ''' Clears the choices of a set of visual report settings before they are read anew: no
-    ''' parameters or design requirements are chosen for any image, there are no colour maps and
-    ''' no parameter filter, and no pipe is left out of the animation. The display options are
-    ''' left as they are; the reader sets them.
+    ''' Clears the choices of a set of visual report settings before they are read anew: no image
+    ''' is chosen (CurrentVRImage -1, the report window's start value, so the options window picks
+    ''' Output when there is output), no parameters or design requirements are chosen for any
+    ''' image, there are no colour maps and no parameter filter, and no pipe is left out of the
+    ''' animation. The display options are left as they are; the reader sets them.
     ''' </summary>
     Friend Sub ResetVRSettings(ByRef VRData As VisualPrefInfo)
         Dim i As Integer
 
         VRData.Initialize()
+        VRData.CurrentVRImage = -1
         For i = 0 To VisualPrefInfo.NumVRImages
             VRData.NumPipeParams(i) = 0
             VRData.NumPipeSlurryParams(i) = 0

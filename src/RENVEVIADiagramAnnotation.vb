@@ -32,6 +32,12 @@ Friend Class RENVEVIADiagramAnnotation
         mLine.parentAnnotation = Me
         mLine.AddPoint(0, 0)
         mLine.AddPoint(0, 0)
+        ' A new note writes in black in the main window's font, as a stored note with no font does,
+        ' and has the black border the edit form starts checked (unchecked, its group is disabled).
+        mTextColor = Color.Black
+        mfont = New Font(FORMMDI.Font.FontFamily.Name, FORMMDI.Font.SizeInPoints, FontStyle.Regular)
+        mBorderShow = True
+        mBorderColor = Color.Black
     End Sub
 
     Friend Property Line() As AFTDiagramAnnotationLine
@@ -459,6 +465,48 @@ Friend Class RENVEVIADiagramAnnotation
         Dim diW As Single = 2 / Math.Sqrt(2)
         GetEllipseRectangle = New RectangleF(New PointF(hW * mu + x + borderWidth / 2, hH * mu + y + borderWidth / 2), New SizeF(hW * diW - borderWidth / 2, hH * diW - borderWidth / 2))
     End Function
+
+    ''' <summary>
+    ''' Draws the fill, image, text and border in the note's shape; the line is an object of its
+    ''' own in the document and paints itself.
+    ''' </summary>
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
+        Try
+            Dim r As Rectangle = TOrectangle(Bounds)
+            Dim inner As RectangleF = Bounds
+            Select Case BorderShape
+                Case CodeBase.BorderShape.Ellipse
+                    g.FillEllipse(New SolidBrush(BackgroundColor), r)
+                    inner = GetEllipseRectangle(Left, Top, Width, Height, BorderWidth)
+                Case CodeBase.BorderShape.RoundedCorner
+                    FillRoundedRectangle(g, New SolidBrush(BackgroundColor), r.X, r.Y, r.Width, r.Height, BorderCornerRadius)
+                Case Else
+                    g.FillRectangle(New SolidBrush(BackgroundColor), r)
+            End Select
+            DrawBitmap(g, inner)
+            If ShowText And TextFont IsNot Nothing Then
+                ' ContentAlignment's bits run left, centre, right in each row: top 1-4, middle 16-64, bottom 256-1024.
+                Dim al As Integer = RENVEVIAAnnotation.ContentAlignment
+                Dim fmt As New StringFormat
+                fmt.Alignment = If((al And &H222) <> 0, StringAlignment.Center, If((al And &H444) <> 0, StringAlignment.Far, StringAlignment.Near))
+                fmt.LineAlignment = If(al >= 256, StringAlignment.Far, If(al >= 16, StringAlignment.Center, StringAlignment.Near))
+                g.DrawString(Text, TextFont, New SolidBrush(TextColor), inner, fmt)
+            End If
+            If BorderShow Then
+                Dim p As New Pen(borderColor, BorderWidth)
+                p.DashStyle = borderStyle
+                Select Case BorderShape
+                    Case CodeBase.BorderShape.Ellipse
+                        g.DrawEllipse(p, r)
+                    Case CodeBase.BorderShape.RoundedCorner
+                        DrawRoundedRectangle(g, p, r.X, r.Y, r.Width, r.Height, BorderCornerRadius)
+                    Case Else
+                        g.DrawRectangle(p, r)
+                End Select
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Realigns the line on every move or resize so it stays attached. Line must be assigned

@@ -104,6 +104,7 @@ Partial Friend Class VisualForm
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Sub New()
         InitializeComponent()
+        Form_Initialize_Renamed()
         ' Starts with no content, so the directions label shows and the content tools are off.
         ContentExists = False
     End Sub

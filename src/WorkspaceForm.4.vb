@@ -47,7 +47,8 @@ Partial Friend Class WorkspaceForm
                 ' Create icon from the bitmap image
                 icoDrag = System.Drawing.Icon.FromHandle(bmpDrag.GetHicon)
                 ' Create cursor from the icon (adapted from: http://support.microsoft.com/kb/841057)
-                crDrag = New Cursor(icoDrag.Handle)
+                ' Under Mono a cursor from an icon handle is no X cursor; the icon's stream is.
+                crDrag = IconCursor(bmpDrag)
                 ' Specify that the cursor is from icon, not button. We're giving feedback.
                 e.UseDefaultCursors = False
                 ' With UseDefaultCursors set to False, the framework no longer picks a cursor, so
@@ -477,7 +478,7 @@ Partial Friend Class WorkspaceForm
                     ' Create icon from the bitmap image
                     Me.icoDrag = System.Drawing.Icon.FromHandle(Me.bmpDrag.GetHicon)
                     ' Create cursor from the icon (adapted from: http://support.microsoft.com/kb/841057)
-                    Me.crDrag = New Cursor(icoDrag.Handle)
+                    Me.crDrag = IconCursor(Me.bmpDrag)
                     ' Cursor and DefaultCursor are set together in every branch, so the view's
                     ' fallback cursor matches the mode.
                     DiagramWS.Cursor = crDrag

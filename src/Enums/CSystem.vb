@@ -4,8 +4,9 @@ Public NotInheritable Class CSystem
         viscNSL
         constantProperties
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' 0 is the constant viscosity (CPipe's default); 6 the user's scaled curve, whose NSL scale data
+    ' the pipes convert to solver units (CPipe.8.vb, CPipe.4.vb: ViscosityModel = 6).
     Public Enum ViscosityModelEnum
-        userEquationOrTable
+        userEquationOrTable = 6
     End Enum
 End Class

@@ -48,7 +48,7 @@ Public Class AnnotationTests
     End Sub
 
     ' A left-button mouse event on the workspace diagram, raised as the window raises it.
-    Private Shared Sub Mouse(ByVal Name As String, ByVal X As Integer, ByVal Y As Integer)
+    Friend Shared Sub Mouse(ByVal Name As String, ByVal X As Integer, ByVal Y As Integer)
         GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMWorkspace.DiagramWS,
             New Object() {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
     End Sub

@@ -29,6 +29,9 @@ Public Class SolverTests
         SetTank(JctObj(2), 20)
         AddPipe(JctObj(1), JctObj(2))
         AutoConnectAll(False)
+        ' What each junction window runs when its data is accepted (the junction becomes defined).
+        DoFinalJctSpecXfer(1)
+        DoFinalJctSpecXfer(2)
         SetFluidAir()
     End Sub
 

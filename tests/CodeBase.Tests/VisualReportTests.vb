@@ -70,6 +70,49 @@ Public Class VisualReportTests
         Assert.Equal(flow, Double.Parse(value.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), 3)
     End Sub
 
+    ' After a run of a new model, View > Visual Report opens the options window in Output mode: the
+    ' model's visual report settings have no image chosen yet (CurrentVRImage -1), and the window
+    ' then picks Output because there is output.
+    <Fact>
+    Public Sub VisualReportOpensInOutputModeAfterRun()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+
+        Dim image As Integer = -99
+        Dim outputChecked As Boolean
+        Dim inputChecked As Boolean
+        Dim digitsText As String = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim notice As Form = Application.OpenForms.OfType(Of GeneralOptionsForm)().FirstOrDefault(Function(o) o.Modal)
+                                   If notice IsNot Nothing Then
+                                       notice.DialogResult = DialogResult.Cancel
+                                       Return
+                                   End If
+                                   Dim f As VisualOptionsForm = Application.OpenForms.OfType(Of VisualOptionsForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse digitsText IsNot Nothing Then Return
+                                   outputChecked = f.OPT_InputOutput_Output.Checked
+                                   inputChecked = f.OPT_InputOutput_Input.Checked
+                                   digitsText = f.CMB_Digits.Text
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        SolverTests.RunAsBatch("VisualReportModeTests.aro")
+        image = VisualOutput.CurrentVRImage
+        Dim digits As Integer = VisualOutput.Digits
+        FORMMDI.MNU_ViewVisualReport()
+        timer.Stop()
+        timer.Dispose()
+        SolverTests.NewModel()
+
+        Assert.Equal(-1, image)
+        Assert.True(outputChecked AndAlso Not inputChecked, "output " & outputChecked & ", input " & inputChecked)
+        ' No routine gives a new model's visual report a digit count (the model file's VRNumDigits
+        ' or the user's pick sets it), so the box shows the count only once one is set.
+        Assert.Equal(If(digits > 0, CStr(digits), ""), digitsText)
+    End Sub
+
     ' Ticks the row of the pipe results list whose text starts with Name, as a click on its check
     ' box does, and returns the row's text.
     Private Shared Function PickPipeParameter(ByVal f As VisualOptionsForm, ByVal Name As String) As String
