@@ -375,9 +375,9 @@ Partial Friend Class CScenario
                         .Selected = False
 
                         FORMWorkspace.DiagramWS.Document.LinksLayer.MoveBefore(Nothing, .GoPipe)
-                        Call .GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
-                        ' This back-reference ties the diagram link to its CPipe.
+                        ' This back-reference ties the diagram link to its CPipe; snapping reads it.
                         .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+                        Call .GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
                         SetupObjectLabel(.GoPipe)
                         Call .GoPipe.SetPipeProperties(FORMWorkspace.DiagramWS)
 
@@ -409,8 +409,8 @@ Partial Friend Class CScenario
                         .Selected = False
 
                         FORMWorkspace.DiagramWS.Document.LinksLayer.MoveBefore(Nothing, .GoPipe)
-                        Call .GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
                         .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+                        Call .GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS, UndoRedoMgr.ActionSetTypeEnum.actionSetUndefined)
                         SetupObjectLabel(.GoPipe)
                         Call .GoPipe.SetPipeProperties(FORMWorkspace.DiagramWS)
 

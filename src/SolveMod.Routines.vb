@@ -99,8 +99,9 @@ Partial Module SolveMod
     ''' <summary>
     ''' The junction table of the output window, as DispPipeResults makes the pipe table: one row per
     ''' junction shown in output (MSJctOutput, in the order of the junction numbers), one column per
-    ''' junction parameter chosen (OutputData.DisplayOrderJct), on the first junction page (tag 0,
-    ''' the grid GRDLST_JunctionOutput(0) that SetJctGridToTab shows and the design alerts colour).
+    ''' junction parameter chosen (OutputData.DisplayOrderJct), in the all-junctions grid the window
+    ''' set up (GRDLST_JunctionOutput(0)) on the first junction page (tag 0, which SetJctGridToTab
+    ''' shows and the design alerts colour).
     ''' </summary>
     Private Sub DispJctResults()
         Dim Grid As OutputForm.JunctionOutputGrid
@@ -116,9 +117,8 @@ Partial Module SolveMod
         Dim MaxAbsValue As Double
         Dim MinAbsValue As Double
 
-        FORMOutput.TAB_JunctionOutput.TabPages.Clear()
-        FORMOutput.GRDLST_JunctionOutput.Clear()
-        If OutputData.NumJctParamsUsed = 0 Or NumRows = 0 Then Exit Sub
+        ' The junction grids exist once the output window has loaded (as ClearFormOutputCtrls checks).
+        If OutputData.NumJctParamsUsed = 0 Or NumRows = 0 Or FORMOutput.GRDLST_JunctionOutput.Count = 0 Then Exit Sub
         FORMMDI.displayStatus("Preparing Output -- Junction Results")
 
         ReDim RowLine(NumRows)
@@ -147,9 +147,10 @@ Partial Module SolveMod
             End If
         Next
 
-        Grid = New OutputForm.JunctionOutputGrid
-        FORMOutput.GRDLST_JunctionOutput.Add(Grid)
+        ' The output window made one grid per junction type when it was set up; slot 0 lists all.
+        Grid = FORMOutput.GRDLST_JunctionOutput(0)
         With Grid
+            .Visible = True
             .Tag = FORMOutput.GridTagJct
             .Dock = DockStyle.Fill
             .InitRENVEVIAGrid(FORMOutput.Name, True)

@@ -1,7 +1,9 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' HeatTransferOn is the pipe model the solver compares with 1 in the sibling branches (the static temperature held
+' at ambient, SOLVMOD2.15.vb); the other members are used without a line that shows their values, so they keep
+' the numbers VB gave them in order of first use.
 Public Enum HeatTransferModels
-    HeatTransferOn
-    LiquidConvection
+    HeatTransferOn = 1
+    LiquidConvection = 1
     None
     UserSpecified
 End Enum

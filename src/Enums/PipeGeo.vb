@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The value is the pipe geometry the code tests as a coil (Geometry 3: CPipe.9.vb's coil ratio, Units.10.vb).
 Public Enum PipeGeo
-    flxCoil
+    flxCoil = 3
 End Enum

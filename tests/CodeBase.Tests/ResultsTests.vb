@@ -7,6 +7,8 @@ Public Class ResultsTests
     Public Sub OutputWindowShowsTheRunsResults()
         TestProgram.SetUpProgram()
         SolverTests.BuildTwoTanksModel()
+        ' The user watches the output window (it loads, with its junction grids), then runs.
+        FORMMDI.SetActiveForm(FORMOutput)
         SolverTests.RunAsBatch("ResultsTests.aro")
 
         Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
