@@ -1,6 +1,8 @@
+Imports System.IO
+
 ' The output window after a steady run (the run archives its results in the scenario and shows them
 ' from there): the pipe table lists the run's pipe with its mass flow, and the junction table both
-' tanks.
+' tanks. A model saved with its results shows them again when it is opened, as the Viewer opens it.
 Public Class ResultsTests
 
     <Fact>
@@ -27,6 +29,35 @@ Public Class ResultsTests
         End With
 
         SolverTests.NewModel()
+    End Sub
+
+    <Fact>
+    Public Sub SavedResultsShowWhenTheModelOpens()
+        TestProgram.SetUpProgram()
+        FORMMDI.SetActiveForm(FORMOutput)
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("ResultsSaved" & Process.GetCurrentProcess().Id & ".aro")
+        Dim Flow As Double = PipeObj(1).OutputFlowPipe
+        Dim file As String = ProjectPathName
+        Try
+            ' What SaveBuildFile runs once its Viewer check lets a save go ahead.
+            ProjectName = file
+            WriteBuildFile(0, 0, True, False, False)
+            SolverTests.NewModel()
+            Assert.False(CBool(OutputData.IsThereOutput))
+
+            ProjectName = file
+            OldProject()
+
+            Assert.True(CBool(OutputData.IsThereOutput), "the opened model shows no output")
+            Assert.Equal(Flow, PipeObj(1).OutputFlowPipe, 6)
+            Assert.Equal(2, FORMOutput.GRD_PipeOutput.Rows)
+        Finally
+            SolverTests.NewModel()
+            For Each f As String In Directory.GetFiles(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file) & "*")
+                System.IO.File.Delete(f)
+            Next
+        End Try
     End Sub
 
 End Class
