@@ -8,7 +8,7 @@ Partial Friend Class TransferPipeLayout
 
     Friend Property EPA As EPANetFile
 
-    Private Sub TransferPipeLayout_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub TransferPipeLayout_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing the wizard unlocks the windows it locked when it loaded.
         SetForImport(False)
         If frmProps Is Nothing Then Exit Sub
@@ -42,6 +42,10 @@ Partial Friend Class TransferPipeLayout
             ' A form must stop being top-level before it can be added to another control's
             ' Controls collection, or WinForms throws.
             Me.TopLevel = False
+            ' Under Mono a form with a window that is moved into a page with none yet keeps a
+            ' stale window and gets no new one (it is not drawn, and closing it ends the program);
+            ' reading the page's Handle makes its window first, so the form's is remade inside it.
+            Dim PageHandle As IntPtr = FORMMDIControls.tbRenumber.Handle
             FORMMDIControls.tbRenumber.Controls.Add(Me)
 
             Me.BringToFront()
@@ -102,7 +106,7 @@ Partial Friend Class TransferPipeLayout
         Else
         End If
     End Sub
-    Private Sub PCFTransfer_Load(sender As Object, e As System.EventArgs)
+    Private Sub PCFTransfer_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         SetFonts(Me)
         Dim GISMainWindow As GISMainForm
         Dim strAppVersion As String = ""

@@ -620,7 +620,7 @@ nextcomponentinsert:
         ' LinearGradientBrush cannot be built from an empty rectangle, so painting stops
         ' before the brush is created.
         If e.ClipRectangle.IsEmpty Then Exit Sub
-        Dim LGB As New Drawing2D.LinearGradientBrush(e.ClipRectangle, c.BackColor, ControlPaint.Dark(c.BackColor, 50), Angle)
+        Dim LGB As New Drawing2D.LinearGradientBrush(e.ClipRectangle, c.BackColor, ControlPaint.Dark(c.BackColor, 0.5), Angle)
         e.Graphics.FillRectangle(LGB, e.ClipRectangle)
     End Sub
 
