@@ -1,8 +1,11 @@
+Imports System.Drawing
 Imports System.Reflection
 
 ' The workspace's annotation tool: the tool is picked as from the toolbox and a box is dragged on the
 ' diagram with the mouse; on mouse-up the annotation window opens for the box, its text is typed and
-' OK pressed (from a timer, as the user does), and the annotation is in the manager and on the workspace.
+' OK pressed (from a timer, as the user does), and the annotation is in the manager and on the workspace,
+' drawn: the workspace rendered into a bitmap shows dark pixels (text and border) inside its box where the
+' empty workspace had none.
 Public Class AnnotationTests
 
     <Fact>
@@ -26,6 +29,8 @@ Public Class AnnotationTests
                                    If f.Visible Then f.DialogResult = DialogResult.Cancel
                                End Sub
 
+        Dim view As AFTDiagram = FORMWorkspace.DiagramWS
+        Dim darkBefore As Integer = DarkPixels(view, New Rectangle(100, 100, 200, 100))
         FORMWorkspace.ToolboxAnnotation.PerformClick()
         Mouse("OnMouseDown", 100, 100)
         Mouse("OnMouseMove", 300, 200)
@@ -38,6 +43,13 @@ Public Class AnnotationTests
         Dim added As CAnnotation = COMPDATA.AnnotationMgr.Annotation(count)
         Dim onWorkspace As Boolean = added IsNot Nothing AndAlso FORMWorkspace.DiagramWS.Document.Contains(added.GoAnnotation)
         Dim text As String = If(added Is Nothing, "", added.Text)
+        Dim darkAfter As Integer = -1
+        If added IsNot Nothing Then
+            ' Handles are left out: only what the annotation paints is counted.
+            view.Selection.Clear()
+            Dim b As RectangleF = added.GoAnnotation.Bounds
+            darkAfter = DarkPixels(view, New Rectangle(view.ConvertDocToView(b.Location), Size.Round(b.Size)))
+        End If
         SolverTests.NewModel()
         ' The tool is put down again, as the user does, when File > New left it picked.
         If FORMWorkspace.ToolboxAnnotation.Checked Then FORMWorkspace.ToolboxAnnotation.PerformClick()
@@ -45,10 +57,29 @@ Public Class AnnotationTests
         Assert.Equal(before + 1, count)
         Assert.Equal("Annotation Test", text)
         Assert.True(onWorkspace)
+        Assert.Equal(0, darkBefore)
+        Assert.True(darkAfter > 0, "no dark pixel inside the annotation's box")
     End Sub
 
+    ' Dark pixels (text or border) of the diagram, drawn as the window draws it, inside box (grown by one pixel for the border).
+    Private Shared Function DarkPixels(ByVal view As Control, ByVal box As Rectangle) As Integer
+        Dim count As Integer = 0
+        Using bmp As New Bitmap(view.Width, view.Height)
+            view.DrawToBitmap(bmp, New Rectangle(0, 0, view.Width, view.Height))
+            box.Inflate(1, 1)
+            box.Intersect(New Rectangle(0, 0, bmp.Width, bmp.Height))
+            For x As Integer = box.Left To box.Right - 1
+                For y As Integer = box.Top To box.Bottom - 1
+                    Dim c As Color = bmp.GetPixel(x, y)
+                    If CInt(c.R) + c.G + c.B < 300 Then count += 1
+                Next
+            Next
+        End Using
+        Return count
+    End Function
+
     ' A left-button mouse event on the workspace diagram, raised as the window raises it.
-    Friend Shared Sub Mouse(ByVal Name As String, ByVal X As Integer, ByVal Y As Integer)
+    Private Shared Sub Mouse(ByVal Name As String, ByVal X As Integer, ByVal Y As Integer)
         GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMWorkspace.DiagramWS,
             New Object() {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
     End Sub

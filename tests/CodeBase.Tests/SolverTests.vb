@@ -3,7 +3,9 @@ Imports System.IO
 
 ' A steady run, as the batch run makes it (RunBatch → StartSolver): a tank at high pressure, one
 ' pipe and a tank at low pressure, filled with air from the program's fluid data. The run ends
-' with no solver error, gives output, and the pipe's flow goes from the high tank to the low one.
+' with no solver error, gives output, and air flows from the high tank to the low one: its static
+' pressure falls along the pipe, the pipe's outlet reaches the low tank's pressure and the air
+' stays near the tanks' 70 deg. F.
 Public Class SolverTests
 
     <Fact>
@@ -14,8 +16,15 @@ Public Class SolverTests
 
         Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
         Assert.True(File.Exists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath.Replace("\", "/")), "the run wrote no output file")
+        Dim pIn As Double = PipeObj(1).OutputPressureStatic(1)
+        Dim pOut As Double = PipeObj(1).OutputPressureStatic(2)
+        Dim poOut As Double = PipeObj(1).OutputPressureStag(2)
+        Dim tIn As Double = PipeObj(1).OutputTemperatureStag(1)
         Dim flow As Double = PipeObj(1).OutputFlowPipe
-        Assert.True(flow > 0, "the flow does not go from the 50 psia tank to the 20 psia tank: " & flow)
+        Assert.True(flow > 1 AndAlso flow < 2, "the flow is not that of 100 ft of 2 in pipe from the 50 psia tank to the 20 psia tank: " & flow)
+        Assert.True(pIn < 50 AndAlso pOut < pIn, "the pipe's static pressure does not fall from the 50 psia tank along the pipe: " & pIn & " to " & pOut)
+        Assert.True(Math.Abs(poOut - 20) < 0.5, "the pipe's outlet stagnation pressure is not the 20 psia tank's: " & poOut)
+        Assert.True(tIn > 400 AndAlso tIn < 600, "the pipe's inlet temperature is not near the tanks' 530 deg. R: " & tIn)
 
         NewModel()
     End Sub
