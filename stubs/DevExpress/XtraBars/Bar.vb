@@ -300,8 +300,8 @@ Namespace DevExpress.XtraBars
             _strip.Enabled = wasEnabled
             _strip.Tag = Me
             AddHandler _strip.EnabledChanged, Sub(s, e) _strip.Parent?.Invalidate()
-            _itemLinks.CreateViewsIn(_strip.Items, False)
             ApplyOptions()
+            _itemLinks.CreateViewsIn(_strip.Items, False)
             If oldParent IsNot Nothing Then
                 _strip.Parent = oldParent
                 oldParent.PerformLayout()
@@ -318,10 +318,13 @@ Namespace DevExpress.XtraBars
         Friend Sub ApplyOptions()
             If _strip Is Nothing Then Return
             _strip.Stretch = _options.UseWholeRow OrElse _stripIsMenu OrElse _stripIsStatus
-            If _options.MultiLine AndAlso Not _stripIsStatus Then
-                _strip.LayoutStyle = ToolStripLayoutStyle.Flow
-            ElseIf Not _stripIsStatus Then
-                _strip.LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow
+            If Not _stripIsStatus Then
+                Dim style = If(_options.MultiLine, ToolStripLayoutStyle.Flow, ToolStripLayoutStyle.HorizontalStackWithOverflow)
+                If _strip.LayoutStyle <> style Then
+                    _strip.LayoutStyle = style
+                    ' Mono's flow layout keeps the Placement the stack layout gave: add the views again.
+                    If _strip.Items.Count > 0 Then ItemLinks_Changed(Me, EventArgs.Empty)
+                End If
             End If
             If _barItemHorzIndent >= 0 Then _strip.Padding = New Padding(_barItemHorzIndent, _strip.Padding.Top, _barItemHorzIndent, _strip.Padding.Bottom)
             Dim n = _appearance.Normal
