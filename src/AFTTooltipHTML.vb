@@ -28,6 +28,16 @@ Public Class AFTTooltipHTML1
         ' Width is fixed before writing so the text wraps at wdth when the height is measured.
         WebBrowser1.Size = New Drawing.Size(wdth, 600)
         WebBrowser1.Navigate("about:blank")
+        If WebBrowser1.Document Is Nothing Then
+            ' No browser engine (Mono's WebBrowser has none): the table is shown as text, a row a line.
+            Dim Text As String = System.Text.RegularExpressions.Regex.Replace(HTMLText, "</tr>|<br ?/?>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Text = System.Text.RegularExpressions.Regex.Replace(Text, "</t[dh]>", "   ", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Me.Items.Clear()
+            Me.Items.Add(New ToolStripLabel(System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", "")).Trim()))
+            Me.Size = Me.GetPreferredSize(Size.Empty) + New Size(16, 4)
+            Me.Show(New Point(Loc.X + 16, Loc.Y - Me.Height))
+            Exit Sub
+        End If
         WebBrowser1.Document.OpenNew(False)
         Dim HTML As String = "<!DOCTYPE html>" & "<html lang=""en"" xmlns=""http://www.w3.org/1999/xhtml"">" & "<head><meta charset=""utf-8"" />" & "<title></title></head>" & "<body style=""font-family: Verdana; font-size: 8pt; border-style: solid; border-width:1px; margin: 0px"" >" & HTMLText & "</body></html>"
         WebBrowser1.Document.Write(HTML)

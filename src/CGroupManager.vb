@@ -266,4 +266,29 @@ Friend Class CGroupManager
         Next
     End Sub
 
+    ''' <summary>
+    ''' Reads back what SaveAllGroups writes, from the key lines NEWLoadHeadingData loaded under
+    ''' "[GROUPS]". The groups held before are dropped.
+    ''' </summary>
+    Friend Sub ReadAllGroups(ByRef ErrLocation As String)
+        Dim Temp As String = ""
+        Dim LineNum As Integer
+        Dim Count As Integer
+        Dim Index As Integer
+        Dim NewGroup As CGroup
+
+        ClearAllGroups()
+        GetInputLine("Number of Groups", LineNum, Temp, ErrLocation)
+        If LineNum > 0 Then Count = CInteger(Temp, False)
+        For Index = 1 To Count
+            LineNum = 0
+            GetInputLine("Group #" & ToSTR(Index), LineNum, Temp, ErrLocation)
+            If LineNum > 0 Then
+                NewGroup = New CGroup
+                NewGroup.ParseData(Temp)
+                If AddGroup(NewGroup.GroupName, NewGroup.GroupType, False) Then mvarGroup(mvarNumGroups).ParseData(Temp)
+            End If
+        Next
+    End Sub
+
 End Class

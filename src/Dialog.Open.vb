@@ -171,6 +171,11 @@ Partial Module Dialog
             NEWLoadHeadingData(FileNum, "[BOOKMARKS]", NumItems, False, False)
             If NumItems > 0 Then Bookmarks.ReadAllBookmarks(FileNum, ErrString)
 
+            ' The workspace groups: the scenarios read below are given them.
+            FORMMDI.displayStatus("Opening File - Groups")
+            NEWLoadHeadingData(FileNum, "[GROUPS]", NumItems, False, False)
+            If NumItems > 0 Then WkspGroups.ReadAllGroups(ErrString)
+
             FORMMDI.displayStatus("Opening File - Design Alerts")
             NEWLoadHeadingData(FileNum, "[DESIGN ALERTS]", NumItems, False, False)
             If NumItems > 0 Then DesignAlertMgr.ReadAllDesignAlerts(FileNum, True, ErrString)

@@ -113,8 +113,9 @@ Partial Friend Class SelectSpecialForm
     End Sub
 
     Private Sub List_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_ShowJcts.ItemCheck, LST_ShowPipes.ItemCheck
-        ' The new state is applied after this event, so the counts are refreshed afterwards.
-        Me.BeginInvoke(New MethodInvoker(AddressOf ShowCounts))
+        ' The new state is applied after this event, so the counts are refreshed afterwards
+        ' (before the window shows, its Load counts them).
+        If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf ShowCounts))
     End Sub
 
     Private Sub BTN_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_OK.Click

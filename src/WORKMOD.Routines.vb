@@ -485,6 +485,22 @@ Partial Module WORKMOD
             .tb_Workspace_Delete.Enabled = NumSelected > 0
             .tb_Workspace_Duplicate.Enabled = NumSelected > 0
             .tb_Workspace_Paste.Enabled = ClipHasObjects
+
+            ' The items that act on a selection are on only when it is there: the shortest path
+            ' runs between two selected junctions, the icon dialog takes one junction, a database
+            ' component is made from the selected junction, the pipe items take selected pipes.
+            If SelectedObjs IsNot Nothing Then
+                .ts_sm_Edit_SelectShortestPath_AtoB.Enabled = SelectedObjs.NumSelectedJcts() >= 2
+                .ts_sm_Edit_SelectShortestPath_BtoA.Enabled = SelectedObjs.NumSelectedJcts() >= 2
+                .tb_Edit_CustomIcon.Enabled = SelectedObjs.NumSelectedJcts() = 1
+                .tb_P_CustomIcon.Enabled = SelectedObjs.NumSelectedJcts() = 1
+                .tb_Workspace_SelectIcon.Enabled = SelectedObjs.NumSelectedJcts() = 1
+                .tb_Database_AddComponent.Enabled = SelectedObjs.NumSelectedJcts() > 0
+                .BTN_SplitPipeIntermediateElev.Enabled = SelectedObjs.NumSelectedPipes() > 0
+                .TB_Edit_JoinSelectedPipes.Enabled = SelectedObjs.NumSelectedPipes() > 0
+                .tb_Arrange_ReverseDirection.Enabled = SelectedObjs.NumSelectedPipes() > 0
+                .tb_Workspace_Reverse.Enabled = SelectedObjs.NumSelectedPipes() > 0
+            End If
         End With
 
         If UndoRedoManager IsNot Nothing Then

@@ -145,7 +145,7 @@ Partial Friend Class WorkspaceForm
                             'We may be re-loading the project on a PC and/or different folder name
                             'So cannot assume the user has used the standard picture folder name
                             'Let's assume they have.
-                            PicturePath = ProjectPathName & "\" & IO.Path.GetFileName(PicturePath)
+                            PicturePath = IO.Path.Combine(IO.Path.GetDirectoryName(ProjectPathName), IO.Path.GetFileName(PicturePath))
                         End If
 
                         DiagramWS.AFTBackgroundImage.Image = Image.FromFile(PicturePath)
