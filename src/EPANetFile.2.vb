@@ -299,7 +299,7 @@ Partial Friend Class EPANetFile
                                 ' the previous tank's value.
                                 Str2 = ""
                                 If strAry.Length > 7 Then
-                                    If strAry(7) <> "" Then Str2 = strAry(7)
+                                    If strAry(7) <> "" AndAlso Not strAry(7).StartsWith(";") Then Str2 = strAry(7)
                                 End If
 
                                 If HasAlphaCharacters(strAry(0)) Then

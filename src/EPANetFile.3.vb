@@ -170,8 +170,8 @@ Partial Friend Class EPANetFile
                     End If
 
                     If j.JctType = 3 Then
-                        'Source
-                        exporter.AddReservoir(j.Number, j.JFlowKnown.Flow, 0)
+                        'Source: a junction with its flow as the demand, as the import reads it
+                        exporter.AddJct(j.Name, j.Number, System.Math.Round(j.Elevation * Convert_To_Feet(j.ElevationUnits), 2), j.JFlowKnown.Flow, 0, "")
                     End If
                     If j.JctType = 4 Then
                         'Sink
@@ -344,9 +344,9 @@ Partial Friend Class EPANetFile
                 j = JctObj(index)
                 If (j.JTank IsNot Nothing) Then
                     If j.JTank.TankType = 0 Then
-                        ' Tanks of type 0 become reservoirs whose head is the surface pressure
-                        ' expressed in feet of water.
-                        PH = System.Math.Round(UNITS.ConvertPressure(j.JTank.SurfacePressure, j.JTank.SurfacePressureUnits, "ft. H2O std.", -1), 2)
+                        ' Tanks of type 0 become reservoirs whose head is the liquid elevation in
+                        ' feet, as the import sets it.
+                        PH = System.Math.Round(j.JTank.LiquidElevation * Convert_To_Feet(j.JTank.LiquidElevationUnits), 2)
                         exporter.AddReservoir(j.Number, PH, 0)
                     End If
                 End If

@@ -528,7 +528,7 @@ Partial Friend Class TransferPipeLayout
                                 End Select
 
 
-                                Dim NewRef As Integer
+                                Dim NewRef As String
                                 NewRef = RawDataManager.GetNextRawDataRef
                                 Dim ind As Integer
                                 ind = RawDataManager.CreateRawDataSet(NewRef)
@@ -538,7 +538,7 @@ Partial Friend Class TransferPipeLayout
                                     ' points are added.
                                     .ResetNumYGroups(3)
                                 End With
-                                For i = 1 To c.XValues.Length - 1
+                                For i = 0 To c.XValues.Length - 1
                                     With RawDataManager.Item(ind)
                                         .AddXYData(c.XValues(i), c.YValues(i), 1, 0, False)
                                     End With
@@ -579,6 +579,8 @@ Partial Friend Class TransferPipeLayout
                                     Else
                                         .JControlValve.ValveType = 0
                                     End If
+                                    ' A pressure setting is in psi, or in meters of water in SI units.
+                                    If .JControlValve.ValveType <> 2 Then .JControlValve.ControlUnits = If(UnitType = EPA_UnitType.Imperial, "psig", "m H2O std.")
 
                                 Case GlobalMod.JunctionTypeEnum.RELIEF_VALVE
 

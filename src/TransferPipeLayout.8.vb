@@ -98,7 +98,7 @@ Partial Class TransferPipeLayout
                         Case PCFObjectTypeEnum.Branch, PCFObjectTypeEnum.Filter, PCFObjectTypeEnum.Coupling
                             PlaceJunction(JunctionTypeEnum.BRANCH, component, ChkImportToNotes.Checked, True)
                         Case PCFObjectTypeEnum.AssignedPressure
-                            PlaceJunction(JunctionTypeEnum.PRESSURE_KNOWN, component, ChkImportToNotes.Checked, True)
+                            PlaceJunction(JunctionTypeEnum.FLOW_KNOWN, component, ChkImportToNotes.Checked, True)
                         Case PCFObjectTypeEnum.CheckValve
                             PlaceJunction(JunctionTypeEnum.CHECK_VALVE, component, ChkImportToNotes.Checked, True)
                         Case PCFObjectTypeEnum.ControlValve, PCFObjectTypeEnum.ControlValveFCV, PCFObjectTypeEnum.ControlValvePRV, PCFObjectTypeEnum.ControlValvePSV
@@ -141,6 +141,10 @@ nextcomponent:
 
             prgStatusForm.Close()
 
+            ' The placed objects are selected before TempObjectsClear empties their lists: the
+            ' change effects below join the selected junctions to their pipes, then the pipes to
+            ' their junctions.
+            SelectAll()
             ' This must stay after the loop, because the skip checks above read TempObjects.
             TempObjectsClear()
 
@@ -150,10 +154,8 @@ nextcomponent:
             ' The change effects run once after all placements rather than once per created
             ' object.
             ModelChangeEffect(-1, False, False)
-            PipeChangeEffect(0, True)
             JctChangeEffect(0, True)
-
-            SelectAll()
+            PipeChangeEffect(0, True)
 
             FORMWorkspace.UpdateSelectionCount(True, True)
             ' Setting -1 raises lstFiles_SelectedIndexChanged, which clears the temp objects

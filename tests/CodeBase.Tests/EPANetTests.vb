@@ -126,7 +126,7 @@ Public Class EPANetTests
     ' Opens the EPANET transfer window through the given MDI_Form routine; a timer names the file
     ' in it as its browse button names one, clicks its Export or Import button, and reads and
     ' closes every message and list the program shows after it. True when the window opened.
-    Private Shared Function RunTransferWindow(ByVal Routine As String, ByVal file As String, ByVal messages As List(Of String)) As Boolean
+    Friend Shared Function RunTransferWindow(ByVal Routine As String, ByVal file As String, ByVal messages As List(Of String)) As Boolean
         Dim opened As Boolean = False
         Dim timer As New Timer()
         timer.Interval = 300
@@ -159,7 +159,7 @@ Public Class EPANetTests
     End Function
 
     ' The data rows of one section of the .inp file (not its ";" heading), split at the tabs.
-    Private Shared Function Section(ByVal lines As String(), ByVal Header As String) As List(Of String())
+    Friend Shared Function Section(ByVal lines As String(), ByVal Header As String) As List(Of String())
         Dim rows As New List(Of String())
         Dim i As Integer = Array.IndexOf(lines, Header) + 1
         Assert.True(i > 0, Header & " is missing from the file")

@@ -101,8 +101,6 @@ Public Class ImportLayoutTests
             Assert.Equal(10.0, CDbl(JctObj(1).Elevation), 3)
             Assert.Same(FORMWorkspace.DiagramWS.Document, JctObj(1).GoJunction.Document)
             Assert.Same(FORMWorkspace.DiagramWS.Document, JctObj(2).GoJunction.Document)
-            ' The pipe is drawn between the junction centres; connecting the model joins its ends.
-            AutoConnectAll(False)
             With PipeObj(1)
                 Assert.Equal(pipeNumber & "|1|2|100|2", .Number & "|" & .UpstreamJctIndex & "|" & .DownstreamJctIndex & "|" & Math.Round(.LengthTotal, 3) & "|" & Math.Round(.ID, 3))
                 Assert.Same(FORMWorkspace.DiagramWS.Document, .GoPipe.Document)
