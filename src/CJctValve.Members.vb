@@ -4,6 +4,14 @@ Option Explicit On
 Partial Friend Class CJctValve
 
     ''' <summary>
+    ''' A new valve takes two pipes, as the other two-pipe junction types set it when they are made.
+    ''' </summary>
+    Public Sub New()
+        JctTypeName = COMPDATA.JunctionTypeText(8)
+        mvarMaxNumPipes = 2
+    End Sub
+
+    ''' <summary>
     ''' Adds one row of the percent open table: percent open and the three values of that row
     ''' (columns 1 to 3 of the open percent data set).
     ''' </summary>
