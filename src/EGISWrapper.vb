@@ -561,9 +561,9 @@ Friend Class EGISWrapper
                     End If
                 Else
                     ' At least one span reaches the square, so the larger span is shrunk to one
-                    ' square. For example, spans 100 and 40 on a 32 grid give 0.32. Equal spans
-                    ' set neither branch, and the grid steps down.
-                    If SmallestDeltaX > SmallestDeltaY Then
+                    ' square. For example, spans 100 and 40 on a 32 grid give 0.32, and two spans
+                    ' of 100 give 0.32 too.
+                    If SmallestDeltaX >= SmallestDeltaY Then
                         PrivWorkspaceScalingFactor = GridViewSquare / SmallestDeltaX 'Set Scale Factor to make the Smallest Delta = Largest Grid Square Size
                         Found = True
                     ElseIf SmallestDeltaY > SmallestDeltaX Then
