@@ -11,10 +11,10 @@ Imports Northwoods.Go
         Point
         All
         SelectionNoRescale
-        ' Other names the callers use: recentre on the selection keeping the zoom, fit the selection, centre on the point passed.
+        ' Other names the callers use: recentre on the selection keeping the zoom (oncenter, CenterUpperLeft), fit the selection.
         oncenter = SelectionNoRescale
         Center = Selection
-        CenterUpperLeft = Point
+        CenterUpperLeft = SelectionNoRescale
     End Enum
 
     <Serializable()> Public Enum AFTPipeDrawStyleEnum
@@ -2248,11 +2248,13 @@ Imports Northwoods.Go
 
         ' Every selected pipe is unhooked from its ports before anything moves. Otherwise
         ' moving a junction would drag the connected pipe ends before the pipe's own points
-        ' are rotated, and they would be moved twice. Pipes stay disconnected afterwards.
+        ' are rotated, and they would be moved twice. They are hooked on again at the end.
+        Dim relinks As New List(Of Object())
         For Each go As GoObject In Me.Selection
             If TypeOf go Is AFTDiagramImage Then
                 Dim ajct As AFTDiagramJunction = CType(go.Parent, AFTDiagramJunction)
                 For Each getlinks As AFTDiagramPipe In ajct.Port.Links
+                    relinks.Add(New Object() {ajct.Port, getlinks, getlinks.FromPort Is ajct.Port})
                     getlinks.ToPort = Nothing
                     getlinks.FromPort = Nothing
                 Next
@@ -2335,6 +2337,11 @@ Imports Northwoods.Go
                 CType(pipe.RealLink, Northwoods.Go.GoStroke).SetPoints(pslist.ToArray)
                 pipe.AFTSnapToGrid(Me, If(Clockwise, UndoRedoMgr.ActionSetTypeEnum.actionRotatePipeCurved270, UndoRedoMgr.ActionSetTypeEnum.actionRotatePipeCurved90))
             End If
+        Next
+
+        ' The junctions' pipes are hooked on again at the ends they had, as the model load attaches them.
+        For Each relink As Object() In relinks
+            If relink(2) Then relink(0).AddDestinationLink(relink(1)) Else relink(0).AddSourceLink(relink(1))
         Next
 
     End Sub

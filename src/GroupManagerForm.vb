@@ -42,15 +42,8 @@ Partial Friend Class GroupManagerForm
     Private Sub GroupManagerForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetFonts(Me)
         If GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then Me.Text = "Common Size Group Manager"
-        If ViewerVersion Then
-            BTN_New.Enabled = False
-            BTN_Rename.Enabled = False
-            BTN_Delete.Enabled = False
-            BTN_AddSelected.Enabled = False
-            BTN_RemoveMembers.Enabled = False
-        End If
         LoadGroups("")
-        If CreateOnLoad And Not ViewerVersion Then CreateGroup()
+        If CreateOnLoad Then CreateGroup()
     End Sub
 
     Private Sub LoadGroups(ByVal SelectName As String)

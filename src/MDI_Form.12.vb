@@ -777,6 +777,8 @@ Partial Friend Class MDI_Form
             Case FORMSizingPanel.Name
                 DockLayer.TabbedView1.ActivateDocument(DockLayer.DockPanel6)
         End Select
+        ' At the start the document is already the active one and no activation is raised: the form becomes the primary window here.
+        If PrimaryWindowActive = PrimaryWindowEnum.MDI_WINDOW Then ActiveContentChanged(Frm)
 
 
     End Sub

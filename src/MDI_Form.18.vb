@@ -99,7 +99,7 @@ Partial Class MDI_Form
                 Case "25%"
                     vw.DocScale = 0.25
 
-                Case "Fit"
+                Case "Fit", "Zoom Fit..."
                     vw.Document.Bounds = vw.ComputeDocumentBounds()
 
                     ' Pads the content bounds by 10% of their right and bottom edges and moves the
@@ -112,6 +112,11 @@ Partial Class MDI_Form
                 Case "0"
                     vw.DocScale = vw.DocScale * 0.9
                 Case Else
+                    ' Zoom Custom... (its caption may carry the current percent) takes the percent typed in the workspace's zoom box.
+                    If Zoom Like "Zoom Custom*" Then
+                        If vw Is FORMWorkspace.DiagramWS Then FORMWorkspace.txtZoom.Focus() : FORMWorkspace.txtZoom.SelectAll()
+                        Exit Sub
+                    End If
                     Try
 
 
@@ -137,7 +142,7 @@ Partial Class MDI_Form
             Try
                 ' Recentres on the selection after every zoom except Fit, which has already placed
                 ' the content.
-                If vw.Selection.Count > 0 And Zoom <> "Fit" Then
+                If vw.Selection.Count > 0 And Zoom <> "Fit" And Zoom <> "Zoom Fit..." Then
                     vw.AFTSetCenter(AFTDiagram.AFTSetCenterEnum.oncenter, New Point(0, 0))
                 End If
             Catch ex As System.Exception
@@ -292,6 +297,9 @@ Partial Class MDI_Form
 
                 End If
                 FORMWorkspace.tb_ZoomGlobalTrackEnable = True
+                ' The zoom box and its slider under the diagram show the same percent.
+                FORMWorkspace.tbZoom.Value = Math.Max(FORMWorkspace.tbZoom.Minimum, Math.Min(FORMWorkspace.tbZoom.Maximum, CInt(vw.DocScale * 100)))
+                FORMWorkspace.txtZoom.Text = CStr(CInt(vw.DocScale * 100))
 
 
             ElseIf vw.Name = FORMVisual.DiagramVR.Name Then

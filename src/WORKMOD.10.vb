@@ -277,6 +277,7 @@ Partial Module WORKMOD
             FORMWorkspace.DiagramWS.GridSnapDrag = Northwoods.Go.GoViewSnapStyle.None
         End If
         WorkspacePref.SnapToGrid = State
+        FORMMenus.tb_Arrange_SnaptoGrid.Checked = (State = -1)
     End Sub
     ''' <summary>
     ''' State is ByRef, so declining the prompt sets the caller's variable to False.

@@ -134,8 +134,7 @@ Partial Module WORKMOD
 
     Friend Sub ChangeWorkspaceCenter(Optional ByRef TypeFlag As ObjSelectEnum = ObjSelectEnum.ObjSelectWorkspaceSelected)
 
-        ' Only the workspace-selected flag recentres, placing the diagram's upper left at the
-        ' origin.
+        ' Only the workspace-selected flag recentres, on the selection at the current zoom.
         If TypeFlag = ObjSelectEnum.ObjSelectWorkspaceSelected Then
             FORMWorkspace.DiagramWS.AFTSetCenter(AFTDiagram.AFTSetCenterEnum.CenterUpperLeft, New Point(0, 0))
         End If

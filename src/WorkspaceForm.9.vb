@@ -388,6 +388,22 @@ Partial Friend Class WorkspaceForm
         ChangeMenus(PrimaryWindowEnum.WORKSPACE_WINDOW)
     End Sub
 
+    Private Sub DiagramWS_SelectionFinished(sender As Object, e As EventArgs) Handles DiagramWS.SelectionFinished
+        ' A rubber band changed the selection: the objects' flags, the selected lists, the counts and the menus follow it.
+        For i As Integer = 1 To MaxJctIndex
+            JctObj(i).Selected = DiagramWS.Selection.Contains(JctObj(i).GoJunction.Image)
+        Next
+        For i As Integer = 1 To MaxPipeIndex
+            PipeObj(i).Selected = DiagramWS.Selection.Contains(PipeObj(i).GoPipe)
+        Next
+        For i As Integer = 1 To AnnotationMgr.NumAnnotations
+            AnnotationMgr.Annotation(i).Selected = DiagramWS.Selection.Contains(AnnotationMgr.Annotation(i).GoAnnotation)
+        Next
+        SetSelectedArrays()
+        UpdateSelectionCount(True, True)
+        ChangeMenus(PrimaryWindowEnum.WORKSPACE_WINDOW)
+    End Sub
+
     Private Sub DiagramWS_SelectionMoved(sender As Object, e As EventArgs) Handles DiagramWS.SelectionMoved
         WORKMOD.SelectionMoved(DiagramWS)
     End Sub

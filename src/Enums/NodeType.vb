@@ -1,7 +1,7 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them; Junction and Pipe carry the values of FindFrm's option tags (Junction "1", Pipe "0").
 Public Enum NodeType
-    Junction
-    Pipe
+    Junction = 1
+    Pipe = 0
     Difference
     Point
 End Enum

@@ -40,6 +40,7 @@ Namespace Northwoods.Go
         Public Event ObjectDoubleClicked(ByVal sender As Object, ByVal e As GoObjectEventArgs)
         Public Event ObjectGotSelection(ByVal sender As Object, ByVal e As GoSelectionEventArgs)
         Public Event SelectionMoved(ByVal sender As Object, ByVal e As EventArgs)
+        Public Event SelectionFinished(ByVal sender As Object, ByVal e As EventArgs)
         Public Event LinkCreated(ByVal sender As Object, ByVal e As GoSelectionEventArgs)
         Public Event DocumentChanged(ByVal sender As Object, ByVal e As GoChangedEventArgs)
         Public Event ClipboardCopied(ByVal sender As Object, ByVal e As EventArgs)
@@ -860,6 +861,7 @@ Namespace Northwoods.Go
         ''' <summary>Called when a rubber-band selection has finished.</summary>
         Protected Overridable Sub OnSelectionFinished(ByVal e As EventArgs)
             Invalidate()
+            RaiseEvent SelectionFinished(Me, e)
         End Sub
 
         Friend Sub RaiseSelectionFinished()
