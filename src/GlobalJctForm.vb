@@ -2,6 +2,7 @@ Option Compare Text
 Option Strict Off
 Option Explicit On
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Friend Class GlobalJctForm
 	Inherits System.Windows.Forms.Form
 
