@@ -380,6 +380,29 @@ Partial Friend Class WorkspaceForm
             AnnotationMgr.SetZorders()
             DiagramWS.AllowSelect = True
         End If
+
+        ' A pipe drawn with the pipe tool ends where the button is let go: the junctions under its
+        ' ends take it in as the model load joins them (SetConnectedPipes, which also sets the
+        ' pipe's junction tags), it gets its label and one undo step, the counts, lists, menus and
+        ' Model Data follow it as the selection, and the single-pipe tool goes off.
+        If e.Button = MouseButtons.Left AndAlso GoCurrentPipe IsNot Nothing AndAlso (WorkspaceMode = workspaceModeEnum.workspaceModeDrawSinglePipe OrElse WorkspaceMode = workspaceModeEnum.workspaceModeDrawMultiplePipe) Then
+            Dim NewPipe As CPipe = GoCurrentPipe.AFTPipe
+            GoCurrentPipe = Nothing
+            For j As Integer = 1 To MaxJctIndex
+                Dim JctBounds As RectangleF = CType(JctObj(j).GoJunction.Image, Northwoods.Go.GoObject).Bounds
+                If JctBounds.Contains(NewPipe.PointStart) OrElse JctBounds.Contains(NewPipe.PointEnd) Then JctObj(j).SetConnectedPipes(False)
+            Next
+            NewPipe.UpdateLabel(True)
+            UndoRedoManager.AddAction_WorkspaceAdd(UndoRedoMgr.actionObjTypeEnum.actionObjTypePipe, NewPipe.Number, UndoRedoMgr.ActionSetTypeEnum.actionSetWkspcAdd)
+            UndoRedoManager.FinalizeUndoSet(False)
+            PipeChangeEffect(NewPipe.PipeIndex, True)
+            ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
+            DiagramWS.AllowSelect = True
+            If Not HoldWorkspaceState Then setWorkspaceMode(workspaceModeEnum.workspaceModeNone)
+            UpdateSelectionCount(True, True)
+            Call UndefinedObjectsForm1.LoadListBoxes()
+            If FORMInput.WindowState <> FormWindowState.Minimized Then FormInputFillData()
+        End If
     End Sub
 
     Private Sub DiagramWS_ObjectSingleClicked(sender As Object, e As GoObjectEventArgs) Handles DiagramWS.ObjectSingleClicked
@@ -389,18 +412,8 @@ Partial Friend Class WorkspaceForm
     End Sub
 
     Private Sub DiagramWS_SelectionFinished(sender As Object, e As EventArgs) Handles DiagramWS.SelectionFinished
-        ' A rubber band changed the selection: the objects' flags, the selected lists, the counts and the menus follow it.
-        For i As Integer = 1 To MaxJctIndex
-            JctObj(i).Selected = DiagramWS.Selection.Contains(JctObj(i).GoJunction.Image)
-        Next
-        For i As Integer = 1 To MaxPipeIndex
-            PipeObj(i).Selected = DiagramWS.Selection.Contains(PipeObj(i).GoPipe)
-        Next
-        For i As Integer = 1 To AnnotationMgr.NumAnnotations
-            AnnotationMgr.Annotation(i).Selected = DiagramWS.Selection.Contains(AnnotationMgr.Annotation(i).GoAnnotation)
-        Next
-        SetSelectedArrays()
-        UpdateSelectionCount(True, True)
+        ' A rubber band changed the selection: the objects' flags and selected lists (SetSelectedArrays), the status bar and the menus follow it.
+        UpdateSelectionCount(True, False)
         ChangeMenus(PrimaryWindowEnum.WORKSPACE_WINDOW)
     End Sub
 
