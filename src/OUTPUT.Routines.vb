@@ -93,13 +93,13 @@ Partial Module OUTPUT
 
         With FORMOutput
             .P1.Visible = .TAB_GeneralOutput.TabPages.Count > 0
-            .TAB_GeneralOutput.Visible = .P1.Visible
+            .TAB_GeneralOutput.Visible = .TAB_GeneralOutput.TabPages.Count > 0
             .P2.Visible = .TAB_PipeOutput.TabPages.Count > 0
-            .TAB_PipeOutput.Visible = .P2.Visible
+            .TAB_PipeOutput.Visible = .TAB_PipeOutput.TabPages.Count > 0
             .P3.Visible = .TAB_JunctionOutput.TabPages.Count > 0
-            .TAB_JunctionOutput.Visible = .P3.Visible
-            .s1.Visible = .P1.Visible
-            .s2.Visible = .P2.Visible
+            .TAB_JunctionOutput.Visible = .TAB_JunctionOutput.TabPages.Count > 0
+            .s1.Visible = .TAB_GeneralOutput.TabPages.Count > 0
+            .s2.Visible = .TAB_PipeOutput.TabPages.Count > 0
             .pnlTabs.Visible = True
             AFTPanelXpand.ExpandAllPanels(.pnlTabs, False)
             .RefreshForm()

@@ -246,8 +246,10 @@ Partial Friend Class OutputForm
 
         LBL_Directions.Width = FORMMDI.ClientRectangle.Width
 
-        ' All output controls are cleared once every grid exists.
+        ' All output controls are cleared once every grid exists; results already there (a run or
+        ' an opened model's, shown before this window first loaded) are shown again in them.
         ClearFormOutputCtrls(0)
+        If OutputData.IsThereOutput Then ViewResults(True, False, True, -1) : ArrangeFormOutput()
 
     End Sub
 

@@ -41,6 +41,9 @@ Partial Module SolveMod
             Next I
         End With
 
+        ' The enthalpy added at each pipe's junctions follows from the results, as after a run.
+        CalcFinalDH()
+
     End Sub
 
 End Module

@@ -86,10 +86,12 @@ Partial Module SolveMod
             If .TAB_PipeOutput.TabPages.Count > 0 Then
                 .P2.Visible = True
                 .TAB_PipeOutput.Visible = True
+                .GRD_PipeOutput.Visible = True
             End If
-            .s1.Visible = .P1.Visible
-            .s2.Visible = .P2.Visible
+            .s1.Visible = True
+            .s2.Visible = .TAB_PipeOutput.TabPages.Count > 0
             .pnlTabs.Visible = True
+            .LBL_Directions.Visible = False
         End With
 
         FORMMDI.displayStatus("")

@@ -131,6 +131,18 @@ Namespace DevExpress.XtraTab
             AddHandler _imageOptions.Changed, Sub() Owner?.UpdateHeader(Me)
         End Sub
 
+        ''' <summary>
+        ''' Under Mono a control that already has a window and is moved onto a page that has none yet
+        ''' keeps no parent window (it is never shown): once the page has its window they are put back on it.
+        ''' </summary>
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            For Each c As Control In Controls.Cast(Of Control)().Where(Function(x) x.IsHandleCreated).ToArray()
+                Dim i As Integer = Controls.GetChildIndex(c)
+                Controls.Remove(c) : Controls.Add(c) : Controls.SetChildIndex(c, i)
+            Next
+        End Sub
+
         ''' <summary>The control that owns this page.</summary>
         Public ReadOnly Property TabControl As XtraTabControl
             Get
