@@ -41,3 +41,34 @@ Public Class OutputWindowTests
     End Sub
 
 End Class
+
+' Output Control (Common toolbar): each page lists the parameters of its own object type; the pipe
+' page (the first, shown on opening) and the tank summary page list theirs.
+Public Class OutputControlTests
+
+    <Fact>
+    Public Sub OutputControlPagesListTheirParameters()
+        TestProgram.SetUpProgram()
+        Dim pipes As String = Nothing
+        Dim tanks As String = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As OutputPreferenceForm = Application.OpenForms.OfType(Of OutputPreferenceForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse pipes IsNot Nothing Then Return
+                                   pipes = f.LBL_NumFiltered.Text
+                                   f.TBS_OutputType.SelectedTab = f.TBS_OutputType.TabPages("ot" & CInt(OutputSummaryEnum.Tank))
+                                   GetType(OutputPreferenceForm).GetMethod("TBS_OutputType_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.TBS_OutputType, EventArgs.Empty})
+                                   tanks = f.LBL_NumFiltered.Text
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        FORMMDI.MNU_AnalysisOutput()
+        timer.Stop()
+        timer.Dispose()
+
+        Assert.Matches("^[1-9][0-9]* of ", pipes)
+        Assert.Matches("^[1-9][0-9]* of ", tanks)
+    End Sub
+
+End Class
