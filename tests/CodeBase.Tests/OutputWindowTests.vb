@@ -1,0 +1,74 @@
+Imports System.IO
+
+' Results on screen: the user opens a model saved with its results and then clicks the Output tab
+' (the output window loads only then, under the docking stand-in). The window shows the general
+' results, the pipe table with the run's flow and the junction table, and no directions label.
+Public Class OutputWindowTests
+
+    <Fact>
+    Public Sub OpenedResultsShowWhenOutputTabIsClicked()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("OutputWindow" & Process.GetCurrentProcess().Id & ".aro")
+        Dim Flow As Double = PipeObj(1).OutputFlowPipe
+        Dim file As String = ProjectPathName
+        Try
+            ProjectName = file
+            WriteBuildFile(0, 0, True, False, False)
+            SolverTests.NewModel()
+            ProjectName = file
+            OldProject()
+
+            FORMMDI.SetActiveForm(FORMOutput)
+            Application.DoEvents()
+
+            With FORMOutput
+                Assert.False(.LBL_Directions.Visible)
+                Assert.True(.LST_GeneralOutput.Items.Count > 0)
+                Assert.True(.GRD_PipeOutput.Visible AndAlso .GRD_PipeOutput.Width > 1, "pipe table not on screen")
+                Assert.Equal(2, .GRD_PipeOutput.Rows)
+                Dim FlowCol As Integer = Enumerable.Range(1, .GRD_PipeOutput.Cols - 1).First(Function(c) .GRD_PipeOutput.TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith("Mass Flow Rate"))
+                Assert.Equal(Flow, CDbl(.GRD_PipeOutput.TextMatrix(1, FlowCol)), 3)
+                Assert.True(.P3.Visible, "junction table not shown")
+                Assert.Equal(3, .GRDLST_JunctionOutput(0).Rows)
+            End With
+        Finally
+            SolverTests.NewModel()
+            For Each f As String In Directory.GetFiles(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file) & "*")
+                System.IO.File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+End Class
+
+' Output Control (Common toolbar): each page lists the parameters of its own object type; the pipe
+' page (the first, shown on opening) and the tank summary page list theirs.
+Public Class OutputControlTests
+
+    <Fact>
+    Public Sub OutputControlPagesListTheirParameters()
+        TestProgram.SetUpProgram()
+        Dim pipes As String = Nothing
+        Dim tanks As String = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As OutputPreferenceForm = Application.OpenForms.OfType(Of OutputPreferenceForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse pipes IsNot Nothing Then Return
+                                   pipes = f.LBL_NumFiltered.Text
+                                   f.TBS_OutputType.SelectedTab = f.TBS_OutputType.TabPages("ot" & CInt(OutputSummaryEnum.Tank))
+                                   GetType(OutputPreferenceForm).GetMethod("TBS_OutputType_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.TBS_OutputType, EventArgs.Empty})
+                                   tanks = f.LBL_NumFiltered.Text
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        FORMMDI.MNU_AnalysisOutput()
+        timer.Stop()
+        timer.Dispose()
+
+        Assert.Matches("^[1-9][0-9]* of ", pipes)
+        Assert.Matches("^[1-9][0-9]* of ", tanks)
+    End Sub
+
+End Class
