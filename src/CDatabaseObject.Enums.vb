@@ -1,20 +1,20 @@
 Partial Class CDatabaseObject
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The section numbers of GetDBSectionHeader and IsDBFieldConnected (dbFieldTypes).
     Public Enum DBFields
-        DB_Fluid
-        DB_Material
-        DB_Comp
-        DB_Insulation
+        DB_Fluid = dbFieldTypes.dbFieldFluids
+        DB_Material = dbFieldTypes.dbFieldMaterial
+        DB_Comp = dbFieldTypes.dbFieldComponent
+        DB_Insulation = dbFieldTypes.dbFieldInsulation
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The source types ParseDBInfo reads (dbsourcetypeEnum).
     Public Enum DBTypes
-        DBTypeInternal
-        DBTypeExternalReadOnly
-        DBTypeUser
+        DBTypeInternal = dbsourcetypeEnum.dbsourcetypeInternal
+        DBTypeExternalReadOnly = dbsourcetypeEnum.dbsourcetypeExternal
+        DBTypeUser = dbsourcetypeEnum.dbsourcetypeLocalUser
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' SetStaticDatabases writes it where ParseDBInfo reads the category (dbcategoryEnum).
     Public Enum DBStates
-        DBStateOK
+        DBStateOK = dbcategoryEnum.dbcategoryEngineering
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum dbitemtypeEnum

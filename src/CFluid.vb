@@ -242,8 +242,8 @@ Friend Class CFluid
         Dim D As New StringBuilder
         Dim i As Integer, j As Integer
         D.Append(RemoveFluidComma(FluidName, "", True))
-        D.Append("," & RemoveFluidComma(FluidNameAlias, "", True))
         D.Append("," & CDecimalWrite(ToSTR(FluidType)))
+        D.Append("," & RemoveFluidComma(FluidNameAlias, "", True))
         D.Append("," & CDecimalWrite(ToSTR(CInt(FluidReadOnly))))
         D.Append("," & CDecimalWrite(ToSTR(DBSourceNum)))
         D.Append("," & CDecimalWrite(ToSTR(CInt(Duplicate))))
@@ -361,10 +361,10 @@ Friend Class CFluid
         If EXE_Mode Then On Error Resume Next
         GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, Text, ErrFlag, True)
         FluidName = AddFluidComma(Text, True)
+        GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, FluidType, ErrFlag)
         Text = ""
         GetStringData(DataString, IPos, sepTypeEnum.SepTypeComma, Text, ErrFlag, True)
         FluidNameAlias = AddFluidComma(Text, True)
-        GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, FluidType, ErrFlag)
         GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, Flag, ErrFlag)
         FluidReadOnly = (Flag <> 0)
         GetIntegerData(DataString, IPos, sepTypeEnum.SepTypeComma, DBSourceNum, ErrFlag)
@@ -699,9 +699,36 @@ Friend Class CFluid
     End Property
 
     ''' <summary>After CopyMeFrom of a database fluid: ErrFlag 0 when it has what a solution needs.</summary>
+    ''' <summary>Reads this fluid's record (by name) from the [Fluid List] of its database's file.</summary>
     Public Sub SetUpCustomData(ByRef ErrFlag As Integer)
-        ErrFlag = 0
-        If Not UnitsExist(TemperatureUnits) Then ErrFlag = 1
+        Dim FileNum As Integer = FreeFile()
+        Dim NumRec As Integer, i As Integer, j As Integer
+        Dim Line As String, RecName As String = ""
+        Dim SourceNum As Integer = DBSourceNum, IsReadOnly As Boolean = FluidReadOnly
+        Try
+            ErrFlag = 0
+            FileOpen(FileNum, DatabaseObj(DBSourceNum).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+            FindHeading(FileNum, DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.DBFields.DB_Fluid, False), ErrFlag, False, False)
+            If ErrFlag = 0 Then ReadNumberOfItems(FileNum, "Number", NumRec, ErrFlag, False)
+            If ErrFlag = 0 Then ErrFlag = 1
+            For i = 1 To NumRec
+                Line = LineInput(FileNum)
+                j = 1
+                GetStringData(Line, j, sepTypeEnum.SepTypeComma, RecName, 0, True)
+                If RecName = RemoveFluidComma(FluidName, "", True) Then
+                    ParseData(Line)
+                    DBSourceNum = SourceNum : FluidReadOnly = IsReadOnly
+                    ErrFlag = 0
+                    Exit For
+                End If
+            Next i
+            FileClose(FileNum)
+        Catch ex As Exception
+            WriteLog(ex)
+            FileClose(FileNum)
+            ErrFlag = 1
+        End Try
+        If ErrFlag = 0 And Not UnitsExist(TemperatureUnits) Then ErrFlag = 1
     End Sub
 
     ''' <summary>The file the fluid's data came from ("None" when typed in).</summary>

@@ -85,6 +85,7 @@ Friend Class CPipeMaterial
         NewSize = New CPipeSize
         NewSize.Name = SizeName
         NewSize.MaterialName = mvarName
+        NewSize.ParentMaterial = Me
         mvarSizes.Add(NewSize)
         AddNewSize = mvarSizes.Count
     End Function

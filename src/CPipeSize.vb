@@ -12,6 +12,15 @@ Friend Class CPipeSize
     Private mvarName As String = ""
     Private mvarMaterialName As String = ""
     Private mvarTypes As New List(Of CPipeType)
+    Friend ParentMaterial As CPipeMaterial
+
+    ''' <summary>The geometry of the material the size belongs to.</summary>
+    Public ReadOnly Property MaterialGeometry() As Integer
+        Get
+            MaterialGeometry = 0
+            If ParentMaterial IsNot Nothing Then MaterialGeometry = ParentMaterial.Geometry
+        End Get
+    End Property
 
     Public Property Name() As String
         Get
@@ -60,6 +69,7 @@ Friend Class CPipeSize
         If AddNewType > 0 Then Exit Function
         NewType = New CPipeType
         NewType.Name = TypeName
+        NewType.ParentSize = Me
         mvarTypes.Add(NewType)
         AddNewType = mvarTypes.Count
     End Function

@@ -19,6 +19,30 @@ Friend Class CPipeType
     Private mvarNonCylinder1Units As String = "None"
     Private mvarNonCylinder2 As Single
     Private mvarNonCylinder2Units As String = "None"
+    Friend ParentSize As CPipeSize
+
+    ''' <summary>The geometry of the material the type's size belongs to.</summary>
+    Public ReadOnly Property MaterialGeometry() As Integer
+        Get
+            MaterialGeometry = 0
+            If ParentSize IsNot Nothing Then MaterialGeometry = ParentSize.MaterialGeometry
+        End Get
+    End Property
+
+    ''' <summary>The names of the material and the size the type belongs to.</summary>
+    Public ReadOnly Property MaterialName() As String
+        Get
+            MaterialName = ""
+            If ParentSize IsNot Nothing Then MaterialName = ParentSize.MaterialName
+        End Get
+    End Property
+
+    Public ReadOnly Property SizeName() As String
+        Get
+            SizeName = ""
+            If ParentSize IsNot Nothing Then SizeName = ParentSize.Name
+        End Get
+    End Property
 
     Public Property Name() As String
         Get

@@ -48,29 +48,30 @@ Partial Module PIPEMod
     End Function
 
     ''' <summary>
-    ''' The name of an insulation property (pipeInsulationPropertyEnum), or its symbol when
-    ''' ShortForm is True, in the manner of GetFluidPropertyText. An unlisted index returns Nothing.
+    ''' The name of an insulation property in CInsulation's order (0 thermal conductivity, 1 wall
+    ''' temperature, 2 fraction effective), or its symbol when ShortForm is True, in the manner of
+    ''' GetFluidPropertyText. An unlisted index returns Nothing.
     ''' </summary>
     Friend Function GetInsulationPropertyText(ByVal propIndex As Integer, Optional ByVal ShortForm As Boolean = False) As String
         If Not ShortForm Then
             Select Case propIndex
-                Case pipeInsulationPropertyEnum.pipeInsulationPropertyDensity
-                    GetInsulationPropertyText = "Density"
-                Case pipeInsulationPropertyEnum.pipeInsulationPropertyConductivity
+                Case 0
                     GetInsulationPropertyText = "Thermal Conductivity"
-                Case pipeInsulationPropertyEnum.pipeInsulationPropertySpecificHeat
-                    GetInsulationPropertyText = "Specific Heat"
+                Case 1
+                    GetInsulationPropertyText = "Wall Temperature"
+                Case 2
+                    GetInsulationPropertyText = "Fraction Effective"
                 Case Else
                     GetInsulationPropertyText = Nothing
             End Select
         Else
             Select Case propIndex
-                Case pipeInsulationPropertyEnum.pipeInsulationPropertyDensity
-                    GetInsulationPropertyText = "Rho"
-                Case pipeInsulationPropertyEnum.pipeInsulationPropertyConductivity
+                Case 0
                     GetInsulationPropertyText = "k"
-                Case pipeInsulationPropertyEnum.pipeInsulationPropertySpecificHeat
-                    GetInsulationPropertyText = "Cp"
+                Case 1
+                    GetInsulationPropertyText = "Tw"
+                Case 2
+                    GetInsulationPropertyText = "F"
                 Case Else
                     GetInsulationPropertyText = Nothing
             End Select
