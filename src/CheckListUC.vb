@@ -98,7 +98,8 @@ Friend Class CheckListUC
     End Sub
 
     Private Sub LBL_Check_Objects_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_Check_Objects.DoubleClick
-        FORMMDI.MNU_ViewUndefined(Me.ParentForm)
+        ' The docked checklist (FormChecklist) stays; only a pop-up checklist is closed.
+        FORMMDI.MNU_ViewUndefined(If(Me.ParentForm Is FormChecklist, FORMMDI, Me.ParentForm))
         SetupUCBeforeLoad()
     End Sub
 

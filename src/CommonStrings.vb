@@ -1592,17 +1592,17 @@ Module CommonStrings
         LocalText = " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Average", "", "", "", "")
         i = OutputName.IndexOf(LocalText)
         If i > 1 Then
-            Return OutputName.Substring(0, i - 2)
+            Return OutputName.Substring(0, i)
         Else
             LocalText = " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Minimum", "", "", "", "")
             i = OutputName.IndexOf(LocalText)
             If i > 1 Then
-                Return OutputName.Substring(0, i - 2)
+                Return OutputName.Substring(0, i)
             Else
                 LocalText = " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Maximum", "", "", "", "")
                 i = OutputName.IndexOf(LocalText)
                 If i > 1 Then
-                    Return OutputName.Substring(0, i - 2)
+                    Return OutputName.Substring(0, i)
                 Else
                     Return OutputName
                 End If

@@ -483,9 +483,9 @@ Partial Friend Class EventManagerForm
             '  Display Form
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                ' The lookup key is the trimmed name passed through ToUpperRENVEVIA, followed by
-                ' one space.
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim) & " ") = True Then
+                ' The lookup key is the trimmed name passed through ToUpperRENVEVIA, as the event
+                ' list's keys are.
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim)) = True Then
 
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
@@ -627,7 +627,7 @@ Partial Friend Class EventManagerForm
         Do Until Complete
 
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim) & " ") = True Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim)) = True Then
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
                 Else
@@ -660,7 +660,7 @@ Partial Friend Class EventManagerForm
 
         Do Until Complete
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim) & " ") = True Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim)) = True Then
                     ShowMessage("Choose a Unique Multi-Condition Event Name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
                 Else

@@ -250,6 +250,9 @@ CleanUp:
 
     Friend Sub MNU_OptionsModules(location As Point)
 
+        Dim frm As New ModuleSelectForm
+        frm.ShowFromMenu(location)
+
     End Sub
     Friend Sub MNU_OptionsModules()
 

@@ -95,7 +95,7 @@ Partial Public Class ModelDiagnostics
 
     ''' <summary>
     ''' The diagnostics only run when the model is fully defined. Otherwise the form tells the
-    ''' user and disposes itself.
+    ''' user and closes.
     ''' </summary>
     Private Sub ModelDiagnostics_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Visible = False
@@ -109,7 +109,7 @@ Partial Public Class ModelDiagnostics
             AddOrRemoveControlBox(Me, True)
         Else
             ShowMessage("The model must be defined before running Model Diagnostics.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
-            Me.Dispose(True)
+            Me.Close()
         End If
     End Sub
 

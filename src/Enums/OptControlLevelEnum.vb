@@ -1,5 +1,5 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The cost levels as optlevelEnum (GlobalMod) numbers them.
 Public Enum OptControlLevelEnum
-    OptLevelCostNoCalcs
-    OptLevelCostReportOnly
+    OptLevelCostNoCalcs = 0
+    OptLevelCostReportOnly = 2
 End Enum
