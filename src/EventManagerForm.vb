@@ -8,6 +8,20 @@ Partial Friend Class EventManagerForm
     Private TransientEventSimpleListLocal As New TransientEventSimpleCollection
     Private TransientEventMultiConditionListLocal As New TransientEventMultiConditionCollection
 
+    ''' <summary>
+    ''' True when an event of the member list (EventList, keyed by ToUpperRENVEVIA of the name) or a
+    ''' multi-condition event, the selected one included, which the member list leaves out, has the
+    ''' trimmed name.
+    ''' </summary>
+    Private Function EventNameExists(ByVal Name As String) As Boolean
+        Dim Key As String = ToUpperAFT(Name.Trim)
+        If EventMultiCondition_UCTree.EventList.ContainsKey(Key) Then Return True
+        For Each Evt As TransientEventMultiCondition In TransientEventMultiConditionListLocal.Values
+            If ToUpperAFT(Evt.Name) = Key Then Return True
+        Next
+        Return False
+    End Function
+
     Friend Sub New()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -483,9 +497,7 @@ Partial Friend Class EventManagerForm
             '  Display Form
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                ' The lookup key is the trimmed name passed through ToUpperRENVEVIA, as the event
-                ' list's keys are.
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim)) = True Then
+                If EventNameExists(FormValues.TXT_Name.Text) Then
 
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
@@ -627,7 +639,7 @@ Partial Friend Class EventManagerForm
         Do Until Complete
 
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim)) = True Then
+                If EventNameExists(FormValues.TXT_Name.Text) Then
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
                 Else
@@ -660,7 +672,7 @@ Partial Friend Class EventManagerForm
 
         Do Until Complete
             If FormValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(ToUpperAFT(FormValues.TXT_Name.Text.Trim)) = True Then
+                If EventNameExists(FormValues.TXT_Name.Text) Then
                     ShowMessage("Choose a Unique Multi-Condition Event Name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     Complete = False
                 Else
