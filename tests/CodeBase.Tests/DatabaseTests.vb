@@ -1,0 +1,91 @@
+Imports System.IO
+
+' The Database menu's windows read the user database and the pipe material databases: the program, set
+' up as its start sets it up behind its checks, gets a user database file written by the test (a fluid
+' written by the program's own record builder, a material, an insulation and a valve component) and
+' reads it as its start does (SetStaticDatabases, the shipped pipe material databases, ReadUserDataFile).
+' Each test reads what its window reads, through the same routines.
+Public Class DatabaseTests
+
+    Private Shared Sub WithUserDatabase(ByVal body As Action)
+        TestProgram.SetUpProgram()
+        Dim gas As New CFluid
+        gas.FluidName = "Test Gas"
+        gas.FluidType = 1
+        gas.TemperatureUnits = "deg. F"
+        gas.MolecularWeight = 28.96
+        Dim file As String = Path.Combine(Path.GetTempPath(), "DatabaseTests" & Process.GetCurrentProcess().Id & ".dat")
+        System.IO.File.WriteAllLines(file, {"TEST USER DATABASE",
+            "[Fluid List]", "Number= 1", gas.BuildData(),
+            "[Pipe Material List]", "Number= 1", "0,Copper Tube,1 inch,Type L,1.025,inches,0.05,inches,Drawn,0,0.00006,inches",
+            "[INSULATION DATA]", "Number= 1", "Mineral Wool,1,deg. F,1000,0,3,0,Btu/hr-ft-F,0,1,0.025,1,deg. F,0,2,0,1,2,None,0,1,1,0",
+            AllJctTypeObj.GetCustomHeader(JunctionTypeEnum.VALVE), "Number= 1", "Gate Valve A,1"})
+        Dim saved As String = UserData_FileName
+        Dim PipeMat As Integer
+        Try
+            UserData_FileName = file
+            CUSTOM.SetStaticDatabases()
+            SetPipeMaterialDBConnect(PipeMat)
+            CUSTOM.ReadUserDataFile()
+            body()
+        Finally
+            UserData_FileName = saved
+            CUSTOM.SetStaticDatabases()
+            SetPipeMaterialDBConnect(PipeMat)
+            CUSTOM.ReadUserDataFile()
+            System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ' Database > Fluid Edit lists the fluid and, when it is picked, reads its record (SetUpCustomFluidData).
+    <Fact>
+    Public Sub FluidEditListsAndReadsTheUserDatabasesFluid()
+        WithUserDatabase(Sub()
+                             Dim index As Integer = CUSTOM.GetCustomFluidIndex("Test Gas")
+                             Assert.True(index > 0, "the fluid is not listed")
+                             Assert.Equal(1, CustomFluidObj(index).FluidType)
+                             Dim picked As New CFluid
+                             Dim ErrFlag As Integer
+                             CUSTOM.SetUpCustomFluidData("Test Gas", picked, 0, ErrFlag)
+                             Assert.Equal(0, ErrFlag)
+                             Assert.Equal(28.96F, picked.MolecularWeight)
+                         End Sub)
+    End Sub
+
+    ' Database > Material Edit lists the shipped material and the user's, and shows a type's data as
+    ' its window reads it (late-bound).
+    <Fact>
+    Public Sub MaterialEditListsShippedAndUserMaterialsAndShowsAType()
+        WithUserDatabase(Sub()
+                             Dim names As List(Of String) = Enumerable.Range(1, NumberOfPipeMaterials).Select(Function(m) PipeMaterialList(m).Name).ToList()
+                             Assert.Contains("Steel", names)
+                             Dim copper As CPipeMaterial = PipeMaterialList(names.IndexOf("Copper Tube") + 1)
+                             Dim MatObject As Object = copper.PipeSize(1).PipeType(1)
+                             Assert.Equal("0|Copper Tube|1 inch|Type L|1.025 inches", String.Join("|", MatObject.MaterialGeometry, MatObject.MaterialName, MatObject.SizeName, MatObject.Name, MatObject.ID & " " & MatObject.IDUnits))
+                         End Sub)
+    End Sub
+
+    ' Database > Insulation Edit lists the insulation and names its first property as its units say.
+    <Fact>
+    Public Sub InsulationEditListsTheInsulationAndNamesItsProperties()
+        WithUserDatabase(Sub()
+                             Dim picked As New CInsulation
+                             Dim ErrFlag As Integer
+                             CUSTOM.SetUpCustomInsulationData("Mineral Wool", picked, 0, ErrFlag)
+                             Assert.Equal(0, ErrFlag)
+                             Assert.Equal("Thermal Conductivity (Btu/hr-ft-F)", PIPEMod.GetInsulationPropertyText(0) & " (" & picked.PropertyUnits(0) & ")")
+                         End Sub)
+    End Sub
+
+    ' Database > Component Browse offers the user database and its component.
+    <Fact>
+    Public Sub ComponentBrowseOffersTheUserDatabaseAndItsComponent()
+        WithUserDatabase(Sub()
+                             Dim combo As New AFTComboBox
+                             CUSTOM.LoadUserEngDBCombo(combo, 2, True)
+                             Assert.Equal({"TEST USER DATABASE"}, combo.AFTList.Select(Function(o) o.Name).ToArray())
+                             Assert.True(CUSTOM.GetCustomCompIndex("Gate Valve A") > 0, "the component is not listed")
+                         End Sub)
+    End Sub
+
+End Class
