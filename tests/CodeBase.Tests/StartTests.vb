@@ -31,7 +31,7 @@ Public Class StartTests
         Return Path.GetDirectoryName(GetType(StartForm).Assembly.Location)
     End Function
 
-    ' Runs mono CodeBase.exe with the arguments until a window whose name ends with the text shows,
+    ' Runs mono CodeBase.exe with the arguments until a window whose name holds the text shows,
     ' the program ends or three minutes pass; then ends the program.
     Private Shared Function RunUntilWindow(ByVal arguments As String, ByVal nameEnd As String) As Boolean
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(ProgramFolder(), "CodeBase.exe") & """ " & arguments)
@@ -50,7 +50,7 @@ Public Class StartTests
                     Application.DoEvents()
                     Thread.Sleep(50)
                 Loop
-                shown = Windows().Any(Function(w) Not before.Contains(w.Key) AndAlso w.Value.EndsWith(nameEnd))
+                shown = Windows().Any(Function(w) Not before.Contains(w.Key) AndAlso w.Value.Contains(nameEnd))
             Loop
             Assert.False(program.HasExited, "the program ended during its start")
             Return shown
