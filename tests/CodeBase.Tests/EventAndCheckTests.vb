@@ -1,0 +1,151 @@
+Imports System.Reflection
+
+' Checklist, Tools and Options jobs on the program set up as its start sets it up behind its checks.
+' Windows are opened as their menu items open them (Command_Click); a timer works a modal window as a
+' user does and closes it. Messages go to the batch error list (BatchMode), as in a batch run.
+Public Class EventAndCheckTests
+
+    Private Shared Sub ClickMenu(ByVal Item As DevExpress.XtraBars.BarItem)
+        GetType(MDI_Form).GetMethod("Command_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, New Object() {Item, New DevExpress.XtraBars.ItemClickEventArgs(Item, Item.Links(0))})
+    End Sub
+
+    ' Runs Work on each tick with the topmost modal form until the menu's window has closed.
+    Private Shared Sub WithTimer(ByVal Work As Action(Of Form), ByVal Menu As Action)
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub() Work(Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal))
+        timer.Start()
+        Try
+            Menu()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Sub TwoUndefinedTanks()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+    End Sub
+
+    Private Shared Sub NewModel()
+        BatchMode = False
+        FORMWorkspace.pnlUndefined.Visible = False
+        FORMWorkspace.Splitter_Undefined.Visible = False
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
+    End Sub
+
+    ' Checklist tab: double-clicking "Pipes and Junctions Defined" shows the undefined objects and the
+    ' docked checklist stays.
+    <Fact>
+    Public Sub ChecklistStaysAfterListingUndefinedObjects()
+        TestProgram.SetUpProgram()
+        Try
+            TwoUndefinedTanks()
+            Dim uc As CheckListUC = FormChecklist.CheckListUC_OnForm
+            GetType(CheckListUC).GetMethod("LBL_Check_Objects_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(uc, New Object() {uc.LBL_Check_Objects, EventArgs.Empty})
+            Assert.True(FORMWorkspace.pnlUndefined.Visible, "the undefined objects are not shown")
+            Assert.False(FormChecklist.IsDisposed, "the checklist was closed")
+            Assert.True(FORMMDIControls.GroupControl1.Controls.Contains(FormChecklist), "the checklist left its tab")
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    ' Tools > Model Diagnostics on an undefined model says so and closes; the program goes on.
+    <Fact>
+    Public Sub ModelDiagnosticsOnAnUndefinedModelGivesItsMessageAndCloses()
+        TestProgram.SetUpProgram()
+        Try
+            TwoUndefinedTanks()
+            BatchMode = True
+            BatchErrorArray = Nothing
+            NumBatchErrorArray = 0
+            ClickMenu(FORMMDI.tb_Tools_ModelDiagnostics)
+            Assert.Contains("  - The model must be defined before running Model Diagnostics.", BatchErrorArray)
+            Assert.False(Application.OpenForms.OfType(Of ModelDiagnostics)().Any(), "the window stayed open")
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    ' Tools > Multi Condition Events: a second event of an existing name is refused, and a new simple
+    ' event shows its type under its own name.
+    <Fact>
+    Public Sub MultiConditionEventsRefuseADuplicateNameAndNameEventTypes()
+        TestProgram.SetUpProgram()
+        BatchMode = True
+        Dim names As Integer = 0, clicks As Integer = 0
+        Dim seen As String = Nothing
+        Try
+            WithTimer(Sub(f)
+                          Dim nf = TryCast(f, NameForm)
+                          Dim ev = TryCast(f, EventManagerForm)
+                          If nf IsNot Nothing Then
+                              names += 1
+                              nf.TXT_Name.Text = "Alarm"
+                              If names <= 2 Then nf.BTN_OK.PerformClick() Else nf.BTN_Cancel.PerformClick()
+                          ElseIf ev IsNot Nothing Then
+                              clicks += 1
+                              If clicks <= 2 Then
+                                  ' Clicked after the tick, so the name window's own loop gets the next ticks.
+                                  ev.BeginInvoke(New Action(Sub() ev.BTN_AddMultiConditionEvent.PerformClick()))
+                              Else
+                                  ev.BTN_AddSimpleEvent.PerformClick()
+                                  Dim uc As Event_UC = ev.FRM_SelectedSimpleEvent.Controls.OfType(Of Event_UC)().First()
+                                  seen = names & "|" & ev.EventMultiCondition_UCTree.tvw_Events.Nodes.Count & "|" & uc.CMB_EventParameter.Text
+                                  ev.BTN_Cancel.PerformClick()
+                              End If
+                          End If
+                      End Sub, Sub() ClickMenu(FORMMDI.tb_tools_MultiConditionEvents))
+        Finally
+            BatchMode = False
+        End Try
+        Assert.Equal("3|1|Pressure Static at Pipe", seen)
+    End Sub
+
+    ' Tools > Design Alerts lists a maximum velocity alert line with the whole parameter name.
+    <Fact>
+    Public Sub DesignAlertLineKeepsTheWholeParameterName()
+        TestProgram.SetUpProgram()
+        Dim alert As New CDesignAlertItem
+        alert.ObjType = COMPDATA.objtypesEnum.objtypePipe
+        alert.Parameter = Enumerable.Range(0, PipeOutputParams.Length).First(Function(i) PipeOutputParams(i) IsNot Nothing AndAlso PipeOutputParams(i).OutputCtrlName = "Velocity Average")
+        alert.MinMax = 1
+        alert.Value = 100
+        alert.Units = "feet/sec"
+        Assert.Equal("Max Velocity 100 feet/sec", alert.GetDisplayString())
+    End Sub
+
+    ' Analysis > Calculate Cost, then Analysis > Cost Settings shows Calculate Costs.
+    <Fact>
+    Public Sub CostSettingsMatchTheCostMenu()
+        TestProgram.SetUpProgram()
+        Dim seen As String = Nothing
+        ClickMenu(FORMMDI.tb_Analysis_Cost_Calculate)
+        WithTimer(Sub(f)
+                      Dim o = TryCast(f, OptimizationControlForm)
+                      If o Is Nothing Then Return
+                      seen = o.OPT_Optimize_CalculateCosts.Checked & "|" & o.OPT_Optimize_DoNotOptimize.Checked
+                      o.Close()
+                  End Sub, Sub() ClickMenu(FORMMDI.tb_Analysis_CostSettings))
+        ClickMenu(FORMMDI.tb_Analysis_Cost_DontCalc)
+        Assert.Equal("True|False", seen)
+    End Sub
+
+    ' Options > Modules opens the module window; its licence checks leave the Viewer's modules off.
+    <Fact>
+    Public Sub OptionsModulesOpensTheModuleWindow()
+        TestProgram.SetUpProgram()
+        Dim seen As String = Nothing
+        WithTimer(Sub(f)
+                      Dim m = TryCast(f, ModuleSelectForm)
+                      If m Is Nothing Then Return
+                      seen = m.CHK_GSC.Checked & "|" & m.CHK_GSC.Enabled
+                      m.BTN_Cancel.PerformClick()
+                  End Sub, Sub() ClickMenu(FORMMDI.tb_Options_Modules))
+        Assert.Equal("False|False", seen)
+    End Sub
+
+End Class
