@@ -48,6 +48,9 @@ Friend Class SourceList
                 Case ModelDiagnostics.MainSourceNodesEnum.Zones
                     SourceInfoList.Add(x, New List(Of DiagnosticInfo)())
                     HighestImpactList.Add(x, ModelDiagnostics.ImpactEnum.None)
+                Case Else
+                    SourceInfoList.Add(x, New List(Of DiagnosticInfo)())
+                    HighestImpactList.Add(x, ModelDiagnostics.ImpactEnum.None)
             End Select
         Next
     End Sub

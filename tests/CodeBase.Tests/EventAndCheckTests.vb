@@ -70,6 +70,25 @@ Public Class EventAndCheckTests
         End Try
     End Sub
 
+    ' Tools > Model Diagnostics on a defined model lists its results by source, pipes among them.
+    <Fact>
+    Public Sub ModelDiagnosticsOnADefinedModelListsItsResults()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        Dim seen As String = Nothing
+        Try
+            WithTimer(Sub(f)
+                          Dim d = TryCast(f, ModelDiagnostics)
+                          If d Is Nothing OrElse d.ProgressPanel1.Visible Then Return
+                          seen = String.Join("|", d.TREE_Diagnostics.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().Select(Function(n) n.GetValue(0)).Take(7))
+                          d.Close()
+                      End Sub, Sub() ClickMenu(FORMMDI.tb_Tools_ModelDiagnostics))
+        Finally
+            NewModel()
+        End Try
+        Assert.Equal("Solution Control|System Properties|Transient Control|Section Pipes|User Options/General|Pipes|Junctions", seen)
+    End Sub
+
     ' Tools > Multi Condition Events: a second event of an existing name is refused, and a new simple
     ' event shows its type under its own name.
     <Fact>
