@@ -448,11 +448,7 @@ Namespace DevExpress.XtraTab
                         UpdateHeaderCore(p)
                         ApplyPageClient(p)
                     ElseIf p.Host IsNot Nothing Then
-                        Dim h = p.Host
-                        MyBase.TabPages.Remove(h)
-                        h.Controls.Remove(p)
-                        p.Host = Nothing
-                        h.Dispose()
+                        RemoveHost(p)
                     End If
                 Next
                 For i = 0 To wanted.Count - 1
@@ -477,15 +473,25 @@ Namespace DevExpress.XtraTab
         ''' <summary>Takes a removed page out of its TabPage.</summary>
         Friend Sub DetachPage(p As XtraTabPage)
             If p Is Nothing Then Return
-            If p.Host IsNot Nothing Then
-                Dim h = p.Host
-                MyBase.TabPages.Remove(h)
-                h.Controls.Remove(p)
-                p.Host = Nothing
-                h.Dispose()
-            End If
+            If p.Host IsNot Nothing Then RemoveHost(p)
             If p.Owner Is Me Then p.Owner = Nothing
             If _lastSelected Is p Then _lastSelected = Nothing
+        End Sub
+
+        ''' <summary>Takes a page's TabPage out of the control. Mono's TabControl reads its selected tab while it
+        ''' removes the selected one (out of range when the focus is inside it): another visible page is
+        ''' selected, and given the focus, first.</summary>
+        Private Sub RemoveHost(p As XtraTabPage)
+            Dim h = p.Host
+            If MyBase.SelectedTab Is h Then
+                Dim other = MyBase.TabPages.Cast(Of TabPage)().FirstOrDefault(Function(t) t IsNot h AndAlso t.Controls.Count > 0 AndAlso TryCast(t.Controls(0), XtraTabPage)?.PageVisible)
+                If other IsNot Nothing Then MyBase.SelectedTab = other
+            End If
+            If h.ContainsFocus Then Focus()
+            MyBase.TabPages.Remove(h)
+            h.Controls.Remove(p)
+            p.Host = Nothing
+            h.Dispose()
         End Sub
 
         Friend Sub UpdateHeader(p As XtraTabPage)
