@@ -478,6 +478,13 @@ Namespace DevExpress.XtraBars
             Inherits Panel
             Public ReadOnly Label As New Label()
             Public Editor As Control
+            ''' <summary>The size the item gives it (caption, EditWidth, EditHeight).</summary>
+            Public Wanted As Size
+
+            ' Mono lays a ToolStripControlHost out at its control's preferred size, not at the host's Size.
+            Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
+                Return If(Wanted.IsEmpty, MyBase.GetPreferredSize(proposedSize), Wanted)
+            End Function
 
             Public Sub New()
                 Label.AutoSize = True
@@ -577,7 +584,8 @@ Namespace DevExpress.XtraBars
             Dim labelWidth = If(panel.Label.Visible, panel.Label.PreferredWidth + 2, 0)
             Dim width = If(_size.Width > 0, Math.Max(_size.Width, _editWidth), _editWidth) + labelWidth
             Dim height = If(_editHeight > 0, _editHeight + 6, 22)
-            host.Size = New Size(width, height)
+            panel.Wanted = New Size(width, height)
+            host.Size = panel.Wanted
             panel.Size = host.Size
             Dim n = ItemAppearance.Normal
             If n.Options.UseForeColor Then panel.Label.ForeColor = n.ForeColor
