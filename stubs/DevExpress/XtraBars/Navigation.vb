@@ -193,6 +193,7 @@ Namespace DevExpress.XtraBars.Navigation
     <ToolboxItem(False)>
     Public Class AccordionControl
         Inherits ScrollableControl
+        Implements ISupportInitialize
 
         Private ReadOnly _elements As AccordionControlElementCollection
         Private _inLayout As Boolean
@@ -204,6 +205,13 @@ Namespace DevExpress.XtraBars.Navigation
                                                                  If Appearance.AccordionControl.Options.UseBackColor Then BackColor = Appearance.AccordionControl.BackColor
                                                                  If Appearance.AccordionControl.Options.UseForeColor Then ForeColor = Appearance.AccordionControl.ForeColor
                                                              End Sub
+        End Sub
+
+        ' The designer's BeginInit/EndInit: each element added lays the control out already.
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
         Public ReadOnly Property Elements As AccordionControlElementCollection
