@@ -226,12 +226,12 @@ Partial Class CJctCommon
     Public Sub FillMDGrid(ByVal LocalJctType As Integer, ByVal GridRow As Integer, ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal RowFill As Integer, Optional ByVal ScenarioName As String = "")
         If EXE_Mode Then On Error Resume Next
         Dim TypeObj As Object = JctTypeObjFor(LocalJctType)
+        Dim MDObj As Object = AllJctTypeObj.JctTypeObjFor(LocalJctType)
         Dim RowString As String
         Dim I, K, ParamID As Integer
         Dim Items As String
 
         If TypeObj Is Nothing Then Exit Sub
-        TypeObj.TransferMDSettings()
 
         If EmptyString(ScenarioName) Then
             RowString = ToSTR(mvarNumber)
@@ -239,8 +239,8 @@ Partial Class CJctCommon
             RowString = ToSTR(mvarNumber) & " - " & ScenarioName
         End If
 
-        For I = 1 To TypeObj.NumMDParams
-            ParamID = TypeObj.MDParam(I)
+        For I = 1 To MDObj.NumMDParams
+            ParamID = MDObj.MDParam(I)
             Select Case ParamID
                 Case enumJ_MDParams.JctName
                     RowString &= vbTab & mvarName

@@ -82,8 +82,9 @@ Partial Friend Class CPipe
 
 		If EXE_Mode Then On Error Resume Next
 
-		' FillMDGrid takes the parameter list from the settings first; the header follows it.
-		TransferMDSettings()
+		' FillMDGrid takes the parameter list from the settings first; the header follows it (the
+		' settings' own copy would be emptied by copying it onto itself).
+		If Me IsNot GeneralPipeDataObj Then TransferMDSettings()
 		ParamNames = GetMDParamDictionary()
 
 		Heads.Add("Pipe")

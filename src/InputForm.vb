@@ -96,6 +96,12 @@ Partial Friend Class InputForm
 
     Sub RefreshForm()
 
+        ' The data are filled again once the model has changed, as the output print does.
+        If WorkspaceChangeFlag Then
+            FormInputFillData()
+            ArrangeFormInput()
+        End If
+
         ' The panels are put back in docking order (P1 first) when all three are expanded.
         If pnlTabs.Controls(0) Is Me.P3 And pnlTabs.Controls(1) Is Me.s2 And pnlTabs.Controls(2) Is Me.P2 _
             And pnlTabs.Controls(3) Is Me.s1 And pnlTabs.Controls(4) Is Me.P1 Then
@@ -196,6 +202,7 @@ Partial Friend Class InputForm
         Else
             OpenSpecWindow(-1, -1, specwinUsageEnum.specwinUsageDataReview)
         End If
+        RefreshForm()
     End Sub
 
 #End Region
