@@ -17,11 +17,14 @@ Partial Friend Class CheckValveForm
         FormJctObj = New CJctCommon
         FormJctObj.ThisIsATempObj = True
         FormJctObj.InitializeJctType(10)
+        JctObj(CurrentJctIndex).SetConnectedPipes(True)
         FormJctObj.CopyMeFrom(JctObj(CurrentJctIndex), 1)
+        FormJctObj.JctIndex = CurrentJctIndex
         Call JUNCTION.LoadCommonJctData(Me)
         TXT_JctNumber.Text = ToSTR(FormJctObj.Number)
         JUNCTION.SetupJctName(Me)
         RawDataFileName = FormJctObj.RawDataFileName
+        Load_CheckValveData()
     End Sub
 
     Public Sub cShowCustomJctEdit(ByRef CustomIndex As Integer) Implements JUNCTION.iCommonJunctionForm.cShowCustomJctEdit

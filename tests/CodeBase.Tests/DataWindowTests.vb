@@ -1,0 +1,137 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+
+' The Model Data window and the tank and check valve windows. The program, set up as its start sets it
+' up behind its checks, opens the two-tank model (written by the save path) or gets junctions placed
+' and pipes drawn as the workspace places and draws them. The Model Data window shows a changed pipe
+' when it is shown again; the tank window shows the tank's pressure and temperature; the check valve
+' window, opened as the workspace double-click opens it in the Viewer, is read-only and shows its
+' connected pipes and Cv.
+Public Class DataWindowTests
+
+    Private Shared Sub ClickMenu(ByVal Item As DevExpress.XtraBars.BarItem)
+        Dim dispatch As MethodInfo = GetType(MDI_Form).GetMethod("Command_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+        dispatch.Invoke(FORMMDI, New Object() {Item, New DevExpress.XtraBars.ItemClickEventArgs(Item, Item.Links(0))})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub OpenTwoTanks()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "DataWindowTests" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(folder)
+        ProjectName = Path.Combine(folder, "Two tanks.aro")
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(StartForm).Assembly.Location), "Data", "Two tanks.aro"), ProjectName, True)
+        OldProject()
+    End Sub
+
+    Private Shared Sub NewModel()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ClickMenu(FORMMDI.tb_File_new)
+    End Sub
+
+    <Fact>
+    Public Sub ModelDataWindowShowsAChangeWhenShownAgain()
+        TestProgram.SetUpProgram()
+        OpenTwoTanks()
+        Try
+            ClickMenu(FORMMDI.tb_Window_ModelData)
+            Assert.Equal("Name", FORMInput.GRD_PipeInput.TextMatrix(0, 1))
+            Assert.Equal("feet", FORMInput.GRDLST_JunctionInput(JunctionTypeEnum.TANK).TextMatrix(1, 2))
+
+            ' The pipe is renamed as a data change renames it, and the window is shown again.
+            ClickMenu(FORMMDI.tb_Window_Workspace)
+            PipeObj(1).Name = "Renamed Pipe"
+            ModelChangeEffect(0)
+            ClickMenu(FORMMDI.tb_Window_ModelData)
+            Assert.Equal("Renamed Pipe", FORMInput.GRD_PipeInput.TextMatrix(1, 1))
+            Assert.Equal("Name", FORMInput.GRD_PipeInput.TextMatrix(0, 1))
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TankWindowShowsTheTanksPressureAndTemperature()
+        TestProgram.SetUpProgram()
+        OpenTwoTanks()
+        Try
+            Dim f As TankForm = CType(OpenAndRead(1), TankForm)
+            Assert.Equal("50", f.TXT_TankPressure.Text)
+            Assert.Equal("psia", f.CMB_TankPressureUnits.Text)
+            Assert.Equal("70", f.TXT_TankTemperature.Text)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckValveWindowShowsItsValveReadOnly()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.CHECK_VALVE, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        AddPipe(5, JctObj(1), JctObj(2))
+        AddPipe(7, JctObj(2), JctObj(3))
+        AutoConnectAll(False)
+        JctObj(2).JCheckValve.LossType = checkvalveLossTypeOptions.CVConstant
+        JctObj(2).JCheckValve.LossValueUser = 42
+        Try
+            Dim f As CheckValveForm = CType(OpenAndRead(2), CheckValveForm)
+            Assert.False(f.BTN_OK.Visible)
+            Assert.True(f.LBL_ReadOnly.Visible)
+            Assert.Equal("Close", f.BTN_Cancel.Text)
+            Assert.Equal("5", f.LBL_ConnectedPipe_Upstream.Text)
+            Assert.Equal("7", f.LBL_ConnectedPipe_Downstream.Text)
+            Assert.True(f.OPT_Loss_Cv.Checked)
+            Assert.Equal("42", f.TXT_Loss.Text)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    ' A pipe numbered Number drawn from the centre of one junction to the centre of the other.
+    Private Shared Sub AddPipe(ByVal Number As Integer, ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
+        MaxPipeIndex = MaxPipeIndex + 1
+        ReDim Preserve PipeObj(MaxPipeIndex)
+        PipeObj(MaxPipeIndex) = New CPipe
+        With PipeObj(MaxPipeIndex)
+            .PipeIndex = MaxPipeIndex
+            .ScenarioName = ScenarioMgr.CurrentPathName
+            .Number = Number
+            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+            .GoPipe.RealLink.AddPoint(New PointF(FromJct.CenterX, FromJct.CenterY))
+            .GoPipe.RealLink.AddPoint(New PointF(ToJct.CenterX, ToJct.CenterY))
+        End With
+    End Sub
+
+    ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
+    ' it once loaded; it is closed from a timer, as the user closes it, after its fields are read.
+    Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
+        Dim shown As Form = Nothing
+        Dim read As Form = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   read = f
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub
+        FORMWorkspace.WorkspaceJctIndex = JctIndex
+        FORMWorkspace.WorkspacePipeIndex = 0
+        timer.Start()
+        Try
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return read
+    End Function
+
+End Class
