@@ -1,10 +1,10 @@
 Public NotInheritable Class FluidFormClass
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+    ' The list kinds as LoadFluidsIntoList reads them: 1 ASME, 2 and 3 the standard and ChemPak lists, 6 REFPROP.
     Public Enum Database_List_Modes
-        AFT_STANDARD_MIXTURE
-        ASME_DATABASE
-        Chempak_DATABASE
-        RefProp_DATABASE
+        AFT_STANDARD_MIXTURE = 2
+        ASME_DATABASE = 1
+        Chempak_DATABASE = 3
+        RefProp_DATABASE = 6
     End Enum
     ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum GridCols
