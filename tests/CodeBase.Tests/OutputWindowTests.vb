@@ -8,17 +8,8 @@ Public Class OutputWindowTests
     <Fact>
     Public Sub OpenedResultsShowWhenOutputTabIsClicked()
         TestProgram.SetUpProgram()
-        SolverTests.BuildTwoTanksModel()
-        SolverTests.RunAsBatch("OutputWindow" & Process.GetCurrentProcess().Id & ".aro")
-        Dim Flow As Double = PipeObj(1).OutputFlowPipe
-        Dim file As String = ProjectPathName
+        Dim file As String = OpenSavedResults()
         Try
-            ProjectName = file
-            WriteBuildFile(0, 0, True, False, False)
-            SolverTests.NewModel()
-            ProjectName = file
-            OldProject()
-
             FORMMDI.SetActiveForm(FORMOutput)
             Application.DoEvents()
 
@@ -28,16 +19,60 @@ Public Class OutputWindowTests
                 Assert.True(.GRD_PipeOutput.Visible AndAlso .GRD_PipeOutput.Width > 1, "pipe table not on screen")
                 Assert.Equal(2, .GRD_PipeOutput.Rows)
                 Dim FlowCol As Integer = Enumerable.Range(1, .GRD_PipeOutput.Cols - 1).First(Function(c) .GRD_PipeOutput.TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith("Mass Flow Rate"))
-                Assert.Equal(Flow, CDbl(.GRD_PipeOutput.TextMatrix(1, FlowCol)), 3)
+                Assert.Equal(PipeObj(1).OutputFlowPipe, CDbl(.GRD_PipeOutput.TextMatrix(1, FlowCol)), 3)
+                Assert.True(PipeObj(1).OutputFlowPipe > 1)
                 Assert.True(.P3.Visible, "junction table not shown")
                 Assert.Equal(3, .GRDLST_JunctionOutput(0).Rows)
             End With
         Finally
-            SolverTests.NewModel()
-            For Each f As String In Directory.GetFiles(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file) & "*")
-                System.IO.File.Delete(f)
-            Next
+            CloseSavedResults(file)
         End Try
+    End Sub
+
+    ' Output > Sort Table By: the junction table sorted descending by its stagnation pressure loss
+    ' (tank 1 loses 50 psi, -50; tank 2 19.99) lists junction 2 first, and the progress window closes.
+    <Fact>
+    Public Sub SortTableByClosesItsProgressWindow()
+        TestProgram.SetUpProgram()
+        Dim file As String = OpenSavedResults()
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Dim f As New SortOutputForm()
+            f.Show()
+            Application.DoEvents()
+            f.OPT_JctSort_Descending.Checked = True
+            f.LST_JctSort.SelectedIndex = f.LST_JctSort.FindStringExact("Pressure Loss Stagnation Total")
+            f.BTN_Sort.PerformClick()
+            Application.DoEvents()
+
+            Assert.Equal("2", FORMOutput.GRDLST_JunctionOutput(0).TextMatrix(1, 0).Trim())
+            Assert.Empty(Application.OpenForms.OfType(Of CancelForm)().Where(Function(c) c.Visible))
+        Finally
+            CloseSavedResults(file)
+        End Try
+    End Sub
+
+    ' A two-tank model run and saved with its results, then opened as the Viewer opens it.
+    Friend Shared Function OpenSavedResults() As String
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("OutputWindow" & Process.GetCurrentProcess().Id & ".aro")
+        Dim file As String = ProjectPathName
+        ProjectName = file
+        WriteBuildFile(0, 0, True, False, False)
+        SolverTests.NewModel()
+        ' The Viewer opens it in a program that has run nothing: the run's solver arrays are gone.
+        DH_In = Nothing
+        DH_Out = Nothing
+        ProjectName = file
+        OldProject()
+        Return file
+    End Function
+
+    Friend Shared Sub CloseSavedResults(ByVal file As String)
+        SolverTests.NewModel()
+        For Each f As String In Directory.GetFiles(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file) & "*")
+            System.IO.File.Delete(f)
+        Next
     End Sub
 
 End Class
