@@ -107,3 +107,34 @@ Public Class OutputControlTests
     End Sub
 
 End Class
+
+' Edit > Transfer Results to Initial on a model opened with its results: answered Yes, the pipe's
+' initial flow guess takes its flow and the tanks' initial pressure and temperature their results.
+Public Class TransferResultsTests
+
+    <Fact>
+    Public Sub TransferResultsSetsInitialGuesses()
+        TestProgram.SetUpProgram()
+        Dim file As String = OutputWindowTests.OpenSavedResults()
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f IsNot Nothing Then f.DialogResult = DialogResult.Yes
+                               End Sub
+        Try
+            timer.Start()
+            FORMMDI.MNU_EditTransfer()
+            timer.Stop()
+
+            Assert.Equal(PipeObj(1).OutputFlowPipe, PipeObj(1).InitialFlow, 4)
+            Assert.Equal("lbm/sec", PipeObj(1).InitialFlowUnits)
+            Assert.Equal(50, JctObj(1).InitialPressure, 2)
+            Assert.Equal(70, JctObj(1).InitialTemperature, 1)
+        Finally
+            timer.Dispose()
+            OutputWindowTests.CloseSavedResults(file)
+        End Try
+    End Sub
+
+End Class
