@@ -217,6 +217,13 @@ Partial Friend Class GraphForm
         Dim bmpRect As Rectangle = Graph.pnlMultiGraph.ClientRectangle
         Dim bmp As Bitmap = New Bitmap(bmpRect.Width, bmpRect.Height, Imaging.PixelFormat.Format32bppRgb)
         Graph.pnlMultiGraph.DrawToBitmap(bmp, bmpRect)
+        ' Mono's DrawToBitmap paints no child controls: each graph's chart is drawn in at its place.
+        Using gr As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp), ms As New IO.MemoryStream
+            For Each g As GraphForm In graphs
+                ms.SetLength(0) : g.GRA_Data.ExportToImage(ms, Imaging.ImageFormat.Png)
+                gr.DrawImage(Image.FromStream(ms), Graph.pnlMultiGraph.PointToClient(g.GRA_Data.PointToScreen(Point.Empty)))
+            Next
+        End Using
 
         Return bmp
     End Function
