@@ -79,8 +79,11 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
         Public ReadOnly Property Properties As New DocumentGroupProperties()
 
-        ''' <summary>How this group shares space with the group before it (Vertical: side by side).</summary>
+        ''' <summary>How this group shares space with the group it was split off (Vertical: side by side).</summary>
         Friend Property SplitOrientation As Orientation = Orientation.Vertical
+
+        ''' <summary>The groups split off this one, in order: the first takes its half of the whole space.</summary>
+        Friend ReadOnly Splits As New List(Of DocumentGroup)
 
         ''' <summary>The document whose tab is selected in this group.</summary>
         Public ReadOnly Property SelectedDocument As Document
@@ -605,37 +608,25 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Next
         End Sub
 
-        ''' <summary>Places the group tab controls (nested split panes, each group splitting the space of the one before it) and the header-button strip in the host.</summary>
+        ''' <summary>Places the group tab controls (nested split panes: each group shares the space of the group it was split off) and the header-button strip in the host.</summary>
         Friend Sub LayoutHost()
             If _host Is Nothing Then Return
             For Each g In _groups
                 If g.Tabs IsNot Nothing Then ApplyHeader(g.Tabs)
             Next
-            Dim shown = _groups.Where(Function(g) g.Tabs IsNot Nothing AndAlso (g Is _groups(0) OrElse g.Tabs.TabPages.Count > 0)).ToList()
             _host.SuspendLayout()
-            ' Take the tab controls out of the old panes, then drop the panes.
-            For Each g In shown
-                g.Tabs.Parent = Nothing
+            ' Take every tab control out of the old panes, then drop the panes.
+            For Each g In _groups
+                If g.Tabs IsNot Nothing Then g.Tabs.Parent = Nothing
             Next
             For Each sc In _splits
                 sc.Parent = Nothing
                 sc.Dispose()
             Next
             _splits.Clear()
-            Dim area As Control = _host
-            For i = 0 To shown.Count - 1
-                Dim tabs = shown(i).Tabs
-                If i = shown.Count - 1 Then
-                    area.Controls.Add(tabs)
-                    tabs.BringToFront()
-                Else
-                    Dim sc As New SplitContainer() With {.Dock = DockStyle.Fill, .Orientation = shown(i + 1).SplitOrientation}
-                    area.Controls.Add(sc)
-                    sc.BringToFront()
-                    _splits.Add(sc)
-                    sc.Panel1.Controls.Add(tabs)
-                    area = sc.Panel2
-                End If
+            If _groups.Count > 0 AndAlso _groups(0).Tabs IsNot Nothing Then PlaceGroup(_groups(0), _host, 0)
+            For Each g In _groups
+                If g.Tabs IsNot Nothing Then ShowSelectedPage(g.Tabs)
             Next
             _host.ResumeLayout()
             For Each sc In _splits
@@ -653,6 +644,45 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             _headerStrip.Visible = _groupDefaults.ShowTabHeader AndAlso _headerStrip.Items.Count > 0
             _headerStrip.Dock = If(_groupDefaults.HeaderLocation = DevExpress.XtraTab.TabHeaderLocation.Bottom, DockStyle.Bottom, DockStyle.Top)
             _headerStrip.SendToBack()
+        End Sub
+
+        ''' <summary>Mono's TabControl hides each page it is given and keeps its selected index when a page is
+        ''' inserted in front: the page now selected there stays hidden. The selected page is shown (through
+        ''' SetVisibleCore: Mono's TabPage.Visible setter does nothing).</summary>
+        Private Shared Sub ShowSelectedPage(tabs As TabControl)
+            Dim page = tabs.SelectedTab
+            If page Is Nothing OrElse page.Visible OrElse Not tabs.Visible Then Return
+            GetType(Control).GetMethod("SetVisibleCore", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page, New Object() {True})
+        End Sub
+
+        Private Function IsShown(g As DocumentGroup) As Boolean
+            Return g.Tabs IsNot Nothing AndAlso (g Is _groups(0) OrElse g.Tabs.TabPages.Count > 0)
+        End Function
+
+        ''' <summary>The shown groups split off a group (those of a group not shown stand in its place).</summary>
+        Private Function ShownSplits(g As DocumentGroup) As List(Of DocumentGroup)
+            Dim result As New List(Of DocumentGroup)
+            For Each k In g.Splits
+                If IsShown(k) Then result.Add(k) Else result.AddRange(ShownSplits(k))
+            Next
+            Return result
+        End Function
+
+        ''' <summary>Places a group and the groups split off it from the index first on: that split takes
+        ''' the second half of the area, the group with its later splits the first.</summary>
+        Private Sub PlaceGroup(g As DocumentGroup, area As Control, first As Integer)
+            Dim kids = ShownSplits(g)
+            If first >= kids.Count Then
+                area.Controls.Add(g.Tabs)
+                g.Tabs.BringToFront()
+                Return
+            End If
+            Dim sc As New SplitContainer() With {.Dock = DockStyle.Fill, .Orientation = kids(first).SplitOrientation}
+            area.Controls.Add(sc)
+            sc.BringToFront()
+            _splits.Add(sc)
+            PlaceGroup(g, sc.Panel1, first + 1)
+            PlaceGroup(kids(first), sc.Panel2, 0)
         End Sub
 
         Private Sub ApplyHeader(tabs As TabControl)
@@ -740,6 +770,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Finally
                 _selectingByCode = False
             End Try
+            ShowSelectedPage(tabs)
             SetActive(doc)
             Return True
         End Function
@@ -992,6 +1023,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Finally
                 _selectingByCode = False
             End Try
+            ShowSelectedPage(tabs)
             Dim group = GroupOf(doc)
             If group IsNot Nothing AndAlso TypeOf doc Is Document Then
                 Dim d = CType(doc, Document)
@@ -1028,6 +1060,14 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         Private Sub DropEmptyGroups()
             For Each g In _groups.Skip(1).ToArray()
                 If g.Items.Count = 0 Then
+                    ' The groups split off it take its place among the splits of its own parent.
+                    Dim parent = _groups.FirstOrDefault(Function(x) x.Splits.Contains(g))
+                    If parent IsNot Nothing Then
+                        Dim i = parent.Splits.IndexOf(g)
+                        parent.Splits.RemoveAt(i)
+                        parent.Splits.InsertRange(i, g.Splits)
+                    End If
+                    g.Splits.Clear()
                     g.Tabs?.Dispose()
                     g.Tabs = Nothing
                     _groups.Remove(g)
@@ -1044,6 +1084,8 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Dim target As New DocumentGroup() With {.SplitOrientation = orientation}
             MakeTabs(target)
             _groups.Insert(If(source Is Nothing, _groups.Count, _groups.IndexOf(source) + 1), target)
+            Dim splitOf = If(source, _groups(0))
+            splitOf.Splits.Add(target)
             MoveToGroup(doc, target)
             ActivateDoc(doc)
             Return True
