@@ -549,23 +549,11 @@ Friend Class CFluid
     End Sub
 
     ''' <summary>
-    ''' Copies the property data; name, database and read-only flags stay this fluid's unless
-    ''' CopyName (name and alias) or CopySource (database and read-only flag) says otherwise.
+    ''' Copies the whole fluid, its name included (a copied system or scenario keeps its fluids);
+    ''' the two flags, named as BuildData's, change nothing here.
     ''' </summary>
-    Public Sub CopyMeFromFluidData(ByRef Other As CFluid, Optional ByVal CopyName As Boolean = False, Optional ByVal CopySource As Boolean = False)
-        Dim KeepName As String = FluidName
-        Dim KeepAlias As String = FluidNameAlias
-        Dim KeepDB As Integer = DBSourceNum
-        Dim KeepReadOnly As Boolean = FluidReadOnly
+    Public Sub CopyMeFromFluidData(ByRef Other As CFluid, Optional ByVal CustomOnly As Boolean = False, Optional ByVal ForScenario As Boolean = False)
         CopyMeFrom(Other)
-        If Not CopyName Then
-            FluidName = KeepName
-            FluidNameAlias = KeepAlias
-        End If
-        If Not CopySource Then
-            DBSourceNum = KeepDB
-            FluidReadOnly = KeepReadOnly
-        End If
     End Sub
 
     ' Property indexes as GlobalMod.fluidPropertyTypeEnum numbers them: 0 density, 1 viscosity,

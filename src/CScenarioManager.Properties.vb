@@ -27,6 +27,8 @@ Partial Friend Class CScenarioManager
             Return mvarCurrentPathName
         End Get
         Set(ByVal Value As String)
+            ' The scenario a load leaves is the one Last Scenario goes back to.
+            If Value <> mvarCurrentPathName Then mvarLastScenario = mvarCurrentPathName
             mvarCurrentPathName = Value
         End Set
     End Property

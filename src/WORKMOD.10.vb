@@ -568,6 +568,7 @@ SetIsoProperty:
 
         Do Until done
             objs = CType(diagram.PickObjectsInRectangle(True, True, jct.Image.Bounds, Northwoods.Go.GoPickInRectangleStyle.AnyIntersectsBounds, Nothing, 100), Northwoods.Go.GoCollection)
+            done = True
             For Each goObj In objs
                 If TypeOf goObj Is AFTDiagramJunction Then
                     If goObj Is jct Then
@@ -602,7 +603,7 @@ SetIsoProperty:
                                 Next
                             End If
                             ' After a move the pick is redone from the new position; a pass that
-                            ' moves nothing sets done and ends the loop.
+                            ' moves nothing (or picks nothing) ends the loop.
                             done = False
                             Exit For
                         End If
