@@ -268,6 +268,9 @@ Partial Friend Class MDI_Form
         ' before Application.Exit starts closing forms.
         If Cancel Then Exit Sub
         ApplicationExiting = True
+        ' The start's context still names a form of the start as its main form; Application.Exit
+        ' disposes it, and the loop's quit message, sent to that form, would be lost.
+        My.Application.ApplicationContext.MainForm = Nothing
         Application.Exit()
     End Sub
 
