@@ -215,6 +215,7 @@ Partial Friend Class CScenario
         '**Visual Preferences
         mvarParentVRData.Initialize()
         ResetVRSettings(mvarParentVRData)
+        Read_INI_VisualPref(0, mvarParentVRData)
         '**arrow Optimization Settings Preferences
         mvarParentOptCtrl.Initialize()
         LoadOptControlDefaults(mvarParentOptCtrl, False, False, False, True)

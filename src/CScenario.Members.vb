@@ -857,6 +857,27 @@ Partial Friend Class CScenario
             Lines.Add("InOutType", ToSTR(.CurrentVRImage))
             Lines.Add("VROutputFilter", ToSTR(.VRParamFilter(1)))
             Lines.Add("VRInputFilter", ToSTR(.VRParamFilter(0)))
+            ' Each group's picked parameters as BuildVRControlData reads them back (output: image 1, and
+            ' input: image 0, for pipes and junctions): "count,id,..." and "count,units,...".
+            Dim Groups() As VisualOptionsForm.OutputParamGroupEnum = {VisualOptionsForm.OutputParamGroupEnum.paramGroupPipe, VisualOptionsForm.OutputParamGroupEnum.paramGroupSlurry, VisualOptionsForm.OutputParamGroupEnum.paramGroupPipeSizing, VisualOptionsForm.OutputParamGroupEnum.paramGroupJct, VisualOptionsForm.OutputParamGroupEnum.paramGroupPmpSmry, VisualOptionsForm.OutputParamGroupEnum.paramGroupValveSmry, VisualOptionsForm.OutputParamGroupEnum.paramGroupHexSmry, VisualOptionsForm.OutputParamGroupEnum.paramGroupTankSmry}
+            Dim GroupNames() As String = {"Pipe", "PipeSlurry", "PipeSizing", "Jct", "Pump", "Valve", "HEX", "Tank"}
+            For G As Integer = 0 To Groups.Length - 1
+                For Image As Integer = 0 To 1
+                    Dim Num() As Integer = .GetVRNumGroupArray(Groups(G))
+                    If (Image = 1 OrElse GroupNames(G) = "Pipe" OrElse GroupNames(G) = "Jct") AndAlso Num(Image) > 0 Then
+                        Dim IDs(,) As Integer = .GetVRParamIDGroupArray(Groups(G))
+                        Dim Units(,) As String = .GetVRUnitsGroupArray(Groups(G))
+                        Dim U As String = ToSTR(Num(Image))
+                        S = ToSTR(Num(Image))
+                        For I = 1 To Num(Image)
+                            S = S & "," & ToSTR(IDs(Image, I))
+                            U = U & "," & Units(Image, I)
+                        Next I
+                        Lines.Add("VR" & GroupNames(G) & If(Image = 1, "Output", "Input"), S)
+                        Lines.Add("VR" & GroupNames(G) & If(Image = 1, "Output", "Input") & "Units", U)
+                    End If
+                Next Image
+            Next G
             Lines.Add("VRTitleLocation", ToSTR(.VRTitleX) & "," & ToSTR(.VRTitleY))
             Lines.Add("VRLegendLocation", ToSTR(.VRLegendX) & "," & ToSTR(.VRLegendY))
             Lines.Add("AnimateOn", CBooleanWrite(.AnimateOn))

@@ -99,6 +99,7 @@ Partial Module GRAPHICS
         FORMVisual.DiagramVR.BackgroundImage = Nothing
         FORMVisual.PIC_TimeStep.Visible = False
         FORMVisual.DiagramVR.Invalidate()
+        FORMVisual.ContentExists = False
     End Sub
 
 End Module

@@ -145,6 +145,9 @@ Partial Friend Class MDI_Form
                ((VisualOutput.NumTotalParams(VisualOutput.CurrentVRImage) < 1 And Not VisualOutput.VRCtrlOpened(VisualOutput.CurrentVRImage)) And _
                Not ((VisualOutput.CurrentVRImage = 2) And VisualOutput.AnimateOn)) Then
                 MNU_ViewVisualReport(False)
+            ElseIf wndw = PrimaryWindowEnum.VISUAL_REPORT_WINDOW AndAlso Not FORMVisual.ContentExists AndAlso VisualOutput.CurrentVRImage >= 0 AndAlso VisualOutput.NumTotalParams(VisualOutput.CurrentVRImage) > 0 Then
+                ' A report whose picks came with the model is built when its window is shown.
+                DisplayVisualReport(True, -1)
             End If
 
         Catch ex As Exception

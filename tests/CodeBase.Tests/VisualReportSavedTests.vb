@@ -1,0 +1,36 @@
+' The Viewer's visual report of a model saved with its results and report picks: the run's pipe
+' mass flow in lbm/sec with 3 digits is picked (as the Visual Report Control's Show keeps it), the
+' model is saved and opened again, and the Visual Report tab shows the pipe's label with its flow.
+Public Class VisualReportSavedTests
+
+    <Fact>
+    Public Sub SavedReportPicksShowWhenTheModelOpens()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("VisualReportSaved" & Process.GetCurrentProcess().Id & ".aro")
+        Dim file As String = ProjectPathName
+        Try
+            With VisualOutput
+                .CurrentVRImage = 1
+                .Digits = 3
+                .NumPipeParams(1) = 1
+                .PipeParameters(1, 1) = CInt(OP_PIPE.MassFlowRate)
+                .PipeUnits(1, 1) = "lbm/sec"
+            End With
+            ProjectName = file
+            WriteBuildFile(0, 0, True, False, False)
+            SolverTests.NewModel()
+            ProjectName = file
+            OldProject()
+
+            FORMMDI.SetActiveForm(FORMVisual)
+            Application.DoEvents()
+
+            Assert.Equal(3, VisualOutput.Digits)
+            Assert.Equal("P1" & vbCrLf & "m'=1.32 lbm/sec", FORMVisual.LBL_ObjText(PipeObj(1).VRIndex).Text.TrimEnd())
+        Finally
+            OutputWindowTests.CloseSavedResults(file)
+        End Try
+    End Sub
+
+End Class
