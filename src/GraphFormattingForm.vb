@@ -58,12 +58,22 @@ Partial Friend Class GraphFormattingForm
             End If
             CHK_Legend.Checked = (ch.Legend.Visibility <> DevExpress.Utils.DefaultBoolean.False)
             For i As Integer = 0 To ch.Series.Count - 1
-                LST_Series.Items.Add(ch.Series(i).Name)
+                ' A series is known by the text of its legend entry (the graph's series carry no name).
+                LST_Series.Items.Add(If(String.IsNullOrEmpty(ch.Series(i).LegendText), ch.Series(i).Name, ch.Series(i).LegendText))
             Next
         Finally
             Loading = False
         End Try
     End Sub
+
+    ''' <summary>Escape closes the window when it is shown as a dialog.</summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If keyData = Keys.Escape AndAlso Me.Modal Then
+            Me.Close()
+            Return True
+        End If
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
 
     ''' <summary>Reloads the panel after the graph list changed.</summary>
     Friend Sub reInitAll()
