@@ -138,3 +138,29 @@ Public Class TransferResultsTests
     End Sub
 
 End Class
+
+' File > Save Output As on a model opened with its results, after the Output tab is clicked: the
+' file holds the pipe table with the pipe's flow and the junction table, as the window shows them.
+Public Class SaveOutputTests
+
+    <Fact>
+    Public Sub SavedOutputHoldsThePipeFlow()
+        TestProgram.SetUpProgram()
+        Dim file As String = OutputWindowTests.OpenSavedResults()
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "SaveOutput" & Process.GetCurrentProcess().Id & ".txt")
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Application.DoEvents()
+            SaveOutputFile(saved, PrimaryWindowEnum.OUTPUT_WINDOW)
+
+            Dim text As String = System.IO.File.ReadAllText(saved)
+            Assert.Contains("*** Pipe Output Table", text)
+            Assert.Contains("*** All Junction Table", text)
+            Assert.Matches("\n +1 +Pipe +" & PipeObj(1).OutputFlowPipe.ToString("0.000").Replace(".", "\.") & " ", text)
+        Finally
+            System.IO.File.Delete(saved)
+            OutputWindowTests.CloseSavedResults(file)
+        End Try
+    End Sub
+
+End Class
