@@ -204,8 +204,8 @@ Namespace Northwoods.Go
         Friend Property ShadowOffset As New SizeF(5, 5)
         ''' <summary>Below this scale objects may paint simplified ("greeked").</summary>
         Public Property PaintGreekScale As Single = 0.5F
-        ''' <summary>Below this scale no objects are painted.</summary>
-        Public Property PaintNothingScale As Single = 0.1F
+        ''' <summary>Below this scale no objects are painted; by default none is set, since the workspace zooms down to 1 % and fits any drawing (the visual report sets its own 0.1).</summary>
+        Public Property PaintNothingScale As Single = 0.0F
         Public Property CompositingQuality As CompositingQuality = CompositingQuality.Default
         Public Property InterpolationMode As InterpolationMode = InterpolationMode.Default
         Public Property ImageList As ImageList
