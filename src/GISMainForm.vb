@@ -396,6 +396,9 @@ NextFile:
         PathButton.Tag = CellRow.ToString()
         PathButton.Text = "Select..."
         PathButton.Width = 50
+        ' The row takes the button's height: Mono draws no text on a button shorter than its
+        ' text with the button's margins, and the hosted button is sized to its cell.
+        GISFileGrid.RowHeight(CellRow) = PathButton.Height
 
         'Add the event handler for the button click
         AddHandler PathButton.Click, AddressOf Button_Click
