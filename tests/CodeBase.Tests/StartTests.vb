@@ -9,7 +9,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartShowsTheMainWindow()
-        Assert.True(RunUntilWindow("", " - Untitled"), "the main window was not shown")
+        ' The start makes the workspace the primary window, which names it in the title.
+        Assert.True(RunUntilWindow("", " - Untitled (Workspace)"), "the main window was not shown")
     End Sub
 
     ' Opening a model: the program started with a model file on its command line reads it and
