@@ -1,5 +1,5 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them; their values are the bookmark object types CBookmark reads and View > Set Bookmark stores (junction 1, pipe 2).
 Public Enum MyObjectType
-    OBJJuntion
-    OBJPipe
+    OBJJuntion = 1
+    OBJPipe = 2
 End Enum
