@@ -3,7 +3,7 @@ Imports System.Reflection
 
 ' The workspace's tools as the user works them, on two tanks placed as the workspace places them
 ' (tank 1 at 100,100, tank 2 at 500,100): the pipe tool dragged from one tank to the other, a
-' rubber band over both, Find, View > Zoom Fit, Arrange > Snap to Grid and Rotate Selection Right,
+' rubber band over both, Find and its bookmarks, View > Zoom Fit, Arrange > Snap to Grid and Rotate Selection Right,
 ' the Group Manager and Edit > Global Junction Edit. Windows the jobs open are worked from a
 ' timer, as the user works them.
 Public Class WorkspaceToolTests
@@ -84,6 +84,41 @@ Public Class WorkspaceToolTests
 
         Dim selected As Boolean = JctObj(2).Selected
         Dim inView As Boolean = FORMWorkspace.DiagramWS.DocExtent.Contains(New PointF(JctObj(2).CenterX, JctObj(2).CenterY))
+        FORMWorkspace.DiagramWS.DocScale = 1
+        SolverTests.NewModel()
+
+        Assert.True(selected, "junction 2 is not selected")
+        Assert.True(inView, "junction 2 is not in view")
+    End Sub
+
+    ' Find's Add bookmarks junction 2; View > Next Bookmark then selects it and brings it into view.
+    <Fact>
+    Public Sub BookmarkAddedInFindIsReachedByNext()
+        TestProgram.SetUpProgram()
+        TwoTanks()
+        Dim number As String = CStr(JctObj(2).Number)
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim find As FindFrm = Application.OpenForms.OfType(Of FindFrm)().FirstOrDefault()
+                                   If find Is Nothing Then Return
+                                   find.OPT_Type_Junction.Checked = True
+                                   find.TXT_Number.Text = number
+                                   find.BTN_AddBookmark.PerformClick()
+                                   find.BeginInvoke(New MethodInvoker(AddressOf find.BTN_Cancel.PerformClick))
+                               End Sub
+        timer.Start()
+        Call New FindFrm().ShowFind(FORMMDI)
+        timer.Stop()
+        timer.Dispose()
+        FORMWorkspace.DiagramWS.DocScale = 4
+        FORMWorkspace.DiagramWS.DocPosition = New PointF(0, 0)
+
+        ClickMenu(FORMMDI.TB_VIEW_BOOKMARK_NEXT)
+
+        Dim selected As Boolean = JctObj(2).Selected
+        Dim inView As Boolean = FORMWorkspace.DiagramWS.DocExtent.Contains(New PointF(JctObj(2).CenterX, JctObj(2).CenterY))
+        COMPDATA.Bookmarks.ClearAllBookmarks()
         FORMWorkspace.DiagramWS.DocScale = 1
         SolverTests.NewModel()
 
