@@ -270,9 +270,9 @@ Partial Module SolveMod
             Err.Clear()
             Ext = "dat"
             i = ProjectPathName.Length - 1
-            ' This scans back to the last backslash. FolderPath stops before it, which is why "\"
-            ' is added when the scenario name is joined.
-            Do While ProjectPathName.Substring(i, 1) <> "\"
+            ' This scans back to the last backslash (or slash). FolderPath stops before it, which is
+            ' why "\" is added when the scenario name is joined.
+            Do While ProjectPathName.Substring(i, 1) <> "\" And ProjectPathName.Substring(i, 1) <> "/"
                 i = i - 1
             Loop
             FolderPath = ProjectPathName.Substring(0, i)
@@ -288,7 +288,7 @@ Partial Module SolveMod
                 ' run reuse it.
                 COMPDATA.ScenarioMgr.ActiveScenario.ScenarioOutputFileName = CommonStrings.FileNameWithoutExtension(OutputFilePathName)
                 GlobalMod.OutputFileName = COMPDATA.ScenarioMgr.ActiveScenario.ScenarioOutputFileName
-                OutputFilePathName = FolderPath & OutputFilePathName
+                OutputFilePathName = FolderPath & "\" & OutputFilePathName
                 Dialog.SaveOutputFile(OutputFilePathName, 3)
             End If
         End If
@@ -296,7 +296,7 @@ Partial Module SolveMod
         If BatchFlagSavePDFFile Then
             Ext = "pdf"
             i = ProjectPathName.Length - 1
-            Do While ProjectPathName.Substring(i, 1) <> "\"
+            Do While ProjectPathName.Substring(i, 1) <> "\" And ProjectPathName.Substring(i, 1) <> "/"
                 i = i - 1
             Loop
             FolderPath = ProjectPathName.Substring(0, i)
@@ -315,7 +315,7 @@ Partial Module SolveMod
                 OutputFilePathName = SavedFilePathName
                 COMPDATA.ScenarioMgr.ActiveScenario.ScenarioOutputFileName = CommonStrings.FileNameWithoutExtension(OutputPDFFilePathName)
                 GlobalMod.OutputFileName = COMPDATA.ScenarioMgr.ActiveScenario.ScenarioOutputFileName
-                OutputPDFFilePathName = FolderPath & OutputPDFFilePathName
+                OutputPDFFilePathName = FolderPath & "\" & OutputPDFFilePathName
                 Dialog.SaveOutputPDFFile(OutputPDFFilePathName)
             End If
         End If

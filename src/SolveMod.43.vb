@@ -240,6 +240,11 @@ HandleError:
         ' Project-file runs leave the last model loaded, so the workspace is reset to a new empty
         ' project.
         If BatchRunTypeSelected = BatchRunTypeEnum.ProjectFileList Then
+            ' The last model's lock file goes with it, as File > New removes it.
+            If System.IO.File.Exists(ProjectPathNameLocked(ProjectPathName)) Then
+                System.IO.File.SetAttributes(ProjectPathNameLocked(ProjectPathName), IO.FileAttributes.Normal)
+                Kill(ProjectPathNameLocked(ProjectPathName))
+            End If
             Call WORKMOD.ClearModelObjects()            'init TGO to be just the valve
             Call GRAPHICS.ClearOutputWindows(False, False, False, False, False)
             Call WORKMOD.InitializeProjectObjects()
