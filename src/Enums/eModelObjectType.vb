@@ -1,5 +1,6 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them, with the numbers its callers pass for them (FindParentArrayIndex(1, …)
+' for a junction, (2, …) for a pipe, as FindObjIndexInScenarioList numbers them).
 Public Enum eModelObjectType
-    CJunction
-    CPipe
+    CJunction = 1
+    CPipe = 2
 End Enum

@@ -1,7 +1,9 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them. JUNCT and Pipe take the numbers CScenarioManager.MergeData and
+' CScenario.FindObjIndexInScenarioList give junctions (1) and pipes (2); PipeType and JctType those
+' SelectSpecialForm reads (2 pipes only, 3 junctions only).
 Public Enum eObjectType
-    JUNCT
-    Pipe
-    PipeType
-    JctType
+    JUNCT = 1
+    Pipe = 2
+    PipeType = 2
+    JctType = 3
 End Enum
