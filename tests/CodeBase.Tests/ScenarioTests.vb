@@ -1,0 +1,59 @@
+Imports System.IO
+
+' A scenario switch with results, through the scenario manager's own routines: a two-tank model is
+' run, a child scenario is made from the base as the Scenario Manager's Create Child makes it
+' (results kept), and it is loaded as the manager's Load Scenario loads it: the child shows the
+' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base.
+Public Class ScenarioTests
+
+    <Fact>
+    Public Sub ChildScenarioLoadsWithItsJunctionsAndLastScenarioGoesBack()
+        TestProgram.SetUpProgram()
+        ' The units notice the test model's fluid data brings up on each load is closed as the
+        ' user does.
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        If TypeOf f Is GeneralOptionsForm Then f.Close() : Exit For
+                                    Next
+                                End Sub
+        Closer.Start()
+        Try
+            SolverTests.BuildTwoTanksModel()
+            FORMMDI(ChecklistEnum.checkListDefinePipesJcts) = AreAllObjDefined()
+            SolverTests.RunAsBatch("ScenarioTests" & Process.GetCurrentProcess().Id & ".aro")
+            Dim Flow As Double = PipeObj(1).OutputFlowPipe
+
+            Dim BasePath As String = ScenarioMgr.CurrentPathName
+            Dim ChildPath As String = BasePath & ScenarioMgr.ScenarioPathSeparator & "High Pressure"
+            ScenarioMgr.UpdateCurrentScenario(True)
+            ScenarioMgr.AddScenario("High Pressure", ChildPath, BasePath, "", 0, False, False, 0, 0, False)
+            Dim Child As Integer = ScenarioMgr.GetScenarioIndex(ChildPath)
+            ScenarioMgr.Scenario(Child).CopyMeFrom(ScenarioMgr.Scenario(1), False)
+            ScenarioMgr.SetRawDataRefForScenarios(Child)
+            ScenarioMgr.Scenario(Child).CopyArchiveDataFrom(1)
+
+            ScenarioMgr.UpdateCurrentScenario(True)
+            FORMWorkspace.ClearLastView()
+            ScenarioMgr.CurrentPathName = ChildPath
+            ScenarioMgr.LoadNewScenario(ChildPath, False)
+
+            Assert.Equal(ChildPath, ScenarioMgr.CurrentPathName)
+            Assert.Equal(2, MaxJctIndex)
+            Assert.True(AreAllObjDefined(), "the child scenario's junctions are not all defined")
+            Assert.True(CBool(OutputData.IsThereOutput), "the child scenario shows no results")
+            Assert.Equal(Flow, PipeObj(1).OutputFlowPipe, 6)
+
+            FORMMDI.MNU_ViewLastScenario()
+            Assert.Equal(BasePath, ScenarioMgr.CurrentPathName)
+            Assert.Equal(2, MaxJctIndex)
+        Finally
+            Closer.Stop()
+            SolverTests.NewModel()
+            For Each f As String In Directory.GetFiles(Path.GetTempPath(), "ScenarioTests" & Process.GetCurrentProcess().Id & "*")
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+End Class
