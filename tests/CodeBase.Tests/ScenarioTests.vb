@@ -3,7 +3,8 @@ Imports System.IO
 ' A scenario switch with results, through the scenario manager's own routines: a two-tank model is
 ' run, a child scenario is made from the base as the Scenario Manager's Create Child makes it
 ' (results kept), and it is loaded as the manager's Load Scenario loads it: the child shows the
-' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base.
+' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base
+' and then to the child again, with the model's two junctions and one pipe.
 Public Class ScenarioTests
 
     <Fact>
@@ -47,6 +48,11 @@ Public Class ScenarioTests
             FORMMDI.MNU_ViewLastScenario()
             Assert.Equal(BasePath, ScenarioMgr.CurrentPathName)
             Assert.Equal(2, MaxJctIndex)
+            ' And to the child again: its stored records still find their parent's objects.
+            FORMMDI.MNU_ViewLastScenario()
+            Assert.Equal(ChildPath, ScenarioMgr.CurrentPathName)
+            Assert.Equal(2, MaxJctIndex)
+            Assert.Equal(1, MaxPipeIndex)
         Finally
             Closer.Stop()
             SolverTests.NewModel()
