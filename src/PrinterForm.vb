@@ -1,4 +1,4 @@
-''' <summary>
+﻿''' <summary>
 ''' Print preview for the current diagram or report. It also exports straight to PDF when the page
 ''' configuration asks for it.
 ''' </summary>
@@ -500,17 +500,26 @@ Partial Friend Class PrinterForm
 
 #Region "ExportFile"
     ''' <summary>
-    ''' In PDF export mode the form only exports and closes. DoEvents lets the form paint and the
-    ''' viewer build its pages before ExportToPdf runs. Closing still goes through FormClosing, so
+    ''' In PDF or picture export mode the form only exports and closes; without a file name it asks
+    ''' for one first, and the name is not kept for the next export. DoEvents lets the form paint and the viewer build its pages before the export
+    ''' runs. Closing still goes through FormClosing, so
     ''' the page settings are saved.
     ''' </summary>
     Private Sub PrinterForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         If Diagram.AFTPageConfiguration.ExportAs = ExportEnum.pdf Then
             Application.DoEvents()
+            If Diagram.AFTPageConfiguration.Filename = "" Then Diagram.AFTPageConfiguration.Filename = GetExportName(0)
             Dim pdfOptions As New DevExpress.XtraPrinting.PdfExportOptions()
             pdfOptions.ImageQuality = DevExpress.XtraPrinting.PdfJpegImageQuality.Highest
             pdfOptions.PdfACompatibility = DevExpress.XtraPrinting.PdfACompatibility.PdfA1b
-            DocumentViewer.PrintingSystem.ExportToPdf(Diagram.AFTPageConfiguration.Filename, pdfOptions)
+            If Diagram.AFTPageConfiguration.Filename <> "" Then DocumentViewer.PrintingSystem.ExportToPdf(Diagram.AFTPageConfiguration.Filename, pdfOptions)
+            Diagram.AFTPageConfiguration.Filename = ""
+            Me.Close()
+        ElseIf Diagram.AFTPageConfiguration.ExportAs = ExportEnum.jpg Then
+            Application.DoEvents()
+            If Diagram.AFTPageConfiguration.Filename = "" Then Diagram.AFTPageConfiguration.Filename = GetExportName(3)
+            If Diagram.AFTPageConfiguration.Filename <> "" Then DocumentViewer.PrintingSystem.ExportToImage(Diagram.AFTPageConfiguration.Filename, Drawing.Imaging.ImageFormat.Jpeg)
+            Diagram.AFTPageConfiguration.Filename = ""
             Me.Close()
         End If
 

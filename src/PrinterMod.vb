@@ -1,4 +1,4 @@
-Option Compare Text
+﻿Option Compare Text
 Option Explicit On
 
 Imports System.Windows.Forms
@@ -650,7 +650,7 @@ Module PrinterMod
         Dim diadescript As String
         Dim diaextension As String
         Dim diafilter As String
-        ' These codes are 0 PDF, 1 HTML and 2 RTF. They do not match ExportEnum, where pdf is 1.
+        ' These codes are 0 PDF, 1 HTML, 2 RTF and 3 JPEG. They do not match ExportEnum, where pdf is 1.
         ' Any other value writes to the log and returns an empty string.
         If ExportType = 0 Then
             diadescript = "Create Adobe PDF"
@@ -667,6 +667,11 @@ Module PrinterMod
             diafilter = "RTF (*.rtf)|*.rtf"
             diaextension = ".rtf"
             exporttext = "*.rtf"
+        ElseIf ExportType = 3 Then
+            diadescript = "Export Picture"
+            diafilter = "JPEG (*.jpg)|*.jpg"
+            diaextension = ".jpg"
+            exporttext = "*.jpg"
         Else
             Call WriteLog()
             Return result1

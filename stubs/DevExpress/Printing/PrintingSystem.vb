@@ -265,7 +265,7 @@ Namespace DevExpress.XtraPrinting
         End Sub
 
         ''' <summary>Writes the pages as images: one file for the first page, more files (name_2, name_3…) for the rest.</summary>
-        Friend Sub ExportToImage(path As String, format As ImageFormat)
+        Public Sub ExportToImage(path As String, format As ImageFormat)
             EnsurePages()
             For i = 0 To Pages.Count - 1
                 Dim target = If(i = 0, path, IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetFullPath(path)), IO.Path.GetFileNameWithoutExtension(path) & "_" & (i + 1) & IO.Path.GetExtension(path)))

@@ -1,0 +1,40 @@
+Imports System.IO
+
+' File > Export to PDF and File > Export Picture: the program, set up as its start sets it up behind its
+' checks, holds two tanks placed as the workspace places them, with the workspace the active window. The
+' menu's routine runs (MNU_FileExportPDF, MNU_FileExportPicture); the file is named as the file dialog
+' names it (the page configuration's file name, which GetExportName fills when it is empty). The print
+' preview exports its pages and closes: a PDF, and a JPEG picture, are written.
+Public Class ExportTests
+
+    Private Shared Function ExportWorkspace(ByVal Export As Action, ByVal Extension As String) As Byte()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Dim file As String = Path.Combine(Path.GetTempPath(), "ExportTests" & Process.GetCurrentProcess().Id & Extension)
+        Try
+            PrintPageConfigs(1).Filename = file
+            Export()
+            Assert.True(System.IO.File.Exists(file), "no file was written")
+            Assert.Equal("", PrintPageConfigs(1).Filename)
+            Return System.IO.File.ReadAllBytes(file)
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            FORMMDI.MNU_FileNew()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ExportToPdfWritesThePdf()
+        Dim bytes As Byte() = ExportWorkspace(Sub() FORMMDI.MNU_FileExportPDF(), ".pdf")
+        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
+    End Sub
+
+    <Fact>
+    Public Sub ExportPictureWritesAJpeg()
+        Dim bytes As Byte() = ExportWorkspace(Sub() FORMMDI.MNU_FileExportPicture(), ".jpg")
+        Assert.Equal({&HFF, &HD8}, bytes.Take(2).ToArray())
+    End Sub
+
+End Class
