@@ -483,8 +483,7 @@ Partial Friend Class MDI_Form
         Call PrintReport(ExportEnum.none)
     End Sub
     Friend Sub MNU_FilePrintSetup()
-        Dim PrinterFrm As New PrinterForm
-        PrinterFrm.ShowDialog()
+        Call PrintReport(ExportEnum.none)
 
     End Sub
     Friend Sub MNU_FilePrintSpecial()

@@ -126,6 +126,7 @@ Partial Class MDI_Form
         FORMMDI.MNU_FileExport()
 
       Case c Is tb_File_ExportOutputToExcel
+        FORMMDI.MNU_FileExport()
 
       Case c Is tb_File_ExportInput
         FORMMDI.MNU_FileExportInput()

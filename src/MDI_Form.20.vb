@@ -90,7 +90,7 @@ Partial Friend Class MDI_Form
         ExcelExportMgr.ExecuteExcelExport(Me, True, True)
     End Sub
 
-    Private Sub tb_ExcelExportForm_Click(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tb_tools_ExcelExportManager.ItemClick
+    Private Sub tb_ExcelExportForm_Click(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tb_tools_ExcelExportManager.ItemClick, tb_ExcelForm.ItemClick
         Dim ExcelExportManagerFORM As New ExcelExportManagerForm()
         ExcelExportManagerFORM.SetInitialInfo()
         ExcelExportManagerFORM.StartPosition = FormStartPosition.CenterScreen
