@@ -107,11 +107,11 @@ Partial Friend Module COMPDATA
             Exit Sub
         End If
         InputFileName = FORMMDI.CMDialogOpen.FileName
-        ' Every Err.Number check below depends on this. Outside EXE_Mode a failed cell read or
-        ' conversion does not raise; it leaves Err.Number set, and the column check that follows
-        ' turns it into chngerrExcelDataInvalid and clears it. In EXE_Mode errors propagate
-        ' instead.
-        If Not EXE_Mode Then
+        ' Every Err.Number check below depends on this. In EXE_Mode, as everywhere else in the
+        ' program, a failed cell read or conversion does not raise; it leaves Err.Number set, and
+        ' the column check that follows turns it into chngerrExcelDataInvalid and clears it.
+        ' Outside EXE_Mode errors propagate instead.
+        If EXE_Mode Then
             On Error Resume Next
         End If
         '***************************************************************************************
