@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 ' File > Export to PDF and File > Export Picture: the program, set up as its start sets it up behind its
 ' checks, holds two tanks placed as the workspace places them, with the workspace the active window. The
@@ -35,6 +36,37 @@ Public Class ExportTests
     Public Sub ExportPictureWritesAJpeg()
         Dim bytes As Byte() = ExportWorkspace(Sub() FORMMDI.MNU_FileExportPicture(), ".jpg")
         Assert.Equal({&HFF, &HD8}, bytes.Take(2).ToArray())
+    End Sub
+
+    ' File > Excel Export Manager... and File > Export Output to Excel...: each menu item, clicked as the menu
+    ' bar clicks it, opens its window (the export manager; the export window of the Model Data window).
+    <Fact>
+    Public Sub ExcelItemsOpenTheirWindows()
+        TestProgram.SetUpProgram()
+        Dim click As MethodInfo = GetType(DevExpress.XtraBars.BarItem).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim opened As New List(Of String)
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   opened.Add(f.GetType().Name)
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        Try
+            click.Invoke(FORMMDI.tb_ExcelForm, New Object() {FORMMDI.tb_ExcelForm.Links(0)})
+            Application.DoEvents()
+            Assert.Equal({"ExcelExportManagerForm"}, opened.ToArray())
+            FORMMDI.SetActiveForm(FORMInput)
+            click.Invoke(FORMMDI.tb_File_ExportOutputToExcel, New Object() {FORMMDI.tb_File_ExportOutputToExcel.Links(0)})
+            Application.DoEvents()
+            Assert.Equal({"ExcelExportManagerForm", "PrintFormatForm"}, opened.ToArray())
+        Finally
+            timer.Stop()
+            timer.Dispose()
+            FORMMDI.SetActiveForm(FORMWorkspace)
+        End Try
     End Sub
 
 End Class
