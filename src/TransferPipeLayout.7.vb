@@ -403,9 +403,11 @@ Partial Friend Class TransferPipeLayout
 
                             If UnitType = EPA_UnitType.Imperial Then
                                 .JTank.LiquidElevationUnits = "feet"
+                                .ElevationUnits = "feet"
                                 .JTank.DepthUnits = "feet"
                             Else
                                 .JTank.LiquidElevationUnits = "meters"
+                                .ElevationUnits = "meters"
                                 .JTank.DepthUnits = "meters"
                             End If
 
@@ -427,9 +429,11 @@ Partial Friend Class TransferPipeLayout
                             .JTank.LiquidElevation = CSng(pObj.EPAJct.tank.InitWaterLvl + pObj.EPAJct.tank.BottomElevation)
                             If UnitType = EPA_UnitType.Imperial Then
                                 .JTank.LiquidElevationUnits = "feet"
+                                .ElevationUnits = "feet"
 
                             Else
                                 .JTank.LiquidElevationUnits = "meters"
+                                .ElevationUnits = "meters"
                             End If
                             If pObj.EPAJct.tank.CurveID.Length = 0 Then
                                 .JTank.UseTankVolumeData = 0
