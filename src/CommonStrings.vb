@@ -718,8 +718,10 @@ Module CommonStrings
             End If
         ElseIf ActionType = 2 Or ActionType = 3 Then
             ' Example: scenario "12" against parent "12" appends an empty field ",", so unchanged
-            ' values stay blank; "14" against "12" appends ",14".
-            If TempString <> TempString2 Then
+            ' values stay blank; "14" against "12" appends ",14". A field neither side has (both
+            ' reads failed) is left out, as actions 1 and 4 leave it out when they read it back.
+            If ErrFlag > 0 And ErrFlag2 > 0 Then
+            ElseIf TempString <> TempString2 Then
                 OutString.Append("," & TempString)
                 DataUsed = datasourceEnum.datasourceScenario
             Else

@@ -4,7 +4,8 @@ Imports System.IO
 ' run, a child scenario is made from the base as the Scenario Manager's Create Child makes it
 ' (results kept), and it is loaded as the manager's Load Scenario loads it: the child shows the
 ' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base
-' and then to the child again, with the model's two junctions and one pipe.
+' and then to the child again, with the model's two junctions and one pipe; the child's own upper
+' tank pressure (80 psia, run again) comes back with its larger flow, the base's 50 psia with its own.
 Public Class ScenarioTests
 
     <Fact>
@@ -45,14 +46,26 @@ Public Class ScenarioTests
             Assert.True(CBool(OutputData.IsThereOutput), "the child scenario shows no results")
             Assert.Equal(Flow, PipeObj(1).OutputFlowPipe, 6)
 
+            ' The child's own value: its upper tank at 80 psia, run again.
+            JctObj(1).JTank.SurfacePressure = 80
+            DoFinalJctSpecXfer(1)
+            SolverTests.RunAsBatch("ScenarioTests" & Process.GetCurrentProcess().Id & ".aro")
+            Dim ChildFlow As Double = PipeObj(1).OutputFlowPipe
+            Assert.True(ChildFlow > Flow, "80 psia gives no larger flow")
+
             FORMMDI.MNU_ViewLastScenario()
             Assert.Equal(BasePath, ScenarioMgr.CurrentPathName)
             Assert.Equal(2, MaxJctIndex)
-            ' And to the child again: its stored records still find their parent's objects.
+            Assert.Equal(50, JctObj(1).JTank.SurfacePressure, 3)
+            Assert.Equal(Flow, PipeObj(1).OutputFlowPipe, 6)
+            ' And to the child again: its stored records still find their parent's objects, and
+            ' its own tank pressure and results come back.
             FORMMDI.MNU_ViewLastScenario()
             Assert.Equal(ChildPath, ScenarioMgr.CurrentPathName)
             Assert.Equal(2, MaxJctIndex)
             Assert.Equal(1, MaxPipeIndex)
+            Assert.Equal(80, JctObj(1).JTank.SurfacePressure, 3)
+            Assert.Equal(ChildFlow, PipeObj(1).OutputFlowPipe, 6)
         Finally
             Closer.Stop()
             SolverTests.NewModel()
