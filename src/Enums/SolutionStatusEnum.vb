@@ -1,9 +1,11 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them. The pipe statuses take the numbers SolveMod.41's static pressure
+' range checks test (8 computed elsewhere, 9 saturated, 10 transfer); a junction's 0 is normal
+' (SolveMod.62 sets 0 for an open leg); the rest follow in order of first use.
 Public Enum SolutionStatusEnum
-    StatusXfer
-    StatusComputedByNonAFT
-    StatusSaturated
-    solstatusNormal
+    StatusXfer = 10
+    StatusComputedByNonAFT = 8
+    StatusSaturated = 9
+    solstatusNormal = 0
     solstatus_Subcritical
     Flow_Into_Unset_Pres_BC_And_Blockage
     Flow_Into_Blockage

@@ -2,7 +2,8 @@ Imports System.IO
 
 ' Results on screen: the user opens a model saved with its results and then clicks the Output tab
 ' (the output window loads only then, under the docking stand-in). The window shows the general
-' results, the pipe table with the run's flow and the junction table, and no directions label.
+' results, the pipe table with the run's flow and inlet temperature and the junction table, and no
+' directions label.
 Public Class OutputWindowTests
 
     <Fact>
@@ -21,6 +22,9 @@ Public Class OutputWindowTests
                 Dim FlowCol As Integer = Enumerable.Range(1, .GRD_PipeOutput.Cols - 1).First(Function(c) .GRD_PipeOutput.TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith("Mass Flow Rate"))
                 Assert.Equal(PipeObj(1).OutputFlowPipe, CDbl(.GRD_PipeOutput.TextMatrix(1, FlowCol)), 3)
                 Assert.True(PipeObj(1).OutputFlowPipe > 1)
+                ' The inlet temperatures are the run's (a pipe of normal status withholds none).
+                Dim TCol As Integer = Enumerable.Range(1, .GRD_PipeOutput.Cols - 1).First(Function(c) .GRD_PipeOutput.TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith("T Stag. Inlet"))
+                Assert.Equal(PipeObj(1).OutputTemperatureStag(1) - 459.67, CDbl(.GRD_PipeOutput.TextMatrix(1, TCol)), 1)
                 Assert.True(.P3.Visible, "junction table not shown")
                 Assert.Equal(3, .GRDLST_JunctionOutput(0).Rows)
             End With
