@@ -19,8 +19,8 @@ Partial Friend Class GraphDataForm
 
 	''' <summary>
 	''' Fills GRAPHICS.NumSetTitles (slot 0 unused) with legend titles for the current graph usage
-	''' type. It also sets the graph and axis titles and the design-alert series visibility where
-	''' the usage type needs them.
+	''' type and gives each chart series its title. It also sets the graph and axis titles and the
+	''' design-alert series visibility where the usage type needs them.
 	''' </summary>
 	Private Sub SetDefaultLegend(ByRef ErrorFlag As Boolean)
 
@@ -741,6 +741,11 @@ Partial Friend Class GraphDataForm
 					GRAPHICS.NumSetTitles(TransHydTypeCounter + 1) = FORMGraph.GRA_Data.Series(TransHydTypeCounter).LegendText
 				Next
 		End Select
+		' Each series takes its title as tag and legend text.
+		For i = 1 To Math.Min(GRAPHICS.NumSetTitles.GetUpperBound(0), FORMGraph.GRA_Data.Series.Count)
+			FORMGraph.GRA_Data.Series(i - 1).Tag = GRAPHICS.NumSetTitles(i)
+			FORMGraph.GRA_Data.Series(i - 1).LegendText = GRAPHICS.NumSetTitles(i)
+		Next
 	End Sub
 
 #End Region

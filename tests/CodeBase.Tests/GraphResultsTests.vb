@@ -25,6 +25,7 @@ Public Class GraphResultsTests
                                End Sub
         timer.Start()
         Dim pressures As Series = Nothing
+        Dim pressureName As String = Nothing
         Try
             SolverTests.RunAsBatch("GraphResultsTests.aro")
 
@@ -38,7 +39,7 @@ Public Class GraphResultsTests
                 Dim pipe As Integer = .chklst_ProfilePipes.AFTListGetIndex(PipeObj(1).Number)
                 Assert.True(pipe >= 0, "the Graph Control lists no pipe 1 (output: " & OutputData.IsThereOutput & ")")
                 .chklst_ProfilePipes.SetItemChecked(pipe, True)
-                Dim pressureName As String = CStr(.tvw_ProfileParameters.ParametersAndUnits.Tables(0).Select("ID = " & CInt(GraphProfileEnum.GraphProfilePressureStatic))(0)("Name"))
+                pressureName = CStr(.tvw_ProfileParameters.ParametersAndUnits.Tables(0).Select("ID = " & CInt(GraphProfileEnum.GraphProfilePressureStatic))(0)("Name"))
                 PickFromGraphRowMenu(0, pressureName)
                 PickFromGraphRowMenu(1, "psia")
                 Assert.True(.Generate(True), String.Join(vbLf, dialogs))
@@ -60,6 +61,7 @@ Public Class GraphResultsTests
             Next
             Assert.Equal(PipeObj(1).OutputPressureStatic(1), pressures.Points(0).Values(0), 2)
             Assert.Equal(PipeObj(1).OutputPressureStatic(2), pressures.Points(sections).Values(0), 2)
+            Assert.Equal("<" & pressureName & ">", "<" & pressures.LegendText & ">")
         Finally
             SolverTests.NewModel()
         End Try
