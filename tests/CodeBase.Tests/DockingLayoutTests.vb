@@ -37,4 +37,16 @@ Public Class DockingLayoutTests
         Assert.True(FORMWorkspace.Visible AndAlso FORMWorkspace.Width > 100, "the workspace is not shown")
     End Sub
 
+    ' A tab of the primary windows clicked: its window alone is shown.
+    <Fact>
+    Public Sub ClickedTabShowsItsWindowAlone()
+        TestProgram.SetUpProgram()
+        Dim tabs As TabControl = FORMMDI.DockLayer.TabbedView1.DocumentGroups(0).SelectedDocument.Control.Parent.Parent
+        For Each page As TabPage In tabs.TabPages
+            tabs.SelectedTab = page
+            Application.DoEvents()
+            Assert.Equal(page.Text, String.Join(",", tabs.TabPages.Cast(Of TabPage)().Where(Function(p) p.Visible).Select(Function(p) p.Text)))
+        Next
+    End Sub
+
 End Class

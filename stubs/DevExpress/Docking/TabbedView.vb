@@ -647,12 +647,14 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         End Sub
 
         ''' <summary>Mono's TabControl hides each page it is given and keeps its selected index when a page is
-        ''' inserted in front: the page now selected there stays hidden. The selected page is shown (through
-        ''' SetVisibleCore: Mono's TabPage.Visible setter does nothing).</summary>
+        ''' inserted in front: the page now selected there stays hidden, and the one shown before stays shown
+        ''' over the next selected. The selected page alone is shown (through SetVisibleCore: Mono's
+        ''' TabPage.Visible setter does nothing).</summary>
         Private Shared Sub ShowSelectedPage(tabs As TabControl)
-            Dim page = tabs.SelectedTab
-            If page Is Nothing OrElse page.Visible OrElse Not tabs.Visible Then Return
-            GetType(Control).GetMethod("SetVisibleCore", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page, New Object() {True})
+            If tabs.SelectedTab Is Nothing OrElse Not tabs.Visible Then Return
+            For Each page As TabPage In tabs.TabPages
+                If page.Visible <> (page Is tabs.SelectedTab) Then GetType(Control).GetMethod("SetVisibleCore", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page, New Object() {page Is tabs.SelectedTab})
+            Next
         End Sub
 
         Private Function IsShown(g As DocumentGroup) As Boolean
@@ -736,6 +738,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
         Private Sub Tabs_Selected(sender As Object, e As TabControlEventArgs)
             If e.TabPage Is Nothing Then Return
+            ShowSelectedPage(DirectCast(sender, TabControl))
             Dim doc = TryCast(e.TabPage.Tag, BaseDocument)
             If doc IsNot Nothing Then SetActive(doc)
         End Sub
