@@ -25,6 +25,7 @@ Module PRIMARY
     Friend Sub ChangeMenus(ByVal MenuScheme As Integer)
         Dim Scheme As Integer
         Dim InWorkspace As Boolean
+        Dim InTables As Boolean
         Dim NumSelected As Integer
         Dim HaveOutput As Boolean
         Dim ClipHasObjects As Boolean
@@ -40,6 +41,7 @@ Module PRIMARY
         FORMMDI.MenuIndex = Scheme
 
         InWorkspace = (Scheme = PrimaryWindowEnum.WORKSPACE_WINDOW)
+        InTables = (Scheme = PrimaryWindowEnum.OUTPUT_WINDOW Or Scheme = PrimaryWindowEnum.MODEL_DATA_WINDOW)
         NumSelected = 0
         If SelectedObjs IsNot Nothing Then
             NumSelected = SelectedObjs.NumSelectedJcts() + SelectedObjs.NumSelectedPipes() + SelectedObjs.NumSelectedAnnotations()
@@ -74,7 +76,13 @@ Module PRIMARY
             .tb_View_SelectGraphData.Enabled = HaveOutput
             .tb_Options_CustomizeGraph.Enabled = HaveOutput
             .tb_Output_TransferResultsToInitial.Enabled = HaveOutput
-            .tb_File_saveoutputas.Enabled = HaveOutput
+            .tb_File_saveoutputas.Enabled = HaveOutput And InTables
+            ' The output and input exports take their sections from the output or the model data
+            ' window (PrintFormatForm.SetUpFormBeforeLoad), so they are offered there.
+            .tb_File_exportoutput.Enabled = InTables
+            .tb_File_ExportOutputToExcel.Enabled = InTables
+            .tb_File_ExportInput.Enabled = InTables
+            .tb_File_SaveInput.Enabled = InTables
             .tb_File_savegraphas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
             .tb_File_savegraphdataas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
 

@@ -58,7 +58,11 @@ Public Class ExportTests
             click.Invoke(FORMMDI.tb_ExcelForm, New Object() {FORMMDI.tb_ExcelForm.Links(0)})
             Application.DoEvents()
             Assert.Equal({"ExcelExportManagerForm"}, opened.ToArray())
+            ' The export takes its sections from the model data or output window: off on the workspace.
+            FORMMDI.SetActiveForm(FORMWorkspace)
+            Assert.False(FORMMDI.tb_File_ExportOutputToExcel.Enabled OrElse FORMMDI.tb_File_saveoutputas.Enabled)
             FORMMDI.SetActiveForm(FORMInput)
+            Assert.True(FORMMDI.tb_File_ExportOutputToExcel.Enabled)
             click.Invoke(FORMMDI.tb_File_ExportOutputToExcel, New Object() {FORMMDI.tb_File_ExportOutputToExcel.Links(0)})
             Application.DoEvents()
             Assert.Equal({"ExcelExportManagerForm", "PrintFormatForm"}, opened.ToArray())
