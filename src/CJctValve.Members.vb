@@ -9,6 +9,9 @@ Partial Friend Class CJctValve
     Public Sub New()
         JctTypeName = COMPDATA.JunctionTypeText(8)
         mvarMaxNumPipes = 2
+        ' Its data version, as the other types set theirs: the first under which ParseJctTypeData reads
+        ' what BuildJctTypeData writes (FD, FL and ID after the open percent table, Xt in its own field).
+        JctTypeVerNum = 3
     End Sub
 
     ''' <summary>
@@ -123,6 +126,18 @@ Partial Friend Class CJctValve
         If EXE_Mode Then On Error Resume Next
         mvarNumMDParameters = 0
         ReDim mvarMDParameters(1)
+    End Sub
+
+    ''' <summary>
+    ''' Copies another valve's type data by writing it and reading it back (BuildJctTypeData,
+    ''' ParseJctTypeData), as the check valve does.
+    ''' </summary>
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+        Dim IPos As Integer = 2
+        Dim ErrFlag As Integer
+        If EXE_Mode Then On Error Resume Next
+        If Not TypeOf OtherJct.SpecificJunctionType Is CJctValve Then Exit Sub
+        ParseJctTypeData(OtherJct.JValve.BuildJctTypeData(False), IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
     End Sub
 
 End Class

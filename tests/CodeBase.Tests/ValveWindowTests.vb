@@ -1,0 +1,96 @@
+Imports System.IO
+
+' The valve junction windows on a model imported from EPANET. The program, set up as its start sets
+' it up behind its checks, imports a small network through File > Import Piping Layout From >
+' EPANET (the wizard, as ImportPipingLayoutTests drives it); a junction's window is then opened as
+' the workspace double-click opens it in the Viewer, and read.
+Public Class ValveWindowTests
+
+    ' A reservoir, a pipe and a TCV, whose setting (3.5) the import stores as the valve's user loss
+    ' (Cv). The valve window copies the valve's data into its own junction and shows Cv 3.5 with
+    ' its connected pipes.
+    <Fact>
+    Public Sub ValveWindowShowsTheImportedValvesLoss()
+        Dim inp As String = String.Join(vbLf, {
+            "[JUNCTIONS]", " 2	10	0	;", " 3	10	0	;", " 4	9	0	;", "",
+            "[RESERVOIRS]", " 1	200	;", "",
+            "[PIPES]", " 41	1	2	100	12	100	0	Open	;", " 42	3	4	100	12	100	0	Open	;", "",
+            "[VALVES]", " 35	2	3	12	TCV	3.5	0	;", "",
+            "[OPTIONS]", " Units	GPM", "",
+            "[COORDINATES]", " 1	0	0", " 2	100	0", " 3	200	0", " 4	300	0", "", "[END]", ""})
+        Dim folder As String = ImportPipingLayoutTests.WriteFile("net.inp", inp)
+        Dim messages As New List(Of String)
+        Try
+            ImportPipingLayoutTests.ImportThroughWizard(FORMMDI.tb_File_Import_EPANet, folder, messages)
+            ImportPipingLayoutTests.CloseWizard()
+            Dim tcv As Integer = Array.FindIndex(JctObj, Function(j) j IsNot Nothing AndAlso j.JctType = JunctionTypeEnum.VALVE)
+            Assert.True(tcv > 0, "no valve imported; messages: " & String.Join(vbLf, messages))
+            Dim f As ValveForm = CType(OpenAndRead(tcv), ValveForm)
+            Assert.True(f.OPT_Loss_CvConstant.Checked, "the valve's loss model is not Cv")
+            Assert.Equal("3.5", f.TXT_Loss.Text)
+            Assert.Contains(PipeObj, Function(p) p IsNot Nothing AndAlso CStr(p.Number) = f.LBL_ConnectedPipe_Upstream.Text)
+        Finally
+            ImportPipingLayoutTests.CloseWizard()
+            SolverTests.NewModel()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ' The valve window and the save path copy a valve's data by writing and reading it back with the
+    ' valve's data version: a valve with Cv, FD, FL and Xt, saved as SaveBuildFile writes a model and
+    ' opened as the command line opens one, comes back with the same data.
+    <Fact>
+    Public Sub SavedValveOpensWithItsData()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        With JctObj(1).JValve
+            .LossType = 0 : .LossValueUser = 3.5 : .FD = 0.5 : .FL = 0.7 : .XTUser = 0.3
+        End With
+        Dim saved As String = JctObj(1).JValve.BuildJctTypeData(False)
+        Dim file As String = Path.Combine(Path.GetTempPath(), "ValveWindowTests" & Process.GetCurrentProcess().Id & ".aro")
+        Try
+            ProjectPathName = file
+            ProjectName = file
+            WriteBuildFile(0, 0, True, False, False)
+            SolverTests.NewModel()
+            ProjectName = file
+            OldProject()
+            Assert.Equal(saved, JctObj(1).JValve.BuildJctTypeData(False))
+        Finally
+            SolverTests.NewModel()
+            For Each f As String In Directory.GetFiles(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file) & ".*")
+                System.IO.File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
+    ' it once loaded; a timer closes it, as the user does, after it has been shown.
+    Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
+        Dim shown As Form = Nothing
+        Dim read As Form = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   read = f
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub
+        FORMWorkspace.WorkspaceJctIndex = JctIndex
+        FORMWorkspace.WorkspacePipeIndex = 0
+        timer.Start()
+        Try
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return read
+    End Function
+
+End Class
