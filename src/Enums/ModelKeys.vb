@@ -1,6 +1,7 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The tank's own model data parameters, numbered from 101 as the other junction types number theirs
+' (the generic parameters, enumJ_MDParams, take the numbers below 101).
 Public Enum ModelKeys
-    iJCT_TYPE_FLUID
+    iJCT_TYPE_FLUID = 101
     iJCT_TYPE_SPRES
     iJCT_TYPE_TEMP
     iJCT_TYPE_BALENG
