@@ -1,6 +1,8 @@
 Option Strict Off
 Option Explicit On
 
+Imports C1.Win.C1FlexGrid
+
 Partial Friend Class CJctCheckValve
 
     ''' <summary>Loss data of the valve against disk angle.</summary>
@@ -82,7 +84,7 @@ Partial Friend Class CJctCheckValve
             .Add(105, "Curve Fit Data")
             .Add(115, "Valve Diameter")
             .Add(121, "Density Correction Type")
-            .Add(107, "Back Pressure Type")
+            .Add(107, "Base Area")
             .Add(112, "Delta Pressure")
             .Add(120, "Closing Velocity")
             .Add(122, "Force Open Allowed")
@@ -103,6 +105,118 @@ Partial Friend Class CJctCheckValve
                 .Add(110, "Design Requirement List")
             End If
         End With
+    End Sub
+
+    ''' <summary>
+    ''' Writes the header of the columns FillJctTypeMDGrid fills for the parameter ParamNum into the grid's
+    ''' current row, from the column after GridCol; GridCol comes back as the last column written. A
+    ''' parameter FillJctTypeMDGrid fills no cell for adds no column.
+    ''' </summary>
+    Public Sub LoadJctTypeMDHeader(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByRef ParamNum As Integer)
+        If EXE_Mode Then On Error Resume Next
+        Select Case ParamNum
+            Case 106
+                AddMDHeaderColumn(LocalGrid, GridCol, "Restricted" & vbCrLf & "Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Restricted Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 102
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Model", TextAlignEnum.LeftBottom)
+            Case 103
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Factor", TextAlignEnum.RightBottom)
+            Case 123
+                AddMDHeaderColumn(LocalGrid, GridCol, "Inertia" & vbCrLf & "Model", TextAlignEnum.LeftBottom)
+            Case 135
+                AddMDHeaderColumn(LocalGrid, GridCol, "Close On Decel." & vbCrLf & "Data Type", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Min. Full Open" & vbCrLf & "Velocity", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Min. Full Open" & vbCrLf & "Velocity Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Deceleration" & vbCrLf & "Window", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Dynamic Performance" & vbCrLf & "Data Source", TextAlignEnum.LeftBottom)
+            Case 139
+                AddMDHeaderColumn(LocalGrid, GridCol, "Length" & vbCrLf & "to CG", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Length to CG" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk" & vbCrLf & "Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk" & vbCrLf & "Weight", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk Weight" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk" & vbCrLf & "Inertia", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk Inertia" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Fluid" & vbCrLf & "Mass", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Fluid Mass" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Spring" & vbCrLf & "Constant", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Spring Constant" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Closed" & vbCrLf & "Torque", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Closed" & vbCrLf & "Torque Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Minimum" & vbCrLf & "Disk Angle", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Maximum" & vbCrLf & "Disk Angle", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve" & vbCrLf & "Orientation", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Orientation" & vbCrLf & "Angle", TextAlignEnum.RightBottom)
+            Case 151
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss vs Theta" & vbCrLf & "Curve", TextAlignEnum.LeftBottom)
+            Case 141
+                AddMDHeaderColumn(LocalGrid, GridCol, "Translation" & vbCrLf & "Travel", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Translation Travel" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk" & vbCrLf & "Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk" & vbCrLf & "Weight", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Disk Weight" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Fluid" & vbCrLf & "Mass", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Fluid Mass" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Spring" & vbCrLf & "Constant", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Spring Constant" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Closed" & vbCrLf & "Force", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Closed" & vbCrLf & "Force Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve" & vbCrLf & "Orientation", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Orientation" & vbCrLf & "Angle", TextAlignEnum.RightBottom)
+            Case 152
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss vs Translation" & vbCrLf & "Curve", TextAlignEnum.LeftBottom)
+            Case 115
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Diam.", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Diam." & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 104
+                AddMDHeaderColumn(LocalGrid, GridCol, "Independent" & vbCrLf & "Variable", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Ind. Variable" & vbCrLf & "Units", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Dependent" & vbCrLf & "Variable", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Dep. Variable" & vbCrLf & "Units", TextAlignEnum.RightBottom)
+            Case 105
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant a", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant b", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant c", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant d", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant e", TextAlignEnum.RightBottom)
+            Case 121
+                AddMDHeaderColumn(LocalGrid, GridCol, "Reference" & vbCrLf & "Density", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Reference" & vbCrLf & "Density Units", TextAlignEnum.LeftBottom)
+            Case 107
+                AddMDHeaderColumn(LocalGrid, GridCol, "Base Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Base Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 112
+                AddMDHeaderColumn(LocalGrid, GridCol, "Delta" & vbCrLf & "Pressure", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Delta Pressure" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 108
+                AddMDHeaderColumn(LocalGrid, GridCol, "Sizing" & vbCrLf & "Level", TextAlignEnum.CenterBottom)
+            Case 110
+                AddMDHeaderColumn(LocalGrid, GridCol, "Design" & vbCrLf & "Requirements", TextAlignEnum.LeftBottom)
+            Case 118
+                AddMDHeaderColumn(LocalGrid, GridCol, "Pre-Deceleration" & vbCrLf & "Data Exists", TextAlignEnum.RightBottom)
+            Case 119
+                AddMDHeaderColumn(LocalGrid, GridCol, "Force Open" & vbCrLf & "Data Exists", TextAlignEnum.RightBottom)
+            Case 116
+                AddMDHeaderColumn(LocalGrid, GridCol, "Absolute" & vbCrLf & "Transient Data", TextAlignEnum.RightBottom)
+            Case 117
+                AddMDHeaderColumn(LocalGrid, GridCol, "Transient" & vbCrLf & "Special Condition", TextAlignEnum.RightBottom)
+            Case 120
+                AddMDHeaderColumn(LocalGrid, GridCol, "Closing" & vbCrLf & "Velocity", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Closing Velocity" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 122
+                AddMDHeaderColumn(LocalGrid, GridCol, "Force Open" & vbCrLf & "Allowed", TextAlignEnum.CenterBottom)
+        End Select
+    End Sub
+
+    ''' <summary>One heading in the next column after GridCol, which moves on to it.</summary>
+    Private Sub AddMDHeaderColumn(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByVal Text As String, ByVal Alignment As TextAlignEnum)
+        GridCol = GridCol + 1
+        LocalGrid.Col = GridCol
+        LocalGrid.Text = Text
+        SetGridColAlignment(LocalGrid, Alignment, GridCol, 1, TextAlignEnum.CenterTop)
     End Sub
 
     ''' <summary>

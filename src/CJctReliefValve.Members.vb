@@ -1,6 +1,8 @@
 Option Strict Off
 Option Explicit On
 
+Imports C1.Win.C1FlexGrid
+
 Partial Friend Class CJctReliefValve
 
     Public Function GetCustomHeader() As String
@@ -89,6 +91,105 @@ Partial Friend Class CJctReliefValve
                 .Add(113, "Design Requirement List")
             End If
         End With
+    End Sub
+
+    ''' <summary>
+    ''' Writes the header of the columns FillJctTypeMDGrid fills for the parameter ParamNum into the grid's
+    ''' current row, from the column after GridCol; GridCol comes back as the last column written. A
+    ''' parameter FillJctTypeMDGrid fills no cell for (the special condition) adds no column.
+    ''' </summary>
+    Public Sub LoadJctTypeMDHeader(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByRef ParamNum As Integer)
+        If EXE_Mode Then On Error Resume Next
+        Select Case ParamNum
+            Case 106
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve" & vbCrLf & "Type", TextAlignEnum.LeftBottom)
+            Case 123
+                AddMDHeaderColumn(LocalGrid, GridCol, "Opening" & vbCrLf & "Type", TextAlignEnum.LeftBottom)
+            Case 124
+                AddMDHeaderColumn(LocalGrid, GridCol, "Closing" & vbCrLf & "Type", TextAlignEnum.LeftBottom)
+            Case 125
+                AddMDHeaderColumn(LocalGrid, GridCol, "Balanced", TextAlignEnum.CenterBottom)
+            Case 126
+                AddMDHeaderColumn(LocalGrid, GridCol, "Time Data" & vbCrLf & "Type", TextAlignEnum.LeftBottom)
+            Case 107
+                AddMDHeaderColumn(LocalGrid, GridCol, "Cracking" & vbCrLf & "Pressure", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Cracking Pressure" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 108
+                AddMDHeaderColumn(LocalGrid, GridCol, "Back" & vbCrLf & "Pressure", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Back Pressure" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 127
+                AddMDHeaderColumn(LocalGrid, GridCol, "Overpressure", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Overpressure" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 128
+                AddMDHeaderColumn(LocalGrid, GridCol, "Blowdown" & vbCrLf & "Pressure", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Blowdown Pressure" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 130
+                AddMDHeaderColumn(LocalGrid, GridCol, "Remote" & vbCrLf & "Sensing", TextAlignEnum.CenterBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Remote" & vbCrLf & "Setpoint", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Remote Setpoint" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Remote" & vbCrLf & "Pipe", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Remote" & vbCrLf & "Location", TextAlignEnum.LeftBottom)
+            Case 102
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Model", TextAlignEnum.LeftBottom)
+            Case 103
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Factor", TextAlignEnum.RightBottom)
+            Case 132
+                AddMDHeaderColumn(LocalGrid, GridCol, "Orifice", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Flow Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Flow Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 109
+                AddMDHeaderColumn(LocalGrid, GridCol, "Restricted" & vbCrLf & "Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Restricted Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "CdA", TextAlignEnum.RightBottom)
+            Case 115
+                AddMDHeaderColumn(LocalGrid, GridCol, "FD", TextAlignEnum.RightBottom)
+            Case 116
+                AddMDHeaderColumn(LocalGrid, GridCol, "FL", TextAlignEnum.RightBottom)
+            Case 117
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Diam.", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Valve Diam." & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 104
+                AddMDHeaderColumn(LocalGrid, GridCol, "Independent" & vbCrLf & "Variable", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Ind. Variable" & vbCrLf & "Units", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Dependent" & vbCrLf & "Variable", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Dep. Variable" & vbCrLf & "Units", TextAlignEnum.RightBottom)
+            Case 105
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant a", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant b", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant c", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant d", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Loss" & vbCrLf & "Constant e", TextAlignEnum.RightBottom)
+            Case 131
+                AddMDHeaderColumn(LocalGrid, GridCol, "Apply User-Defined" & vbCrLf & "Rates", TextAlignEnum.CenterBottom)
+            Case 122
+                AddMDHeaderColumn(LocalGrid, GridCol, "Reference" & vbCrLf & "Density", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Reference" & vbCrLf & "Density Units", TextAlignEnum.LeftBottom)
+            Case 110
+                AddMDHeaderColumn(LocalGrid, GridCol, "Base Area", TextAlignEnum.RightBottom)
+                AddMDHeaderColumn(LocalGrid, GridCol, "Base Area" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
+            Case 111
+                AddMDHeaderColumn(LocalGrid, GridCol, "Sizing" & vbCrLf & "Level", TextAlignEnum.CenterBottom)
+            Case 113
+                AddMDHeaderColumn(LocalGrid, GridCol, "Design" & vbCrLf & "Requirements", TextAlignEnum.LeftBottom)
+            Case 133
+                AddMDHeaderColumn(LocalGrid, GridCol, "Cv/Kv/K vs" & vbCrLf & "Travel", TextAlignEnum.CenterBottom)
+            Case 120
+                AddMDHeaderColumn(LocalGrid, GridCol, "First Transient" & vbCrLf & "Data Exists", TextAlignEnum.RightBottom)
+            Case 121
+                AddMDHeaderColumn(LocalGrid, GridCol, "Second Transient" & vbCrLf & "Data Exists", TextAlignEnum.RightBottom)
+            Case 118
+                AddMDHeaderColumn(LocalGrid, GridCol, "Absolute" & vbCrLf & "Transient Data", TextAlignEnum.RightBottom)
+            Case 119
+                AddMDHeaderColumn(LocalGrid, GridCol, "Transient" & vbCrLf & "Special Condition", TextAlignEnum.RightBottom)
+        End Select
+    End Sub
+
+    ''' <summary>One heading in the next column after GridCol, which moves on to it.</summary>
+    Private Sub AddMDHeaderColumn(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByVal Text As String, ByVal Alignment As TextAlignEnum)
+        GridCol = GridCol + 1
+        LocalGrid.Col = GridCol
+        LocalGrid.Text = Text
+        SetGridColAlignment(LocalGrid, Alignment, GridCol, 1, TextAlignEnum.CenterTop)
     End Sub
 
     ' Slots of mvarTransientData: the opening rate table is read and written first (slot 0), the
