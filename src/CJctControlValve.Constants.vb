@@ -18,5 +18,5 @@ Partial Class CJctControlValve
     Private Const CA_EndPoint_Beg As Integer = 0
     Private Const TransValve As Integer = 0
     Private Const TransOverrideValve As Integer = 0
-    Private Const jcttypeControlValve As Integer = 0
+    Private Const jcttypeControlValve As Integer = 9 ' JunctionTypeEnum.CONTROL_VALVE, the type its name is looked up for
 End Class

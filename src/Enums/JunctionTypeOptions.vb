@@ -1,4 +1,4 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' The junction type options the code uses, numbered as the junction type table of GlobalMod.JunctionTypeEnum.
 Public Enum JunctionTypeOptions
-    jcttypeoptionKnownFlows
+    jcttypeoptionKnownFlows = 3 ' JunctionTypeEnum.FLOW_KNOWN, the type CJctFlowKnown looks its name up for
 End Enum
