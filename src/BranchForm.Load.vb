@@ -44,6 +44,7 @@ Partial Friend Class BranchForm
             CMB_SameAs.SelectedIndex = -1
         End If
 
+        FillGrid = -1
         Load_BranchData()
 
         If FormUsage = specwinUsageEnum.specwinUsageDataReview Or FormUsage = specwinUsageEnum.specwinUsageCustomJctReview Then

@@ -479,4 +479,22 @@ Partial Friend Class CJctSpray
 
 	End Sub
 
+	''' <summary>
+	''' Copies another spray's type data by writing it and reading it back (BuildJctTypeData,
+	''' ParseJctTypeData), as the tank does; the per-pipe block follows the other spray's pipe count.
+	''' </summary>
+	Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+		Dim IPos As Integer = 2
+		Dim ErrFlag As Integer
+		Dim SavedNumPipes As Integer
+
+		If EXE_Mode Then On Error Resume Next
+		If OtherJct.JctType <> JunctionTypeEnum.SPRAY Then Exit Sub
+
+		SavedNumPipes = NumJctTypePipes
+		NumJctTypePipes = OtherJct.JSpray.NumJctTypePipes
+		ParseJctTypeData(OtherJct.JSpray.BuildJctTypeData(False), IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
+		NumJctTypePipes = SavedNumPipes
+	End Sub
+
 End Class

@@ -44,6 +44,7 @@ Partial Friend Class SprayForm
             CMB_SameAs.SelectedIndex = -1
         End If
 
+        FillGrid = -1
         Load_SprayData()
 
         If FormUsage = specwinUsageEnum.specwinUsageDataReview Or FormUsage = specwinUsageEnum.specwinUsageCustomJctReview Then

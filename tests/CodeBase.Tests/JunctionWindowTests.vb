@@ -1,0 +1,97 @@
+Imports System.Drawing
+
+' The branch and spray discharge windows. The program, set up as its start sets it up behind its
+' checks, gets a tank, a branch and a spray discharge placed as the workspace places them and pipes
+' 5 (tank to branch) and 7 (branch to spray) drawn as it draws them; each window, opened as the
+' workspace double-click opens it in the Viewer, shows its connected pipes and the spray its loss
+' model.
+Public Class JunctionWindowTests
+
+    <Fact>
+    Public Sub BranchWindowListsItsConnectedPipes()
+        PlaceTankBranchSpray()
+        Try
+            Dim f As BranchForm = CType(OpenAndRead(2), BranchForm)
+            Assert.Equal({"5 In", "7 Out"}, PipeRows(f.GRD_PipeData, 2))
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SprayWindowShowsItsLossModelAndPipe()
+        PlaceTankBranchSpray()
+        JctObj(3).JSpray.LossType = JunctionLossModelName.JctCdSpray
+        JctObj(3).JSpray.LossValue = 0.5
+        Try
+            Dim f As SprayForm = CType(OpenAndRead(3), SprayForm)
+            Assert.True(f.OPT_Loss_CdSpray.Checked)
+            Assert.Equal("0.5", f.TXT_Loss.Text)
+            Assert.Equal({"7 In"}, PipeRows(f.GRD_PipeData, 1))
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
+    Private Shared Sub PlaceTankBranchSpray()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.SPRAY, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        AddPipe(5, JctObj(1), JctObj(2))
+        AddPipe(7, JctObj(2), JctObj(3))
+        AutoConnectAll(False)
+    End Sub
+
+    ' Rows 1 to Count of a window's pipe table as "pipe direction", in pipe order.
+    Private Shared Function PipeRows(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Count As Integer) As String()
+        Return Enumerable.Range(1, Count).Select(Function(r) Grid.TextMatrix(r, 0) & " " & Grid.TextMatrix(r, 1)).OrderBy(Function(t) t).ToArray()
+    End Function
+
+    ' A pipe numbered Number drawn from the centre of one junction to the centre of the other.
+    Private Shared Sub AddPipe(ByVal Number As Integer, ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
+        MaxPipeIndex = MaxPipeIndex + 1
+        ReDim Preserve PipeObj(MaxPipeIndex)
+        PipeObj(MaxPipeIndex) = New CPipe
+        With PipeObj(MaxPipeIndex)
+            .PipeIndex = MaxPipeIndex
+            .ScenarioName = ScenarioMgr.CurrentPathName
+            .Number = Number
+            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+            .GoPipe.RealLink.AddPoint(New PointF(FromJct.CenterX, FromJct.CenterY))
+            .GoPipe.RealLink.AddPoint(New PointF(ToJct.CenterX, ToJct.CenterY))
+        End With
+    End Sub
+
+    ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
+    ' it once loaded; it is closed from a timer, as the user closes it.
+    Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
+        Dim shown As Form = Nothing
+        Dim read As Form = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   read = f
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub
+        FORMWorkspace.WorkspaceJctIndex = JctIndex
+        FORMWorkspace.WorkspacePipeIndex = 0
+        timer.Start()
+        Try
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return read
+    End Function
+
+End Class
