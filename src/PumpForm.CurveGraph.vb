@@ -29,7 +29,10 @@ Partial Friend Class PumpForm
             With .PumpConfig(.CurrentConfig)
                 MaxGraphX = .MaxGraphX
 
-                If .NumCurveFitConsts > 0 Then
+                ' Fit type 2 is a curve given as raw XY data (head in Y column 1), drawn as given.
+                If .CurveFitType = curvefittypeEnums.curvefittypeXYInterpolation Then
+                    GRA_Curve.DrawXYData(COMPDATA.RawDataManager.Item(COMPDATA.RawDataManager.GetDataSetIndex(.RawDataFileName)), 1, False, 1, 1, "")
+                ElseIf .NumCurveFitConsts > 0 Then
                     ReDim Consts(System.Math.Max(4, .NumCurveFitConsts - 1))
                     For i = 0 To .NumCurveFitConsts - 1
                         Consts(i) = .CurveFitConstant(i)

@@ -1,11 +1,31 @@
 Imports System.Drawing
 
-' The branch and spray discharge windows. The program, set up as its start sets it up behind its
+' The branch, spray discharge and pump windows. The program, set up as its start sets it up behind its
 ' checks, gets a tank, a branch and a spray discharge placed as the workspace places them and pipes
 ' 5 (tank to branch) and 7 (branch to spray) drawn as it draws them; each window, opened as the
 ' workspace double-click opens it in the Viewer, shows its connected pipes and the spray its loss
-' model.
+' model. A pump with a HEAD curve imported from an EPANET file shows its curve in its window.
 Public Class JunctionWindowTests
+
+    <Fact>
+    Public Sub ImportedPumpWindowDrawsItsCurve()
+        Dim inp As String = String.Join(vbLf, {
+            "[JUNCTIONS]", " 2	10	0	;", "", "[RESERVOIRS]", " 1	200	;", "",
+            "[PUMPS]", " 21	1	2	HEAD 1	;", "", "[CURVES]", " 1	0	300", " 1	500	250", " 1	1000	150", "",
+            "[OPTIONS]", " Units	GPM", "", "[COORDINATES]", " 1	0	0", " 2	100	0", "", "[END]", ""})
+        Dim folder As String = ImportPipingLayoutTests.WriteFile("pump.inp", inp)
+        Try
+            ImportPipingLayoutTests.ImportThroughWizard(FORMMDI.tb_File_Import_EPANet, folder, New List(Of String))
+            ImportPipingLayoutTests.CloseWizard()
+            Dim pump As Integer = Array.FindIndex(JctObj, Function(j) j IsNot Nothing AndAlso j.JctType = JunctionTypeEnum.PUMP)
+            Dim f As PumpForm = CType(OpenAndRead(pump), PumpForm)
+            Dim points = f.GRA_Curve.Series(0).Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)()
+            Assert.Equal({"0:300", "500:250", "1000:150"}, points.Select(Function(pt) pt.NumericalArgument & ":" & pt.Values(0)).ToArray())
+        Finally
+            SolverTests.NewModel()
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub BranchWindowListsItsConnectedPipes()
