@@ -51,6 +51,20 @@ Public Class AFTComboBox
     End Sub
 
     ''' <summary>
+    ''' The selected entry. The code also sets it by position (an Integer): SelectedItem = 0 selects the
+    ''' first entry.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
+    Public Shadows Property SelectedItem() As Object
+        Get
+            Return MyBase.SelectedItem
+        End Get
+        Set(ByVal value As Object)
+            If TypeOf value Is Integer Then SelectedIndex = CInt(value) Else MyBase.SelectedItem = value
+        End Set
+    End Property
+
+    ''' <summary>
     ''' The value of the selected entry; Nothing when none is selected.
     ''' </summary>
     Public ReadOnly Property AFTListSelectedValue() As Object

@@ -33,6 +33,7 @@ Public Class ModelDataJunctionTests
         ProjectName = Path.Combine(folder, "Two tanks.aro")
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(StartForm).Assembly.Location), "Data", "Two tanks.aro"), ProjectName, True)
         Dim Shown As Boolean
+        Dim FirstTypeListed As Boolean
         Dim Timer As New Timer()
         Timer.Interval = 500
         AddHandler Timer.Tick, Sub()
@@ -40,6 +41,8 @@ Public Class ModelDataJunctionTests
                                    If f Is Nothing Then Return
                                    Timer.Stop()
                                    Shown = True
+                                   ' It opens on the first junction type, with that type's inputs listed.
+                                   FirstTypeListed = f.CMB_JunctionTypes.SelectedIndex = 0 AndAlso f.LST_JctInputs.AFTList.Count > 0
                                    f.CMB_JunctionTypes.AFTListSetSelectedItem(CInt(JunctionTypeEnum.TANK))
                                    For Each Key As Integer In {ModelKeys.iJCT_TYPE_SPRES, ModelKeys.iJCT_TYPE_TEMP}
                                        f.LST_JctInputs.SetItemChecked(f.LST_JctInputs.AFTListGetIndex(Key), True)
@@ -52,6 +55,7 @@ Public Class ModelDataJunctionTests
             Timer.Start()
             ClickMenu(FORMMDI.tb_View_ModelDataControl)
             Assert.True(Shown, "Model Data Control was not shown")
+            Assert.True(FirstTypeListed, "Model Data Control opened with no junction type listed")
 
             Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput(JunctionTypeEnum.TANK)
             Dim PCol As Integer = ColOf(Grid, "Pressure")
