@@ -584,7 +584,20 @@ Partial Friend Class TransferPipeLayout
                                         .JControlValve.ValveType = 0
                                     End If
                                     ' A pressure setting is in psi, or in meters of water in SI units.
-                                    If .JControlValve.ValveType <> 2 Then .JControlValve.ControlUnits = If(UnitType = EPA_UnitType.Imperial, "psig", "m H2O std.")
+                                    If .JControlValve.ValveType <> 2 Then
+                                        .JControlValve.ControlUnits = If(UnitType = EPA_UnitType.Imperial, "psig", "m H2O std.")
+                                    Else
+                                        ' A flow setting is a volumetric flow (control type 0, as the window reads it) in the file's flow units.
+                                        .JControlValve.ControlType = 0
+                                        Select Case EPA.EPAInfo.options.Units
+                                            Case "GPM" : .JControlValve.ControlUnits = "gal/min"
+                                            Case "LPS" : .JControlValve.ControlUnits = "liter/sec"
+                                            Case "LPM" : .JControlValve.ControlUnits = "liter/min"
+                                            Case "CMH" : .JControlValve.ControlUnits = "m3/hr"
+                                            Case "CMD" : .JControlValve.ControlUnits = "m3/day"
+                                            Case "AFD" : .JControlValve.ControlUnits = "acre-ft/day"
+                                        End Select
+                                    End If
 
                                 Case GlobalMod.JunctionTypeEnum.RELIEF_VALVE
 

@@ -6,18 +6,18 @@ Imports System.IO
 ' the workspace double-click opens it in the Viewer, and read.
 Public Class ValveWindowTests
 
-    ' A reservoir, a pipe and a TCV, whose setting (3.5) the import stores as the valve's user loss
-    ' (Cv). The valve window copies the valve's data into its own junction and shows Cv 3.5 with
-    ' its connected pipes.
+    ' A reservoir, a pipe, a TCV, whose setting (3.5) the import stores as the valve's user loss
+    ' (Cv), and an FCV. The valve window copies the valve's data into its own junction and shows Cv
+    ' 3.5 with its connected pipes; the control valve window shows the FCV's flow setpoint.
     <Fact>
     Public Sub ValveWindowShowsTheImportedValvesLoss()
         Dim inp As String = String.Join(vbLf, {
-            "[JUNCTIONS]", " 2	10	0	;", " 3	10	0	;", " 4	9	0	;", "",
+            "[JUNCTIONS]", " 2	10	0	;", " 3	10	0	;", " 4	9	0	;", " 5	9	0	;", " 6	9	0	;", "",
             "[RESERVOIRS]", " 1	200	;", "",
-            "[PIPES]", " 41	1	2	100	12	100	0	Open	;", " 42	3	4	100	12	100	0	Open	;", "",
-            "[VALVES]", " 35	2	3	12	TCV	3.5	0	;", "",
+            "[PIPES]", " 41	1	2	100	12	100	0	Open	;", " 42	3	4	100	12	100	0	Open	;", " 43	5	6	100	12	100	0	Open	;", "",
+            "[VALVES]", " 35	2	3	12	TCV	3.5	0	;", " 36	4	5	12	FCV	300	0	;", "",
             "[OPTIONS]", " Units	GPM", "",
-            "[COORDINATES]", " 1	0	0", " 2	100	0", " 3	200	0", " 4	300	0", "", "[END]", ""})
+            "[COORDINATES]", " 1	0	0", " 2	100	0", " 3	200	0", " 4	300	0", " 5	400	0", " 6	500	0", "", "[END]", ""})
         Dim folder As String = ImportPipingLayoutTests.WriteFile("net.inp", inp)
         Dim messages As New List(Of String)
         Try
@@ -29,6 +29,10 @@ Public Class ValveWindowTests
             Assert.True(f.OPT_Loss_CvConstant.Checked, "the valve's loss model is not Cv")
             Assert.Equal("3.5", f.TXT_Loss.Text)
             Assert.Contains(PipeObj, Function(p) p IsNot Nothing AndAlso CStr(p.Number) = f.LBL_ConnectedPipe_Upstream.Text)
+            ' The FCV's setting (300) is a flow in the file's units (GPM): its window shows it as the setpoint.
+            Dim fcv As Integer = Array.FindIndex(JctObj, Function(j) j IsNot Nothing AndAlso j.JctType = JunctionTypeEnum.CONTROL_VALVE)
+            Dim c As ControlValveForm = CType(OpenAndRead(fcv), ControlValveForm)
+            Assert.Equal("300 gal/min", c.TXT_Control.Text & " " & c.CMB_ControlUnits.Text)
         Finally
             ImportPipingLayoutTests.CloseWizard()
             SolverTests.NewModel()
