@@ -322,7 +322,7 @@ Module GISImport
                     ' The notes builder is shared across parts and cleared after each one, so
                     ' every pipe gets only its own shape, part and point list.
                     NetworkNotes.Clear()
-                    FORMWorkspace.DiagramWS.GridSnapDrag = GoViewSnapStyle.None
+                    SetSnapToState(PipeLinePlacementSnapModeEnum.Off)
                     FORMWorkspace.DiagramWS.Selection.Clear()
                     FORMWorkspace.DiagramWS.Selection.Add(PipeGo)
 
@@ -470,7 +470,7 @@ Module GISImport
                 Exit Sub
             Else
                 ' Grid snapping is turned off before junctions are created, the same as for pipes.
-                FORMWorkspace.DiagramWS.GridSnapDrag = GoViewSnapStyle.None
+                SetSnapToState(PipeLinePlacementSnapModeEnum.Off)
                 For Each kvp In ShapeData.GetParts()
                     Dim PartIndex As Integer = kvp.Key 'The Part Index of the feature
                     Dim ListOfPoints As List(Of PointData) = kvp.Value 'The List of points for the feature. In the case of junctions there should only be one point per feature
