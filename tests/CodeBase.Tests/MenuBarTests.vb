@@ -41,4 +41,24 @@ Public Class MenuBarTests
         Assert.True(wizard.IsDisposed AndAlso FORMMDIControls.tbScenario.PageVisible AndAlso Not FORMMDIControls.tbRenumber.PageVisible AndAlso FORMInput.Enabled, "closing the wizard did not unlock the program")
     End Sub
 
+    ' An entry of a sub-menu in the workspace toolbar's overflow (Global Junction Edit) is clicked:
+    ' the overflow closes with the sub-menu.
+    <Fact>
+    Public Sub OverflowClosesWhenAnEntryOfItsSubMenuIsClicked()
+        TestProgram.SetUpProgram()
+        Dim strip As ToolStrip = CType(FORMMDI.tsb_Workspace.GetBarControl(), ToolStrip)
+        Dim dd As ToolStripDropDownItem = strip.Items.OfType(Of ToolStripDropDownItem)().First(Function(i) i.Text.Replace("&", "") = "Global Junction Edit")
+        dd.Overflow = ToolStripItemOverflow.Always
+        strip.PerformLayout()
+        strip.OverflowButton.ShowDropDown()
+        dd.ShowDropDown()
+        Application.DoEvents()
+        Assert.True(dd.IsOnOverflow AndAlso strip.OverflowButton.DropDown.Visible AndAlso dd.DropDown.Visible)
+        dd.DropDown.Close(ToolStripDropDownCloseReason.ItemClicked)
+        Application.DoEvents()
+        Dim open As Boolean = strip.OverflowButton.DropDown.Visible
+        dd.Overflow = ToolStripItemOverflow.AsNeeded
+        Assert.False(open, "the overflow stayed open")
+    End Sub
+
 End Class

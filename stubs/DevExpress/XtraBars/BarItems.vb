@@ -184,6 +184,10 @@ Namespace DevExpress.XtraBars
                 dd = New ToolStripMenuItem()
             Else
                 dd = New ToolStripDropDownButton()
+                ' Mono leaves a toolbar's overflow open when an entry of a sub-menu in it is clicked.
+                AddHandler dd.DropDown.Closed, Sub(s, e)
+                                                   If e.CloseReason = ToolStripDropDownCloseReason.ItemClicked AndAlso dd.IsOnOverflow Then dd.Owner.OverflowButton.HideDropDown()
+                                               End Sub
             End If
             FillDropDown(dd)
             Return dd
