@@ -699,6 +699,7 @@ Partial Module WORKMOD
 		Next i
 		' This leaves a one-slot array with MaxPipeIndex 0, which loops from 1 treat as empty.
 		ReDim PipeObj(1)
+		PipeObj(0) = New CPipe
 		MaxPipeIndex = 0
 
 		Call DestroyAllJctObjs()

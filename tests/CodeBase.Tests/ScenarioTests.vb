@@ -4,7 +4,7 @@ Imports System.IO
 ' run, a child scenario is made from the base as the Scenario Manager's Create Child makes it
 ' (results kept), and it is loaded as the manager's Load Scenario loads it: the child shows the
 ' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base
-' and then to the child again, with the model's two junctions and one pipe; the child's own upper
+' (its junction table shown again) and then to the child again, with the model's two junctions and one pipe; the child's own upper
 ' tank pressure (80 psia, run again) comes back with its larger flow, the base's 50 psia with its own.
 Public Class ScenarioTests
 
@@ -20,6 +20,8 @@ Public Class ScenarioTests
                                     Next
                                 End Sub
         Closer.Start()
+        ' The user watches the output window (it loads, with its junction grids).
+        FORMMDI.SetActiveForm(FORMOutput)
         Try
             SolverTests.BuildTwoTanksModel()
             FORMMDI(ChecklistEnum.checkListDefinePipesJcts) = AreAllObjDefined()
@@ -58,6 +60,8 @@ Public Class ScenarioTests
             Assert.Equal(2, MaxJctIndex)
             Assert.Equal(50, JctObj(1).JTank.SurfacePressure, 3)
             Assert.Equal(Flow, PipeObj(1).OutputFlowPipe, 6)
+            ' The junction table shows the scenario's two junctions again.
+            Assert.Equal(3, FORMOutput.GRDLST_JunctionOutput(0).Rows)
             ' And to the child again: its stored records still find their parent's objects, and
             ' its own tank pressure and results come back.
             FORMMDI.MNU_ViewLastScenario()
