@@ -2249,12 +2249,12 @@ Imports Northwoods.Go
         ' Every selected pipe is unhooked from its ports before anything moves. Otherwise
         ' moving a junction would drag the connected pipe ends before the pipe's own points
         ' are rotated, and they would be moved twice. They are hooked on again at the end.
-        Dim relinks As New List(Of Object())
+        Dim relinks As New List(Of Tuple(Of AFTDiagramPipe, IGoPort, IGoPort))
         For Each go As GoObject In Me.Selection
             If TypeOf go Is AFTDiagramImage Then
                 Dim ajct As AFTDiagramJunction = CType(go.Parent, AFTDiagramJunction)
                 For Each getlinks As AFTDiagramPipe In ajct.Port.Links
-                    relinks.Add(New Object() {ajct.Port, getlinks, getlinks.FromPort Is ajct.Port})
+                    relinks.Add(Tuple.Create(getlinks, getlinks.FromPort, getlinks.ToPort))
                     getlinks.ToPort = Nothing
                     getlinks.FromPort = Nothing
                 Next
@@ -2339,9 +2339,10 @@ Imports Northwoods.Go
             End If
         Next
 
-        ' The junctions' pipes are hooked on again at the ends they had, as the model load attaches them.
-        For Each relink As Object() In relinks
-            If relink(2) Then relink(0).AddDestinationLink(relink(1)) Else relink(0).AddSourceLink(relink(1))
+        ' The junctions' pipes are hooked on again, both ends, to the ports they had.
+        For Each relink In relinks
+            relink.Item1.FromPort = relink.Item2
+            relink.Item1.ToPort = relink.Item3
         Next
 
     End Sub

@@ -686,8 +686,8 @@ Friend Class CFluid
         End Set
     End Property
 
-    ''' <summary>After CopyMeFrom of a database fluid: ErrFlag 0 when it has what a solution needs.</summary>
-    ''' <summary>Reads this fluid's record (by name) from the [Fluid List] of its database's file.</summary>
+    ''' <summary>Reads this fluid's record (by name) from the [Fluid List] of its database's file: ErrFlag 0
+    ''' when it has what a solution needs.</summary>
     Public Sub SetUpCustomData(ByRef ErrFlag As Integer)
         Dim FileNum As Integer = FreeFile()
         Dim NumRec As Integer, i As Integer, j As Integer

@@ -211,14 +211,6 @@ Partial Friend Class CJctCheckValve
         End Select
     End Sub
 
-    ''' <summary>One heading in the next column after GridCol, which moves on to it.</summary>
-    Private Sub AddMDHeaderColumn(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByVal Text As String, ByVal Alignment As TextAlignEnum)
-        GridCol = GridCol + 1
-        LocalGrid.Col = GridCol
-        LocalGrid.Text = Text
-        SetGridColAlignment(LocalGrid, Alignment, GridCol, 1, TextAlignEnum.CenterTop)
-    End Sub
-
     ''' <summary>
     ''' Loss multipliers use eight Y groups, as AddLossMultiplier_Arrow fills them. Both scalar
     ''' multipliers reset to 1 whether or not the table is released.

@@ -95,8 +95,7 @@ Partial Friend Class CJctReliefValve
 
     ''' <summary>
     ''' Writes the header of the columns FillJctTypeMDGrid fills for the parameter ParamNum into the grid's
-    ''' current row, from the column after GridCol; GridCol comes back as the last column written. A
-    ''' parameter FillJctTypeMDGrid fills no cell for (the special condition) adds no column.
+    ''' current row, from the column after GridCol; GridCol comes back as the last column written.
     ''' </summary>
     Public Sub LoadJctTypeMDHeader(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByRef ParamNum As Integer)
         If EXE_Mode Then On Error Resume Next
@@ -182,14 +181,6 @@ Partial Friend Class CJctReliefValve
             Case 119
                 AddMDHeaderColumn(LocalGrid, GridCol, "Transient" & vbCrLf & "Special Condition", TextAlignEnum.RightBottom)
         End Select
-    End Sub
-
-    ''' <summary>One heading in the next column after GridCol, which moves on to it.</summary>
-    Private Sub AddMDHeaderColumn(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByVal Text As String, ByVal Alignment As TextAlignEnum)
-        GridCol = GridCol + 1
-        LocalGrid.Col = GridCol
-        LocalGrid.Text = Text
-        SetGridColAlignment(LocalGrid, Alignment, GridCol, 1, TextAlignEnum.CenterTop)
     End Sub
 
     ' Slots of mvarTransientData: the opening rate table is read and written first (slot 0), the

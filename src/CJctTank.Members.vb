@@ -76,114 +76,60 @@ Partial Friend Class CJctTank
         With LocalGrid
             Select Case ParamNum
                 Case ModelKeys.iJCT_TYPE_FLUID
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Fluid" & vbCrLf & "Name"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Fluid" & vbCrLf & "Name", TextAlignEnum.LeftBottom)
                 Case ModelKeys.iJCT_TYPE_SPRES
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Pressure"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Pressure" & vbCrLf & "Units"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Pressure", TextAlignEnum.RightBottom)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Pressure" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
                 Case ModelKeys.iJCT_TYPE_TEMP
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Temperature"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Temperature" & vbCrLf & "Units"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Temperature", TextAlignEnum.RightBottom)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Temperature" & vbCrLf & "Units", TextAlignEnum.LeftBottom)
                 Case ModelKeys.iJCT_TYPE_BALENG
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Balance" & vbCrLf & "Energy"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.CenterBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Balance" & vbCrLf & "Energy", TextAlignEnum.CenterBottom)
                 Case ModelKeys.iJCT_TYPE_BALCON
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Balance" & vbCrLf & "Concentration"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.CenterBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Balance" & vbCrLf & "Concentration", TextAlignEnum.CenterBottom)
                 Case ModelKeys.iJCT_TYPE_PIPE_K
                     ' One column per pipe slot, as many as FillJctTypeMDGrid fills.
                     For idx = 1 To mvarMaxNumPipes
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "(Pipe #" & ToSTR(idx) & ")" & vbCrLf & "K In, K Out"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "(Pipe #" & ToSTR(idx) & ")" & vbCrLf & "K In, K Out", TextAlignEnum.LeftBottom)
                     Next
                 Case ModelKeys.iJCT_TYPE_TRANS_MODEL
                     If XTSEnabled Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Transient" & vbCrLf & "Model"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Transient" & vbCrLf & "Model", TextAlignEnum.LeftBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_FSTTRANSOUTFLOW
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "First Transient" & vbCrLf & "Data"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "First Transient" & vbCrLf & "Data", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_SNDTRANSQIN
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Second Transient" & vbCrLf & "Data"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Second Transient" & vbCrLf & "Data", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_TRANSPCTDEPEND
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Absolute" & vbCrLf & "Transient Data"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Absolute" & vbCrLf & "Transient Data", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_TRANSCONDSPCL
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Transient" & vbCrLf & "Special Condition"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Transient" & vbCrLf & "Special Condition", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_REPEAT_TRANSIENT
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Repeat" & vbCrLf & "Transient"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Repeat" & vbCrLf & "Transient", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_TRANSTIMEISABS
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Transient" & vbCrLf & "Start"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Transient" & vbCrLf & "Start", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_EVENT_1
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "First" & vbCrLf & "Event"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "First" & vbCrLf & "Event", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_EVENT_2
                     If ShowTransientFeatures() Then
-                        GridCol = GridCol + 1
-                        .Col = GridCol
-                        .Text = "Second" & vbCrLf & "Event"
-                        SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                        AddMDHeaderColumn(LocalGrid, GridCol, "Second" & vbCrLf & "Event", TextAlignEnum.RightBottom)
                     End If
                 Case ModelKeys.iJCT_TYPE_COST_OPTIM
-                    GridCol = GridCol + 1
-                    .Col = GridCol
-                    .Text = "Sizing" & vbCrLf & "Level"
-                    SetGridColAlignment(LocalGrid, TextAlignEnum.CenterBottom, GridCol, 1, TextAlignEnum.CenterTop)
+                    AddMDHeaderColumn(LocalGrid, GridCol, "Sizing" & vbCrLf & "Level", TextAlignEnum.CenterBottom)
             End Select
         End With
     End Sub

@@ -48,6 +48,8 @@ Partial Friend Class CheckValveForm
         BTN_Jump.Enabled = False
         CMB_SameAs.Enabled = False
         CMB_CustomList.Enabled = False
+        LBL_SameAs.Enabled = False
+        LBL_CustomList.Enabled = False
         With LBL_ReadOnly
             .Left = BTN_OK.Left
             .Top = BTN_OK.Top
@@ -56,7 +58,7 @@ Partial Friend Class CheckValveForm
     End Sub
 
     ''' <summary>Takes the form's values into FormJctObj and the junction, as ValveForm's UnloadJctData does.</summary>
-    Private Function UnloadJctData() As Boolean
+    Private Sub UnloadJctData()
         If EXE_Mode Then On Error Resume Next
         JUNCTION.XferCommonJctData(Me, True)
         With FormJctObj.JCheckValve
@@ -73,11 +75,10 @@ Partial Friend Class CheckValveForm
         JctObj(CurrentJctIndex).CopyMeFrom(FormJctObj, 2)
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then JUNCTION.DoFinalJctSpecXfer(CurrentJctIndex)
         ModelChangeEffect(0)
-        Return True
-    End Function
+    End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
-        If Not UnloadJctData() Then Exit Sub
+        UnloadJctData()
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
@@ -90,8 +91,8 @@ Partial Friend Class CheckValveForm
 
     ''' <summary>Keeps the edits and closes towards the object picked in the find window; the caller jumps.</summary>
     Private Sub BTN_Jump_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
+        UnloadJctData()
         Dim JumpFrm As New FindFrm
-        If Not UnloadJctData() Then Exit Sub
         JumpFrm.ShowJump(Me)
         JumpFrm.ShowDialog(Me)
         If JumpFrm.DialogResult = System.Windows.Forms.DialogResult.Cancel Or JumpFrm.JumpToJctIndex = CurrentJctIndex Then

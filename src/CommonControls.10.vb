@@ -165,6 +165,14 @@ Partial Module CommonControls
         End Function
     End Class
 
+    ''' <summary>One heading in the next column after GridCol, which moves on to it.</summary>
+    Friend Sub AddMDHeaderColumn(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByVal Text As String, ByVal Alignment As TextAlignEnum)
+        GridCol = GridCol + 1
+        LocalGrid.Col = GridCol
+        LocalGrid.Text = Text
+        SetGridColAlignment(LocalGrid, Alignment, GridCol, 1, TextAlignEnum.CenterTop)
+    End Sub
+
     '-----------------------------------------------------------------------------
     ' grid specific simplifying methods
     '-----------------------------------------------------------------------------

@@ -9,7 +9,7 @@ Partial Friend Class EventManagerForm
     Private TransientEventMultiConditionListLocal As New TransientEventMultiConditionCollection
 
     ''' <summary>
-    ''' True when an event of the member list (EventList, keyed by ToUpperRENVEVIA of the name) or a
+    ''' True when an event of the member list (EventList, keyed by ToUpperAFT of the name) or a
     ''' multi-condition event, the selected one included, which the member list leaves out, has the
     ''' trimmed name.
     ''' </summary>

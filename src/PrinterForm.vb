@@ -1,4 +1,4 @@
-﻿''' <summary>
+''' <summary>
 ''' Print preview for the current diagram or report. It also exports straight to PDF when the page
 ''' configuration asks for it.
 ''' </summary>
@@ -501,8 +501,8 @@ Partial Friend Class PrinterForm
 #Region "ExportFile"
     ''' <summary>
     ''' In PDF or picture export mode the form only exports and closes; without a file name it asks
-    ''' for one first, and the name is not kept for the next export. DoEvents lets the form paint and the viewer build its pages before the export
-    ''' runs. Closing still goes through FormClosing, so
+    ''' for one first, and the name is not kept for the next export. DoEvents lets the form paint and
+    ''' the viewer build its pages before the export runs. Closing still goes through FormClosing, so
     ''' the page settings are saved.
     ''' </summary>
     Private Sub PrinterForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown

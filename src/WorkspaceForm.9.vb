@@ -467,13 +467,10 @@ Partial Friend Class WorkspaceForm
     End Sub
 
     Private Sub txtZoom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtZoom.KeyDown
-        ' Enter applies the typed percentage and moves the slider to it.
+        ' Enter applies the typed percentage; DoZoom moves the slider to it.
         If e.KeyCode <> Keys.Enter Then Exit Sub
         e.SuppressKeyPress = True
         FORMMenus.DoZoom(txtZoom.Text.Trim, DiagramWS)
-        Dim pct As Integer = CInt(DiagramWS.DocScale * 100)
-        tbZoom.Value = Math.Max(tbZoom.Minimum, Math.Min(tbZoom.Maximum, pct))
-        txtZoom.Text = CStr(pct)
     End Sub
 
 #End Region

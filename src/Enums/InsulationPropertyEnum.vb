@@ -1,4 +1,4 @@
-' The insulation property numbers of GlobalMod.pipeInsulationPropertyEnum (0 density, 1 conductivity, 2 specific heat).
+' The insulation property numbers in CInsulation's order, as GetInsulationPropertyText reads them (0 thermal conductivity, 1 wall temperature, 2 fraction effective).
 Public Enum InsulationPropertyEnum
-    ipThermalConductivity = GlobalMod.pipeInsulationPropertyEnum.pipeInsulationPropertyConductivity
+    ipThermalConductivity = 0
 End Enum

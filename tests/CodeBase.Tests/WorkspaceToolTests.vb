@@ -179,6 +179,11 @@ Public Class WorkspaceToolTests
         Dim ends As String = Fmt(link.GetPoint(0)) & " " & Fmt(link.GetPoint(link.PointsCount - 1))
         Dim centres As String = Fmt(JctObj(1).GoJunction.Image.Center) & " " & Fmt(JctObj(2).GoJunction.Image.Center)
         Dim hooked As Boolean = JctObj(1).GoJunction.Port.ContainsLink(PipeObj(1).GoPipe) And JctObj(2).GoJunction.Port.ContainsLink(PipeObj(1).GoPipe)
+        ' One tank turned alone: the pipe stays hooked at the tank that was not selected too.
+        FORMWorkspace.DiagramWS.Selection.Clear()
+        FORMWorkspace.DiagramWS.Selection.Add(JctObj(1).GoJunction.Image)
+        ClickMenu(FORMMDI.tb_Arrange_RotateSelectionRight)
+        hooked = hooked And JctObj(1).GoJunction.Port.ContainsLink(PipeObj(1).GoPipe) And JctObj(2).GoJunction.Port.ContainsLink(PipeObj(1).GoPipe)
         SolverTests.NewModel()
 
         Assert.NotEqual("100,100 500,100", centres)
