@@ -2304,8 +2304,10 @@ Imports Northwoods.Go
 
 
                 ' The whole parent junction is shifted by the image's offset, so the
-                ' junction's other children keep their place relative to the image.
+                ' junction's other children keep their place relative to the image. A selected
+                ' label is left to the selection by OnBoundsChanged, so it is shifted here.
                 gdj.Parent.Center = New PointF(gdj.Parent.Center.X - deltax, gdj.Parent.Center.Y - deltay)
+                If Me.Selection.Contains(ajct.AFTLabel) Then ajct.AFTLabel.Position = New PointF(ajct.AFTLabel.Left - deltax, ajct.AFTLabel.Top - deltay)
 
             ElseIf TypeOf gdj Is AFTDiagramPipe Then
                 Dim pipe As AFTDiagramPipe = CType(gdj, AFTDiagramPipe)

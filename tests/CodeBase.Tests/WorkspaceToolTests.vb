@@ -191,6 +191,35 @@ Public Class WorkspaceToolTests
         Assert.True(hooked, "the pipe is no longer hooked to the junctions")
     End Sub
 
+    ' A rubber band selects the tanks' labels too: Rotate Selection Right keeps each label beside its
+    ' tank, and Rotate Selection Left brings tanks and labels back to their places one to another (the
+    ' pivot rule shifts a selection this near the top as a whole).
+    <Fact>
+    Public Sub RotatedRubberBandSelectionTakesTheLabels()
+        TestProgram.SetUpProgram()
+        TwoTanks()
+        WorkspaceEditTestsAddPipe()
+        FORMWorkspace.DiagramWS.Selection.Clear()
+        Mouse("OnMouseDown", 40, 40)
+        Mouse("OnMouseMove", 560, 160)
+        Mouse("OnMouseUp", 560, 160)
+        Dim offsets As Func(Of String) = Function() String.Join(" ", JctObj.Skip(1).Select(Function(j) Fmt(j.GoJunction.AFTLabel.Position - New SizeF(j.GoJunction.Image.Center))))
+        Dim places As Func(Of String) = Function() String.Join(" ", JctObj.Skip(1).Select(Function(j) Fmt(j.GoJunction.AFTLabel.Position - New SizeF(JctObj(1).GoJunction.Image.Center)) & " " & Fmt(j.GoJunction.Image.Center - New SizeF(JctObj(1).GoJunction.Image.Center))))
+        Dim before As String = offsets()
+        Dim start As String = places()
+        Dim selected As Boolean = FORMWorkspace.DiagramWS.Selection.Contains(JctObj(1).GoJunction.AFTLabel)
+
+        ClickMenu(FORMMDI.tb_Arrange_RotateSelectionRight)
+        Dim turned As String = offsets()
+        ClickMenu(FORMMDI.tb_Arrange_RotateSelectionLeft)
+        Dim back As String = places()
+        SolverTests.NewModel()
+
+        Assert.True(selected, "the rubber band left the label out")
+        Assert.Equal(before, turned)
+        Assert.Equal(start, back)
+    End Sub
+
     ' The Group Manager opens with its buttons on (groups are no Viewer block).
     <Fact>
     Public Sub GroupManagerButtonsAreOn()
