@@ -7,9 +7,9 @@ Partial Friend Class CJctCommon
 
     Public ReadOnly Property AbsoluteLabelY_VR() As Single
         Get
-            ' Values at or below -999990 mean the offset is unset, so the label sits at CenterY.
+            ' Values at or below -999990 mean the position is unset, so the label sits at CenterY.
             If VRLabelY > -999990 Then
-                AbsoluteLabelY_VR = VRLabelY + CenterY
+                AbsoluteLabelY_VR = VRLabelY
             Else
                 AbsoluteLabelY_VR = CenterY 'All Pipes bend up or down at Center of Jct.
             End If

@@ -950,10 +950,10 @@ Partial Friend Class CJctCommon
     Public ReadOnly Property AbsoluteLabelX_VR() As Single
         Get
             ' A VRLabelX of -999999 marks a label absent from the sol file, and anything above
-            ' -999990 is treated as an offset from the center. Example: VRLabelX 40 with CenterX
-            ' 200 gives 240, while the marker gives 200.
+            ' -999990 is the label's own position, as the model readers store it. Example:
+            ' VRLabelX 240 gives 240, while the marker gives CenterX.
             If Me.VRLabelX > -999990 Then
-                AbsoluteLabelX_VR = Me.VRLabelX + Me.CenterX
+                AbsoluteLabelX_VR = Me.VRLabelX
             Else : AbsoluteLabelX_VR = Me.CenterX
             End If
         End Get

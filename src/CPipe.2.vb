@@ -673,10 +673,10 @@ ExitProperty:
             Dim TempLabelX As Single
             'vertical
             If VRLabelX > -999990 Then
-                TempLabelX = VRLabelX + XCenter
+                TempLabelX = VRLabelX
             Else
-                ' Offsets at or below -999990 mean no vertical label offset is set, so the label
-                ' sits on the centre.
+                ' Values at or below -999990 mean no label position is set, so the label sits on
+                ' the centre.
                 TempLabelX = XCenter
             End If
             AbsoluteLabelX_VR = TempLabelX
@@ -688,10 +688,10 @@ ExitProperty:
             'vertical
             Dim TempLabelY As Single
 
-            ' Offsets at or below -999990 mean no vertical label offset is set, so the label sits
-            ' on the centre.
+            ' Values at or below -999990 mean no label position is set, so the label sits on the
+            ' centre.
             If VRLabelY > -999990 Then
-                TempLabelY = VRLabelY + YCenter
+                TempLabelY = VRLabelY
             Else
                 TempLabelY = YCenter
             End If

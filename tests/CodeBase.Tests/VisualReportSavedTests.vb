@@ -1,6 +1,7 @@
 ' The Viewer's visual report of a model saved with its results and report picks: the run's pipe
 ' mass flow in lbm/sec with 3 digits is picked (as the Visual Report Control's Show keeps it), the
-' model is saved and opened again, and the Visual Report tab shows the pipe's label with its flow.
+' model is saved and opened again, and the Visual Report tab shows the pipe's label with its flow,
+' by the pipe, where it stays when the report is shown again.
 Public Class VisualReportSavedTests
 
     <Fact>
@@ -28,6 +29,12 @@ Public Class VisualReportSavedTests
 
             Assert.Equal(3, VisualOutput.Digits)
             Assert.Equal("P1" & vbCrLf & "m'=1.32 lbm/sec", FORMVisual.LBL_ObjText(PipeObj(1).VRIndex).Text.TrimEnd())
+            ' Shown again, each label stays where it was drawn, by its own pipe or junction.
+            Dim at As Func(Of Integer, Drawing.PointF) = Function(i) New Drawing.PointF(FORMVisual.LBL_ObjText(i).Left, FORMVisual.LBL_ObjText(i).Top)
+            Dim before As Drawing.PointF() = {at(PipeObj(1).VRIndex), at(JctObj(2).VRIndex)}
+            DisplayVisualReport()
+            Assert.Equal(New Drawing.PointF(PipeObj(1).XCenter, PipeObj(1).YCenter), before(0))
+            Assert.Equal(before, New Drawing.PointF() {at(PipeObj(1).VRIndex), at(JctObj(2).VRIndex)})
         Finally
             OutputWindowTests.CloseSavedResults(file)
         End Try
