@@ -497,6 +497,7 @@ Module GISImport
                             If JunctionName IsNot Nothing Then
                                 JunctionObjectStored_a.Name = JunctionName
                                 JunctionObjectStored_a.ShowNameNum = 3    'show name only (not number)for the label
+                                JunctionObjectStored_a.UpdateJctLabel(True)
                             End If
                         End If
                         If EGISWrapperJunctions.GetElevationDataIndex <> -1 Then
