@@ -102,8 +102,9 @@ Public Class AFTTooltipHTML2
     Sub PopUpMe(o As Object, e As System.Windows.Forms.PopupEventArgs)
 
 
-        ' Sizes the tooltip to the measured browser rather than to the placeholder text.
-        e.ToolTipSize = New Size(WBWidth, WBHeight)
+        ' Sizes the tooltip to the measured browser rather than to the placeholder text (a text
+        ' tooltip keeps the size of its text).
+        If Me.OwnerDraw Then e.ToolTipSize = New Size(WBWidth, WBHeight)
 
     End Sub
 
@@ -120,6 +121,15 @@ Public Class AFTTooltipHTML2
         CTRL = ctl
         WebBrowser1.Size = New Drawing.Size(wdth, 600)
         WebBrowser1.Navigate("about:blank")
+        ' No browser engine (Mono's WebBrowser has none): the table is shown as text, a row a line,
+        ' as the data pop-up (AFTTooltipHTML1) shows it.
+        Me.OwnerDraw = WebBrowser1.Document IsNot Nothing
+        If Not Me.OwnerDraw Then
+            Dim Text As String = System.Text.RegularExpressions.Regex.Replace(HTMLText, "</tr>|<br ?/?>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Text = System.Text.RegularExpressions.Regex.Replace(Text, "</t[dh]>", "   ", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Me.Show(System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", "")).Trim(), ctl, Loc)
+            Exit Sub
+        End If
         WebBrowser1.Document.OpenNew(False)
         Dim HTML As String = "<!DOCTYPE html>" & "<html lang=""en"" xmlns=""http://www.w3.org/1999/xhtml"">" & "<head><meta charset=""utf-8"" />" & "<title></title></head>" & "<body style=""font-family: Verdana; font-size: 8pt; border-style: solid; border-width:1px; margin: 0px"" >" & HTMLText & "</body></html>"
         WebBrowser1.Document.Write(HTML)

@@ -1,9 +1,10 @@
 Imports System.Drawing
 Imports System.IO
+Imports System.Reflection
 
 ' Jobs on the workspace's selection and the model's objects: the items that need a selection, Select
 ' Special with an object already selected, the data pop-up of a held right press, a group kept in the
-' saved model, and a background picture moved beside its model.
+' saved model, a background picture moved beside its model, and the main toolbar's search box.
 Public Class SelectionTests
 
     ' Two tanks placed as the workspace places them, the first one selected as Select Special selects it.
@@ -97,6 +98,42 @@ Public Class SelectionTests
             FORMWorkspace.BackgroundPicturePath = ""
             NewModel()
             Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ' The main toolbar's search box entered (its list loaded) and a text typed; the list it shows.
+    Private Shared Function Search(ByVal text As String) As SearchUserControl
+        Search = GetType(MDI_Form).GetField("SearchUC", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(FORMMDI)
+        Search.Init(text)
+        FORMMDI.ShowSearch(text)
+    End Function
+
+    <Fact>
+    Public Sub SearchBoxEnterSelectsAndCentresTheFirstMatch()
+        PlaceTwoTanks()
+        Try
+            ' The second tank far out of the view, so centring on it shows it.
+            JctObj(2).GoJunction.Center = New PointF(3000, 2000)
+            Search("J2")
+            GetType(MDI_Form).GetMethod("RepositoryItemSearchControl1_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, {Nothing, New KeyEventArgs(Keys.Enter)})
+            Assert.Same(JctObj(2).GoJunction, FORMWorkspace.DiagramWS.Selection.Primary)
+            Assert.True(FORMWorkspace.DiagramWS.DocExtent.Contains(JctObj(2).GoJunction.Center))
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    ' Down twice in the search box moves to the second match, its tool tip shown with no browser engine.
+    <Fact>
+    Public Sub SearchBoxDownArrowMovesThroughTheMatches()
+        PlaceTwoTanks()
+        Try
+            Dim List As SearchUserControl = Search("J")
+            FORMMDI.SearchGetNext(-1)
+            FORMMDI.SearchGetNext(-1)
+            Assert.Equal(2, List.GRD_Search.Row)
+        Finally
+            NewModel()
         End Try
     End Sub
 

@@ -1427,7 +1427,8 @@ Namespace C1.Win.C1FlexGrid
         Private _dataSource As Object
         ''' <summary>
         ''' A DataTable or DataView (or anything with one): the grid gets one fixed row of column
-        ''' names and one row per record, then DataBindingComplete is raised. Nothing empties the grid.
+        ''' names and one row per record, the first record's row made current, then DataBindingComplete
+        ''' is raised. Nothing empties the grid.
         ''' </summary>
         Public Property DataSource As Object
             Get
@@ -1464,6 +1465,7 @@ Namespace C1.Win.C1FlexGrid
                     EndUpdate()
                 End Try
                 If AutoResize AndAlso view IsNot Nothing Then AutoSizeColumns(0, ColList.Count - 1, 0)
+                If view IsNot Nothing AndAlso view.Count > 0 Then SetCursor(1, _fixedCols, True)
                 OnDataBindingComplete(EventArgs.Empty)
             End Set
         End Property
