@@ -30,10 +30,8 @@ Public Class AFTTooltipHTML1
         WebBrowser1.Navigate("about:blank")
         If WebBrowser1.Document Is Nothing Then
             ' No browser engine (Mono's WebBrowser has none): the table is shown as text, a row a line.
-            Dim Text As String = System.Text.RegularExpressions.Regex.Replace(HTMLText, "</tr>|<br ?/?>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            Text = System.Text.RegularExpressions.Regex.Replace(Text, "</t[dh]>", "   ", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             Me.Items.Clear()
-            Me.Items.Add(New ToolStripLabel(System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", "")).Trim()))
+            Me.Items.Add(New ToolStripLabel(PlainText(HTMLText)))
             Me.Size = Me.GetPreferredSize(Size.Empty) + New Size(16, 4)
             Me.Show(New Point(Loc.X + 16, Loc.Y - Me.Height))
             Exit Sub
@@ -51,6 +49,13 @@ Public Class AFTTooltipHTML1
         ' example, Loc (400,300) with height 122 opens at (416,178).
         Me.Show(New Point(Loc.X + 16, Loc.Y - Me.Height))
     End Sub
+
+    ' The table as text, a row a line, its cells apart.
+    Friend Shared Function PlainText(HTMLText As String) As String
+        Dim Text As String = System.Text.RegularExpressions.Regex.Replace(HTMLText, "</tr>|<br ?/?>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Text = System.Text.RegularExpressions.Regex.Replace(Text, "</t[dh]>", "   ", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Return System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", "")).Trim()
+    End Function
 
     Sub Initialize()
 
@@ -125,9 +130,7 @@ Public Class AFTTooltipHTML2
         ' as the data pop-up (AFTTooltipHTML1) shows it.
         Me.OwnerDraw = WebBrowser1.Document IsNot Nothing
         If Not Me.OwnerDraw Then
-            Dim Text As String = System.Text.RegularExpressions.Regex.Replace(HTMLText, "</tr>|<br ?/?>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            Text = System.Text.RegularExpressions.Regex.Replace(Text, "</t[dh]>", "   ", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            Me.Show(System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", "")).Trim(), ctl, Loc)
+            Me.Show(AFTTooltipHTML1.PlainText(HTMLText), ctl, Loc)
             Exit Sub
         End If
         WebBrowser1.Document.OpenNew(False)
