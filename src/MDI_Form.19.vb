@@ -1332,6 +1332,7 @@ Partial Class MDI_Form
       Case c Is TB_VR_FONTS
 
         If tb_View_VisualReportControl.Enabled Then
+          If VisualOutput.Font Is Nothing Then VisualOutput.Font = COMPDATA.WorkspacePref.WkspFont
           Dim Cancel As Boolean
           Dim fontDlg As Font = VisualOutput.Font
           ' The font is applied only if the dialog was not cancelled.
@@ -1346,6 +1347,7 @@ Partial Class MDI_Form
         If tb_View_VisualReportControl.Enabled Then
           ' Each click changes the size by 1 point. A decrease never goes below 1 point: 8 pt
           ' becomes 7 pt, and 1 pt stays 1 pt.
+          If VisualOutput.Font Is Nothing Then VisualOutput.Font = COMPDATA.WorkspacePref.WkspFont
           If (c Is TB_VR_FONT_INC) Then
             VisualOutput.Font = New Font(VisualOutput.Font.FontFamily, _
               VisualOutput.Font.SizeInPoints + 1, VisualOutput.Font.Style)

@@ -1,7 +1,7 @@
 ' The Viewer's visual report of a model saved with its results and report picks: the run's pipe
 ' mass flow in lbm/sec with 3 digits is picked (as the Visual Report Control's Show keeps it), the
 ' model is saved and opened again, and the Visual Report tab shows the pipe's label with its flow,
-' by the pipe, where it stays when the report is shown again.
+' by the pipe, where it stays when the report is shown again; the toolbar's Increase Font Size enlarges it.
 Public Class VisualReportSavedTests
 
     <Fact>
@@ -35,6 +35,11 @@ Public Class VisualReportSavedTests
             DisplayVisualReport()
             Assert.Equal(New Drawing.PointF(PipeObj(1).XCenter, PipeObj(1).YCenter), before(0))
             Assert.Equal(before, New Drawing.PointF() {at(PipeObj(1).VRIndex), at(JctObj(2).VRIndex)})
+            ' Increase Font Size on the report's toolbar: the labels are drawn one point above the report's
+            ' font, the workspace font where none was picked.
+            Dim inc As DevExpress.XtraBars.BarItem = FORMMDI.TB_VR_FONT_INC
+            GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {inc, New DevExpress.XtraBars.ItemClickEventArgs(inc, inc.Links(0))})
+            Assert.Equal(WorkspacePref.WkspFont.SizeInPoints + 1, FORMVisual.LBL_ObjText(PipeObj(1).VRIndex).Font.SizeInPoints)
         Finally
             OutputWindowTests.CloseSavedResults(file)
         End Try
