@@ -1,7 +1,8 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them, with the values of SystemPropertyParameterID (Compdata.8.vb), by which
+' GetSystemPropertyParameterValue reads each one.
 Public Enum ParamSysPropEnum
-    sysprop_fluidname
-    sysprop_fluidaccuracy
-    sysprop_environprops
-    sysprop_transre
+    sysprop_fluidname = 1
+    sysprop_fluidaccuracy = 3
+    sysprop_environprops = 5
+    sysprop_transre = 6
 End Enum

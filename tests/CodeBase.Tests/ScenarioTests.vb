@@ -6,6 +6,7 @@ Imports System.IO
 ' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base
 ' (its junction table shown again) and then to the child again, with the model's two junctions and one pipe; the child's own upper
 ' tank pressure (80 psia, run again) comes back with its larger flow, the base's 50 psia with its own.
+' Tools > Compare to Parent then shows the comparison window with the pressure of both.
 Public Class ScenarioTests
 
     <Fact>
@@ -70,6 +71,18 @@ Public Class ScenarioTests
             Assert.Equal(1, MaxPipeIndex)
             Assert.Equal(80, JctObj(1).JTank.SurfacePressure, 3)
             Assert.Equal(ChildFlow, PipeObj(1).OutputFlowPipe, 6)
+            ' Tools > Compare to Parent: its window lists the tank pressure of base and child.
+            Dim Shown As String = ""
+            AddHandler Closer.Tick, Sub()
+                                        For Each f As AncestralData In Application.OpenForms.OfType(Of AncestralData).ToList()
+                                            With f.AncestralDataView.GRD_AncestralData
+                                                Shown = String.Join(vbLf, Enumerable.Range(0, .Rows).Select(Function(r) .TextMatrix(r, 1).Trim & "=" & .TextMatrix(r, 2) & "|" & .TextMatrix(r, 3)))
+                                            End With
+                                            f.Close()
+                                        Next
+                                    End Sub
+            GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {FORMMDI.tb_Tools_MeVsParent, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_Tools_MeVsParent, FORMMDI.tb_Tools_MeVsParent.Links(0))})
+            Assert.Contains("Pressure=50 psia|80 psia", Shown)
         Finally
             Closer.Stop()
             SolverTests.NewModel()
