@@ -330,7 +330,7 @@ Partial Module Dialog
         'select a file to open.
         Dim RetMessage As String
 
-        BrowseToFile = DisplayOpenFileDialog(DlgTitle, "RENVEVIA Arrow (*.aro)|*.aro)|All (*.*)|*.*", ".aro", "*.aro", Nothing, Nothing)
+        BrowseToFile = DisplayOpenFileDialog(DlgTitle, "RENVEVIA Arrow (*.aro)|*.aro|All (*.*)|*.*", ".aro", "*.aro", Nothing, Nothing)
 
         ' FullPath and FileName are changed only when the user picks a file.
         If BrowseToFile = DialogResult.OK Then

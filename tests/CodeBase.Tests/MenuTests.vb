@@ -45,4 +45,35 @@ Public Class MenuTests
         Assert.False(File.Exists(lockFile), "the closed model's lock file was left")
     End Sub
 
+    ' File > Open: the file dialog opens in the current folder and lists its models (*.aro).
+    <Fact>
+    Public Sub FileOpenListsTheModelsOfTheFolder()
+        TestProgram.SetUpProgram()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "MenuTestsOpen")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "Tank model.aro"), "")
+        Directory.SetCurrentDirectory(folder)
+        Dim listed As New List(Of String)
+        Dim timer As New Timer() With {.Interval = 500}
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   timer.Stop()
+                                   listed.AddRange(Controls(f).OfType(Of ListView)().SelectMany(Function(l) l.Items.Cast(Of ListViewItem)()).Select(Function(i) i.Text))
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        Try
+            ClickMenu(FORMMDI.tb_File_open)
+            Assert.Contains("Tank model.aro", listed)
+        Finally
+            timer.Dispose()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    Private Shared Function Controls(ByVal Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
+    End Function
+
 End Class
