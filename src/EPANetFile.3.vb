@@ -345,8 +345,13 @@ Partial Friend Class EPANetFile
                 If (j.JTank IsNot Nothing) Then
                     If j.JTank.TankType = 0 Then
                         ' Tanks of type 0 become reservoirs whose head is the liquid elevation in
-                        ' feet, as the import sets it.
-                        PH = System.Math.Round(j.JTank.LiquidElevation * Convert_To_Feet(j.JTank.LiquidElevationUnits), 2)
+                        ' feet where it has units, as the import sets it, else the surface pressure
+                        ' expressed in feet of water.
+                        If UnitsExist(j.JTank.LiquidElevationUnits) Then
+                            PH = System.Math.Round(j.JTank.LiquidElevation * Convert_To_Feet(j.JTank.LiquidElevationUnits), 2)
+                        Else
+                            PH = System.Math.Round(UNITS.ConvertPressure(j.JTank.SurfacePressure, j.JTank.SurfacePressureUnits, "ft. H2O std.", -1), 2)
+                        End If
                         exporter.AddReservoir(j.Number, PH, 0)
                     End If
                 End If

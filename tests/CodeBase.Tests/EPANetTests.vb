@@ -21,6 +21,10 @@ Public Class EPANetTests
         JctObj(2).ElevationUnits = "feet"
         AddPipe(JctObj(1), JctObj(2))
         AutoConnectAll(False)
+        ' A tank placed here has a surface pressure and no liquid elevation: its reservoir head is that pressure.
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 300, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        JctObj(3).JTank.SurfacePressure = 10
+        JctObj(3).JTank.SurfacePressureUnits = "psia"
 
         Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetTests" & Process.GetCurrentProcess().Id & ".inp")
         Dim messages As New List(Of String)
@@ -60,6 +64,8 @@ Public Class EPANetTests
             Assert.Equal("10", jcts.First(Function(r) r(0) = CStr(JctObj(1).Number))(1))
             Assert.Single(pipes)
             Assert.Equal({CStr(PipeObj(1).Number), CStr(JctObj(1).Number), CStr(JctObj(2).Number)}, pipes(0).Take(3).ToArray())
+            Assert.Equal({CStr(JctObj(3).Number), "23.07"}, Section(lines, "[RESERVOIRS]").Single().Take(2).ToArray())
+            Assert.DoesNotContain(messages, Function(m) m.Contains("Conversion"))
         Finally
             timer.Stop()
             timer.Dispose()
