@@ -133,6 +133,23 @@ Partial Class CJctCommon
         If EXE_Mode Then On Error Resume Next
         Dim TypeObj As Object = JctTypeObjFor(LocalJctType)
         If TypeObj Is Nothing Then Return Nothing
+        ' The generic parameters are the common junction's own (as FillMDGrid writes them); the
+        ' type object answers only its own ids.
+        Select Case ModelDataID
+            Case enumJ_MDParams.JctName : Return mvarName
+            Case enumJ_MDParams.ElevPresent : Return If(Defined, "Yes", "No")
+            Case enumJ_MDParams.Elev : Return If(UnitsExist(mvarElevationUnits), ToSTR(mvarElevation) & " " & mvarElevationUnits, "Undefined")
+            Case enumJ_MDParams.DesignFactor : Return ToSTR(DesignFactor)
+            Case enumJ_MDParams.InitPres : Return If(UnitsExist(mvarInitialPressureUnits), ToSTR(mvarInitialPressure) & " " & mvarInitialPressureUnits, "Undefined")
+            Case enumJ_MDParams.InitTemp : Return If(UnitsExist(mvarInitialTemperatureUnits), ToSTR(mvarInitialTemperature) & " " & mvarInitialTemperatureUnits, "Undefined")
+            Case enumJ_MDParams.Connections : Return String.Join(", ", mvarPipeNumber.Skip(1).Take(mvarNumberOfPipes))
+            Case enumJ_MDParams.jct_CostDBUsed : Return String.Join(", ", mvarCostDBDesc.Skip(1).Take(mvarNumCostDBsUsed))
+            Case enumJ_MDParams.jct_NumDesignAlerts : Return ToSTR(NumDesignAlerts)
+            Case enumJ_MDParams.ShowNumberName : Return ToSTR(ShowNameNum)
+            Case enumJ_MDParams.ShowOnWorkspace : Return ToSTR(ShowOnWorkspace)
+            Case enumJ_MDParams.jct_ShowInOutput : Return If(ShowInOutput <> 0, "Yes", "No")
+            Case enumJ_MDParams.ShowOnVisRep : Return If(ShowOnVR <> 0, "Yes", "No")
+        End Select
         Return TypeObj.GetMDParameterValue(Me, ModelDataID)
     End Function
 

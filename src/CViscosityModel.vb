@@ -168,15 +168,14 @@ Friend Class CViscosityModel
 
     ''' <summary>
     ''' Compares the scenario's viscosity fields with the parent's one by one (CompareDataString)
-    ''' and returns the merged fields; the data set follows as the last field.
+    ''' and returns the merged fields; the data set follows, compared as a whole (one empty field
+    ''' where it is the parent's).
     ''' </summary>
     Public Function BuildConfigScenarioData(ByRef ActionType As Integer, ByRef ScenarioPtr As Integer, ByRef ScenarioString As String, ByRef ParentPtr As Integer, ByRef ParentString As String, ByRef SepType As Integer, ByRef DataSource As datasourceEnum, Optional ByRef ScenarioName As String = "") As String
         Dim FieldIndex As Integer
         Dim ScenarioValue As String = "", ParentValue As String = ""
         Dim ErrFlag As Integer, ParentErrFlag As Integer
         Dim DataUsed As datasourceEnum
-        Dim ScenarioSet As New CRawDataSet, ParentSet As New CRawDataSet
-        Dim SetString As String, ParentSetString As String
         BuildConfigScenarioData = ""
         If EXE_Mode Then On Error Resume Next
         For FieldIndex = 1 To NUM_FIELDS
@@ -184,13 +183,7 @@ Friend Class CViscosityModel
             GetStringData(ParentString, ParentPtr, SepType, ParentValue, ParentErrFlag, True)
             CompareDataString(ActionType, BuildConfigScenarioData, ScenarioValue, ParentValue, DataUsed, DataSource, ErrFlag, ParentErrFlag, 0)
         Next FieldIndex
-        ScenarioSet.ParseDataSetData(ScenarioString, ScenarioPtr, True)
-        ParentSet.ParseDataSetData(ParentString, ParentPtr, True)
-        SetString = ScenarioSet.BuildDataSetData(True)
-        ParentSetString = ParentSet.BuildDataSetData(True)
-        ErrFlag = 0
-        ParentErrFlag = 0
-        CompareDataString(ActionType, BuildConfigScenarioData, SetString, ParentSetString, DataUsed, DataSource, ErrFlag, ParentErrFlag, 0)
+        BuildConfigScenarioData &= COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, ScenarioPtr, ScenarioString, ParentPtr, ParentString, SepType, DataUsed, DataSource, ScenarioName)
     End Function
 
 End Class

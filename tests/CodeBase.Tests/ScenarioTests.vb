@@ -6,7 +6,8 @@ Imports System.IO
 ' model's two junctions, defined, with the results. Last Scenario (View menu) goes back to the base
 ' (its junction table shown again) and then to the child again, with the model's two junctions and one pipe; the child's own upper
 ' tank pressure (80 psia, run again) comes back with its larger flow, the base's 50 psia with its own.
-' Tools > Compare to Parent then shows the comparison window with the pressure of both.
+' Tools > Compare to Parent then shows the comparison window with the pressure of both, the junctions'
+' elevation (a generic junction value) and the pipe's unchanged buried pipe data alike in both.
 Public Class ScenarioTests
 
     <Fact>
@@ -71,7 +72,8 @@ Public Class ScenarioTests
             Assert.Equal(1, MaxPipeIndex)
             Assert.Equal(80, JctObj(1).JTank.SurfacePressure, 3)
             Assert.Equal(ChildFlow, PipeObj(1).OutputFlowPipe, 6)
-            ' Tools > Compare to Parent: its window lists the tank pressure of base and child.
+            ' Tools > Compare to Parent: its window lists the tank pressure of base and child, the
+            ' elevation, and the buried pipe data the child kept from its parent.
             Dim Shown As String = ""
             AddHandler Closer.Tick, Sub()
                                         For Each f As AncestralData In Application.OpenForms.OfType(Of AncestralData).ToList()
@@ -83,6 +85,8 @@ Public Class ScenarioTests
                                     End Sub
             GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {FORMMDI.tb_Tools_MeVsParent, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_Tools_MeVsParent, FORMMDI.tb_Tools_MeVsParent.Links(0))})
             Assert.Contains("Pressure=50 psia|80 psia", Shown)
+            Assert.Contains("Elevation=0 feet|0 feet", Shown)
+            Assert.Contains("Buried Pipe Information=Conductivity = N/A, Soil Depth = N/A|Conductivity = N/A, Soil Depth = N/A", Shown)
         Finally
             Closer.Stop()
             SolverTests.NewModel()
