@@ -162,6 +162,7 @@ Partial Module SolveMod
                 .AddItem(GetRowTextWithSpclCondSymbol(COMPDATA.objtypesEnum.objtypeJct, Row, False, -1) & RowLine(Row))
                 .RowData(Row) = MSJctOutput.CurrentScenarioObjIndex(Row)
             Next
+            .InitCellDataStructForGrid()
             .TextMatrix(0, 0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Jct", "", "", "", "")
             For Col = 1 To OutputData.NumJctParamsUsed
                 With OutputData.DisplayOrderJct(Col)

@@ -56,6 +56,25 @@ Public Class OutputWindowTests
         End Try
     End Sub
 
+    ' File > Export to PDF (the print preview's pages) with the Output tab shown: the PDF holds the
+    ' pages of the general, pipe and junction tables.
+    <Fact>
+    Public Sub OutputExportsItsPagesToPdf()
+        TestProgram.SetUpProgram()
+        Dim file As String = OpenSavedResults()
+        Dim pdf As String = Path.Combine(Path.GetTempPath(), "OutputPdf" & Process.GetCurrentProcess().Id & ".pdf")
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Application.DoEvents()
+            PrintPageConfigs(3).Filename = pdf
+            FORMMDI.MNU_FileExportPDF()
+            Assert.Matches("/Count [1-9]", System.IO.File.ReadAllText(pdf))
+        Finally
+            If System.IO.File.Exists(pdf) Then System.IO.File.Delete(pdf)
+            CloseSavedResults(file)
+        End Try
+    End Sub
+
     ' A two-tank model run and saved with its results, then opened as the Viewer opens it.
     Friend Shared Function OpenSavedResults() As String
         SolverTests.BuildTwoTanksModel()
