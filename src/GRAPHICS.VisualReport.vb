@@ -278,7 +278,7 @@ Partial Module GRAPHICS
                 ParamNum = ParamGroup(Img, I)
                 If ParamNum < 0 Or ParamNum > OutputParamGroup.GetUpperBound(0) Then Continue For
                 If OutputParamGroup(ParamNum) Is Nothing Then Continue For
-                RowText = OutputParamGroup(ParamNum).VRText & " = " & OutputParamGroup(ParamNum).Description
+                RowText = OutputParamGroup(ParamNum).VRText.TrimEnd("="c) & " = " & OutputParamGroup(ParamNum).Description
                 If VisualOutput.ShowUnits And UnitsGroup IsNot Nothing Then
                     If UnitsGroup(Img, I) <> "" Then RowText = RowText & " (" & UnitsGroup(Img, I) & ")"
                 End If

@@ -1,7 +1,8 @@
 ' The Viewer's visual report of a model saved with its results and report picks: the run's pipe
 ' mass flow in lbm/sec with 3 digits is picked (as the Visual Report Control's Show keeps it), the
 ' model is saved and opened again, and the Visual Report tab shows the pipe's label with its flow,
-' by the pipe, where it stays when the report is shown again; the toolbar's Increase Font Size enlarges it.
+' by the pipe, where it stays when the report is shown again; the toolbar's Increase Font Size enlarges it,
+' and its Legend lists the pick.
 Public Class VisualReportSavedTests
 
     <Fact>
@@ -40,6 +41,11 @@ Public Class VisualReportSavedTests
             Dim inc As DevExpress.XtraBars.BarItem = FORMMDI.TB_VR_FONT_INC
             GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {inc, New DevExpress.XtraBars.ItemClickEventArgs(inc, inc.Links(0))})
             Assert.Equal(WorkspacePref.WkspFont.SizeInPoints + 1, FORMVisual.LBL_ObjText(PipeObj(1).VRIndex).Font.SizeInPoints)
+            ' Legend on the same toolbar: a row names the abbreviation the label shows, its description and units.
+            Dim legend As DevExpress.XtraBars.BarItem = FORMMDI.TB_VR_LEGEND
+            GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {legend, New DevExpress.XtraBars.ItemClickEventArgs(legend, legend.Links(0))})
+            Dim rows = CType(GetType(GoAFTLegend).GetField("TextSections", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(FORMVisual.PIC_Legend), List(Of GoAFTLegendTextSection))
+            Assert.Equal("m' = Mass flow rate in pipe (lbm/sec)", rows(0).text)
         Finally
             OutputWindowTests.CloseSavedResults(file)
         End Try
