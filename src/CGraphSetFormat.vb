@@ -208,12 +208,8 @@ Friend Class CGraphSetFormat
     ''' Takes the format from a graph window: its titles, auto-scale choices and annotations
     ''' (those named TEMP... are the window's own and are left out).
     ''' </summary>
-    Friend Sub SetProperties(ByVal GraphWindow As Object)
+    Friend Sub SetProperties(ByVal GraphWindow As GraphForm)
         If GraphWindow Is Nothing Then Exit Sub
-        If TypeOf GraphWindow Is String Then
-            SetProperties(CStr(GraphWindow))
-            Exit Sub
-        End If
         AutoScaleX = GraphWindow.AutoScaleX
         AutoScaleY = GraphWindow.AutoScaleY
         AutoScaleY2 = GraphWindow.AutoScaleY2
@@ -233,7 +229,7 @@ Friend Class CGraphSetFormat
     ''' Puts the format on a graph window. IncludeTitles: the stored titles replace the window's
     ''' (empty stored titles leave them).
     ''' </summary>
-    Friend Sub ApplyProperties(ByVal GraphWindow As Object, ByVal IncludeTitles As Boolean)
+    Friend Sub ApplyProperties(ByVal GraphWindow As GraphForm, ByVal IncludeTitles As Boolean)
         If GraphWindow Is Nothing Then Exit Sub
         GraphWindow.AutoScaleX = AutoScaleX
         GraphWindow.AutoScaleY = AutoScaleY
@@ -250,7 +246,7 @@ Friend Class CGraphSetFormat
     ''' <summary>
     ''' Adds the stored annotations to the graph window's chart.
     ''' </summary>
-    Friend Sub AnnotationsAdd(ByVal GraphWindow As Object)
+    Friend Sub AnnotationsAdd(ByVal GraphWindow As GraphForm)
         Dim Chart As ChartControl
 
         If GraphWindow Is Nothing Then Exit Sub

@@ -5,7 +5,7 @@ Imports DevExpress.XtraCharts
 ' 1 and, from the graph row's menu, static pressure in psia; the graph is generated as Generate
 ' generates it (the Viewer shows that button read-only, so the test calls what it runs). The graph
 ' holds one series along the pipe whose points are the pipe's section positions and static
-' pressures from the run.
+' pressures from the run, also when it is generated a second time.
 Public Class GraphResultsTests
 
     <Fact>
@@ -42,6 +42,8 @@ Public Class GraphResultsTests
                 pressureName = CStr(.tvw_ProfileParameters.ParametersAndUnits.Tables(0).Select("ID = " & CInt(GraphProfileEnum.GraphProfilePressureStatic))(0)("Name"))
                 PickFromGraphRowMenu(0, pressureName)
                 PickFromGraphRowMenu(1, "psia")
+                Assert.True(.Generate(True), String.Join(vbLf, dialogs))
+                ' Generated again over the graph shown (which keeps its formatting).
                 Assert.True(.Generate(True), String.Join(vbLf, dialogs))
             End With
             Application.DoEvents()
