@@ -169,7 +169,7 @@ Partial Friend Class TankForm
 		End Get
 	End Property
 
-	Private Sub FrmClosing(sender As Object, e As FormClosingEventArgs)
+	Private Sub FrmClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 		Try
 			CommonControls.DisposeControls(Me)
 		Catch ex As Exception
@@ -287,7 +287,7 @@ Partial Friend Class TankForm
 
 	End Sub
 
-	Private Sub BTN_Cancel_Click(eventSender As Object, eventArgs As EventArgs)
+	Private Sub BTN_Cancel_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Cancel.Click
 		Cancelled = True
 		DialogResult = System.Windows.Forms.DialogResult.Cancel
 		SuppressClearOutput = False
@@ -303,11 +303,11 @@ Partial Friend Class TankForm
 		CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
 	End Sub
 
-	Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs)
+	Private Sub BTN_Help_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Help.Click
 		Get_Help(614)
 	End Sub
 
-	Private Sub BTN_Jump_Click(eventSender As Object, eventArgs As EventArgs)
+	Private Sub BTN_Jump_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_Jump.Click
 		Dim TheObj As New FindFrm()
 
 		If EXE_Mode Then On Error Resume Next
@@ -394,7 +394,7 @@ Partial Friend Class TankForm
 		End With
 	End Sub
 
-	Private Sub BTN_OK_Click(eventSender As Object, eventArgs As EventArgs)
+	Private Sub BTN_OK_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_OK.Click
 		If EXE_Mode Then On Error Resume Next
 		If Not UnloadJctData() Then
 			Exit Sub
@@ -442,7 +442,7 @@ Partial Friend Class TankForm
 		UnloadJctData = True
 	End Function
 
-	Private Sub CMB_CustomList_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs)
+	Private Sub CMB_CustomList_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs) Handles CMB_CustomList.SelectedIndexChanged
 		Try
 			' "(None)" and an empty selection do nothing. LoadFlag also blocks re-entry while a
 			' custom type is being loaded.
@@ -472,12 +472,12 @@ Partial Friend Class TankForm
 		End Try
 	End Sub
 
-	Private Sub CMB_SameAs_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub CMB_SameAs_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles CMB_SameAs.KeyPress
 		' Typing is swallowed, so a value can only be chosen from the list.
 		e.Handled = True
 	End Sub
 
-	Private Sub CMB_SameAs_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs)
+	Private Sub CMB_SameAs_SelectedIndexChanged(eventSender As Object, eventArgs As EventArgs) Handles CMB_SameAs.SelectedIndexChanged
 		Dim OtherIndex As Integer
 		Dim OtherTag As Integer
 		Dim TempString As String
@@ -631,7 +631,7 @@ Partial Friend Class TankForm
 		FormJctObj.ShowSpecWindowStatus(LST_Undefined)
 	End Sub
 
-	Private Sub TankForm_DoubleClick(eventSender As Object, eventArgs As EventArgs)
+	Private Sub TankForm_DoubleClick(eventSender As Object, eventArgs As EventArgs) Handles Me.DoubleClick
 		' A double-click on the form behaves like pressing F2.
 		TankForm_KeyDown(Me, New KeyEventArgs(Keys.F2))
 	End Sub

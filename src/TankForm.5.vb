@@ -5,7 +5,7 @@ Partial Friend Class TankForm
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents LBL_NeededPipes As System.Windows.Forms.Label
 
-    Private Sub TankForm_KeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub TankForm_KeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim KeyCode As Integer = eventArgs.KeyCode
         ' Modifier bits sit above the low 16 key bits, so Ctrl+F5 (&H20074) gives 2, Shift gives 1
         ' and Alt gives 4.

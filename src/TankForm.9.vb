@@ -150,7 +150,7 @@ Partial Friend Class TankForm
 		If HighlightOn Then Call ToggleHighlightTwice()
 	End Sub
 
-	Private Sub TankForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub TankForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Call SetFonts(Me)
 
@@ -209,7 +209,7 @@ Partial Friend Class TankForm
 
     End Function
 
-	Private Sub TankForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub TankForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 		isShown = True
 	End Sub
 
@@ -239,7 +239,7 @@ Partial Friend Class TankForm
         GRD_TransientData_SecondTransient.Editor.ContextMenuStrip = mEditGrid
     End Sub
 
-    Private Sub GRD_TankVolume_BeforeMouseDown(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs)
+    Private Sub GRD_TankVolume_BeforeMouseDown(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_TankVolume.BeforeMouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' The volume table has no time column, so Add Time is hidden here.
             mAddTime.Visible = False
@@ -248,7 +248,7 @@ Partial Friend Class TankForm
             Exit Sub
         End If
     End Sub
-    Private Sub GRD_TankVolume_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub GRD_TankVolume_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TankVolume.SetupEditor
         GRD_TankVolume.Editor.ContextMenuStrip = mEditGrid
     End Sub
 

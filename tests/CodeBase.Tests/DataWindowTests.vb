@@ -5,7 +5,8 @@ Imports System.Reflection
 ' The Model Data window and the tank and check valve windows. The program, set up as its start sets it
 ' up behind its checks, opens the two-tank model (written by the save path) or gets junctions placed
 ' and pipes drawn as the workspace places and draws them. The Model Data window shows a changed pipe
-' when it is shown again; the tank window shows the tank's pressure and temperature; the check valve
+' when it is shown again; the tank window shows the tank's pressure and temperature and, opened for
+' editing, keeps a pressure typed and confirmed with OK; the check valve
 ' window, opened as the workspace double-click opens it in the Viewer, is read-only and shows its
 ' connected pipes and Cv.
 Public Class DataWindowTests
@@ -59,6 +60,36 @@ Public Class DataWindowTests
             Assert.Equal("50", f.TXT_TankPressure.Text)
             Assert.Equal("psia", f.CMB_TankPressureUnits.Text)
             Assert.Equal("70", f.TXT_TankTemperature.Text)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TankWindowOKKeepsTheTypedPressure()
+        TestProgram.SetUpProgram()
+        OpenTwoTanks()
+        Try
+            ' The window opened for editing; the user types a pressure and clicks OK (a window
+            ' still open a tick later is cancelled).
+            Dim clicked As Boolean = False
+            Dim timer As New Timer()
+            timer.Interval = 500
+            AddHandler timer.Tick, Sub()
+                                       Dim f As TankForm = Application.OpenForms.OfType(Of TankForm)().FirstOrDefault()
+                                       If f Is Nothing Then Return
+                                       If clicked Then f.DialogResult = DialogResult.Cancel : Return
+                                       clicked = True
+                                       f.TXT_TankPressure.Text = "65"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub
+            FORMWorkspace.WorkspaceJctIndex = 1
+            FORMWorkspace.WorkspacePipeIndex = 0
+            timer.Start()
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageNormal)
+            timer.Stop()
+            timer.Dispose()
+            Assert.Equal(65, JctObj(1).JTank.SurfacePressure, 3)
         Finally
             NewModel()
         End Try
