@@ -6,7 +6,8 @@ Imports System.Reflection
 ' up behind its checks, opens the two-tank model (written by the save path) or gets junctions placed
 ' and pipes drawn as the workspace places and draws them. The Model Data window shows a changed pipe
 ' when it is shown again; the tank window shows the tank's pressure and temperature and, opened for
-' editing, keeps a pressure typed and confirmed with OK; the check valve
+' editing, keeps a pressure typed and confirmed with OK and takes the other tank's pressure through
+' Copy Data From Jct.; the check valve
 ' window, opened as the workspace double-click opens it in the Viewer, is read-only and shows its
 ' connected pipes and Cv.
 Public Class DataWindowTests
@@ -90,6 +91,52 @@ Public Class DataWindowTests
             timer.Stop()
             timer.Dispose()
             Assert.Equal(65, JctObj(1).JTank.SurfacePressure, 3)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TankWindowCopiesThePressureOfAnotherTank()
+        TestProgram.SetUpProgram()
+        OpenTwoTanks()
+        Try
+            ' In the lower tank's window the user picks the upper tank under Copy Data From Jct.,
+            ' ticks Pressure in the window that comes up and clicks OK there.
+            Dim picked As Boolean = False, ticked As Boolean = False
+            Dim shownPressure As String = ""
+            Dim timer As New Timer()
+            timer.Interval = 500
+            AddHandler timer.Tick, Sub()
+                                       Dim same As PipeSameAsForm = Application.OpenForms.OfType(Of PipeSameAsForm)().FirstOrDefault()
+                                       If same IsNot Nothing Then
+                                           If ticked Then Return
+                                           ticked = True
+                                           With same.GRD_SpecificPipeChanges
+                                               For r As Integer = 0 To .Rows - 1
+                                                   If .TextMatrix(r, 3) = "Pressure" Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                                               Next
+                                           End With
+                                           same.BTN_OK.PerformClick()
+                                           Return
+                                       End If
+                                       Dim f As TankForm = Application.OpenForms.OfType(Of TankForm)().FirstOrDefault()
+                                       If f Is Nothing Then Return
+                                       If Not picked Then
+                                           picked = True
+                                           f.BeginInvoke(Sub() f.CMB_SameAs.SelectedIndex = f.CMB_SameAs.AFTListGetIndex(1))
+                                           Return
+                                       End If
+                                       shownPressure = f.TXT_TankPressure.Text
+                                       f.DialogResult = DialogResult.Cancel
+                                   End Sub
+            FORMWorkspace.WorkspaceJctIndex = 2
+            FORMWorkspace.WorkspacePipeIndex = 0
+            timer.Start()
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageNormal)
+            timer.Stop()
+            timer.Dispose()
+            Assert.Equal("50", shownPressure)
         Finally
             NewModel()
         End Try
