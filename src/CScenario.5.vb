@@ -544,13 +544,6 @@ Partial Friend Class CScenario
         FORMWorkspace.DiagramWS.Document.UndoManager.Clear()
 
         Call UpdateWorkspaceLabels(0)
-        ' Every loaded junction and pipe is locked once loading finishes.
-        For i = 1 To MaxJctIndex
-            JctObj(i).Locked = True
-        Next i
-        For i = 1 To MaxPipeIndex
-            PipeObj(i).Locked = True
-        Next i
         Exit Function
 
 ErrHandler:

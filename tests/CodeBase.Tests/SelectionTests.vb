@@ -3,8 +3,9 @@ Imports System.IO
 Imports System.Reflection
 
 ' Jobs on the workspace's selection and the model's objects: the items that need a selection, Select
-' Special with an object already selected, the data pop-up of a held right press, a group kept in the
-' saved model, a background picture moved beside its model, and the main toolbar's search box.
+' Special with an object already selected, the data pop-up of a held right press, a group and each
+' junction's lock kept in the saved model, a background picture moved beside its model, and the main
+' toolbar's search box.
 Public Class SelectionTests
 
     ' Two tanks placed as the workspace places them, the first one selected as Select Special selects it.
@@ -76,6 +77,7 @@ Public Class SelectionTests
             WkspGroups.AddGroup("Tanks", CGroup.grouptypeEnum.grouptypeGeneral, True)
             WkspGroups(1).AddJct(JctObj(1).Number)
             WkspGroups(1).AddJct(JctObj(2).Number)
+            JctObj(1).Locked = True
             ProjectPathName = file
             ProjectName = file
             WriteBuildFile(0, 0, True, False, False)
@@ -87,6 +89,9 @@ Public Class SelectionTests
             Assert.Equal(1, WkspGroups.NumGroups)
             Assert.Equal("Tanks", WkspGroups(1).GroupName)
             Assert.Equal(2, WkspGroups(1).NumJcts)
+            ' The locked tank stays locked, the other can still be moved.
+            Assert.True(JctObj(1).Locked)
+            Assert.False(JctObj(2).Locked)
 
             ' A picture stored under a folder that is gone is found beside the model.
             Using Picture As New Bitmap(4, 4)
