@@ -15,7 +15,7 @@ Public Enum UnitTypeEnum
     unitDiameterType = 10
     unitPowerType = 9
     unitHeatRateType = 25
-    unitSpecificEnergyType = 38
+    unitSpecificEnergyType = 21
     unitHeatFluxType = 14
     unitLengthType = 0
     unitMomentInertiaType = 32

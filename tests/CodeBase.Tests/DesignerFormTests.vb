@@ -15,7 +15,9 @@ Public Class DesignerFormTests
         Click(FORMMDI.tb_Window_GraphResults)
         Check(FORMGraph, "GraphForm", {"pnlMultiGraph"}, faults)
 
-        CheckModal(FORMMDI.tb_Analysis_SolutionControl, "SolutionControlForm", {"SSTab", "BTN_Cancel"}, faults)
+        Dim solution As SolutionControlForm = CheckModal(FORMMDI.tb_Analysis_SolutionControl, "SolutionControlForm", {"SSTab", "BTN_Cancel"}, faults)
+        ' The enthalpy tolerance lists enthalpy units.
+        Assert.Contains("Btu/lbm", solution.CMB_Enthalpy_AbsToleranceUnits.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
         CheckModal(FORMMDI.tb_Database_MaterialEdit, "MaterialEditForm", {"TVW_Materials", "TAB_Specs", "BTN_OK"}, faults)
         CheckModal(FORMMDI.tb_Database_DatabaseManager, "DatabaseManagerForm", {"TAB_Databases", "BTN_Close"}, faults)
         CheckModal(FORMMDI.tb_Database_CreatedCostDB, "CostDatabaseForm", {"TAB_Specs", "BTN_Close"}, faults)
@@ -43,12 +45,12 @@ Public Class DesignerFormTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Sub CheckModal(ByVal Item As DevExpress.XtraBars.BarItem, ByVal FormName As String, ByVal Keys As String(), ByVal faults As List(Of String))
-        CheckModal(Sub() Click(Item), FormName, Keys, faults)
-    End Sub
+    Private Shared Function CheckModal(ByVal Item As DevExpress.XtraBars.BarItem, ByVal FormName As String, ByVal Keys As String(), ByVal faults As List(Of String)) As Form
+        Return CheckModal(Sub() Click(Item), FormName, Keys, faults)
+    End Function
 
     ' Runs Open, which shows a modal window; the window is checked and closed from a timer.
-    Private Shared Sub CheckModal(ByVal Open As Action, ByVal FormName As String, ByVal Keys As String(), ByVal faults As List(Of String))
+    Private Shared Function CheckModal(ByVal Open As Action, ByVal FormName As String, ByVal Keys As String(), ByVal faults As List(Of String)) As Form
         Dim shown As Form = Nothing
         Dim seen As Boolean = False
         Dim timer As New Timer()
@@ -76,7 +78,8 @@ Public Class DesignerFormTests
         timer.Stop()
         timer.Dispose()
         If Not seen Then faults.Add(FormName & ": not shown")
-    End Sub
+        Return shown
+    End Function
 
     ' The window is of its type and shows, with each key control created and visible (a tab control
     ' with its page headers).
