@@ -18,6 +18,10 @@ Partial Friend Class PipeForm
 
         With LocalPipeObj
             If LoadMSTData = True Then
+                ' A user specified material and the geometry are chosen first: their handlers clear the boxes below.
+                If .Material = "None" Then ItemFound = Change_ComboBox_ListIndex(CMB_Material, "(User Specified)", False, False, False)
+                CMB_Geometry.AFTListSetSelectedItem(.Geometry, True)
+
                 TXT_InnerDiameter.Text = ToSTR(.ID)
                 ItemFound = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .IDUnits, False, False, False)
 

@@ -9,7 +9,7 @@ Imports System.Reflection
 ' editing, keeps a pressure typed and confirmed with OK and takes the other tank's pressure through
 ' Copy Data From Jct.; the check valve
 ' window, opened as the workspace double-click opens it in the Viewer, is read-only and shows its
-' connected pipes and Cv.
+' connected pipes and Cv; the pipe window, opened the same way, shows the pipe's material and geometry.
 Public Class DataWindowTests
 
     Private Shared Sub ClickMenu(ByVal Item As DevExpress.XtraBars.BarItem)
@@ -167,6 +167,21 @@ Public Class DataWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PipeWindowShowsThePipesMaterialAndGeometry()
+        TestProgram.SetUpProgram()
+        OpenTwoTanks()
+        Try
+            Dim f As PipeForm = CType(OpenAndRead(0, 1), PipeForm)
+            Assert.Equal("(User Specified)", f.CMB_Material.Text)
+            Assert.Equal("Cylindrical Pipe", f.CMB_Geometry.Text)
+            Assert.Equal("2", f.TXT_InnerDiameter.Text)
+            Assert.Equal("inches", f.CMB_InnerDiameterUnits.Text)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
     ' A pipe numbered Number drawn from the centre of one junction to the centre of the other.
     Private Shared Sub AddPipe(ByVal Number As Integer, ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
         MaxPipeIndex = MaxPipeIndex + 1
@@ -183,9 +198,9 @@ Public Class DataWindowTests
         End With
     End Sub
 
-    ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
+    ' Opens junction JctIndex's (or pipe PipeIndex's) window as the workspace double-click in the Viewer does and returns
     ' it once loaded; it is closed from a timer, as the user closes it, after its fields are read.
-    Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
+    Private Shared Function OpenAndRead(ByVal JctIndex As Integer, Optional ByVal PipeIndex As Integer = 0) As Form
         Dim shown As Form = Nothing
         Dim read As Form = Nothing
         Dim timer As New Timer()
@@ -201,7 +216,7 @@ Public Class DataWindowTests
                                    f.DialogResult = DialogResult.Cancel
                                End Sub
         FORMWorkspace.WorkspaceJctIndex = JctIndex
-        FORMWorkspace.WorkspacePipeIndex = 0
+        FORMWorkspace.WorkspacePipeIndex = PipeIndex
         timer.Start()
         Try
             OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
