@@ -418,6 +418,8 @@ Partial Friend Class WorkspaceForm
     End Sub
 
     Private Sub DiagramWS_SelectionMoved(sender As Object, e As EventArgs) Handles DiagramWS.SelectionMoved
+        ' The drag is one undo step (the selection's before places against its new ones), as a rotation records its move.
+        SelectedObjs.SelectionMoved()
         WORKMOD.SelectionMoved(DiagramWS)
     End Sub
 

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Reflection
 
 ' The workspace's tools as the user works them, on two tanks placed as the workspace places them
-' (tank 1 at 100,100, tank 2 at 500,100): the pipe tool dragged from one tank to the other, a
+' (tank 1 at 100,100, tank 2 at 500,100): the pipe tool dragged from one tank to the other, a tank dragged and the move undone, a
 ' rubber band over both, Find and its bookmarks, View > Zoom Fit, Arrange > Snap to Grid and Rotate Selection Right,
 ' the Group Manager and Edit > Global Junction Edit. Windows the jobs open are worked from a
 ' timer, as the user works them.
@@ -30,6 +30,31 @@ Public Class WorkspaceToolTests
         Assert.Equal("1|1|2|" & JctNumbers(0) & "|" & JctNumbers(1), joined)
         Assert.Equal(1, selected)
         Assert.Equal(workspaceModeEnum.workspaceModeNone, mode)
+    End Sub
+
+    ' Tank 2 dragged down with the Selection Tool moves; the workspace toolbar's Undo comes on and
+    ' puts it back.
+    <Fact>
+    Public Sub DraggedJunctionMovesAndUndoPutsItBack()
+        TestProgram.SetUpProgram()
+        TwoTanks()
+        ' Nothing to undo yet, as after a model is opened.
+        UndoRedoManager.ClearUndoList(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
+        Dim before As String = Fmt(JctObj(2).GoJunction.Image.Center)
+
+        Mouse("OnMouseDown", 500, 100)
+        Mouse("OnMouseMove", 500, 200)
+        Mouse("OnMouseMove", 500, 300)
+        Mouse("OnMouseUp", 500, 300)
+        Dim moved As String = Fmt(JctObj(2).GoJunction.Image.Center)
+        Dim undoOn As Boolean = FORMMDI.tb_Workspace_Undo.Enabled
+        ClickMenu(FORMMDI.tb_Workspace_Undo)
+        Dim undone As String = Fmt(JctObj(2).GoJunction.Image.Center)
+        SolverTests.NewModel()
+
+        Assert.NotEqual(before, moved)
+        Assert.True(undoOn, "Undo stayed off after the move")
+        Assert.Equal(before, undone)
     End Sub
 
     ' A rubber band dragged round both tanks selects them in the model too: Cut and Delete come on.
