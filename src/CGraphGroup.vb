@@ -54,4 +54,37 @@ Friend Class CGraphGroup
         Next
     End Sub
 
+    ''' <summary>
+    ''' Reads back what SaveAllGraphGroups writes, from the key lines NEWLoadHeadingData loaded
+    ''' under "[GRAPH GROUPS]"; a folder of the same name is replaced.
+    ''' </summary>
+    Friend Shared Sub ReadAllGraphGroups(ByRef ErrLocation As String)
+        Dim Temp As String = "0"
+        Dim LineNum As Integer
+        Dim F() As String
+
+        GetInputLine("Number of Graph Groups", LineNum, Temp, ErrLocation)
+        For i As Integer = 1 To CInteger(Temp, False)
+            LineNum = 0
+            GetInputLine("Graph Group #" & ToSTR(i), LineNum, Temp, ErrLocation)
+            If LineNum = 0 Then Continue For
+            F = Temp.Split(","c)
+            Dim GraphGroup As New CGraphGroup(Uri.UnescapeDataString(F(0)))
+            With GraphGroup
+                .DisplayName = Uri.UnescapeDataString(F(1))
+                .Index = CInteger(F(2), False)
+                .MultiScenario = CBoolean(F(3))
+                .GraphCount = CInteger(F(4), False)
+                .ShowColorChecks = CBoolean(F(5))
+                .ShowHeaders = CBoolean(F(6))
+                .ShowScenarioFullPath = CBoolean(F(7))
+                .SortPlotsbyCurveType = CBoolean(F(8))
+                .ExcelPath = Uri.UnescapeDataString(F(9))
+                .Layout = Uri.UnescapeDataString(F(10))
+                .Format.SetProperties(Uri.UnescapeDataString(F(11)))
+            End With
+            CurrentGraphGroups(GraphGroup.Name) = GraphGroup
+        Next
+    End Sub
+
 End Class

@@ -253,4 +253,29 @@ Friend Class CGraphSet
         Next
     End Sub
 
+    ''' <summary>
+    ''' Reads back what SaveAllGraphSets writes, from the key lines NEWLoadHeadingData loaded under
+    ''' "[GRAPH LIST ITEMS]", adding each graph to the graph list.
+    ''' </summary>
+    Friend Shared Sub ReadAllGraphSets(ByRef ErrLocation As String)
+        Dim Temp As String = "0"
+        Dim GraphSet As CGraphSet
+
+        GetInputLine("Number of Graphs", 0, Temp, ErrLocation)
+        For i As Integer = 1 To CInteger(Temp, False)
+            GraphSet = New CGraphSet
+            With GraphSet
+                GetInputLine("Graph Name #" & ToSTR(i), 0, .Name, ErrLocation)
+                GetInputLine("Graph Group #" & ToSTR(i), 0, .Group, ErrLocation)
+                GetInputLine("Graph Index #" & ToSTR(i), 0, Temp, ErrLocation)
+                .Index = CInteger(Temp, False)
+                GetInputLine("Graph Parameters #" & ToSTR(i), 0, Temp, ErrLocation)
+                .SetProperties(Temp)
+                GetInputLine("Graph Format #" & ToSTR(i), 0, Temp, ErrLocation)
+                .Format.SetProperties(Temp)
+            End With
+            CurrentGraphSets.Add(GraphSet)
+        Next
+    End Sub
+
 End Class

@@ -184,6 +184,14 @@ Partial Module Dialog
             NEWLoadHeadingData(FileNum, "[EVENT LISTS]", NumItems, False, False)
             If NumItems > 0 Then ReadAllEvents(FileNum, ErrString)
 
+            FORMMDI.displayStatus("Opening File - Graph Groups")
+            NEWLoadHeadingData(FileNum, "[GRAPH GROUPS]", NumItems, False, False)
+            If NumItems > 0 Then CGraphGroup.ReadAllGraphGroups(ErrString)
+            FORMMDI.displayStatus("Opening File - Graph List Items")
+            NEWLoadHeadingData(FileNum, "[GRAPH LIST ITEMS]", NumItems, False, False)
+            If NumItems > 0 Then CGraphSet.ReadAllGraphSets(ErrString)
+            FORMMDI.GraphList.GraphStateLoadList(-1)
+
             If GSCEnabled = True Then
                 FORMMDI.displayStatus("Opening File - GSC Data")
                 NEWLoadHeadingData(FileNum, "[GSC DATA]", NumItems, False, False)

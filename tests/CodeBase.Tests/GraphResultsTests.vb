@@ -69,6 +69,28 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' Graph List > Add to Graph List, given its name: after the model is saved and opened again
+    ' the graph is back in the Graph List, in its folder.
+    <Fact>
+    Public Sub SavedGraphIsInTheGraphListWhenTheModelOpens()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        FORMMDI.GraphList.menuNew("", "Pipe Pressure")
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "GraphList" & Process.GetCurrentProcess().Id & ".aro")
+        Try
+            ProjectPathName = file
+            ProjectName = file
+            WriteBuildFile(0, 0, True, False, False)
+            SolverTests.NewModel()
+            ProjectName = file
+            OldProject()
+            Dim folder As TreeNode = FORMMDI.GraphList.lst_Current.Nodes(0)
+            Assert.Equal("My Graphs: Pipe Pressure", folder.Text & ": " & String.Join(", ", folder.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text)))
+        Finally
+            OutputWindowTests.CloseSavedResults(file)
+        End Try
+    End Sub
+
     ' Opens the context menu of the profile page's first graph row, as a right click does, and
     ' clicks Text under its Parameter (0) or Units (1) item.
     Private Shared Sub PickFromGraphRowMenu(ByVal MenuItem As Integer, ByVal Text As String)
