@@ -3,12 +3,13 @@ Option Compare Text
 Partial Module GRAPHICS
 
     ''' <summary>
-    ''' Clears the results of the last run from the output window and the windows built on it.
+    ''' Clears the results of the last run from the output window and the visual report built on
+    ''' them.
     ''' SuppressMessage: no question is asked (a run clearing its own old output).
     ''' ClearMessages: the warning and design alert indicators of the output window are reset too.
     ''' AskUser: when there is output and the Confirm Clear Output preference is on, the user is
     ''' asked first; a No returns UserCancel True and nothing is cleared.
-    ''' ClearDependentWindows: the graphs and the visual report are cleared as well.
+    ''' ClearDependentWindows: the graphs are cleared as well (ClearOutputDependentWindows).
     ''' </summary>
     Friend Sub ClearOutputWindows(Optional ByVal SuppressMessage As Boolean = False, Optional ByVal ClearMessages As Boolean = False, Optional ByVal AskUser As Boolean = False, Optional ByRef UserCancel As Boolean = False, Optional ByVal ClearDependentWindows As Boolean = False)
         Dim Msg As String
@@ -33,6 +34,7 @@ Partial Module GRAPHICS
             FORMOutput.ClearFormOutputCtrls(0)
             If ClearMessages Then FORMOutput.ClearWarningLevel()
         End If
+        Call ClearVR()
 
         If ClearDependentWindows Then
             Call ClearOutputDependentWindows()

@@ -51,4 +51,26 @@ Public Class VisualReportSavedTests
         End Try
     End Sub
 
+    ' File > New after a report was shown: its labels and legend leave the Visual Report.
+    <Fact>
+    Public Sub NewModelClearsTheVisualReport()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("VisualReportNew" & Process.GetCurrentProcess().Id & ".aro")
+        Dim file As String = ProjectPathName
+        Try
+            VisualOutput.CurrentVRImage = 1
+            VisualOutput.NumPipeParams(1) = 1
+            VisualOutput.PipeParameters(1, 1) = CInt(OP_PIPE.MassFlowRate)
+            VisualOutput.PipeUnits(1, 1) = "lbm/sec"
+            DisplayVisualReport()
+            Dim shown As Northwoods.Go.GoObject() = {FORMVisual.LBL_ObjText(PipeObj(1).VRIndex), FORMVisual.PIC_Legend}
+            Assert.True(shown.All(Function(o) FORMVisual.DiagramVR.Document.Contains(o)))
+            SolverTests.NewModel()
+            Assert.False(shown.Any(Function(o) FORMVisual.DiagramVR.Document.Contains(o)))
+        Finally
+            OutputWindowTests.CloseSavedResults(file)
+        End Try
+    End Sub
+
 End Class
