@@ -212,6 +212,10 @@ Partial Friend Class HexForm
         Load_Temperature_Units(CMB_ThermalUnits_ControlledOutletTemperature)
 
         Load_Diameter_Units(CMB_MultiplierDiameterUnits)
+        Load_Length_Units(CMB_LengthUnits)
+        Load_Diameter_Units(CMB_InnerDiameterUnits)
+        Load_Roughness_Text(CMB_FrictionType)
+        LoadPipeMaterialsIntoList(CMB_Material, True, False, False)
 
         With CMB_HeatExchangerType
             .BindStart()

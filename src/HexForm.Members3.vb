@@ -21,11 +21,11 @@ Partial Friend Class HexForm
         With LocalHexObj
             '------------------------------------------------------------------------------
             If LoadMSTData = True Then
-                TXT_InnerDiameter.Text = ToSTR(.TubeID)
-                ItemFound = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .TubeIDUnits, False, False, False)
                 ' "None" is what the transfer stores for an empty or user specified entry.
                 If .TubeMaterial <> "None" Then
                     ItemFound = Change_ComboBox_ListIndex(CMB_Material, .TubeMaterial, False, False, False)
+                Else
+                    ItemFound = Change_ComboBox_ListIndex(CMB_Material, "(User Specified)", False, False, False)
                 End If
                 If .TubeSize <> "None" Then
                     ItemFound = Change_ComboBox_ListIndex(CMB_Size, .TubeSize, False, False, False)
@@ -33,6 +33,9 @@ Partial Friend Class HexForm
                 If .TubeType <> "None" Then
                     ItemFound = Change_ComboBox_ListIndex(CMB_Type, .TubeType, False, False, False)
                 End If
+                ' The diameter comes last, its units first: the handlers above and the units' own clear it.
+                ItemFound = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .TubeIDUnits, False, False, False)
+                TXT_InnerDiameter.Text = ToSTR(.TubeID)
             End If 'If LoadMSTData = True Then
             '------------------------------------------------------------------------------
             ' The transfer keeps a database name only with the database option on.

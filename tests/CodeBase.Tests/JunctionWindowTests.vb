@@ -4,7 +4,9 @@ Imports System.Drawing
 ' checks, gets a tank, a branch and a spray discharge placed as the workspace places them and pipes
 ' 5 (tank to branch) and 7 (branch to spray) drawn as it draws them; each window, opened as the
 ' workspace double-click opens it in the Viewer, shows its connected pipes and the spray its loss
-' model. A pump with a HEAD curve imported from an EPANET file shows its curve in its window.
+' model. A pump with a HEAD curve imported from an EPANET file shows its curve in its window. A heat
+' exchanger with a tube configuration shows its tube material (a catalog one or "(User Specified)"),
+' inner diameter and units.
 Public Class JunctionWindowTests
 
     <Fact>
@@ -48,6 +50,27 @@ Public Class JunctionWindowTests
             Assert.True(f.OPT_Loss_CdSpray.Checked)
             Assert.Equal("0.5", f.TXT_Loss.Text)
             Assert.Equal({"7 In"}, PipeRows(f.GRD_PipeData, 1))
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeatExchangerWindowShowsItsTubeMaterial()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        For j As Integer = 1 To 2
+            FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.HEAT_EXCH, 200 * j, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+            With JctObj(j).JHeatExch
+                .LossType = 4 : .TubeID = 1.049 : .TubeIDUnits = "inches" : .TubeLengthPerPass = 10 : .TubeLengthUnits = "feet"
+            End With
+        Next
+        JctObj(2).JHeatExch.TubeMaterial = "Steel" : JctObj(2).JHeatExch.TubeSize = "1 inch" : JctObj(2).JHeatExch.TubeType = "STD (schedule 40)"
+        Try
+            For Each material As String In {"(User Specified)", "Steel"}
+                Dim f As HexForm = CType(OpenAndRead(If(material = "Steel", 2, 1)), HexForm)
+                Assert.Equal(material & " 1.049 inches 10 feet", String.Join(" ", f.CMB_Material.Text, f.TXT_InnerDiameter.Text, f.CMB_InnerDiameterUnits.Text, f.TXT_Length.Text, f.CMB_LengthUnits.Text))
+            Next
         Finally
             SolverTests.NewModel()
         End Try
