@@ -17,6 +17,7 @@ Partial Friend Class CheckValveForm
         Load_PressureDifferential_Units(CMB_DeltaPressureUnits)
         Load_Area_Units(CMB_RestrictedAreaUnits)
         Load_Diameter_Units(CMB_IDUnits)
+        LoadUserBaseAreaTypes(CMB_BaseAreaType, FormJctObj.JCheckValve.BaseAreaType, False)
         If CurrentJctIndex > 0 Then JUNCTION.SetPipeLabels(CType(Me, JUNCTION.iCommonJunctionForm), True)
 
         With FormJctObj.JCheckValve

@@ -6,7 +6,7 @@ Imports System.Drawing
 ' workspace double-click opens it in the Viewer, shows its connected pipes and the spray its loss
 ' model. A pump with a HEAD curve imported from an EPANET file shows its curve in its window. A heat
 ' exchanger with a tube configuration shows its tube material (a catalog one or "(User Specified)"),
-' inner diameter and units.
+' inner diameter and units. A check valve's window shows its basis area for the loss model.
 Public Class JunctionWindowTests
 
     <Fact>
@@ -71,6 +71,19 @@ Public Class JunctionWindowTests
                 Dim f As HexForm = CType(OpenAndRead(If(material = "Steel", 2, 1)), HexForm)
                 Assert.Equal(material & " 1.049 inches 10 feet", String.Join(" ", f.CMB_Material.Text, f.TXT_InnerDiameter.Text, f.CMB_InnerDiameterUnits.Text, f.TXT_Length.Text, f.CMB_LengthUnits.Text))
             Next
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckValveWindowShowsItsBasisArea()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.CHECK_VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        JctObj(1).JCheckValve.BaseAreaType = 1
+        Try
+            Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), CheckValveForm).CMB_BaseAreaType.Text)
         Finally
             SolverTests.NewModel()
         End Try
