@@ -300,7 +300,7 @@ SkipSelectedIndex:
                         Call EnableTextBox(TXT_UserBaseArea, False, True, False)
                 End Select
             End If
-            Call .BindEnd()
+            Call CMB_UserBaseAreaUnits.BindEnd()
         End With
 
         Call CodeBase.SetBaseAreaOnSpecWindow(Me)

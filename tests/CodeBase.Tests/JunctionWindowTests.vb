@@ -6,7 +6,7 @@ Imports System.Drawing
 ' workspace double-click opens it in the Viewer, shows its connected pipes and the spray its loss
 ' model. A pump with a HEAD curve imported from an EPANET file shows its curve in its window. A heat
 ' exchanger with a tube configuration shows its tube material (a catalog one or "(User Specified)"),
-' inner diameter and units. A check valve's window shows its basis area for the loss model.
+' inner diameter and units. A check valve's and a general component's window show the basis area for the loss model.
 Public Class JunctionWindowTests
 
     <Fact>
@@ -84,6 +84,19 @@ Public Class JunctionWindowTests
         JctObj(1).JCheckValve.BaseAreaType = 1
         Try
             Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), CheckValveForm).CMB_BaseAreaType.Text)
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GeneralComponentWindowShowsItsBasisArea()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.GENCOMP, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        JctObj(1).JGenComp.BaseAreaType = 1
+        Try
+            Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), GeneralComponentForm).CMB_BaseAreaType.Text)
         Finally
             SolverTests.NewModel()
         End Try
