@@ -243,7 +243,7 @@ Partial Friend Class HexForm
                     End With
             End Select
 TheEndExit:
-            .BindEnd()
+            CMB_UserBaseAreaUnits.BindEnd()
         End With
         ' The spec window is updated after every change, including a cleared selection.
         SetBaseAreaOnSpecWindow(Me)

@@ -90,13 +90,16 @@ Public Class JunctionWindowTests
     End Sub
 
     <Fact>
-    Public Sub GeneralComponentWindowShowsItsBasisArea()
+    Public Sub GeneralComponentAndHeatExchangerWindowsShowTheirBasisArea()
         TestProgram.SetUpProgram()
         SolverTests.NewModel()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.GENCOMP, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.HEAT_EXCH, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         JctObj(1).JGenComp.BaseAreaType = 1
         Try
             Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), GeneralComponentForm).CMB_BaseAreaType.Text)
+            ' The heat exchanger keeps no type of its own: its window shows the first.
+            Assert.Equal("Upstream Pipe", CType(OpenAndRead(2), HexForm).CMB_BaseAreaType.Text)
         Finally
             SolverTests.NewModel()
         End Try
