@@ -269,7 +269,7 @@ Partial Friend Class ElbowForm
 			
 		End With
 		
-		Me.CMB_BaseAreaType.BindEnd()
+		Me.CMB_UserBaseAreaUnits.BindEnd()
 		' The base area is applied before the loss is recomputed, so the shown coefficient
 		' reflects the new type.
 		Call SetBaseAreaOnSpecWindow(Me)

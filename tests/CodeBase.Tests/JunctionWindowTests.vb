@@ -90,16 +90,18 @@ Public Class JunctionWindowTests
     End Sub
 
     <Fact>
-    Public Sub GeneralComponentAndHeatExchangerWindowsShowTheirBasisArea()
+    Public Sub BasisAreaListsShowTheirChoice()
         TestProgram.SetUpProgram()
         SolverTests.NewModel()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.GENCOMP, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.HEAT_EXCH, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.ELBOW, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         JctObj(1).JGenComp.BaseAreaType = 1
         Try
             Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), GeneralComponentForm).CMB_BaseAreaType.Text)
-            ' The heat exchanger keeps no type of its own: its window shows the first.
+            ' The heat exchanger and the elbow show the first type.
             Assert.Equal("Upstream Pipe", CType(OpenAndRead(2), HexForm).CMB_BaseAreaType.Text)
+            Assert.Equal("Upstream Pipe", CType(OpenAndRead(3), ElbowForm).CMB_BaseAreaType.Text)
         Finally
             SolverTests.NewModel()
         End Try
