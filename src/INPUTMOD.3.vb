@@ -366,6 +366,7 @@ LBL_ADDLOSSCHANGE:
             .Rows = 1
             'Fixed 10/3/06 to include one entry for each column data
             .Cols = GeneralPipeDataObj.NumMDParams + 1
+            GeneralPipeDataObj.ResetMDGridSize(FORMInput.GRD_PipeInput)
 
             'Initialize the grid and hide the second column
             .InitRENVEVIAGrid(FORMInput.Name, True)
@@ -382,7 +383,6 @@ LBL_ADDLOSSCHANGE:
         End With
 
         'Read in all data into the appropriate grid
-        GeneralPipeDataObj.ResetMDGridSize(FORMInput.GRD_PipeInput)
 
         PipeObj(0) = Nothing
         ' A temporary pipe parses the merged ancestor data, so PipeObj(PipeIndex) is never changed

@@ -97,4 +97,27 @@ Public Class ModelDataTests
         Assert.Equal(If(Before <> 0, 0, 1), After)
     End Sub
 
+    ' File > Export to PDF (the print preview's pages) with the Model Data tab shown: the pipe grid's header
+    ' cells past its parameter count are drawn too, so the PDF has pages.
+    <Fact>
+    Public Sub ModelDataExportsItsPagesToPdf()
+        TestProgram.SetUpProgram()
+        ProjectName = Path.Combine(Path.GetTempPath(), "ModelDataPdf.aro")
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(StartForm).Assembly.Location), "Data", "Two tanks.aro"), ProjectName, True)
+        Dim pdf As String = Path.ChangeExtension(ProjectName, ".pdf")
+        Try
+            Call OldProject()
+            ClickMenu(FORMMDI.tb_Window_ModelData)
+            PrintPageConfigs(2).Filename = pdf
+            FORMMDI.MNU_FileExportPDF()
+            Assert.Matches("/Count [1-9]", File.ReadAllText(pdf))
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            ClickMenu(FORMMDI.tb_File_new)
+            For Each f As String In Directory.GetFiles(Path.GetTempPath(), "ModelDataPdf*")
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
 End Class
