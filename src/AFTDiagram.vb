@@ -223,10 +223,12 @@ Imports Northwoods.Go
                 Me.SelectionBox.Brush = Nothing
                 Me.SelectionBox.Pen = Nothing
             End If
-            Dim pen As System.Drawing.Pen = New System.Drawing.Pen(Brushes.Black)
-            pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-            pen.Color = c
-            Me.SelectionBox.Pen = pen
+            If Me.SelectionBox.Pen Is Nothing OrElse Me.SelectionBox.Pen.Color <> c Then
+                Dim pen As System.Drawing.Pen = New System.Drawing.Pen(Brushes.Black)
+                pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+                pen.Color = c
+                Me.SelectionBox.Pen = pen
+            End If
             Me.SelectionBox.Bounds = Me.ConvertViewToDoc(rect)
             Me.Layers.Top.Add(Me.SelectionBox)
         ElseIf (Me.SelectionBox IsNot Nothing) Then
@@ -270,7 +272,8 @@ Imports Northwoods.Go
             If Selection.Count = 0 Then
                 ' With snapping off and nothing selected, the topmost object within 4 units of
                 ' the click is selected.
-                Dim picks As GoCollection = PickObjectsInRectangle(True, False, New RectangleF(evt.X - 4, evt.Y - 4, 8, 8), GoPickInRectangleStyle.Intersects, Nothing, 1)
+                Dim docPt As PointF = ConvertViewToDoc(evt.Location)
+                Dim picks As GoCollection = PickObjectsInRectangle(True, False, New RectangleF(docPt.X - 4, docPt.Y - 4, 8, 8), GoPickInRectangleStyle.Intersects, Nothing, 1)
                 If picks.Count > 0 Then
                     Me.Selection.Add(picks.First)
                 End If
@@ -833,8 +836,8 @@ Imports Northwoods.Go
 
         rectfTarget = AFTBoundsAll
 
-        For y1 = CSng(cellsize.Width) To CSng(rectfTarget.Width) Step CSng(cellsize.Width)
-            For x1 = CSng(cellsize.Width) To CSng(rectfTarget.Height) Step CSng(cellsize.Width)
+        For y1 = CSng(cellsize.Width) To CSng(rectfTarget.Height) Step CSng(cellsize.Width)
+            For x1 = CSng(cellsize.Width) To CSng(rectfTarget.Width) Step CSng(cellsize.Width)
                 rectMoving.X = x1 + startpoint.X
                 rectMoving.Y = y1 + startpoint.Y
                 If (PickObjectsInRectangle(True, False, rectMoving, GoPickInRectangleStyle.Intersects, Nothing, 1).Count = 0) Then
@@ -1296,6 +1299,7 @@ Imports Northwoods.Go
     End Function
 
     Protected Overrides Sub OnResize(e As System.EventArgs)
+        MyBase.OnResize(e)
     End Sub
 
     ''' <summary>
@@ -1368,7 +1372,7 @@ Imports Northwoods.Go
         For i As Integer = 1 To g.Cols - 1 'start after row header
 
             'check if col exceeds page width
-            If (g.ColumnCollection(i).Left - g.ColumnCollection(rectColumns).Left) >= pagewidth Then
+            If i - 1 > rectColumns AndAlso (g.ColumnCollection(i).Left - g.ColumnCollection(rectColumns).Left) >= pagewidth Then
                 columnIntervals.Add(New Point(rectColumns, i - 2))
                 rectColumns = i - 1
                 i = i - 1
@@ -1627,6 +1631,13 @@ Imports Northwoods.Go
                     End If
                     Continue For
                 ElseIf TypeOf AFTCustomPrintObjects(o) Is Bitmap Then
+                    If Not firstObjOnPage Then
+                        objcount = o
+                        pgCount = pgCount + 1
+                        e.HasMorePages = True
+                        AFTCancelPrint = CheckPageinfo(firstObjOnPage, pgCount, objcount, e.Graphics)
+                        Return
+                    End If
                     firstObjOnPage = False
                     Dim bm As Bitmap = CType(AFTCustomPrintObjects(o), Bitmap)
                     AFTCancelPrint = CheckPageinfo(firstObjOnPage, pgCount, objcount, e.Graphics)
@@ -1726,14 +1737,18 @@ Imports Northwoods.Go
         ' grid cell colour is.
         If row = 0 OrElse col = 0 Then bk = Color.FromArgb(Int32.Parse("FFD0D4D8", System.Globalization.NumberStyles.HexNumber))
 
-        e.Graphics.FillRectangle(New SolidBrush(bk), rc)
+        Using bkBrush As New SolidBrush(bk)
+            e.Graphics.FillRectangle(bkBrush, rc)
+        End Using
 
         e.Graphics.DrawRectangle(CType(IIf(header, Pens.Black, Pens.LightGray), Pen), rc)
         ' A 2-unit strip under each column header marks where the header ends, because later
         ' slices repeat the header above rows further down the grid.
         If columnHeader Then 'draw extra spacer to tell when you are printing beyond the column header
             Dim rc2 As New Rectangle(CInt(ptt.X), CInt(ptt.Y + rc.Height), rc.Width, 2)
-            e.Graphics.FillRectangle(New SolidBrush(bk), rc2)
+            Using bkBrush2 As New SolidBrush(bk)
+                e.Graphics.FillRectangle(bkBrush2, rc2)
+            End Using
             e.Graphics.DrawRectangle(Pens.Black, rc2)
         End If
         ' Block edges are outlined in black. Top and bottom lines reach 1 unit into the
@@ -1827,7 +1842,9 @@ Imports Northwoods.Go
                         ptText.X += (rc.Width - 1)
                 End Select
             End If
-            e.Graphics.DrawString(text, font, New SolidBrush(fc), ptText, fmt)
+            Using fcBrush As New SolidBrush(fc)
+                e.Graphics.DrawString(text, font, fcBrush, ptText, fmt)
+            End Using
         End If
     End Sub
 
@@ -2020,13 +2037,16 @@ Imports Northwoods.Go
                 SetFonts(FORMOutput, FORMOutput.PrintFormat.Font)
         End Select
 
-        MyBase.Print()
-        Select Case GlobalMod.FORMMDI.PrimaryWindowActive
-            Case GlobalMod.PrimaryWindowEnum.MODEL_DATA_WINDOW
-                RestoreFonts(FORMInput)
-            Case GlobalMod.PrimaryWindowEnum.OUTPUT_WINDOW
-                RestoreFonts(FORMOutput)
-        End Select
+        Try
+            MyBase.Print()
+        Finally
+            Select Case GlobalMod.FORMMDI.PrimaryWindowActive
+                Case GlobalMod.PrimaryWindowEnum.MODEL_DATA_WINDOW
+                    RestoreFonts(FORMInput)
+                Case GlobalMod.PrimaryWindowEnum.OUTPUT_WINDOW
+                    RestoreFonts(FORMOutput)
+            End Select
+        End Try
 
 
     End Sub
@@ -2042,6 +2062,7 @@ Imports Northwoods.Go
     Protected Overrides Function PrintShowDialog(pd As PrintDocument) As DialogResult
         ' A new printer form is made for every dialog. The print handlers use it through
         ' frmPrint for the rest of the job.
+        If frmPrint IsNot Nothing Then frmPrint.Dispose()
         frmPrint = New PrinterForm
 
         Try
