@@ -27,5 +27,7 @@ Class AFTDiagramHexLink
             g.DrawLine(myPen, Me.GetPoint(0), Me.GetPoint(1))
             g.DrawLine(connectColor, Me.GetPoint(0), Me.GetPoint(1))
         End If
+        myPen.Dispose()
+        connectColor.Dispose()
     End Sub
 End Class

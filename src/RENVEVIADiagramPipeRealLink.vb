@@ -37,6 +37,7 @@ Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
     pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
     pen.DashPattern = New Single() {5, 5}
     g.DrawRectangle(pen, RENVEVIACornerRectangle.X, RENVEVIACornerRectangle.Y, RENVEVIACornerRectangle.Width, RENVEVIACornerRectangle.Height)
+    pen.Dispose()
   End If
 
   ' Iso guides show only while this link was under the mouse-down, the view is not scrolling, the
@@ -72,7 +73,11 @@ Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
       CalculateArrowPoints(i, i + 1, dx, dxx)
       CalculateArrowhead(dx, dxx, True, myPoly)
       ' Segments no longer than the arrow get no arrowhead.
-      If Distance(p, px) > ToArrowLength Then DrawArrowhead(g, view, New Pen(MyBase.Pen.Color), New SolidBrush(MyBase.Pen.Color), True, 0, 0, myPoly)
+      If Distance(p, px) > ToArrowLength Then
+        Using arrowPen As New Pen(MyBase.Pen.Color), arrowBrush As New SolidBrush(MyBase.Pen.Color)
+          DrawArrowhead(g, view, arrowPen, arrowBrush, True, 0, 0, myPoly)
+        End Using
+      End If
     End If
 
     ' Only the increment matters here. The Max result is discarded.
@@ -223,6 +228,7 @@ Public Sub PaintISOLines(ByVal g As System.Drawing.Graphics, pt1 As PointF, pt2 
       End If
     End If
   Next
+  p.Dispose()
 
 End Sub
 ''' <summary>
