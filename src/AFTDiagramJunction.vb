@@ -279,8 +279,9 @@ Imports Northwoods.Go
 
             If view.Name = FORMWorkspace.DiagramWS.Name Or view.Name = "DiagramMap" Then
                 If Me.AFTPaintSelected Then
-                    Dim SelectionPen As New Pen(New SolidBrush(view.PrimarySelectionColor), 2)
+                    Dim SelectionPen As New Pen(view.PrimarySelectionColor, 2)
                     g.DrawRectangle(SelectionPen, Image.Left - 1, Image.Top - 1, Image.Width + 2, Image.Height + 2)
+                    SelectionPen.Dispose()
                     ' A selected junction in the workspace also forces the lock mark below,
                     ' whatever ShowLockState says.
                     PipeSelected = True
@@ -293,8 +294,9 @@ Imports Northwoods.Go
 
                 ' The red frame appears only when the visual-view label is the sole selection.
                 If view.Selection.Count = 1 And view.Selection.Contains(DiagramVRLabel) Then
-                    Dim SelectionPen As New Pen(New SolidBrush(Color.Red), 2)
+                    Dim SelectionPen As New Pen(Color.Red, 2)
                     g.DrawRectangle(SelectionPen, Image.Left - 1, Image.Top - 1, Image.Width + 2, Image.Height + 2)
+                    SelectionPen.Dispose()
                 End If
             End If
 SkipRedSelection:
@@ -336,13 +338,15 @@ SkipRedSelection:
 
                 Try
                     If COMPDATA.WorkspacePref.ShowClosedJctBorder And AFTJunction.ModelStatus = CEnums.ModelStatusEnum.mstOpen <> 0 Then
-                        Dim JctBorderPenExtend As New Pen(New SolidBrush(COMPDATA.WorkspacePref.ClosedJctColor), 2)
-                        Dim JctBorderPenClear As New Pen(New SolidBrush(Color.White), 2)
+                        Dim JctBorderPenExtend As New Pen(COMPDATA.WorkspacePref.ClosedJctColor, 2)
+                        Dim JctBorderPenClear As New Pen(Color.White, 2)
                         JctBorderPenExtend.DashStyle = COMPDATA.WorkspacePref.ClosedPipeStyle
                         ' The white pass goes under the dashed pass so the dash gaps show white
                         ' rather than the icon. Both are inset 1 inside the icon.
                         g.DrawRectangle(JctBorderPenClear, mAFTImage.Left + 1, mAFTImage.Top + 1, mAFTImage.Width - 2, mAFTImage.Height - 2)
                         g.DrawRectangle(JctBorderPenExtend, mAFTImage.Left + 1, mAFTImage.Top + 1, mAFTImage.Width - 2, mAFTImage.Height - 2)
+                        JctBorderPenExtend.Dispose()
+                        JctBorderPenClear.Dispose()
                     End If
                 Catch ex As Exception
                 End Try
@@ -681,7 +685,7 @@ SkipRedSelection:
                 radang = Math.Atan2(pt2.Y - pt1.Y, pt2.X - pt1.X)
                 Dim DegAng As Object = (((radang * (180 / Math.PI)) + 360) Mod 360)
 
-                If Not pipeAngleSortedList.ContainsKey(DegAng) Then pipeAngleSortedList.Add(PipeTag, DegAng)
+                If Not pipeAngleSortedList.ContainsKey(PipeTag) Then pipeAngleSortedList.Add(PipeTag, DegAng)
             End If
         Next
 
