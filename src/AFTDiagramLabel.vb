@@ -98,7 +98,9 @@ Imports Northwoods.Go
                     Dim sizef As SizeF
                     sizef = g.MeasureString(SCLabelText, Me.Font)       '14 Jan 2019
 
-                    g.DrawString(Me.SCLabelText, Me.Font, New SolidBrush(Me.SCLabelColor), New PointF(Me.Left - sizef.Width, Me.Top - 0.5))
+                    Using scBrush As New SolidBrush(Me.SCLabelColor)
+                        g.DrawString(Me.SCLabelText, Me.Font, scBrush, New PointF(Me.Left - sizef.Width, Me.Top - 0.5))
+                    End Using
 
                 End If
 
