@@ -330,25 +330,27 @@ Public Class AFTPanelXpand
 #Region "Methods"
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
-        If BorderTop = True Then
-            e.Graphics.DrawLine(New Pen(BorderColor), 0, 0, Width, 0)
-        End If
-        If BorderLeft = True Then
-            e.Graphics.DrawLine(New Pen(BorderColor), 0, 0, 0, Height)
-        End If
-
-        If BorderRight = True Then
-            e.Graphics.DrawLine(New Pen(BorderColor), Width - 1, 0, Width - 1, Height)
-        End If
-
-        If mIsExpanded = True Then
-            ' The bottom border is drawn only while expanded. The right and bottom lines use Width
-            ' - 1 and Height - 1 because Width and Height fall just outside the drawable area.
-            If BorderBottom = True Then
-                e.Graphics.DrawLine(New Pen(BorderColor), 0, Height - 1, Width, Height - 1)
+        Using lPen As New Pen(BorderColor)
+            If BorderTop = True Then
+                e.Graphics.DrawLine(lPen, 0, 0, Width, 0)
+            End If
+            If BorderLeft = True Then
+                e.Graphics.DrawLine(lPen, 0, 0, 0, Height)
             End If
 
-        End If
+            If BorderRight = True Then
+                e.Graphics.DrawLine(lPen, Width - 1, 0, Width - 1, Height)
+            End If
+
+            If mIsExpanded = True Then
+                ' The bottom border is drawn only while expanded. The right and bottom lines use Width
+                ' - 1 and Height - 1 because Width and Height fall just outside the drawable area.
+                If BorderBottom = True Then
+                    e.Graphics.DrawLine(lPen, 0, Height - 1, Width, Height - 1)
+                End If
+
+            End If
+        End Using
     End Sub
     Private Sub CommandClick(sender As Object, e As EventArgs)
         IsExpanded = Not IsExpanded
@@ -357,6 +359,7 @@ Public Class AFTPanelXpand
         IsExpanded = Not IsExpanded
     End Sub
     Protected Overrides Sub OnSizeChanged(e As EventArgs)
+        MyBase.OnSizeChanged(e)
         ' Only heights reached while expanded are kept, so resizes and splitter drags survive a
         ' collapse and expand.
         If mIsExpanded = True Then
@@ -379,7 +382,7 @@ Public Class AFTPanelXpand
     Private Sub ChangeView()
         If IsExpanded = False Then
             ' Records the height before shrinking so that expanding returns to it.
-            ExpandedHeight = Me.Height
+            If Me.Height <> HeaderHeight Then ExpandedHeight = Me.Height
             ' The minimum height is cleared so the collapse to HeaderHeight is not held up by
             ' HeightMin. With HeightMin 100 and HeaderHeight 25, the panel would otherwise stay
             ' 100 high.
@@ -564,6 +567,8 @@ Public Class AFTPanelXpand
             Case "TRUETRUETRUE"
                 ' ExpandAllPanels changes only heights, not IsExpanded, so it raises no further
                 ' panel events here.
+                s1.Enabled = True
+                s2.Enabled = True
                 ExpandAllPanels(p.Parent, False)
             Case "TRUETRUEFALSE"
                 ' Docking follows z-order from back to front, so the order of the BringToFront and
