@@ -162,7 +162,7 @@ Public Class AFTTableLayout
           rowheight = rowheight + c.Height + c.Margin.Top + c.Margin.Bottom
           Me.RowStyles(CellPos.Row).SizeType = SizeType.Absolute
           Me.RowStyles(CellPos.Row).Height = c.Height + c.Margin.Top
-        ElseIf CellPos.Column = 0 And GetColumnSpan(c) = 2 Then
+        ElseIf CellPos.Column = 0 And GetColumnSpan(c) = 2 And c.Visible = True Then
           rowheight = rowheight + c.Height + c.Margin.Top + c.Margin.Bottom
           Me.RowStyles(CellPos.Row).SizeType = SizeType.Absolute
           Me.RowStyles(CellPos.Row).Height = c.Height + c.Margin.Top
@@ -457,7 +457,7 @@ Public Class AFTTableLayoutDropDown
     MyBase.OnLayout(levent)
     AFTCollapseButton.Width = 16
     AFTCollapseButton.Padding = New Padding(0, 4, 0, 0)
-    AFTCollapseButton.Font = New Font(Me.Font, FontStyle.Bold)
+    If AFTCollapseButton.Font.Style <> FontStyle.Bold OrElse AFTCollapseButton.Font.Name <> Me.Font.Name OrElse AFTCollapseButton.Font.Size <> Me.Font.Size Then AFTCollapseButton.Font = New Font(Me.Font, FontStyle.Bold)
     AFTCollapseButton.Dock = DockStyle.Right
   End Sub
 
