@@ -302,11 +302,14 @@ Partial Public Class AFTToolTip
 
         ' Mouse handlers stay attached while any of text, title or image is present, and are
         ' detached once all three are empty.
-        If (hasToolTip(obj)) Then
+        If (hasToolTipEntry(obj)) Then
             If (TypeOf obj Is Control) Then
                 Dim ctl As Control
 
                 ctl = obj
+                RemoveHandler ctl.MouseEnter, AddressOf ctrlMouseEnter
+                RemoveHandler ctl.MouseLeave, AddressOf ctrlMouseLeave
+                RemoveHandler ctl.MouseDown, AddressOf ctrlMouseDown
                 AddHandler ctl.MouseEnter, AddressOf ctrlMouseEnter
                 AddHandler ctl.MouseLeave, AddressOf ctrlMouseLeave
                 AddHandler ctl.MouseDown, AddressOf ctrlMouseDown
@@ -314,6 +317,9 @@ Partial Public Class AFTToolTip
                 Dim tsi As ToolStripItem
 
                 tsi = obj
+                RemoveHandler tsi.MouseEnter, AddressOf tsiMouseEnter
+                RemoveHandler tsi.MouseLeave, AddressOf ctrlMouseLeave
+                RemoveHandler tsi.MouseDown, AddressOf ctrlMouseDown
                 AddHandler tsi.MouseEnter, AddressOf tsiMouseEnter
                 AddHandler tsi.MouseLeave, AddressOf ctrlMouseLeave
                 AddHandler tsi.MouseDown, AddressOf ctrlMouseDown
@@ -358,11 +364,14 @@ Partial Public Class AFTToolTip
             _titles.Item(obj) = value
         End If
 
-        If (hasToolTip(obj)) Then
+        If (hasToolTipEntry(obj)) Then
             If (TypeOf obj Is Control) Then
                 Dim ctl As Control
 
                 ctl = obj
+                RemoveHandler ctl.MouseEnter, AddressOf ctrlMouseEnter
+                RemoveHandler ctl.MouseLeave, AddressOf ctrlMouseLeave
+                RemoveHandler ctl.MouseDown, AddressOf ctrlMouseDown
                 AddHandler ctl.MouseEnter, AddressOf ctrlMouseEnter
                 AddHandler ctl.MouseLeave, AddressOf ctrlMouseLeave
                 AddHandler ctl.MouseDown, AddressOf ctrlMouseDown
@@ -370,6 +379,9 @@ Partial Public Class AFTToolTip
                 Dim tsi As ToolStripItem
 
                 tsi = obj
+                RemoveHandler tsi.MouseEnter, AddressOf tsiMouseEnter
+                RemoveHandler tsi.MouseLeave, AddressOf ctrlMouseLeave
+                RemoveHandler tsi.MouseDown, AddressOf ctrlMouseDown
                 AddHandler tsi.MouseEnter, AddressOf tsiMouseEnter
                 AddHandler tsi.MouseLeave, AddressOf ctrlMouseLeave
                 AddHandler tsi.MouseDown, AddressOf ctrlMouseDown
@@ -408,11 +420,14 @@ Partial Public Class AFTToolTip
             _images.Item(obj) = value
         End If
 
-        If (hasToolTip(obj)) Then
+        If (hasToolTipEntry(obj)) Then
             If (TypeOf obj Is Control) Then
                 Dim ctl As Control
 
                 ctl = obj
+                RemoveHandler ctl.MouseEnter, AddressOf ctrlMouseEnter
+                RemoveHandler ctl.MouseLeave, AddressOf ctrlMouseLeave
+                RemoveHandler ctl.MouseDown, AddressOf ctrlMouseDown
                 AddHandler ctl.MouseEnter, AddressOf ctrlMouseEnter
                 AddHandler ctl.MouseLeave, AddressOf ctrlMouseLeave
                 AddHandler ctl.MouseDown, AddressOf ctrlMouseDown
@@ -420,6 +435,9 @@ Partial Public Class AFTToolTip
                 Dim tsi As ToolStripItem
 
                 tsi = obj
+                RemoveHandler tsi.MouseEnter, AddressOf tsiMouseEnter
+                RemoveHandler tsi.MouseLeave, AddressOf ctrlMouseLeave
+                RemoveHandler tsi.MouseDown, AddressOf ctrlMouseDown
                 AddHandler tsi.MouseEnter, AddressOf tsiMouseEnter
                 AddHandler tsi.MouseLeave, AddressOf ctrlMouseLeave
                 AddHandler tsi.MouseDown, AddressOf ctrlMouseDown
@@ -537,6 +555,17 @@ Partial Public Class AFTToolTip
         img = GetToolTipImage(ctrl)
 
         Return AFTToolTipRenderer.containsToolTip(title, text, img)
+    End Function
+
+    Private Function hasToolTipEntry(ByVal obj As Object) As Boolean
+        Dim title As String = _titles.Item(obj)
+        Dim img As Image = _images.Item(obj)
+
+        If title Is Nothing Then
+            title = String.Empty
+        End If
+
+        Return AFTToolTipRenderer.containsToolTip(title, GetToolTip(obj), img)
     End Function
 
     ''' <summary>
@@ -921,7 +950,9 @@ Partial Public Class AFTToolTip
                     g.Clear(Color.Transparent)
                     g.FillPath(pthGrBrush, shadowPath)
                     g.FillPath(lGrBrush, internalPath)
-                    g.DrawPath(New Pen(Color.FromArgb(118, 118, 118)), internalPath)
+                    Using borderPen As New Pen(Color.FromArgb(118, 118, 118))
+                        g.DrawPath(borderPen, internalPath)
+                    End Using
 
                     lGrBrush.Dispose()
                     internalPath.Dispose()
@@ -941,7 +972,9 @@ Partial Public Class AFTToolTip
                     g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                     g.Clear(Color.Transparent)
                     g.FillPath(lGrBrush, internalPath)
-                    g.DrawPath(New Pen(Color.FromArgb(118, 118, 118)), internalPath)
+                    Using borderPen As New Pen(Color.FromArgb(118, 118, 118))
+                        g.DrawPath(borderPen, internalPath)
+                    End Using
 
                     lGrBrush.Dispose()
                     internalPath.Dispose()
