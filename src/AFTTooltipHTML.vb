@@ -101,6 +101,7 @@ Public Class AFTTooltipHTML2
         e.DrawBorder()
         WebBrowser1.DrawToBitmap(bm, New Rectangle(0, 0, WBWidth, WBHeight))
         e.Graphics.DrawImage(bm, e.Bounds.Location)
+        bm.Dispose()
 
     End Sub
 
