@@ -921,6 +921,7 @@ Partial Friend Class AddLossEditForm
             Return
         End Try
 
+        Try
         While Not EOF(FileHandle)
             ' LineCount rises before the blank-line check, so the line numbers in the log match
             ' the lines of the file even when blank lines are skipped.
@@ -950,6 +951,7 @@ Partial Friend Class AddLossEditForm
             End If
 
             tempLoss = New CAddLoss()
+            Try
             With tempLoss
                 .Category = CType(AddLossMgr.GetAddLossCatIndexFromText(NewLoss(0).Trim), CAddLoss.addlossCatEnum)
 
@@ -1022,6 +1024,11 @@ Partial Friend Class AddLossEditForm
                 End If
                 .Reference = Notes
             End With
+            Catch exIdx As IndexOutOfRangeException
+                ErrorString = "Line " & ToSTR(LineCount) & ": Missing Fields. Cannot Add"
+                ErrorList.Add(ErrorString)
+                Continue While
+            End Try
             ' The log shows each accepted row exactly as it was read from the file.
             ResultString = "Line " & ToSTR(LineCount) & ": " & NewLossLine
             StatusList.Add(ResultString)
@@ -1030,10 +1037,12 @@ Partial Friend Class AddLossEditForm
             tempLoss = Nothing
 
         End While
+        Finally
 
         ' Nothing has been added to the database up to this point. Every row is parsed first, and
         ' items are stored only after the user answers Yes.
         FileClose(FileHandle)
+        End Try
 
         With f
 
