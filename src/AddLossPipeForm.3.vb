@@ -236,6 +236,7 @@ Partial Friend Class AddLossPipeForm
 	Private Sub BTN_Editor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Editor.Click
 		Dim MyForm As New AddLossEditForm
 		MyForm.ShowDialog()
+		MyForm.Dispose()
 	End Sub
 
 	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
