@@ -24,46 +24,55 @@ Partial Friend Class AddLossPipeForm
 
         'Clear Grids:
         With GRD_AddLoss_Bends
-            ' Row 0 is the header. Columns 1 (quantity) and 2 (K) are cleared on every data row.
+            ' Row 0 is the header. Columns 1 (quantity) and 2 (K) are cleared on every data row, and
+            ' the stored K is reset to 0.
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
                 .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
         With GRD_AddLoss_Valves
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
                 .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
         With GRD_AddLoss_CheckValves
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
                 .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
         With GRD_AddLoss_Orifices
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
                 .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
         With GRD_AddLoss_EntranceExits
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
                 .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
         With GRD_AddLoss_Others
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
                 .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
         With GRD_AddLoss_Flanges
-            ' The Flanges grid only has its quantity column cleared.
+            ' The Flanges grid has its quantity and K columns cleared, and its stored K reset to 0.
             For RowLoop = 1 To .Rows - 1
                 .set_TextMatrix(RowLoop, 1, "")
+                .set_TextMatrix(RowLoop, 2, "")
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, RowLoop, 2) = 0
             Next RowLoop
         End With
 
