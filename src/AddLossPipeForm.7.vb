@@ -428,7 +428,9 @@ Partial Friend Class AddLossPipeForm
 		If String.IsNullOrEmpty(currentItem) = False Then
 			itmidx = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, currentItem, False, False)
 			CMB_AreaChangeAreaRatio.SelectedIndex = itmidx
-			CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+			If (CMB_AreaChangeAreaRatio.SelectedIndex < 0) Then
+				CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+			End If
 		Else
 			' With no earlier ratio there is nothing to reselect, so K is computed directly.
 			CurrentAC_K()
@@ -450,7 +452,9 @@ Partial Friend Class AddLossPipeForm
 		If String.IsNullOrEmpty(currentItem) = False Then
 			itmidx = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, currentItem, False, False)
 			CMB_AreaChangeAreaRatio.SelectedIndex = itmidx
-			CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+			If (CMB_AreaChangeAreaRatio.SelectedIndex < 0) Then
+				CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+			End If
 		Else
 			CurrentAC_K()
 		End If
