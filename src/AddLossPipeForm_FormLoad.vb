@@ -270,7 +270,6 @@ Partial Class AddLossPipeForm
                                     ElseIf COMPDATA.AddLossMgr.AddLossItem(AddLossID).Category = addlossCatFlange Then
                                         DataStr &= vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                         DataStr &= vbTab & GRD_AddLoss_Others.TextMatrix(rowIdx, 1)
-                                        DataStr &= vbTab & GRD_AddLoss_Others.TextMatrix(rowIdx, 1)
                                         DataStr &= vbTab & GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                     Else
                                         DataIdx = CInt(GRD_AddLoss_Others.TextMatrix(rowIdx, 1))
