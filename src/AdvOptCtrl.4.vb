@@ -203,7 +203,8 @@ Partial Friend Class AdvOptCtrl
         TXT_GARandomNumberSeed.Enter, TXT_GenerationsConsecutive.Enter, TXT_GAPenaltyFactor.Enter,
         TXT_GAPopulation.Enter, TXT_GAPopulationMultiplier.Enter, TXT_ObjScaledValue.Enter,
         TXT_ViolatedConstraintTol.Enter, TXT_InitialPenaltyMultiplier.Enter, TXT_MaxIterations.Enter, TXT_PenaltyParameterMultiplier.Enter,
-        CMB_DebugSeparator.Enter, TXT_MaxSubIterations.Enter, CHK_TextDebug.Enter
+        CMB_DebugSeparator.Enter, TXT_MaxSubIterations.Enter, CHK_TextDebug.Enter,
+        TXT_ConsecutiveSubIterations.Enter, TXT_ConstraintTolScaleFactor.Enter
 
         ' One handler serves every field. The control's Name decides which array its Tag indexes:
         ' 0 for the gradient list, 1 for the genetic-algorithm list.
@@ -237,7 +238,8 @@ Partial Friend Class AdvOptCtrl
         TXT_GARandomNumberSeed.Leave, TXT_GenerationsConsecutive.Leave, TXT_GAPenaltyFactor.Leave,
         TXT_GAPopulation.Leave, TXT_GAPopulationMultiplier.Leave, TXT_ObjScaledValue.Leave,
         TXT_ViolatedConstraintTol.Leave, TXT_InitialPenaltyMultiplier.Leave, TXT_MaxIterations.Leave, TXT_PenaltyParameterMultiplier.Leave,
-        CMB_DebugSeparator.Leave, TXT_MaxSubIterations.Leave, CHK_TextDebug.Leave
+        CMB_DebugSeparator.Leave, TXT_MaxSubIterations.Leave, CHK_TextDebug.Leave,
+        TXT_ConsecutiveSubIterations.Leave, TXT_ConstraintTolScaleFactor.Leave
 
         ' Restores the placeholder text, so a description is shown only while its field has focus.
         LBL_Description.Text = "Description:"
