@@ -81,8 +81,12 @@ Partial Public Class AncestralDataSelect_UC
                         OPT_Custom.Checked = True
                     End If
                 Case ScenarioCompareMode.compareModeAncestors
-                    OPT_MyBranch.Checked = True
-                    OPT_MyBranch_CheckedChanged(Nothing, Nothing)
+                    If OPT_MyBranch.Enabled = True Then
+                        OPT_MyBranch.Checked = True
+                        OPT_MyBranch_CheckedChanged(Nothing, Nothing)
+                    Else
+                        OPT_Custom.Checked = True
+                    End If
                 Case ScenarioCompareMode.compareModeSibling
                     OPT_Sibling.Checked = True
                     OPT_Sibling_CheckedChanged(Nothing, Nothing)
