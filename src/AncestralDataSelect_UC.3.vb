@@ -221,7 +221,7 @@ Partial Public Class AncestralDataSelect_UC
 
         ElseIf OPT_MyBranch.Enabled AndAlso OnlyAncestorsChecked() Then
             OPT_MyBranch.Checked = True
-            OPT_MeVParent_CheckedChanged(Nothing, Nothing)
+            OPT_MyBranch_CheckedChanged(Nothing, Nothing)
             RetainTreeSelections = False
 
         Else
