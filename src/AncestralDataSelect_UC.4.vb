@@ -319,7 +319,7 @@ Partial Public Class AncestralDataSelect_UC
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Form.ShowDialog()
         ' A cancelled dialog leaves the grid untouched.
-        If CommonControls.FormWasCancelled(Form) Then Exit Sub
+        If CommonControls.FormWasCancelled(Form) Then Form.Dispose() : Exit Sub
         With Form
             Dim Tag As Integer
             ' Every listed tag is applied, checked or not. Listed pipes the user left unticked are
@@ -333,6 +333,7 @@ Partial Public Class AncestralDataSelect_UC
                 End If
             Next i
         End With
+        Form.Dispose()
         UpdateObjectSelectionCount()
 
     End Sub
@@ -392,7 +393,7 @@ Partial Public Class AncestralDataSelect_UC
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Form.ShowDialog()
         ' A cancelled dialog leaves the grid untouched.
-        If CommonControls.FormWasCancelled(Form) Then Exit Sub
+        If CommonControls.FormWasCancelled(Form) Then Form.Dispose() : Exit Sub
         With Form
             Dim Tag As Integer
             ' Same as for pipes: unticked listed junctions are cleared in the grid.
@@ -405,6 +406,7 @@ Partial Public Class AncestralDataSelect_UC
                 End If
             Next i
         End With
+        Form.Dispose()
         UpdateObjectSelectionCount()
 
     End Sub
