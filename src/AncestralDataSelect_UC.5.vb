@@ -486,7 +486,7 @@ Partial Public Class AncestralDataSelect_UC
             Me.cSelectDescendants.Enabled = False
             ' Branch also takes in ancestors, so it stays enabled when there are no descendants
             ' but there is a parent.
-            If Me.cSelectParent.Enabled = False Then Me.cSelectBranch.Enabled = False
+            Me.cSelectBranch.Enabled = Me.cSelectParent.Enabled
             Me.cSelectChildren.Enabled = False
         End If
 
