@@ -645,7 +645,7 @@ Partial Public Class AncestralDataView_UC
                         ' section starts there, which keeps this header row out of the range
                         ' hidden when the next section closes. IsNoDifferenceText has already been
                         ' updated for this header, so the right column is read.
-                        If Not (iRow2 + 1 = GRD_AncestralData.Rows - 1) AndAlso Not (GRD_AncestralData.RowData(iRow2 + 1) = GrdRowTypeEnum.rowTypeTreeHeader) Then
+                        If (iRow2 + 1 < GRD_AncestralData.Rows) AndAlso Not (GRD_AncestralData.RowData(iRow2 + 1) = GrdRowTypeEnum.rowTypeTreeHeader) Then
                             If (CurrentParamString <> "") Then
                                 If GRD_AncestralData.TextMatrix(iRow2 + 1, If(IsNoDifferenceText, GrdColEnum.ColParameter, GrdColEnum.ColObject)) <> CurrentParamString Then
                                     'This ends the current parameter's section
@@ -1244,6 +1244,7 @@ Partial Public Class AncestralDataView_UC
         Dim tableForm As New GeneralTableForm
         tableForm.ShowMultiTable(ListOfRawDataSets, ListOfScenarios, ListOfMDParams, positionForCurrentScenario, TabName, TableWidth)
         tableForm.ShowDialog()
+        tableForm.Dispose()
     End Sub
 
     ''' <summary>
