@@ -399,7 +399,7 @@ Partial Friend Class BatchManagerForm
         DialogRunOK = False
         DialogMessage = "Maximum cycle time must be greater than minimum cycle time."
         ShowMessage(DialogMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
-      ElseIf TXT_ValveIncrementCycleTime.Text > AutoVaryValveSearchMaxTime_ms - AutoVaryValveSearchMinTime_ms Then
+      ElseIf AutoVaryValveSearchIncrTime_ms > AutoVaryValveSearchMaxTime_ms - AutoVaryValveSearchMinTime_ms Then
         DialogRunOK = False
         DialogMessage = "Cycle increment time must be less than the difference between max and min cyle time."
         ShowMessage(DialogMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
@@ -464,7 +464,7 @@ Partial Friend Class BatchManagerForm
 
       'Reload the original current scenario.
 
-      If BatchRunTypeSelected = BatchRunTypeEnum.SelectedScenarios Or BatchRunTypeEnum.AutomaticVariation Then
+      If BatchRunTypeSelected = BatchRunTypeEnum.SelectedScenarios Or BatchRunTypeSelected = BatchRunTypeEnum.AutomaticVariation Then
         FormGlobalMesssage = New CancelForm
         FormGlobalMesssage.ShowGenericMessage(AFTAppName, "Reloading ORIGINAL scenario. Please wait.", False)
         FormGlobalMesssage.Show()
