@@ -468,6 +468,7 @@ Partial Friend Class BranchForm
                 FormJctObj.CopyMeFrom(JctObj(0), 9)
                 Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
             End If
+            .Dispose()
         End With
 
     End Sub
