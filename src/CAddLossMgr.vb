@@ -1041,6 +1041,9 @@ Friend Class CAddLossMgr
 
                                 'Delete the loss from the Addloss manager
                                 AddLossMgr.DeleteAddLossItem(FileLossIndex)
+                                For TStart = 1 To mvarNumUsedLosses - 1
+                                    If mvarUsedLossIndex(TStart) > FileLossIndex Then mvarUsedLossIndex(TStart) -= 1
+                                Next TStart
 
                                 'Add the item from the file to the manager and custom database
                                 TempPos = TempLossPos
@@ -1054,6 +1057,7 @@ Friend Class CAddLossMgr
                         End Select
                     End If
                 End With
+                FittingLossOption.Dispose()
             Else 'If IsSame
                 'Associate the used loss with the item
                 mvarUsedLossIndex(mvarNumUsedLosses) = FileLossIndex
