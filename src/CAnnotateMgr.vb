@@ -99,9 +99,9 @@ Friend Class CAnnotateMgr
             If Me.mvarAnnotate Is Nothing Then
                 Return 0
             End If
-            ' This walks the array bound rather than mvarNumAnnotations, and starts at 1 because
+            ' This walks mvarNumAnnotations rather than the array bound, and starts at 1 because
             ' slot 0 is always empty. It returns 0 when there is no match.
-            For idx = 1 To Me.mvarAnnotate.Length - 1
+            For idx = 1 To Me.mvarNumAnnotations
                 If annot Is Me.mvarAnnotate(idx).GoAnnotation Then
                     Return idx
                 End If
@@ -661,7 +661,7 @@ Friend Class CAnnotateMgr
         Dim PB As System.Windows.Forms.PictureBox
 
         Dim ScaleFactor As Single
-        Dim Temp As Integer
+        Dim Temp As Single
         Dim PrevForeColor As System.Drawing.Color
         If AnnotationNumber < 1 Or AnnotationNumber > Me.mvarNumAnnotations Then
             Exit Sub
@@ -805,6 +805,7 @@ Friend Class CAnnotateMgr
 
             If .ImageIndex(2) > 0 Then
                 ' The same packing is applied to the VR image indices.
+                TempIndex = 0
                 If Me.mvarNumVRAnnotObj > 1 Then
                     If TempIndex = 0 Then
                         For TempIndex = 1 To Me.mvarNumAnnotations
