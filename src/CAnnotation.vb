@@ -884,6 +884,11 @@ NoAnchorObject:
 			
 			If AnchorType = 1 Then
 				JctIndex = JctIndexFromTag(AnchorObjTag)
+				If JctIndex > 0 Then
+					TrueY2 = CInt(Y2 + JctObj(JctIndex).CenterY)
+				Else
+					TrueY2 = CInt(Y2)
+				End If
 			ElseIf AnchorType = 2 Then 
 				PipeIndex = PipeIndexFromTag(AnchorObjTag)
 				
@@ -927,7 +932,7 @@ NoAnchorObject:
 				JctIndex = JctIndexFromTag(AnchorObjTag)
 				
 				If JctIndex > 0 Then
-					TrueLineY2 = LineY2 + JctObj(JctIndex).CenterX
+					TrueLineY2 = LineY2 + JctObj(JctIndex).CenterY
 				Else
 					TrueLineY2 = LineY2
 				End If
@@ -973,6 +978,11 @@ NoAnchorObject:
 			
 			If AnchorType = 1 Then
 				JctIndex = JctIndexFromTag(AnchorObjTag)
+				If JctIndex > 0 Then
+					TrueX2 = CInt(X2 + JctObj(JctIndex).CenterX)
+				Else
+					TrueX2 = CInt(X2)
+				End If
 			ElseIf AnchorType = 2 Then 
 				PipeIndex = PipeIndexFromTag(AnchorObjTag)
 				
@@ -1062,6 +1072,11 @@ NoAnchorObject:
 			
 			If AnchorType = 1 Then
 				JctIndex = JctIndexFromTag(AnchorObjTag)
+				If JctIndex > 0 Then
+					TrueY1 = CInt(Y1 + JctObj(JctIndex).CenterY)
+				Else
+					TrueY1 = CInt(Y1)
+				End If
 			ElseIf AnchorType = 2 Then 
 				PipeIndex = PipeIndexFromTag(AnchorObjTag)
 				
@@ -1102,6 +1117,11 @@ NoAnchorObject:
 			
 			If AnchorType = 1 Then
 				JctIndex = JctIndexFromTag(AnchorObjTag)
+				If JctIndex > 0 Then
+					TrueLineY1 = LineY1 + JctObj(JctIndex).CenterY
+				Else
+					TrueLineY1 = LineY1
+				End If
 			ElseIf AnchorType = 2 Then 
 				PipeIndex = PipeIndexFromTag(AnchorObjTag)
 				
@@ -1290,6 +1310,10 @@ NoAnchorObject:
 				If AnchorIndex > 0 Then
 					
 					With JctObj(AnchorIndex)
+						TempLocation1 = X1 + .CenterX
+						TempLocation2 = X2 + .CenterX
+						TempLocation3 = Y1 + .CenterY
+						TempLocation4 = Y2 + .CenterY
 					End With
 					
 				Else
@@ -1410,6 +1434,9 @@ NoAnchorObject:
 				Else
 					Shift = -TempLocation2
 				End If
+				
+				LineX1 = LineX1 + Shift
+				LineX2 = LineX2 + Shift
 				
 			End If
 			
