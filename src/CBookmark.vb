@@ -81,6 +81,7 @@ Friend Class CBookmark
 
         Dim AllowSaveView As Boolean = False
         Dim StartIndex As Integer = mvarCurrentBookmarkIndex
+        If StartIndex > mvarNumBookmarks Then StartIndex = 0
         Dim newBookmarkIndex, newIndex As Integer
         Dim NotFirstPass As Boolean = False
         Do
@@ -95,10 +96,13 @@ Friend Class CBookmark
             End If
             If newBookmarkIndex = 0 Then Exit Sub
 
-            ' With no current bookmark at the start, the first bookmark reached becomes the lap's
-            ' starting point.
-            If StartIndex = 0 Then StartIndex = mvarCurrentBookmarkIndex
-            NotFirstPass = True
+            ' With no current bookmark in range at the start, the first bookmark reached becomes
+            ' the lap's starting point.
+            If StartIndex = 0 Then
+                StartIndex = mvarCurrentBookmarkIndex
+            Else
+                NotFirstPass = True
+            End If
 
             If mvarBookmarkObjType(newBookmarkIndex) = 1 Then
                 newIndex = JctIndexFromTag(mvarBookmarkTag(newBookmarkIndex))

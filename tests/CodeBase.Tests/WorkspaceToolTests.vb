@@ -151,6 +151,41 @@ Public Class WorkspaceToolTests
         Assert.True(inView, "junction 2 is not in view")
     End Sub
 
+    ' Both tanks bookmarked, Previous Bookmark goes to tank 2, its bookmark is deleted and tank 1
+    ' is deleted from the model: Next Bookmark then has no object left to go to and comes back.
+    <Fact>
+    Public Sub NextBookmarkReturnsWhenTheBookmarkedTanksAreGone()
+        TestProgram.SetUpProgram()
+        TwoTanks()
+        ClickMenu(FORMMDI.tb_Edit_SelectAll)
+        ClickMenu(FORMMDI.TB_VIEW_BOOKMARK_SET)
+        ClickMenu(FORMMDI.TB_VIEW_BOOKMARK_PREVIOUS)
+        ClickMenu(FORMMDI.TB_VIEW_BOOKMARK_DELETE)
+        Dim left As Integer = COMPDATA.Bookmarks.NumBookmarks
+        Mouse("OnMouseDown", 100, 100)
+        Mouse("OnMouseUp", 100, 100)
+        ClickMenu(FORMMDI.tb_Edit_Delete)
+        Dim jcts As Integer = MaxJctIndex
+
+        ' What View > Next Bookmark runs, on a thread of its own so that a loop that never ends
+        ' fails the test rather than stopping the run.
+        Dim cycle As New Threading.Thread(Sub()
+                                              Try
+                                                  COMPDATA.Bookmarks.CycleBookmark(1)
+                                              Catch
+                                              End Try
+                                          End Sub)
+        cycle.IsBackground = True
+        cycle.Start()
+        Dim returned As Boolean = cycle.Join(10000)
+        COMPDATA.Bookmarks.ClearAllBookmarks()
+        SolverTests.NewModel()
+
+        Assert.Equal(1, left)
+        Assert.Equal(1, jcts)
+        Assert.True(returned, "Next Bookmark never came back")
+    End Sub
+
     ' View > Zoom Fit... zooms the workspace to its objects, and the zoom box shows the new percent.
     <Fact>
     Public Sub ZoomFitFitsTheWorkspaceAndTheZoomBoxFollows()
