@@ -161,11 +161,13 @@ Private Const NumUserCostMult As Integer = 10
         Dim HeaderString As String = ThisDBObject.GetDBSectionHeader(dbFieldTypes.dbFieldScaleTables)
         ReadMod.FindHeading(filenum, HeaderString, Error_Renamed, False, False)
         If Error_Renamed <> 0 Then
+            FileClose(filenum)
             Exit Function
         Else
             ReadMod.ReadNumberOfItems(filenum, "Number", NumberOfItems, Error_Renamed, False)
         End If
         If Error_Renamed <> 0 Then
+            FileClose(filenum)
             Exit Function
         Else
             For i = 1 To NumberOfItems
@@ -722,7 +724,7 @@ Private Const NumUserCostMult As Integer = 10
                                         If (ShowComponentTypes) Then
                                             .AFTListAdd(GetDBListNames(i) & " - " & AllJctTypeObj.GetCustomHeader(j), 200 + j)
                                         Else
-                                            .AFTListAdd(GetDBListNames(i), 1)
+                                            .AFTListAdd(GetDBListNames(i), i)
                                             Exit For
                                         End If
                                     End If
