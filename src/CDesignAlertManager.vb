@@ -179,13 +179,16 @@ Friend Class CDesignAlertManager
             LocalTreeView.Nodes.Clear()
 
             'Assign the images
+            Dim OldImageList As ImageList = LocalTreeView.ImageList
             LocalTreeView.ImageList = DesignAlertImageList
+            If OldImageList IsNot Nothing AndAlso OldImageList IsNot DesignAlertImageList Then OldImageList.Dispose()
 
             'Assign contol variables to update the full tree view
             StartIndex = 1
             EndIndex = NumDesignAlertSets
         Else
             'Assign contol variables to update one set
+            DesignAlertImageList.Dispose()
             StartIndex = UpdateOnlySetIndex
             EndIndex = UpdateOnlySetIndex
         End If
