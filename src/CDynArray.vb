@@ -91,6 +91,7 @@ Friend Class CDynArray
             Next Index
             'Assign the given value on the added element location
             mvarElement(InsertIndex) = Value
+            mvarSecondElement(InsertIndex) = Nothing
         End If
         Return InsertIndex
 
@@ -98,6 +99,7 @@ Friend Class CDynArray
     Friend Sub ClearAllElements()
         mvarNumElements = 0
         mvarElement = Nothing
+        mvarSecondElement = Nothing
     End Sub
 
     ''' <summary>
