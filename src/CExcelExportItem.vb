@@ -76,8 +76,8 @@ Friend Class CExcelExportItem
         TmpBuildData &= "," & CommonNumbers.CBooleanWrite(ExcelHeader)
         TmpBuildData &= "," & CommonNumbers.CBooleanWrite(ExcelUnits)
         TmpBuildData &= "," & CommonNumbers.CBooleanWrite(ExcelComments)
-        TmpBuildData &= "," & StartTime.ToString
-        TmpBuildData &= "," & EndTime.ToString
+        TmpBuildData &= "," & CommonNumbers.CDecimalWrite(StartTime.ToString)
+        TmpBuildData &= "," & CommonNumbers.CDecimalWrite(EndTime.ToString)
 
         BuildData = TmpBuildData
     End Function
