@@ -189,6 +189,7 @@ Partial Friend Class CExcelExportManager
 
         If ExportItem.ExcelUnits = True Then
             NeedToProcessUnits = True
+            NeedToProcessParameters = True
         Else
             NeedToProcessUnits = False
         End If
