@@ -87,6 +87,8 @@ Partial Friend Class CExcelExportManager
             UnitsSelected = ALL_STRING
         End If
 
+        If LocatedExportItemID Is Nothing Then LocatedExportItemID = New List(Of Integer)
+
         'Loop through the excel export manager and determine if these values exist within the manager.
         For Each ExportItem As CExcelExportItem In ExcelExportItemList
             ' For graph types nothing is assigned, so this stays 0 and matches only an ObjectIndex
@@ -513,6 +515,7 @@ Partial Friend Class CExcelExportManager
                                 FormExcelExportManager.ShowDialog(FORMOutput)
                         End Select
                 End Select
+                generalOptionsForm.Dispose()
         End Select
     End Sub
 
