@@ -149,7 +149,7 @@ Partial Friend Class CExcelExportManager
     ' This expression allows for the proper Excel spreadsheet cell designations which (at the time of this writing) are 
     ' A to XFD for the column and 1 to 1048576 for the rows.
     ' Also note that using the "$" to specify absolute cell addresses is not supported.
-    Dim ValidFormatExpression As String = "^(?:[A-Z]|[A-Z][A-Z]|[A-X][A-F][A-D])(?:[1-9]|[1-9][0-9]|[1-9][0-9][0-9]|[1-9][0-9][0-9][0-9]|[1-9][0-9][0-9][0-9][0-9]|[1-9][0-9][0-9][0-9][0-9][0-9]|10[0-3][0-9][0-9][0-9][0-9]|104[0-7][0-9][0-9][0-9]|1048[0-4][0-9][0-9]|10485[0-6][0-9]|104857[0-6])$"
+    Dim ValidFormatExpression As String = "^(?:[A-Z]|[A-Z][A-Z]|[A-W][A-Z][A-Z]|X[A-E][A-Z]|XF[A-D])(?:[1-9]|[1-9][0-9]|[1-9][0-9][0-9]|[1-9][0-9][0-9][0-9]|[1-9][0-9][0-9][0-9][0-9]|[1-9][0-9][0-9][0-9][0-9][0-9]|10[0-3][0-9][0-9][0-9][0-9]|104[0-7][0-9][0-9][0-9]|1048[0-4][0-9][0-9]|10485[0-6][0-9]|104857[0-6])$"
     ' Only uppercase letters match, so "a1" fails. Rows run from 1 to 1048576 with no leading
     ' zero: "B12" matches, while "B0" and "B1048577" fail. The seven-digit branches narrow step by
     ' step: 1039999, then 1047999, 1048499, 1048569, and finally 1048576.
