@@ -37,6 +37,7 @@ Partial Friend Class CExcelExportManager
         ' Select the graph from the treeview, 
         If Item Is Nothing Then
             AddError("The graph " & ExportItem.GraphListName & " could not be found.")
+            FORMMDI.GraphList.GraphProcessEnd(True, False)
             Exit Sub
         Else
             ' Setting SelectedNode can throw. That case is reported the same way as a graph that
@@ -45,6 +46,7 @@ Partial Friend Class CExcelExportManager
                 FORMMDI.GraphList.lst_Current.SelectedNode = Item
             Catch
                 AddError("The graph " & ExportItem.GraphListName & " could not be found.")
+                FORMMDI.GraphList.GraphProcessEnd(True, False)
                 Exit Sub
             End Try
         End If
@@ -119,12 +121,15 @@ Partial Friend Class CExcelExportManager
 
 
             ' The first series' X values become the reference list. If any later series has an X
-            ' value not in that list, every series gets its own X column. Once the flag is false,
+            ' value not in that list, or a different number of points, every series gets its own
+            ' X column. Once the flag is false,
             ' no more series are scanned. An empty first series forces per-series X columns as
             ' soon as a later series has a point.
             For Each ser As Graph.GraphExportSeries In g.Series
                 If xDataInOneColumnsFlag Then
+                    Dim PointCount As Integer = 0
                     For Each srs As KeyValuePair(Of Integer, PointF) In ser
+                        PointCount += 1
                         Dim xnum As Integer = srs.Key
                         Dim pt As PointF = srs.Value
 
@@ -138,6 +143,9 @@ Partial Friend Class CExcelExportManager
                             FirstXSeriesList.Add(pt.X)
                         End If
                     Next
+                    If seriesvals AndAlso PointCount <> FirstXSeriesList.Count Then
+                        xDataInOneColumnsFlag = False
+                    End If
                     ' After the first series, the list is only compared against and no longer
                     ' extended.
                     seriesvals = True
