@@ -346,10 +346,11 @@ Partial Friend Class CExcelExportManager
                     SubtotalRow += 1
                     UnshownPipeCostExistAdded = True
                 End If
-                ' ShowUnshownPipeCost stays False, so once UnshownTotalPipeCost is positive, this
-                ' adds a row on every later pass.
+                ' One extra row is reserved the first time leftover cost of items not in sizing
+                ' appears.
                 If ShowUnshownPipeCost = False And UnshownTotalPipeCost > 0.0! Then
                     SubtotalRow += 1
+                    ShowUnshownPipeCost = True
                 End If
 
                 TotalShownRow += SubtotalRow
@@ -698,7 +699,7 @@ Partial Friend Class CExcelExportManager
                                 If (ExportItem.ExcelHeader And ParameterIndex = 0) And Not (COMPDATA.OutputData.ShowSubTotalsOnly) Then
                                     SubtotalRow += 1
                                     ShownItem = UnshownItemsLabel
-                                    UnshownHeaderRow = HeaderRowOffset + UnitsRowOffset + SubtotalRow
+                                    UnshownHeaderRow = Row - 1 + HeaderRowOffset + UnitsRowOffset + SubtotalRow
                                     If COMPDATA.OutputData.GroupPipeCosts And (CostType <> COMPDATA.objtypesEnum.objtypeCostReportPipes) Then
                                         UnshownHeaderRow += SubtotalRow1
                                     ElseIf COMPDATA.OutputData.GroupPipeCosts And (CostType = COMPDATA.objtypesEnum.objtypeCostReportPipes) Then
@@ -755,7 +756,7 @@ Partial Friend Class CExcelExportManager
                                     ' This uses the same offset rules as the item rows, so the
                                     ' unshown row follows directly after the last item row counted
                                     ' in SubtotalRow.
-                                    UnshownRow = HeaderRowOffset + UnitsRowOffset + SubtotalRow
+                                    UnshownRow = Row - 1 + HeaderRowOffset + UnitsRowOffset + SubtotalRow
                                     UnshownColumn = StartColumn + HeaderColumnOffset + UnitsColumnOffset
                                     If COMPDATA.OutputData.GroupPipeCosts And (CostType <> COMPDATA.objtypesEnum.objtypeCostReportPipes) Then
                                         UnshownRow += SubtotalRow1
@@ -778,7 +779,7 @@ Partial Friend Class CExcelExportManager
                                 End If
                                 If ExportItem.ExcelComments Then
                                     Dim Comments As String = UnshownItemsLabel
-                                    Comments = ShownItem & " " & GetParameterHeaderNoUnits(CostType, ParamList(ParameterIndex))
+                                    Comments = Comments & " " & GetParameterHeaderNoUnits(CostType, ParamList(ParameterIndex))
                                     ProcessComments(ExcelWorksheet, ExportItemRow, UnshownRow, UnshownColumn + ParamColumn, Comments, UnitsList(ParameterIndex))
                                 End If
                             End If
