@@ -150,9 +150,9 @@ Partial Friend Class CExcelExportManager
                   ' Excel caps sheet names at 31 characters, so a long name loses its last three
                   ' characters before the suffix goes on. For example, a 30-character name seen
                   ' once becomes 27 characters plus "(2)", 30 in all.
-                  FixedName = FixedName.Substring(0, FixedName.Length - 3) & "(" & CType(QualifierCount + 1, String) & ")"
+                  FixedName = FixedName.Substring(0, FixedName.Length - 3) & "(" & CType(NextFreeSuffix(FixedName.Substring(0, FixedName.Length - 3), QualifierCount + 1), String) & ")"
                Else
-                  FixedName = FixedName & "(" & CType(QualifierCount + 1, String) & ")"
+                  FixedName = FixedName & "(" & CType(NextFreeSuffix(FixedName, QualifierCount + 1), String) & ")"
                End If
                AddToTableOfContents = New Tuple(Of String, String)(ScenarioMgr.ActiveScenario.FullPath, FixedName)
             End If
@@ -173,6 +173,12 @@ Partial Friend Class CExcelExportManager
 
       End Select
       Return FixedName
+   End Function
+   Private Function NextFreeSuffix(BaseName As String, Suffix As Integer) As Integer
+      Do While TableOfContentsList.Exists(Function(Entry) Entry.Item2 = BaseName & "(" & CType(Suffix, String) & ")")
+         Suffix += 1
+      Loop
+      Return Suffix
    End Function
    Friend Sub ClearAllTableOfContents()
       TableOfContentsList.Clear()
@@ -279,7 +285,7 @@ Partial Friend Class CExcelExportManager
          BuildCombinedList(IsBatchMode)
       End If
 
-      Dim Dialog = New InfoForm
+      Using Dialog As New InfoForm
       Dialog.HelpButton = False
       Dialog.Text = "Excel Export Manager Report"
       Dialog.LBL_Header.Text = "Excel Export Manager Reported the Following Information:"
@@ -287,6 +293,7 @@ Partial Friend Class CExcelExportManager
       Dialog.ShowDataWithList(0, 0, CombinedErrorAndTaskList, True, True)
       Dialog.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
       Dialog.ShowDialog(ParentForm)
+      End Using
    End Sub
    Friend Sub ClearAllCompletedTasks()
       CompletedTaskList.Clear()
@@ -368,6 +375,8 @@ Partial Friend Class CExcelExportManager
       ForExistingItems = CopyFrom.ForExistingItems
       AutoExportAfterRun = CopyFrom.AutoExportAfterRun
       BatchExportMode = CopyFrom.BatchExportMode
+      ExportGuide = CopyFrom.ExportGuide
+      ShowSheetCellOverwrites = CopyFrom.ShowSheetCellOverwrites
 
    End Sub
    Friend Function SetupBatchRun() As Boolean
@@ -403,6 +412,7 @@ Partial Friend Class CExcelExportManager
             FileLocationType = 1
             If Not CanContinue Then
                ShowMessage("For this option, you need to change your Excel Export Manager to export all items to the same sheet.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
+               FileLocationType = BatchFileLocation
                Return False
             End If
             Return True
