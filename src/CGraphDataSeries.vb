@@ -117,7 +117,7 @@ skp:
     End Sub
 
     Public Function GetPointArray() As Double(,)
-        Dim out(Me.Points.Count, 1) As Double
+        Dim out(Me.Points.Count - 1, 1) As Double
         For idx As Integer = 0 To Me.Points.Count - 1
             ' This throws KeyNotFoundException if the keys are not exactly 0 to Count-1.
             out(idx, 0) = Me.Points.Item(idx).Argument
