@@ -108,8 +108,8 @@ Friend Class CGraphScenario
         Dim seriesstrings() As String
         Try
             If substrings.Length >= 2 Then
-                ' Only the text between the first and second ";" is read as series data.
-                seriesstrings = substrings(1).Split(Convert.ToChar(20))
+                ' All text after the first ";" is read as series data.
+                seriesstrings = String.Join(";", substrings, 1, substrings.Length - 1).Split(Convert.ToChar(20))
             End If
         Catch ex As Exception
 
