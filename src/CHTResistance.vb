@@ -168,9 +168,9 @@ Friend Class CHTResistance
 
         NumDataPieces = Math.Abs(CommonNumbers.CInteger(DataPiece, False))
         ParentNumDataPieces = CommonNumbers.CInteger(ParentDataPiece, False)
-        ' The larger of the two values is written so that the merged string declares the layout of
-        ' the fields that follow it.
-        If ParentNumDataPieces > NumDataPieces Then
+        ' When the types match, the larger of the two values is written so that the merged string
+        ' declares the layout of the fields that follow it.
+        If ScenarioResistanceType = ParentResistanceType And ParentNumDataPieces > NumDataPieces Then
             DataString = DataString & "," & ParentDataPiece
         Else
             DataString = DataString & "," & DataPiece
