@@ -22,6 +22,7 @@ Friend Class CInsulation
     Private mvarRawDataSet As CRawDataSet
 
     Private mvarVersion As Integer
+    Private mvarParseErrFlag As Integer
 
     ' This function returns the index to the property in the row of the control point
     ' table on the insulation block which cooresponds to the insulation property
@@ -343,6 +344,7 @@ Friend Class CInsulation
                 ' the lines after it are not read.
                 If DBBuffer = Name Then
                     ParseData(MyString, j)
+                    ErrFlag = mvarParseErrFlag
                     FileClose(vFileHandle)
                     Exit Sub
                 End If
@@ -456,6 +458,7 @@ Friend Class CInsulation
         GetIntegerData(DataString, IPos, mySepType, DummyInteger, ErrFlag)
         ' ErrFlag at this point reflects the previous reads, so a failed count read leaves the
         ' object with no raw data set.
+        mvarParseErrFlag = ErrFlag
         If (ErrFlag = 0) And (DummyInteger > 0) Then
 
             mvarNumRawDataSets = DummyInteger
