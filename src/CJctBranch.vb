@@ -1017,7 +1017,7 @@ ChangeJctSpecificParamsExit:
 					PrevLineNumber = LoopCnt
 					Exit For
 				End If
-			ElseIf LoopCnt = mvarNumPropDefs Then
+			ElseIf LoopCnt = mvarNumPropDefs And PrevLineNumber >= 0 Then
 				PrevLineNumber = 0
 				DefinedString = ""
 			End If
@@ -1320,6 +1320,8 @@ ChangeJctSpecificParamsExit:
 				Else
 					ClipString = ClipString & vbTab & "None"
 				End If
+			Case jctbranchlistItems.jctbranchlistCostDBDesc
+				ClipString = ClipString & vbTab & JctCostDBDesc
 		End Select
 	End Sub
 
