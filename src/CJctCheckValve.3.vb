@@ -85,7 +85,7 @@ Partial Friend Class CJctCheckValve
                         temp_single = Me.DiskAreaUser_Trans
                         CommonNumbers.ChangeSingleValue(ChangeCode, NewSingleParam, temp_single, RetStatus)
                         If RetStatus = COMPDATA.ChangeObjErrorEnum.chngerrNone Then
-                            Me.DiskAreaUser = temp_single
+                            Me.DiskAreaUser_Trans = temp_single
                         Else
                             RetStatus = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
                         End If
@@ -812,7 +812,7 @@ Partial Friend Class CJctCheckValve
                         Exit For
                     End If
 
-                ElseIf i = mvarNumPropDefs Then
+                ElseIf i = mvarNumPropDefs AndAlso PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
