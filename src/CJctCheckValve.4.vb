@@ -107,10 +107,12 @@ Partial Friend Class CJctCheckValve
                         Case CodeBase.checkvalvePerformanceDataType.UserDefined
                             ClipString = ClipString & vbTab & "User Defined" & vbTab & COMMON.GetSpecialOutputText(COMMON.GetSpecialOutputFlags(3, False)) & vbTab & COMMON.GetSpecialOutputText(COMMON.GetSpecialOutputFlags(3, False))
                     End Select
-                    ' The window cell is added only for a positive size. The value goes through
+                    ' The window cell is left empty unless the size is positive. The value goes through
                     ' default string conversion with " seconds" appended, not through ToSTR.
                     If DecelWindowSize > 0.0# Then
                         ClipString = ClipString & vbTab & DecelWindowSize & " seconds"
+                    Else
+                        ClipString = ClipString & vbTab
                     End If
                     Select Case PerformanceDataType
                         Case CodeBase.checkvalvePerformanceDataType.NonDimensional
@@ -175,7 +177,7 @@ Partial Friend Class CJctCheckValve
                     If ThetaMin >= 0 Then
                         ClipString = ClipString & vbTab & ThetaMin & "deg"
                     Else
-                        ClipString = ClipString & vbTab & vbTab
+                        ClipString = ClipString & vbTab
                     End If
                     If ThetaMax >= 0 Then
                         ClipString = ClipString & vbTab & ThetaMax & "deg"
@@ -218,12 +220,12 @@ Partial Friend Class CJctCheckValve
                     Else
                         ClipString = ClipString & vbTab & vbTab
                     End If
-                    If UnitsExist(DiskAreaUser_Trans) Then
+                    If UnitsExist(DiskAreaUserUnits_Trans) Then
                         ClipString = ClipString & vbTab & DiskAreaUser_Trans & vbTab & (DiskAreaUserUnits_Trans.Trim)
                     Else
                         ClipString = ClipString & vbTab & vbTab
                     End If
-                    If UnitsExist(DiskWeightUser_Trans) Then
+                    If UnitsExist(DiskWeightUserUnits_Trans) Then
                         ClipString = ClipString & vbTab & DiskWeightUser_Trans & vbTab & (DiskWeightUserUnits_Trans.Trim)
                     Else
                         ClipString = ClipString & vbTab & vbTab
@@ -240,12 +242,12 @@ Partial Friend Class CJctCheckValve
                         Case checkvalveFluidMassType.None
                             ClipString = ClipString & vbTab & "None" & vbTab & COMMON.GetSpecialOutputText(COMMON.GetSpecialOutputFlags(3, False))
                     End Select
-                    If UnitsExist(SpringConstantUser_Trans) Then
+                    If UnitsExist(SpringConstantUserUnits_Trans) Then
                         ClipString = ClipString & vbTab & SpringConstantUser_Trans & vbTab & (SpringConstantUserUnits_Trans.Trim)
                     Else
                         ClipString = ClipString & vbTab & vbTab
                     End If
-                    If UnitsExist(ValveClosedForceUser) Then
+                    If UnitsExist(ValveClosedForceUserUnits) Then
                         ClipString = ClipString & vbTab & ValveClosedForceUser & vbTab & (ValveClosedForceUserUnits.Trim)
                     Else
                         ClipString = ClipString & vbTab & vbTab
