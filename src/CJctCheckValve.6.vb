@@ -160,7 +160,7 @@ Partial Friend Class CJctCheckValve
                 CompareDataString(ActionType, TempStorage, Field1, Field2, DataSource, JctTypeDataSource, TempInt1, ParentTempInt, DataLocCode)
                 If ActionType = 4 And DataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(ScenarioPos, ScenarioName)
             Next ScenarioPos
-            Error_Renamed = 1026
+            Error_Renamed = 1020
             CompareVariableDataString(ActionType, 1, Error_Renamed, 1, TempStorage, _
                 CounterLoc, IPos, ScenarioString, CounterPos, ParentPos, ParentString, SepType, JctTypeDataSource, _
                 ScenarioName, DataLocCode, False, -999)
@@ -286,7 +286,6 @@ Partial Friend Class CJctCheckValve
             'JT Data
             GetStringData(ScenarioString, IPos, SepType, Field1, TempInt1, True)
             GetStringData(ParentString, ParentPos, SepType, Field2, ParentTempInt, True)
-            CompareDataString(ActionType, TempStorage, Field1, Field2, DataSource, JctTypeDataSource, TempInt1, ParentTempInt, 0)
             If ScenarioPos = 77 Then
                 SetCounterFieldInfo(ActionType, 1, CounterLoc, _
                         IPos, ScenarioString, CounterPos, _
@@ -295,6 +294,7 @@ Partial Friend Class CJctCheckValve
             Else
                 DataLocCode = 0
             End If
+            CompareDataString(ActionType, TempStorage, Field1, Field2, DataSource, JctTypeDataSource, TempInt1, ParentTempInt, DataLocCode)
             If ActionType = 4 And DataSource = GlobalMod.datasourceEnum.datasourceScenario Then SetDataOrigin(ScenarioPos, ScenarioName)
         Next ScenarioPos
 
