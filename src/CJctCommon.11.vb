@@ -117,7 +117,7 @@ Partial Friend Class CJctCommon
         mvarNumPropDefs = 1   'One additional property for the total pipe property
         ReDim mvarPropDefString(mvarNumPropDefs)
         ReDim mvarPropDefStatus(mvarNumPropDefs)
-        mvarInternalType.GetPropertyDefinedString(-2, 0, False, "")
+        If Not mvarInternalType Is Nothing Then mvarInternalType.GetPropertyDefinedString(-2, 0, False, "")
 
         mvarPropDefString(mvarNumPropDefs) = "Elevation"
         If mvarElevationUnits = "None" Then
@@ -715,10 +715,8 @@ Partial Friend Class CJctCommon
                 ElseIf Located Then 'Shift all pipe info down 1
 
                     mvarPipeNumber(KT - 1) = mvarPipeNumber(KT)
-                    mvarPipeNumber(KT) = 0
 
                     mvarPipeIndex(KT - 1) = mvarPipeIndex(KT)
-                    mvarPipeIndex(KT) = 0
 
                     If mvarInternalType.JctHasPipeValues() Then
                         mvarInternalType.ShiftPipeValues(KT, KT - 1)
@@ -751,6 +749,11 @@ Partial Friend Class CJctCommon
                             End If
                         End If
                     End If
+                End If
+
+                If Located Then
+                    mvarPipeNumber(KT) = 0
+                    mvarPipeIndex(KT) = 0
                 End If
 
             Next KT
