@@ -330,6 +330,8 @@ Partial Friend Class CJctCommon
                 JctType = COMPDATA.objtypesEnum.objtypeValveSummary
             Case COMPDATA.objtypesEnum.objtypeTankTransient
                 JctType = COMPDATA.objtypesEnum.objtypeTankSummary
+            Case COMPDATA.objtypesEnum.objtypePumpSummary, COMPDATA.objtypesEnum.objtypeHexSummary, COMPDATA.objtypesEnum.objtypeValveSummary, COMPDATA.objtypesEnum.objtypeTankSummary
+                'already a summary type, keep as passed
             Case Else
                 JctType = COMPDATA.objtypesEnum.objtypeJct
         End Select
