@@ -500,6 +500,7 @@ Partial Friend Class CJctCommon
                     End If
                 Next J
 
+                ObjIndex = mvarNumber
                 For J = 1 To MaxJctIndex
                     With JctObj(J).SpecificJunctionType
                         If .JctHasEvents Then

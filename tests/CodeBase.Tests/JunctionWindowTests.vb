@@ -40,6 +40,25 @@ Public Class JunctionWindowTests
         End Try
     End Sub
 
+    ' A branch whose transient starts on an event at the tank (its liquid height) still names the
+    ' tank once the tank is renumbered.
+    <Fact>
+    Public Sub BranchEventFollowsTheRenumberedTank()
+        PlaceTankBranchSpray()
+        Try
+            With JctObj(2).JBranch
+                .JctHasEvents = True
+                .AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent
+                .EventParameter(0) = eventEnum.eventReservoirLiquidHeight
+                .EventFirstObject(0) = JctObj(1).Number
+            End With
+            JctObj(1).Number = 10
+            Assert.Equal(10, JctObj(2).JBranch.EventFirstObject(0))
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SprayWindowShowsItsLossModelAndPipe()
         PlaceTankBranchSpray()
