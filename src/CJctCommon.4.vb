@@ -248,9 +248,8 @@ Partial Friend Class CJctCommon
             'notes section
             SectionBool = AddCheckBoxGridHeaderSection(GEGrid, "Notes", 0, 0, False)
             geJctNotesComboText = GetGEJctGridComboListText(0)
-            ' Notes are read from JctObj(0) when that object exists; only otherwise is this
-            ' junction's own Notes used.
-            If EmptyString(If(JctObj(0) Is Nothing, Notes, JctObj(0).Notes)) Then
+            ' Notes are read from this junction's own Notes.
+            If EmptyString(Notes) Then
                 LocalDuration = "No Notes"
             Else
                 LocalDuration = "New Notes"
