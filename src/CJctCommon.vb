@@ -889,7 +889,7 @@ Partial Friend Class CJctCommon
                 'Added this condition since a tee has a mvarPipeIndex array of only dimension 3.
                 'Used to throw an overflow error when using the code execution. This fix worked
                 ' out best for code consistency and minimal code change.
-                If Index > 0 Or Index <= 3 Then
+                If Index > 0 And Index <= 3 Then
                     CalcValue = mvarPipeIndex(Index)
                 End If
             ElseIf Index > 0 And Index <= mvarNumberOfPipes Then
@@ -911,7 +911,7 @@ Partial Friend Class CJctCommon
                 Else : ReDim mvarPipeIndex(mvarMaxNumPipes)
                 End If
             ElseIf JctType = JctTypeEnum.jTeeWyeJct Or JctType = JctTypeEnum.jThreeWayValveJct Then
-                If Index > 0 Or Index <= 3 Then mvarPipeIndex(Index) = Value
+                If Index > 0 And Index <= 3 Then mvarPipeIndex(Index) = Value
             ElseIf Index > 0 And Index <= mvarNumberOfPipes Then
                 mvarPipeIndex(Index) = Value
             End If
@@ -928,7 +928,7 @@ Partial Friend Class CJctCommon
                 'Added this condition since a tee has a mvarPipeIndex array of only dimension 3.
                 'Used to throw an overflow error when using the code execution. This fix worked
                 ' out best for code consistency and minimal code change.
-                If Index > 0 Or Index <= 3 Then
+                If Index > 0 And Index <= 3 Then
                     CalcValue = mvarPipeIndex(Index)
                 End If
             ElseIf Index > 0 And Index <= mvarNumberOfPipes Then
