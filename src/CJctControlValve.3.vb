@@ -697,7 +697,7 @@ Partial Friend Class CJctControlValve
                 End If
 
                 If IndexDwn <> 0 Then
-                    DensityDwn = PipeObj(IndexDwn).OutputRhoStatic(CA_EndPoint_End)
+                    DensityDwn = PipeObj(IndexDwn).OutputRhoStatic(CA_EndPoint_Beg)
                 End If
             End If
             ' The downstream side gets the same 0.07 fallback.
