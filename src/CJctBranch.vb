@@ -828,9 +828,7 @@ CheckExit:
 										SB.Append(" outlet")
 									End If
 									SB.Append(vbNewLine & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(FirstIndx)))
-									' For the second location 0 is reported as inlet, while for
-									' the first location 1 is.
-									If mvarEventSecondLocation(FirstIndx) = 0 Then
+									If mvarEventSecondLocation(FirstIndx) = 1 Then
 										SB.Append(" inlet")
 									Else
 										SB.Append(" outlet")

@@ -306,7 +306,7 @@ Partial Friend Class CJctControlValve
                                 End If
                                 sbTemp.Append(vbCrLf & ControlChars.Tab & "Event Second Location: Pipe " & _
                                               ToSTR(mvarEventSecondObject(j)))
-                                If mvarEventSecondLocation(j) = 0 Then
+                                If mvarEventSecondLocation(j) = 1 Then
                                     sbTemp.Append(" inlet")
                                 Else
                                     sbTemp.Append(" outlet")
@@ -1012,7 +1012,7 @@ Partial Friend Class CJctControlValve
                 Else
                     ' When no later entry matches, PrevLineNumber comes back 0 and DefinedString
                     ' comes back empty. That ends the iteration.
-                    If i = mvarNumPropDefs Then
+                    If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                         PrevLineNumber = 0
                         DefinedString = ""
                     End If

@@ -970,7 +970,7 @@ Friend Class CJctFlowKnown
                                 DataSB.Append(" outlet")
                             End If
                             DataSB.Append(vbNewLine & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(L)))
-                            If mvarEventSecondLocation(L) = 0 Then
+                            If mvarEventSecondLocation(L) = 1 Then
                                 DataSB.Append(" inlet")
                             Else
                                 DataSB.Append(" outlet")

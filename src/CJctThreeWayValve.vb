@@ -2423,9 +2423,7 @@ Friend Class CJctThreeWayValve
 									ReturnString = ReturnString & " outlet"
 								End If
 								ReturnString = ReturnString & vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(EventSecondObject(J))
-								' The second location uses the opposite encoding from the first:
-								' here 0 means inlet, while for EventFirstLocation 1 means inlet.
-								If EventSecondLocation(J) = 0 Then
+								If EventSecondLocation(J) = 1 Then
 									ReturnString = ReturnString & " inlet"
 								Else
 									ReturnString = ReturnString & " outlet"

@@ -419,7 +419,7 @@ Partial Class CJctValve
 									Build.Append(" outlet")
 								End If
 								Build.Append(vbNewLine & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(I)))
-								If mvarEventSecondLocation(I) = 0 Then
+								If mvarEventSecondLocation(I) = 1 Then
 									Build.Append(" inlet")
 								Else
 									Build.Append(" outlet")
