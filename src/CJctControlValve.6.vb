@@ -89,7 +89,7 @@ Friend Partial Class CJctControlValve
                     End If
                 ElseIf LossType = 7 Then
                     If CvKvFromTable = 0 Then
-                        GetMDParameterValue = "Kv - " & ToSTR(FullOpenLoss) & ", " & ToSTR(FullOpenLoss)
+                        GetMDParameterValue = "Kv - " & ToSTR(FullOpenLoss)
                     Else
                         If mvarOpenPctInfo IsNot Nothing Then
                             GetMDParameterValue = "Kv Table - " & ToSTR(mvarOpenPctInfo.GetInterpolatedValue(100, 1, True, False, 0)) & ", " & ToSTR(FullOpenLoss)
