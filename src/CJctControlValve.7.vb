@@ -87,9 +87,8 @@ Partial Friend Class CJctControlValve
             End If
         End If
 
-        ' Version 1 and older files hold these five fields here, but the unconditional reads
-        ' further down take the same fields again for every version, so what is read here is
-        ' overwritten.
+        ' Version 1 and older files hold these five fields here; later versions hold them after
+        ' the version 2 block further down.
         If DataStringVersion < 2 Then
             GetSingleData((DataString), IPos, SepType, FullOpenXt, ErrFlag)
             GetSingleData((DataString), IPos, SepType, FD, ErrFlag)
@@ -178,8 +177,8 @@ Partial Friend Class CJctControlValve
             End If
         End If
 
-        ' Read for every file version. For versions below 2 this overwrites the values read in the
-        ' older block above.
+        ' Read for version 2 and later. Versions below 2 read these fields in the older block above.
+        If DataStringVersion >= 2 Then
         GetSingleData((DataString), IPos, SepType, FullOpenXt, ErrFlag)
         GetSingleData((DataString), IPos, SepType, FD, ErrFlag)
         GetSingleData((DataString), IPos, SepType, FL, ErrFlag)
@@ -188,6 +187,7 @@ Partial Friend Class CJctControlValve
         TempString = "None"
         GetStringData((DataString), IPos, SepType, TempString, ErrFlag, True)
         IDUnits = TempString
+        End If
 
         '  Read entire transient data set for data failure operation
         If DataStringVersion >= 3 Then
