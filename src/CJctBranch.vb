@@ -574,7 +574,7 @@ Friend Class CJctBranch
 
 		With GEGrid
 			Dim RowIndex As Integer
-			For RowIndex = 0 To .Rows - 1
+			For RowIndex = .Rows - 1 To 0 Step -1
 				If .get_Cell(FC.CellPropertySettings.flexcpText, RowIndex, 3) = "Inlet Elevation" Then
 					.set_TextMatrix(RowIndex, 3, "Elevation")
 				ElseIf .get_Cell(FC.CellPropertySettings.flexcpText, RowIndex, 3) = "Outlet Elevation" Then

@@ -396,8 +396,8 @@ Partial Friend Class CJctControlValve
                         TransientStartTimeLocal = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(24, "seconds", COMPDATA.ParameterData.PreferredUnits(24))
                         ' The start-time note is added only when the start time is nonzero and
                         ' differs from the first time in the table.
-                        If (TransientStartTimeLocal <> mvarTransientData(TransientDataCode.transientData_PercentOpen).XValue(0)) And TransientStartTimeLocal <> 0 Then
-                            ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(TransValve).XValue(0).ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time " &
+                        If (TransientStartTimeLocal <> mvarTransientData(TransientDataCode.transientData_PercentOpen).XValue(1)) And TransientStartTimeLocal <> 0 Then
+                            ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(TransValve).XValue(1).ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time " &
                                          "(" & TransientStartTimeLocal.ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ")."
                         End If
                     End If
@@ -455,8 +455,8 @@ Partial Friend Class CJctControlValve
                         ErrorMessage = "Inconsistent input." & vbCrLf & vbCrLf & ErrorMessage
                         If Me.AbsoluteTime = 0 Then
                             TransientStartTimeLocal = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(24, "seconds", COMPDATA.ParameterData.PreferredUnits(24))
-                            If (TransientStartTimeLocal <> mvarTransientData(TransientDataCode.transientData_PercentOpen).XValue(0)) And TransientStartTimeLocal <> 0 Then
-                                ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(TransValve).XValue(0).ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time " &
+                            If (TransientStartTimeLocal <> mvarTransientData(TransientDataCode.transientData_PercentOpen).XValue(1)) And TransientStartTimeLocal <> 0 Then
+                                ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(TransValve).XValue(1).ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time " &
                                              "(" & TransientStartTimeLocal.ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ")."
                             End If
                         End If

@@ -429,9 +429,7 @@ Partial Friend Class CJctControlValve
                                 & ToSTR(mvarTransientData(j).YValue(i, 1)))
                     Next i
 
-                    ' The RepeatTransient setter stores True as -1 and False as 0. This comparison
-                    ' matches the stored -1.
-                    If mvarRepeatTransient(j) = True Then
+                    If mvarRepeatTransient(j) <> 0 Then
                         sbTemp.Append(vbCrLf & ControlChars.Tab & "Repeat data at end")
                     End If
                 End If

@@ -437,7 +437,7 @@ Friend Class CJctFlowKnown
         With GEGrid
             ' Rows left by a tank-style header are adapted: "Inlet Elevation" becomes "Elevation"
             ' and the "Outlet Elevation" row is dropped, so only one elevation row remains.
-            For J = 0 To .Rows - 1
+            For J = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, J, 3) = "Inlet Elevation" Then
                     .TextMatrix(J, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, J, 3) = "Outlet Elevation" Then
@@ -796,8 +796,8 @@ Friend Class CJctFlowKnown
                     Time = TransientControl.StartTimeSeconds * GetConversionFactor(24, "seconds", ParameterData.PreferredUnits(24))
                     ' The note is added only when the data begins at a time other than both the
                     ' simulation start time and 0.
-                    If Not (Time = mvarTransientData(0).XValue(0)) And Not (Time = 0) Then
-                        ErrorMessage = ErrorMessage & vbNewLine & "Note: The junction transient start time (" & mvarTransientData(0).XValue(0).ToString & " " & ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & Time.ToString & " " & ParameterData.PreferredUnits(24) & ")."
+                    If Not (Time = mvarTransientData(0).XValue(1)) And Not (Time = 0) Then
+                        ErrorMessage = ErrorMessage & vbNewLine & "Note: The junction transient start time (" & mvarTransientData(0).XValue(1).ToString & " " & ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & Time.ToString & " " & ParameterData.PreferredUnits(24) & ")."
                     End If
                 End If
             Else
@@ -1025,7 +1025,7 @@ Friend Class CJctFlowKnown
                 Next
 
                 DataSB.Append(XY.ToString)
-                If mvarRepeatTransient(L) = True Then
+                If mvarRepeatTransient(L) <> 0 Then
                     DataSB.Append(vbNewLine & vbTab & "Repeat data at end")
                 End If
 
@@ -1485,6 +1485,8 @@ Friend Class CJctFlowKnown
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
+            Case jctflowknownlistItems.jctflowknownlistCostDBDesc
+                ClipString = ClipString & vbTab & JctCostDBDesc
         End Select
     End Sub
     ''' <summary>
@@ -2822,7 +2824,7 @@ Friend Class CJctFlowKnown
         End If
 
         'note the above is not called for jct type data, not added to struct
-        For TempScenarioPosition = 34 To 43
+        For TempScenarioPosition = 34 To 44
             GetStringData(ScenarioString, IPos, SepType, ScenarioValue, ErrFlag, True)
             GetStringData(ParentString, ParentPos, SepType, ParentValue, ParentErrFlag, True)
 

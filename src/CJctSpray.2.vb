@@ -694,6 +694,8 @@ End Function
                     Next I
                     ClipString = ClipString & vbTab & PipeNumString
                 End If
+			Case 117 'cost database
+				ClipString = ClipString & vbTab & JctCostDBDesc
         End Select
 
 	End Sub

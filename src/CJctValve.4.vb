@@ -956,6 +956,9 @@ Partial Friend Class CJctValve
                     ClipString &= vbTab & ConstraintList
                 End If
 
+            Case 115
+                ClipString &= vbTab & JctCostDBDesc
+
         End Select
 
     End Sub

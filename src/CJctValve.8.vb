@@ -300,8 +300,8 @@ Partial Class CJctValve
 					Time = TransientControl.StartTimeSeconds * GetConversionFactor(24, "seconds", PARAMETERDATA.PreferredUnits(24))
 					' The note is added only when the simulation start time is nonzero and differs
 					' from the first X point of the junction data.
-					If (Time <> mvarTransientData(0).XValue(0)) And (Time <> 0) Then
-						ErrorMessage = ErrorMessage + vbNewLine + "Note: The junction transient start time (" + mvarTransientData(0).XValue(0).ToString + " " + PARAMETERDATA.PreferredUnits(24) + ") is different than simulation start time (" + Time.ToString + " " + PARAMETERDATA.PreferredUnits(24) + ")."
+					If (Time <> mvarTransientData(0).XValue(1)) And (Time <> 0) Then
+						ErrorMessage = ErrorMessage + vbNewLine + "Note: The junction transient start time (" + mvarTransientData(0).XValue(1).ToString + " " + PARAMETERDATA.PreferredUnits(24) + ") is different than simulation start time (" + Time.ToString + " " + PARAMETERDATA.PreferredUnits(24) + ")."
 					End If
 				End If
 				'End of Determining Initial Transient Data Value vs. Simulation Time------------------

@@ -29,7 +29,7 @@ Partial Friend Class CJctControlValve
         tUnits = "Unspecified"
         With GEGrid
             ' Rename the inlet elevation row and remove the outlet elevation row
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 ' Rows are matched by the caption text in column 3, so these captions must stay
                 ' exactly as written by the common fill code.
                 If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
