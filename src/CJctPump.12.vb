@@ -170,7 +170,7 @@ Partial Friend Class CJctPump
                 ' Both cursors were saved at 139-140 because the loop above may have stopped
                 ' partway through the records. Re-reading starts from the first pump record.
                 IPos = Pos1
-                For SlotNumber = 1 To NumPumpsPC 'pump data
+                For SlotNumber = 1 To Abs(NumPumpsPC) 'pump data
                     Call PumpData.ParseData(ScenarioString, IPos, SepType, ScenarioDataVer, DSEScenario)
                     StrOutput = StrOutput + PumpData.BuildData(CurrentBuildVer)
                 Next SlotNumber
