@@ -30,8 +30,8 @@ Partial Friend Class CJctPump
                 RawDataExists = True
                 'Junction raw data key will always be the data key for the first instance of this junction
                 RawDataKey = Me.PumpConfig(LocalConfig).RawDataFileName
-                ' Index is assigned only when the head data is raw data (fit type 2). Otherwise it
-                ' keeps its default of 0.
+                ' Index is assigned here only when the head data is raw data (fit type 2). The
+                ' efficiency check below looks up its own index.
                 Index = COMPDATA.RawDataManager.GetDataSetIndex(RawDataKey)
             End If
         End If
@@ -43,6 +43,7 @@ Partial Friend Class CJctPump
             With Me.PumpConfig(LocalConfig)
                 'First check pump raw data
                 If .EffCurveFitType = 2 Then
+                    Index = COMPDATA.RawDataManager.GetDataSetIndex(.RawDataFileName)
                     If Not COMPDATA.RawDataManager(Index) Is Nothing Then
                         With COMPDATA.RawDataManager(Index)
                             'Efficiency raw data is the second set. Start check with one point, everything considered
@@ -329,7 +330,7 @@ Partial Friend Class CJctPump
                         End If
                 End Select
                 If Me.PressureType = 0 Then
-                    ResultValue = ResultValue / (Density * 0.0069444438888889)
+                    ResultValue = ResultValue * (Density * 0.0069444438888889)
                 End If
             End With
         End If
