@@ -328,7 +328,7 @@ Partial Friend Class CJctPump
                 End If
 
                 If Not LocalPipe = 0 Then
-                    RhoDischarge = CSng(GlobalMod.PipeObj(LocalPipe).OutputRhoStatic(2))
+                    RhoDischarge = CSng(GlobalMod.PipeObj(LocalPipe).OutputRhoStatic(1))
                 End If
             End If
 
