@@ -398,9 +398,14 @@ Public Sub SetGlobalEditGridDependents(ByRef GEGrid As C1.Win.C1FlexGrid.Classic
 
         Case jctpumplistItems.jctpumplistPerformanceCurveUsed
             ItemIndex = GetIndexForGridItem(GEGrid, jctpumplistItems.jctpumplistTransientType)
+            If GEGrid.RowData(ItemIndex) <> jctpumplistItems.jctpumplistTransientType Then Exit Sub
 
         Case jctpumplistItems.jctpumplistTransientType
             ItemIndex = GetIndexForGridItem(GEGrid, jctpumplistItems.jctpumplistPerformanceCurveUsed)
+            If GEGrid.RowData(ItemIndex) <> jctpumplistItems.jctpumplistPerformanceCurveUsed Then Exit Sub
+
+        Case Else
+            Exit Sub
 
     End Select
 
