@@ -74,7 +74,7 @@ Partial Friend Class CJctPump
 				Else
 					' Reaching the last line without a match signals the end, the same as
 					' PrevLineNumber = 0 with an empty string.
-					If m = mvarNumPropDefs Then
+					If m = mvarNumPropDefs And PrevLineNumber >= 0 Then
 						PrevLineNumber = 0
 						DefinedString = ""
 					End If
@@ -263,7 +263,7 @@ Partial Friend Class CJctPump
 						
 						'Determine Power Used
 						If Efficiency > 0 Then
-							TempPower = CalcCompressorIdealPower(ParentJctIndex, False, MassFlow) / Efficiency
+							TempPower = CalcCompressorIdealPower(ParentJctIndex, False, MassFlow) / (Efficiency / 100)
 						Else
 							TempPower = 0
 						End If
