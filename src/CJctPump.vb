@@ -1264,6 +1264,7 @@ Partial Friend Class CJctPump
         ' The array is shrunk to the new count, with slot 0 unused. This does not check that
         ' ConstraintName matches the entry at ConstraintIndex.
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
 
     End Function
 
