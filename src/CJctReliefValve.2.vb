@@ -26,7 +26,7 @@ Partial Friend Class CJctReliefValve
             Dim row As Integer
             ' Column 3 holds the row labels written by earlier code. The inlet label is renamed to
             ' plain Elevation and the outlet elevation row is dropped.
-            For row = 0 To .Rows - 1
+            For row = .Rows - 1 To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, row, 3) = "Inlet Elevation" Then
                     .TextMatrix(row, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, row, 3) = "Outlet Elevation" Then
@@ -209,7 +209,7 @@ Partial Friend Class CJctReliefValve
             If UnitsExist(IDUnits) Then
                 ValueAdded = AddCheckBoxGridRow(GEGrid, "Valve Diameter", ToSTR(ID) & " " & IDUnits, 0, 117, "")
             Else
-                ValueAdded = AddCheckBoxGridRow(GEGrid, "Valve Diameter", unSpecified, 0, 116, "")
+                ValueAdded = AddCheckBoxGridRow(GEGrid, "Valve Diameter", unSpecified, 0, 117, "")
             End If
         ElseIf UnitsExist(RestrictedAreaUnits) Then
             'Add the restricted area
