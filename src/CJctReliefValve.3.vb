@@ -273,10 +273,10 @@ Partial Class CJctReliefValve
                     Case jctreliefvalvelistItems.jctreliefvalvelistApplyRateLimits
                         'Clears removed rate limit variables
                         If (OpeningType <> 2) Then
-                            SourceJct_AI.ApplyOpeningRate = False
+                            ApplyOpeningRate = False
                         End If
                         If (ClosingType <> 2) Then
-                            SourceJct_AI.ApplyClosingRate = False
+                            ApplyClosingRate = False
                         End If
                         NumberofRateDataPoints = SourceJct_AI.NumberofRateDataPoints
                         ' the rate arrays are rebuilt to the source's point count and filled from
@@ -291,8 +291,8 @@ Partial Class CJctReliefValve
                             MaxUserClosingRate(mySubNumber) = SourceJct_AI.MaxUserClosingRate(mySubNumber)
                             MaxUserOpeningRate(mySubNumber) = SourceJct_AI.MaxUserOpeningRate(mySubNumber)
                         Next mySubNumber
-                        ApplyClosingRate = SourceJct_AI.ApplyClosingRate
-                        ApplyOpeningRate = SourceJct_AI.ApplyOpeningRate
+                        ApplyClosingRate = SourceJct_AI.ApplyClosingRate And (ClosingType = 2)
+                        ApplyOpeningRate = SourceJct_AI.ApplyOpeningRate And (OpeningType = 2)
                     Case jctreliefvalvelistItems.jctreliefvalvelistLossType, _
                             jctreliefvalvelistItems.jctreliefvalvelistLossValue, _
                             jctreliefvalvelistItems.jctreliefvalvelistRefDensity, _
