@@ -529,7 +529,7 @@ Partial Friend Class CJctReliefValve
             InletPipeID = IDSolver
             OutletPipeID = IDSolver
             If JctObj(JctIndex).NumberOfPipes >= 1 Then
-                pipe1Index = PipeIndexFromTag(JctObj(ParentJctIndex).PipeNumber(1))
+                pipe1Index = PipeIndexFromTag(JctObj(JctIndex).PipeNumber(1))
             End If
             If JctObj(JctIndex).NumberOfPipes = 2 Then
                 pipe2Index = PipeIndexFromTag(JctObj(JctIndex).PipeNumber(2))
