@@ -361,7 +361,7 @@ ErrorTrap:
                     PrevLineNumber = LCV
                     Exit For
                 End If
-            ElseIf LCV = mvarNumPropDefs Then
+            ElseIf LCV = mvarNumPropDefs And PrevLineNumber >= 0 Then
                 PrevLineNumber = 0
                 DefinedString = ""
             End If
