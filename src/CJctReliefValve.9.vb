@@ -556,8 +556,7 @@ Partial Class CJctReliefValve
             Next i
         End If
 
-        ' The variable data compare after this loop takes its field number from TempPipeNum: 35
-        ' normally, or 23 when ActionType is 3.
+        ' The variable data compare after this loop is tagged with field number 2154 (field 54).
         For i = 51 To 53
             Call GetStringData(ScenarioString, IPos, SepType, RetStr, Retlen)
             Call GetStringData(ParentString, ParentPos, SepType, ParentStr, ParentRetlen)
@@ -577,7 +576,7 @@ Partial Class CJctReliefValve
         Next i
 
         ' Now compare variable data - primary scenario data string allways takes priority
-        Call CompareVariableDataString(ActionType, 1, TempPipeNum, 4, CommentString, DupCount, IPos, ScenarioString, RetPos, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, DefaultStr, False, -999)
+        Call CompareVariableDataString(ActionType, 1, 2154, 4, CommentString, DupCount, IPos, ScenarioString, RetPos, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, DefaultStr, False, -999)
 
         If Not ActionType = 3 Then
             For i = 55 To 60
