@@ -334,7 +334,7 @@ End Function
                     Exit For
                 End If
             Else
-                If LineNum = mvarNumPropDefs Then
+                If LineNum = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     'No more data of the requested type
                     PrevLineNumber = 0
                     DefinedString = ""
