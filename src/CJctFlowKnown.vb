@@ -1226,7 +1226,7 @@ Friend Class CJctFlowKnown
                 End If
 
             Else
-                If ToDo = mvarNumPropDefs Then
+                If ToDo = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If

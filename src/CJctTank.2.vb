@@ -594,7 +594,7 @@ Partial Friend Class CJctTank
 
                 'if no values remain to be processed
             Else
-                If tempIndex = mvarNumPropDefs Then
+                If tempIndex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If

@@ -272,7 +272,7 @@ Partial Class CPipe
                 End If
             Else
 
-                If I = mvarNumPropDefs Then
+                If I = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
