@@ -1775,7 +1775,7 @@ ChangeJctSpecificParamsExit:
 				Else
 					Pop(NumPopLine) = "First Event = " & EventString
 				End If
-				If AbsoluteTime >= transeventtimeinitiateCyclicDualEvents Or TypeFlag = NextJctTypeButtonPressed Then
+				If (AbsoluteTime >= transeventtimeinitiateCyclicDualEvents And mvarEventParameter(1) >= 0) Or TypeFlag = NextJctTypeButtonPressed Then
 					NumPopLine = NumPopLine + 1
 					If mvarEventParameter(1) < 0 Then
 						If TypeFlag = NextJctTypeButtonPressed Then

@@ -438,7 +438,7 @@ Partial Friend Class CJctControlValve
                 End If
 
                 'high level event 2
-                If Me.AbsoluteTime >= 2 Or TypeFlag = 2 Then
+                If (Me.AbsoluteTime >= 2 And Me.mvarEventParameter(1) >= 0) Or TypeFlag = 2 Then
                     ValveReportCount = ValveReportCount + 1
                     If Me.mvarEventParameter(1) < 0 Then
                         If TypeFlag = 2 Then

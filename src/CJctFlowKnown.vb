@@ -2364,9 +2364,9 @@ Friend Class CJctFlowKnown
                     PopStringList(NumPopLines) = "First Event = " & EventString
                 End If
 
-                ' The second event matters only for dual event initiation (AbsoluteTime 2 or 3),
-                ' unless everything is listed.
-                If AbsoluteTime >= 2 Or TypeFlag = PopUpTypeOptions.poptypeoptionRestrictedArea Then
+                ' The second event matters only for dual event initiation (AbsoluteTime 2 or 3)
+                ' when it is set, unless everything is listed.
+                If (AbsoluteTime >= 2 And mvarEventParameter(1) >= 0) Or TypeFlag = PopUpTypeOptions.poptypeoptionRestrictedArea Then
                     NumPopLines = NumPopLines + 1
 
                     If mvarEventParameter(1) < 0 Then

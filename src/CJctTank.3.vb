@@ -497,9 +497,9 @@ Partial Friend Class CJctTank
             Else
                 ReturnStringList(sqCount) = "First Event = " & stEventDescription1
             End If
-            ' The second event is listed for AbsoluteTime 2 or 3, the dual-event modes, or for a
-            ' full listing.
-            If AbsoluteTime >= 2 Or TypeFlag = 2 Then
+            ' The second event is listed for AbsoluteTime 2 or 3, the dual-event modes, when it is
+            ' set, or for a full listing.
+            If (AbsoluteTime >= 2 And mvarEventParameter(1) >= 0) Or TypeFlag = 2 Then
                 sqCount = sqCount + 1
                 ReturnOutPutList(sqCount) = jctTanklistItems.jctTanklistSecondEvent
                 If mvarEventParameter(1) < 0 Then
