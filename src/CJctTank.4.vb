@@ -28,7 +28,7 @@ Partial Friend Class CJctTank
 
             ' Tank junctions show a single elevation, so the inlet elevation row is renamed
             ' "Elevation" and the outlet elevation row is removed.
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
                     .TextMatrix(i, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then
