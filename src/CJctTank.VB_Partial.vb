@@ -116,6 +116,10 @@ Partial Friend Class CJctTank
                             ClipString = ClipString & vbTab & "None"
                         Case CODE_IGNORE
                             ClipString = ClipString & vbTab & "Ignore Transient"
+                        Case CODE_INFINITE
+                            ClipString = ClipString & vbTab & "Infinite Pipe"
+                        Case -1
+                            ClipString = ClipString & vbTab & "N/A"
                     End Select
                 End If
             Case ModelKeys.iJCT_TYPE_REPEAT_TRANSIENT
