@@ -193,14 +193,14 @@ Partial Friend Class CJctTank
         End If
 
         ' With solverValueTypeAll and GSCParameter 1, both this block and the XTS block run. The
-        ' GSC value is the one left in SurfacePressure, and the saved value is then the
-        ' XTS-converted pressure.
+        ' GSC value is the one left in SurfacePressure, and the saved value stays the user's
+        ' pressure saved by the XTS block.
         If (solverValueType = solverValueTypeEnum.solverValueTypeAll) Or (solverValueType = solverValueTypeEnum.solverValueTypeGSC) Then
             'GSC will always override XTS values (I think 5/21/2014)
             Select Case GSCParameter
                 Case 1 'GSCPres
                     If Not ResetFlag Then
-                        Me.mvarStoredSurfacePressure = Me.SurfacePressure
+                        If solverValueType = solverValueTypeEnum.solverValueTypeGSC Then Me.mvarStoredSurfacePressure = Me.SurfacePressure
                         Me.SurfacePressure = Me.GetSolverValueInUserUnits(solverValueTypeEnum.solverValueTypeGSC, GSCParameter)
                     Else
                         Me.SurfacePressure = Me.mvarStoredSurfacePressure
@@ -472,9 +472,9 @@ Partial Friend Class CJctTank
                             TransientStartTimeSec = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(24, "seconds", COMPDATA.ParameterData.PreferredUnits(24))
                             ' The start-time note is added only when the simulation start is
                             ' nonzero and differs from the first X value of the junction's data.
-                            If (TransientStartTimeSec <> Me.TransientData(0).XValue(0)) And (TransientStartTimeSec <> 0) Then
+                            If (TransientStartTimeSec <> Me.TransientData(0).XValue(1)) And (TransientStartTimeSec <> 0) Then
                                 'Warning.
-                                ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(0).XValue(0).ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & TransientStartTimeSec.ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ")."
+                                ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(0).XValue(1).ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & TransientStartTimeSec.ToString & " " & COMPDATA.ParameterData.PreferredUnits(24) & ")."
                             End If
                         End If
 
@@ -611,9 +611,9 @@ Partial Friend Class CJctTank
                                     MessageText.Append(" outlet")
                                 End If
                                 MessageText.Append(vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(Me.mvarEventSecondObject(i)))
-                                ' The second location prints "inlet" when it is 0, while the first
-                                ' location prints "inlet" when it is 1.
-                                If Me.mvarEventSecondLocation(i) = 0 Then
+                                ' The second location prints "inlet" when it is 1, as the first
+                                ' location does.
+                                If Me.mvarEventSecondLocation(i) = 1 Then
                                     MessageText.Append(" inlet")
                                 Else
                                     MessageText.Append(" outlet")
