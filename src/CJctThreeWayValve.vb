@@ -335,7 +335,7 @@ Friend Class CJctThreeWayValve
 		'don't use inlet elevations will kill off "outlet elevation" while
 		'we're at it
 		With GEGrid
-			For j = 0 To .Rows - 1
+			For j = .Rows - 1 To 0 Step -1
 				If .TextMatrix(j, 3) = "Inlet Elevation" Then
 					.TextMatrix(j, 3) = "Elevation"
 				ElseIf .TextMatrix(j, 3) = "Outlet Elevation" Then 
@@ -1249,7 +1249,7 @@ Friend Class CJctThreeWayValve
 					PrevLineNumber = I
 					Exit For 'out of FOR I = loop
 				End If
-			ElseIf I = mvarNumPropDefs Then 
+			ElseIf I = mvarNumPropDefs And PrevLineNumber >= 0 Then 
 				PrevLineNumber = 0
 				DefinedString = ""
 			End If
@@ -1460,6 +1460,9 @@ Friend Class CJctThreeWayValve
 					Next J
 					ClipString = ClipString & vbTab & ConstraintNames
 				End If
+				
+			Case 109
+				ClipString = ClipString & vbTab & JctCostDBDesc
 				
 		End Select
 		
