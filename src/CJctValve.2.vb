@@ -41,7 +41,7 @@ Partial Friend Class CJctValve
         ' row.
         With GEGrid
             'UPGRADE_WARNING: Couldn't resolve default property of object GEGrid.Rows. Click for more: 'ms-help://MS.VSCC/commoner?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 'UPGRADE_WARNING: Couldn't resolve default property of object GEGrid.Cell. Click for more: 'ms-help://MS.VSCC/commoner?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
                     'UPGRADE_WARNING: Couldn't resolve default property of object GEGrid.TextMatrix. Click for more: 'ms-help://MS.VSCC/commoner?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -166,7 +166,7 @@ Partial Friend Class CJctValve
                     ' Only equivalent length loss type 3 adds a modified length row.
                     If EquivLengthLossType = 3 Then
                         BoxesChecked = CommonControls.AddCheckBoxGridRow(GEGrid, "Equivalent Length Loss Type", JUNCTION.EquivLengthLossTypeText_Valves(EquivLengthLossType),, 137)
-                        If mvarUserLossValue = -1 Then
+                        If mvarUserLossValue2 = -1 Then
                             BoxesChecked = CommonControls.AddCheckBoxGridRow(GEGrid, "Equivalent Length (Modified)", tempStr2, , 103)
                         Else
                             BoxesChecked = CommonControls.AddCheckBoxGridRow(GEGrid, "Equivalent Length (Modified)", ToSTR(mvarUserLossValue2),, 103)
