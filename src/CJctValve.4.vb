@@ -296,7 +296,7 @@ Partial Friend Class CJctValve
 
                 End If
 
-            ElseIf i = mvarNumPropDefs Then
+            ElseIf i = mvarNumPropDefs And PrevLineNumber >= 0 Then
 
                 ' Reaching the last entry with no match signals the end of the list.
                 PrevLineNumber = 0
@@ -829,6 +829,8 @@ Partial Friend Class CJctValve
                         ClipString &= vbTab & "User Specified"
                     Case GlobalMod.valveSourceEnum.valveSourceDarby3K
                         ClipString &= vbTab & "3-K (Darby)"
+                    Case GlobalMod.valveSourceEnum.valveSourceEquivLength
+                        ClipString &= vbTab & "Equivalent Length"
                 End Select
 
             Case 116
