@@ -295,9 +295,9 @@ Friend Partial Class CJctValve
                                     'get the first upstream pipe, if there is one
                                     UpstreamPipeIndex = JctObj(.ParentJctIndex).GetUpstreamPipeIndex 'assume just for now only one pipe per valve (checked in the validation)
 
-                                    ' The table index is the system's alternate loss factor method
+                                    ' The table index is the valve's own equivalent length loss type
                                     ' converted to an integer.
-                                    EquivLengthLossTypeIndex = CInt(COMPDATA.SystemData.AltLossFactorMethod)
+                                    EquivLengthLossTypeIndex = CInt(.EquivLengthLossType)
 
                                     If .EquivLengthLossType = equivLengthLossTypeValveEnum.valveEquivLengthLossTypeUser Then
 
