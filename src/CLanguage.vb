@@ -581,6 +581,7 @@ Friend Class CLanguage
 
             ' OpenLangFile clears ErrLocation only after reading at least one line. A missing,
             ' unreadable or empty file therefore returns False here.
+            LanguageFileFullContents.Clear()
             OpenLangFile(ErrLocation)
 
             If Not String.IsNullOrEmpty(ErrLocation) Then
@@ -615,6 +616,7 @@ Friend Class CLanguage
                     Console.WriteLine(Err)
                 Next
             End If
+            If OutputLanguage <> languageNames.UserSpecified Then Return False
             Return True
         Else
             Dim ErrLoc As String
@@ -1217,6 +1219,8 @@ Friend Class CLanguage
                 ReadAndAddOutputPhraseTranslationsForGroup(GroupHeading)
             End If
         Next J
+
+        ReadAndAddOutputPhraseTranslationsForGroup("[Internal Pipes]", 3)
 
         ' Graph info lines carry two phrases, and the remaining columns get "Dummy".
         ReadAndAddOutputPhraseTranslationsForGroup("[Pipe Transient Graph Info]", 2)
