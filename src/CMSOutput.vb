@@ -154,7 +154,7 @@ Friend Class CMSOutput
     ''' 1 to row 2 and old row 2 to row 3.
     ''' </summary>
     Friend Sub ReOrderGridInfo(ByRef RefRowIndex() As Integer)
-        If Not EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
         Dim TempObjIndex() As Integer
         Dim TempCurrentScenObjIndex() As Integer
         Dim TempObjTag() As Integer
