@@ -101,17 +101,18 @@ Class CNFObjects
             ' Column 3 becomes X and column 2 becomes Y, with column 4 as Z. The string tokens are
             ' converted to Single implicitly, so a token that is not a number throws.
             newCNFObject.CNFPoints.Add(New CNFPoint("END-POINT", singleElement(3), singleElement(2), singleElement(4)))
+            newCNFObject.CNFPoints.Add(New CNFPoint("END-POINT", singleElement(3), singleElement(2), singleElement(4)))
             Me.Add(newCNFObject)
-            ' A duplicate From id throws ArgumentException here.
-            HashFrom.Add(newCNFObject.CNFObjectIDFrom, newCNFObject)
+            ' Only the first element that starts at a given node is kept for linking.
+            If Not HashFrom.ContainsKey(newCNFObject.CNFObjectIDFrom) Then
+                HashFrom.Add(newCNFObject.CNFObjectIDFrom, newCNFObject)
+            End If
         Next
         For Each obj In HashFrom.Values
             If HashFrom.ContainsKey(obj.CNFObjectIDTo) Then
                 Dim nextObj = HashFrom(obj.CNFObjectIDTo)
-                ' The second point copies the next element's raw first point, which is still a
-                ' delta here, so this element's end becomes its start plus the next row's delta
-                ' once Setpoints runs.
-                obj.CNFPoints.Add(New CNFPoint("END-POINT", nextObj.CNFPoints(0).X, nextObj.CNFPoints(0).Y, nextObj.CNFPoints(0).Z))
+                ' The second point holds this element's own delta, so its end becomes its start
+                ' plus its own delta once Setpoints runs.
                 obj.NextCNFObject = nextObj
                 nextObj.PrevCNFObject = obj
             End If
