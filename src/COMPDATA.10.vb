@@ -551,6 +551,7 @@ Partial Friend Module COMPDATA
         Friend Sub CopyMeFrom(ByRef OtherPFAParamStruct As PFAParamsStruct)
             InitializeDataTable()
             Me.PFAPulseLocationTag = OtherPFAParamStruct.PFAPulseLocationTag
+            Me.PFAPulseLocationJctIndex = OtherPFAParamStruct.PFAPulseLocationJctIndex
             Me.PFAPulseStartTime = OtherPFAParamStruct.PFAPulseStartTime
             Me.PFAPulseStartTimeUnits = OtherPFAParamStruct.PFAPulseStartTimeUnits
             Me.PFAPulseMagnitudeType = OtherPFAParamStruct.PFAPulseMagnitudeType
