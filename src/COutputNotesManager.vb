@@ -252,6 +252,7 @@ Friend Class COutputNotesManager  'For output parameter notes
 			DeleteThisRow = OutputNotesTable.Rows.Find(UniqueID)
 			OutputNotesTable.Rows.Remove(DeleteThisRow)
 			OutputNotesTable.AcceptChanges()
+			NoteUniqueID = UniqueID
 		Catch ex As Exception
 			Return -1
 		End Try
@@ -501,6 +502,9 @@ Friend Class COutputNotesManager  'For output parameter notes
 	''' caller then skips the note.
 	''' </summary>
 	Public Function GetDisplayindex(ByVal ParameterId As Integer, ByVal Displayorder() As COMPDATA.OutputDisplayStruct) As Integer
+		If Displayorder Is Nothing Then
+			Return -1
+		End If
 
 		For i As Integer = 0 To Displayorder.Length - 1
 			If ParameterId = Displayorder(i).ParamID Then
