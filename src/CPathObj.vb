@@ -314,6 +314,11 @@ Friend Class CPathObj
             Else
                 CommaIndex = CommaIndex + 1
             End If
+            If CommaIndex >= FullPathString.Length Then
+                GetPath = ""
+                Exit Function
+            End If
+
             'Determine where the path ends
             EndIndex = FullPathString.IndexOf(",", CommaIndex + 1)
 
