@@ -295,11 +295,11 @@ Partial Class CPipe
                 Case appNumbers.appNumberFathom, appNumbers.appNumberMercury
 
                     If OrigFileVer <= 7 Then
-                        If DAType = 1 Then DAType = 0 Else DAType = 1
+                        If DAType = 1 Then DAType = 0 Else If DAType <> 2 Then DAType = 1
                     End If
                 Case appNumbers.appNumberArrow, appNumbers.appNumberImpulse, appNumbers.appNumberTitan
                     If OrigFileVer <= 4 Then
-                        If DAType = 1 Then DAType = 0 Else DAType = 1
+                        If DAType = 1 Then DAType = 0 Else If DAType <> 2 Then DAType = 1
                     End If
 
             End Select
