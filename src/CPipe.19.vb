@@ -673,6 +673,7 @@ Partial Friend Class CPipe
                     'Subtract height of label if going up.
                     LabelY = 0.5 * (Me.mvarY(1) + Me.mvarY(mGoPipe.RealLink.PointsCount)) - LabelSize
                 ElseIf Me.mvarX(MidPt) < Me.mvarX(1) Then
+                    LabelX = Me.mvarX(MidPt)
                     LabelY = Me.mvarY(MidPt) - LabelSize
                 Else
                     LabelX = Me.mvarX(MidPt) + S
@@ -711,6 +712,7 @@ Partial Friend Class CPipe
             GoPipe.AFTLabel = wkLabel
 
             If Me.WSLabelDefaultLocation Then  ' Change label location only if user allowed it to be moved in the past
+                LabelSize = wkLabel.Height + i
                 If mGoPipe.RealLink.PointsCount = 2 Then
                     LabelX = 0.5 * (Me.mvarX(1) + Me.mvarX(mGoPipe.RealLink.PointsCount))
                     LabelY = 0.5 * (Me.mvarY(1) + Me.mvarY(mGoPipe.RealLink.PointsCount)) - LabelSize
@@ -732,6 +734,8 @@ Partial Friend Class CPipe
             Else
                 GoPipe.Label.SCLabelText = ""
             End If
+        Else
+            GoPipe.Label.SCLabelText = ""
         End If
 
         '//Set the GSC variable description.
