@@ -61,8 +61,8 @@ Partial Friend Class CPipe
 
       If CopyLevel < 5 Then
         ' Points are cleared before adding, or the link would keep its old vertices. ReDim without
-        ' Preserve leaves the three actual-coordinate arrays sized to the source count with every
-        ' value reset to zero.
+        ' Preserve sizes the three actual-coordinate arrays to the source count, and the loop then
+        ' fills them from the source.
         mGoPipe.RealLink.ClearPoints()
         VertexType = .VertexType
         ReDim mvarXactual(0 To .NumVerticies)
@@ -70,6 +70,9 @@ Partial Friend Class CPipe
         ReDim mvarZactual(0 To .NumVerticies)
         For K = 1 To .NumVerticies
           mGoPipe.RealLink.AddPoint(New PointF(.Xwksp(K), .Ywksp(K)))
+          mvarXactual(K) = .mvarXactual(K)
+          mvarYactual(K) = .mvarYactual(K)
+          mvarZactual(K) = .mvarZactual(K)
         Next K
       End If
       ActualXYZUnits = .ActualXYZUnits
