@@ -32,10 +32,11 @@ Partial Friend Class CPipe
 		
 		'Move the vertex data.
 		For I = VertexNum To mGoPipe.RealLink.PointsCount - 1
-			Me(I) = Me(I + 1)
-			mvarY(I) = mvarY(I + 1)
-			mvarZ(I) = mvarZ(I + 1)
+			mvarXactual(I) = mvarXactual(I + 1)
+			mvarYactual(I) = mvarYactual(I + 1)
+			mvarZactual(I) = mvarZactual(I + 1)
 		Next I 'Resize the collections
+		mGoPipe.RealLink.RemovePoint(VertexNum - 1)
 		ReDim Preserve mvarXactual(mGoPipe.RealLink.PointsCount)
 		ReDim Preserve mvarYactual(mGoPipe.RealLink.PointsCount)
 		ReDim Preserve mvarZactual(mGoPipe.RealLink.PointsCount)

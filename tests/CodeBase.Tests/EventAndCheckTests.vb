@@ -89,6 +89,25 @@ Public Class EventAndCheckTests
         Assert.Equal("Solution Control|System Properties|Transient Control|Section Pipes|User Options/General|Pipes|Junctions", seen)
     End Sub
 
+    ' View > Extended Model Check drops a pipe bend that sits on the point before it, so the pipe's
+    ' line keeps no segment of zero length.
+    <Fact>
+    Public Sub ExtendedModelCheckDropsARepeatedPipePoint()
+        TestProgram.SetUpProgram()
+        Try
+            SolverTests.BuildTwoTanksModel()
+            With CType(PipeObj(1).GoPipe.RealLink, Northwoods.Go.GoStroke)
+                .InsertPoint(1, .GetPoint(0))
+            End With
+            Assert.Equal(3, PipeObj(1).NumVerticies)
+            BatchMode = True
+            ClickMenu(FORMMDI.tb_View_ExtendedModelCheck)
+            Assert.Equal(2, PipeObj(1).NumVerticies)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
     ' Tools > Multi Condition Events: a second event of an existing name is refused, and a new simple
     ' event shows its type under its own name.
     <Fact>
