@@ -81,7 +81,7 @@ Partial Friend Class CPipe
             index = .FrictionDataSetIndex(Roughness_DataBaseName)        'Use Roughness_DataBaseName if valid
             If index = 0 Then
                 PipeDiaSize = .FrictionDataSetDefault
-                index = .FrictionDataSetIndex(RoughnessDB)
+                index = .FrictionDataSetIndex(PipeDiaSize)
             Else
                 PipeDiaSize = Roughness_DataBaseName
             End If
