@@ -304,13 +304,11 @@ Partial Friend Class CPipe
                                 mvarStoredRoughness = mvareps
                                 mvareps = epsSolver
                                 mvarRoughnessDB = "None"
-                                mvarRoughness = epsSolver * Convert_To_s2_ft5(mvarSolverRoughnessUnits)
+                                mvarRoughness = epsSolver * Convert_From_s2_ft5(mvarSolverRoughnessUnits)
                                 mvarSolverRoughness = mvarRoughness
                         End Select
 
                     Else
-
-                        mvareps = mvarStoredRoughness
 
                         Select Case mvarRoughnessType
                             Case RoughnessTypeENUM.roughnessOption_GUI, RoughnessTypeENUM.roughnessOption_Absolute, RoughnessTypeENUM.roughnessOption_GUI_UserDef
