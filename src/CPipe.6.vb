@@ -117,7 +117,7 @@ Partial Friend Class CPipe
                         End If
 
                     Case CCOMEnums.geoPipeCircCoil
-                        If UnitsExist(NonCylinderDimension1Units) Then
+                        If UnitsExist(mvarIDUnits) Then
                             ' Coil rows both use field 9.
                             bRefNum = AddCheckBoxGridRow(GEGrid, "Hydraulic Diameter", ToSTR(mvarID) & " " & mvarIDUnits, 0, 9)
                         Else
@@ -556,7 +556,7 @@ Partial Friend Class CPipe
                                     bRefNum = AddCheckBoxGridRow(GEGrid, "Heat Trace Power per Length", unitsNotDefined, 0, 147)
                                 End If
 
-                                If UnitsExist(NumTurnsPerLen) Then
+                                If UnitsExist(NumTurnsPerLenUnits) Then
                                     bRefNum = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", NumTurnsPerLen & " turns/" & NumTurnsPerLenUnits, 0, 148)
                                 Else
                                     bRefNum = AddCheckBoxGridRow(GEGrid, "Number Turns per Length", unitsNotDefined, 0, 148)
