@@ -1186,6 +1186,7 @@ Partial Friend Class CPipe
             ' before the loop. That undoes the earlier material, size and type changes too.
             If MSTMatchLevel <> 0 Then
                 mvarErrorString = ErrorDesc & "'. Material and diameter changes not made."
+                AddStringToErrorArray(mvarErrorString)
                 ErrorsOccurred = True
                 'cancel any material changes that occurred
                 Call CopyMeFromMST(SaveThis, False)
