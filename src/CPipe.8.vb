@@ -680,13 +680,13 @@ Partial Friend Class CPipe
                                 ' carrying the new value. Case 2 leaves the string empty and keeps
                                 ' the value only in Losses.
                                 PipeLossString = ToSTR(800) & ":1:" _
-                                        & CDecimalWrite(ToSTR(NewSingleParam)) _
+                                        & CDecimalWrite(ToSTR(lenVar3)) _
                                         & ":-1"
                             End If
                             ' The loss object is re-parsed from the new string so that its entries
                             ' match PipeLossString before Losses is set.
                             AddLossObj.ParseLossString(PipeLossString, False)
-                            Losses = NewSingleParam
+                            Losses = lenVar3
                             '
                         Else
                             ReturnError = ChangeObjErrorEnum.chngerrParamValueInvalid
