@@ -485,7 +485,7 @@ Partial Class CPipe
                     End If
                 Else
                     CircleArea = 0.0#
-                    mvarIDFeet = 0.0#
+                    IDFeet = 0.0#
                 End If
                 ' This shape gets no insulation reduction: the reduced values equal the full ones.
                 IDFeetReduced = IDFeet
@@ -504,8 +504,10 @@ Partial Class CPipe
                         IDFeetReduced = 0.0#
                     End If
 
-                    DuctWidthFeet = mvarSolverDuctWidthFeet
-                    DuctHeightFeet = mvarSolverDuctHeightFeet
+                    If diaChangeTypeReduced = diaChangeEnum.diaSolver Then
+                        DuctWidthFeet = mvarSolverDuctWidthFeet
+                        DuctHeightFeet = mvarSolverDuctHeightFeet
+                    End If
 
                     CircleArea = DuctWidthFeet * DuctHeightFeet
                     RectanglePerimeter = 2.0! * DuctWidthFeet + 2.0! * DuctHeightFeet
