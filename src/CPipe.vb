@@ -1055,13 +1055,16 @@ Partial Friend Class CPipe
 
         Dim ElevEnd, ElevStart As Single
         ' The order of these tests matters. When the pipe has exactly one segment, this first
-        ' branch wins, so the slope runs from the upstream junction's elevation to
-        ' mvarLengthSegmentEndElevFeet(1). The downstream junction's elevation is not read in that
-        ' case.
+        ' branch wins, so the slope runs from the upstream junction's elevation to the downstream
+        ' junction's elevation.
         If LengthSegNumber = 1 Then
             ' The junction elevation is looked up by this pipe's mvarNumber, not by PipeIndex.
             ElevStart = JctObj(UpstreamJctIndex).PipeElevationFeet(mvarNumber)
-            ElevEnd = mvarLengthSegmentEndElevFeet(LengthSegNumber)
+            If mvarNumLengthSegments = 1 Then
+                ElevEnd = JctObj(DownstreamJctIndex).PipeElevationFeet(mvarNumber)
+            Else
+                ElevEnd = mvarLengthSegmentEndElevFeet(LengthSegNumber)
+            End If
         ElseIf LengthSegNumber = mvarNumLengthSegments Then
             ' mvarLengthSegmentEndElevFeet(n - 1) is the start elevation of segment n, so the
             ' profile arrays are read 1-based.
