@@ -380,7 +380,7 @@ Friend Class CPipeAddLoss
 
         Dim Index As Integer
 
-        If LossIndex < 0 Or LossIndex > mvarNumAddLosses Then Exit Sub
+        If LossIndex < 1 Or LossIndex > mvarNumAddLosses Then Exit Sub
 
         For Index = LossIndex + 1 To mvarNumAddLosses
             'close up space
