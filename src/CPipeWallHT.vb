@@ -29,6 +29,7 @@ Friend Class CPipeWallHT
             ' An out-of-range index returns 0 and a Set is ignored.
             If RadialNode < 0 Or RadialNode > mvarMaxRadialNodes Then Exit Property
             If AxialNode < 0 Or AxialNode > mvarNumSections Then Exit Property
+            If mvarTempProfile Is Nothing Then Exit Property
             TempProfile = mvarTempProfile(RadialNode, AxialNode)
         End Get
         Set(ByVal Value As Double)
@@ -73,6 +74,7 @@ Friend Class CPipeWallHT
         For I = 0 To mvarNumSections
             For J = 0 To mvarMaxRadialNodes
                 Call GetDoubleData(ArchiveString, IPos, SepType, Double_Renamed, ErrorString)
+                If ErrorString <> 0 Then Exit Sub
                 mvarTempProfile(J, I) = Double_Renamed
             Next
         Next
