@@ -212,12 +212,12 @@ Friend Class CPumpConfiguration
         StringBuff.Append("," & CDecimalWrite(ToSTR(RunoutFlow)))
         StringBuff.Append("," & RunoutFlowUnits.Trim)
 
+        If Not UnitsExist(BEPUserUnits) Then
+            BEPUser = 0
+        End If
         If BuildToVersionNum > 0 Then
             StringBuff.Append("," & CDecimalWrite(ToSTR(BEPUser)))
             StringBuff.Append("," & BEPUserUnits.Trim)
-        End If
-        If Not UnitsExist(BEPUserUnits) Then
-            BEPUser = 0
         End If
 
         If BuildToVersionNum >= 11 Then
