@@ -229,7 +229,7 @@ SetFullDataStrings_Cancel:
 
             tempJctData = mvarScenarioJctDataTotal(JctListIndex)
             ' DELETED entries keep their text in the total list; only live entries are rewritten.
-            If tempJctData.Substring(0, 7) = "DELETED" Then
+            If tempJctData.StartsWith("DELETED") Then
                 tempJctData = ""
             Else
                 'Note this is important to do because the BuildData sub could delete some data if more deletions have occurred
