@@ -477,6 +477,7 @@ Partial Friend Class CScenario
                     ' first data item is at position 1 in VariableData
                     Start = 1
                     ErrLocation = "Genetic Algorithm Information"
+                    ErrCode = 0
                     For i = 1 To Math.Min(TotalNumDataItem, UBound(LocalOptCtrlUDT.GACtrlData))
                         ' hard code the values to use for this input
                         Select Case LocalOptCtrlUDT.GACtrlData(i).ParamType
