@@ -429,8 +429,10 @@ Partial Friend Class CScenario
                 Case 6 : GetScenarioOptDataText = ScenarioCostSettings.SystemLife & " " & ScenarioCostSettings.SystemLifeUnits
 
                 Case 7 : GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InterestRate) & " " & ScenarioCostSettings.RatePerPeriod
-                    GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InflationRate) & " " & ScenarioCostSettings.RatePerPeriod
-                    GetScenarioOptDataText = ToSTR(ScenarioCostSettings.MaxInitialCost) & " " & ScenarioCostSettings.MaxInitialCostUnits
+
+                Case 8 : GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InflationRate) & " " & ScenarioCostSettings.RatePerPeriod
+
+                Case 9 : GetScenarioOptDataText = ToSTR(ScenarioCostSettings.MaxInitialCost) & " " & ScenarioCostSettings.MaxInitialCostUnits
 
             End Select
         End If
