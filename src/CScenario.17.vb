@@ -86,9 +86,10 @@ Partial Friend Class CScenario
             If Me.NumOptCtrlLines > 0 Then
                 LineIndex = Ind0
                 LineKey = ""
-                For Each Key As String In mvarOptCtrlData.Keys
+                For Each Key As String In New List(Of String)(mvarOptCtrlData.Keys)
                     FoundCostSettings = False
                     WantUnitLines = False
+                    LineKey = ""
                     ' Key matching ignores case because both sides go through ToUpperAFT. The four
                     ' renamed keys become CostLevel, CostDataType, NumberOfCostTypes and CostTypes
                     ' in the cost section.
@@ -118,10 +119,10 @@ Partial Friend Class CScenario
                             WantUnitLines = False
                             LineKey = Key
                             LineIndex = LineIndex + Ind1
-                            CostSettingsKey = mvarOptCtrlData(CStr(Ind))
+                            CostSettingsKey = Key
                     End Select
                     If LineKey <> "" Then
-                        mvarCostSettingsData.Add(CostSettingsKey, mvarOptCtrlData(CStr(Ind)))
+                        mvarCostSettingsData.Add(CostSettingsKey, mvarOptCtrlData(Key))
                     End If
                     If LineIndex > Ind0 And (LineKey = "" Or WantUnitLines) Then
                         mvarOptCtrlData.Remove(LineKey)
