@@ -515,13 +515,13 @@ Partial Friend Class CScenario
                 If ScenarioMgr.IsScenarioADescendantOf(ScenarioMgr.Scenario(Index).FullPath, Me.FullPath) And Not ScenarioMgr.Scenario(Index).DisconnectedFlag Then
                     'tag each object to show that it is in the group for this scenario
                     ScenarioMgr.Scenario(Index).DeleteScenarioGroup(GroupName, GroupType, DeleteScenarioChangeLines)
-                    GroupMasterRegistry(MasterIndex).RemoveScenario(Index)
+                    If MasterIndex > 0 Then GroupMasterRegistry(MasterIndex).RemoveScenario(Index)
                 End If
             Next Index
         End If
 
         '===========================================================================================
-        If GroupMasterRegistry(MasterIndex).NumScenarios() = 0 And _
+        If MasterIndex > 0 AndAlso GroupMasterRegistry(MasterIndex).NumScenarios() = 0 AndAlso _
            GroupMasterRegistry(MasterIndex).IsUsedInAllScenarios = False Then
             Call GroupMasterRegistry.DeleteGroup(GroupName, GroupType)
         End If
@@ -582,7 +582,7 @@ Partial Friend Class CScenario
                 ' "NEW,Zone B,2,...", instead of keeping the old operation.
                 mvarScenarioGroupDataLine(LineIndex) = mvarScenarioGroupDataLine(LineIndex) & "," & mvarScenarioGroupDataGroupName(LineIndex)
                 mvarScenarioGroupDataLine(LineIndex) = mvarScenarioGroupDataLine(LineIndex) & "," & mvarScenarioGroupDataGroupType(LineIndex)
-                mvarScenarioGroupDataLine(LineIndex) = mvarScenarioGroupDataLine(LineIndex) & "," & mvarScenarioGroup(LineIndex).BuildData()
+                mvarScenarioGroupDataLine(LineIndex) = mvarScenarioGroupDataLine(LineIndex) & "," & mvarScenarioGroup(GetScenarioGroupIndex(NewGroupName, GroupType)).BuildData()
             Else
                 'try to preserve the info and swap out the group name
                 Dim SplitTerms() As String
