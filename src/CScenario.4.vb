@@ -399,7 +399,7 @@ NextJct:
 
         With OtherScenario
             ClearScenarioGroupDataLines()
-            For LoopCount = 1 To Me.NumScenarioGroupDataLines
+            For LoopCount = 0 To .NumScenarioGroupDataLines - 1
                 Call mvarScenarioGroupDataLineTitle.Add(.ScenarioGroupDataLineTitle(LoopCount))
                 Call mvarScenarioGroupDataLine.Add(.ScenarioGroupDataLine(LoopCount))
                 Call mvarScenarioGroupDataOperation.Add(.ScenarioGroupDataOperation(LoopCount))
