@@ -115,8 +115,8 @@ Partial Friend Class CScenario
             PutBit(BitStart, Bitend, SystemData.KCorrectForNonnewtonian)
         End If
 
-        ' FORMMDI(2) is written once per fluid, so the last fluid decides its value. With no
-        ' project fluids, it keeps the checklist value copied above.
+        ' FORMMDI(2) is written once per fluid until a fluid is found undefined, which leaves it
+        ' False. With no project fluids, it keeps the checklist value copied above.
         For i = 1 To SystemData.NumberOfProjectFluids
             'if any fluids are undefined because either the CP db is missing or the
             'database table entry is missing then don't enable database fluids
@@ -124,6 +124,7 @@ Partial Friend Class CScenario
                 Case fluidTypeEnum.fldDBINCOMPRESSIBLE_CP, fluidTypeEnum.fldDBCOMPRESSIBLE_CP
                     If RefProp.FluidIRsNotFound.Contains(SystemData.ProjectFluid(i).CPFluid_IR) Then
                         FORMMDI(2) = False
+                        Exit For
                     Else
                         FORMMDI(2) = FLUID.IsFluidAllDefined
                     End If
