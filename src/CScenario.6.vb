@@ -261,10 +261,10 @@ SkipOldFluidConversion:
 
         If (OrigFileAppNum = appNumbers.appNumberMercury Or OrigFileAppNum = appNumbers.appNumberTitan) And OrigFileVer <= 7 Then
             ' Convert old internal pipe database connections for Titan and Mercury files before version 8.
-            For i = 0 To NumDBConnectionLines - 1
-                If Not ToUpperAFT(mvarDBConnection.Item(i)) = "NUMBER OF DATABASES" Then
+            For Each DBKey As String In New List(Of String)(mvarDBConnection.Keys)
+                If Not ToUpperAFT(DBKey) = "NUMBER OF DATABASES" Then
                     DBObject = New CDatabaseObject
-                    DBObject.ParseDBInfo(mvarDBConnection.Item(i), "")
+                    DBObject.ParseDBInfo(mvarDBConnection.Item(DBKey), "")
                     If DBObject.IsDBFieldConnected(12) Then
                         If DBObject.DBParentDesc = "AFT DEFAULT INTERNAL DATABASE" Then
                             NewFileKey = (GetFolderPathOnly(ProjectPathName) & "\" & DBObject.FileName)
@@ -278,6 +278,7 @@ SkipOldFluidConversion:
                                     ' The old file is opened shared for reading. The rewritten
                                     ' copy goes to a separate "-new" file, so the original is
                                     ' untouched until the swap below.
+                                    If Not EXE_Mode Then On Error GoTo CloseDBFiles
                                     FileOpen(FileIndex, DBObject.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                                     'open a new temp database file.
                                     BackupFileNum = FreeFile()
@@ -344,9 +345,10 @@ SkipOldFluidConversion:
                                     FileClose(FileIndex)
                                     'close temp file
                                     FileClose(BackupFileNum)
+                                    If Not EXE_Mode Then On Error GoTo 0
                                     ' The INI keys are written only after both files are closed,
                                     ' so the "-new" file is complete before being edited.
-                                    NewFileKey = (GetFolderPathOnly(ProjectPathName) & "\" & DBObject.FileName & "-new")
+                                    NewFileKey = System.IO.Path.GetFullPath(DBObject.FileName & "-new")
                                     Returnval = WritePrivateProfileString("GENERAL", "EngDataFileName", DBObject.DBParentFileName, NewFileKey)
                                     Returnval = WritePrivateProfileString("GENERAL", "EngDataDescription", DBObject.DBParentDesc, NewFileKey)
                                     ' The original is copied to "-old" before it is deleted, so a
@@ -364,7 +366,7 @@ SkipOldFluidConversion:
                             Else
                                 DBObject.ResetParentConnectionOnConvert(retstr.ToString.Trim & ".dat", retstr.ToString.Trim)
                             End If
-                            mvarDBConnection.Item(i) = DBObject.BuildDBString
+                            mvarDBConnection.Item(DBKey) = DBObject.BuildDBString
                         End If
                     End If
                 End If
@@ -373,5 +375,10 @@ SkipOldFluidConversion:
 
         ErrLocation = ""
         Exit Sub
+CloseDBFiles:
+        Dim DBFileErr As Exception = Err.GetException()
+        FileClose(FileIndex)
+        If BackupFileNum > 0 Then FileClose(BackupFileNum)
+        Throw DBFileErr
     End Sub
 End Class
