@@ -353,7 +353,7 @@ Partial Friend Class CScenario
         linesRead = 0
         Heading = "NumberOfArchiveSets"
         READMOD.GetInputLine(Heading, linesRead, DataLine, ErrLocation)
-        If linesRead = 0 And IOError Then Exit Sub
+        If linesRead = 0 Then Exit Sub
         If linesRead > 0 Then mvarNumArchiveSets = CommonNumbers.CInteger(DataLine, False)
 
         'redim archive variables
@@ -384,12 +384,12 @@ Partial Friend Class CScenario
 
             Heading = "GeneralData " & ToSTR(i)
             READMOD.GetInputLine(Heading, linesRead, DataLine, ErrLocation)
-            If linesRead = 0 And IOError Then Exit Sub
+            If linesRead = 0 Then Exit Sub
             If linesRead > 0 Then mvarGeneralDataArchive(i) = DataLine.Trim
 
             Heading = "SpecialValve " & ToSTR(i)
             READMOD.GetInputLine(Heading, linesRead, DataLine, ErrLocation)
-            If linesRead = 0 And IOError Then Exit Sub
+            If linesRead = 0 Then Exit Sub
             If linesRead > 0 Then mvarSpecialValveChange(i) = DataLine.Trim
 
             ' Junction extrapolation lines are read only for XTS transient analysis, and sizing
@@ -461,7 +461,7 @@ Partial Friend Class CScenario
                 ReDim mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, 1)
             End If
 
-            For i = 1 To mvarNumArchiveSets
+            For i = mvarNumArchiveSets To mvarNumArchiveSets
                 For J = 1 To mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
                     DataLine = NewLineInput(FileNum)
                     StartPos = 1
