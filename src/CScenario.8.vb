@@ -70,7 +70,7 @@ Partial Friend Class CScenario
         If ScenarioNum = 1 Then
             TmpStr = "[GROUP SETTINGS]"
             NEWLoadHeadingData(FileNum, TmpStr, NumLines, False, False, InvalidHeader)
-            If Me.NumScenarioGroupDataLines = 0 Then
+            If NumLines = 0 Then
                 'For version 6.1 file there may not be a heading
                 '---------------------------------------------------------------
                 TmpStr = "[GROUP SETTINGS -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Me.Name & "]"
