@@ -46,7 +46,7 @@ Partial Friend Class CScenario
             ' Trailing slurry parameters are zeroed up to 52.
             For j = (VisualOutput.NumPipeSlurryParams(InOutFlag) + 1) To 52
                 VisualOutput.PipeSlurryParameters(InOutFlag, j) = 0
-                VisualOutput.PipeSlurryUnits(InOutFlag, j) = mvarParentVRData.PipeSlurryUnits(InOutFlag, j)
+                VisualOutput.PipeSlurryUnits(InOutFlag, j) = "None"
             Next j
 
             VisualOutput.NumPipeSizingParams(InOutFlag) = mvarParentVRData.NumPipeSizingParams(InOutFlag)
