@@ -454,34 +454,34 @@ Partial Friend Class CScenario
 				'Increment the archive sets
 				mvarNumArchiveSets += 1
 
-				ReDim Preserve mvarJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
-				ReDim Preserve mvarPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
+				mvarJctArchiveData = ResizeArchive(mvarJctArchiveData, MaxJctIndex, mvarNumArchiveSets)
+				mvarPipeArchiveData = ResizeArchive(mvarPipeArchiveData, MaxPipeIndex, mvarNumArchiveSets)
 				ReDim Preserve mvarGeneralDataArchive(mvarNumArchiveSets)
 				ReDim Preserve mvarSpecialValveChange(mvarNumArchiveSets)
 				ReDim Preserve mvarGenOptDataArchive(mvarNumArchiveSets)
 				ReDim Preserve mvarLegArchiveData(GetNumLegsInSolver, mvarNumArchiveSets)
 				'ReDim Preserve can not be used for multidimensional arrays, so make it larger
-				ReDim Preserve mvarTransientMessageArchive(mvarNumArchiveSets, TagsWithMessages)
-				ReDim Preserve mvarTransientMessageArchiveJctTag(1, TagsWithMessages)
+				mvarTransientMessageArchive = ResizeArchive(mvarTransientMessageArchive, mvarNumArchiveSets, Math.Max(TagsWithMessages, mvarTransientMessageArchive.GetUpperBound(1)))
+				mvarTransientMessageArchiveJctTag = ResizeArchive(mvarTransientMessageArchiveJctTag, mvarNumArchiveSets, Math.Max(TagsWithMessages, mvarTransientMessageArchiveJctTag.GetUpperBound(1)))
 				ReDim Preserve mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
 
 				ReDim Preserve mvarTransientJctExtrapolation(mvarNumArchiveSets)
 
 				'Not necessary to check OptimizerRan because all pipes will have the data
 				If IsAutomatedSizingUsedAny() Then
-					ReDim mvarOptJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
-					ReDim mvarOptPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
+					mvarOptJctArchiveData = ResizeArchive(mvarOptJctArchiveData, MaxJctIndex, mvarNumArchiveSets)
+					mvarOptPipeArchiveData = ResizeArchive(mvarOptPipeArchiveData, MaxPipeIndex, mvarNumArchiveSets)
 				End If
 
-				ReDim mvarCostJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
-				ReDim mvarCostPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
+				mvarCostJctArchiveData = ResizeArchive(mvarCostJctArchiveData, MaxJctIndex, mvarNumArchiveSets)
+				mvarCostPipeArchiveData = ResizeArchive(mvarCostPipeArchiveData, MaxPipeIndex, mvarNumArchiveSets)
 				If GSCManager.NumVariables > 0 Then
-					ReDim mvarGSCVariableArchiveData(GSCManager.NumVariables, mvarNumArchiveSets)
+					mvarGSCVariableArchiveData = ResizeArchive(mvarGSCVariableArchiveData, GSCManager.NumVariables, mvarNumArchiveSets)
 				Else
 					ReDim mvarGSCVariableArchiveData(1, 1)
 				End If
 				If GSCManager.NumGoals > 0 Then
-					ReDim mvarGSCGoalArchiveData(GSCManager.NumGoals, mvarNumArchiveSets)
+					mvarGSCGoalArchiveData = ResizeArchive(mvarGSCGoalArchiveData, GSCManager.NumGoals, mvarNumArchiveSets)
 				Else
 					ReDim mvarGSCGoalArchiveData(1, 1)
 				End If
@@ -496,27 +496,27 @@ Partial Friend Class CScenario
 				ReDim Preserve mvarLegArchiveData(GetNumLegsInSolver, mvarNumArchiveSets)
 				'ReDim Preserve can not be used for multidimensional arrays, so make it larger
 				ReDim Preserve mvarTransientMessageArchive(mvarNumArchiveSets, TagsWithMessages)
-				ReDim Preserve mvarTransientMessageArchiveJctTag(1, TagsWithMessages)
+				ReDim Preserve mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, TagsWithMessages)
 				ReDim Preserve mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
 
 				ReDim Preserve mvarTransientJctExtrapolation(mvarNumArchiveSets)
 
 				'Not necessary to check OptimizerRan because all pipes will have the data
 				If IsAutomatedSizingUsedAny() Then
-					ReDim mvarOptJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
-					ReDim mvarOptPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
+					mvarOptJctArchiveData = ResizeArchive(mvarOptJctArchiveData, MaxJctIndex, mvarNumArchiveSets)
+					mvarOptPipeArchiveData = ResizeArchive(mvarOptPipeArchiveData, MaxPipeIndex, mvarNumArchiveSets)
 				End If
 
 				'The same as above - if the cost iteration is saved, then these archives need to be created even if calculations are not done (because iteration save does not require a network load!)
-				ReDim mvarCostJctArchiveData(MaxJctIndex, mvarNumArchiveSets)
-				ReDim mvarCostPipeArchiveData(MaxPipeIndex, mvarNumArchiveSets)
+				mvarCostJctArchiveData = ResizeArchive(mvarCostJctArchiveData, MaxJctIndex, mvarNumArchiveSets)
+				mvarCostPipeArchiveData = ResizeArchive(mvarCostPipeArchiveData, MaxPipeIndex, mvarNumArchiveSets)
 				If GSCManager.NumVariables > 0 Then
-					ReDim mvarGSCVariableArchiveData(GSCManager.NumVariables, mvarNumArchiveSets)
+					mvarGSCVariableArchiveData = ResizeArchive(mvarGSCVariableArchiveData, GSCManager.NumVariables, mvarNumArchiveSets)
 				Else
 					ReDim mvarGSCVariableArchiveData(1, 1)
 				End If
 				If GSCManager.NumGoals > 0 Then
-					ReDim mvarGSCGoalArchiveData(GSCManager.NumGoals, mvarNumArchiveSets)
+					mvarGSCGoalArchiveData = ResizeArchive(mvarGSCGoalArchiveData, GSCManager.NumGoals, mvarNumArchiveSets)
 				Else
 					ReDim mvarGSCGoalArchiveData(1, 1)
 				End If
@@ -631,6 +631,19 @@ Partial Friend Class CScenario
 		End If
 
 	End Sub
+
+
+	Private Shared Function ResizeArchive(Of T)(Source(,) As T, Upper1 As Integer, Upper2 As Integer) As T(,)
+		Dim Result(Upper1, Upper2) As T
+		If Source IsNot Nothing Then
+			For I As Integer = 0 To Math.Min(Source.GetUpperBound(0), Upper1)
+				For J As Integer = 0 To Math.Min(Source.GetUpperBound(1), Upper2)
+					Result(I, J) = Source(I, J)
+				Next
+			Next
+		End If
+		Return Result
+	End Function
 
 
 	''' <summary>
