@@ -55,6 +55,12 @@ Partial Friend Class CScenarioManager
 		'Find the scenario based on its path name
 		ScenarioIndex = GetScenarioIndex(ScenarioPathName)
 		If ScenarioIndex = 0 Then
+			If IsometricState = True Then
+				My.Application.DoEvents()
+				WORKMOD.SetSnapToState(True)
+				WORKMOD.SetIsometricState(True, True)
+				WORKMOD.SnapAllPipeAndJunctions(True, False)
+			End If
 			Return ToStr(False)
 		End If
 
@@ -85,6 +91,12 @@ Partial Friend Class CScenarioManager
 		'if there is an error in loading the scenario then return
 		If WorkError <> vbNullString Then
 			SetScenario = WorkError
+			If IsometricState = True Then
+				My.Application.DoEvents()
+				WORKMOD.SetSnapToState(True)
+				WORKMOD.SetIsometricState(True, True)
+				WORKMOD.SnapAllPipeAndJunctions(True, False)
+			End If
 			Exit Function
 		End If
 
@@ -224,6 +236,13 @@ UnarchError:  '**************************************************
 
 			ErrorMessage = ""
 
+		End If
+
+		If IsometricState = True Then
+			My.Application.DoEvents()
+			WORKMOD.SetSnapToState(True)
+			WORKMOD.SetIsometricState(True, True)
+			WORKMOD.SnapAllPipeAndJunctions(True, False)
 		End If
 
 		SetScenario = ErrorMessage
