@@ -539,7 +539,7 @@ Partial Friend Class CScenarioManager
                             APParameterStr = ""
                         End If
 
-                    ElseIf AppNum = 6 And JctType1 = 26 And APJctCompCount = 2 Then
+                    ElseIf AppNum = 6 And JctType1 = 26 And JctCompCount = 2 Then
                         'GET STRING DATA
                         GetStringData(ParentString, APAppNum, ParPos, APParameterStr, CompAPStatus, True)
 
