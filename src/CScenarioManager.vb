@@ -208,10 +208,11 @@ Partial Friend Class CScenarioManager
                     If Not (FileExists(ScenarioMgr.Scenario(J).KBaseOutputFileNameFullPath)) Then
                         'It's not, so let's see if it's there with a new last _##
                         NumItems = ScenarioMgr.Scenario(J).KBaseOutputFileName.Length - 6
+                        If NumItems < 1 Then NumItems = 1
                         ' Scans back from six characters before the end to the last "_", or to
                         ' position 1. It then keeps that tail and puts the current model's base
                         ' name in front of it.
-                        While (Not ((NumItems = 1) Or (ScenarioMgr.Scenario(J).KBaseOutputFileName.Substring(NumItems, 1) = "_")))
+                        While (Not ((NumItems = 1) OrElse (ScenarioMgr.Scenario(J).KBaseOutputFileName.Substring(NumItems, 1) = "_")))
                             NumItems -= 1
                         End While
                         ScenarioPath = RightX(ScenarioMgr.Scenario(J).KBaseOutputFileName, NumItems)

@@ -59,6 +59,45 @@ Public Class ModelFileTests
         End Try
     End Sub
 
+    ' Analysis > Cost > Calculate Capital Cost on, the model is saved and opened, twice: the second
+    ' save writes the KBase file name ("None") that the first open gave its scenario, and the model
+    ' opens again with its junctions and pipe.
+    <Fact>
+    Public Sub ModelSavedWithCapitalCostsOpensAgain()
+        TestProgram.SetUpProgram()
+
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        AddPipe(JctObj(1), JctObj(2))
+        AutoConnectAll(False)
+
+        Dim file As String = Path.Combine(Path.GetTempPath(), "ModelFileCostTests" & Process.GetCurrentProcess().Id & ".aro")
+        Try
+            For Opened As Integer = 1 To 2
+                FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+                ProjectPathName = file
+                ProjectName = file
+                WriteBuildFile(0, 0, True, False, False)
+                Assert.True(ModelFileSaveSuccessful(), "the model file was not written whole")
+
+                FORMMDI.MNU_FileNew()
+                FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+                ProjectName = file
+                OldProject()
+
+                Assert.Equal(2, MaxJctIndex)
+                Assert.Equal(1, MaxPipeIndex)
+            Next
+        Finally
+            FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelNone)
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            FORMMDI.MNU_FileNew()
+            For Each f As String In Directory.GetFiles(Path.GetDirectoryName(file), Path.GetFileNameWithoutExtension(file) & ".*")
+                System.IO.File.Delete(f)
+            Next
+        End Try
+    End Sub
+
     Private Shared Function JctText(ByVal Jct As CJctCommon) As String
         Return String.Join("|", Jct.Number, Jct.JctType, Jct.Name, Jct.Elevation, Jct.ElevationUnits, If(Jct.JctType = JunctionTypeEnum.TANK, Jct.JTank.SurfacePressure & Jct.JTank.SurfacePressureUnits, ""), Jct.NumberOfPipes, Jct.PipeNumber(1))
     End Function
