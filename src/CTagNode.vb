@@ -148,8 +148,8 @@ Friend Class CTagNode
             'If not deleted, then add the option with the deleted option
             Dim NewScenName As String = "*!" & ScenarioPathName
             '   marked.
+            If Not (mvarScenarioList.Contains(NewScenName)) Then mvarNumDeleted = mvarNumDeleted + 1
             AddScenario(NewScenName)
-            mvarNumDeleted = mvarNumDeleted + 1
         End If
 
     End Sub
