@@ -216,6 +216,14 @@ Partial Class CTransientOutput
         rec = rec + NumParamsPerOptPipe
         If CountRec <> NumParamsPerOptPipe Then WriteLog()
 
+        'Skip the optional pump, control valve, general junction and slurry order blocks
+        rec = rec + NumParamsPerOptPump + NumParamsPerOptCV + NumParamsPerOptGenJct + NumParamsPerSlurry
+        If ASCIIFile = True Then
+            For k = 1 To NumParamsPerOptPump + NumParamsPerOptCV + NumParamsPerOptGenJct + NumParamsPerSlurry
+                Col1Str = LineInput(OutFileNum)
+            Next k
+        End If
+
         'If the thermodynamic properties need to be read, consider the effect of PureFluidIDSplitCount
         If NumPureFluidsInFile > 0 Then
             'Read in the PureFluidID
