@@ -378,15 +378,15 @@ Partial Friend Class CTransientOutput
         '--------------------------------------------------------------------------------------
         'add extra header records for ambient pressure lookup pairs
         If NumPAmbientTablePairs > 0 Then
-            ' Each pair adds two records after slot 55, X first and then Y. Example with
-            ' FileVersion 9 and 3 pairs: 61 header records, with pair 1 in 56 and 57 and pair 3 in
-            ' 60 and 61.
+            ' Each pair adds two records after the last general slot (53 or 55), X first and then
+            ' Y. Example with FileVersion 9 and 3 pairs: 61 header records, with pair 1 in 56 and
+            ' 57 and pair 3 in 60 and 61.
             NumGeneralHeaderLines = NumGeneralHeaderLines + NumPAmbientTablePairs * 2
             ReDim Preserve SetupArray(NumGeneralHeaderLines)
             For RecNum = 1 To NumPAmbientTablePairs
-                SetupArray(55 + RecNum * 2 - 1) = SystemData.AmbientPressureTable.XValueSolverUnits(RecNum)
+                SetupArray(NumGeneralHeaderLines - NumPAmbientTablePairs * 2 + RecNum * 2 - 1) = SystemData.AmbientPressureTable.XValueSolverUnits(RecNum)
                 ' Only the first Y column of the table is written.
-                SetupArray(55 + RecNum * 2) = SystemData.AmbientPressureTable.YValueSolverUnits(RecNum, 1)
+                SetupArray(NumGeneralHeaderLines - NumPAmbientTablePairs * 2 + RecNum * 2) = SystemData.AmbientPressureTable.YValueSolverUnits(RecNum, 1)
             Next RecNum
         End If
 
