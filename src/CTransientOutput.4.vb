@@ -266,9 +266,9 @@ Partial Friend Class CTransientOutput
             NumFluidPramsPerJct = CommonNumbers.CInteger(HeaderInfo(45), ErrorReading)
         End If
 
-        ' Version 4 takes the cost report counts from fields 40 and 41 regardless of which
-        ' application wrote the file.
-        If FileVersion = 4 Then
+        ' Version 4 takes the cost report counts from fields 40 and 41 only when Fathom wrote
+        ' the file.
+        If FileVersion = 4 And AppNumberWritten = appNumbers.appNumberFathom Then
             NumParamsPerPipeCostReport = CommonNumbers.CInteger(HeaderInfo(40), ErrorReading)
             NumParamsPerJctCostReport = CommonNumbers.CInteger(HeaderInfo(41), ErrorReading)
         ElseIf FileVersion >= 5 Then
