@@ -503,7 +503,7 @@ Partial Friend Class CTransientOutput
 
         ' The existing handle is closed first so the file can be deleted and the file number
         ' reused.
-        If FileExists(CStr(COMPDATA.ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath)) = True Then
+        If FileExists(CStr(COMPDATA.ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath)) = True OrElse OutFileNum > 0 Then
             CloseFile()
         End If
         OutFileNum = FreeFile()
