@@ -638,6 +638,7 @@ ErrHandler:
             DesignAlertMgr.SetOutFileRecArray(NumRecsLeft, tempWHStatusStorage)
 
         Catch EXC As System.Exception
+            Throw
 
         Finally
 
