@@ -429,6 +429,10 @@ Partial Friend Class CTransientOutput
                     ElevFt = JUNCTION.ConvertExitValueToPressure(BeginPos, JctObject.JSpray.ExitPressureType, JctObject.JSpray.ExitPressure, JctObject.JSpray.ExitPressureUnits, 2)
                     DoubleStr.Append(ElevFt.ToString)
                     DelInputRec += 1
+                Case GlobalMod.JunctionTypeEnum.SURGE_TANK
+                    DelInputRec += GetNumJctSpecInputItems(JctObject.JctType)
+                Case GlobalMod.JunctionTypeEnum.WEIR
+                    DelInputRec += GetNumJctSpecInputItems(JctObject.JctType)
             End Select
             JctInputs.JctSpecData = DoubleStr.ToString
 
