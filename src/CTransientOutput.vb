@@ -423,6 +423,7 @@ Partial Friend Class CTransientOutput
         ' Output mode overwrites any existing transout.asc, so each call leaves only the latest
         ' dump.
         FileOpen(savefile, CommonFiles.BuildFilePath("transout.asc", 7, 0), OpenMode.Output)
+        Try
 
         'Print out the file info
         PrintLine(savefile, "File Version = " & ToSTR(FileVersion))
@@ -510,7 +511,9 @@ Partial Friend Class CTransientOutput
 
         ' Only the dump file is closed here. OutFileNum stays open with its position at the end of
         ' the file.
-        FileClose(savefile)
+        Finally
+            FileClose(savefile)
+        End Try
 
     End Sub
 
