@@ -362,9 +362,16 @@ Partial Module CUSTOM
             End With
         ElseIf (JctObj(JctIndex).RawDataFileName = "None") = False Then
             ' Write associated raw data for the junction.
-            Print(WriteFileNum, "," + CommonStrings.ToSTR(1))
-            CustomRawDataIndex = COMPDATA.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)
-            Print(WriteFileNum, "," + RawDataManager(CustomRawDataIndex).BuildDataSetData(True))
+            CustomRawDataIndex = 0
+            If Not EmptyString(JctObj(JctIndex).RawDataFileName) Then
+                CustomRawDataIndex = COMPDATA.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)
+            End If
+            If CustomRawDataIndex > 0 Then
+                Print(WriteFileNum, "," + CommonStrings.ToSTR(1))
+                Print(WriteFileNum, "," + RawDataManager(CustomRawDataIndex).BuildDataSetData(True))
+            Else
+                Print(WriteFileNum, "," + CommonStrings.ToSTR(0))
+            End If
         Else
             ' A count of 0 means no raw data sets follow before the junction data.
             Print(WriteFileNum, "," + CommonStrings.ToSTR(0))
@@ -394,6 +401,7 @@ Error_Handler:
 
         FileClose(WriteFileNum)
         FileClose(ReadFileNum)
+        Kill(WriteFileName)
 
         RebuildIndexes()
 
