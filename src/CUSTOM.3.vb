@@ -114,6 +114,7 @@ Partial Module CUSTOM
 ExitSection:
         FileClose(TempFileNum)
         FileClose(CustomFileNum)
+        Kill(TempFile)
         ' Stops in the debugger only outside EXE mode; callers see ErrorCode -1 either way.
         If Not EXE_Mode Then Debugger.Break()
         ErrorCode = -1
@@ -384,9 +385,12 @@ NextSect:
         Exit Sub
 
 skipsect:
+        If Flag = 0 Then
+            FileClose(CType(SourceNum, Integer))
+        End If
         FileClose(CType(TargetNum, Integer))
         FileClose(CType(TempNum, Integer))
-        Resume Next
+        Exit Sub
     End Sub
     ''' <summary>
     ''' Determines if a database exists.
@@ -445,10 +449,9 @@ skipsect:
         CustomNumber = "Number"
         ReadNumberOfItems(CustomFileNum, CustomNumber, ItemCount, ErrorCode, False)
         If ErrorCode <> 0 Then GoTo ExitSection
-        ' The count is lowered by one before the entries are scanned, so exactly one entry named
-        ' ComponentName is expected. With Option Compare Text, every case-insensitive match is
-        ' dropped.
-        PrintLine(TempFileNum, "Number= " & ToSTR(ItemCount - 1))
+        ' The count written is the number of entries kept. With Option Compare Text, every
+        ' case-insensitive match is dropped.
+        Dim KeptLines As New System.Collections.Generic.List(Of String)
 
 
         For CustomNumberIndex = 1 To ItemCount
@@ -456,9 +459,13 @@ skipsect:
             TempCount = 1
             GetStringData(CustomLine, TempCount, SepType, DataBuf, Count, True)
             If DataBuf <> ComponentName Then
-                PrintLine(TempFileNum, CustomLine.Trim) ' data buf is part of the line read.
+                KeptLines.Add(CustomLine.Trim) ' data buf is part of the line read.
             End If
         Next CustomNumberIndex
+        PrintLine(TempFileNum, "Number= " & ToSTR(KeptLines.Count))
+        For Each KeptLine As String In KeptLines
+            PrintLine(TempFileNum, KeptLine)
+        Next
 
         ' Finish looping through the file until the end is reached after deleting the component
         While Not EOF(CustomFileNum)
@@ -477,10 +484,12 @@ skipsect:
             Dim CustomObjIndex As Integer = GetCustomCompIndex(ComponentName)
             ' Removal moves the last object into the freed slot, so the order of CustomJctObj is
             ' not kept and the former last entry now sits at CustomObjIndex.
-            CustomJctObj(CustomObjIndex) = CustomJctObj(NumCustomJcts)
-            CustomJctObj(NumCustomJcts) = Nothing
-            NumCustomJcts = NumCustomJcts - 1
-            ReDim Preserve CustomJctObj(NumCustomJcts)
+            If CustomObjIndex > 0 Then
+                CustomJctObj(CustomObjIndex) = CustomJctObj(NumCustomJcts)
+                CustomJctObj(NumCustomJcts) = Nothing
+                NumCustomJcts = NumCustomJcts - 1
+                ReDim Preserve CustomJctObj(NumCustomJcts)
+            End If
         End If
         ' ErrorCode stays as ReadNumberOfItems left it, which is 0 on reaching here.
         Exit Sub
@@ -534,8 +543,8 @@ ExitSection:
         Keyword = "Number"
         ReadNumberOfItems(CustomFileNum, Keyword, ItemCount, ErrorCode, False)
         If ErrorCode <> 0 Then GoTo ExitSection
-        ' As for components, the written count assumes exactly one line matches FluidName.
-        PrintLine(TempFileNum, "Number= " & ToSTR(ItemCount - 1))
+        ' As for components, the written count is the number of lines kept.
+        Dim KeptLines As New System.Collections.Generic.List(Of String)
 
 
         For Index = 1 To ItemCount
@@ -543,9 +552,13 @@ ExitSection:
             TempCount = 1
             GetStringData(C, TempCount, SepType, DataBuf, Count, True)
             If DataBuf <> FluidName Then
-                PrintLine(TempFileNum, C.Trim) ' data buf is part of the line read.
+                KeptLines.Add(C.Trim) ' data buf is part of the line read.
             End If
         Next Index
+        PrintLine(TempFileNum, "Number= " & ToSTR(KeptLines.Count))
+        For Each KeptLine As String In KeptLines
+            PrintLine(TempFileNum, KeptLine)
+        Next
 
         ' Finish looping through the file until the end is reached after deleting the line
         While Not EOF(CustomFileNum)
