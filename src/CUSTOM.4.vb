@@ -413,6 +413,7 @@ Partial Module CUSTOM
 
         Catch ex As Exception
             GetDBName = ""
+            FileClose(FileNum)
         End Try
     End Function
 
