@@ -460,7 +460,7 @@ Partial Module CUSTOM
         'FIND MATERIAL
         Call GetPipeMST(Material, MSize, MType, mat_num, size_num, type_num)
         ' Get values for type num if type num is used
-        If mat_num = 0 Then
+        If mat_num = 0 Or size_num = 0 Or type_num = 0 Then
             Return 0
         Else
             ' --- Get pipe type data
