@@ -156,6 +156,7 @@ ERR_MESG:
         Dim DatabaseNum As Integer
         Dim RetVar1 As Boolean
 
+        If EXE_Mode Then On Error Resume Next
         ' A new manager on every call drops pipe costs from any earlier load.
         PipeCostDatabase = Nothing
         PipeCostDatabase = New CCostManager
