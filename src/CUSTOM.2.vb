@@ -431,9 +431,8 @@ Error_Handler:
         FileOpen(WFileNum, TempFileName, OpenMode.Output)
         ' Get DB index corresponding to the DB filename.
         DBIndex = GetDBIndex(GetDBName(UserData_FileName, False))
-        ' Opening in Output mode creates the file and also empties it if it already exists, so a
-        ' user file that is present but not found as a database (DBIndex 0) starts over empty.
-        If Not FileExists(UserData_FileName) Or DBIndex = 0 Then
+        ' Opening in Output mode creates the file, so it is done only when the user file is missing.
+        If Not FileExists(UserData_FileName) Then
             'must be the first time a custom material was added
             ReadFileNum = FreeFile()
             FileOpen(ReadFileNum, UserData_FileName, OpenMode.Output)         'Create the file 

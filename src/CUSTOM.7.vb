@@ -476,7 +476,7 @@ ChangeCustomFluidData_FileErr: 'Toss out the fluid that did not fully load!
         DBIndex = GetDBIndex(DBName)
 
         ' This creates an empty file, so the read open below always finds one.
-        If (Not FileExists(UserData_FileName) Or DBIndex = 0) Then
+        If Not FileExists(UserData_FileName) Then
             ' create database file
             FileNum = FreeFile()
             FileOpen(FileNum, UserData_FileName, OpenMode.Output)
