@@ -121,10 +121,11 @@ Partial Module CUSTOM
         'Exit the sub
         Exit Sub
 
-' The temp file is not deleted on this path, and the database file is never overwritten from it.
+' The temp file is deleted on this path, and the database file is never overwritten from it.
 SubError:
         FileClose(TempFileNum)
         FileClose(FileNum)
+        Kill(TempFile)
 
         ' The debugger stops here only outside EXE_Mode.
         If Not EXE_Mode Then Stop
@@ -218,10 +219,12 @@ SubError:
         ' Removal moves the last entry into the freed slot, so the order of the array is not kept.
         ' For example, deleting index 2 of 5 puts entry 5 at index 2, clears slot 5 and shrinks
         ' the array to bounds 0..4.
+        If CstmInsulationIndex > 0 Then
         COMPDATA.CustomInsulationObj(CstmInsulationIndex) = COMPDATA.CustomInsulationObj(COMPDATA.NumCustomInsulations)
         COMPDATA.CustomInsulationObj(COMPDATA.NumCustomInsulations) = Nothing
         COMPDATA.NumCustomInsulations = COMPDATA.NumCustomInsulations - 1
         ReDim Preserve COMPDATA.CustomInsulationObj(COMPDATA.NumCustomInsulations)
+        End If
 
         'Exit the sub
         Exit Sub
@@ -229,6 +232,7 @@ SubError:
 SubError:
         FileClose(TempFileNum)
         FileClose(FileNum)
+        Kill(TempFile)
 
         If Not EXE_Mode Then Stop
         'Exit the sub
@@ -500,7 +504,7 @@ SubError:
                     'Set the first item in the list to the raw data pointed to by the network junction
                     'For each configuration of each custom pump, re-load the raw data name from the custom junction
                     For PumpLoop = 1 To TempJct.JPump.NumConfigs
-                        If COMPDATA.CustomJctObj(CustomIndex).IsThereRawData(PumpLoop) Then
+                        If CustomIndex >= 0 AndAlso COMPDATA.CustomJctObj(CustomIndex).IsThereRawData(PumpLoop) Then
 
                             COMPDATA.RawDataManager.RemoveRawDataReference(TempJct.JPump.PumpConfig(PumpLoop).RawDataFileName, TempJct.Number, COMPDATA.ScenarioMgr.CurrentNumber)
                             'Reset refkey to the value from the CustomJct data set
