@@ -123,7 +123,13 @@ Read_Error:
             ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
 
         Catch ex As Exception
+            If ToUnit > 0 Then FileClose(ToUnit)
+            If FromUnit > 0 Then FileClose(FromUnit)
 
+            Cursor.Current = Cursors.Default
+            msg = "Error adding fitting loss to database:" & vbCrLf & vbCrLf
+            msg += ex.Message
+            ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
     End Sub
@@ -497,13 +503,20 @@ Read_Error:
         Custom = Nothing
 
         'Get number in list
-        NumberOfItems = TargetList.AFTList.Count
+        If LoadList = True Then
+            NumberOfItems = TargetList.AFTList.Count
+        Else
+            NumberOfItems = i - 1
+        End If
         ListErrFlag = 0
 
         Exit Sub
 
 Read_Error:
         ' On a missing header or count the caller gets no items and ListErrFlag 1.
+        If SourceFileNum = 0 Then
+            FileClose(SrcUnit)
+        End If
         ListErrFlag = 1
         NumberOfItems = 0
         Custom = Nothing
