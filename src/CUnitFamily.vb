@@ -206,6 +206,7 @@ Friend Class CUnitFamily
 			If mvarDefaultUnitIndex(i) > Index Then
 				mvarDefaultUnitIndex(i) = mvarDefaultUnitIndex(i) - 1
 			End If
+			If mvarDefaultUnitIndex(i) > mvarNumUnits Then mvarDefaultUnitIndex(i) = 0
 		Next 
 	End Sub
 	
@@ -250,9 +251,9 @@ Friend Class CUnitFamily
 		End If
 		
 		' Names are captured before compaction, because compaction changes the indexes.
-		CurrentDefault(0) = mvarUnitType(mvarDefaultUnitIndex(0)).Name
-		CurrentDefault(1) = mvarUnitType(mvarDefaultUnitIndex(1)).Name
-		CurrentDefault(2) = mvarUnitType(mvarDefaultUnitIndex(2)).Name
+		If mvarDefaultUnitIndex(0) > 0 Then CurrentDefault(0) = mvarUnitType(mvarDefaultUnitIndex(0)).Name
+		If mvarDefaultUnitIndex(1) > 0 Then CurrentDefault(1) = mvarUnitType(mvarDefaultUnitIndex(1)).Name
+		If mvarDefaultUnitIndex(2) > 0 Then CurrentDefault(2) = mvarUnitType(mvarDefaultUnitIndex(2)).Name
 		
 		Index = 0
 		' Index counts the units removed so far. Each kept unit moves up by that count. For
@@ -282,7 +283,7 @@ Friend Class CUnitFamily
 					If NewIndex <= 0 Then
 						NewIndex = 1
 					End If
-					mvarDefaultUnitIndex(i) = NewIndex
+					If mvarDefaultUnitIndex(i) > 0 Then mvarDefaultUnitIndex(i) = NewIndex
 				Next 
 			End If
 		End If
@@ -294,7 +295,7 @@ Friend Class CUnitFamily
                 If NewIndex <= 0 Then
                     ' The preferred unit was removed, so it is replaced by this family's default
                     ' for the current unit system.
-                    ParameterData.PreferredUnits(FamilyIndex) = mvarUnitType(mvarDefaultUnitIndex(ParameterData.UnitSystem)).Name
+                    ParameterData.PreferredUnits(FamilyIndex) = DefaultUnits(ParameterData.UnitSystem)
                 End If
             End If
         End If
