@@ -576,6 +576,7 @@ LocalErrorHandler:
 
 		sumForm = New OptSummaryForm
 		sumForm.ShowDialog(Me)
+		sumForm.Dispose()
 
 	End Sub
 
