@@ -791,7 +791,7 @@ Friend Class CaesarNeutralFile
         Public Overrides Function ToString() As String
             Dim sb As New System.Text.StringBuilder
 
-            sb.AppendLine("ForceConversion = " & ForceConversion)
+            sb.AppendLine("LengthConversion = " & LengthConversion)
             sb.AppendLine("MassConversion = " & MassConversion)
             sb.AppendLine("MomentInputConversion = " & MomentInputConversion)
             sb.AppendLine("MomentOutputConversion = " & MomentOutputConversion)
@@ -1837,13 +1837,13 @@ Friend Class CaesarNeutralFile
                     ' keeps only its first piece. It sits at token 14 in both layouts.
                     .ClassName = line(14)
 
-                    ' Temperature t comes from token 15 + t and pressure t from token 38 + t, for
-                    ' t = 1 to 24. Token 15 is not read. A record shorter than 63 tokens throws
+                    ' Temperature t comes from token 14 + t and pressure t from token 38 + t, for
+                    ' t = 1 to 24. A record shorter than 63 tokens throws
                     ' here and ends the section.
                     For t = 1 To 24
                         ' A non-numeric token leaves that slot at 0 instead of throwing.
-                        If IsNumeric(line(15 + t)) Then
-                            .Temperatures(t) = Double.Parse(line(15 + t), CultureInfoObj)
+                        If IsNumeric(line(14 + t)) Then
+                            .Temperatures(t) = Double.Parse(line(14 + t), CultureInfoObj)
                         End If
                         If IsNumeric(line(38 + t)) Then
                             .Pressures(t) = Double.Parse(line(38 + t), CultureInfoObj)
