@@ -133,6 +133,9 @@ Partial Friend Class CalcCvVsTime
 
 
                 OPT_Type_PreDefined.Enabled = False
+                If LocalPctOpen.NumDataPoints > GRD_CvVsOpenPercent.Rows - 1 Then
+                    CommonControls.ResetMaxGridRowsOnDataLoad(GRD_CvVsOpenPercent, LocalPctOpen.NumDataPoints, 1, False)
+                End If
                 With LocalPctOpen
 
                     For n = 1 To .NumDataPoints
@@ -229,6 +232,7 @@ Partial Friend Class CalcCvVsTime
                 Case -1
                     OPT_Type_PreDefined.Visible = False
                     OPT_Type_PreDefined.Visible = False
+                    LoadFlag = False
                     Exit Sub
             End Select
 

@@ -68,6 +68,28 @@ Public Class ValveWindowTests
         End Try
     End Sub
 
+    ' The valve window sets up its Cv vs. time tool with the valve's open percent profile
+    ' (SetUpFormBeforeLoad, as ValveForm does before showing it): the tool's open percent table
+    ' lists every point of the profile and takes the last Cv as the full open Cv.
+    <Fact>
+    Public Sub CvVsTimeToolListsTheValvesOpenPercentProfile()
+        TestProgram.SetUpProgram()
+        Dim profile As New CRawDataSet
+        profile.AddXYData(0, 0)
+        profile.AddXYData(50, 20)
+        profile.AddXYData(100, 80)
+        Dim tool As New CalcCvVsTime
+        Try
+            tool.SetUpFormBeforeLoad(0, profile, False, CalcCvVsTime.cvtimeTypeEnum.cvtimeBoth, OpenPctProfileEnum.OpenPctProfileOptionUserDefined)
+            With tool.GRD_CvVsOpenPercent
+                Assert.Equal("0 0|50 20|100 80", String.Join("|", Enumerable.Range(1, 3).Select(Function(r) .TextMatrix(r, 1) & " " & .TextMatrix(r, 2))))
+            End With
+            Assert.Equal("80", tool.TXT_FullOpenLoss.Text)
+        Finally
+            tool.Dispose()
+        End Try
+    End Sub
+
     ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
     ' it once loaded; a timer closes it, as the user does, after it has been shown.
     Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
