@@ -401,9 +401,9 @@ Partial Friend Class CalcCvVsTime
             BTN_FillTable.Visible = False
 
             LBL_FullOpenLoss.Left = 266
-            LBL_FullOpenLoss.Top = 190
+            LBL_FullOpenLoss.Top = 193
             TXT_FullOpenLoss.Left = 338
-            TXT_FullOpenLoss.Top = 193
+            TXT_FullOpenLoss.Top = 190
             TXT_FullOpenLoss.BackColor = SystemColors.Control
             ' disable the textbox
             LBL_TransferredInfo.Visible = True
