@@ -418,7 +418,7 @@ Friend Class CgscManager
             Select Case ObjType
 
                 ' ObjType 2 retags goals on pipes (ObjectType 0) and ObjType 1 retags goals on
-                ' junctions (ObjectType above 0). Variables are retagged only for ObjType 1.
+                ' junctions (ObjectType above 0). Variables are retagged by the same rule.
                 Case 2
 				    With GoalObj(i)
 					    If .ObjectType = 0 Then
@@ -442,9 +442,13 @@ Friend Class CgscManager
 
         For i = 1 To NumVariables
             Select Case ObjType
+                Case 2
+				    With VariableObj(i)
+					    If .ObjectType = 0 And .ObjectTag = OldTag Then .ObjectTag = NewTag
+                    End With
                 Case 1
 				    With VariableObj(i)
-					    If .ObjectTag = OldTag Then .ObjectTag = NewTag
+					    If .ObjectType > 0 And .ObjectTag = OldTag Then .ObjectTag = NewTag
                     End With
             End Select
         Next
