@@ -206,7 +206,7 @@ ERR1:
             Sum = 0
             For I = 1 To JMIXMAX
                 If PER(2, I) > 0 Then
-                    If T < TMXMIN Or T > TMXMAX Then
+                    If T <= TMXMIN Or T >= TMXMAX Then
                         Dum = MXLCPRED(I, K)
                     Else
                         Dum = MXLCPACT(I, K)
