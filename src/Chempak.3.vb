@@ -219,7 +219,7 @@ Partial Module Chempak
         ' Padded to exactly 40 characters so the whole name field is replaced.
         A40 = MXNAME & "".PadLeft(40 - MXNAME.Length)
 
-        FilePut(F, A40, IRT + 2, False)
+        FilePut(F, A40, IRT + 2, True)
         FileClose(F)
 
         FileOpen(F, "CP0.DTR", OpenMode.Random, , , 2)
@@ -332,6 +332,11 @@ Partial Module Chempak
         For I = 1 To JMIXMAX
             Sum = Sum + PERMIX(I)
         Next I
+
+        If Sum = 0.0 Then
+            JMIXERR = 4
+            Exit Sub
+        End If
 
         For I = 1 To JMIXMAX
             PERMIX(I) = PERMIX(I) / Sum

@@ -156,7 +156,7 @@ Partial Module Chempak
         ' Pads the name to exactly 40 characters; a name longer than 40 makes PadLeft throw
         ' ArgumentOutOfRangeException.
         A40 = MXNAME + ("".PadLeft(40 - MXNAME.Length))
-        FilePut(JPvt, A40, SC + 2, False)
+        FilePut(JPvt, A40, SC + 2, True)
         FileClose(JPvt)
 
         ' Write The Vapor Liquid Equilibria Values
