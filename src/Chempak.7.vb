@@ -144,6 +144,7 @@ Partial Module Chempak
     Private Sub VLSatCalc(ByRef ILIQ As Short, ByRef VLSAT As Single)
 
         Dim I As Short
+        ITR = 22
         ' ITR is one below the first node with TRSAT(I) >= TR, so TR normally lies between nodes
         ' ITR and ITR+1.
         For I = 1 To 22
@@ -341,6 +342,7 @@ Partial Module Chempak
     Private Sub ZvSatCalc(ByRef ILIQ As Short, ByRef ZVSAT As Single)
 
         Dim I As Short
+        ITR = 22
         For I = 1 To 22
             If (TR <= TRSAT(I)) Then
                 ITR = I - 1
