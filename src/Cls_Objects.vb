@@ -55,11 +55,12 @@ Friend Class TempGroup : Inherits Northwoods.Go.GoTextNode
         If Me.Document IsNot Nothing AndAlso Me.Label.FontSize <> 8 / view.DocScale Then Me.Label.FontSize = 8 / view.DocScale
         ' draw a dotted frame around the node
         Dim r As RectangleF = Me.Bounds
-        Dim p As New Pen(Brushes.LightGray, 2)
-        p.DashStyle = Drawing2D.DashStyle.Dot
-        ' The frame sits 4 units outside the bounds on every side and is drawn before the node, so
-        ' the node paints over it.
-        g.DrawRectangle(p, Me.Position.X - 4, Me.Position.Y - 4, r.Width + 8, r.Height + 8)
+        Using p As New Pen(Brushes.LightGray, 2)
+            p.DashStyle = Drawing2D.DashStyle.Dot
+            ' The frame sits 4 units outside the bounds on every side and is drawn before the node, so
+            ' the node paints over it.
+            g.DrawRectangle(p, Me.Position.X - 4, Me.Position.Y - 4, r.Width + 8, r.Height + 8)
+        End Using
         MyBase.Paint(g, view)
     End Sub
 End Class
@@ -97,7 +98,7 @@ Friend Class TempPipe : Inherits Northwoods.Go.GoLink
     Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As Northwoods.Go.GoView)
         If Me.Visible Then
             MyBase.Paint(g, view)
-            Dim selcolor As New SolidBrush(Me.PenColor)
+            Using selcolor As New SolidBrush(Me.PenColor)
             Dim lbl As RectangleF
             ' Draws a 4 by 4 marker centred on each link point.
             For i = 0 To Me.PointsCount - 1
@@ -112,6 +113,7 @@ Friend Class TempPipe : Inherits Northwoods.Go.GoLink
                     g.DrawString(PCFObj.PCFPoints(i).DisplayInfo, fnt, Brushes.Black, p.X + 4, p.Y - 4)
                 End If
             Next
+            End Using
         End If
 
     End Sub
@@ -161,7 +163,9 @@ Friend Class TempJct : Inherits Northwoods.Go.GoImage
             If Selected Then
                 Dim r As RectangleF = Me.Bounds
 
-                g.DrawRectangle(New Pen(view.PrimarySelectionColor), r.X, r.Y, r.Width, r.Height)
+                Using selPen As New Pen(view.PrimarySelectionColor)
+                    g.DrawRectangle(selPen, r.X, r.Y, r.Width, r.Height)
+                End Using
             End If
         End If
     End Sub
