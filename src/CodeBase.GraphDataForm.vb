@@ -609,10 +609,10 @@ Partial Friend Class GraphDataForm
                             If lstIdx > -1 Then Me.chklst_PvSMultiplePumps.SetItemChecked(lstIdx, True)
                             If loadSinglePumps Then SetMultiPumpItem(CInt(s1Array(0)))
                         Else
-                            ' Unlike the delimited branch above, this call has no -1 guard and no
-                            ' Try. A plain entry that is not in the list ends the whole load
-                            ' through the outer Catch.
-                            Me.chklst_PvSMultiplePumps.SetItemChecked(Me.chklst_PvSMultiplePumps.AFTListGetIndex(CInt(Val(s1))), True) ' load multipump selection
+                            ' Like the delimited branch above, a plain entry that is not in the
+                            ' list is skipped.
+                            Dim lstIdx As Integer = Me.chklst_PvSMultiplePumps.AFTListGetIndex(CInt(Val(s1)))
+                            If lstIdx > -1 Then Me.chklst_PvSMultiplePumps.SetItemChecked(lstIdx, True) ' load multipump selection
                         End If
                     Next
                     If DataGraphSet.CurveType > 0 And DataGraphSet.CurveType < 3 And loadSinglePumps Then
@@ -983,7 +983,11 @@ Partial Friend Class GraphDataForm
                         Me.chklst_XTSObjects.SetItemChecked(i, False)
                     Next
                     For Each s1 As String In DataGraphSet.List1
-                        Me.chklst_XTSObjects.SetItemChecked(Me.chklst_XTSObjects.AFTListGetIndex(CInt(s1)), True)
+                        Try
+                            Me.chklst_XTSObjects.SetItemChecked(Me.chklst_XTSObjects.AFTListGetIndex(CInt(s1)), True)
+                        Catch ex As Exception
+                            'NOP
+                        End Try
                     Next
 
                     'setting the time
@@ -1085,9 +1089,10 @@ Partial Friend Class GraphDataForm
             Return
 
         Catch ex As Exception
-            ' Any exception ends the load quietly. Controls set before the failure keep their new
-            ' values. GraphParamsLoadError is not touched here, so it holds only what was set
-            ' before the failure.
+            ' Any exception ends the load. Controls set before the failure keep their new
+            ' values. A message is appended to GraphParamsLoadError so the caller can report it.
+            GraphParamsLoadError &= "There was an error loading the parameters for this graph. " & _
+                                    "Please check your parameters and re-generate."
             Return
 
         Finally
