@@ -207,9 +207,14 @@ Partial Module CommonControls
                     Next
                 End With
             Else
-                ' For other grids only row 0 of the column is changed, always to center-center,
-                ' whatever cellalignment holds.
-                SourceGrid.Cell(CellPropertySettings.flexcpAlignment, 0, col, 0, col) = AlignmentSettings.flexAlignCenterCenter
+                ' For other grids the grid's own alignment property is set, header rows first and
+                ' then the data rows.
+                If FixedHeaderAlignment >= 0 AndAlso SkipTopNumRows > 0 Then
+                    SourceGrid.Cell(CellPropertySettings.flexcpAlignment, 0, col, SkipTopNumRows - 1, col) = CType(CInt(FixedHeaderAlignment), AlignmentSettings)
+                End If
+                If SourceGrid.Rows > SkipTopNumRows Then
+                    SourceGrid.Cell(CellPropertySettings.flexcpAlignment, SkipTopNumRows, col, SourceGrid.Rows - 1, col) = CType(CInt(cellalignment), AlignmentSettings)
+                End If
             End If
         Catch ex As Exception
 
