@@ -432,7 +432,7 @@ Partial Module CommonControls
         For Index = 0 To SourceForm.Controls.Count - 1
             Err.Clear()
             If TypeOf SourceForm.Controls(Index) Is System.Windows.Forms.RadioButton Then
-                CObj(SourceForm.Controls(Index)).Value = False
+                CObj(SourceForm.Controls(Index)).Checked = False
             End If
         Next
         Err.Clear()
@@ -450,8 +450,8 @@ Partial Module CommonControls
     End Sub
     Friend Sub DeleteColumn(ByRef Grid1 As C1FlexGridClassic, ByRef Col As Integer)
         With Grid1
-            ' Moves the current column to the end, then drops the last column.
-            .ColPosition(.Col) = .Cols - 1
+            ' Moves the given column to the end, then drops the last column.
+            .ColPosition(Col) = .Cols - 1
             .Cols = .Cols - 1
         End With
     End Sub

@@ -840,7 +840,7 @@ Partial Friend Class CostDatabaseForm
         response = ShowMessage(QuestionString, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, , MessageBoxDefaultButton.Button2)
 
         If response = System.Windows.Forms.DialogResult.Yes Then
-            For ColX = StartCostCol To EndCostCol
+            For ColX = EndCostCol To StartCostCol Step -1
                 FirstMaterial = Grid1.Item(grdRowEnum.grdRowMaterial, ColX)
                 FirstSize = Grid1.Item(grdRowEnum.grdRowSize, ColX)
                 FirstType = Grid1.Item(grdRowEnum.grdRowType, ColX)
