@@ -55,12 +55,7 @@ Partial Friend Class CScenarioManager
 		'Find the scenario based on its path name
 		ScenarioIndex = GetScenarioIndex(ScenarioPathName)
 		If ScenarioIndex = 0 Then
-			If IsometricState = True Then
-				My.Application.DoEvents()
-				WORKMOD.SetSnapToState(True)
-				WORKMOD.SetIsometricState(True, True)
-				WORKMOD.SnapAllPipeAndJunctions(True, False)
-			End If
+			If IsometricState = True Then RestoreIsometricState()
 			Return ToStr(False)
 		End If
 
@@ -91,12 +86,7 @@ Partial Friend Class CScenarioManager
 		'if there is an error in loading the scenario then return
 		If WorkError <> vbNullString Then
 			SetScenario = WorkError
-			If IsometricState = True Then
-				My.Application.DoEvents()
-				WORKMOD.SetSnapToState(True)
-				WORKMOD.SetIsometricState(True, True)
-				WORKMOD.SnapAllPipeAndJunctions(True, False)
-			End If
+			If IsometricState = True Then RestoreIsometricState()
 			Exit Function
 		End If
 
@@ -212,12 +202,7 @@ Partial Friend Class CScenarioManager
 		'Set The Status Bar with the current scenario
 		FORMMDI.displayStatus(GetTrimmedScenarioName(COMPDATA.ScenarioMgr.CurrentPathName, "Scenario: "))
 
-		If IsometricState = True Then
-			My.Application.DoEvents()
-			WORKMOD.SetSnapToState(True)
-			WORKMOD.SetIsometricState(True, True)
-			WORKMOD.SnapAllPipeAndJunctions(True, False)
-		End If
+		If IsometricState = True Then RestoreIsometricState()
 
 		SetScenario = ErrorString
 		Exit Function
@@ -238,16 +223,19 @@ UnarchError:  '**************************************************
 
 		End If
 
-		If IsometricState = True Then
-			My.Application.DoEvents()
-			WORKMOD.SetSnapToState(True)
-			WORKMOD.SetIsometricState(True, True)
-			WORKMOD.SnapAllPipeAndJunctions(True, False)
-		End If
+		If IsometricState = True Then RestoreIsometricState()
 
 		SetScenario = ErrorMessage
 
 	End Function
+
+	' Turns isometric drawing and snapping back on, as SetScenario found them before the load.
+	Private Sub RestoreIsometricState()
+		My.Application.DoEvents()
+		WORKMOD.SetSnapToState(True)
+		WORKMOD.SetIsometricState(True, True)
+		WORKMOD.SnapAllPipeAndJunctions(True, False)
+	End Sub
 
 	Friend Sub ClearAllScenarios()
 		'This routine is used to remove all the scenarios
