@@ -340,8 +340,9 @@ NextI:
 			OriginalLevel = ActiveGrid.RowOutlineLevel(NodeRow)
 			If NodeRow < ActiveGrid.Rows - 1 Then
 				For i = NodeRow + 1 To ActiveGrid.Rows - 1
-					' Every later row deeper than NodeRow gets ActionType, because the loop does
-					' not stop at the next row of the same level.
+					' Every later row deeper than NodeRow gets ActionType, and the loop stops at
+					' the next row of the same or a higher level.
+					If ActiveGrid.RowOutlineLevel(i) <= OriginalLevel Then Exit For
 					If ActiveGrid.RowOutlineLevel(i) > OriginalLevel Then ActiveGrid.IsCollapsed(i) = ActionType
 				Next 
 			End If
