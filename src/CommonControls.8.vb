@@ -409,7 +409,7 @@ Partial Module CommonControls
             NumTotal += 1
             If ListLocal.RowHidden(i) Then Continue For
             NumShown += 1
-            If ListLocal.GetCellCheck(i, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Or ListLocal.GetCellCheck(i, 0) = C1.Win.C1FlexGrid.CheckEnum.TSUnchecked Then
+            If ListLocal.GetCellCheck(i, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Or ListLocal.GetCellCheck(i, 0) = C1.Win.C1FlexGrid.CheckEnum.TSChecked Then
                 NumChecked += 1
             End If
         Next
@@ -551,10 +551,10 @@ Partial Module CommonControls
             If allDelegates IsNot Nothing AndAlso allDelegates.Length > 0 Then
                 dict.Add(key, allDelegates)
             End If
+        End If
 
-            If [next] IsNot Nothing Then
-                HelpAddEntry(dict, [next], handlerFI, keyFI, nextFI)
-            End If
+        If [next] IsNot Nothing Then
+            HelpAddEntry(dict, [next], handlerFI, keyFI, nextFI)
         End If
     End Sub
     ''' <summary>
@@ -566,6 +566,7 @@ Partial Module CommonControls
         If CurrentDPI = 0 Then
             Dim scaleW As System.Drawing.Graphics = frm.CreateGraphics()
             CurrentDPI = CInt(scaleW.DpiX)
+            scaleW.Dispose()
         End If
         If CurrentDPI = 96 Then Return ' no reset needed on small puters
         SetFonts(frm.Controls)
