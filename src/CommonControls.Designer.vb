@@ -224,6 +224,7 @@ Partial Module CommonControls
             For iRow As Integer = StartRow To .Rows - 1
                 If .RowData(iRow) = ObjIndex Then
                     GridRowForObjIndex = iRow
+                    Exit For
                 End If
             Next
         End With
@@ -332,7 +333,7 @@ Partial Module CommonControls
             If CurrentNode.Tag = TargetTag Then
                 Return CurrentNode
             Else
-                Dim PartialMatchFound As Boolean = PartialMatch And CurrentNode.Tag.ToString.Contains(CStr(TargetTag))
+                Dim PartialMatchFound As Boolean = PartialMatch AndAlso CurrentNode.Tag IsNot Nothing AndAlso CurrentNode.Tag.ToString.Contains(CStr(TargetTag))
                 If PartialMatchFound Then
                     Return CurrentNode
                 End If
@@ -354,7 +355,7 @@ Partial Module CommonControls
             If CurrentNode.Tag = TargetTag Then
                 Return CurrentNode
             Else
-                Dim PartialMatchFound As Boolean = PartialMatch And CurrentNode.Tag.ToString.Contains(CStr(TargetTag))
+                Dim PartialMatchFound As Boolean = PartialMatch AndAlso CurrentNode.Tag IsNot Nothing AndAlso CurrentNode.Tag.ToString.Contains(CStr(TargetTag))
                 If PartialMatchFound Then
                     Return CurrentNode
                 End If

@@ -320,6 +320,36 @@ Public Class WorkspaceToolTests
         Assert.Equal(2, checkedCount)
     End Sub
 
+    ' Global Junction Edit on the two selected branches: with Show Selected one is unchecked, then
+    ' Show All lists both again with only the other one checked.
+    <Fact>
+    Public Sub GlobalJunctionEditShowAllKeepsAnUncheckedJunctionUnchecked()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.SelectAll()
+        Dim listed As String = ""
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As GlobalJctForm = Application.OpenForms.OfType(Of GlobalJctForm)().FirstOrDefault()
+                                   If f Is Nothing Then Return
+                                   f.OPT_DisplayJcts_Selected.Checked = True
+                                   f.LST_Junctions.SetItemChecked(0, False)
+                                   f.OPT_DisplayJcts_All.Checked = True
+                                   listed = f.LST_Junctions.Items.Count & "|" & f.LST_Junctions.CheckedItems.Count
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        ClickMenu(FORMMDI.TB_EDIT_GLOBALJCTBRANCH)
+        timer.Stop()
+        timer.Dispose()
+        SolverTests.NewModel()
+
+        Assert.Equal("2|1", listed)
+    End Sub
+
     Private Shared JctNumbers As Integer()
 
     ' A new model with two tanks dropped at (100,100) and (500,100).
