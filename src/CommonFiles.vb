@@ -73,6 +73,7 @@ Module CommonFiles
 
     Dim FileNum As Integer
     '' ---------------------------------------------------------
+    On Error Resume Next
     Err.Clear()
     FileName = FileName.Trim()
     FileNum = FreeFile()
@@ -115,7 +116,7 @@ Module CommonFiles
       InputLine = LineInput(FileNum)
       '' Check if this record is the end string to go up to.
       If EndStringLen > 0 Then
-        If InputLine.Substring(0, EndStringLen) = EndString Then
+        If InputLine.StartsWith(EndString, StringComparison.Ordinal) Then
           '' Line is the end string
           Exit Do
         Else
@@ -255,6 +256,7 @@ CatchErrFileWrite:
         ' that may be replaced by "...".
         CurString &= DriveString.Substring(0, NextSlashPos + 1)
         DriveString = DriveString.Substring(NextSlashPos + 1)
+        NextSlashPos = DriveString.IndexOf(FirstString)
 
       Else
         '' Its a relative path or file name only
@@ -297,9 +299,9 @@ CatchErrFileWrite:
       Case PathTypeEnum.SystemType
         '' Its in the C:\Windows or 'C:\Winnt defined path
         NewPath = Environment.GetFolderPath(Environment.SpecialFolder.System)
-      ' Windows and SystemType both give the System folder.
+      ' Windows gives the Windows folder and SystemType gives the System folder.
       Case PathTypeEnum.Windows
-        NewPath = Environment.GetFolderPath(Environment.SpecialFolder.System)
+        NewPath = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
       Case PathTypeEnum.DataFolder
         NewPath = PathObj(PathEnum.Data_Path).CurrentPath
       Case PathTypeEnum.Logs
