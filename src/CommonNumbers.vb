@@ -1293,6 +1293,7 @@ Function FindPolynomialRoot(ByRef LocalConstants() As Single, ByRef YValue As Ob
                 CD = CD + (I * LocalConstants(I) * Predecessor ^ (I - 1))
             End If
         Next I
+        If CD = 0 Then CD = 1.0E-11
         Predecessor = Predecessor - A / CD
         Predecessor = Math.Abs(Predecessor)
         If Predecessor <> 0 Then
@@ -1361,9 +1362,10 @@ LoopBack:
     If ExpGT1 = True Then
         FormatString = FormatString & "E+0"
     End If
-    ' The number is formatted from its absolute value; Changed only widens the length budget by
-    ' one, so no minus sign is written.
+    ' The number is formatted from its absolute value; Changed puts the minus sign back and widens
+    ' the length budget by one for it.
     Number = Format(AbsInputNumber, FormatString)
+    If Changed Then Number = "-" & Number
     If ExpGT1 = False Then
         StringLength = Number.Length
         DecPos = Number.IndexOf(".")
@@ -1409,6 +1411,15 @@ Function FindRootD(ByRef LocalConstants() As Double, ByRef CurveOrder As Integer
             A = LocalConstants(2) : CB = LocalConstants(1) : C = LocalConstants(0)
             Delta = CB ^ 2 - 4 * A * C
             If Delta < 0 Then FindRootD = rootEnum.RootImaginary : Exit Function
+            If A = 0 Then 'Actually a straight line
+                If CB = 0 Then FindRootD = rootEnum.rootNone : Exit Function
+                Root = -C / CB
+                If OnlyPositiveRoot And Root < 0 Then
+                    FindRootD = rootEnum.RootMultipleUnsatisfactory : Exit Function
+                ElseIf OnlyNegativeRoot And Root > 0 Then
+                    FindRootD = rootEnum.RootMultipleUnsatisfactory : Exit Function
+                End If : FindRootD = rootEnum.RootUnique : Exit Function
+            End If
             If Delta = 0 Then
                 Root = -CB / (2 * A)
                 If OnlyPositiveRoot And Root < 0 Then
