@@ -224,7 +224,7 @@ Module CommonStrings
         ' Position 0 is excluded, so a leading minus stays with the number: "-3/4" gives -0.75.
         If SpacePos >= 1 Then
             WholeNumber = CommonNumbers.CSingle(LocalFraction.Substring(0, SpacePos), False, False)
-            LocalFraction = RightX(LocalFraction, SpacePos)
+            LocalFraction = RightX(LocalFraction, SpacePos + 1)
         End If
 
         SpacePos = LocalFraction.IndexOf("/")
@@ -547,10 +547,10 @@ Module CommonStrings
 
         'return the 1st delimiter that appears in the string
         If iPosSpace >= 0 And iPosNewline >= 0 Then
-            iPosSpace = CInt(Minimum(iPosSpace, iPosNewline) - 1)
+            iPosSpace = CInt(Minimum(iPosSpace, iPosNewline))
         ElseIf iPosNewline >= 0 Then
             'no space, so get the text before the 1st new line character
-            iPosSpace = iPosNewline - 1
+            iPosSpace = iPosNewline
         End If
 
         If iPosSpace < 0 Then
@@ -1342,7 +1342,11 @@ Module CommonStrings
                 End If
             Loop
             PrintLine(FileNum, WorkingString.Substring(0, WriteAfterSpacePos))
-            WorkingString = WorkingString.Substring(WriteAfterSpacePos + 1)
+            If WorkingString.Substring(WriteAfterSpacePos, 1) = " " Then
+                WorkingString = WorkingString.Substring(WriteAfterSpacePos + 1)
+            Else
+                WorkingString = WorkingString.Substring(WriteAfterSpacePos)
+            End If
         Loop
         PrintLine(FileNum, WorkingString.Trim)
     End Sub
@@ -1417,7 +1421,7 @@ Module CommonStrings
         Else
             FormatStandard = ""
         End If
-        If bRemoveDecimalZeroes Then
+        If bRemoveDecimalZeroes And FormatStandard.IndexOf("E") = -1 Then
             FormatStandard = RemoveDecimalZeroes(FormatStandard, True)
         End If
     End Function
@@ -1469,10 +1473,10 @@ Module CommonStrings
         TempString = TextString.Trim
         ' One quote is removed from each end independently. Double (34) and single (39) quotes
         ' both count, and the two ends need not match.
-        If TempString.Substring(0, 1) = Convert.ToChar(34) Or TempString.Substring(0, 1) = Convert.ToChar(39) Then
+        If TempString.Length > 0 AndAlso (TempString.Substring(0, 1) = Convert.ToChar(34) Or TempString.Substring(0, 1) = Convert.ToChar(39)) Then
             TempString = TempString.Substring(1)
         End If
-        If TempString.Substring(TempString.Length - 1) = Convert.ToChar(34) Or TempString.Substring(TempString.Length - 1) = Convert.ToChar(39) Then
+        If TempString.Length > 0 AndAlso (TempString.Substring(TempString.Length - 1) = Convert.ToChar(34) Or TempString.Substring(TempString.Length - 1) = Convert.ToChar(39)) Then
             TempString = TempString.Substring(0, TempString.Length - 1)
         End If
         Return TempString
@@ -1516,7 +1520,7 @@ Module CommonStrings
         'when we find a ")" increment the match number by 1
         'when we find a "(" decrement the match number by 1
         'when the match number equals zero we have found the proper start parentheses
-        For InPos = EndPos - 1 To 0 Step -1
+        For InPos = EndPos To 0 Step -1
             If InString.Substring(InPos, 1) = BeginParen And ParenMatch = 1 Then
                 Exit For
             End If
