@@ -484,11 +484,11 @@ Partial Friend Class ControlValveForm
     End Sub
     Private Sub TAB_FailureTransientData_ClosingTransient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TAB_FailureTransientData_ClosingTransient.Click
         FRM_FailureTransientTab_ClosingTransient.Enabled = True
-        FRM_FailureTransientTab_ClosingTransient.Enabled = False
+        FRM_FailureTransientTab_OpeningTransient.Enabled = False
     End Sub
     Private Sub TAB_FailureTransientData_OpeningTransient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TAB_FailureTransientData_OpeningTransient.Click
         FRM_FailureTransientTab_ClosingTransient.Enabled = False
-        FRM_FailureTransientTab_ClosingTransient.Enabled = True
+        FRM_FailureTransientTab_OpeningTransient.Enabled = True
     End Sub
     ''' <summary>
     ''' Only the frame of the clicked sub-tab is enabled, so one transient can be edited at a time.

@@ -90,6 +90,26 @@ Public Class ValveWindowTests
         End Try
     End Sub
 
+    ' Failure Transient, Closing Transient then Opening Transient clicked in a control valve's
+    ' window: each click leaves its own transient editable and the other one not.
+    <Fact>
+    Public Sub FailureTransientTabEnablesItsOwnTransient()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.CONTROL_VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Try
+            Dim c As ControlValveForm = CType(OpenAndRead(1), ControlValveForm)
+            Dim click As Reflection.MethodInfo = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            click.Invoke(c.TAB_FailureTransientData_ClosingTransient, New Object() {EventArgs.Empty})
+            Dim closing As String = c.FRM_FailureTransientTab_ClosingTransient.Enabled & "|" & c.FRM_FailureTransientTab_OpeningTransient.Enabled
+            click.Invoke(c.TAB_FailureTransientData_OpeningTransient, New Object() {EventArgs.Empty})
+            Dim opening As String = c.FRM_FailureTransientTab_ClosingTransient.Enabled & "|" & c.FRM_FailureTransientTab_OpeningTransient.Enabled
+            Assert.Equal("True|False", closing)
+            Assert.Equal("False|True", opening)
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
     ' it once loaded; a timer closes it, as the user does, after it has been shown.
     Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
