@@ -466,8 +466,8 @@ Partial Friend Class ControlValveForm
 			Call EnableTextBox(TXT_LossSourceFixed, True, False, False)
 			Call EnableTextBox(TXT_Xt, True, False, False)
 			' Focus is not moved while the form is loading.
-			If TXT_Loss.Enabled And TXT_Loss.Visible And Not LoadFlag Then
-				TXT_Loss.Focus()
+			If TXT_LossSourceFixed.Enabled And TXT_LossSourceFixed.Visible And Not LoadFlag Then
+				TXT_LossSourceFixed.Focus()
 			End If
 			If HighlightOn <> 0 Then ToggleHighlightTwice()
 		End If
