@@ -105,7 +105,7 @@ Partial Class ControlValveForm
         Me.OPT_AbsoluteTransient_Absolute.TabIndex = 0
         Me.OPT_AbsoluteTransient_Absolute.TabStop = True
         Me.OPT_AbsoluteTransient_Absolute.Tag = "0"
-        Me.OPT_AbsoluteTransient_Absolute.Text = "Absolute Val&ues"
+        Me.OPT_AbsoluteTransient_Absolute.Text = "Abso&lute Values"
         Me.OPT_AbsoluteTransient_Absolute.UseVisualStyleBackColor = False
         Me.TAB_ControlTransientData.Alignment = System.Windows.Forms.TabAlignment.Bottom
         Me.TAB_ControlTransientData.Controls.Add(Me.TAB_ControlTransientData_FirstTransient)
