@@ -197,7 +197,7 @@ Partial Friend Class ControlValveForm
                             ElseIf OPT_Loss_KvConstant.Checked Then
                                 .set_TextMatrix(0, 2, "Kv")
                             Else
-                                .set_TextMatrix(0, 2, "Cv")
+                                .set_TextMatrix(0, 2, "K")
                             End If
                         End If
                         ' Rows are numbered from 1 below the heading row, so with 5 rows the
