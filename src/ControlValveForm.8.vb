@@ -76,6 +76,9 @@ Partial Friend Class ControlValveForm
                 If OPT_Loss_Cv.Checked Or OPT_Loss_KvConstant.Checked Then
                     ' On a single-line If, both assignments after Then depend on OPT_FixedLoss.
                     If OPT_FixedLoss.Checked Then TXT_LossSourceFixed.BackColor = TextBoxBackColour : TXT_Xt.BackColor = TextBoxBackColour
+                ElseIf OPT_Loss_K.Checked Then
+                    TXT_LossSourceFixed.BackColor = TextBoxBackColour
+                    TXT_Xt.BackColor = TextBoxBackColour
                 End If
 				TXT_EventValue_FirstEvent.BackColor = TextBoxBackColour
 				TXT_EventValue_SecondEvent.BackColor = TextBoxBackColour
