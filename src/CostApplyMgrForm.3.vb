@@ -657,7 +657,7 @@ Partial Friend Class CostApplyMgrForm
                             .IsSubtotal(CurRowIndex) = True
                             .RowOutlineLevel(CurRowIndex) = 2
                             .Cell(CellPropertySettings.flexcpFontBold, CurRowIndex, 0) = True
-                            AllDBsSelected = JctObj(ObjectIdx).IsAllCostDBsSelected(False)
+                            AllDBsSelected = JctObj(ObjectIdx).IsAllCostDBsSelected(True)
 
                             .AddItem("")
                             .InitCellDataStructForRow(.Rows - 1)
