@@ -19,7 +19,9 @@ Partial Friend Class CostApplyMgrForm
         ' Only when a cell beyond row 0 and column 0 has focus, its validation and after-edit
         ' handling run first, so an unfinished edit is committed before defaults are written.
         If (RowOnFocus > 0) And (ColOnFocus > 0) Then
-            GRD_CostApply_ValidateEdit(GRD_CostApply, New ValidateEditEventArgs(RowOnFocus, ColOnFocus, SaveCancel))
+            Dim ValidateArgs As New ValidateEditEventArgs(RowOnFocus, ColOnFocus, SaveCancel)
+            GRD_CostApply_ValidateEdit(GRD_CostApply, ValidateArgs)
+            SaveCancel = ValidateArgs.Cancel
 
             If SaveCancel = True Then
                 Exit Sub
