@@ -391,6 +391,7 @@ Partial Class CostDatabaseForm
             BTN_NoneGlobal.Visible = False
         Else
             LBL_Global.Visible = True
+            GRD_GlobalMultipliers.Visible = True
             BTN_NoneGlobal.Visible = True
             CostDB.ReadDBGlobalMultipliers(CostDBFilename, 0)
             LoadGlobalMultiplierTable()
@@ -439,6 +440,7 @@ Partial Class CostDatabaseForm
                     EngDBDescription = GetDBName(EngineeringDBFilename)
                     LBL_EngineeringDescription.Text = EngDBDescription
                     EngDBSourceNum = GetDBIndex(EngDBDescription)
+                    CostDBSaved = False
                 End If
             End If
         End If
@@ -521,8 +523,8 @@ Partial Class CostDatabaseForm
         'Set form variables
         CostDBLoaded = True
         PNL_Info.Visible = False
-        BTN_Save.Enabled = True
-        BTN_SaveAs.Enabled = True
+        BTN_Save.Enabled = Not IsEncrypted
+        BTN_SaveAs.Enabled = Not IsEncrypted
         TAB_Specs.SelectedTab = TAB_General
         Cursor.Current = Cursors.Default
     End Sub

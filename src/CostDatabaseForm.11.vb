@@ -226,6 +226,7 @@ Partial Friend Class CostDatabaseForm
             Me.BTN_NoneGlobal.Visible = False
         Else
             Me.LBL_Global.Visible = True
+            Me.GRD_GlobalMultipliers.Visible = True
             Me.BTN_NoneGlobal.Visible = True
             ' Global multipliers are read again by file name, not from the open handle, so their
             ' position in the file does not matter here.
@@ -288,6 +289,7 @@ Partial Friend Class CostDatabaseForm
                     EngDBDescription = GetDBName(EngineeringDBFilename, False)
                     Me.LBL_EngineeringDescription.Text = EngDBDescription
                     EngDBSourceNum = GetDBIndex(EngDBDescription)
+                    CostDBSaved = False
                 End If
 
             End If
@@ -377,8 +379,8 @@ Partial Friend Class CostDatabaseForm
         CostDBLoaded = True
 
         Me.PNL_Info.Visible = False
-        Me.BTN_Save.Enabled = True
-        Me.BTN_SaveAs.Enabled = True
+        Me.BTN_Save.Enabled = Not GlobalOnly
+        Me.BTN_SaveAs.Enabled = Not GlobalOnly
 
         Me.TAB_Specs.SelectedTab = Me.TAB_General
 
