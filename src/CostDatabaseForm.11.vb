@@ -173,6 +173,7 @@ Partial Friend Class CostDatabaseForm
             ShowMessage(MessageString, buttons, icon, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
             Me.LBL_NoDBMessage.Visible = True
+            FileClose(iFileNum)
             Exit Sub
         Else
             Me.LBL_NoDBMessage.Visible = False
@@ -282,6 +283,7 @@ Partial Friend Class CostDatabaseForm
                 ' loss or scale data is read, and CostDBLoaded keeps its old value.
                 If ErrCode > 0 Or EmptyString(EngineeringDBFilename) Then
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    FileClose(iFileNum)
                     Exit Sub
                 Else
                     'I changed it here using the filename
@@ -508,7 +510,7 @@ Partial Friend Class CostDatabaseForm
         PrintLine(iFileNum, "CostType=" & ToSTR(myCostType))
         PrintLine(iFileNum, "Association=" & Me.TXT_Association.Text)
 
-        PrintLine(iFileNum, "EngDataFileName=" & Me.LBL_EngineeringFilename.Text)
+        PrintLine(iFileNum, "EngDataFileName=" & EngineeringDBFilename)
         PrintLine(iFileNum, "EngDataDescription=" & EngDBDescription)
 
         PrintLine(iFileNum, "MonetaryUnits=" & Me.CMB_MonetaryUnit.Text)

@@ -109,7 +109,7 @@ Partial Class CostDatabaseForm
             PrintLine(NewFileUnit, "DatabaseType=" & ToSTR(2))
             PrintLine(NewFileUnit, "CostType=" & ToSTR(NewDateFlag))
             PrintLine(NewFileUnit, "Association=" & TXT_Association.Text)
-            PrintLine(NewFileUnit, "EngDataFileName=" & LBL_EngineeringFilename.Text)
+            PrintLine(NewFileUnit, "EngDataFileName=" & EngineeringDBFilename)
             PrintLine(NewFileUnit, "EngDataDescription=" & EngDBDescription)
             PrintLine(NewFileUnit, "MonetaryUnits=" & CMB_MonetaryUnit.Text)
             PrintLine(NewFileUnit, "Notes=" & RemoveNotesCRLF(TXT_Notes.Text, "", True))

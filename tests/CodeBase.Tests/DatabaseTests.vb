@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 ' The Database menu's windows read the user database and the pipe material databases: the program, set
 ' up as its start sets it up behind its checks, gets a user database file written by the test (a fluid
@@ -86,6 +87,31 @@ Public Class DatabaseTests
                              Assert.Equal({"TEST USER DATABASE"}, combo.AFTList.Select(Function(o) o.Name).ToArray())
                              Assert.True(CUSTOM.GetCustomCompIndex("Gate Valve A") > 0, "the component is not listed")
                          End Sub)
+    End Sub
+
+    ' Cost Database > Save writes the whole engineering database path, also one too long for its
+    ' label, so the parent is found when the file is opened again.
+    <Fact>
+    Public Sub CostDatabaseSaveWritesTheWholeEngineeringPath()
+        TestProgram.SetUpProgram()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "CostSave" & Process.GetCurrentProcess().Id & ".cst")
+        Dim eng As String = "C:\Data\" & New String("e"c, 100) & "\Engineering.dat"
+        Dim costs As New CostDatabaseForm
+        Dim SetField = Sub(Name As String, Value As Object) GetType(CostDatabaseForm).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(costs, Value)
+        BatchMode = True
+        Try
+            SetField("CostDB", New CCostManager)
+            SetField("CostDBFilename", file)
+            SetField("EngineeringDBFilename", eng)
+            costs.LBL_EngineeringFilename.Text = TrimFileName(eng, 100)
+            costs.TXT_Description.Text = "Test Costs"
+            GetType(CostDatabaseForm).GetMethod("BTN_Save_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(costs, {costs.BTN_Save, EventArgs.Empty})
+            Assert.Contains("EngDataFileName=" & eng, System.IO.File.ReadAllLines(file))
+        Finally
+            BatchMode = False
+            costs.Dispose()
+            System.IO.File.Delete(file)
+        End Try
     End Sub
 
 End Class
