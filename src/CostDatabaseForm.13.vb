@@ -265,6 +265,7 @@ Partial Friend Class CostDatabaseForm
     Dim DataToExcel As New ExcelPipeCostExportForm(SizeTypeMaterialCosts)
     ' The dialog opens even when no rows were added for the selection.
     DataToExcel.ShowDialog()
+    DataToExcel.Dispose()
   End Sub
 
   Private Sub BTN_MaterialImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_MaterialImport.Click
@@ -390,6 +391,7 @@ Partial Friend Class CostDatabaseForm
     ' open data to excel
     Dim DataToExcel As New ExcelPipeCostExportForm(JunctionCosts)
     DataToExcel.ShowDialog()
+    DataToExcel.Dispose()
 
   End Sub
 
