@@ -89,6 +89,7 @@ Partial Friend Class CostDatabaseForm
         ' aborts before any row is read or CostDB is changed.
         For curCellIndex = 5 To JunctionCostCategories.Length
             curCell = JunctionCostImportSheet.Cells.Item(MaterialRow, curCellIndex)
+            If (curCell.Value Is Nothing) Then Continue For
             curCellString = curCell.Value.ToString
             Select Case curCellString
                 Case JunctionCostCategories(4)
@@ -332,7 +333,7 @@ Partial Friend Class CostDatabaseForm
 
                         ' Adds a cost only for types the group has none of, and only from a cell
                         ' that parses as a Single. An empty or non-numeric cell adds nothing.
-                        If Not (HasMaterialCost) Then
+                        If Not (HasMaterialCost) AndAlso (UnitCol2 > 0) Then
 
                             Dim MaterialCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol2)
                             If (MaterialCell.Value IsNot Nothing) Then
@@ -347,7 +348,7 @@ Partial Friend Class CostDatabaseForm
 
                         End If
 
-                        If Not (HasInstallationCost) Then
+                        If Not (HasInstallationCost) AndAlso (UnitCol3 > 0) Then
 
 
                             Dim InstallCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol3)
@@ -361,7 +362,7 @@ Partial Friend Class CostDatabaseForm
                             End If
                         End If
 
-                        If Not (HasMaintenanceCost) Then
+                        If Not (HasMaintenanceCost) AndAlso (UnitCol4 > 0) Then
 
                             Dim MaintCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol4)
                             If (MaintCell.Value IsNot Nothing) Then
@@ -378,33 +379,39 @@ Partial Friend Class CostDatabaseForm
 
                         ' No group exists yet, so one cost is added for each cost cell that parses
                         ' as a Single.
-                        Dim MaterialCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol2)
-                        If (MaterialCell.Value IsNot Nothing) Then
-                            Dim MaterialCost As Single
-                            If (Single.TryParse(MaterialCell.Value.ToString, MaterialCost)) Then
-                                RefersToDate = ""
-                                CostID = GenerateCostID(GlobalMod.optobjCostTypeEnum.optobjCostTypeMaterial, CostPer, COMPDATA.objtypesEnum.objtypePipe)
-                                Call CostDB.AddJctCost(CostDBFilename, ObjType, RefersToDuplicate, RefersToDate, CostID, "None", "None", "None", MonetaryUnits, Units, "None", TableUsage, MaterialCost, TableValue, ExternalFile)
+                        If (UnitCol2 > 0) Then
+                            Dim MaterialCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol2)
+                            If (MaterialCell.Value IsNot Nothing) Then
+                                Dim MaterialCost As Single
+                                If (Single.TryParse(MaterialCell.Value.ToString, MaterialCost)) Then
+                                    RefersToDate = ""
+                                    CostID = GenerateCostID(GlobalMod.optobjCostTypeEnum.optobjCostTypeMaterial, CostPer, COMPDATA.objtypesEnum.objtypePipe)
+                                    Call CostDB.AddJctCost(CostDBFilename, ObjType, RefersToDuplicate, RefersToDate, CostID, "None", "None", "None", MonetaryUnits, Units, "None", TableUsage, MaterialCost, TableValue, ExternalFile)
+                                End If
                             End If
                         End If
 
-                        Dim InstallCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol3)
-                        If (InstallCell.Value IsNot Nothing) Then
-                            Dim InstallCost As Single
-                            If (Single.TryParse(InstallCell.Value.ToString, InstallCost)) Then
-                                RefersToDate = ""
-                                CostID = GenerateCostID(GlobalMod.optobjCostTypeEnum.optobjCostTypeInstallation, CostPer, COMPDATA.objtypesEnum.objtypePipe)
-                                Call CostDB.AddJctCost(CostDBFilename, ObjType, RefersToDuplicate, RefersToDate, CostID, "None", "None", "None", MonetaryUnits, Units, "None", TableUsage, InstallCost, TableValue, ExternalFile)
+                        If (UnitCol3 > 0) Then
+                            Dim InstallCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol3)
+                            If (InstallCell.Value IsNot Nothing) Then
+                                Dim InstallCost As Single
+                                If (Single.TryParse(InstallCell.Value.ToString, InstallCost)) Then
+                                    RefersToDate = ""
+                                    CostID = GenerateCostID(GlobalMod.optobjCostTypeEnum.optobjCostTypeInstallation, CostPer, COMPDATA.objtypesEnum.objtypePipe)
+                                    Call CostDB.AddJctCost(CostDBFilename, ObjType, RefersToDuplicate, RefersToDate, CostID, "None", "None", "None", MonetaryUnits, Units, "None", TableUsage, InstallCost, TableValue, ExternalFile)
+                                End If
                             End If
                         End If
 
-                        Dim MaintCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol4)
-                        If (MaintCell.Value IsNot Nothing) Then
-                            Dim MaintCost As Single
-                            If (Single.TryParse(MaintCell.Value.ToString, MaintCost)) Then
-                                RefersToDate = ""
-                                CostID = GenerateCostID(GlobalMod.optobjCostTypeEnum.optobjCostTypeMaintenance, CostPer, COMPDATA.objtypesEnum.objtypePipe)
-                                Call CostDB.AddJctCost(CostDBFilename, ObjType, RefersToDuplicate, RefersToDate, CostID, "None", "None", "None", MonetaryUnits, Units, "None", TableUsage, MaintCost, TableValue, ExternalFile)
+                        If (UnitCol4 > 0) Then
+                            Dim MaintCell As Excel.Range = JunctionCostImportSheet.Cells.Item(MaterialRow, UnitCol4)
+                            If (MaintCell.Value IsNot Nothing) Then
+                                Dim MaintCost As Single
+                                If (Single.TryParse(MaintCell.Value.ToString, MaintCost)) Then
+                                    RefersToDate = ""
+                                    CostID = GenerateCostID(GlobalMod.optobjCostTypeEnum.optobjCostTypeMaintenance, CostPer, COMPDATA.objtypesEnum.objtypePipe)
+                                    Call CostDB.AddJctCost(CostDBFilename, ObjType, RefersToDuplicate, RefersToDate, CostID, "None", "None", "None", MonetaryUnits, Units, "None", TableUsage, MaintCost, TableValue, ExternalFile)
+                                End If
                             End If
                         End If
                     End If
