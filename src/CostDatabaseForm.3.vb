@@ -214,7 +214,7 @@ Partial Friend Class CostDatabaseForm
 							If (Not String.IsNullOrEmpty(PumpConfig)) Then
 								PumpCfgTreeName = JctSizeTreeName & "-cfg" & PumpConfig
 								If (FindTreeNodeByNameKey(TVW_Summary, PumpCfgTreeName) Is Nothing) Then
-									Dim PumpNode As TreeNode = AddNodeToTreeView(TVW_Summary, JctSizeTreeName, PumpCfgTreeName, JctSizeText, 21, Nothing)
+									Dim PumpNode As TreeNode = AddNodeToTreeView(TVW_Summary, JctSizeTreeName, PumpCfgTreeName, PumpConfig, 21, Nothing)
 								End If
 							End If
 						Else

@@ -673,7 +673,7 @@ Friend Class DiagramTreeNodeDetailItem
                             If Not String.IsNullOrEmpty(strPumpConfig) Then
                                 strJctNode = strJctName & "-cfg" & strPumpConfig
                                 If FindTreeNodeByNameKey(tvw_summary, strJctNode) Is Nothing Then
-                                    nodeJctConfig = AddNodeToTreeView(tvw_summary, strJctName, strJctNode, strJctConfigName, costdbimageEnum.costdbimagePump, Nothing)
+                                    nodeJctConfig = AddNodeToTreeView(tvw_summary, strJctName, strJctNode, strPumpConfig, costdbimageEnum.costdbimagePump, Nothing)
                                 End If
                             End If
 
