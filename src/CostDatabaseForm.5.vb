@@ -320,6 +320,7 @@ Partial Friend Class CostDatabaseForm
 
             If tempScaleTableForm.DialogResult = DialogResult.OK Then
             Else
+                tempScaleTableForm.Dispose()
                 Exit Sub
             End If
 
@@ -341,6 +342,7 @@ Partial Friend Class CostDatabaseForm
             ElseIf tempScaleTableForm.OPT_TableFormat_Cost.Checked Then
                 tableUsage = tableUsageEnum.tableUsageCost
             End If
+            tempScaleTableForm.Dispose()
 
             ' The lookup runs only for a non-empty name. A result above 0 means a table of that
             ' name already exists.
@@ -383,6 +385,7 @@ Partial Friend Class CostDatabaseForm
         Dim table1 As New CRawDataSet
         newID = CostDB.AddUpdateScaleTable("", newtable, scaletabletype,
             tableUsage, table1, pumpTable)
+        CostDBSaved = False
 
         With LVW_ScaleTables
             .SelectedItems.Clear()
@@ -526,6 +529,7 @@ Partial Friend Class CostDatabaseForm
 
         'Remove the reference to the deleted table from the cost database
         CostDB.DeleteScaleTable("", name)
+        CostDBSaved = False
         LVW_ScaleTables.Items.Remove(LVW_ScaleTables.SelectedItems(0))
 
         'Update costs database based on any deleted scale tables
@@ -553,6 +557,7 @@ Partial Friend Class CostDatabaseForm
                 anItem.Selected = True                                      'And load the specs for the first scale table
                 anItem = Nothing
             End With
+            LVW_ScaleTables_Click(LVW_ScaleTables, New System.EventArgs())
         End If
 
         ReplaceTextInGrid(GRD_MaterialCosts, name, "(None)")          'Replace the deleted table name with "(None)"
@@ -581,7 +586,7 @@ Partial Friend Class CostDatabaseForm
             Case mClear.Name
                 'Clear all multipliers
 
-                GRD_ScaleTable.Cell(CellPropertySettings.flexcpText, 1, 1, GRD_ScaleTable.Rows - 1, 2) = ""
+                GRD_ScaleTable.Cell(CellPropertySettings.flexcpText, 1, 1, GRD_ScaleTable.Rows - 1, GRD_ScaleTable.Cols - 1) = ""
 
             Case mImport.Name
                 'Import a table of multipliers
@@ -659,6 +664,7 @@ Partial Friend Class CostDatabaseForm
                 End If
             End If
         End With
+        diameterForm.Dispose()
 
     End Sub
 
