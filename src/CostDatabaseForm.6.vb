@@ -154,7 +154,7 @@ Partial Friend Class CostDatabaseForm
             .Select(1, col)
         End With
 
-        BTN_DeleteMaterialCost.Enabled = False
+        BTN_DeleteMaterialCost.Enabled = EnableDeleteCostButton(GRD_MaterialCosts)
 
         SetPipeMaterialComboBoxIndices()
     End Sub
@@ -227,7 +227,7 @@ Partial Friend Class CostDatabaseForm
                 Col = 2
                 If .TextMatrix(row, Col) = "1" Then
                     Col = 3
-                    If Not String.IsNullOrEmpty(.TextMatrix(row, Col)) Then
+                    If Not String.IsNullOrEmpty(.TextMatrix(row, Col)) AndAlso CSingle(.TextMatrix(row, Col), False, False) <> 0 Then
                         baseMult = CSingle(.TextMatrix(row, Col), False, False)
                         baseMultRow = row
                         Exit For
@@ -436,7 +436,7 @@ Partial Friend Class CostDatabaseForm
         Dim SepType As sepTypeEnum
         Dim FoundMaterial As Boolean
 
-        If EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next Else On Error GoTo CloseOnError
 
         ' Clears earlier temporary materials first, so reloading a file does not merge into the
         ' previous list.
@@ -539,6 +539,11 @@ Partial Friend Class CostDatabaseForm
         Next NumberRead
 
         FileClose(FilePtr)
+        Exit Sub
+CloseOnError:
+        Dim ex As Exception = Err.GetException()
+        If FilePtr <> 0 Then FileClose(FilePtr)
+        Throw ex
     End Sub
     Friend Sub ClearPipeMatsAndTree()
         Dim materialIndex As Int32
