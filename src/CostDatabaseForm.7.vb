@@ -184,12 +184,14 @@ Partial Friend Class CostDatabaseForm
             If DBForm.DialogResult = System.Windows.Forms.DialogResult.OK Then
             Else
                 ErrFlag = 1
+                .Dispose()
                 Exit Sub
             End If
 
             FileName = .SelectedDBFilename
 
         End With
+        DBForm.Dispose()
 
     End Sub
 
@@ -216,6 +218,7 @@ Partial Friend Class CostDatabaseForm
         filenum = FreeFile()
 
         FileOpen(filenum, EngineeringDBFilename, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        If Not EXE_Mode Then On Error GoTo CloseJctFile
         ' Junction types 1 to 29 are scanned; each valid type whose custom header is found has its
         ' records appended to TempCustomJct, with NumTempCustomJcts as the count.
         For TempJctType = 1 To 29
@@ -249,6 +252,11 @@ Partial Friend Class CostDatabaseForm
         ' The file is closed even after a read error when EXE_Mode is set, since errors then fall
         ' through to this line.
         FileClose(filenum)
+        Exit Sub
+
+CloseJctFile:
+        FileClose(filenum)
+        Throw Err.GetException()
 
     End Sub
 
