@@ -97,9 +97,6 @@ Partial Friend Class CurveFitConfigurationForm
             On Error Resume Next
         End If
 
-        ' The grid is cleared before the format dialog, so cancelling that dialog still leaves the
-        ' grid empty.
-        ClearGrid(EditGridEnum.editgridData)
         ' The chosen path is read from the shared open-file dialog on the main MDI form, not from
         ' rv.
         FileName = GlobalMod.FORMMDI.CMDialogOpen.FileName
@@ -110,7 +107,6 @@ Partial Friend Class CurveFitConfigurationForm
             Case formusageEnum.formusagePump
                 FormatStr = FlowParameterText(FlowType, 1) & ", " & _
                             PressureParameterText(PressureType, 0, 1, False) & ", " & _
-                            PressureParameterText(PressureType, 0, 1, True) & ", " & _
                             EfficiencyParameterText(PowerType, 1)
             Case formusageEnum.formusageNonPumpJct
                 FormatStr = FlowParameterText(FlowType, 1) & ", " & _
@@ -154,12 +150,16 @@ Partial Friend Class CurveFitConfigurationForm
         rv = DataForm.ShowDialog(Me)
 
         If rv <> DialogResult.OK Then
+            DataForm.Dispose()
             Exit Sub
         End If
 
+        ' The grid is cleared only once the format dialog is accepted.
+        ClearGrid(EditGridEnum.editgridData)
 
         Separator = DataForm.Separator
         IgnoreFirstLine = DataForm.IgnoreFirstLine
+        DataForm.Dispose()
         ' -1 marks a cancelled import. If it is still -1 after the read, the remembered file name
         ' is cleared below.
         iCancel = -1
