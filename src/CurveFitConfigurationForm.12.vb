@@ -355,7 +355,8 @@ Partial Friend Class CurveFitConfigurationForm
 
                                 If ThisGraph.Series(0).Points(JJ).Values(0) < min1 Then
                                     min1 = ThisGraph.Series(0).Points(JJ).Values(0)
-                                ElseIf ThisGraph.Series(0).Points(JJ).Values(0) > max1 Then
+                                End If
+                                If ThisGraph.Series(0).Points(JJ).Values(0) > max1 Then
                                     max1 = ThisGraph.Series(0).Points(JJ).Values(0)
                                 End If
                             Next
@@ -369,7 +370,8 @@ Partial Friend Class CurveFitConfigurationForm
 
                                 If ThisGraph.Series(1).Points(JJ).Values(0) < min2 Then
                                     min2 = ThisGraph.Series(1).Points(JJ).Values(0)
-                                ElseIf ThisGraph.Series(1).Points(JJ).Values(0) > max2 Then
+                                End If
+                                If ThisGraph.Series(1).Points(JJ).Values(0) > max2 Then
                                     max2 = ThisGraph.Series(1).Points(JJ).Values(0)
                                 End If
                             Next
