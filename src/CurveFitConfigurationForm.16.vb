@@ -215,6 +215,7 @@ Partial Friend Class CurveFitConfigurationForm
 				Next 
 			Next 
 		End With
+		Load_Density_Units(CMB_UserRefDensityUnits)
 		With SourceForm.cFormJctObj.SpecificJunctionType
 			Select Case .RefDensityType
 				Case refdensityEnum.NoCorrection
@@ -275,7 +276,6 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		UpdateEqn()
 		
-		Load_Density_Units(CMB_UserRefDensityUnits)
 		SetRefDensityFrame()
 		
 		SetConstantGridHeaders()
