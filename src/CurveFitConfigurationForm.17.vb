@@ -422,7 +422,7 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		
 		' check to see that data has been entered into table
-		If EmptyString(GRD_MeshData.get_TextMatrix(1, 1)) Then
+		If ColumnEmpty(GRD_MeshData, 2) Then
 			' The message is suppressed while the form is loading so that an empty table gives
 			' blank boxes without a prompt.
 			If Not LoadFlag Then
