@@ -172,15 +172,14 @@ Partial Friend Class CurveFitConfigurationForm
 		
 	End Function
 	''' <summary>
-	''' Checks the list entry bound to Parameter. The result is never assigned, so it always returns
-	''' False.
+	''' Returns whether the list entry bound to Parameter is checked.
 	''' </summary>
 	Private Function ItemIsChecked(ByRef Parameter As Integer) As Boolean
 		
 		Dim ListIndex As Integer
 		
 		ListIndex = LST_CurveFitComponents.AFTListGetIndex(Parameter)
-		LST_CurveFitComponents.SetItemChecked(ListIndex, True)
+		ItemIsChecked = LST_CurveFitComponents.GetItemChecked(ListIndex)
 		
 	End Function
 	Friend Sub ShowFluidPropertyData(ByRef SourceForm As System.Windows.Forms.Form, Optional ByRef SourceFluidObj As CFluid = Nothing, Optional ByRef LocalEditMode As Boolean = False)
@@ -441,7 +440,7 @@ Partial Friend Class CurveFitConfigurationForm
 		' From here on, changing the independent variable clears and rebuilds the grid.
 		LoadFlag = False
 		
-		System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+		System.Windows.Forms.Cursor.Current = Cursors.Default
 		
 		'Assure that the equation graph display is correct.
 		UpdateEqn()
