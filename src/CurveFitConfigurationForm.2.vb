@@ -425,7 +425,7 @@ Partial Friend Class CurveFitConfigurationForm
                         Case colDataTypeEnum.colDataTypeEffPower
                             'OK but can only be effic for a PAT
                             If PumpCompType = pumpcomptypeEnum.pumpcomptypePAT Then
-                                .ComboList = "Power"
+                                .ComboList = "Efficiency"
                             Else
                                 .ComboList = "Efficiency|Power"
                             End If
