@@ -358,7 +358,7 @@ Partial Friend Class CurveFitConfigurationForm
                         .HeatRateCurveFitConstant(ConstantIndex) = ColCurveFitConstants(GridCol).ConstVal(ConstantIndex)
                     Next ConstantIndex
                 Case curvefittypeEnums.curvefittypeXYInterpolation
-                    .NumCurveFitConsts = 0 'no constants, they are all on the tabs
+                    .NumHeatRateCurveFitConsts = 0 'no constants, they are all on the tabs
             End Select
 
             .HeatRateMaxGraphX = mvarMaxGraphX
