@@ -222,7 +222,7 @@ Partial Friend Class CurveFitConfigurationForm
                     If UnitsExist(UnitStr) Then
                         ColUnits(eventArgs.Col) = UnitStr
                     End If
-                    If TXT_RunoutFlowRate.Text <> "" Then
+                    If TXT_RunoutFlowRate.Text <> "" And ColDataType(eventArgs.Col) = colDataTypeEnum.colDataTypeVolMassFlow Then
                         ShowMessage("Warning: The flow rate units changed. The End of Curve Flow Rate value (on Configuration Data tab) may need to be adjusted.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                     End If
 
