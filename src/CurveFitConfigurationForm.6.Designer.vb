@@ -11,6 +11,7 @@ Partial Class CurveFitConfigurationForm
         Dim ChartTitle3 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
         Dim ChartTitle4 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
         Dim ChartTitle5 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
+        Dim ChartTitle6 As DevExpress.XtraCharts.ChartTitle = New DevExpress.XtraCharts.ChartTitle
         '
         '_FRM_TabFolder_2
         '
@@ -517,7 +518,8 @@ Partial Class CurveFitConfigurationForm
         Me.GRA_Curve_1.SeriesSerializable = New DevExpress.XtraCharts.Series(-1) {}
         Me.GRA_Curve_1.Size = New System.Drawing.Size(777, 319)
         Me.GRA_Curve_1.TabIndex = 0
-        Me.GRA_Curve_1.Titles.AddRange(New DevExpress.XtraCharts.ChartTitle() {ChartTitle1})
+        ChartTitle6.Text = ""
+        Me.GRA_Curve_1.Titles.AddRange(New DevExpress.XtraCharts.ChartTitle() {ChartTitle6})
         '
         'PNL_Graph_1_Controls
         '
