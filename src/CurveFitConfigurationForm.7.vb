@@ -368,7 +368,7 @@ Partial Friend Class CurveFitConfigurationForm
 
                     tmpColDataType = colDataTypeEnum.colDataEff 'Make sure it is negative so that DependantY is tested against it
                     FC = GetGridColForDataType(tmpColDataType)
-                    .RowData(0) = -tmpColDataType 'Set the column data type for the row
+                    .RowData(.Rows - 1) = -tmpColDataType 'Set the column data type for the row
                     CommonControls.SetGridCellColor(GRD_Constants, SystemColors.ButtonFace, .Rows - 1, .Cols - 1)
 
                     If (ColCurveFitConstants(FC).NumConstants = 0) Or (Not DataExistsForColumn(FC, 0)) Then
