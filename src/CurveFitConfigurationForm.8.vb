@@ -330,6 +330,7 @@ Partial Friend Class CurveFitConfigurationForm
                     Case Else
                         .set_ColWidth(Col, 110)
                 End Select
+                WorksheetWidth = WorksheetWidth + .get_ColWidth(Col)
                 .set_FixedAlignment(Col, CType(AlignmentSettings.flexAlignCenterBottom, C1.Win.C1FlexGrid.Classic.AlignmentSettings))
                 .set_ColAlignment(Col, CType(AlignmentSettings.flexAlignRightBottom, C1.Win.C1FlexGrid.Classic.AlignmentSettings))
                 ' Rows 1 and 2 hold the parameter and units text, so they are left-aligned,
