@@ -16,6 +16,7 @@ Partial Friend Class DatabaseManagerForm
         Dim DBName As String
         Dim DBDesc As String
         Dim strDBInfo As String
+        Dim strDBInfoHead As String
         Dim strEngDBInfo As String
         Dim Msg As String
 
@@ -146,6 +147,7 @@ Partial Friend Class DatabaseManagerForm
             strDBInfo = strDBInfo & "," & ToSTR(CDatabaseObject.dbcategoryEnum.dbcategoryCost)
         End If
         strDBInfo = strDBInfo & "," & ToSTR(CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser)
+        strDBInfoHead = strDBInfo
         strDBInfo = strDBInfo & "," & DBDesc
         newdb.ParseDBInfo(strDBInfo, Filename)
 
@@ -255,10 +257,14 @@ Partial Friend Class DatabaseManagerForm
                     .ShowDialog(Me)
 
                     ' Cancel leaves the cost database unadded.
-                    If .DialogResult = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+                    If .DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+                        .Dispose()
+                        Exit Sub
+                    End If
                     DBName = .SelectedDBFilename
                     DBDesc = GetDBName(DBName, False)
                     FileNeedsAdded = True
+                    .Dispose()
                 End With
             End If
 
@@ -343,6 +349,7 @@ Partial Friend Class DatabaseManagerForm
             ' This extends the info built above with two more fields, "None" and the parent
             ' filename. The full string is "0,name,category,source type,description,None,parent
             ' filename".
+            strDBInfo = strDBInfoHead & "," & DBDesc
             strDBInfo = strDBInfo & "," & "None"
             strDBInfo = strDBInfo & "," & DBName
 
