@@ -265,6 +265,7 @@ Partial Friend Class DatabaseManagerForm
         TREEVIEW_EES_TEMP1 = TVW_AvailableDB
         Dim DBFilename As String
         Dim DBIndex As Integer
+        Dim OtherNode As TreeNode
         ' Each child node's Tag is taken as a cost database index. A positive one is removed from
         ' the cost arrays by moving every later entry down one place and shrinking them. For
         ' example, with NumCostDBs = 4 and index 2, entries 3 and 4 move to 2 and 3 and the count
@@ -291,6 +292,10 @@ Partial Friend Class DatabaseManagerForm
                 ReDim Preserve CostDBEngLinkFilename(NumCostDBs)
                 ReDim Preserve CostDBEngLinkDesc(NumCostDBs)
                 ReDim Preserve CostDBSourceType(NumCostDBs)
+                For Each OtherNode In SelectNode.Nodes
+                    CostDBNum = OtherNode.Tag
+                    If CostDBNum > DBIndex Then OtherNode.Tag = CostDBNum - 1
+                Next
             End If
             Call RemoveDatabaseObject(DBFilename)
             ChildNode.Remove()
