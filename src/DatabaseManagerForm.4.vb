@@ -351,6 +351,9 @@ Partial Friend Class DatabaseManagerForm
                             Loop
                         End If
 
+                        ' The last line read has already been written above.
+                        InFileLine = ""
+
                         '3. Copy the rest of the file at until the next section
                         If Not String.IsNullOrEmpty(InFileLine) Then
                             If InFileLine.Substring(0, 1) = "[" Then
@@ -790,8 +793,8 @@ Partial Friend Class DatabaseManagerForm
             End If
         End If
 
-        ' Only a positive index from the database lists leads to a connection.
-        If NewDBIndex > 0 Then 'add the new found database
+        ' A nonzero index, from the database lists or the Kbase entry, leads to a connection.
+        If NewDBIndex <> 0 Then 'add the new found database
 
             Call SetNewConnectedDB(TempItemString, NewEngDBFilename)
 

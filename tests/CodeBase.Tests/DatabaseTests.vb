@@ -114,4 +114,24 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' Database Manager > Delete Section rewrites the file without the section; the heading of the
+    ' section that follows is kept once.
+    <Fact>
+    Public Sub DatabaseManagerDeleteSectionKeepsTheNextHeadingOnce()
+        TestProgram.SetUpProgram()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "DeleteSection" & Process.GetCurrentProcess().Id & ".dat")
+        System.IO.File.WriteAllLines(file, {"TEST DATABASE", "[WORKSPACE PREFERENCES]", "Number= 1", "a", "[TOOLBOX PREFERENCES]", "Number= 1", "b"})
+        Dim manager As New DatabaseManagerForm
+        BatchMode = True
+        Try
+            Dim change As MethodInfo = GetType(DatabaseManagerForm).GetMethod("ChangeDBSectionItems", BindingFlags.NonPublic Or BindingFlags.Instance)
+            change.Invoke(manager, {[Enum].ToObject(change.GetParameters()(0).ParameterType.GetElementType(), 3), file, 5})
+            Assert.Equal({"TEST DATABASE", "[TOOLBOX PREFERENCES]", "Number= 1", "b"}, System.IO.File.ReadAllLines(file))
+        Finally
+            BatchMode = False
+            manager.Dispose()
+            System.IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
