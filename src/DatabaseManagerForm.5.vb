@@ -323,6 +323,7 @@ ERROR_HANDLER:
                         Cursor.Current = Cursors.WaitCursor
                         EngDBIndex = FreeFile()
                         FileOpen(EngDBIndex, FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                        Try
                         Select Case I
                             Case 4
                                 ' The section header text always comes from the first database
@@ -397,7 +398,9 @@ ERROR_HANDLER:
                         End Select
                         ' The file is closed after every case, including flagged indexes that have
                         ' no case above.
+                        Finally
                         FileClose(EngDBIndex)
+                        End Try
                     End If
                 End If
             End If
@@ -744,6 +747,8 @@ ERROR_HANDLER:
                     ' Deleting items is enabled only when the listed section has at least one
                     ' item.
                     BTN_DeleteTargetItem.Enabled = True
+                Else
+                    BTN_DeleteTargetItem.Enabled = False
                 End If
             Case Else
                 'Void items, just show "All Data"
