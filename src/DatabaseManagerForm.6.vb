@@ -259,6 +259,7 @@ Partial Friend Class DatabaseManagerForm
 			ReadPref(EngFieldIndex) = True
 			' now make sure that no other DBs are marked as connected. Only one DB can be connected per section.
 			For I = 0 To TVW_ConnectedDB.Nodes.Count - 1
+				If TVW_ConnectedDB.Nodes(I).Tag.ToString = PipeMatDBHeader Then Continue For
                 IDB = CInt(TVW_ConnectedDB.Nodes(I).Tag)
 				If IDB <> DBIndex Then
 					localdbfieldstatusEnum = CDatabaseObject.dbFieldStatusEnum.dbFieldNotConnected
