@@ -146,6 +146,7 @@ Partial Friend Class DatabaseManagerForm
         End If
         FormObject.ShowPredefinedFile(Me, FormName, NodeLabel)
         FormObject.ShowDialog(Me)
+        FormObject.Dispose()
 
         Cursor.Current = Cursors.Default
     End Sub
@@ -216,7 +217,9 @@ Partial Friend Class DatabaseManagerForm
         Dim Index As Integer
 
         'first copy
+        Err.Clear()
         ChangeDBSectionItems(dbmChangeMode.dbmCopyItems, TargetFilePath, SourceTableKey)
+        If Err.Number <> 0 Then Exit Sub
 
         'Now erase items (without triggering the reselect in section list box)
         ChangeDBSectionItems(dbmChangeMode.dbmEraseMovedItems, LBL_SourceDBFileName.Text, SourceTableKey)
