@@ -611,6 +611,7 @@ Partial Friend Class BranchForm
         Cancelled = True
         DialogResult = System.Windows.Forms.DialogResult.Cancel
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
 
     End Sub

@@ -563,6 +563,25 @@ Partial Friend Class CJctCommon
 
     End Sub
 
+    ''' <summary>
+    ''' Puts the attached design alerts back to the saved set IDs (slots 1 to NumSaveDAIDs). A junction
+    ''' window's alert list writes straight to the junction, so its Cancel calls this.
+    ''' </summary>
+    Public Sub RestoreDesignAlerts(ByVal SaveDAIDs() As Integer, ByVal NumSaveDAIDs As Integer)
+        Dim i As Integer
+        Dim DAIndex As Integer
+
+        For i = Me.NumDesignAlerts To 1 Step -1
+            If NumSaveDAIDs = 0 OrElse Array.IndexOf(SaveDAIDs, mvarDesignAlertSetID(i), 1, NumSaveDAIDs) < 0 Then
+                Call RemoveDesignAlert(mvarDesignAlertSetID(i))
+            End If
+        Next i
+        For i = 1 To NumSaveDAIDs
+            DAIndex = DesignAlertMgr.GetDAIndexFromSetID(SaveDAIDs(i))
+            If DAIndex > 0 Then Call UpdateDesignAlertUsage(DAIndex, True)
+        Next i
+    End Sub
+
     Public Function GetDesignAlertIndexInObject(ByVal DASetID As Integer) As Integer
         Dim i As Integer
 

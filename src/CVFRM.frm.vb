@@ -475,6 +475,7 @@ LocalErrorHandler:
 
 		SuppressClearOutput = False
 
+		If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
 		Close()
 
 	End Sub

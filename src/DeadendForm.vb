@@ -458,6 +458,7 @@ Partial Friend Class DeadendForm
     Private Sub BTN_Cancel_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Cancel.Click
         Cancelled = True
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         ' go by the user's first answer, do not ask again 
         Me.Close()
     End Sub
@@ -1499,8 +1500,8 @@ Partial Friend Class DeadendForm
         Dim DAIndex As Integer = DesignAlertMgr.GetDAIndexFromSetID(DAID)
 
         If DAIndex > 0 Then
-            ' This writes straight to JctObj(CurrentJctIndex), not to FormJctObj, so it takes
-            ' effect even if the dialog is then cancelled. With index 0 it goes to the template
+            ' This writes straight to JctObj(CurrentJctIndex), not to FormJctObj. Cancel puts the
+            ' saved alert IDs back. With index 0 it goes to the template
             ' object. SetItemChecked during loading raises ItemCheck as well, so loading also
             ' passes through here.
             JctObj(Me.CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, TrueFalse)

@@ -238,6 +238,7 @@ Partial Class ElbowForm
         Cancelled = True
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
 

@@ -72,6 +72,7 @@ Partial Friend Class FlowJctForm
 		Cancelled = True
 		Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		SuppressClearOutput = False
+		If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
 		Me.Close()
 	End Sub
 	

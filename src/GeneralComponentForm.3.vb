@@ -256,6 +256,7 @@ Partial Friend Class GeneralComponentForm
         Cancelled = True
         DialogResult = System.Windows.Forms.DialogResult.Cancel
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
 

@@ -358,6 +358,7 @@ NoError:
         Cancelled = True
         Me.DialogResult = DialogResult.Cancel
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
 
     End Sub

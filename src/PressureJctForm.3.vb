@@ -198,6 +198,7 @@ Partial Friend Class PressureJctForm
         Cancelled = True
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
 

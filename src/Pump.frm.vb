@@ -615,6 +615,7 @@ Partial Friend Class PumpForm
         ' Cancelled is set before Close, so it is already true while the close is handled.
         Cancelled = True
         DialogResult = System.Windows.Forms.DialogResult.Cancel
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Close()
     End Sub
 

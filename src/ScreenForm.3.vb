@@ -458,6 +458,7 @@ Partial Friend Class ScreenForm
         Cancelled = True
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         GlobalMod.SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
 

@@ -612,6 +612,7 @@ Partial Friend Class SprayForm
 
         Me.DialogResult = DialogResult.Cancel
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
 
     End Sub

@@ -291,6 +291,7 @@ Partial Friend Class TankForm
 		Cancelled = True
 		DialogResult = System.Windows.Forms.DialogResult.Cancel
 		SuppressClearOutput = False
+		If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
 		Close()
 	End Sub
 

@@ -107,6 +107,7 @@ Partial Friend Class TeeWyeForm
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         ' Clearing SuppressClearOutput on cancel keeps the flag from affecting later edits.
         SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
     Private Sub BTN_ClearText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ClearText.Click

@@ -178,6 +178,7 @@ Partial Friend Class ValveForm
         '----- Restore the message feature -------
         SuppressClearOutput = False
 
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
 

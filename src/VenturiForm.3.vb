@@ -250,6 +250,7 @@ Partial Friend Class VenturiForm
         ' Cancelling leaves SuppressClearOutput False whatever it was set to while the form was
         ' open.
         GlobalMod.SuppressClearOutput = False
+        If CurrentJctIndex > 0 Then JctObj(CurrentJctIndex).RestoreDesignAlerts(SaveDAIDs, NumSaveDAIDs)
         Me.Close()
     End Sub
     Private Sub BTN_ClearText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ClearText.Click

@@ -75,6 +75,35 @@ Public Class DataFormTests
         Assert.True(expected.All(Function(t) texts.Contains(t)) AndAlso texts(0) = "PipeForm", String.Join("|", texts))
     End Sub
 
+    <Fact>
+    Public Sub CancelledJunctionWindowLeavesItsDesignAlerts()
+        TestProgram.SetUpProgram()
+
+        ' A dead end and a junction design alert; the alert is ticked in the dead end's window and
+        ' the window is cancelled, so the junction keeps no alert.
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.DEAD_END, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        Dim DAIndex As Integer = COMPDATA.DesignAlertMgr.CreateNewDASet("Alert Test", COMPDATA.objtypesEnum.objtypeJct, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As DeadendForm = Application.OpenForms.OfType(Of DeadendForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse f.LST_DesignAlerts.Items.Count = 0 Then Return
+                                   timer.Stop()
+                                   f.LST_DesignAlerts.SetItemChecked(0, True)
+                                   GetType(DeadendForm).GetMethod("BTN_Cancel_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.BTN_Cancel, EventArgs.Empty})
+                               End Sub
+        FORMWorkspace.WorkspaceJctIndex = 1
+        timer.Start()
+        OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
+        timer.Dispose()
+        Dim NumAlerts As Integer = JctObj(1).NumDesignAlerts
+        COMPDATA.DesignAlertMgr.DeleteDesignAlert(DAIndex)
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
+
+        Assert.Equal(0, NumAlerts)
+    End Sub
+
     ' Opens the property window of junction JctIndex or pipe PipeIndex as the workspace
     ' double-click in the Viewer does, and returns the texts the window shows; the window is
     ' closed from a timer, as the user closes it.
