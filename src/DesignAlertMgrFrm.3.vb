@@ -356,10 +356,6 @@ Partial Friend Class DesignAlertMgrFrm
                     RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
                 Else
                     LoadJctsIntoListAndSelect(8)
-                    LoadJctsIntoListAndSelect(10)
-                    LoadJctsIntoListAndSelect(21)
-                    LoadJctsIntoListAndSelect(9)
-                    LoadJctsIntoListAndSelect(27)
                 End If
             Case objtypesEnum.objtypeHexSummary
                 If OPT_DisplayPipes_Selected.Checked Then
@@ -407,11 +403,17 @@ Partial Friend Class DesignAlertMgrFrm
     Private Sub LoadJctsIntoListAndSelect(JType As Integer)
         LoadFlag = True
         If EXE_Mode Then On Error Resume Next
-        If LoadFlag = True Or MaxJctIndex = 0 Then Exit Sub
+        If MaxJctIndex = 0 Then Exit Sub
 
         Dim TotalItems As Integer = LST_ShowPipesJcts.AFTList.Count
         Dim OldList As List(Of AFTListItem) = SaveCheckedItemsInList(LST_ShowPipesJcts)
         LoadJctsIntoList(LST_ShowPipesJcts, JType, False, 0, False, False, True, False)
+        ' Valves gather five junction types into one list, as FillObjList does.
+        If JType = 8 Then
+            For Each ValveType As Integer In {9, 10, 21, 27}
+                LoadJctsIntoList(LST_ShowPipesJcts, ValveType, False, 0, False, False, False, False)
+            Next
+        End If
         SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, OldList)
         LST_ShowPipesJcts.SelectedIndex = -1
         UpdateObjTotalLabel()
@@ -429,7 +431,10 @@ Partial Friend Class DesignAlertMgrFrm
         ' The clicked node's tag is passed in because SelectedNode can still be the previous node
         ' when NodeMouseClick is raised.
         CurrentDASetIndex = GetCurrentDAIndex(e.Node.Tag)
-        If CurrentDASetIndex <= 0 Then Exit Sub
+        If CurrentDASetIndex <= 0 Then
+            LoadFlag = False
+            Exit Sub
+        End If
 
         ' The edit area is enabled for the clicked set before its values are loaded into it.
         EnableControlsInContainer(Me, FRM_EditDA, False, False, True)
@@ -583,6 +588,8 @@ Partial Friend Class DesignAlertMgrFrm
                       objtypesEnum.objtypeValveSummary, objtypesEnum.objtypeTankSummary
                         If JctObj(.AFTList(Index).Value).Selected Then SelState = True
                     Case objtypesEnum.objtypeForceSet
+                        .Visible = True
+                        LoadFlag = False
                         Exit Sub
                 End Select
 
@@ -605,7 +612,7 @@ Partial Friend Class DesignAlertMgrFrm
 
         LoadFlag = True
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        Dim SelectSpecialForm As New SelectSpecialForm
+        Using SelectSpecialForm As New SelectSpecialForm
         With SelectSpecialForm
             Dim ListBox1 As AFTCheckedListBox
             ' Only pipe and junction lists go through the select special dialog. The other types
@@ -617,9 +624,8 @@ Partial Friend Class DesignAlertMgrFrm
                 Case objtypesEnum.objtypeJct
                     .AllowOnlyObjType = 1   'allow jcts only
                     ListBox1 = .LST_ShowJcts
-                Case objtypesEnum.objtypePumpSummary, objtypesEnum.objtypeHexSummary, objtypesEnum.objtypeValveSummary, objtypesEnum.objtypeTankSummary
-                    Exit Sub
-                Case objtypesEnum.objtypeForceSet
+                Case objtypesEnum.objtypePumpSummary, objtypesEnum.objtypeHexSummary, objtypesEnum.objtypeValveSummary, objtypesEnum.objtypeTankSummary, objtypesEnum.objtypeForceSet
+                    LoadFlag = False
                     Exit Sub
             End Select
             Dim i, index, PipeJctIndex As Integer
@@ -628,17 +634,20 @@ Partial Friend Class DesignAlertMgrFrm
             For i = 0 To ListBox1.AFTList.Count - 1
                 PipeJctIndex = ListBox1.AFTList(i).Value
                 index = LST_ShowPipesJcts.AFTListGetIndex(PipeJctIndex)
-                If LST_ShowPipesJcts.GetItemChecked(i) = True Then  'select it on the other list, if its not already selected
-                    ListBox1.SetItemChecked(index, True)
+                If index >= 0 AndAlso LST_ShowPipesJcts.GetItemChecked(index) = True Then  'select it on the other list, if its not already selected
+                    ListBox1.SetItemChecked(i, True)
                 Else
-                    ListBox1.SetItemChecked(index, False)
+                    ListBox1.SetItemChecked(i, False)
                 End If
             Next
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
             .ShowDialog()
             ' When the dialog is cancelled, the checks in this list are left as they were.
-            If FormWasCancelled(SelectSpecialForm) Then Exit Sub
+            If FormWasCancelled(SelectSpecialForm) Then
+                LoadFlag = False
+                Exit Sub
+            End If
 
             LST_ShowPipesJcts.Visible = False
 
@@ -657,6 +666,7 @@ Partial Friend Class DesignAlertMgrFrm
             LST_ShowPipesJcts.ClearSelected()
             LST_ShowPipesJcts.Visible = True
         End With
+        End Using
 
         LoadFlag = False
         UpdateControlsOnSelection(-1)
