@@ -383,6 +383,7 @@ Partial Friend Class DesignAlertMgrFrm
             Exit Sub
         End Try
 
+        Try
         SearchString = "[DESIGN ALERTS]"
         ' A first search checks that the heading exists; a nonzero intStartPtr is treated as not
         ' found and nothing is loaded.
@@ -399,6 +400,10 @@ Partial Friend Class DesignAlertMgrFrm
         LoadHeadingData(intFileNum, SearchString, 0, False, False)       '"Position file to column heading for requested object"
         COMPDATA.DesignAlertMgr.ReadAllDesignAlerts(intFileNum, False, DefaultUnits)
         FileClose(intFileNum)           'Close the file
+        Catch ex As Exception
+            FileClose(intFileNum)
+            Throw
+        End Try
 
         ' Rebuilt with -1 so no set is highlighted after loading.
         COMPDATA.DesignAlertMgr.FillDesignAlertTreeView(Me.TVW_ExistingDAs, -1)
