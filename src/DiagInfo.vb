@@ -58,8 +58,8 @@ Friend Class SourceList
 
     Default Property Item(ByVal index As Integer) As Object Implements System.Collections.IList.Item
         Get
-            ' The integer is looked up as a source key, not as a position.
-            Return SourceInfoList.Item(index)
+            ' The integer is used as a position in the sorted list of sources.
+            Return SourceInfoList.Values(index)
         End Get
         Set(ByVal value As Object)
             If EXE_Mode = False Then Throw New NotImplementedException
@@ -158,7 +158,10 @@ Friend Class SourceList
     End Function
 
     Public Sub Clear() Implements System.Collections.IList.Clear
-        SourceInfoList.Clear()
+        For i As Integer = 0 To SourceInfoList.Count - 1
+            SourceInfoList.Values(i).Clear()
+            HighestImpactList(HighestImpactList.Keys(i)) = ModelDiagnostics.ImpactEnum.None
+        Next
     End Sub
 
     Public Function IndexOf(ByVal value As Object) As Integer Implements System.Collections.IList.IndexOf
