@@ -76,7 +76,7 @@ Imports Northwoods.Go
         nodeSelected.Add(node)
         ExpandNodeParents(node)
         nodeSelected.Add(parentnode)
-        ExpandNodeParents(node)
+        ExpandNodeParents(parentnode)
         For Each n2 In DiagramTreeNodes
             ' Matches every node of the same type whose text equals the parent's, ignoring a
             ' trailing count in parentheses.
@@ -317,6 +317,18 @@ Imports Northwoods.Go
                 ' copied from brd below.
                 tm = TextRenderer.MeasureText(n.Text, n.Label.Font)
                 brd.Width = tm.Width + margin + 8
+                Select Case n.TreeLevel
+                    Case NodeLevel.LevelRoot
+                        brd.Left = 0
+                    Case NodeLevel.Level1
+                        brd.Left = 300 + (indent * n.TreeLevel)
+                    Case NodeLevel.Level2
+                        brd.Left = 300 + MaxWidths(1) + (indent * n.TreeLevel)
+                    Case NodeLevel.Level3
+                        brd.Left = 300 + MaxWidths(1) + MaxWidths(2) + (indent * n.TreeLevel)
+                    Case NodeLevel.Level4
+                        brd.Left = 300 + MaxWidths(1) + MaxWidths(2) + MaxWidths(3) + (indent * n.TreeLevel)
+                End Select
             End If
             n.Width = brd.Width
             n.Left = brd.Left
@@ -652,7 +664,7 @@ Imports Northwoods.Go
                     spn2.NodesIn.Add(spn)
                     spn.NodesOut.Add(spn2)
                     sz = TextRenderer.MeasureText(spn2.Text, spn2.Label.Font)
-                    If sz.Width > MaxWidths(1) Then MaxWidths(1) = sz.Width
+                    If sz.Width > MaxWidths(2) Then MaxWidths(2) = sz.Width
                     pipelist.Add(spn2)
                     MakeLink(spn.RightPort, spn2.LeftPort)
                     spn2.Visible = False
