@@ -51,7 +51,7 @@ Imports Northwoods.Go.Layout
         g.InterpolationMode = InterpolationMode.HighQualityBilinear
 
         ' A GDI+ pen of width 0 always draws the thinnest possible line, whatever the zoom.
-        Dim pen As New Pen(Color.Silver, 0)
+        Using pen As New Pen(Color.Silver, 0)
 
         If view.Selection.Contains(Me) Then
             pen.Color = view.PrimarySelectionColor
@@ -62,6 +62,7 @@ Imports Northwoods.Go.Layout
         ' no longer frames the header.
         g.DrawRectangle(pen, Left, Top, Width, 22)
         g.DrawRectangle(pen, Left, Top, Width, Height)
+        End Using
     End Sub
 
 #End Region
