@@ -896,6 +896,7 @@ Friend Class DiagramTreeNodeDetailItem
                     trimmed_sub_left = strDetailString
                 End If
                 stBoldFont = New Font(Font.FontFamily, Font.SizeInPoints, FontStyle.Bold)
+                stBoldFont.Dispose()
                 sizeLeft = TextRenderer.MeasureText(trimmed_sub_left, Font)
 
                 sf = New StringFormat()
