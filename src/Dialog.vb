@@ -104,6 +104,8 @@ Partial Module Dialog
                 ' swallowed.
                 If .ShowDialog() = DialogResult.OK Then
                     LocalFont = .Font
+                Else
+                    CancelOp = True
                 End If
 
             End With
@@ -517,7 +519,7 @@ Partial Module Dialog
                         ' The owner name is cut from the text after the last "User: " tag, which
                         ' matches the User line this routine writes into the lock file, and any
                         ' domain part before a backslash is dropped.
-                        lockowner = lockinfo.Substring(lockinfo.LastIndexOf("User: ") + 7)
+                        lockowner = lockinfo.Substring(lockinfo.LastIndexOf("User: ") + 6)
                         If lockowner.Contains("\") Then lockowner = lockowner.Substring(lockowner.LastIndexOf("\") + 1)
                         lockowner = lockowner.Trim
 
