@@ -294,11 +294,11 @@ Partial Friend Class DiameterForm
                 If (blnInListExisting = False) Then
                     Call Me.CMB_InnerDiameterUnits.AFTListAdd(PipeType.IDUnits, -1)
                     blnInListExisting = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, PipeType.IDUnits, False, False, False)
-                    ' Rewriting the text after the unit is selected puts back the stored value, in
-                    ' case the unit-change handler converted or cleared the box when the selection
-                    ' moved.
-                    TXT_InnerDiameter.Text = ToSTR(PipeType.ID)
                 End If
+                ' Rewriting the text after the unit is selected puts back the stored value, in
+                ' case the unit-change handler converted or cleared the box when the selection
+                ' moved.
+                TXT_InnerDiameter.Text = ToSTR(PipeType.ID)
                 Select Case getGeometryIndex()
                     Case 0
                         'Do nothing
@@ -401,6 +401,8 @@ Partial Friend Class DiameterForm
                     intDiameter = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (intOuterPipeID - intInnerPipeID)
                 Case 2 'Partial pipe
                     CheckParameterMagnitude(TXT_NonCylinder1, "Flow Area", 0.0F, magnitudeValueTypeEnum.GreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.ExclusiveValue, blnError, False)
+                    If blnError Then Exit Sub
+                    CheckParameterMagnitude(TXT_NonCylinder2, "Wetted Perimeter", 0.0F, magnitudeValueTypeEnum.GreaterThanOrEqualTo, 0.0F, magnitudeValueTypeEnum.ExclusiveValue, blnError, False)
                     If blnError Then Exit Sub
 
                     sngArea = Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text, False, False)
