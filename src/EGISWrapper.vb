@@ -164,6 +164,10 @@ Friend Class EGISWrapper
         ' shape type. Lines become pipes; points and multipoints become branch junctions. M and Z
         ' data are always dropped, so _processZ ends up False on every path. Any shape type not
         ' listed here sets FailMessage and returns False before anything is read.
+        If _EGISFileEnumerator Is Nothing Then
+            FailMessage = "The shapefile could not be loaded from " & _filePath & ". "
+            Return False
+        End If
         Select Case _EGISFile.ShapeType
             Case EGIS.ShapeFileLib.ShapeType.PolyLine
                 _processZ = False
@@ -533,7 +537,7 @@ Friend Class EGISWrapper
         ElseIf AbsBiggestY > 2000000000.0F = DeltaYGreaterThan2Million Then
             PrivWorkspaceScalingFactor = 2000000000.0F / AbsBiggestY
         ElseIf AbsSmallestY > 2000000000.0F = DeltaYGreaterThan2Million Then
-            PrivWorkspaceScalingFactor = 2000000000.0F / AbsBiggestY
+            PrivWorkspaceScalingFactor = 2000000000.0F / AbsSmallestY
         Else
             ' Tries the current grid square first and then steps down 64 to 32 to 8. GridSizeIndex
             ' follows the step only while SnapToGrid is on.
@@ -922,13 +926,14 @@ Friend Class EGISWrapper
     ''' </summary>
     Private Sub SetSavedDataFlag()
         If (SelectedLabelIndexPipes = -1 _
-            And FrictionArray(0) = -1 _
-            And FrictionArray(1) = -1 _
-            And FrictionArray(2) = "-1" _
+            And GetFrictionDataIndex() = -1 _
+            And GetFrictionMethodSelection() = -1 _
+            And GetFrictionUnits() = "-1" _
             And LengthDictionary Is Nothing _
             And InnerDiameterDictionary Is Nothing _
             And SelectedLabelIndexJunctions = -1 _
             And ElevationDictionary Is Nothing _
+            And AssignedFlowRateDictionary Is Nothing _
             And LiquidElevationDictionary Is Nothing) Then
             SavedDataFlag = False
         Else
