@@ -57,7 +57,7 @@ Partial Friend Class EPANetFile
                     ' second pass.
                     Case "[JUNCTIONS]", "[RESERVOIRS]", "[TANKS]"
 
-                        Do
+                        Do Until EOF(file)
                             line = LineInput(file)
                             line = CDecimalRead(line)
                             ShowProgress("Initial File Read...", currentLine, totalLines)
@@ -90,7 +90,7 @@ Partial Friend Class EPANetFile
 
                     Case "[PIPES]"
 
-                        Do
+                        Do Until EOF(file)
                             line = LineInput(file)
                             line = CDecimalRead(line)
                             ShowProgress("Initial File Read...", currentLine, totalLines)
@@ -166,7 +166,7 @@ Partial Friend Class EPANetFile
                     Case "[JUNCTIONS]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -184,11 +184,11 @@ Partial Friend Class EPANetFile
                                 Next
 
                                 If HasAlphaCharacters(strAry(0)) Then
-                                    ' When the last field is longer than two characters, its first
+                                    ' When the last field starts with ";" and is longer than two characters, its first
                                     ' character is dropped and the rest becomes the name, so
                                     ' ";Main" gives "Main". Otherwise the junction is named
                                     ' "Branch " plus its id.
-                                    If strAry(strAry.Length - 1).Length > 2 Then
+                                    If strAry(strAry.Length - 1).Length > 2 AndAlso strAry(strAry.Length - 1).StartsWith(";") Then
                                         strID = strAry(strAry.Length - 1).Substring(1, strAry(strAry.Length - 1).Length - 1)
                                     Else
                                         strID = "Branch " & strAry(0)
@@ -204,7 +204,7 @@ Partial Friend Class EPANetFile
                                 Else
                                     If CInt(strAry(0)) >= 100000 Then
 
-                                        If strAry(strAry.Length - 1).Length > 2 Then
+                                        If strAry(strAry.Length - 1).Length > 2 AndAlso strAry(strAry.Length - 1).StartsWith(";") Then
                                             strID = strAry(strAry.Length - 1).Substring(1, strAry(strAry.Length - 1).Length - 1)
                                         Else
                                             strID = "Branch " & strAry(0)
@@ -215,7 +215,7 @@ Partial Friend Class EPANetFile
                                     Else
                                         ' go ahead and use old method
 
-                                        If strAry(strAry.Length - 1).Length > 2 Then
+                                        If strAry(strAry.Length - 1).Length > 2 AndAlso strAry(strAry.Length - 1).StartsWith(";") Then
                                             strID = strAry(strAry.Length - 1).Substring(1, strAry(strAry.Length - 1).Length - 1)
                                         Else
                                             strID = "Branch " & strAry(0)
@@ -237,7 +237,7 @@ Partial Friend Class EPANetFile
                     Case "[RESERVOIRS]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -278,7 +278,7 @@ Partial Friend Class EPANetFile
                     Case "[TANKS]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -324,7 +324,7 @@ Partial Friend Class EPANetFile
                     Case "[PUMPS]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -416,7 +416,7 @@ Partial Friend Class EPANetFile
                     Case "[PIPES]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -443,6 +443,8 @@ Partial Friend Class EPANetFile
                                             bPipeStatus = EPA_PipeStatus.CLOSED
                                         Case "CV"
                                             bPipeStatus = EPA_PipeStatus.CV
+                                        Case Else
+                                            bPipeStatus = EPA_PipeStatus.OPEN
                                     End Select
                                 Else
                                     bPipeStatus = EPA_PipeStatus.OPEN
@@ -499,7 +501,7 @@ Partial Friend Class EPANetFile
                     Case "[VALVES]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -567,8 +569,8 @@ Partial Friend Class EPANetFile
                                     End If
                                     currentJuncIndex += 1
                                 Else
-                                    If HasAlphaCharacters(strAry(0)) >= 100000 Then
-
+                                    If CInt(strAry(0)) >= 100000 Then
+                                        EPAInfo.AddValve(currentJuncIndex, Num2, Num1, CDbl(strAry(3)), CDbl(strAry(5)), bValve, strAry(0), strAry(1), strAry(2))
                                         If Not tempJuncDict.ContainsKey(strAry(0)) Then
                                             tempJuncDict.Add(strAry(0), currentJuncIndex)
                                         Else
@@ -590,7 +592,7 @@ Partial Friend Class EPANetFile
                     Case "[EMITTERS]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -627,7 +629,7 @@ Partial Friend Class EPANetFile
                     Case "[CURVES]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -652,7 +654,7 @@ Partial Friend Class EPANetFile
                                             ' with every following point. The curve id is cleared
                                             ' because this header line names no curve.
                                             Str3 = strAry(1)
-                                            Str4 = strAry(2)
+                                            Str4 = If(strAry.Length > 2, strAry(2), "")
                                         Else
                                             Str3 = ""
                                             Str4 = ""
@@ -698,7 +700,7 @@ Partial Friend Class EPANetFile
                     Case "[COORDINATES]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -743,7 +745,7 @@ Partial Friend Class EPANetFile
                     Case "[TIMES]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -788,7 +790,7 @@ Partial Friend Class EPANetFile
                     Case "[OPTIONS]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)
@@ -848,7 +850,7 @@ Partial Friend Class EPANetFile
                     Case "[VERTICES]"
                         currentLine = 1
 
-                        Do
+                        Do Until EOF(file)
 
                             line = LineInput(file)
                             line = CDecimalRead(line)

@@ -44,16 +44,15 @@ Partial Friend Class TransferEPA
         Try
             strLine = LineInput(file)
             Do While EOF(file) <> True
-                ' A section loop stops only at a line starting with "[" and leaves that header in
-                ' strLine, so the Select is re-entered on it without another read. Every section
-                ' therefore has to be followed by another bracketed header. Reading past the end
-                ' of the file raises an error that the Catch reports.
+                ' A section loop stops at a line starting with "[" and leaves that header in
+                ' strLine, so the Select is re-entered on it without another read, or at the end
+                ' of the file.
                 Select Case strLine
                     ' Junctions, reservoirs and tanks share one number space. Every alphanumeric
                     ' ID among them goes into reservoirNames in file order, and that order decides
                     ' the numbers they get below.
                     Case "[JUNCTIONS]", "[RESERVOIRS]", "[TANKS]"    '   read next line which will contain data
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             ' Blank lines are skipped and lines starting with ";" are comments. In
                             ' [CURVES] such lines are parsed instead.
@@ -80,7 +79,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[PIPES]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -140,7 +139,7 @@ Partial Friend Class TransferEPA
                 Select Case strLine
                     Case "[JUNCTIONS]"
 
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -154,11 +153,12 @@ Partial Friend Class TransferEPA
                                         s(i) = s(i).Trim
                                     Next
                                     If EPANetFile.HasAlphaCharacters(s(0)) Then    '   the node has a name, not a value
-                                        ' A last field longer than two characters becomes the
-                                        ' label without its first character, so ";Main" gives
+                                        ' A last field starting with ";" and longer than two
+                                        ' characters becomes the label without its first
+                                        ' character, so ";Main" gives
                                         ' "Main". Otherwise the label is "Branch " and the ID,
                                         ' e.g. "Branch 12".
-                                        If s(s.Length - 1).Length > 2 Then
+                                        If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
                                             strSnap = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
                                         Else
                                             strSnap = "Branch " & s(0)
@@ -168,7 +168,7 @@ Partial Friend Class TransferEPA
                                         resID = junctionNameToNumber.Item(s(0))
                                         epa.AddJct(strSnap, resID, s(1), s(2), 0, s(0))
                                     Else    '   node has a number
-                                        If s(s.Length - 1).Length > 2 Then
+                                        If s(s.Length - 1).Length > 2 AndAlso s(s.Length - 1).StartsWith(";") Then
                                             strSnap = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 1)
                                         Else
                                             strSnap = "Branch " & s(0)
@@ -183,7 +183,7 @@ Partial Friend Class TransferEPA
                         ' unused.
                         junctionCount += 1
                     Case "[RESERVOIRS]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -209,7 +209,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[TANKS]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -239,7 +239,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[PUMPS]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -316,7 +316,7 @@ Partial Friend Class TransferEPA
                         Loop
                     Case "[PIPES]"
                         Dim pipeStatus As EPA_PipeStatus
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -339,6 +339,8 @@ Partial Friend Class TransferEPA
                                                 pipeStatus = EPA_PipeStatus.CLOSED
                                             Case "CV"
                                                 pipeStatus = EPA_PipeStatus.CV
+                                            Case Else
+                                                pipeStatus = EPA_PipeStatus.OPEN
                                         End Select
                                     Else
                                         pipeStatus = EPA_PipeStatus.OPEN
@@ -379,7 +381,7 @@ Partial Friend Class TransferEPA
                         Loop
                     Case "[VALVES]"
                         Dim valveType As EPA_ValveTypes
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -443,7 +445,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[EMITTERS]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -472,7 +474,7 @@ Partial Friend Class TransferEPA
                         Loop
                     Case "[CURVES]"
                         Dim valueName As String
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -489,7 +491,7 @@ Partial Friend Class TransferEPA
                                         Case "ID"   '   new curve ID
                                             If s.Length > 1 Then
                                                 curveID1 = s(1)
-                                                curveID2 = s(2)
+                                                curveID2 = If(s.Length > 2, s(2), "")
                                             Else
                                                 curveID1 = ""
                                                 curveID2 = ""
@@ -538,7 +540,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[COORDINATES]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -566,7 +568,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[TIMES]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -606,7 +608,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[OPTIONS]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -663,7 +665,7 @@ Partial Friend Class TransferEPA
                             End If
                         Loop
                     Case "[VERTICES]"
-                        Do
+                        Do Until EOF(file)
                             strLine = LineInput(file)
                             If strLine.Length > 0 Then
                                 If strLine.Substring(0, 1) = "[" Then
@@ -730,7 +732,7 @@ Partial Friend Class TransferEPA
 
         Catch ex As Exception
             ' Every failure lands here and is shown to the user: a missing name, a value that will
-            ' not convert, a duplicate name, or reading past the end of the file.
+            ' not convert or a duplicate name.
             ShowMessage(ex, Me, "An error occurred while reading the .inp file.")
             Exit Sub
         End Try
