@@ -49,6 +49,7 @@ Partial Friend Class EPANetFile
             frictionModelUsageCounts.Add(frictionModels.frictionAbsolute, 0)
             frictionModelUsageCounts.Add(frictionModels.frictionHW, 0)
             For index = 1 To (PipeObj.Length - 1)
+                If PipeObj(index) Is Nothing Then Continue For
                 Select Case PipeObj(index).RoughnessType
                     Case pipeMod.roughnessTypes.ROUGHNESS_D_W ' For absolute roughness values
                         frictionModelUsageCounts(frictionModels.frictionAbsolute) += 1
@@ -209,8 +210,12 @@ Partial Friend Class EPANetFile
                                 ShowMessage("Caution: No pump curve given for pump " & j.Number & "... Continuing export.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
                                 ' Without a curve, the pump is still written between the bookend
                                 ' numbers, with an empty curve ID.
-                                exporter.AddPump(NextAvailValveNumber, nextPipeNumber - 1, nextPipeNumber, "", "", "", "")
-                                NextAvailValveNumber = NextAvailValveNumber + 1
+                                If JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
+                                    exporter.AddPump(j.Number, JctObj(PipeObj(j.GetUpstreamPipeIndex).UpstreamJctIndex).Number, JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Number, "", "", "", "")
+                                Else
+                                    exporter.AddPump(NextAvailValveNumber, nextPipeNumber - 1, nextPipeNumber, "", "", "", "")
+                                    NextAvailValveNumber = NextAvailValveNumber + 1
+                                End If
                             End If
 
                         Else
@@ -253,21 +258,23 @@ Partial Friend Class EPANetFile
                                 exporter.AddJct(j.Name, j.Number, 0.0, 0.0, 0, "")
                         End Select
 
-                        AddUpstreamBookend(j, ishorizontal, nextPipeNumber, exporter, Xmax, Ymax)
+                        If j.JControlValve.ValveType <> j.JControlValve.ControlValveTypes.Cont_DPV Then
+                            AddUpstreamBookend(j, ishorizontal, nextPipeNumber, exporter, Xmax, Ymax)
 
-                        PipeDia = System.Math.Round(PipeObj(j.GetUpstreamPipeIndex).ID * Convert_To_Feet(PipeObj(j.GetUpstreamPipeIndex).IDUnits) * 12, 2)
+                            PipeDia = System.Math.Round(PipeObj(j.GetUpstreamPipeIndex).ID * Convert_To_Feet(PipeObj(j.GetUpstreamPipeIndex).IDUnits) * 12, 2)
 
-                        LossCoeff = j.JControlValve.ControlValue
+                            LossCoeff = j.JControlValve.ControlValue
 
-                        If JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
-                            exporter.AddValve(j.Number, JctObj(PipeObj(j.GetUpstreamPipeIndex).UpstreamJctIndex).Number, JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Number, PipeDia, LossCoeff, ValveType, "", "", "")
-                        Else
+                            If JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
+                                exporter.AddValve(j.Number, JctObj(PipeObj(j.GetUpstreamPipeIndex).UpstreamJctIndex).Number, JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Number, PipeDia, LossCoeff, ValveType, "", "", "")
+                            Else
 
-                            exporter.AddValve(NextAvailValveNumber, nextPipeNumber - 1, nextPipeNumber, PipeDia, LossCoeff, ValveType, "", "", "")
-                            NextAvailValveNumber = NextAvailValveNumber + 1
+                                exporter.AddValve(NextAvailValveNumber, nextPipeNumber - 1, nextPipeNumber, PipeDia, LossCoeff, ValveType, "", "", "")
+                                NextAvailValveNumber = NextAvailValveNumber + 1
+                            End If
+
+                            AddDownstreamBookend(j, ishorizontal, nextPipeNumber, exporter, Xmax, Ymax)
                         End If
-
-                        AddDownstreamBookend(j, ishorizontal, nextPipeNumber, exporter, Xmax, Ymax)
                     ElseIf j.JctType = 10 Then
                         'Check Valve
                         AddUpstreamBookend(j, ishorizontal, nextPipeNumber, exporter, Xmax, Ymax)
@@ -275,7 +282,11 @@ Partial Friend Class EPANetFile
                         PipeDia = System.Math.Round(PipeObj(j.GetUpstreamPipeIndex).ID * Convert_To_Feet(PipeObj(j.GetUpstreamPipeIndex).IDUnits) * 12, 2)
                         ' A check valve is exported as a 1 ft pipe with CV status, taking its
                         ' diameter, roughness and minor loss from the upstream pipe.
-                        LossCoeff = PipeObj(j.GetUpstreamPipeIndex).Roughness
+                        If PipeObj(j.GetUpstreamPipeIndex).RoughnessType = pipeMod.roughnessTypes.ROUGHNESS_D_W Then
+                            LossCoeff = System.Math.Round(PipeObj(j.GetUpstreamPipeIndex).Roughness * Convert_To_Feet(PipeObj(j.GetUpstreamPipeIndex).RoughnessUnits), 4)
+                        Else
+                            LossCoeff = PipeObj(j.GetUpstreamPipeIndex).Roughness
+                        End If
                         VVV = PipeObj(j.GetUpstreamPipeIndex).Losses
                         If JctObj(PipeObj(j.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
                             exporter.AddPipe(NextAvailValveNumber,
@@ -292,6 +303,7 @@ Partial Friend Class EPANetFile
                                              "",
                                              "",
                                              "")
+                            NextAvailValveNumber = NextAvailValveNumber + 1
                         Else
                             exporter.AddPipe(NextAvailValveNumber,
                                              nextPipeNumber - 1,
