@@ -108,8 +108,9 @@ Partial Friend Class EPANetFile
                 '  Pump object will deal with that.
                 ' if start and end junctions exist, make the Pump and start/end
                 '  pieces in the middle of the Pump.
-                ' if only one exists, then assign the pump to that coordinate.
+                ' if either is missing, the pump is not placed, as with valves.
                 g = FindJunctionIndexFromNumber(pumps(j).StartNode, jcts, resvrs, tanks, gtype)
+                If g = 0 Then Continue For
                 'NOTE
                 'SHOULD CALCULATE BASED ON VERTEX COORDINATES AND DISTANCE
                 Select Case gtype
@@ -129,6 +130,7 @@ Partial Friend Class EPANetFile
                 ' the pump start node allows us to find the previous junction's coordinates
                 '   so we can place the seat on the line connecting us to the next junction
                 e = FindJunctionIndexFromNumber(pumps(j).EndNode, jcts, resvrs, tanks, vtype)
+                If e = 0 Then Continue For
                 Select Case vtype
                     Case EPA_JunctionTypes.Jct
                         t = FindCoord(jcts(e).Number, import)

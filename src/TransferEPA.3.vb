@@ -78,6 +78,7 @@ Partial Friend Class TransferEPA
                 import.AddCommonJct("Pump", pumps(loop1).Number, pumps(loop1).XCoord, pumps(loop1).YCoord, EPA_JunctionTypes.Pump, loop1, 0, False)
             Else
                 upindex = EPANetFile.FindJunctionIndexFromNumber(pumps(loop1).StartNode, jcts, resvrs, tanks, uptype)
+                If upindex = 0 Then Continue For
 
                 Select Case uptype
                     Case EPA_JunctionTypes.Jct
@@ -92,6 +93,7 @@ Partial Friend Class TransferEPA
 
                 End Select
                 downindex = EPANetFile.FindJunctionIndexFromNumber(pumps(loop1).EndNode, jcts, resvrs, tanks, downtype)
+                If downindex = 0 Then Continue For
                 Select Case downtype
                     Case EPA_JunctionTypes.Jct
                         en = FindCoord(jcts(downindex).Number, import)
