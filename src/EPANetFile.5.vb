@@ -199,10 +199,7 @@ Partial Friend Class EPANetFile
         Friend NumPipes As Integer = 0
         Private PipeNames() As String
         Private PipeDirection() As Integer
-        ''' <summary>
-        ''' BaseDIn is an Integer, so the demand stored in BaseDemand has no fractional part.
-        ''' </summary>
-        Public Sub setJunction(NameIn As String, NumberIn As Integer, ElevIn As Double, BaseDIn As Integer, DemandPatIn As Integer, NameInFileIn As String)
+        Public Sub setJunction(NameIn As String, NumberIn As Integer, ElevIn As Double, BaseDIn As Double, DemandPatIn As Integer, NameInFileIn As String)
             Name = NameIn
             NameInFile = NameInFileIn
             Number = NumberIn

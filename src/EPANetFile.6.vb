@@ -224,9 +224,8 @@ Partial Friend Class EPANetFile
             ' new junction always goes in the last slot.
             ReDim Preserve jcts(jcts.Length)
             jcts(jcts.Length - 1) = New EPA_Jct()
-            ' CInt rounds the demand to a whole number using half-to-even rounding, so 2.5 becomes
-            ' 2, 3.5 becomes 4 and 0.4 becomes 0.
-            jcts(jcts.Length - 1).setJunction([Name], [Number], [Elevation], CInt([BaseDemand]), [DemandPattern], [NameInFileIn])
+            ' The demand is passed as given, so fractional demands are kept.
+            jcts(jcts.Length - 1).setJunction([Name], [Number], [Elevation], [BaseDemand], [DemandPattern], [NameInFileIn])
         End Sub
 
         Friend Sub SetPipeOnJct(ByVal JctName As String, ByVal PipeName As String, ByVal PipeDir As Integer)

@@ -240,9 +240,7 @@ Partial Class TransferEPA
             ' Same grow-by-one append as in AddCommonJct, so jcts must not be Nothing.
             ReDim Preserve jcts(jcts.Length)
             jcts(jcts.Length - 1) = New EPANetFile.EPA_Jct
-            ' CInt rounds the demand to the nearest whole number, with halves going to the even
-            ' neighbour: 2.5 becomes 2 and 3.5 becomes 4.
-            jcts(jcts.Length - 1).setJunction(Name, Number, Elevation, CInt(BaseDemand), DemandPattern, NameInFileIn)
+            jcts(jcts.Length - 1).setJunction(Name, Number, Elevation, BaseDemand, DemandPattern, NameInFileIn)
 
         End Sub
 

@@ -129,6 +129,33 @@ Public Class EPANetTests
         End Try
     End Sub
 
+    ' An .inp file as users write it by hand: its last section ([COORDINATES]) runs to the end of
+    ' the file with no closing header, and a junction feeding the pipe has a demand of 2.5 gal/min.
+    ' The import reads it whole and the demand junction keeps its 2.5 as the assigned flow.
+    <Fact>
+    Public Sub ImportReadsALastSectionWithoutHeaderAndAFractionalDemand()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetDemand" & Process.GetCurrentProcess().Id & ".inp")
+        System.IO.File.WriteAllLines(file, {"[JUNCTIONS]", " 1" & vbTab & "10" & vbTab & "2.5", " 2" & vbTab & "4" & vbTab & "0",
+                                            "[PIPES]", " 1" & vbTab & "1" & vbTab & "2" & vbTab & "100" & vbTab & "2" & vbTab & "0.0018" & vbTab & "0",
+                                            "[OPTIONS]", "Units" & vbTab & "GPM",
+                                            "[COORDINATES]", " 1" & vbTab & "0" & vbTab & "0", " 2" & vbTab & "400" & vbTab & "0"})
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+
+            Dim msg As String = "messages: " & String.Join(vbLf, messages)
+            Assert.True(MaxJctIndex = 2 AndAlso MaxPipeIndex = 1, "junctions, pipes imported: " & MaxJctIndex & ", " & MaxPipeIndex & "; " & msg)
+            Dim demand As CJctCommon = JctObj.First(Function(j) j IsNot Nothing AndAlso j.Number = 1)
+            Assert.Equal(JunctionTypeEnum.FLOW_KNOWN, CType(demand.JctType, JunctionTypeEnum))
+            Assert.Equal(2.5, CDbl(demand.JFlowKnown.Flow), 3)
+        Finally
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
     ' Opens the EPANET transfer window through the given MDI_Form routine; a timer names the file
     ' in it as its browse button names one, clicks its Export or Import button, and reads and
     ' closes every message and list the program shows after it. True when the window opened.
