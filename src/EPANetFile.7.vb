@@ -97,7 +97,7 @@ Partial Friend Class EPANetFile
             For Each coordElement In q
                 coordPipeIndex = -1  'not a pipe
                 coordPipeIndex = FindPipeFromUpstreamName(coordElement.Name)
-                If coordPipeIndex <> -1 Then
+                If coordPipeIndex <> 0 Then
                     pipeEnd = "up"
                 Else
                     coordPipeIndex = FindPipeFromDownstreamName(coordElement.Name)
@@ -107,8 +107,10 @@ Partial Friend Class EPANetFile
                     ' The earlier name must belong to a junction in jcts, or there is no Number to
                     ' read.
                     pipes(coordPipeIndex).UpstreamNumber = FindJctFromNameInFile(qFirst.Dequeue).Number
-                Else
+                ElseIf coordPipeIndex <> 0 Then
                     pipes(coordPipeIndex).DownstreamNumber = FindJctFromNameInFile(qFirst.Dequeue).Number
+                Else
+                    qFirst.Dequeue()
                 End If
                 ' The later name is dropped from allJcts (as its "Branch " entry) and from coord.
                 ' Only the earlier junction remains at that spot.
@@ -172,7 +174,9 @@ Partial Friend Class EPANetFile
                     End If
                 End If
             Next i
-            ReDim Preserve coord(coord.Length - 2)
+            If shiftFlag >= 0 Then
+                ReDim Preserve coord(coord.Length - 2)
+            End If
         End Sub
 
         Public Sub AddPipe(ByVal NumberIn As Integer, ByVal upIn As Integer, ByVal downIn As Integer, ByVal LengthIn As Double, ByVal DiamIn As Double, ByVal RoughnessIn As Double, ByVal LossIn As Double, Optional ByVal StatusIn As EPA_PipeStatus = EPA_PipeStatus.OPEN, Optional ByVal isUpFormerLink As Boolean = False, Optional ByVal isDownFormerLink As Boolean = False, Optional ByVal NameIn As String = "", Optional ByVal NameInFileIn As String = "", Optional ByVal upJctNameIn As String = "", Optional ByVal downJctNameIn As String = "")
@@ -240,7 +244,7 @@ Partial Friend Class EPANetFile
             coord(coord.Length - 1) = New EPA_Coordinate
 
             Dim i As Integer
-            For i = 1 To coord.Length - 1
+            For i = 1 To coord.Length - 2
                 ' This is a single pass. Each coincidence with a stored point moves the new point
                 ' 4.0 to the right, so (10, 5) added beside an existing (10, 5) is stored as (14,
                 ' 5).
@@ -350,13 +354,14 @@ Partial Friend Class EPANetFile
             Dim yValue As Double
             curveXUnits = volumeCurve.XUnits
             curveYUnits = volumeCurve.get_YUnits(1)
+            Dim j As Integer = 1
             For i = 1 To volumeCurve.NumDataPoints - 0
                 xVal = volumeCurve.get_XValue(i)
                 yVal = volumeCurve.get_YValue(i, 1)
                 hasXVal = xVal > COMMON.GetSpecialOutputFlags(0, True)
                 hasYVal = yVal > COMMON.GetSpecialOutputFlags(0, True)
                 If hasXVal And hasYVal Then
-                    If i - 1 <> 0 Then
+                    If j - 1 <> 0 Then
                         curves(curves.Length - 1).addPair()
                     End If
                     ' Depth is stored in feet and volume in cubic feet, whatever units the data
@@ -364,7 +369,8 @@ Partial Friend Class EPANetFile
                     xValue = xVal * UNITS.Convert_To_Feet(curveXUnits)
                     yValue = yVal * UNITS.Convert_To_Feet_Cubed(curveYUnits)
 
-                    curves(curves.Length - 1).setPair(i - 1, xValue, yValue)
+                    curves(curves.Length - 1).setPair(j - 1, xValue, yValue)
+                    j = j + 1
                 End If
             Next i
         End Sub

@@ -118,8 +118,10 @@ Partial Friend Class TransferEPA
                 End If
                 If UpOrDown = "up" Then
                     pipes(pipeIndex).UpstreamNumber = FindJctFromNameInFile(CoordsNewJct.Dequeue).Number
-                Else
+                ElseIf pipeIndex <> 0 Then
                     pipes(pipeIndex).DownstreamNumber = FindJctFromNameInFile(CoordsNewJct.Dequeue).Number
+                Else
+                    CoordsNewJct.Dequeue()
                 End If
                 ' Common junctions are stored under "Branch " plus the junction name, so the bare
                 ' coordinate name is passed and the prefix is added there.
@@ -175,8 +177,9 @@ Partial Friend Class TransferEPA
                     coord(i - 1) = coord(i)
                 End If
             Next i
-
-            ReDim Preserve coord(coord.Length - 2)
+            If IndexOfCoordToRemove >= 0 Then
+                ReDim Preserve coord(coord.Length - 2)
+            End If
         End Sub
         Public Sub AddPipe(ByVal NumberIn As Integer, ByVal upIn As Integer, ByVal downIn As Integer, _
             ByVal LengthIn As Double, ByVal DiamIn As Double, ByVal RoughnessIn As Double, ByVal LossIn As Double, Optional ByVal StatusIn As EPA_PipeStatus = EPA_PipeStatus.OPEN, Optional ByVal isUpFormerLink As Boolean = False, Optional ByVal isDownFormerLink As Boolean = False, Optional ByVal NameIn As String = "", Optional ByVal NameInFileIn As String = "", Optional ByVal upJctNameIn As String = "", Optional ByVal downJctNameIn As String = "")
