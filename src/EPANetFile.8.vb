@@ -93,7 +93,8 @@ Partial Class EPANetFile
 
         Friend ReadOnly Property GetMaxY As Double
             Get
-                Dim maxY As Double = 0
+                ' Same seeding rule as GetMinY: coord(1) must exist and be non-Nothing.
+                Dim maxY As Double = coord(1).Y
                 For Each c As EPA_Coordinate In coord
                     If c IsNot Nothing AndAlso c.Y > maxY Then
                         maxY = c.Y
