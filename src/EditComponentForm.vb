@@ -315,6 +315,9 @@ Partial Friend Class EditComponentForm
             Key = .SelectedNode.Name
 
             ' Heading keys hold the type text after "X"; component keys hold a CustomJctObj index.
+            BTN_EditData.Enabled = (Key.Substring(0, 1) <> "X")
+            BTN_ChangeName.Enabled = BTN_EditData.Enabled
+            BTN_DeleteSelected.Enabled = BTN_EditData.Enabled
             If Key.Substring(0, 1) = "X" Then
                 Key = RightX(Key, 1)
                 JctType = GetJctTypeFromName(Key)
