@@ -106,7 +106,7 @@ Partial Friend Class ElbowForm
 			End If
 			' The handler for CMB_BaseAreaType enables this box only for type 2, with area units,
 			' and type 3, with diameter units.
-			If .BaseAreaType >= 2 Then 
+			If .BaseAreaType = 2 Or .BaseAreaType = 3 Then 
 				.BaseAreaValue = CSingle(Me.TXT_UserBaseArea.Text, False, False)
 				.BaseAreaUnits = Me.CMB_UserBaseAreaUnits.Text
 			Else
@@ -390,6 +390,7 @@ Partial Friend Class ElbowForm
 		If Not String.IsNullOrEmpty(ErrMessage) Then
 			Call ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, - 1, MessageBoxDefaultButton.Button1, Nothing)
 			KeyCode = 0
+			eventArgs.SuppressKeyPress = True
 		End If
 		
 	End Sub
@@ -446,6 +447,7 @@ Partial Friend Class ElbowForm
 		If Not String.IsNullOrEmpty(ErrMessage) Then
 			Call ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, - 1, MessageBoxDefaultButton.Button1, Nothing)
 			KeyCode = 0
+			e.SuppressKeyPress = True
 		End If
 	End Sub
 	
@@ -500,6 +502,7 @@ Partial Friend Class ElbowForm
 		If Not String.IsNullOrEmpty(ErrMessage) Then
 			Call ShowMessage(ErrMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, - 1, MessageBoxDefaultButton.Button1, Nothing)
 			KeyCode = 0
+			e.SuppressKeyPress = True
 		End If
 	End Sub
 	

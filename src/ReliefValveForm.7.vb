@@ -258,10 +258,10 @@ Partial Friend Class ReliefValveForm
 
 		JDmg.BaseAreaUnits = "None"
 		JDmg.BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue()
-		' A missing selection (negative) falls back to type 0. Only types 2 and up read the user
+		' A missing selection (negative) falls back to type 0. Only types 2 and 3 read the user
 		' base area.
 		If JDmg.BaseAreaType < 0 Then JDmg.BaseAreaType = 0
-		If JDmg.BaseAreaType >= 2 Then
+		If JDmg.BaseAreaType = 2 Or JDmg.BaseAreaType = 3 Then
 			JDmg.BaseAreaValue = CSingle(TXT_UserBaseArea.Text)
 			JDmg.BaseAreaUnits = CMB_UserBaseAreaUnits.Text
 		Else
