@@ -614,6 +614,7 @@ Partial Friend Class EnergyCostForm
                 If Result = Windows.Forms.DialogResult.Yes Then
                     ' Keeps only the header row.
                     .Rows = 1
+                    CostDBSaved = False
                 End If
             End If
         End With
@@ -632,7 +633,7 @@ Partial Friend Class EnergyCostForm
                 sb.Append("Delete Energy Cost ").Append(.TextMatrix(.Row, 0)).AppendLine("?")
                 InputString = sb.ToString
                 Result = ShowMessage(InputString, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, -1, Windows.Forms.MessageBoxDefaultButton.Button2, Nothing)
-                If Result = Windows.Forms.DialogResult.Yes Then .RemoveItem(.Row)
+                If Result = Windows.Forms.DialogResult.Yes Then .RemoveItem(.Row) : CostDBSaved = False
             Else
                 sb.AppendLine("No row is selected for deletion.")
                 InputString = sb.ToString
@@ -971,7 +972,7 @@ Partial Friend Class EnergyCostForm
         ' Make sure that an energy scale table is selected from List.
         If LVW_ScaleTables.SelectedItems.Count <> 1 Then Exit Sub
 
-        ' The rename does not check for an existing name. Only empty or invalid names are refused.
+        ' Empty or invalid names, and names of other existing tables, are refused.
         OldName = LVW_ScaleTables.SelectedItems(0).Text
         ' Display selected name for editing.
         NewName = New NameForm()
@@ -999,6 +1000,9 @@ Partial Friend Class EnergyCostForm
 
         If EmptyString(NewTableName) = True Then
             ShowMessage("Invalid name. Please enter a different name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
+        ElseIf CostDB.GetScaleTableIndex("", NewTableName) > 0 AndAlso CostDB.GetScaleTableIndex("", NewTableName) <> CostDB.GetScaleTableIndex("", OldName) Then
+            ShowMessage("That name already exists. Please enter a different name.", MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
 
@@ -1374,6 +1378,7 @@ Partial Friend Class EnergyCostForm
             InputString = "This is not a valid energy cost database."
             ShowMessage(InputString, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             Cursor.Current = Windows.Forms.Cursors.Default
+            FileClose(FileNum)
 
             LBL_NoDBMessage.Visible = True
             PNL_NoDB.Visible = True
@@ -1402,6 +1407,9 @@ Partial Friend Class EnergyCostForm
         ' Cost items are read before scale tables, the same order save writes them.
         Call CostDB.ReadAllEnergyCosts(CostDBFilename, FileNum, False, NoValues)
         LoadEnergyCostGrid()
+
+        ' Filling the grid goes through the add-row handler, so the loaded data is marked clean here.
+        CostDBSaved = True
 
         ' Scale tables are read after the cost items.
         Call CostDB.ReadAllScaleTables(CostDBFilename, FileNum, NoValues, 0)
@@ -1500,6 +1508,7 @@ Partial Friend Class EnergyCostForm
             InputString = "This is not a valid energy cost database."
             ShowMessage(InputString, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
             Cursor.Current = Windows.Forms.Cursors.Default
+            FileClose(FileNum)
 
             LBL_NoDBMessage.Visible = True
             PNL_NoDB.Visible = True
@@ -1527,6 +1536,7 @@ Partial Friend Class EnergyCostForm
         ' Cost items are read before scale tables, the same order save writes them.
         Call CostDB.ReadAllEnergyCosts(CostDBFilename, FileNum, False, NoValues)
         LoadEnergyCostGrid()
+        CostDBSaved = True
 
         Call CostDB.ReadAllScaleTables(CostDBFilename, FileNum, NoValues, 0)
         LoadScaleTables()
