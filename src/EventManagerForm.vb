@@ -119,7 +119,7 @@ Partial Friend Class EventManagerForm
         ' The tree is rebuilt because sub-event references to the deleted event have changed.
         EventMultiCondition_UCTree.ReloadMultiConditionEvents(0)
         If LST_SimpleEvents.Items.Count > 0 Then
-            LST_SimpleEvents.SelectedIndex = LST_SimpleEvents.Items.Count - 1
+            LST_SimpleEvents.AFTListSetSelectedItem(CInt(CurrentSimpleEventIndex.Substring(1)), True)
             Call LST_SimpleEvents_SelectedIndexChanged(Nothing, Nothing)
         End If
         EventMultiCondition_UCTree.CheckIcons(EventMultiCondition_UCTree.tvw_Events.FocusedNode)

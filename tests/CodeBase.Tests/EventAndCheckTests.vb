@@ -143,6 +143,27 @@ Public Class EventAndCheckTests
         Assert.Equal("3|1|Pressure Static at Pipe", seen)
     End Sub
 
+    ' Tools > Multi Condition Events: deleting the second of four simple events selects the one that
+    ' followed it, not the last.
+    <Fact>
+    Public Sub DeletingASimpleEventSelectsTheNextOne()
+        TestProgram.SetUpProgram()
+        Dim seen As String = Nothing
+        WithTimer(Sub(f)
+                      Dim ev = TryCast(f, EventManagerForm)
+                      If ev Is Nothing Then Return
+                      For i As Integer = 1 To 4
+                          ev.BTN_AddSimpleEvent.PerformClick()
+                      Next
+                      ev.LST_SimpleEvents.SelectedIndex = 1
+                      Dim following As Object = ev.LST_SimpleEvents.AFTListGetValue(2)
+                      ev.BTN_DeleteSimpleEvent.PerformClick()
+                      seen = CStr(ev.LST_SimpleEvents.AFTListSelectedValue() = following)
+                      ev.BTN_Cancel.PerformClick()
+                  End Sub, Sub() ClickMenu(FORMMDI.tb_tools_MultiConditionEvents))
+        Assert.Equal("True", seen)
+    End Sub
+
     ' Tools > Design Alerts lists a maximum velocity alert line with the whole parameter name.
     <Fact>
     Public Sub DesignAlertLineKeepsTheWholeParameterName()
