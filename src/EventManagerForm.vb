@@ -105,7 +105,7 @@ Partial Friend Class EventManagerForm
 
         ' Each sub-event reference becomes a child node under the new event's node.
         For Each s As String In TransientEvent.Events
-            EventMultiCondition_UCTree.AddSimpleEvent(parentnode, s)
+            EventMultiCondition_UCTree.AddSimpleEvent(parentnode, If(s = "", "X000", s))
         Next
 
     End Sub

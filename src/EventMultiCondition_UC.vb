@@ -294,7 +294,7 @@ Partial Friend Class EventMultiCondition_UC
         ' The position is taken before the node is removed, while IndexOf can still find it.
         Me.TransientEventMultiConditionListLocal.Item(id).Events.RemoveAt(SelectedEventTreeNode.Nodes(0).Nodes.IndexOf(SelectedNode))
 
-        SelectedEventTreeNode.Nodes.Remove(SelectedNode)
+        SelectedEventTreeNode.Nodes(0).Nodes.Remove(SelectedNode)
     End Function
 
 	Friend Function DeleteSimpleEventsAll() As Boolean
@@ -410,7 +410,7 @@ Partial Friend Class EventMultiCondition_UC
 
             EventNode = AddMultiConditionEvent(TransientEventMultiConditionListLocal.Item(key))
             For Each ev In TransientEventMultiConditionListLocal.Item(key).Events
-                AddSimpleEvent(EventNode, ev)
+                AddSimpleEvent(EventNode, If(ev = "", "X000", ev))
             Next
         Next
         Me.tvw_Events.FocusedNode = Nothing

@@ -164,6 +164,30 @@ Public Class EventAndCheckTests
         Assert.Equal("True", seen)
     End Sub
 
+    ' Tools > Multi Condition Events: a sub-event whose list is closed with no pick stays in the tree
+    ' as not selected when a simple event is then deleted.
+    <Fact>
+    Public Sub SubEventLeftEmptySurvivesDeletingASimpleEvent()
+        TestProgram.SetUpProgram()
+        Dim seen As String = Nothing
+        WithTimer(Sub(f)
+                      Dim ev = TryCast(f, EventManagerForm)
+                      If ev Is Nothing Then Return
+                      Dim tree As EventMultiCondition_UC = ev.EventMultiCondition_UCTree
+                      ev.BTN_AddSimpleEvent.PerformClick()
+                      ev.AddMultiConditionEvent("Empty Member")
+                      ev.BTN_LinkSimpleEvent.PerformClick()
+                      Dim eventNode = tree.tvw_Events.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().Last()
+                      tree.tvw_Events.FocusedNode = eventNode.Nodes(0).Nodes(0)
+                      GetType(EventMultiCondition_UC).GetMethod("cmbEvent_Closed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, New Object() {Nothing, Nothing})
+                      ev.BTN_DeleteSimpleEvent.PerformClick()
+                      eventNode = tree.tvw_Events.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().Last()
+                      seen = CStr(eventNode.Nodes(0).Nodes(0).GetValue(tree.clEvent))
+                      ev.BTN_Cancel.PerformClick()
+                  End Sub, Sub() ClickMenu(FORMMDI.tb_tools_MultiConditionEvents))
+        Assert.Equal("No Event Selected", seen)
+    End Sub
+
     ' Tools > Design Alerts lists a maximum velocity alert line with the whole parameter name.
     <Fact>
     Public Sub DesignAlertLineKeepsTheWholeParameterName()
