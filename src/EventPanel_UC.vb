@@ -5,9 +5,9 @@ Partial Friend Class EventPanel_UC
 
     Private Sub btn_OpenEvents_Click(sender As Object, e As EventArgs) Handles btn_OpenEvents.Click
 
-        Dim frm As New EventManagerForm()
-
-        frm.ShowDialog()
+        Using frm As New EventManagerForm()
+            frm.ShowDialog()
+        End Using
         ' ShowDialog blocks until the manager closes, so the reload picks up whatever was changed
         ' there.
         LoadEvents()
