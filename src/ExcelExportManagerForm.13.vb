@@ -183,9 +183,9 @@ Partial Friend Class ExcelExportManagerForm
                                     Dim LenSegFeet As Single
                                     ' The segment length is converted to feet so it divides
                                     ' LengthTotalFeet in like units. A 1000 ft pipe with 50 ft
-                                    ' segments gives 20 rows.
+                                    ' segments gives 21 rows.
                                     LenSegFeet = GetConversionFactor(0, SolutionData.LengthSegmentUnits, "feet") * SolutionData.LengthSegments
-                                    PipeLengthSegment = NearLong(PipeObj(PipeIndexFromTag(GetGridCellDataInteger(GRD_ExportObjs, CInt(CurrentGridRow), 4))).LengthTotalFeet / LenSegFeet, True)
+                                    PipeLengthSegment = NearLong(PipeObj(PipeIndexFromTag(GetGridCellDataInteger(GRD_ExportObjs, CInt(CurrentGridRow), 4))).LengthTotalFeet / LenSegFeet, True) + 1
                                 Else
                                     ' Without length units, LengthSegments is used as a
                                     ' segment count, giving LengthSegments + 1 rows.
