@@ -458,9 +458,9 @@ Partial Friend Class ExcelExportManagerForm
                         'Handle going from "AA" through "ZZ" specifically.
                         'This is a special case...We will be moving from "AA" to "AAA" in the case of a 3 character
                         ' string, just assume this is the case regardless.
-                        GetNextColumnLetter = "AAA"
-                        'We can assume we have hit our limit Excel can handle, so exit the function.
-                        Exit Function
+                        CellRightColumn = "AAA"
+                        'This column step is done, so move on to the next column to add.
+                        Exit Select
                     End If
                     ' Chars of the two-letter column are taken so that each position can be
                     ' stepped on its own.
@@ -597,6 +597,7 @@ Partial Friend Class ExcelExportManagerForm
                         For Each Item As AFTListItem In CMB_ExistingInstance.Items
                             If Item.Name = GlobalMod.ExcelExportMgr.WorkBookPathName Then
                                 LBL_WorkbookPath.Text = "No Workbook Selected"
+                                Exit For
                             Else
                                 LBL_WorkbookPath.Text = CommonFiles.TrimFileName(ExcelExportMgr.WorkBookPathName, 58)
                             End If
