@@ -279,7 +279,7 @@ Partial Friend Class ExcelExportManagerForm
                 SheetName = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColExcelSheet)
                 StartCell = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColExcelStartCell)
                 EndCell = GRD_ExportObjs.TextMatrix(GridRow, grdExportObjsColEnum.grdExportObjsColexcelEndCell)
-                If CExcelExportManager.CellIsValid(StartCell) And CExcelExportManager.CellIsValid(EndCell) Then
+                If CExcelExportManager.CellIsValid(StartCell) And CExcelExportManager.CellIsValid(EndCell) AndAlso CellsExportedIDX.ContainsKey(SheetName) Then
 
                     '               Find out how many columns we will need using the upper and lower bound
                     CommonStrings.ConvertExcelCellReferenceToRC(StartCell, MinRow, MinCol, ColStr)
@@ -453,7 +453,7 @@ Partial Friend Class ExcelExportManagerForm
 
         If FRM_AboveSplitter.Height < ABOVESPLITTERMINHEIGHT Then
             FRM_AboveSplitter.Height = ABOVESPLITTERMINHEIGHT
-            FRM_SpreadSheetControl.Height = FRM_AboveSplitter.Height - FRM_AboveSplitter.Height
+            FRM_SpreadSheetControl.Height = SPREADSHEETCONTROLMINHEIGHT
         ElseIf FRM_SpreadSheetControl.Height < SPREADSHEETCONTROLMINHEIGHT Then
             FRM_AboveSplitter.Height = FRM_AboveSplitter.Height - SPREADSHEETCONTROLMINHEIGHT
             FRM_SpreadSheetControl.Height = SPREADSHEETCONTROLMINHEIGHT
