@@ -106,6 +106,12 @@ Partial Friend Class ExcelExportManagerForm
         ObjLists.Add(26, SortedTanksSumList)
         SortedIndividualPipeList = New SortedList(Of Integer, String)
         ObjLists.Add(11, SortedIndividualPipeList)
+        If XTSTotkenState = copyproStateEnum.copyproStateCheckedOut Then
+            ObjLists.Add(33, New SortedList(Of Integer, String))
+            ObjLists.Add(34, New SortedList(Of Integer, String))
+            ObjLists.Add(35, New SortedList(Of Integer, String))
+            ObjLists.Add(36, New SortedList(Of Integer, String))
+        End If
 
         'GSC goals and objectives
         If GSCTotkenState = copyproStateEnum.copyproStateCheckedOut Then
