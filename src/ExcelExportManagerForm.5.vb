@@ -62,7 +62,7 @@ Partial Friend Class ExcelExportManagerForm
 
                     ' An export item whose graph name is not among the current graph sets is
                     ' listed with a trailing asterisk.
-                    If Not FoundGraph And Not FoundGraph.ToString.Substring(FoundGraph.ToString.Length - 1) = "*" Then
+                    If Not FoundGraph And Not ListOfGraphItems.Contains(exportitm.GraphListName & "*") Then
                         'dont see it so add it to the list
 
                         ListOfGraphItems.Add(exportitm.GraphListName & "*")
@@ -202,6 +202,7 @@ Partial Friend Class ExcelExportManagerForm
                 End If
                 Return SizingPipeDesignRequirementsParameterList
             Case COMPDATA.objtypesEnum.objtypeSizingJctDesignReq
+                SizingJctDesignRequirementsParameterList.Clear()
                 If ObjectTag <> -1000 Then
                     'get constraint set from junction objects
                     JctIndex = JctIndexFromTag(ObjectTag)
@@ -215,6 +216,7 @@ Partial Friend Class ExcelExportManagerForm
                 End If
                 Return SizingJctDesignRequirementsParameterList
             Case COMPDATA.objtypesEnum.objtypeSizingPumpDesignReq
+                SizingPumpDesignRequirementsParameterList.Clear()
                 If ObjectTag <> -1000 Then
                     'get constraint set from pump objects
                     PumpIndex = JctIndexFromTag(ObjectTag)
@@ -230,6 +232,7 @@ Partial Friend Class ExcelExportManagerForm
                 End If
                 Return SizingPumpDesignRequirementsParameterList
             Case COMPDATA.objtypesEnum.objtypeSizingControlValveDesignReq
+                SizingControlValveDesignRequirementsParameterList.Clear()
                 If ObjectTag <> -1000 Then
                     'get constraint set from control valve objects
                     CVIndex = JctIndexFromTag(ObjectTag)
