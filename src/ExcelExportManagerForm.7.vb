@@ -294,7 +294,7 @@ Partial Friend Class ExcelExportManagerForm
             Case CExcelExportManager.ExportTypeEnum.grdExportTypeSingleValue
                 ObjNum = 0
                 Select Case SourceObjectType 'export source
-                    Case COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypePipeInternal, COMPDATA.objtypesEnum.objtypeSlurryOutput, COMPDATA.objtypesEnum.objtypePipeHTOutput, COMPDATA.objtypesEnum.objtypePipeTransientMaxMin, COMPDATA.objtypesEnum.objtypeSizingPipeDesignReq, COMPDATA.objtypesEnum.objtypeSizingSizingTable
+                    Case COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypePipeInternal, COMPDATA.objtypesEnum.objtypeSlurryOutput, COMPDATA.objtypesEnum.objtypePipeHTOutput, COMPDATA.objtypesEnum.objtypePipeTransient, COMPDATA.objtypesEnum.objtypeSlurryTransient, COMPDATA.objtypesEnum.objtypePipeTransientMaxMin, COMPDATA.objtypesEnum.objtypeSizingPipeDesignReq, COMPDATA.objtypesEnum.objtypeSizingSizingTable
                         ' RowData of the clicked row is an index into PipeObj. The stored key is
                         ' that object's Number, not the grid row.
                         ObjNum = GlobalMod.PipeObj(CInt(QuickGrid.RowData(QuickGrid.MouseDownRow))).Number
@@ -345,10 +345,9 @@ Partial Friend Class ExcelExportManagerForm
                 'export 'all' for all other types
                 ObjNum = 0
                 Select Case SourceObjectType 'export source
-                    ' This pipe list is not the same as the single-value one. Pipe transient and
-                    ' slurry transient are here, but slurry output is not. Any type left out falls
+                    ' This pipe list matches the single-value one. Any type left out falls
                     ' to the JctObj lookup below.
-                    Case COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypePipeInternal, COMPDATA.objtypesEnum.objtypePipeHTOutput, COMPDATA.objtypesEnum.objtypePipeTransient, COMPDATA.objtypesEnum.objtypeSlurryTransient, COMPDATA.objtypesEnum.objtypePipeTransientMaxMin, COMPDATA.objtypesEnum.objtypeSizingPipeDesignReq, COMPDATA.objtypesEnum.objtypeSizingSizingTable
+                    Case COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypePipeInternal, COMPDATA.objtypesEnum.objtypeSlurryOutput, COMPDATA.objtypesEnum.objtypePipeHTOutput, COMPDATA.objtypesEnum.objtypePipeTransient, COMPDATA.objtypesEnum.objtypeSlurryTransient, COMPDATA.objtypesEnum.objtypePipeTransientMaxMin, COMPDATA.objtypesEnum.objtypeSizingPipeDesignReq, COMPDATA.objtypesEnum.objtypeSizingSizingTable
                         ObjNum = GlobalMod.PipeObj(CInt(QuickGrid.RowData(QuickGrid.MouseDownRow))).Number
                     Case COMPDATA.objtypesEnum.objtypeGSCVariable, COMPDATA.objtypesEnum.objtypeGSCGoal
                         'NEW-NEW-NEW-NEW-NEW - 
