@@ -165,9 +165,9 @@ Partial Class ExcelExportManagerForm
                                     Exit For
                                 End If
                             Next
-                            ' The scan ended on an entry with no right-hand column, so this span
+                            ' No later entry owns a right-hand column, so this span
                             ' is treated as open-ended to the right.
-                            If TransGridCol = 0 Then
+                            If TransGridCol <= 0 Then
                                 'There are no more columns
                                 'Remember one row is displayed in the left half columns that has no data, therefore >0
                                 TransGridCol = Integer.MaxValue
