@@ -362,6 +362,7 @@ Partial Friend Class ExcelExportManagerForm
                                         CommonControls.SetGridCellDataInteger(GRD_ExportObjs, 2, intRow, 3)
                                         Dim lngObjType As Integer = 2
                                         GRD_ExportObjs.TextMatrix(intRow, 4) = GetFirstObject(lngObjType)
+                                        CommonControls.SetGridCellDataInteger(GRD_ExportObjs, GetKeyFromObject(lngObjType, GetFirstObject(lngObjType)), intRow, 4)
                                     Case Else
                                         Select Case intObjType
                                             Case COMPDATA.objtypesEnum.objtypeCostReport
