@@ -92,7 +92,11 @@ Partial Friend Class ExcelPipeCostExportForm
         'Grab current display order.
         ReadDisplayOrderFromGrid()
 
-        Dim xlApp As New Microsoft.Office.Interop.Excel.Application
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
+        Try
+            xlApp = New Microsoft.Office.Interop.Excel.Application
+        Catch ex As System.Runtime.InteropServices.COMException
+        End Try
 
         If xlApp Is Nothing Then
             COMMON.ShowMessage("Excel could not be started.", MessageBoxButtons.OK, MessageBoxIcon.Error, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
@@ -133,6 +137,7 @@ Partial Friend Class ExcelPipeCostExportForm
             End Try
 
             'Create worksheet 1 reference.
+            Try
             Dim xlWorksheet As Microsoft.Office.Interop.Excel.Worksheet
             ' Excel worksheet indexes are 1-based.
             xlWorksheet = xlWorkbook.Worksheets(1)
@@ -209,6 +214,14 @@ Partial Friend Class ExcelPipeCostExportForm
             'Close workbook and Excel COM.
             xlWorkbook.Close(SaveChanges:=True)
             xlApp.Quit()
+            Catch
+                Try
+                    xlWorkbook.Close(SaveChanges:=False)
+                Finally
+                    xlApp.Quit()
+                End Try
+                Throw
+            End Try
 
             MsgBox("Cost data has been exported to '" & FilePath & "'", MsgBoxStyle.Information, AFTAppName)
             Return True
@@ -265,6 +278,7 @@ Partial Friend Class ExcelPipeCostExportForm
             ' padding.
             GRD_DisplayOrder.ColWidth(Col) = Width + 8
         Next
+        G.Dispose()
     End Sub
 
     Private Sub ReadDisplayOrderFromGrid()
