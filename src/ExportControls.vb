@@ -82,11 +82,12 @@ Friend Class ExportControls
                 End If
             Next
         Catch ex As Exception
+            Throw
 
         End Try
 
-        ' These run after the Try block, so every call appends four groups in this fixed
-        ' order, including groups with no children.
+        ' These run after the Try block, so every call that completes appends four groups in
+        ' this fixed order, including groups with no children.
         Me.Add(n)
         Me.Add(p)
         Me.Add(j)
