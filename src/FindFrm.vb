@@ -23,8 +23,8 @@ Partial Friend Class FindFrm
     Private mvarFormUsageType As Integer
 
     ''' <summary>
-    ''' Set True in Load. While it is True, Activated skips the text selection and the type buttons
-    ''' do not move focus to the number box.
+    ''' Set True in Load and cleared by the first Activated, which selects the text. While it is
+    ''' True, the type buttons do not move focus to the number box.
     ''' </summary>
     Dim LoadFlag As Boolean
 
@@ -294,7 +294,7 @@ Partial Friend Class FindFrm
         End If
 
 
-        If LoadFlag Then Exit Sub
+        If Not LoadFlag Then Exit Sub
 
         With Me.TXT_Number
             If Not String.IsNullOrEmpty(.Text) Then
