@@ -267,6 +267,8 @@ Partial Friend Class FlowJctForm
                     ' cost-report-only.
                     If IsAutomatedSizingUsedAny() = False Then
                         OPT_IncludeCost_CostReportOnly.Checked = True
+                    Else
+                        OPT_IncludeCost_All.Checked = True
                     End If
             End Select
 
