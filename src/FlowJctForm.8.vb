@@ -12,6 +12,7 @@ Partial Class FlowJctForm
         Dim TempDA As New DesignAlertMgrFrm
         TempDA.HideObjectList = True
         TempDA.ShowDialog(Me)
+        TempDA.Dispose()
         ' The manager dialog is modal, so this line runs only after it closes. The list is rebuilt
         ' to pick up any alerts added or removed there, and then the junction's own alerts are
         ' checked again.
