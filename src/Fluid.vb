@@ -731,11 +731,14 @@ Module FLUID
 
         ' Load this information into an array called ChempakFluid, defined in Fluid.bas.
         If (GeneralDebugFlag = gendebugEnum.gendebugCPLoad) Then WriteDebugLineToFile("Opening CPFluidInfoFilename = " & CPFluidInfoFilename, 0, "", 1, 0, False)
+        On Error Resume Next
+        Err.Clear()
         CPFluidInfoFileNum = FreeFile()
         FileOpen(CPFluidInfoFileNum, CPFluidInfoFilename, OpenMode.Random, , , 40)
         If Err.Number > 0 Then ' Cannot open the file.
             Msg = "Cannot find Chempak data file " & CPFluidInfoFilename & _
             ". Chempak fluids cannot be loaded."
+            Cursor.Current = System.Windows.Forms.Cursors.Default
             Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
             NumChempakFluids = 0
             Exit Sub
@@ -747,6 +750,8 @@ Module FLUID
         If Err.Number > 0 Then ' Cannot open the file.
             Msg = "Cannot find Chempak data file " & CPConstantsFilename & _
             ". Chempak fluids cannot be loaded."
+            FileClose(CPFluidInfoFileNum)
+            Cursor.Current = System.Windows.Forms.Cursors.Default
             Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
             NumChempakFluids = 0
             Exit Sub
@@ -1376,11 +1381,13 @@ ErrorExit:
         ' If the user clicks the CANCEL button, then close the form and exit
         If NameFrm.DialogResult = DialogResult.Cancel Then
             NameFrm.Close()
+            NameFrm.Dispose()
             Exit Sub
         Else
             ' Convert the text entered to upper case.
             Name = ToUpperAFT(NameFrm.TXT_Name.Text)
             NameFrm.Close()
+            NameFrm.Dispose()
         End If
 
         ' Loop though each item in the ListView that contains fluid names & search for
@@ -1426,6 +1433,7 @@ ErrorExit:
             Msg = ("Could not find any matches to " & Chr(34) & Name & Chr(34) & ".")
             Call ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
         End If
+        SearchResultsFrm.Dispose()
 
     End Sub
 
