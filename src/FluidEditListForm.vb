@@ -714,6 +714,8 @@ Exit_Place:
 
         End With
 
+        newGraphForm.Dispose()
+
         TempRawDataSet = Nothing
     End Sub
 
@@ -896,6 +898,8 @@ Exit_Place:
 
             msg = "Could not find fluid in database."
             ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+
+            LST_Properties.BindEnd()
 
         Else
 
@@ -1198,7 +1202,7 @@ Exit_Place:
                 End Select
             End With
 
-            ' BindEnd is reached only when the fluid was found.
+            ' BindEnd for the path where the fluid was found.
             LST_Properties.BindEnd()
 
         End If
