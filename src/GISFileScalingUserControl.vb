@@ -174,7 +174,13 @@ Partial Friend Class GISFileScalingUserControl
         Me.LabelCurrentPointScaled.Text = _PointNumber.ToString
         ' Scaled value is raw / (grid points / scale). For example X = 500, grid points 10 and
         ' scale 2 gives 500 / 5 = 100. Empty or non-numeric text makes the conversion throw. A
-        ' zero in either box gives Infinity, 0 or NaN instead, because the arithmetic is Double.
+        ' zero in either box clears the scaled values and shows a message.
+        If CType(TXTBoxUserGridPoints.Text, Double) = 0 OrElse CType(TXTBoxUserScale.Text, Double) = 0 Then
+            Me.LabelXScaled.Text = ""
+            Me.LabelYScaled.Text = ""
+            ShowMessage("Grid points and scale must not be zero.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
+        End If
         Me.LabelXScaled.Text = CStr(_CurrentX / (CType(TXTBoxUserGridPoints.Text, Double) / CType(TXTBoxUserScale.Text, Double)))
         Me.LabelYScaled.Text = CStr(_CurrentY / (CType(TXTBoxUserGridPoints.Text, Double) / CType(TXTBoxUserScale.Text, Double)))
     End Sub
