@@ -238,6 +238,7 @@ Module GISImport
             End With
             FormHydraulicGradeLineViolations.StartPosition = FormStartPosition.CenterScreen
             FormHydraulicGradeLineViolations.ShowDialog(FORMWorkspace)
+            FormHydraulicGradeLineViolations.Dispose()
         End If
         Dim FormDataConversionErrors As InfoForm
         ' The conversion error list is reset to Nothing at the start of each import, so this shows
@@ -252,6 +253,7 @@ Module GISImport
             End With
             FormDataConversionErrors.StartPosition = FormStartPosition.CenterScreen
             FormDataConversionErrors.ShowDialog(FORMWorkspace)
+            FormDataConversionErrors.Dispose()
         End If
     End Sub
     ''' <summary>
