@@ -51,6 +51,8 @@ Partial Friend Class GISLabelsUserControl
                     LabelLabel.Text = "Please select the " + _SenderString + " label field:"
             End Select
         Catch ex As Exception
+            CountLabel.Text = "The data name fields could not be read: " + ex.Message
+            SubmitButton.Enabled = True
         End Try
     End Sub
 
