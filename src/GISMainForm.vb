@@ -217,7 +217,7 @@ NextFile:
         ' the preview below is still cleared and redrawn.
         If DialogResult = DialogResult.OK Then
             'Empty the junction shape extended info
-            CellButtonArrayList.Clear()
+            ClearCellButtons()
 
             'Empty the grid
             GISFileGrid.Rows = 1
@@ -406,6 +406,16 @@ NextFile:
         'Add Button to an arraylist with info about grid
         CellButtonArrayList.Add(New HostedControl(Me.GISFileGrid, PathButton, CellRow, CellCol))
 
+    End Sub
+
+    'Removes the hosted Mapping buttons from the grid and empties the list
+    Private Sub ClearCellButtons()
+        For Each OldHostedControl As HostedControl In CellButtonArrayList
+            RemoveHandler OldHostedControl._ctl.Click, AddressOf Button_Click
+            GISFileGrid.Controls.Remove(OldHostedControl._ctl)
+            OldHostedControl._ctl.Dispose()
+        Next
+        CellButtonArrayList.Clear()
     End Sub
 
     'Function to get default label name from file
@@ -597,7 +607,7 @@ NextFile:
 
                     'Refresh Grid to display latest selection inside the selection button on the appropriate grid location
 
-                    Me.GISFileGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, e.Row, e.Col) = EGISWrapperDictionary(e.Row).UserGridPoints & "/" & EGISWrapperDictionary(e.Row).UserScalePoints & " " & EGISWrapperDictionary(FileCounter).SelectedUnits
+                    Me.GISFileGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, e.Row, e.Col) = EGISWrapperDictionary(e.Row).UserGridPoints & "/" & EGISWrapperDictionary(e.Row).UserScalePoints & " " & EGISWrapperDictionary(e.Row).SelectedUnits
 
             End Select
 
@@ -629,6 +639,7 @@ NextFile:
 
         'remove the row from the grid and remove the entry from the dictionary.
         FileCounter = 0
+        ClearCellButtons()
         GISFileGrid.Rows = 1
 
         ' The survivors are renumbered from 1 and re-added to the grid in their old order, so the
@@ -645,8 +656,6 @@ NextFile:
                 EGISWrapperDictionary.Add(FileCounter, EGISWrapper)
                 If EGISWrapper.ShapeFileObjectType = COMPDATA.objtypesEnum.objtypePipe Then
                     PrivPipesAlreadyLoaded = True
-                Else
-                    PrivPipesAlreadyLoaded = False
                 End If
 
                 Dim RemoteFileName As String
@@ -679,6 +688,7 @@ NextFile:
                     ' A value of 1 in the check column shows the row as checked. Grid values use
                     ' the per-wrapper scaling, not the form defaults.
                     .AddItem(1 & vbTab & RemoteFileName & vbTab & ObjectType & vbTab & EGISWrapperDictionary(FileCounter).UserGridPoints & "/" & EGISWrapperDictionary(FileCounter).UserScalePoints & " " & EGISWrapperDictionary(FileCounter).SelectedUnits)
+                    AddButtonToRow(FileCounter, 4)
                 End With
 
             Else
@@ -714,13 +724,15 @@ NextFile:
     Private Sub GISFileGrid_OwnerDrawCell(sender As Object, e As OwnerDrawCellEventArgs) Handles GISFileGrid.OwnerDrawCell
 
         Dim Name As String = "RowStyle"
-        Dim RowStyle As CellStyle = GISFileGrid.Styles.Add(Name)
-        RowStyle.Font = New System.Drawing.Font("屧峕", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        If Not GISFileGrid.Styles.Contains(Name) Then
+            Dim RowStyle As CellStyle = GISFileGrid.Styles.Add(Name)
+            RowStyle.Font = New System.Drawing.Font("屧峕", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        End If
 
         ' Apply to columns B-J
         Dim cr As CellRange = GISFileGrid.GetCellRange(1, 1, 8, GISFileGrid.Cols - 1)
         cr.Style = GISFileGrid.Styles(Name)
-        e.Handled = True
+        e.Handled = False
     End Sub
 
     Private Sub GISFileGrid_Paint(sender As Object, e As PaintEventArgs) Handles GISFileGrid.Paint

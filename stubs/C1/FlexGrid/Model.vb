@@ -242,6 +242,9 @@ Namespace C1.Win.C1FlexGrid
             _styles.Add(s)
             Return s
         End Function
+        Public Function Contains(name As String) As Boolean
+            Return Find(name) IsNot Nothing
+        End Function
         Default Public ReadOnly Property Item(name As String) As CellStyle
             Get
                 Return Find(name)
