@@ -601,6 +601,7 @@ NextFile:
 
                     'Open the GIS Scaling dialog
                     GISScalingFormVar.ShowDialog()
+                    GISScalingFormVar.Dispose()
 
                     'Format to shape
                     EGISWrapperDictionary(e.Row).ScalePipeLengths(CDbl(Me.UserGridPoints), CDbl(Me.UserScalePoints))

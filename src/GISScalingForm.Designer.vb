@@ -9,6 +9,9 @@ Partial Class GISScalingForm
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing AndAlso GisUserControl1 IsNot Nothing Then
+                GisUserControl1.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try
