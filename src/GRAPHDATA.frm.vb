@@ -309,7 +309,7 @@ Partial Friend Class GraphDataForm
 
                 Case 2 'Speeds for Single Flow
                     If chklst_PvSMultiplePumps.CheckedItems.Count > 1 And PumpCurveExists() Then chk_PvSShowIndividualPumpCurvesEnabled(True) Else chk_PvSShowIndividualPumpCurvesEnabled(False) : chk_PvSShowIndividualPumpCurves.CheckState = CheckState.Unchecked
-                    If chklst_PvSMultiplePumps.SelectedItems.Count > 2 And chk_PvSShowIndividualPumpCurves.CheckState = CheckState.Checked Then
+                    If chklst_PvSMultiplePumps.CheckedItems.Count > 2 And chk_PvSShowIndividualPumpCurves.CheckState = CheckState.Checked Then
                         If CheckPumpCurvesIdentical() Then chk_PvSShowCompositePumpCurvesEnabled(True)
                     Else
                         chk_PvSShowCompositePumpCurvesEnabled(False)
@@ -501,7 +501,7 @@ Partial Friend Class GraphDataForm
             End If
             If I = -1 Then Exit Sub
             Type = COMPDATA.JctTransGraphOutputParams(I).UnitType
-            If Type = -1 Then Units.BindStart() : Exit Sub
+            If Type = -1 Then Units.BindStart() : Units.BindEnd() : Exit Sub
             Type = COMPDATA.JctTransGraphOutputParams(I).UnitType
             LoadJctTransientComboBox(Units, I, Type)
             Found = Change_ComboBox_ListIndex(Units, OldUnits, False, False, False)
