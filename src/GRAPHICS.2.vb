@@ -442,7 +442,7 @@ Partial Module GRAPHICS
         ' height.
         For i = 0 To img.Width - 1
             For ctr = 0 To img.Height - 1
-                If (img.GetPixel(i, ctr).Name <> "ffffff") Then
+                If (img.GetPixel(i, ctr).ToArgb() <> System.Drawing.Color.White.ToArgb()) Then
                     'make all non white (255, 255, 255) pixels into translucent instead of solid color.
                     img.SetPixel(i, ctr, System.Drawing.Color.FromArgb(alpha, img.GetPixel(i, ctr)))
                 End If
@@ -563,6 +563,7 @@ Partial Module GRAPHICS
             guySRAM = New System.IO.MemoryStream()
             'Export the current chart to an image
             LocalGraph.ExportToImage(guySRAM, System.Drawing.Imaging.ImageFormat.Bmp)
+            guySRAM.Position = 0
             Clipboard.SetImage(System.Drawing.Image.FromStream(guySRAM))
         End If
 
