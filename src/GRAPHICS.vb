@@ -415,7 +415,7 @@ Partial Module GRAPHICS
                     StackedGraphs = True
                 End If
 
-                MoreThanOneStackedGraph = True
+                MoreThanOneStackedGraph = (GraphCollection.Count > 1)
                 For GraphNumber As Integer = GraphCollection.Count - 1 To 0 Step -1
                     With GraphCollection(GraphNumber)
                         BuildGraphDataStr(.GRA_Data, Series, DataLines, FirstGraphDone, Separator, StackedGraphs)
@@ -614,7 +614,7 @@ nextLoop:
                 ' Each series is compared with the one just before it, not with the first. YArray2
                 ' and XArray2 here hold X values only.
                 For LineCounter = 2 To NumRows
-                    For SubsetIndex = 1 To NumPointsInSeries
+                    For SubsetIndex = 1 To NumPointsArr
                         YArray2(SubsetIndex) = XArray(LineCounter - 1, SubsetIndex)
                         XArray2(SubsetIndex) = XArray(LineCounter, SubsetIndex)
                     Next SubsetIndex
@@ -759,6 +759,7 @@ nextLoop:
             Next ArrayIndex
             LineCounter = LineCounter + 1
         Next SubsetIndex
+        ReducedGraph.Dispose()
 
 
     End Function
