@@ -127,9 +127,8 @@ Partial Friend Class GSCForm
                 ErrString.AppendLine()
                 ErrString.AppendLine("Would you like goal seeking to be turned on right now?")
 
-                ' The dialog is closed before the question is asked. The validation below still
+                ' The dialog stays open while the question is asked. The validation below still
                 ' runs, and it can still show the inconsistency list.
-                Me.Close()
 
                 UDeside = ShowMessage(ErrString.ToString, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 
@@ -472,9 +471,9 @@ Partial Friend Class GSCForm
             'default weighting factor
             .set_TextMatrix(r, 13, CStr(1))
             If CommonControls.GetOption(_FRM_TabFolder_0, -1) = 2 Then
-                .Cell(CellPropertySettings.flexcpData, r, 12, r, 12) = "0"
+                .Cell(CellPropertySettings.flexcpData, r, 13, r, 13) = "0"
             Else
-                .Cell(CellPropertySettings.flexcpData, r, 12, r, 12) = "1"
+                .Cell(CellPropertySettings.flexcpData, r, 13, r, 13) = "1"
             End If
 
             .AutoSizeCols(2, 13, 20)
@@ -521,6 +520,7 @@ Partial Friend Class GSCForm
             LoadGSCOptParameters()
         End If
         Windows.Forms.Cursor.Current = Cursors.Default
+        Me.Cursor = Cursors.Default
 
         With BTN_OK
             ' Focus is set only when the button can take it.
