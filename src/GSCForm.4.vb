@@ -80,9 +80,9 @@ Partial Friend Class GSCForm
 
 
             If JctIndex > 0 Then
-                globalToolTipShow(objtypesEnum.objtypeJct, JctObj(JctIndex).Number, GRD_Goals, PopUpConstants.popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypeJct, JctObj(JctIndex).Number, GRD_Variables, PopUpConstants.popupSelectData, False)
             ElseIf PipeIndex > 0 Then
-                globalToolTipShow(objtypesEnum.objtypePipe, PipeObj(PipeIndex).Number, GRD_Goals, PopUpConstants.popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypePipe, PipeObj(PipeIndex).Number, GRD_Variables, PopUpConstants.popupSelectData, False)
             End If
         End If
 
@@ -237,7 +237,7 @@ Partial Friend Class GSCForm
         TXT_ConsecutiveSubIterations.Text = ToSTR(NearLong(GSCData.DOTCtrlData(4).ParamVal, True))
         TXT_ConsecutiveSubIterations.Tag = DOTCtrlEnum.DOTCtrlITRMST
 
-        TXT_ObjScaledValue.Text = ToSTR(NearLong(GSCData.DOTCtrlData(17).ParamVal, True))
+        TXT_ObjScaledValue.Text = ToSTR(GSCData.DOTCtrlData(17).ParamVal)
         TXT_ObjScaledValue.Tag = DOTCtrlEnum.DOTCtrlObjScaleValue
         TXT_DVScaledValue.Text = ToSTR(GSCData.DOTCtrlData(21).ParamVal)
         TXT_DVScaledValue.Tag = DOTCtrlEnum.DOTCtrlDVScaleValue
@@ -298,7 +298,7 @@ Partial Friend Class GSCForm
 
         CMB_GoalSeekingMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(26).ParamVal, True), True)
         If (CMB_GoalSeekingMethod.SelectedIndex < 0) Then
-            CMB_GoalSeekingMethod.SelectedItem = 0
+            CMB_GoalSeekingMethod.SelectedIndex = 0
         End If
 
         CMB_SearchMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(25).ParamVal, True), True)
