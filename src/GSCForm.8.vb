@@ -484,6 +484,7 @@ Partial Friend Class GSCForm
                     End If
                 End If
             Next
+            tempGraphics.Dispose()
         End If
 
 Cleanup:
