@@ -328,16 +328,16 @@ Partial Friend Class ExcelExportManagerForm
                     If CMB_Sheet.Items.Count > 0 Then
                         Dim g As System.Drawing.Graphics = CMB_Sheet.CreateGraphics()
                         ' The width starts at 1 and grows to fit the widest measured text. With
-                        ' more than 30 items, the scroll bar width plus 5 is added each time it
-                        ' grows.
+                        ' more than 30 items, the scroll bar width plus 5 is added to each
+                        ' measured width.
                         CMB_Sheet.DropDownWidth = 1
                         For Each item As String In CMB_Sheet.Items
                             Dim w As Integer = CInt(g.MeasureString(item, CMB_Sheet.Font).Width)
+                            If Me.CMB_Sheet.Items.Count > 30 Then
+                                w += SystemInformation.VerticalScrollBarWidth + 5
+                            End If
                             If CMB_Sheet.DropDownWidth < w Then
                                 CMB_Sheet.DropDownWidth = w
-                                If Me.CMB_Sheet.Items.Count > 30 Then
-                                    CMB_Sheet.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
-                                End If
                             End If
                         Next item
                     End If
@@ -410,11 +410,11 @@ Partial Friend Class ExcelExportManagerForm
                         Me.CMB_ComponentEditor.DropDownWidth = 1
                         For Each item As String In Me.CMB_ComponentEditor.Items
                             Dim w As Integer = CInt(g.MeasureString(item, Me.CMB_ComponentEditor.Font).Width)
+                            If Me.CMB_ComponentEditor.Items.Count > 30 Then
+                                w += SystemInformation.VerticalScrollBarWidth + 5
+                            End If
                             If Me.CMB_ComponentEditor.DropDownWidth < w Then
                                 Me.CMB_ComponentEditor.DropDownWidth = w
-                                If Me.CMB_ComponentEditor.Items.Count > 30 Then
-                                    Me.CMB_ComponentEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
-                                End If
                             End If
                         Next item
                     End If

@@ -475,13 +475,13 @@ Partial Friend Class GSCForm
             CMB_VariableEditor.DropDownWidth = 1
             For Each ComboItem In CMB_VariableEditor.Items
                 ComboWidth = tempGraphics.MeasureString(ComboItem, CMB_VariableEditor.Font).Width
+                ' If there are more items than MaxDropDownItems, a scroll bar appears. Its
+                ' width plus 5 pixels is added so the scroll bar does not cover the item text.
+                If CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems Then
+                    ComboWidth += (SystemInformation.VerticalScrollBarWidth + 5)
+                End If
                 If CMB_VariableEditor.DropDownWidth < ComboWidth Then
                     CMB_VariableEditor.DropDownWidth = ComboWidth
-                    ' If there are more items than MaxDropDownItems, a scroll bar appears. Its
-                    ' width plus 5 pixels is added so the scroll bar does not cover the item text.
-                    If CMB_VariableEditor.Items.Count > CMB_VariableEditor.MaxDropDownItems Then
-                        CMB_VariableEditor.DropDownWidth += (SystemInformation.VerticalScrollBarWidth + 5)
-                    End If
                 End If
             Next
             tempGraphics.Dispose()

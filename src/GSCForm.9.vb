@@ -6,10 +6,10 @@ Partial Friend Class GSCForm
 #Region "Control Events"
 
     Private Sub GRD_Goals_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Goals.SetupEditor
-        ' While LoadFlag is set, no list is built and the cursor is left unchanged.
-        If Me.LoadFlag Then GoTo SkipAll
         Dim OrigCursor As Cursor
         OrigCursor = Cursor.Current
+        ' While LoadFlag is set, no list is built and the cursor is left unchanged.
+        If Me.LoadFlag Then GoTo SkipAll
         Cursor.Current = Cursors.WaitCursor
         Dim StrCurrentObjTypeText As String
         Dim StrCurrentObjParameterText As String
@@ -222,26 +222,26 @@ Partial Friend Class GSCForm
                     ItemStringLenght = CInt(objGraphics.MeasureString(ItemString, Me.CMB_GoalEditor.Font).Width)
                     'Just watching the width is not enough. If the scroll bar is activated we must add it's width and also 5 pixels
 
+                    ' The vertical scroll bar appears only when there are more items than
+                    ' MaxDropDownItems, so only then is its width added, plus 5 pixels, to
+                    ' keep the widest entry from being covered.
+                    If CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems Then
+                        ItemStringLenght += SystemInformation.VerticalScrollBarWidth + 5
+                    End If
                     If CMB_GoalEditor.DropDownWidth < ItemStringLenght Then
                         CMB_GoalEditor.DropDownWidth = ItemStringLenght
-                        ' The vertical scroll bar appears only when there are more items than
-                        ' MaxDropDownItems, so only then is its width added, plus 5 pixels, to
-                        ' keep the widest entry from being covered.
-                        If CMB_GoalEditor.Items.Count > CMB_GoalEditor.MaxDropDownItems Then
-                            CMB_GoalEditor.DropDownWidth += SystemInformation.VerticalScrollBarWidth + 5
-                        End If
                     End If
                 Next
+                objGraphics.Dispose()
 
             End If
 
         End If
 
+SkipAll:
         ' Restores the cursor saved on entry, after the wait cursor was shown while the lists were
         ' built.
         Cursor.Current = OrigCursor
-
-SkipAll:
 
     End Sub
 
