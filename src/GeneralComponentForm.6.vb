@@ -263,6 +263,7 @@ Partial Friend Class GeneralComponentForm
         With New DesignAlertMgrFrm
             .HideObjectList = True
             .ShowDialog(Me)
+            .Dispose()
         End With
 
         ' The list is refilled because the manager dialog can change it. Check marks are then
