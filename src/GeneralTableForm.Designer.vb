@@ -288,7 +288,7 @@ Partial Class GeneralTableForm
         '
         Me.LBL_UnchartedWarning.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.LBL_UnchartedWarning.ForeColor = System.Drawing.Color.Red
-        Me.LBL_UnchartedWarning.Location = New System.Drawing.Point(286, 69)
+        Me.LBL_UnchartedWarning.Location = New System.Drawing.Point(286, 98)
         Me.LBL_UnchartedWarning.Name = "LBL_UnchartedWarning"
         Me.LBL_UnchartedWarning.Size = New System.Drawing.Size(86, 80)
         Me.LBL_UnchartedWarning.TabIndex = 153
