@@ -152,7 +152,7 @@ Partial Friend Class GeneralTableForm
         With GRD
             ' This grows the grid to fit the data. For example, 25 points with offset 1 give Rows
             ' = 27, so rows 2 to 26 hold the data.
-            If LocalRawData.NumDataPoints > (.Rows - FirstDataRowOffset) Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
+            If LocalRawData.NumDataPoints > (.Rows - FirstDataRowOffset - 1) Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
             If FirstDataRowOffset > 0 Then
                 .Set_TextMatrix(1, 0, "Units")
                 If ColUnitFamily(1) <> -1 Then
@@ -334,8 +334,6 @@ Partial Friend Class GeneralTableForm
                 SpecWindowPasteMultipliers(GRD_Data)
             Case mClear.Name
                 ClearRawData()
-                ' Clearing also empties the units row, so the defaults are reloaded.
-                LoadDefaultUnits()
             Case mImport.Name
                 ' The cursor is reset so the import file dialog does not open under the wait
                 ' cursor.
@@ -366,6 +364,8 @@ Partial Friend Class GeneralTableForm
             Case FormUsageEnum.formUsageGVarable : LoadGVariableHeader()
             Case FormUsageEnum.formusagePAmbientTable : LoadPAmbientTableHeader()
         End Select
+        ' Clearing also empties the units row, so the defaults are reloaded.
+        If msgresult = System.Windows.Forms.DialogResult.Yes Then LoadDefaultUnits()
 
     End Sub
     Friend Sub ShowGenericTable(ByRef LocalRawData As CRawDataSet, _
@@ -373,7 +373,7 @@ Partial Friend Class GeneralTableForm
 
         FormUsage = GeneralTableForm.FormUsageEnum.formusageGeneric
         LoadGenericTableHeader(LocalRawData, GRD_Data)
-        LoadGridData(LocalRawData, GRD_Data)
+        LoadGenericGridData(LocalRawData, GRD_Data)
         BTN_EditTransGrid.Visible = False
         BTN_Cancel.Visible = False
         Me.Text = TableName
@@ -426,7 +426,7 @@ Partial Friend Class GeneralTableForm
         Dim r As Integer
         Dim c As Integer
         With GRD
-            If LocalRawData.NumDataPoints > (.Rows - FirstDataRowOffset) Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
+            If LocalRawData.NumDataPoints > (.Rows - FirstDataRowOffset - 1) Then .Rows = LocalRawData.NumDataPoints + FirstDataRowOffset + 1
             If FirstDataRowOffset > 0 Then
                 .Set_TextMatrix(1, 0, "Units")
                 If UnitsExist(LocalRawData.XUnits) Then
@@ -483,7 +483,7 @@ Partial Friend Class GeneralTableForm
         BTN_Cancel.Visible = False
         GRD_Data.Editable = EditableSettings.flexEDNone
         ' This leaves room for the 15-pixel blue label placed above each grid.
-        GRD_Data.Top = GRD_Data.Top + 15 : GRD_Data.Height = GRD_Data.Height + 15
+        GRD_Data.Top = GRD_Data.Top + 15 : GRD_Data.Height = GRD_Data.Height - 15
         RightmostGrid = GRD_Data
 
         Dim r As Integer
