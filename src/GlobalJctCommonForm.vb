@@ -27,9 +27,10 @@ Partial Friend Class GlobalJctCommonForm
         ' back.
         CloseFormFlag = True
 
-        ' Runs the pressure check even when focus never left the box. If it fails, OK stops here
-        ' and nothing is written to the record.
+        ' Runs the pressure and temperature checks even when focus never left the boxes. If either
+        ' fails, OK stops here and nothing is written to the record.
         TXT_InitialPressure_Leave(TXT_InitialPressure, New System.EventArgs())
+        If TXT_InitialTemperature.Enabled Then TXT_InitialTemperature_Leave(TXT_InitialTemperature, New System.EventArgs())
         If Not CloseFormFlag Then Exit Sub
 
         TransferJctCommonData(Me)
