@@ -92,9 +92,9 @@ Partial Friend Class GlobalJctForm
                     Else
                         .IsCollapsed(StartRow) = True
                     End If
-                    ' The next range starts after the row that closed this one, so the closing
-                    ' junction number row is not part of it.
-                    StartRow = RowNum + 1
+                    ' The next range starts at the row that closed this one, so the closing
+                    ' junction number row is part of it.
+                    StartRow = RowNum
                     'reset for the next jct
                     DoUncheck = False
                     JctIsChecked = False
@@ -159,7 +159,7 @@ Partial Friend Class GlobalJctForm
 
         Cursor.Current = Cursors.WaitCursor
 
-        Dim SpecialForm = New SelectSpecialForm() With {.AllowOnlyObjType = 1}
+        Using SpecialForm = New SelectSpecialForm() With {.AllowOnlyObjType = 1}
 
         'go through the ListShowJcts box and have a value of checked for any that are checked in LST_Junctions
         For ListIndex As Integer = 0 To SpecialForm.LST_ShowJcts.AFTList.Count - 1
@@ -201,6 +201,8 @@ Partial Friend Class GlobalJctForm
                 End If
             End If
         Next
+
+        End Using
 
         LST_Junctions.Visible = True
 

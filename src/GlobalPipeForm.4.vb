@@ -363,7 +363,7 @@ Partial Friend Class GlobalPipeForm
     ''' Rows with RowData 0 close the run of rows above them, and the last row closes the final run.
     ''' Each run is then shown as only its ticked rows, or collapsed if none is ticked. For example,
     ''' with row 2 ticked and row 5 holding RowData 0, rows 1, 3 and 4 are hidden, row 2 stays
-    ''' shown, and the next run starts at row 6.
+    ''' shown, and the next run starts at row 5.
     ''' </summary>
     Private Sub OPT_ShowGEParams_Selected_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_ShowGEParams_Selected.CheckedChanged
         Dim Fg As C1FlexGridClassic
@@ -413,8 +413,8 @@ Partial Friend Class GlobalPipeForm
                     Fg.IsCollapsed(ChildrenStartRow) = True
                 End If
 
-                ' The closing row itself is not part of the next run, which starts just after it.
-                ChildrenStartRow = i + 1
+                ' The closing row is part of the next run, which starts at it.
+                ChildrenStartRow = i
                 HideRows = False
                 ChildSel = False
 
