@@ -1227,6 +1227,7 @@ Partial Module GlobalMod
             Dim FileNum As Int32
             Dim Msg As String
             Dim HeadingFound As Int32
+            Dim FileOpened As Boolean = False
             Try
                 ' Set before the open so that a message built later can name the step that was
                 ' under way.
@@ -1235,6 +1236,7 @@ Partial Module GlobalMod
                 ' Opened Shared for input, so other programs holding the settings file do not
                 ' block the read.
                 FileOpen(FileNum, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                FileOpened = True
                 ' HeadingFound stays 0 when the open or the heading search throws, which sends
                 ' control to the defaults branch below.
                 READMOD.LoadHeadingData(FileNum, "[Sizing Preferences]", HeadingFound, False, False)
@@ -1247,7 +1249,7 @@ Partial Module GlobalMod
                     ReadSizingPrefs(ErrLocation)
                     FileClose(FileNum)
                 Else
-                    If Not EOF(FileNum) Then
+                    If FileOpened AndAlso Not EOF(FileNum) Then
                         Msg = "Error reading " & INI_FileName & " Sizing Preferences. "
                         Msg = Msg & AppName & " default preferences were used."
                         If Not String.IsNullOrEmpty(ErrLocation) Then
@@ -1313,6 +1315,8 @@ Partial Module GlobalMod
                 If Err.Number = 53 Then
                     FileOpen(FileNum, INI_FileName, OpenMode.Output)
                     FileClose(FileNum)
+                    FileOpen(FileNum, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                    PrintLine(TempFileNum, "[Sizing Preferences]")
                 End If
             End Try
             Try
