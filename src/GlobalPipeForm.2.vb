@@ -194,6 +194,7 @@ ReportError:
                 Call .ShowDataWithArray(0, 0, ErrorBuf, NumTotalErrors, 1, 1)
             End With
             MsgForm.ShowDialog(Me)
+            MsgForm.Dispose()
         End If
 
         Cursor.Current = SavedCursor
