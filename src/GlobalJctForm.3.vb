@@ -57,7 +57,7 @@ Partial Friend Class GlobalJctForm
 
             ' A range is one junction's block of rows. A row with RowData 0 is a junction number
             ' row. A range closes on the next such row or on the last row. Only an unchecked row
-            ' can close it, because the checked branch never sets DoUncheck.
+            ' or the last row can close it, because the checked branch never sets DoUncheck.
             For RowNum = 1 To .Rows - 1
                 'if the current cell is checked , set JctIsChecked for the jct
                 If .Cell(CellPropertySettings.flexcpChecked, RowNum, 1) = CellCheckedSettings.flexChecked Then
@@ -75,6 +75,10 @@ Partial Friend Class GlobalJctForm
 
                         DoUncheck = True
                     End If
+                End If
+                If RowNum = .Rows - 1 Then
+                    EndRow = RowNum
+                    DoUncheck = True
                 End If
 
                 'if we get to the end of a jct range, collapse/show the jcts

@@ -152,6 +152,7 @@ Partial Friend Class GlobalPipeForm
             Else
                 'Do nothing
             End If
+            Frm.Dispose()
 
         End With
     End Sub
@@ -283,6 +284,7 @@ Partial Friend Class GlobalPipeForm
             End If
 
         End With
+        Frm.Dispose()
 
     End Sub
 
@@ -315,11 +317,12 @@ Partial Friend Class GlobalPipeForm
 
         If EXE_Mode Then On Error Resume Next
 
-        LoadFlag = True
-
         ' CheckedChanged also fires on the button being cleared, and only the newly checked button
         ' reloads the list.
         If OPT_DisplayPipes_All.Checked = False Then Exit Sub
+
+        LoadFlag = True
+
         LoadPipesIntoListAndSelect()
 
         LST_Pipes.SelectedIndex = -1
@@ -382,8 +385,8 @@ Partial Friend Class GlobalPipeForm
 
         For i = 1 To Fg.Rows - 1
 
-            ' A ticked row is tested first, so a ticked row never closes a run even when its
-            ' RowData is 0.
+            ' A ticked row is tested first, so a ticked row other than the last never closes a run
+            ' even when its RowData is 0.
             If Fg.Cell(CellPropertySettings.flexcpChecked, i, 1, i, 1) = CellCheckedSettings.flexChecked Then
                 'TYPE OF ROW CHECKED
                 ChildSel = True
@@ -394,6 +397,10 @@ Partial Friend Class GlobalPipeForm
                 Else
                     ChildrenEndRow = i - 1
                 End If
+                HideRows = True
+            End If
+            If i = Fg.Rows - 1 Then
+                ChildrenEndRow = i
                 HideRows = True
             End If
 
