@@ -22,6 +22,9 @@ Friend Class GoAFTLegend
     Friend Property BorderColor As Color = Color.Black
     Friend Property MapColorSize As Integer = 16
     Friend Sub ClearText()
+        For Each SectionClass In TextSections
+            SectionClass.textfont.Dispose()
+        Next
         TextSections.Clear()
         ' 10 is the base height that AddText adds each row's height to.
         Height = 10
@@ -44,6 +47,7 @@ Friend Class GoAFTLegend
         TextSections.Add(New GoAFTLegendTextSection(text, af, align, textcolor, mapcolor, pad))
         pageGraphics = FORMVisual.DiagramVR.CreateGraphics
         Dim s As SizeF = (pageGraphics.MeasureString(text, af, New SizeF(Width - pad.Left - pad.Right, 2000)))
+        pageGraphics.Dispose()
         If mapcolor.IsEmpty Then
             Me.Height += s.Height + pad.Top + pad.Bottom
         Else
@@ -99,7 +103,9 @@ Friend Class GoAFTLegend
                     If maxwidth < s.Width + SectionClass.Pad.Left + SectionClass.Pad.Right Then
                         maxwidth = s.Width + SectionClass.Pad.Left + SectionClass.Pad.Right
                     End If
-                    g.DrawString(SectionClass.text, SectionClass.textfont, New SolidBrush(SectionClass.textColor), New Rectangle(x + SectionClass.Pad.Left, y + SectionClass.Pad.Top, Me.Width - SectionClass.Pad.Right - SectionClass.Pad.Left, Me.Bottom - y - SectionClass.Pad.Top - SectionClass.Pad.Bottom), xformat)
+                    Using textBrush As New SolidBrush(SectionClass.textColor)
+                        g.DrawString(SectionClass.text, SectionClass.textfont, textBrush, New Rectangle(x + SectionClass.Pad.Left, y + SectionClass.Pad.Top, Me.Width - SectionClass.Pad.Right - SectionClass.Pad.Left, Me.Bottom - y - SectionClass.Pad.Top - SectionClass.Pad.Bottom), xformat)
+                    End Using
                     y += s.Height + SectionClass.Pad.Top + SectionClass.Pad.Bottom
                 Else
                     s = TextRenderer.MeasureText(SectionClass.text, SectionClass.textfont, New Size(2000, 100), TextFormatFlags.SingleLine)
@@ -107,11 +113,15 @@ Friend Class GoAFTLegend
                         maxwidth = s.Width + SectionClass.Pad.Left + SectionClass.Pad.Right
                     End If
 
-                    g.FillRectangle(New SolidBrush(SectionClass.mapColor), x + SectionClass.Pad.Left, y + s.Height / 2 - MapColorSize \ 2, MapColorSize, MapColorSize)
+                    Using mapBrush As New SolidBrush(SectionClass.mapColor)
+                        g.FillRectangle(mapBrush, x + SectionClass.Pad.Left, y + SectionClass.Pad.Top + Math.Max(s.Height / 2 - MapColorSize \ 2, 0), MapColorSize, MapColorSize)
+                    End Using
                     ' The text starts after the swatch plus a 4-unit gap, so it never overlaps the
                     ' swatch.
-                    g.DrawString(SectionClass.text, SectionClass.textfont, New SolidBrush(SectionClass.textColor), New Rectangle(x + SectionClass.Pad.Left + MapColorSize + 4, y + SectionClass.Pad.Top, Me.Width - SectionClass.Pad.Right - SectionClass.Pad.Left - MapColorSize - 4, Me.Bottom - y - SectionClass.Pad.Top - SectionClass.Pad.Bottom), xformat)
-                    If s.Height > MapColorSize + 4 + SectionClass.Pad.Top + SectionClass.Pad.Bottom Then
+                    Using textBrush As New SolidBrush(SectionClass.textColor)
+                        g.DrawString(SectionClass.text, SectionClass.textfont, textBrush, New Rectangle(x + SectionClass.Pad.Left + MapColorSize + 4, y + SectionClass.Pad.Top, Me.Width - SectionClass.Pad.Right - SectionClass.Pad.Left - MapColorSize - 4, Me.Bottom - y - SectionClass.Pad.Top - SectionClass.Pad.Bottom), xformat)
+                    End Using
+                    If s.Height > MapColorSize + 4 Then
                         y += s.Height + SectionClass.Pad.Top + SectionClass.Pad.Bottom
 
                     Else
@@ -119,6 +129,7 @@ Friend Class GoAFTLegend
 
                     End If
                 End If
+                xformat.Dispose()
             Next
             Me.Height = y - Me.Top + 4
             Me.Width = maxwidth + maxwidth * 0.1
@@ -127,7 +138,9 @@ Friend Class GoAFTLegend
         If BorderShow Then
             ' Width - 1 and Height - 1 keep the 1-pixel right and bottom border edges inside the
             ' node's bounds.
-            g.DrawRectangle(New Pen(BorderColor, 1), Me.Left, Me.Top, Me.Width - 1, Me.Height - 1)
+            Using borderPen As New Pen(BorderColor, 1)
+                g.DrawRectangle(borderPen, Me.Left, Me.Top, Me.Width - 1, Me.Height - 1)
+            End Using
 
         End If
 
