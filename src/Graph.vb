@@ -429,6 +429,7 @@ Module Graph
                 ' and are skipped.
                 ptype = list.Item(idx).Substring(0, 2)
                 pValue = list.Item(idx).Substring(2, 6)
+                pComponent = ""
                 If list.Item(idx).Length > 8 Then pComponent = list.Item(idx).Substring(8)
                 If CInt(pValue) = oldval Then
                     '*** match
