@@ -203,11 +203,11 @@ Partial Friend Class GraphDataForm
 
                 End If
 
-                ' Accepted point counts run from 2 to 9999. IsNumeric admits decimals and CInt
-                ' rounds them half to even, so "1.5" becomes 2 and passes, while "9999.5" becomes
+                ' Accepted point counts run from 2 to 9999. IsNumeric admits decimals and they are
+                ' rounded half to even, so "1.5" becomes 2 and passes, while "9999.5" becomes
                 ' 10000 and fails.
                 If IsNumeric(cmb_PvSDataPoints.Text) Then
-                    If CInt(cmb_PvSDataPoints.Text) < 10000 And CInt(cmb_PvSDataPoints.Text) >= 2 Then
+                    If Math.Round(CDbl(cmb_PvSDataPoints.Text)) < 10000 And Math.Round(CDbl(cmb_PvSDataPoints.Text)) >= 2 Then
                         'OK
                     Else
                         ErrorProvider1SetError(cmb_PvSDataPoints, "Invalid Value")
@@ -281,7 +281,7 @@ Partial Friend Class GraphDataForm
                 End If
                 ' Same point-count rule as the PvS page: integers from 2 to 9999 after rounding.
                 If IsNumeric(cmb_SlurryDataPoints.Text) Then
-                    If CInt(cmb_SlurryDataPoints.Text) < 10000 And CInt(cmb_SlurryDataPoints.Text) >= 2 Then
+                    If Math.Round(CDbl(cmb_SlurryDataPoints.Text)) < 10000 And Math.Round(CDbl(cmb_SlurryDataPoints.Text)) >= 2 Then
                         'OK
                     Else
                         ErrorProvider1SetError(cmb_SlurryDataPoints, "Invalid Value")

@@ -91,6 +91,22 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' In the Graph Control's pump vs. system page, a point count typed past the integer range is
+    ' marked invalid as any other count out of 2 to 9999 is.
+    <Fact>
+    Public Sub HugePointCountIsMarkedInvalid()
+        TestProgram.SetUpProgram()
+        ' Window > Graph Results.
+        Dim dispatch As Reflection.MethodInfo = GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        dispatch.Invoke(FORMMDI, New Object() {FORMMDI.tb_Window_GraphResults, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_Window_GraphResults, FORMMDI.tb_Window_GraphResults.Links(0))})
+        Application.DoEvents()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .cmb_PvSDataPoints.Text = "99999999999"
+            Assert.Equal("Invalid Value", .ErrorProvider1.GetError(.cmb_PvSDataPoints))
+        End With
+    End Sub
+
     ' Opens the context menu of the profile page's first graph row, as a right click does, and
     ' clicks Text under its Parameter (0) or Units (1) item.
     Private Shared Sub PickFromGraphRowMenu(ByVal MenuItem As Integer, ByVal Text As String)
