@@ -606,8 +606,8 @@ Partial Friend Class GraphDataForm
                                 End If
                             End With
                         ' When the path has no common pipe index, the common pipe switches to the
-                        ' other end only if the cell still matches the current common tag.
-                        ElseIf .PipeTagCommon = GRD_ProfilePipes.TextMatrix(RowNum, ColNum) Then
+                        ' other end only if the cell no longer matches the current common tag.
+                        ElseIf .PipeTagCommon <> GRD_ProfilePipes.TextMatrix(RowNum, ColNum) Then
                             If .PipeTagFirst = .PipeTagCommon Then
                                 .PipeTagCommon = .PipeTagLast
                             Else
