@@ -112,7 +112,7 @@ Partial Friend Class GraphDataForm
                                 End If
                             End If
                         Else
-                            If .PipeTagCommon = CInt(GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col)) Then
+                            If .PipeTagCommon <> CInt(GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col)) Then
                                 If .PipeTagFirst = .PipeTagCommon Then
                                     .PipeTagCommon = .PipeTagLast
                                 Else
@@ -397,6 +397,7 @@ Partial Friend Class GraphDataForm
         Else
             ' then add it:
             TransOutFile.OpenFile(False, idx, False)
+            Try
             ' The dictionary constructor copies the entries, so the cache is not affected by
             ' later changes to TransOutFile's tables. The tag table maps a pipe tag to that
             ' pipe's position in the output file.
@@ -415,7 +416,9 @@ Partial Friend Class GraphDataForm
             TimeParams.StopTime = TransOutFile.GetStopTimeForData()
             TimeParams.TimeStep = TransOutFile.GetTimeStepForData()
             FORMGraph.GraphGrTransObj.TransOutInfoTransientInfo.Add(idx, TimeParams)
-            TransOutFile.CloseFile(False)
+            Finally
+                TransOutFile.CloseFile(False)
+            End Try
         End If
 
     End Sub
@@ -425,6 +428,7 @@ Partial Friend Class GraphDataForm
         If FORMGraph.GraphGrTransObj.TransOutInfoPipes.ContainsKey(idx) Then FORMGraph.GraphGrTransObj.TransOutInfoPipes.Remove(idx)
         If FORMGraph.GraphGrTransObj.PipeNumComputeSec.ContainsKey(idx) Then FORMGraph.GraphGrTransObj.PipeNumComputeSec.Remove(idx)
         If FORMGraph.GraphGrTransObj.TransOutInfoJcts.ContainsKey(idx) Then FORMGraph.GraphGrTransObj.TransOutInfoJcts.Remove(idx)
+        If FORMGraph.GraphGrTransObj.TransOutInfoPipeTransWHOutType.ContainsKey(idx) Then FORMGraph.GraphGrTransObj.TransOutInfoPipeTransWHOutType.Remove(idx)
         If FORMGraph.GraphGrTransObj.TransOutInfoTransientInfo.ContainsKey(idx) Then FORMGraph.GraphGrTransObj.TransOutInfoTransientInfo.Remove(idx)
 
     End Sub
@@ -476,6 +480,7 @@ Partial Friend Class GraphDataForm
             Return outstring
 
         Catch ex As Exception
+            Return "Error"
         End Try
     End Function
 
@@ -503,7 +508,8 @@ Partial Friend Class GraphDataForm
 
     ''' <summary>
     ''' Returns the tags from checklist that are missing from the scenario's cached pipe or
-    ''' junction table, for example "J4, J9". "Error" means an unsupported object type, which is
+    ''' junction table, for example "J4, J9". "Error" means an unsupported object type or an
+    ''' uncached scenario, which is
     ''' different from an empty string meaning all tags are present.
     ''' </summary>
     Public Function TransientOutInfoObjectCheck(ByVal ScenarioIDX As Integer, ByVal objectType As TransObjTypeEnum, ByVal checklist As List(Of Integer)) As String
@@ -538,7 +544,7 @@ Partial Friend Class GraphDataForm
             Return outstring
 
         Catch ex As Exception
-
+            Return "Error"
         End Try
     End Function
 
