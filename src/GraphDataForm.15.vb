@@ -189,6 +189,8 @@ Partial Friend Class GraphDataForm
             JctTemp(I).CopyMeFrom(JctObj(IVValveJunctionIndex), 5)    'NOTE: use ALL pieces option here since valve is a TEMP OBJECT
         Next I
 
+        On Error GoTo ErrorHandler
+
         FlowXUnits = cmb_PvSXUnits.Text
         PressureYUnits = cmb_PvSYUnits.Text
         ' UnitFlag is fixed at 1, so only the Case 1 branches of the unit selects below ever run.
@@ -431,6 +433,7 @@ Partial Friend Class GraphDataForm
         'SET BLANK TEXT TO ERASE CANCEL STATUS WINDOW
         Graph.FormGraphCancel.DisplayStatus("", True)
 
+        On Error GoTo 0
         'Restore to Original Values
         JctObj(JunctionIndex).CopyMeFrom(JctTempPump, 5)
         JctTempPump = Nothing
@@ -442,13 +445,18 @@ Partial Friend Class GraphDataForm
         Next I
 
         tempSolverStr = ""
+        returnVLVflowZERO = ErrorFlag
         SolveMod.RunSolver(SolveMod.runsolverEnum.runsolverGraph, ErrorFlag, tempSolverStr)
+        If Not ErrorFlag Then
+            ErrorFlag = returnVLVflowZERO
+        End If
 
         SolveMod.SortOutputByTag()
 
         Exit Sub
 
 L3141_NOT_USED:
+        On Error GoTo 0
         '11/16/2010 reset to default condition if cancelled
         tempCancelStr = "Please wait for data to be reset."
         Graph.FormGraphCancel.DisplayStatus("", True)

@@ -61,6 +61,7 @@ Partial Friend Class GraphDataForm
         Dim TempSng As Single
         Dim PumpCurveFound As Boolean
         Dim SolverMessage As String
+        Dim SweepError As Boolean
         ReDim ConstantOutputsList(MaxJctIndex)
 
         Dim ValveFound As Boolean
@@ -115,6 +116,8 @@ Partial Friend Class GraphDataForm
                 SavedJControlValve(j).CopyMeFrom(JctObj(Junct), 5)
             End With
         Next j
+
+        On Error GoTo ErrorHandlerExit
 
         TempFlowUnits = cmb_PvSXUnits.Text
         TempPressureUnits = cmb_PvSYUnits.Text
@@ -434,6 +437,7 @@ Partial Friend Class GraphDataForm
         End If
 
         Graph.FormGraphCancel.DisplayStatus("", True) 'Get rid of message.
+        On Error GoTo 0
         ' The modified pump and valves are put back, then the solver is rerun so the displayed
         ' output matches the unmodified model again.
         JctObj(PumpIndex).CopyMeFrom(NormalizedPump, 5)
@@ -449,7 +453,9 @@ Partial Friend Class GraphDataForm
             Next j
         End With
         SolverMessage = ""
+        SweepError = ErrorFlag
         SolveMod.RunSolver(SolveMod.runsolverEnum.runsolverGraph, ErrorFlag, SolverMessage)
+        If Not ErrorFlag Then ErrorFlag = SweepError
         SolveMod.SortOutputByTag()
 
         If Not PumpCurveFound Then
@@ -457,6 +463,7 @@ Partial Friend Class GraphDataForm
         Return ReturnList
 
 ReturnForCancel2:
+        On Error GoTo 0
         DBG = "Please wait for data to be reset."
         Graph.FormGraphCancel.DisplayStatus("", True)
         JctObj(PumpIndex).CopyMeFrom(NormalizedPump, 5)
@@ -473,7 +480,9 @@ ReturnForCancel2:
         End With
 
         SolverMessage = ""
+        SweepError = ErrorFlag
         SolveMod.RunSolver(SolveMod.runsolverEnum.runsolverGraph, ErrorFlag, SolverMessage)
+        If Not ErrorFlag Then ErrorFlag = SweepError
         ' The cancel path also unarchives output, in addition to rerunning the solver.
         COMPDATA.ScenarioMgr.UnarchiveOutput(1, False)
         SolveMod.SortOutputByTag()

@@ -112,6 +112,7 @@ Partial Friend Class GraphDataForm
         ' This snapshot of the junction is taken before its boundary values are overwritten. It is
         ' copied back at ExitLoc on success, on cancel, and on every path that jumps there.
         JctSaved.CopyMeFrom(JctObj(SystemJctNumber), 5)
+        On Error GoTo CatchLoc
 
         XUnits = cmb_SystemXUnits.Text
         YUnits = cmb_SystemYUnits.Text
@@ -608,6 +609,7 @@ Partial Friend Class GraphDataForm
 ' Every exit after validation passes through here to restore the junction, the results and the
 ' relaxation.
 ExitLoc:
+        On Error GoTo 0
         StatusPrefix = "Please wait for data to be reset. "
 
         FormGraphCancel.DisplayStatus("", True)

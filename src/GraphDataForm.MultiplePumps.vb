@@ -218,6 +218,7 @@ Partial Friend Class GraphDataForm
                 VC(JCtr).CopyMeFrom(JctObj(ValveTag), JctCopySubset.EntireJunction)
             End With
         Next
+        On Error GoTo ErrHandler
         SysFlowUnits = cmb_PvSXUnits.Text
         SysHeadUnits = cmb_PvSYUnits.Text
         ' Both parameters are fixed at 1, so only the psia and lbm/s branches of the Select Case
@@ -610,6 +611,7 @@ Partial Friend Class GraphDataForm
 
         TempS = ""
         Graph.FormGraphCancel.DisplayStatus(TempS, True)
+        On Error GoTo 0
 
         'Put back master junction data
         For PCtr = 1 To NumConfigs
@@ -640,6 +642,7 @@ Partial Friend Class GraphDataForm
         Exit Function
 
 ErrHandler2:
+        On Error GoTo 0
         Graph.FormGraphCancel.DisplayStatus("", True)
 
         'Put back master junction data
