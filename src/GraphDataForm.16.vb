@@ -242,6 +242,7 @@ Partial Friend Class GraphDataForm
 							AdjustedPumpScaling = PumpStationInfo(Stationindex).PumpStationPipingdP.GetInterpolatedValue(XDataLen * FlowCorrection, 1, True, False, 0)
 
 						Catch ex As Exception
+							ErrorFlag = True
 						End Try
 
 						' Corrected pressure is pump pressure less the station piping loss, both
@@ -296,6 +297,9 @@ Partial Friend Class GraphDataForm
 			End With
 
 			AORPORProc.FinalizePoints(PumpIndexSingle, PumpSpeed, False)
+			If ShowCorrectedCurves = True Then
+				AORPORProc.FinalizePoints(PumpIndexSingle, PumpSpeed, True)
+			End If
 
 			If ShowOriginalCurves = True And SystemCurve = True Then
 				Select Case PumpSpeed
