@@ -373,9 +373,10 @@ Partial Friend Class GraphDataForm
                     CurveExplanationString = CurveExplanationString & vbCr
                 End If
                 With FORMGraph
-                    ' Only the first NumIncrements solver points go into the original and
-                    ' corrected series. Later points exist only for the pump-station arrays.
-                    If Point <= NumIncrements Then
+                    ' Only the first NumIncrements solver points, plus the point at the end flow
+                    ' when it lies within the requested range, go into the original and corrected
+                    ' series. Later points exist only for the pump-station arrays.
+                    If Point <= NumIncrements Or (Point = NumIncrements + 1 And CurrFlow <= FlowEndOfCurve + PointIncrement / 2) Then
                         If ShowOriginalCurves Then
                             PumpTotalHead = PumpDHValue
                             TotalQ = CurrFlow
