@@ -183,6 +183,8 @@ Partial Class GraphDataForm
                     ' pressure and head in the conversions below.
                     StepDensity(Loop1) = PipeDensity(Loop1) * SystemData.Gravity * 0.0069444438888889
                     PumpSpeed1(Loop1) = GetPumpSpeedLocal(JctArray(Loop1), False)
+                    ' Each pump carries the same share, so its flow is the per-pump TempFlow used below.
+                    PumpFlowPercent(Loop1) = CSng(1.0 / PumpCount)
                 Next
 
                 If DoDetail Then
