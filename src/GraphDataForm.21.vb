@@ -103,7 +103,7 @@ Partial Friend Class GraphDataForm
                         End If
 
                         ' Up to five pumps are listed by number. With more, only the count is
-                        ' shown, so seven pumps give "for 7" followed by the translated word.
+                        ' shown, so seven pumps give "for 7 Compressor/Fans", with each word translated.
                         If nPumpParam <= 5 Then
                             TempGraphTitle = TempGraphTitle & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "for Compressor/Fans") & " " & ToSTR(JctObj(nJctID(1)).Number)
                             ' The first number is written before the loop so the rest follow as ",
@@ -112,7 +112,7 @@ Partial Friend Class GraphDataForm
                                 TempGraphTitle = TempGraphTitle & ", " & ToSTR(JctObj(nJctID(nLoop)).Number)
                             Next
                         Else
-                            TempGraphTitle = TempGraphTitle & " for " & ToSTR(nPumpParam) & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Compressor/Fans")
+                            TempGraphTitle = TempGraphTitle & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "for") & " " & ToSTR(nPumpParam) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Compressor/Fans")
                         End If
 
                         TempBottomTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(1, 0)) + " (" + cmb_PvSXUnits.Text + ")"
