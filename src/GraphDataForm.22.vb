@@ -23,6 +23,7 @@ Partial Friend Class GraphDataForm
             CorrLabel = ""
             MinLabel = ""
             CurvetLabel = " Curve"
+            Dim PumpLabel As String = PumpOrCompressor
 
             If SeriesName.Contains("COMPOSITE") Then
                 If SeriesName.Contains("FULL") Then
@@ -38,7 +39,7 @@ Partial Friend Class GraphDataForm
                 GRAPHICS.NumSetTitles(index + 1) = "Composite " & PumpOrCompressor & " Curve " & CorrLabel & MinLabel & "(All" & AllLabel & ")"
             ElseIf SeriesName.Contains("SYSTEM") Then
                 If SeriesName.Contains("CORRECTED") Then
-                    CorrLabel = ""
+                    CorrLabel = " Corrected"
                 End If
                 GRAPHICS.NumSetTitles(index + 1) = "System Curve" & CorrLabel
             ElseIf SeriesName.Contains("PUMPCORRECTIONLOSS") Then
@@ -88,7 +89,7 @@ Partial Friend Class GraphDataForm
                     If SeriesName.Contains("EFFICIENCY") Then
                         CorrLabel = ""
                         CurvetLabel = "Efficiency"
-                        PumpOrCompressor = ""
+                        PumpLabel = ""
                     End If
                     If SeriesName.Contains("FULL") Then AllLabel = " @ 100%"
                     If SeriesName.Contains("MIN") Then
@@ -111,9 +112,9 @@ Partial Friend Class GraphDataForm
                         SpeedChange = ""
                     End If
                     If LastNumPumpsInCurve = CurrentTagNum Then
-                        GRAPHICS.NumSetTitles(index + 1) = PumpOrCompressor & CurvetLabel & CorrLabel & " (J" & CStr(CurrentTagNum) & SpeedChange & AllLabel & MinLabel & ")"
+                        GRAPHICS.NumSetTitles(index + 1) = PumpLabel & CurvetLabel & CorrLabel & " (J" & CStr(CurrentTagNum) & SpeedChange & AllLabel & MinLabel & ")"
                     Else
-                        GRAPHICS.NumSetTitles(index + 1) = PumpOrCompressor & CurvetLabel & CorrLabel & " (J" & CStr(CurrentTagNum) & SpeedChange & AllLabel & MinLabel & ")"
+                        GRAPHICS.NumSetTitles(index + 1) = PumpLabel & CurvetLabel & CorrLabel & " (J" & CStr(CurrentTagNum) & SpeedChange & AllLabel & MinLabel & ")"
                     End If
                 Else
                     GRAPHICS.NumSetTitles(index + 1) = FORMGraph.GRA_Data.Series(index).LegendText
