@@ -254,7 +254,7 @@ Partial Friend Class GraphDataForm
 							ElseIf ToUpperAFT(Y2AxisPlotListItemIDX.Name).Contains("OUTLET") Then
 								JctGrTypeString = ", Sta. " & j.ToString & " (Outlet)"
 							Else
-								JctGrTypeString = ", Sta. " & Y2AxisPlotListItemIDX.Name.Substring(Y2AxisPlotListItemIDX.Name.IndexOf(Convert.ToChar(9)) + 2)
+								JctGrTypeString = ", Sta. " & Y2AxisPlotListItemIDX.Name.Substring(Y2AxisPlotListItemIDX.Name.IndexOf(Convert.ToChar(9)) + 1)
 							End If
 							GRAPHICS.NumSetTitles(ScenarioCounter) = PipeTransOutputParams(cmb_TransientPipeParametersY2.AFTListSelectedValue).HeaderNoUnits & " - P" & n & " " & JctGrTypeString
 							If ScenarioIDXsExisting.Count > 1 Then GRAPHICS.NumSetTitles(ScenarioCounter) = COMPDATA.ScenarioMgr.Scenario(ScenarioIdx).Name & " - " & GRAPHICS.NumSetTitles(ScenarioCounter)
@@ -265,15 +265,17 @@ Partial Friend Class GraphDataForm
 							GRAPHICS.NumSetTitles(ScenarioCounter + 1) = MinDesignAlertDescriptionY2
 							FORMGraph.GRA_Data.Series(ScenarioCounter - 1).Visible = SwitchIn(1)
 							FORMGraph.GRA_Data.Series(ScenarioCounter).Visible = SwitchIn(1)
-							ScenarioCounter += 1
+							ScenarioCounter = ScenarioCounter + 2
 						Else
 							If MaxDesignAlertExistsY2 Then
 								GRAPHICS.NumSetTitles(ScenarioCounter) = MaxDesignAlertDescriptionY2
 								FORMGraph.GRA_Data.Series(ScenarioCounter - 1).Visible = SwitchIn(1)
+								ScenarioCounter += 1
 							End If
 							If MinDesignAlertExistsY2 Then
 								GRAPHICS.NumSetTitles(ScenarioCounter) = MinDesignAlertDescriptionY2
 								FORMGraph.GRA_Data.Series(ScenarioCounter - 1).Visible = SwitchIn(1)
+								ScenarioCounter += 1
 							End If
 						End If
 					End If
@@ -393,15 +395,17 @@ Partial Friend Class GraphDataForm
 							GRAPHICS.NumSetTitles(ScenarioCounter + 1) = MinDesignAlertDescriptionY2
 							FORMGraph.GRA_Data.Series(ScenarioCounter - 1).Visible = SwitchIn(1)
 							FORMGraph.GRA_Data.Series(ScenarioCounter).Visible = SwitchIn(1)
-							ScenarioCounter += 1
+							ScenarioCounter = ScenarioCounter + 2
 						Else
 							If MaxDesignAlertExistsY2 Then
 								GRAPHICS.NumSetTitles(ScenarioCounter) = MaxDesignAlertDescriptionY2
 								FORMGraph.GRA_Data.Series(ScenarioCounter - 1).Visible = SwitchIn(1)
+								ScenarioCounter += 1
 							End If
 							If MinDesignAlertExistsY2 Then
 								GRAPHICS.NumSetTitles(ScenarioCounter) = MinDesignAlertDescriptionY2
 								FORMGraph.GRA_Data.Series(ScenarioCounter - 1).Visible = SwitchIn(1)
+								ScenarioCounter += 1
 							End If
 						End If
 					End If
