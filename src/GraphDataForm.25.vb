@@ -32,7 +32,6 @@ Partial Friend Class GraphDataForm
         Dim FlowPathCriterion As GlobalMod.GraphProfileEnum
 
         'Ensure data skipping goes back to one (for now)
-        chk_ProfileSteadyState.Checked = True
         ' Starting from 1 makes the thinning test below use the full point count on each call,
         ' rather than building on the step left by a previous graph.
         skipdata = 1
@@ -254,7 +253,7 @@ Partial Friend Class GraphDataForm
                     .NumStaticPlots = 0
                     If cmb_ProfileMaxMin.SelectedIndex > 0 Then     'max and/or min were selected
                         Select Case cmb_ProfileMaxMin.SelectedIndex
-                            Case 0      'max and min
+                            Case 1      'max and min
                                 NumGroups += 2
                                 .NumProfilePlots = NumGroups
                                 For i = 1 To NumGroups
@@ -349,7 +348,7 @@ Partial Friend Class GraphDataForm
                                             .PipeTagCommon = .PipeTagFirst
                                         End If
                                     End If
-                                ElseIf .PipeTagCommon = CInt(GRD_ProfilePipes.TextMatrix(entry.Item1, 3)) Then
+                                ElseIf .PipeTagCommon <> CInt(GRD_ProfilePipes.TextMatrix(entry.Item1, 3)) Then
                                     If .PipeTagFirst = .PipeTagCommon Then
                                         .PipeTagCommon = .PipeTagLast
                                     Else
@@ -367,7 +366,7 @@ Partial Friend Class GraphDataForm
                     .NumStaticPlots = 0
                     If cmb_ProfileMaxMin.SelectedIndex > 0 Then    'max and/or min were selected
                         Select Case cmb_ProfileMaxMin.SelectedIndex
-                            Case 0      'max and min
+                            Case 1      'max and min
                                 NumGroups = 2 * NumGroups
                                 .NumProfilePlots = NumGroups
                                 j = 0
@@ -494,10 +493,10 @@ Partial Friend Class GraphDataForm
                 If Me.chk_ProfileSteadyState.Checked = True Then
                     .GraphGrTransObj.ProfilePlots.Add(ParamValEnum.paramValSteadyState)
                 End If
-                .GraphGrTransObj.ProfilePlotMaxDesignAlert = True
-                .GraphGrTransObj.ProfilePlots.Add(ParamValEnum.paramValDesignAlertMax)
-                .GraphGrTransObj.ProfilePlotMinDesignAlert = True
-                .GraphGrTransObj.ProfilePlots.Add(ParamValEnum.paramValDesignAlertMin)
+                .GraphGrTransObj.ProfilePlotMaxDesignAlert = (chk_ProfileDesignAlerts.CheckState = CheckState.Checked)
+                If .GraphGrTransObj.ProfilePlotMaxDesignAlert Then .GraphGrTransObj.ProfilePlots.Add(ParamValEnum.paramValDesignAlertMax)
+                .GraphGrTransObj.ProfilePlotMinDesignAlert = (chk_ProfileDesignAlerts.CheckState = CheckState.Checked)
+                If .GraphGrTransObj.ProfilePlotMinDesignAlert Then .GraphGrTransObj.ProfilePlots.Add(ParamValEnum.paramValDesignAlertMin)
                 'to allow for Badges, DR Type, and safety factors on profile plots, these plot ID's would need to be added.
 
                 .GraphGrTransObj.NumProfilePlots = .GraphGrTransObj.ProfilePlots.Count - 1
@@ -506,13 +505,13 @@ Partial Friend Class GraphDataForm
                     ErrorFlag = True
                     error_string = "You need to select a Parameter (Max/Min, Animation, Steady-State) to show a graph."
                     MsgBoxtoErrorMsg(error_string, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
-                    If CalcNumPlotsOnly = True Then Exit Sub
+                    If CalcNumPlotsOnly = True Then GlobalMod.TransOutFile.CloseFile(False) : Exit Sub
                     GoTo CleanUp
                 End If
 
                 ' In count-only mode this returns after the first scenario's plot list is built,
                 ' which is enough because the list is the same for every scenario.
-                If CalcNumPlotsOnly = True Then Exit Sub
+                If CalcNumPlotsOnly = True Then GlobalMod.TransOutFile.CloseFile(False) : Exit Sub
 
                 .GraphGrTransObj.PlotProfile(0, 0, True, Nothing, 0)
             End With
