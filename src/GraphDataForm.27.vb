@@ -74,8 +74,8 @@ Partial Friend Class GraphDataForm
                         Flow = GlobalMod.PipeObj(GlobalMod.JctObj(JctIndex).PipeIndex(2)).OutputFlowPipe
                         FlowHigh = Flow * 1.1
                         FlowLow = Flow * 0.9
-                        G1 = SOLVMOD2.CompressorDP(JctIndex, FlowHigh, True, -1, Speed, False, -1)
-                        G2 = SOLVMOD2.CompressorDP(JctIndex, FlowLow, True, -1, Speed, False, -1)
+                        G1 = SOLVMOD2.CompressorDP(JctIndex, FlowHigh, True, Speed, False, False, -1)
+                        G2 = SOLVMOD2.CompressorDP(JctIndex, FlowLow, True, Speed, False, False, -1)
                         dError = (G1 - G2) / (FlowHigh - FlowLow)
 
                     End If
@@ -517,10 +517,11 @@ Partial Friend Class GraphDataForm
                             For LBoxCount = 0 To .Items.Count - 1
                                 NumMatching = NumMatching + 1
                                 If .GetItemChecked(LBoxCount) Then
-                                    ' The checked item's list position plus one is used as the
-                                    ' PumpData index. For total head the end flows are summed, so
+                                    ' The checked item's tag is used to find the PumpData
+                                    ' index. For total head the end flows are summed, so
                                     ' two pumps ending at 500 and 300 give 800.
-                                    EndFlow = EndFlow + PumpData(NumMatching).FlowEndOfCurve
+                                    PumpDataIndex = GetPumpDataIndexFromJctTag(.Items(LBoxCount).Value)
+                                    EndFlow = EndFlow + PumpData(PumpDataIndex).FlowEndOfCurve
                                 End If
                             Next
                         End With
@@ -533,7 +534,8 @@ Partial Friend Class GraphDataForm
                                 If .GetItemChecked(LBoxCount) Then
                                     ' Total efficiency takes only the first checked pump's end
                                     ' flow.
-                                    EndFlow = EndFlow + PumpData(NumMatching).FlowEndOfCurve
+                                    PumpDataIndex = GetPumpDataIndexFromJctTag(.Items(LBoxCount).Value)
+                                    EndFlow = EndFlow + PumpData(PumpDataIndex).FlowEndOfCurve
                                     Exit For
                                 End If
                             Next
