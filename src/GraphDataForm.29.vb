@@ -147,7 +147,7 @@ Partial Friend Class GraphDataForm
     ''' <summary>
     ''' This handler serves all three animation buttons, but only the Output and Solver buttons have
     ''' a branch, so choosing None leaves the lists and DirtySet as they are. CheckedChanged is also
-    ''' raised for the button that loses its check, and neither branch tests Checked.
+    ''' raised for the button that loses its check; only the Solver branch tests Checked.
     ''' </summary>
     Private Sub OPT_ParameterGradelineCheckedChanged(sender As Object, e As EventArgs) Handles OPT_GradelineAnimateNone.CheckedChanged, OPT_GradelineAnimateSolver.CheckedChanged, OPT_GradelineAnimateOutput.CheckedChanged
 
@@ -249,7 +249,7 @@ Partial Friend Class GraphDataForm
             DirtySet = True
         End If
 
-        If sender Is OPT_GradelineAnimateSolver Then 'Animate selected Profiles
+        If sender Is OPT_GradelineAnimateSolver AndAlso OPT_GradelineAnimateSolver.Checked Then 'Animate selected Profiles
             PipeReset = False
 
 
