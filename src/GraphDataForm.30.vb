@@ -33,10 +33,10 @@ Partial Friend Class GraphDataForm
             ReDim BoolSelected(MaxPipeIndex)
             With chklst_GradelinePipes
                 For i = 0 To .Items.Count - 1
-                    ' A Value outside 0 to MaxPipeIndex throws here. It is swallowed so that item
-                    ' is skipped and the rest of the snapshot is still taken.
+                    ' A Value outside 0 to MaxPipeIndex is not stored here; any throw is swallowed
+                    ' so that item is skipped and the rest of the snapshot is still taken.
                     Try
-                        If BoolSelected.Length > chklst_ProfilePipes.Items(i).Value Then _
+                        If BoolSelected.Length > chklst_GradelinePipes.Items(i).Value Then _
                            BoolSelected(chklst_GradelinePipes.Items(i).Value) = .GetItemChecked(i)
                     Catch ex As Exception
                     End Try
