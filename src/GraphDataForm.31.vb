@@ -100,10 +100,10 @@ Partial Friend Class GraphDataForm
             ' Defaults are filled only into empty boxes, so user-entered times survive toggling
             ' the options. They are converted from TransientControl.TimeUnits into the unit
             ' currently shown in cmb_XTSXUnits.
-            txt_XTSTimeRangeStart.Text = ToSTR(TransientControl.StartTimeSeconds * GetConversionFactor(UnitCODES.TimeUnits, TransientControl.TimeUnits, cmb_XTSXUnits.Text))
+            txt_XTSTimeRangeStart.Text = ToSTR(TransientControl.StartTime * GetConversionFactor(UnitCODES.TimeUnits, TransientControl.TimeUnits, cmb_XTSXUnits.Text))
         End If
         If String.IsNullOrEmpty(txt_XTSTimeRangeStop.Text) Then
-            txt_XTSTimeRangeStop.Text = ToSTR(TransientControl.StopTimeSeconds * GetConversionFactor(UnitCODES.TimeUnits, TransientControl.TimeUnits, cmb_XTSXUnits.Text))
+            txt_XTSTimeRangeStop.Text = ToSTR(TransientControl.StopTime * GetConversionFactor(UnitCODES.TimeUnits, TransientControl.TimeUnits, cmb_XTSXUnits.Text))
         End If
         Call ValidateMe()
     End Sub
