@@ -465,8 +465,7 @@ Partial Friend Class CostDatabaseForm
     End Sub
     ''' <summary>
     ''' Returns the fitting/loss index from the selected node's tag, or -1 when the tag has no "I".
-    ''' A node must be selected. The count passed to RightX is the position of the first "I", which
-    ''' equals the number of characters ahead of it.
+    ''' A node must be selected. RightX starts just after the first "I".
     ''' </summary>
     Private Function GetAddLossIndex() As Integer
         Dim SearchStr As String
@@ -477,7 +476,7 @@ Partial Friend Class CostDatabaseForm
         If PrefixLength = -1 Then
             IData = -1
         Else
-            IData = CommonNumbers.CInteger(CommonStrings.RightX(SearchStr, PrefixLength), False)
+            IData = CommonNumbers.CInteger(CommonStrings.RightX(SearchStr, PrefixLength + 1), False)
         End If
         Return IData
     End Function
@@ -708,6 +707,7 @@ Partial Friend Class CostDatabaseForm
         'Open the engineering database file to the junctions section.
         FileNumber = FreeFile
         FileOpen(FileNumber, Me.EngineeringDBFilename, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        If Not GlobalMod.EXE_Mode Then On Error GoTo CloseAddLossFile
 
 
         'Find and position the marker at the beginning of the object-specific section.
@@ -743,6 +743,11 @@ Partial Friend Class CostDatabaseForm
 
         'Close the database file whether or not a read error occurred.
         FileClose(FileNumber)
+        Exit Sub
+
+CloseAddLossFile:
+        FileClose(FileNumber)
+        Throw Err.GetException()
     End Sub
 
     ''' <summary>
