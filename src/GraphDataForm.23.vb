@@ -351,9 +351,7 @@ Partial Friend Class GraphDataForm
 						If ScenarioIDXsExisting.Count > 1 Then GRAPHICS.NumSetTitles(ScenarioCounter) = COMPDATA.ScenarioMgr.Scenario(ScenarioIdx).Name & " - " & GRAPHICS.NumSetTitles(ScenarioCounter)
 						ScenarioCounter += 1
 					Next
-					' This reads the switches from the transient pipe alert check box tag, the
-					' same as the pipe case.
-					SwitchIn = CType(CHK_TransientPipeDesignAlerts.Tag, Boolean())
+					SwitchIn = CType(chk_TransientJunctionsDesignAlerts.Tag, Boolean())
 					If MaxDesignAlertExistsY1 And MinDesignAlertExistsY1 Then
 						GRAPHICS.NumSetTitles(ScenarioCounter) = MaxDesignAlertDescriptionY1
 						GRAPHICS.NumSetTitles(ScenarioCounter + 1) = MinDesignAlertDescriptionY1

@@ -106,7 +106,7 @@ Partial Friend Class GraphDataForm
         cmb_TransientJunctionsY2Units.AFTListSetSelectedItem(param.Y2Units, True)
 
         chk_TransientJunctionsDesignAlerts.Checked = param.Y1DesignAlerts Or param.Y2DesignAlerts
-        CHK_TransientPipeDesignAlerts.Tag = {param.Y1DesignAlerts, param.Y2DesignAlerts}
+        chk_TransientJunctionsDesignAlerts.Tag = {param.Y1DesignAlerts, param.Y2DesignAlerts}
     End Sub
     Public Sub SetComboBoxesTransientPipe(param As GraphMultiParms)
         cmb_TransientPipeParameters.AFTListSetSelectedItem(param.Y1, True)
