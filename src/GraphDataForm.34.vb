@@ -356,7 +356,7 @@ Partial Class GraphDataForm
                                 End If
                                 If ChildList(i).GraphAxisY2.Title.Tag Is Nothing Then
                                     'do nothing not created
-                                ElseIf Not ChildList(i).GraphAxisY2.Title.Tag.ToString = FORMGraph.GraphAxisY2.Title.Text Then
+                                ElseIf Not ChildList(i).GraphAxisY2.Title.Tag.ToString = ChildList(i).GraphAxisY2.Title.Text Then
                                     'Changed
                                     format.FormatChildList(i - 1).KeepY2 = ChildList(i).GraphAxisY2.Title.Text
                                 End If
@@ -524,7 +524,7 @@ Partial Class GraphDataForm
                                 ' empty list.
                                 If i = 0 Then
                                     formatChild = NewFormat
-                                Else
+                                ElseIf formatChild IsNot Nothing Then
                                     formatChild.FormatChildList.Add(NewFormat)
                                 End If
                             End If
@@ -589,7 +589,7 @@ Partial Class GraphDataForm
         ' panels are set back to it.
         If Me.Modal Then
             'Don't try to multisegment this tab/panel
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.Control), e.Graphics.ClipBounds)
+            e.Graphics.FillRectangle(SystemBrushes.Control, e.Graphics.ClipBounds)
 
             For Each c As Control In tab.Controls
                 If TypeOf c Is Panel Then
