@@ -70,7 +70,7 @@ Partial Friend Class GraphDataForm
                 Dim newHeight As Integer
                 newWidth = Me.Width + 6
                 If ctrl Is Nothing Then
-                    newWidth = pnlBottom.Top
+                    newWidth = Me.Width + 6
                     newHeight = Me.Height - 42 + 2
 
                     pnlBottom.Height = 42
@@ -398,7 +398,7 @@ pastcalc:
 
             End If
         Catch ex As Exception
-
+            COMMON.ShowMessage(ex, Me, "")
 
         Finally
             FORMMDI.GraphList.GraphProcessEnd(False, False)
