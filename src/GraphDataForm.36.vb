@@ -59,10 +59,9 @@ Partial Friend Class GraphDataForm
         lst_PFAPipeStationSelected.SelectedIndex = -1
 
         ' The tag must be a string of at least two characters, or Substring throws. A "px" tag
-        ' only disables the transient add button and leaves the PFA add button in its previous
-        ' state.
+        ' disables the PFA add button.
         If e.Node.Tag.Substring(0, 2) = "px" Then
-            btn_TransientPipeSelectAddPipe.Enabled = False
+            btn_PFAPipeStationSelectAdd.Enabled = False
         Else
 
             ' Tags starting "po" that are six characters or shorter cannot be added. Any other tag
@@ -422,8 +421,8 @@ Partial Friend Class GraphDataForm
                 If chk_PvSShowIndividualPumpCurves.Enabled Then
                     If chk_PvSShowIndividualPumpCurves.Visible Then
                     Else
-                        chk_PvSShowIndividualPumpCurves.Visible = False
-                        lbl_PvSShowIndividualPumpCurves.Visible = False
+                        chk_PvSShowIndividualPumpCurves.Visible = True
+                        lbl_PvSShowIndividualPumpCurves.Visible = True
                     End If
                 Else
                     If chk_PvSShowIndividualPumpCurves.Visible Then
