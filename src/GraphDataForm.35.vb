@@ -499,7 +499,7 @@ pastcalc:
 
             frmF.Top = chklst_Forces.PointToScreen(New Point(0, 0)).Y - 160 - 8
 
-            frmF.Left = PointToScreen(Location).X + Width - frmF.Width - 5
+            frmF.Left = PointToScreen(New Point(0, 0)).X + Width - frmF.Width - 5
         End If
         AddHandler frmF.Deactivate, AddressOf frmFLostFocus
 

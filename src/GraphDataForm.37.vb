@@ -103,7 +103,7 @@ Partial Friend Class GraphDataForm
             ' screen.
             SSForm.StartPosition = FormStartPosition.Manual
             SSForm.Top = PointToScreen(New System.Drawing.Point(0, 0)).Y
-            SSForm.Left = PointToScreen(Location).X - SSForm.Width
+            SSForm.Left = PointToScreen(New System.Drawing.Point(0, 0)).X - SSForm.Width
             If SSForm.Top < 0 Then SSForm.Top = 0
             If SSForm.Left < 0 Then SSForm.Left = 0
         End If
