@@ -384,6 +384,7 @@ ChooseJcts:
                 List1.Visible = True
             End If
         End With
+        form.Dispose()
         Exit Sub
 
 ChoosePipes:
@@ -435,6 +436,7 @@ ChoosePipes:
                 List1.Visible = True
             End If
         End With
+        formP.Dispose()
         Exit Sub
 
     End Sub '
