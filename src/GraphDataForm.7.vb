@@ -252,10 +252,10 @@ Partial Friend Class GraphDataForm
             If ObjNum <> chklst_XTSObjects.CheckedItems(ii).value Then
                 OtherMaxExists = False
                 OtherMinExists = False
-                If MaxObjArrayCombo = COMPDATA.objtypesEnum.objtypePipe Then
+                If MaxObjArrayCombo = COMPDATA.objtypesEnum.objtypePipeTransient Then
                     index1 = PipeIndexFromTag(chklst_XTSObjects.CheckedItems(ii).value)
-                    OtherMaxExists = PipeObj(index1).DesignAlertExists_FathomArrow(PrnCode, GlobalMod.MaxMinEnum.MaxFlag, t, "")
-                    OtherMinExists = PipeObj(index1).DesignAlertExists_FathomArrow(PrnCode, GlobalMod.MaxMinEnum.MinFlag, tMin, "")
+                    OtherMaxExists = PipeObj(index1).DesignAlertExists_FathomArrow(ConvertPipeOutputParametersGraphProfileEnum(PrnCode), GlobalMod.MaxMinEnum.MaxFlag, t, "")
+                    OtherMinExists = PipeObj(index1).DesignAlertExists_FathomArrow(ConvertPipeOutputParametersGraphProfileEnum(PrnCode), GlobalMod.MaxMinEnum.MinFlag, tMin, "")
                 Else
                     index1 = JctIndexFromTag(chklst_XTSObjects.CheckedItems(ii).value)
                     OtherMaxExists = JctObj(index1).DesignAlertExists_FathomArrow(MaxObjArrayCombo, PrnCode, GlobalMod.MaxMinEnum.MaxFlag, t, "")
@@ -275,7 +275,7 @@ Partial Friend Class GraphDataForm
                 ' the warning is shown at most once per call.
                 If DifferentMaxDesignAlertYExists And chk_XTSDesignAlerts.Checked Then
                     DATextM1.Clear()
-                    If MaxObjArrayCombo = COMPDATA.objtypesEnum.objtypePipe Then
+                    If MaxObjArrayCombo = COMPDATA.objtypesEnum.objtypePipeTransient Then
                         DATextM1.Append("Cannot cross-plot design alerts when there are multiple Pipes with different design alert values. Pipes " & ToSTR(PipeObj(ObjIndex).Number) & " and " & ToSTR(PipeObj(index1).Number) & " have different values for " & ParameterText & ".")
                         COMMON.ShowMessage(DATextM1.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                         chk_XTSDesignAlerts.CheckState = Windows.Forms.CheckState.Unchecked
