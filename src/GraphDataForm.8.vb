@@ -86,9 +86,9 @@ Partial Friend Class GraphDataForm
 
             Case Else
                 x = List1
-                ' In this mode the reference unit is taken from the last checked item, not from
-                ' the selected one. The loop below still skips the selected index.
-                ik = List1.CheckedItems(List1.CheckedItems.Count - 1).Value
+                ' In this mode the reference unit is also taken from the selected item. The loop
+                ' below skips the selected index.
+                ik = List1.SelectedItem.Value
                 'uses UnitType instead of InputType
                 SelectedInputType = PipeOutputParams(PipeProfileParameters(ik).InletPipeOutputType).UnitType
                 ' Walking by index and unchecking in place is fine here, because the loop does not
