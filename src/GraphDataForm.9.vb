@@ -241,7 +241,7 @@ Partial Friend Class GraphDataForm
 				PipeQFromTransientData2 = 0
 			End If
 			' With no usable flow, start from the end whose pipe has its upstream label at the
-			' free junction, otherwise from end 0. The first pipe is marked as running forward.
+			' free junction, otherwise from end 0. The first pipe's direction follows its labels.
 			If PipeQFromTransientData1 = 0 And PipeQFromTransientData2 = 0 Then
 				If PipeObj(PipeIndex1).UpstreamJctLabel = ConnectingJunctions(0) Then
 					PipePathTagsOrdered(1) = EndPointPipes(0)
@@ -264,8 +264,8 @@ Partial Friend Class GraphDataForm
 					JctPathTagsOrdered(1) = ConnectingJunctions(0)
 					PipePathTagsOrdered(SelectedPipeTags.Count) = EndPointPipes(1)
 					JctPathTagsOrdered(SelectedPipeTags.Count + 1) = ConnectingJunctions(1)
-					PipeFlowDirections(1) = 1
-					NextJctLabel = PipeObj(PipeIndex1).DownstreamJctLabel
+					PipeFlowDirections(1) = -1
+					NextJctLabel = PipeObj(PipeIndex1).UpstreamJctLabel
 				End If
 			Else
 				' Start from the end where flow enters the path. The first pipe gets -1 when the

@@ -69,6 +69,40 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' A profile path of two pipes drawn out from the middle tank, with no flow in them, is one
+    ' continuous path: the Graph Control orders it from one free end to the other.
+    <Fact>
+    Public Sub PathOfPipesDrawnOutwardIsContinuous()
+        TestProgram.SetUpProgram()
+        For Each x As Integer In {100, 500, 900}
+            FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, x, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Next
+        For Each toJct As Integer In {1, 3}
+            MaxPipeIndex = MaxPipeIndex + 1
+            ReDim Preserve PipeObj(MaxPipeIndex)
+            PipeObj(MaxPipeIndex) = New CPipe
+            With PipeObj(MaxPipeIndex)
+                .PipeIndex = MaxPipeIndex
+                .ScenarioName = ScenarioMgr.CurrentPathName
+                .Number = FindAvailPipeNum(-1)
+                .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+                FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+                .GoPipe.RealLink.AddPoint(New Drawing.PointF(JctObj(2).CenterX, JctObj(2).CenterY))
+                .GoPipe.RealLink.AddPoint(New Drawing.PointF(JctObj(toJct).CenterX, JctObj(toJct).CenterY))
+            End With
+        Next
+        AutoConnectAll(False)
+        Try
+            Dim pipes As New List(Of Integer) From {PipeObj(1).Number, PipeObj(2).Number}
+            Dim ordered As List(Of Integer) = Nothing, jcts As List(Of Integer) = Nothing, message As String = Nothing
+            FORMGraphData.FindFlowPath(pipes, ordered, jcts, message)
+            Assert.Equal("", message)
+            Assert.Equal({JctObj(1).Number, JctObj(2).Number, JctObj(3).Number}, jcts.Skip(1).Take(3).ToArray())
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' Graph List > Add to Graph List, given its name: after the model is saved and opened again
     ' the graph is back in the Graph List, in its folder.
     <Fact>
