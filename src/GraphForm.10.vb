@@ -29,6 +29,7 @@ Partial Friend Class GraphForm
 
     AddHandler GraphGraphset.PropertiesChanged, AddressOf GraphPropertiesChanged
     b = New System.Drawing.Bitmap(FORMMenus.tb_Window_GraphResults.Image)
+    b.Dispose()
     clear(False)
 
     ' The toolbar is shown only when this control sits inside a GraphTilerGraphUC.
@@ -441,10 +442,10 @@ Partial Friend Class GraphForm
               If selectNode AndAlso ser.Points.Count > 0 Then
                 lastVal = ser.Points(ser.Points.Count - 1).NumericalArgument
                 If lastVal > mj1 Then mj1 = lastVal
-                If lastVal < mj3 Then mj3 = mn1
+                If lastVal < mj3 Then mj3 = lastVal
                 lastVal = ser.Points(ser.Points.Count - 1).Values(0)
                 If lastVal > mj2 Then mj2 = lastVal
-                If lastVal < mn2 Then mn2 = mn1
+                If lastVal < mn2 Then mn2 = lastVal
               End If
             Catch ex As Exception
             End Try
@@ -497,7 +498,7 @@ Partial Friend Class GraphForm
               pnid = 0
               lstData.Nodes.Add(nd1)
             End If
-            psid = psid + 1
+            If selectNode Then psid = psid + 1
           Next SeriesIDX
 
         End If
