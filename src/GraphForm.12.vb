@@ -238,8 +238,9 @@ Partial Friend Class GraphForm
             End If
         Next
 
-        ' The width is the widest image and the height is the sum of the heights; for example,
-        ' 800x300 and 600x200 give 800x500. A narrower image leaves white to its right.
+        ' The width is the widest image and the height is the sum of the heights plus one pixel
+        ' per gap; for example, 800x300 and 600x200 give 800x501. A narrower image leaves white to its right.
+        totalHeight += images.Count - 1
         Dim destImage As Bitmap = New Bitmap(imgWidth, totalHeight)
         Dim destGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(destImage)
         Dim whiteBrush As New SolidBrush(Color.White)
@@ -252,6 +253,8 @@ Partial Friend Class GraphForm
             CurrentPosY += Image.Height + 1
         Next
 
+        whiteBrush.Dispose()
+        destGraphics.Dispose()
         Return destImage
     End Function
 
@@ -549,9 +552,9 @@ Partial Friend Class GraphForm
             Else
                 e.Graphics.Clear(GraphHighlightcolor)
             End If
-            ' This leaves a 4 pixel colored border; a 300 by 200 clip gets a 292 by 192 white
+            ' This leaves a 4 pixel colored border; a 300 by 200 panel gets a 292 by 192 white
             ' fill.
-            e.Graphics.FillRectangle(Brushes.White, 4, 4, clip.Width - 8, clip.Height - 8)
+            e.Graphics.FillRectangle(Brushes.White, 4, 4, pnlMultiGraph.ClientSize.Width - 8, pnlMultiGraph.ClientSize.Height - 8)
 
         Else
             e.Graphics.FillRectangle(Brushes.White, e.ClipRectangle)
