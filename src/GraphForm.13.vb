@@ -5,6 +5,8 @@ Imports System.Windows.Forms
 Partial Friend Class GraphForm
     Inherits System.Windows.Forms.UserControl
 
+    Private Shared ReadOnly PointLabelFont As New Font("Consolas", 9, FontStyle.Regular)
+
     Private Sub lstData_AfterSelect(ByVal sender As Object,
        ByVal e As System.Windows.Forms.TreeViewEventArgs) _
         Handles lstData.AfterSelect
@@ -58,7 +60,7 @@ Partial Friend Class GraphForm
                 ' Tag = Pt below is the identity that lstData_AfterSelect and
                 ' lstData_NodeMouseClick compare against.
                 CurrentPointAnnotation = Pt.Annotations.AddTextAnnotation("temp", sInfoString)
-                CurrentPointAnnotation.Font = New Font("Consolas", 9, FontStyle.Regular)
+                CurrentPointAnnotation.Font = PointLabelFont
                 CurrentPointAnnotation.Padding.All = 8
                 CurrentPointAnnotation.AutoSize = True
                 CurrentPointAnnotation.TextAlignment = StringAlignment.Near
@@ -89,9 +91,9 @@ Partial Friend Class GraphForm
                     GraphAxisY.VisualRange.MaxValue = Pt.Values(0) + dblRangeY / 2
                 End If
 
-                ' Picks the callout angle from where the point lies relative to half the visible X
-                ' span and the centre of the visible Y range.
-                If Pt.NumericalArgument < dblRangeX / 2 Then
+                ' Picks the callout angle from where the point lies relative to the centre of the
+                ' visible X range and the centre of the visible Y range.
+                If Pt.NumericalArgument < GraphAxisX.VisualRange.MaxValue - dblRangeX / 2 Then
 
                     If Pt.Values(0) < GraphAxisY.VisualRange.MaxValue - dblRangeY / 2 Then
                         relPos.Angle = 35
@@ -253,7 +255,7 @@ Lb1:
                 Else
                     cc.LabelElement.Text = FormatAnnotText(ss(0).Trim(), ss(2).Trim(), "", "", ss(1), ss(3))
                 End If
-                cc.LabelElement.Font = New Font("Consolas", 9, FontStyle.Regular)
+                cc.LabelElement.Font = PointLabelFont
                 cg.HeaderElement.Text = ""
             Next
 

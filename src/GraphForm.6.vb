@@ -133,7 +133,7 @@ Partial Friend Class GraphForm
         End If
 
         CurrentPointAnnotation = pt.Annotations.AddTextAnnotation("temp", str)
-        CurrentPointAnnotation.Font = New Font("Consolas", 9, FontStyle.Regular)
+        CurrentPointAnnotation.Font = PointLabelFont
         CurrentPointAnnotation.Padding.All = 8
         CurrentPointAnnotation.AutoSize = True
         CurrentPointAnnotation.TextAlignment = StringAlignment.Near
