@@ -197,6 +197,7 @@ Partial Class GraphForm
                 formatSeries.StartPosition = FormStartPosition.CenterScreen
                 formatSeries.SetSeries(GRA_Data)
                 formatSeries.ShowDialog()
+                formatSeries.Dispose()
             Case item Is tb_Gr_FmtTitle
                 SetupFormatMenu(GraphAreaEnum.Header, False)
                 LoadControlForm(pnlTextScale, True, False)
@@ -418,9 +419,9 @@ Partial Class GraphForm
         ControlForm.BackColor = Color.White
         ControlForm.StartPosition = FormStartPosition.Manual
         If Center = True Then
-            ' For example, Left 100, Width 800 and a panel 300 wide give x = 900 / 2 − 150 = 300.
-            Dim xloc As Integer = CInt(((Me.Left + Me.Width) / 2) - (ctrl.Width / 2))
-            Dim yloc As Integer = CInt(((Me.Top + Me.Height) / 2) - (ctrl.Height / 2))
+            ' For example, Left 100, Width 800 and a panel 300 wide give x = 100 + 400 − 150 = 350.
+            Dim xloc As Integer = CInt((Me.Left + (Me.Width / 2)) - (ctrl.Width / 2))
+            Dim yloc As Integer = CInt((Me.Top + (Me.Height / 2)) - (ctrl.Height / 2))
             ControlForm.Location = New Point(xloc, yloc)
         Else
             ' Places the panel's bottom edge at the cursor. The next line stops it going above the
