@@ -67,7 +67,7 @@ Partial Friend Class GraphForm
             Dim DiagWidth As Double = (GraphAxisX.VisualRange.MaxValue - GraphAxisX.VisualRange.MinValue)
             Dim DiagHeight As Double = (GraphAxisY.VisualRange.MaxValue - GraphAxisY.VisualRange.MinValue)
 
-            If sp.NumericalArgument < (DiagWidth / 2) Then
+            If sp.NumericalArgument < (GraphAxisX.VisualRange.MaxValue - DiagWidth / 2) Then
                 ' The Y test compares against the middle of the visible Y range, e.g. range 0 to
                 ' 200 gives 100, so a value of 50 takes the first angle of each pair.
                 If sp.Values(0) < (GraphAxisY.VisualRange.MaxValue - DiagHeight / 2) Then
@@ -105,6 +105,7 @@ Partial Friend Class GraphForm
                 If TypeOf (c) Is GraphForm Then myList.Add(c)
                 If TypeOf (c) Is Panel Then myList.Add(c.Parent.Parent.Parent)
             Next
+            Return myList
         End If
         Return Nothing
 
@@ -292,7 +293,7 @@ Partial Friend Class GraphForm
     Public Sub LoadTimeUnits()
         ' The menu is built only once; the empty check keeps items and handlers from being added
         ' twice.
-        If tb_gr_timeUnits.Links.Count = 0 Then
+        If tb_gr_timeUnits.ItemLinks.Count = 0 Then
             For Each i As AFTListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
                 Dim lnk As New DevExpress.XtraBars.BarButtonItem
                 lnk.Caption = i.Name
