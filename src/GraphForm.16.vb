@@ -142,6 +142,7 @@ Partial Friend Class GraphForm
         frm.BTN_Help.Visible = False
         frm.ShowDataWithArray(0, 0, detailarr, detailarr.Length - 1, True, True)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 #End Region
@@ -360,14 +361,14 @@ Partial Friend Class GraphForm
     Private Sub ControlBottomLine_Paint(sender As Object, e As PaintEventArgs) Handles chkShowCheckBoxes.Paint, chkShowLegend.Paint, pnlFontSizeLegend.Paint,
                                                                                pnlFontSizeTextScale.Paint, chkShowTime.Paint
         Dim crl As Control = CType(sender, Control)
-        ' The line follows the bottom of the area being repainted. pnlFontSizeTextScale gets both
+        ' The line follows the bottom of the control. pnlFontSizeTextScale gets both
         ' a top and a bottom line.
-        e.Graphics.DrawLine(Pens.LightGray, e.ClipRectangle.Left, e.ClipRectangle.Bottom - 1, e.ClipRectangle.Right, e.ClipRectangle.Bottom - 1)
+        e.Graphics.DrawLine(Pens.LightGray, crl.ClientRectangle.Left, crl.ClientRectangle.Bottom - 1, crl.ClientRectangle.Right, crl.ClientRectangle.Bottom - 1)
     End Sub
     Private Sub ControlTopLine_Paint(sender As Object, e As PaintEventArgs) Handles btnResetDefaultsLegend.Paint, btnLegendOrientation.Paint, btnResetDefaultsText.Paint,
                                                                                 pnlFontSizeTextScale.Paint, btnResetDefaultTime.Paint, chkShowScenarioPath.Paint, chkHiLiteScenarioPath.Paint
         Dim crl As Control = CType(sender, Control)
-        e.Graphics.DrawLine(Pens.LightGray, e.ClipRectangle.Left, e.ClipRectangle.Top, e.ClipRectangle.Right, e.ClipRectangle.Top)
+        e.Graphics.DrawLine(Pens.LightGray, crl.ClientRectangle.Left, crl.ClientRectangle.Top, crl.ClientRectangle.Right, crl.ClientRectangle.Top)
     End Sub
 
 
@@ -492,6 +493,7 @@ Partial Friend Class GraphForm
         ifrm.BTN_Help.Visible = False
         ifrm.ShowDataWithArray(0, 0, sarr, sarr.Length - 1, True, True)
         ifrm.ShowDialog()
+        ifrm.Dispose()
 
     End Sub
 
