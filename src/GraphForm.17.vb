@@ -181,6 +181,7 @@ Friend Class JunctionLabelData
             type2 = obj2.GetType().ToString()
         End If
         Dim isEqual As Boolean = True
+        If obj1 Is Nothing AndAlso obj2 Is Nothing Then Return True
         ' Types are matched by full type name, and an object is unequal to anything of another
         ' type.
         If type1 = type2 Then
