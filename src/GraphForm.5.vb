@@ -80,7 +80,6 @@ Partial Class GraphForm
 		ElseIf p.Y > bounds.Bottom Then
 			p.Y = CInt(bounds.Bottom - 1)
 		End If
-		p.Y = CInt(bounds.Bottom)
 		Return p
 	End Function
 
@@ -201,7 +200,7 @@ Partial Class GraphForm
 				node = FORMMDI.GraphList.lst_Current.SelectedNode
 				' Top-level list nodes carry a CGraphGroup in Tag, so the group format is written
 				' back only for those nodes.
-				If node.Level = 0 Then
+				If node IsNot Nothing AndAlso node.Level = 0 Then
 					Dim gg As CGraphGroup
 					gg = CType(node.Tag, CGraphGroup)
 					gg.Format.SetProperties(Me)
