@@ -163,10 +163,10 @@ Partial Friend Class GraphForm
             Me.GraphAxisY.VisualRange.MaxValue = pt.Values(0) + (htYRange / 2)
         End If
 
-        ' The argument is compared with half the visible width, measured from zero. The Y test
+        ' The argument is compared with the visible X midpoint. The Y test
         ' compares against the visible midpoint. Below the midpoint the angle is 35 or 145;
         ' otherwise it is 325 or 215.
-        If pt.NumericalArgument < htXRange / 2 Then
+        If pt.NumericalArgument < (Me.GraphAxisX.VisualRange.MaxValue - (htXRange / 2)) Then
             If pt.Values(0) < (Me.GraphAxisY.VisualRange.MaxValue - (htYRange / 2)) Then
                 relPos.Angle = 35
             Else
