@@ -330,9 +330,10 @@ Partial Friend Class GraphForm
 
     Public Sub MenuFormatEasy()
         ' ShowDialog blocks until the formatting dialog is closed.
-        Dim MyDialog As New GraphFormattingForm()
-        MyDialog.StartPosition = FormStartPosition.CenterScreen
-        MyDialog.ShowDialog()
+        Using MyDialog As New GraphFormattingForm()
+            MyDialog.StartPosition = FormStartPosition.CenterScreen
+            MyDialog.ShowDialog()
+        End Using
     End Sub
 
 
