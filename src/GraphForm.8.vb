@@ -147,6 +147,8 @@ Partial Class GraphForm
                         Catch ex As Exception
                         End Try
                     End If
+                    penCrosshairs.Dispose()
+                    solidbrush1.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -225,11 +227,17 @@ Partial Class GraphForm
                     ElseIf txt = ">" Then
                         ' ">" is drawn right of the line and "<" to its left, so the arrow sits on
                         ' the side the time lies.
-                        e.Graphics.DrawString(formattxt, New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold), solidbrush1, New Point(pt.X + labelFrameConst, RectPanel.Top + RectPanel.Height - siz.Height - 1 + labelFrameConst))
+                        Using fntArrow As New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold)
+                            e.Graphics.DrawString(formattxt, fntArrow, solidbrush1, New Point(pt.X + labelFrameConst, RectPanel.Top + RectPanel.Height - siz.Height - 1 + labelFrameConst))
+                        End Using
                     Else
-                        e.Graphics.DrawString(formattxt, New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold), solidbrush1, New Point(pt.X - siz.Width + labelFrameConst, RectPanel.Top + RectPanel.Height - siz.Height + 1 + labelFrameConst))
+                        Using fntArrow As New Font(Me.Font.FontFamily.Name, 8, FontStyle.Bold)
+                            e.Graphics.DrawString(formattxt, fntArrow, solidbrush1, New Point(pt.X - siz.Width + labelFrameConst, RectPanel.Top + RectPanel.Height - siz.Height + 1 + labelFrameConst))
+                        End Using
                     End If
                 End If
+                penCrosshairs.Dispose()
+                solidbrush1.Dispose()
             End If
 
 
@@ -295,6 +303,7 @@ Partial Class GraphForm
                         e.Graphics.DrawString(pointOfSeries.Tag, fntMarkers, Brushes.Black, New PointF(textRect.X + 1, textRect.Y + 2))
                     End If
                 Next
+                fntMarkers.Dispose()
             End If
 
 
@@ -348,6 +357,7 @@ Partial Class GraphForm
                             End If
                         End If
                     Next
+                    fntMarkers.Dispose()
                 End If
             End If
         Catch ex As Exception
@@ -394,6 +404,8 @@ Partial Class GraphForm
                             ' The two diagonals of the square form the cross.
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Bottom, textRect.Right, textRect.Top)
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Y, textRect.Right, textRect.Bottom)
+                            solidbrush1.Dispose()
+                            pen1.Dispose()
 
                         End If
                     End If
@@ -423,10 +435,13 @@ Partial Class GraphForm
                             Dim pen1 As New Pen(GRA_Data.Series(PRec.Series).View.Color, 2)
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Bottom, textRect.Right, textRect.Top)
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Y, textRect.Right, textRect.Bottom)
+                            solidbrush1.Dispose()
+                            pen1.Dispose()
 
                         End If
                     End If
                 Next
+                fntMarkers.Dispose()
 
             End If
         Catch ex As Exception
