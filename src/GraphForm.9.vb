@@ -84,10 +84,12 @@ Partial Friend Class GraphForm
                 recorder.RecordStop()
             End If
         Catch ex As Exception
+            RecordAnimation = False
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
 
-        ' Playback starts even when recorder setup failed, because the exception is swallowed
-        ' above.
+        ' Playback starts only when recorder setup did not throw.
         BTN_Play_Click(eventSender, eventArgs)
     End Sub
 
