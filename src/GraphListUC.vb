@@ -43,7 +43,7 @@ Partial Friend Class GraphListUC
             NewTreeNode.Tag = gGroup
             ' The key combines Index and Name, so folders come out in saved order and the key
             ' stays unique.
-            groupNodesSort.Add(gGroup.Index & gGroup.Name, NewTreeNode)
+            groupNodesSort.Add(gGroup.Index.ToString("D10") & gGroup.Name, NewTreeNode)
         Next
         ' Folder nodes are keyed by Name. The unnamed folder is keyed by "".
         Dim hashnode As New Hashtable
@@ -59,6 +59,7 @@ Partial Friend Class GraphListUC
 
             GraphNode.ImageIndex = CInt(GraphSet.GraphType)
             GraphNode.SelectedImageIndex = CInt(GraphSet.GraphType)
+            RemoveHandler GraphSet.PropertiesChanged, AddressOf PropsChanged
             AddHandler GraphSet.PropertiesChanged, AddressOf PropsChanged
 
             'set default group if graph isn't in a group.
@@ -975,6 +976,7 @@ Partial Friend Class GraphListUC
             y = 10
 
 
+            FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
             My.Application.DoEvents()
             FORMGraphData.DataGraphSet = New CGraphSet(CType(lst_Current.SelectedNode.Tag, CGraphSet))
             FORMGraphData.GraphParamsLoad(FORMGraphData.DataGraphSet.GetProperties)
@@ -1010,10 +1012,10 @@ Partial Friend Class GraphListUC
             Dim LastDoc As DevExpress.XtraBars.Docking2010.Views.BaseDocument
             ' This scratch tab receives each rendered graph and is closed after printing.
             LastDoc = FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
+            Dim hShowdlg As New CancelForm
 
             Try
                 Dim pToPrint As New AFTDiagram
-                Dim hShowdlg As New CancelForm
 
 
                 Dim x, y As Integer
@@ -1058,8 +1060,10 @@ Partial Friend Class GraphListUC
                 PrintPageConfigs(4) = pToPrint.AFTPageConfiguration.Clone
                 pToPrint.Print()
             Catch ex As Exception
-
+                hShowdlg.Dispose()
+                ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
             End Try
+            hShowdlg.Dispose()
 
             FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
             FormGraphTabber.SetTabStyles()
@@ -1733,6 +1737,7 @@ Partial Friend Class GraphListUC
 
         FORMMDI.DeactivateHelperForms(True)
         If lst_Current.SelectedNode Is Nothing Then Exit Sub
+        prevAutoShowGuide = GuideSettings.AutoShowGraphGuide
         Try
             If lst_Current.SelectedNode.Level = 1 Then
                 If FormGraphTabber.GraphTabInfos.Contains(lst_Current.SelectedNode.Text.Trim) Then
@@ -2426,24 +2431,27 @@ Partial Friend Class GraphListUC
         Dim TextSize2 As SizeF = e.Graphics.MeasureString(e.Node.Text, lst_Current.Font)
 
         If Background.Equals(GraphHighlightcolor) Or Background.Equals(GraphHighlightcolorEdit) Or Background.Equals(Color.Green) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Node.Bounds.Left, e.Node.Bounds.Top, TextSize.Width, e.Bounds.Height)
+            e.Graphics.FillRectangle(Brushes.White, e.Node.Bounds.Left, e.Node.Bounds.Top, TextSize.Width, e.Bounds.Height)
             Dim myPen As New Pen(Background, 2)
             ' The highlight border starts 19 px left of the text so it encloses the icon.
             e.Graphics.DrawRectangle(myPen, e.Node.Bounds.Left - 19, e.Node.Bounds.Top + 1, TextSize.Width + 19, e.Bounds.Height - 2)
-            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, New SolidBrush(Color.Black), e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
+            myPen.Dispose()
+            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, Brushes.Black, e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
             If Not SetCount = "" Then
 
-                e.Graphics.DrawString((SetCount), lst_Current.Font, New SolidBrush(Color.Firebrick), e.Node.Bounds.Left + TextSize2.Width, e.Node.Bounds.Top + 2)
+                e.Graphics.DrawString((SetCount), lst_Current.Font, Brushes.Firebrick, e.Node.Bounds.Left + TextSize2.Width, e.Node.Bounds.Top + 2)
 
             End If
 
         Else
-            e.Graphics.FillRectangle(New SolidBrush(Background), e.Node.Bounds.Left, e.Node.Bounds.Top, TextSize.Width, e.Bounds.Height)
-            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, New SolidBrush(Foreground), e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
-            If Not SetCount = "" Then
+            Using BackBrush As New SolidBrush(Background), ForeBrush As New SolidBrush(Foreground), HistoryBrush As New SolidBrush(HistoryFore)
+                e.Graphics.FillRectangle(BackBrush, e.Node.Bounds.Left, e.Node.Bounds.Top, TextSize.Width, e.Bounds.Height)
+                e.Graphics.DrawString(e.Node.Text, lst_Current.Font, ForeBrush, e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
+                If Not SetCount = "" Then
 
-                e.Graphics.DrawString((SetCount), lst_Current.Font, New SolidBrush(HistoryFore), e.Node.Bounds.Left + TextSize2.Width, e.Node.Bounds.Top + 2)
-            End If
+                    e.Graphics.DrawString((SetCount), lst_Current.Font, HistoryBrush, e.Node.Bounds.Left + TextSize2.Width, e.Node.Bounds.Top + 2)
+                End If
+            End Using
         End If
 
     End Sub
