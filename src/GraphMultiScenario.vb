@@ -413,6 +413,7 @@ Partial Friend Class GraphMultiScenario
         End If
 
 
+        g.Dispose()
         Return BMP
 
     End Function
@@ -837,6 +838,7 @@ Partial Friend Class GraphMultiScenario
                             xlsheet = Nothing
 
                         Catch ex As Exception
+                            xlsheet = Nothing
                         End Try
                     End If
 
@@ -863,9 +865,10 @@ Partial Friend Class GraphMultiScenario
 
             Catch ex As Exception
                 ShowMessage(ex, Me, "")
+                Export = False
 
             End Try
-            xlbook.Close(True)
+            If xlbook IsNot Nothing Then xlbook.Close(True)
             xlApp.Quit()
 
             ReleaseObject(xlsheet)
@@ -899,7 +902,7 @@ Partial Friend Class GraphMultiScenario
         If System.IO.Directory.Exists(CommonFiles.GetFolderPathOnly(txtWorkbook.Text)) Then
 
             UpdateGraphs()
-            Export()
+            If Not Export() Then Exit Sub
             GC.Collect()
             GC.WaitForPendingFinalizers()
 
@@ -938,7 +941,7 @@ Partial Friend Class GraphMultiScenario
     Private Sub mnuGenerateToCSVFile_Click(sender As Object, e As EventArgs) Handles mnuGenerateAndExcel.Click
 
         UpdateGraphs()
-        Export()
+        If Not Export() Then Exit Sub
         GC.Collect()
         GC.WaitForPendingFinalizers()
 
@@ -973,13 +976,6 @@ Partial Friend Class GraphMultiScenario
             Dim val As CGraphGroup = CType(FORMMDI.GraphList.lst_Current.SelectedNode.Tag, CGraphGroup)
             val.Format.SetProperties("")
 
-            For Each nodex As DevExpress.XtraTreeList.Nodes.TreeListNode In grdMulti.Nodes
-                nodex.CheckAll()
-            Next
-
-            SetSheetValues("Sheet1")
-            SetCellValues("A1")
-
             tbShowColors.Checked = False
             ShowColors = False
             tbShowScenarioFullPath.Checked = True
@@ -988,7 +984,14 @@ Partial Friend Class GraphMultiScenario
             chkSingleXColumn.Checked = False
 
             tbSortPlotsByCurveType.Checked = False
+            SortPlotsbyCurveType = False
             LoadAll()
+
+            For Each nodex As DevExpress.XtraTreeList.Nodes.TreeListNode In grdMulti.Nodes
+                nodex.CheckAll()
+            Next
+            SetSheetValues("Sheet1")
+            SetCellValues("A1")
 
         End If
     End Sub
