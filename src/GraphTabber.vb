@@ -539,10 +539,10 @@ Partial Class GraphTabber
     Public Function TabCheckActive(GraphSetName As String) As Boolean
         Try
             Try
-                If CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then
+                If TabbedView1.ActiveDocument IsNot Nothing AndAlso CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then
                     Return True
                 End If
-                If CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
+                If TabbedView1.ActiveDocument IsNot Nothing AndAlso CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
 
                 End If
             Catch ex As Exception
@@ -575,7 +575,7 @@ Partial Class GraphTabber
                 If CType(doc.Control, GraphTilerUC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then
                     Return True
                 End If
-                If CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
+                If TabbedView1.ActiveDocument IsNot Nothing AndAlso CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
 
                 End If
             Next
@@ -587,7 +587,7 @@ Partial Class GraphTabber
                 If CType(doc.Control, GraphTilerUC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then
                     Return True
                 End If
-                If CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
+                If TabbedView1.ActiveDocument IsNot Nothing AndAlso CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
 
                 End If
             Next
