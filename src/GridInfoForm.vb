@@ -304,6 +304,7 @@ Partial Public Class GridInfoForm
                 If SplitResult = 1 Then
                     'Action:Cancel - Delete the new pipes and newjcts and clear out the list of elevations
                     SelectedElevations.Clear()
+                    NewJctNames.Clear()
                     NewPipes.Clear()
                     NewJcts.Clear()
 
@@ -327,7 +328,7 @@ Partial Public Class GridInfoForm
                         Call ExportToFileToolStripMenuItem_Click(Nothing, Nothing)
                     End If
                 Else
-                    DialogResult = DialogResult.OK
+                    MyBase.DialogResult = Windows.Forms.DialogResult.OK
                     SuppressClearOutput = False
                     Me.Close()
                 End If
