@@ -20,6 +20,10 @@ Partial Friend Class GuideConfigForm
         DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
+    Private Sub GuideConfigForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' any close other than OK goes back to old settings
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then GuideSettings = SaveGuideSettings
+    End Sub
     Private Sub BTN_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_OK.Click
         ' start hour glass to visualize working
         Cursor.Current = Cursors.WaitCursor
