@@ -430,7 +430,7 @@ Module HelpSource
             ' If the app number itself has no project entry, this line repeats the lookup that
             ' failed. An exception thrown inside a Catch is not handled by the Catch below, so it
             ' reaches the caller.
-            Process.Start(BaseURL + ProjectNames(COMMON.GetAppNumber("")) + "/" + ProjectDefaultURL(COMMON.GetAppNumber("")) + "html")
+            Process.Start(BaseURL + ProjectNames(COMMON.GetAppNumber("")) + "/" + ProjectDefaultURL(COMMON.GetAppNumber("")) + ".html")
         Catch ex As Exception
         End Try
 
@@ -451,15 +451,17 @@ Module HelpSource
         infile = New StreamReader(filePath)
         dict = New Dictionary(Of String, Integer)
 
-        While infile.Peek <> -1
-            Dim line As String = infile.ReadLine
-            ' Text after a second comma is ignored. A blank line or a line without a comma throws
-            ' on splitStr(1). A non-numeric ID throws in CInt, and a repeated name throws in Add.
-            Dim splitStr() As String = line.Split(",")
-            dict.Add(splitStr(0), CInt(splitStr(1)))
-        End While
-
-        infile.Close()
+        Try
+            While infile.Peek <> -1
+                Dim line As String = infile.ReadLine
+                ' Text after a second comma is ignored. A blank line or a line without a comma throws
+                ' on splitStr(1). A non-numeric ID throws in CInt, and a repeated name throws in Add.
+                Dim splitStr() As String = line.Split(",")
+                dict.Add(splitStr(0), CInt(splitStr(1)))
+            End While
+        Finally
+            infile.Close()
+        End Try
 
         ' create an XML file from scratch
         Dim doc As XmlDocument = New XmlDocument()
