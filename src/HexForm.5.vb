@@ -499,6 +499,7 @@ BTN_Constants_Click_Error:
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            Find.Dispose()
             Exit Sub
         End If
 
@@ -525,6 +526,7 @@ BTN_Constants_Click_Error:
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            Find.Dispose()
             Exit Sub
         End If
 
@@ -555,6 +557,7 @@ BTN_Constants_Click_Error:
                 JumpToPipeIndex = Find.JumpToPipeIndex
                 GlobalMod.FORMInput.JumpToJctIndex = JumpToJctIndex
                 SelectObjectGraphics(JumpToJctIndex, False)
+                Find.Dispose()
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
                 Exit Sub
@@ -567,11 +570,13 @@ BTN_Constants_Click_Error:
             ' The pipe is passed to SelectObjectGraphics as a negative index, for example pipe 7
             ' as -7, while junctions are passed as positive values.
             SelectObjectGraphics(0 - JumpToPipeIndex, False)
+            Find.Dispose()
             Me.DialogResult = DialogResult.OK
             Me.Close()
             Exit Sub
         End If
 
+        Find.Dispose()
         Exit Sub
 
 BTN_Jump_Click_err:
