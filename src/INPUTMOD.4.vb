@@ -207,9 +207,6 @@ Partial Module INPUTMOD
                 If .Visible = False Then Exit Sub
                 If .TabPages.Count = 0 Then Exit Sub
                 pg = .SelectedIndex
-                ' Selected index 0 is replaced by 1, so the tag of the first output page is never
-                ' read.
-                If pg = 0 Then pg = 1
                 found = False
                 pg = CInteger(CType(.TabPages(pg).Tag, String), found)
             End With
@@ -338,7 +335,7 @@ Partial Module INPUTMOD
                     Case "Sonic_Choking"
                         .LST_SonicChoking.Visible = True
                     Case "PFA"
-                        .LST_PFA.Visible = False
+                        .LST_PFA.Visible = True
                     Case "Compressor_Fan_Summary"
                         .GRDLST_Summary(1).Visible = True
                     Case "Compressor_Fan_Transient"
@@ -381,17 +378,14 @@ Partial Module INPUTMOD
                 If .Visible = False Then Exit Sub
                 If .TabPages.Count = 0 Then Exit Sub
                 pg = .SelectedIndex
-                ' Index 0 is treated as 1, so the first two input tab positions both show the
-                ' general input list.
-                If pg = 0 Then pg = 1
             End With
 
             With FORMInput
-                If pg = 1 Then
+                If pg = 0 Then
                     .LST_GeneralInput.Visible = True
-                ElseIf pg = 2 Then
+                ElseIf pg = 1 Then
                     .LST_GeneralNotes.Visible = True
-                ElseIf pg = 3 And GSCEnabled Then
+                ElseIf pg = 2 And GSCEnabled Then
                     .LST_GeneralGSC.Visible = True
                 End If
             End With
