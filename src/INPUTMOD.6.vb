@@ -87,6 +87,7 @@ Partial Module INPUTMOD
           .BackColor = System.Drawing.SystemColors.Control
         End With
         FORMInput.LST_GeneralGSC.Dock = DockStyle.Fill
+        FORMInput.LST_GeneralGSC.Visible = True
         .TabPages.Add(TempTab)
       End With
     ElseIf Not GSCEnabled And FoundGoalSeekTab Then
@@ -151,7 +152,7 @@ Partial Module INPUTMOD
         ' passes further down use the same rule.
         If GSCManager.VariableObj(Ktr).ObjectType > 0 Then
           JctIndex = JctIndexFromTag(GSCManager.VariableObj(Ktr).ObjectTag)
-          TempString = COMPDATA.JunctionTypeText(JctObj(JctIndex).JctType)
+          If JctIndex > 0 Then TempString = COMPDATA.JunctionTypeText(JctObj(JctIndex).JctType) Else TempString = ""
           TempString &= " Junction: "
           ' An index of 0 means the tag has no object in this scenario, so the raw tag is shown
           ' instead.
