@@ -217,15 +217,15 @@ Partial Module INPUTMOD
 		i = 0
 		Do While sHoverText(NumPipesWithCurrentType) <> "zzzzzzzzzzz"
             i = i + 1
-            If NumPipesWithCurrentType >= MaxPipeIndex Then
-                NumPipesWithCurrentType = MaxPipeIndex + 1
-                Exit Do
-            End If
             ' i and NumPipesWithCurrentType advance together, so each distinct diameter label is
             ' paired with the pipe that supplied it.
             Junk2 = IDIndex(i)
 			ColCellIndex(NumPipesWithCurrentType) = Junk2
             ColCellOrig(NumPipesWithCurrentType) = PipeObj(Junk2).IDFeet(diaChangeEnum.diaInput) * 12
+            If NumPipesWithCurrentType >= MaxPipeIndex Then
+                NumPipesWithCurrentType = MaxPipeIndex + 1
+                Exit Do
+            End If
 			NumPipesWithCurrentType = NumPipesWithCurrentType + 1
 		Loop
         Dim NumPipesWithoutMatType As Integer

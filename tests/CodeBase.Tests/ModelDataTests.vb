@@ -63,6 +63,30 @@ Public Class ModelDataTests
         End Try
     End Sub
 
+    ' The bill of materials groups the pipes that have no material by their diameter: the one pipe of
+    ' the model is listed under its own diameter, as one segment.
+    <Fact>
+    Public Sub BillOfMaterialsListsAPipeWithoutMaterialByItsDiameter()
+        TestProgram.SetUpProgram()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ModelDataTests")
+        Directory.CreateDirectory(folder)
+        ProjectName = Path.Combine(folder, "Two tanks.aro")
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(StartForm).Assembly.Location), "Data", "Two tanks.aro"), ProjectName, True)
+        Try
+            Call OldProject()
+            Assert.Equal("None", PipeObj(1).Material)
+            Dim List As New ListBox
+            LoadBillOfMaterials(List, True, False)
+            Dim Lines As List(Of String) = List.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList()
+            Dim At As Integer = Lines.IndexOf("Diameter: " & CommonStrings.ToSTR(PipeObj(1).ID) & " " & PipeObj(1).IDUnits & " (unspecified material)")
+            Assert.True(At > 0, "the pipe's diameter is not listed: " & String.Join(" | ", Lines))
+            Assert.Equal("Number of Pipe Segments= 1", Lines(At + 1))
+        Finally
+            ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+            ClickMenu(FORMMDI.tb_File_new)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OptionsDialogAppliesAChangedOption()
         TestProgram.SetUpProgram()
