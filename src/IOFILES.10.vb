@@ -361,9 +361,10 @@ readfile:
         ' Defaults are loaded first so any value missing from the section keeps its default.
         LoadOutputPrefDefaults(LocalOutputUDT, COMPDATA.objtypesEnum.objtypeBoth, True)
 
+        ErrString = ""
         BuildOutputData(-1, LocalOutputUDT, ErrString)
 
-        If CInt(Not String.IsNullOrEmpty(ErrString)) And iret Then
+        If Not String.IsNullOrEmpty(ErrString) Then
             GoTo readfileError
         End If
 
