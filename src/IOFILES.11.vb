@@ -208,9 +208,10 @@ TryAgain:
         PlotControlIndex = -1
         Dim VRGraphCode As String
         VRGraphCode = ""
+        Msg = ""
         BuildVRControlData(PlotControlIndex, LocalOutputUDT, VRGraphCode, Msg)
 
-        If (Not String.IsNullOrEmpty(Msg)) And ErrNum Then GoTo LeaveRead
+        If Not String.IsNullOrEmpty(Msg) Then GoTo LeaveRead
 
         FileClose(FN)
         Exit Sub
