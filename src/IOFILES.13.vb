@@ -104,7 +104,7 @@ Partial Module IOFILES
         If (count > 0) Then WorkspacePref.UndefinedColor = ColorTranslator.FromOle(CommonNumbers.CInteger(IOString, False))
         PropertyName = "ClosedJctColor"
         GetInputLine(PropertyName, count, IOString, ErrLocation)
-        If count = 0 Then Exit Sub
+        If count = 0 And AllRequired <> 0 Then Exit Sub
         If (count > 0) Then WorkspacePref.ClosedJctColor = ColorTranslator.FromOle(CommonNumbers.CInteger(IOString, False))
         PropertyName = "GridSize"
         GetInputLine(PropertyName, count, IOString, ErrLocation)
