@@ -134,7 +134,15 @@ Partial Module IOFILES
         FileOpen(FileHandle1, TempFilePath, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
 
         Filehandle2 = FreeFile()
-        FileOpen(Filehandle2, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Try
+            FileOpen(Filehandle2, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Catch
+            FileClose(FileHandle1)
+            If FileExists(TempFilePath) Then
+                Kill(TempFilePath)
+            End If
+            Throw
+        End Try
 
         line = ""
         'Read in and put all lines in the temp file until LastFiles Header
@@ -227,6 +235,10 @@ tryagain:
             ' Opening for Output creates the file, so the retry then finds an empty settings file.
             FileOpen(FileHandle2, INI_FileName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
             FileClose(FileHandle2)
+            FileClose(FileHandle1)
+            If FileExists(TempFilePath) Then
+                Kill(TempFilePath)
+            End If
             GoTo tryagain
         Catch ex As Exception
             Message = "Error updating initialization file recent file list. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
@@ -356,7 +368,15 @@ tryagain:
         FileOpen(FileHandle1, TempFilePath, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
 
         FileHandle2 = FreeFile()
-        FileOpen(FileHandle2, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Try
+            FileOpen(FileHandle2, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Catch
+            FileClose(FileHandle1)
+            If FileExists(TempFilePath) Then
+                Kill(TempFilePath)
+            End If
+            Throw
+        End Try
 
         line = ""
         ' Locate the para section header
