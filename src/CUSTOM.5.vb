@@ -393,10 +393,10 @@ Partial Module CUSTOM
             sPriorLine = sPriorLine.Trim
             PrintLine(MatFile, sPriorLine)
         Loop
-        ' Reaching end of file means the material header was not met, so the header is added here.
+        ' When the material header was not met, it is added here.
         ' A blank line goes first when the last copied line was not empty, so the new section
         ' starts apart from the one before it.
-        If EOF(UserFile) Then
+        If sPriorLine <> RecordType Then
             If Not String.IsNullOrEmpty(sPriorLine) Then PrintLine(MatFile, " ")
             PrintLine(MatFile, RecordType)
         End If
@@ -423,7 +423,7 @@ Partial Module CUSTOM
             sPriorLine = LineInput(UserFile)
         Loop
         ' copy rest of file to temp file
-        If Not EOF(UserFile) Then
+        If Not String.IsNullOrEmpty(sPriorLine) AndAlso sPriorLine.Substring(0, 1) = "[" Then
             ' The section header that ended the skip loop has already been read, so it is written
             ' here before the remaining lines.
             PrintLine(MatFile, sPriorLine)

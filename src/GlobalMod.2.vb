@@ -1302,9 +1302,9 @@ Partial Module GlobalMod
                     LineText = LineText.Trim()
                     PrintLine(TempFileNum, LineText)
                 Loop
-                ' End of file was reached without the heading, so a new section is started at
-                ' the end, preceded by a blank line.
-                If EOF(FileNum) Then
+                ' Without the heading, a new section is started at the end, preceded by a
+                ' blank line.
+                If LineText <> "[Sizing Preferences]" Then
                     PrintLine(TempFileNum, " ")
                     PrintLine(TempFileNum, "[Sizing Preferences]")
                 End If
@@ -1335,7 +1335,7 @@ Partial Module GlobalMod
                 ' When another section follows, its heading is the line just read, so it is
                 ' written first and the remaining lines are copied trimmed. When the sizing
                 ' section was last in the file, nothing more is copied.
-                If Not EOF(FileNum) Then
+                If Not String.IsNullOrEmpty(LineText) AndAlso LineText.Substring(0, 1) = "[" Then
                     PrintLine(TempFileNum, LineText)
                     LineText = ""
                     Do Until EOF(FileNum)

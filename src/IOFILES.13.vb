@@ -331,7 +331,7 @@ Partial Module IOFILES
             LineIN = Trim(LineIN)
             PrintLine(FileNameOutput, LineIN)
         Loop
-        If EOF(FileNameInput) Then
+        If LineIN <> "[Database Connections]" Then
             ' The blank line separates the appended section from whatever came before it.
             PrintLine(FileNameOutput, " ")
             PrintLine(FileNameOutput, "[Database Connections]")
@@ -347,7 +347,7 @@ Partial Module IOFILES
             LineIN = LineInput(FileNameInput)
         Loop
 
-        If Not EOF(FileNameInput) Then
+        If Not String.IsNullOrEmpty(LineIN) AndAlso LineIN.Substring(0, 1) = "[" Then
             ' This is the header line that ended the skip loop; it is written untrimmed.
             PrintLine(FileNameOutput, LineIN)
 

@@ -44,7 +44,7 @@ Partial Module IOFILES
             Loop
 
             'Add the header if not found...
-            If EOF(FileHandle2) Then
+            If line <> "[Guide Settings]" Then
                 PrintLine(FileHandle1, " ")
                 PrintLine(FileHandle1, "[Guide Settings]")
             End If
@@ -66,7 +66,7 @@ Partial Module IOFILES
             Do Until (Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[") Or EOF(FileHandle2)
                 line = LineInput(FileHandle2)
             Loop
-            If Not EOF(FileHandle2) Then
+            If Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[" Then
                 PrintLine(FileHandle1, line)
                 'Put in the remaining lines after the header.
                 line = ""
@@ -153,7 +153,7 @@ Partial Module IOFILES
         Loop
 
         'Add the header if not found...
-        If EOF(Filehandle2) Then
+        If line <> "[Last Files]" Then
             PrintLine(FileHandle1, " ")
             PrintLine(FileHandle1, "[Last Files]")
         End If
@@ -181,7 +181,7 @@ Partial Module IOFILES
         Do Until (Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[") Or EOF(Filehandle2)
             line = LineInput(Filehandle2)
         Loop
-        If Not EOF(Filehandle2) Then
+        If Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[" Then
             PrintLine(FileHandle1, line)
             'Put in the remaining lines after the header.
             line = ""
@@ -267,7 +267,7 @@ tryagain:
             Loop
 
             'Add the header if not found...
-            If EOF(FileHandle2) Then
+            If line <> "[Recent Fluids]" Then
                 PrintLine(FileHandle1, " ")
                 PrintLine(FileHandle1, "[Recent Fluids]")
             End If
@@ -306,7 +306,7 @@ tryagain:
             Do Until (Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[") Or EOF(FileHandle2)
                 line = LineInput(FileHandle2)
             Loop
-            If Not EOF(FileHandle2) Then
+            If Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[" Then
                 PrintLine(FileHandle1, line)
                 'Put in the remaining lines after the header.
                 line = ""
@@ -389,7 +389,7 @@ tryagain:
         Loop
 
         'Add the header if not found...
-        If EOF(FileHandle2) Then
+        If CommonStrings.ToUpperAFT(line) <> SearchHeader Then
             PrintLine(FileHandle1, " ")
             PrintLine(FileHandle1, SearchHeader)
         End If
@@ -405,7 +405,7 @@ tryagain:
         Do Until (Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[") Or EOF(FileHandle2)
             line = LineInput(FileHandle2)
         Loop
-        If Not EOF(FileHandle2) Then
+        If Not String.IsNullOrEmpty(line) AndAlso line.Substring(0, 1) = "[" Then
             PrintLine(FileHandle1, line)
             'Put in the remaining lines after the header.
             line = ""

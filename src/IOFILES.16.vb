@@ -49,9 +49,9 @@ Partial Module IOFILES
             PrintLine(fileNumINI, CurLine)
         Loop
 
-        ' At end of file the header is appended after a blank line, so the new section still sits
-        ' under its own header.
-        If EOF(filenumTemp) Then
+        ' If the header was not found, it is appended after a blank line, so the new section still
+        ' sits under its own header.
+        If EOF(filenumTemp) AndAlso CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If
@@ -71,8 +71,8 @@ Partial Module IOFILES
         Loop
 
         ' The header that ended the skip is written untrimmed, then every remaining line is copied
-        ' trimmed. If the skip ran to end of file, nothing after the old section is copied.
-        If Not EOF(filenumTemp) Then
+        ' trimmed. If the skip ran to end of file without a header, nothing after the old section is copied.
+        If Not String.IsNullOrEmpty(CurLine) AndAlso CurLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, CurLine)
             CurLine = ""
             Do While Not EOF(filenumTemp)
@@ -104,11 +104,14 @@ FileNotOpen:
         ' File has not yet been opened.
         FileClose(filenumTemp)
         ' Error 53 is "file not found". In that case an empty INI file is created and the copy is
-        ' retried. Any other error ends the sub without reaching the remaining steps.
+        ' retried. Any other error is reported and ends the sub without reaching the remaining steps.
         If Err.Number = 53 Then
             FileOpen(filenumTemp, INI_FileName, OpenMode.Output)
             FileClose(filenumTemp)
             Resume PopulateFile
+        Else
+            ShowMessage("Error updating initialization file. User updates not made.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If FileExists(Filename_Temp) Then Kill(Filename_Temp)
         End If
 
 
@@ -197,7 +200,7 @@ FileNotOpen:
             PrintLine(fileNumINI, CurLine)
         Loop
 
-        If EOF(filenumTemp) Then
+        If CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If
@@ -215,7 +218,7 @@ FileNotOpen:
             CurLine = LineInput(filenumTemp)
         Loop
 
-        If Not EOF(filenumTemp) Then
+        If Not String.IsNullOrEmpty(CurLine) AndAlso CurLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, CurLine)
             CurLine = ""
             Do While Not EOF(filenumTemp)
@@ -279,7 +282,7 @@ FileNotOpen:
             PrintLine(fileNumINI, CurLine)
         Loop
 
-        If EOF(filenumTemp) Then
+        If CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If
@@ -295,7 +298,7 @@ FileNotOpen:
             CurLine = LineInput(filenumTemp)
         Loop
 
-        If Not EOF(filenumTemp) Then
+        If Not String.IsNullOrEmpty(CurLine) AndAlso CurLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, CurLine)
             CurLine = ""
             Do While Not EOF(filenumTemp)
@@ -350,7 +353,7 @@ PopulateFile:
             PrintLine(fileNumINI, strLine)
         Loop
 
-        If EOF(filenumTemp) Then
+        If strLine <> "[Local Iteration Preferences]" Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, "[Local Iteration Preferences]")
         End If
@@ -369,7 +372,7 @@ PopulateFile:
             strLine = LineInput(filenumTemp)
         Loop
 
-        If Not EOF(filenumTemp) Then
+        If Not String.IsNullOrEmpty(strLine) AndAlso strLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, strLine)
             strLine = ""
             Do While Not EOF(filenumTemp)
@@ -441,7 +444,7 @@ ErrorHandler:
             PrintLine(fileNumINI, CurLine)
         Loop
 
-        If EOF(filenumTemp) Then
+        If CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If
@@ -456,7 +459,7 @@ ErrorHandler:
             CurLine = LineInput(filenumTemp)
         Loop
 
-        If Not EOF(filenumTemp) Then
+        If Not String.IsNullOrEmpty(CurLine) AndAlso CurLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, CurLine)
             CurLine = ""
             Do While Not EOF(filenumTemp)
@@ -521,7 +524,7 @@ FileNotOpen:
             PrintLine(fileNumINI, CurLine)
         Loop
 
-        If EOF(filenumTemp) Then
+        If CommonStrings.ToUpperAFT(CurLine) <> CommonStrings.ToUpperAFT(DBSectionHeader) Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If
@@ -536,7 +539,7 @@ FileNotOpen:
             CurLine = LineInput(filenumTemp)
         Loop
 
-        If Not EOF(filenumTemp) Then
+        If Not String.IsNullOrEmpty(CurLine) AndAlso CurLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, CurLine)
             CurLine = ""
             Do While Not EOF(filenumTemp)
@@ -597,7 +600,7 @@ FileNotOpen:
             PrintLine(fileNumINI, CurLine)
         Loop
 
-        If EOF(filenumTemp) Then
+        If CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If
@@ -616,7 +619,7 @@ FileNotOpen:
             CurLine = LineInput(filenumTemp)
         Loop
 
-        If Not EOF(filenumTemp) Then
+        If Not String.IsNullOrEmpty(CurLine) AndAlso CurLine.Substring(0, 1) = "[" Then
             PrintLine(fileNumINI, CurLine)
             CurLine = ""
             Do While Not EOF(filenumTemp)

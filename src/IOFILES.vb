@@ -382,7 +382,7 @@ FinishedOK:
 
         ' If no graph header exists, a blank line and a new header are added at the end, so the
         ' section is always present afterwards.
-        If (EOF(FileNum)) Then
+        If UCase(TextLine) <> INI_SectionHeader Then
             PrintLine(NewFileNum, " ") : PrintLine(NewFileNum, INI_SectionHeader)
         End If
 
@@ -396,7 +396,7 @@ FinishedOK:
         Loop
         ' Everything from the next section header onward is copied through unchanged apart from
         ' trimming.
-        If Not EOF(FileNum) Then
+        If Not String.IsNullOrEmpty(TextLine) AndAlso TextLine.Substring(0, 1) = "[" Then
             PrintLine(NewFileNum, TextLine) : TextLine = ""
             Do Until EOF(FileNum)
                 TextLine = LineInput(FileNum) : TextLine = TextLine.Trim : PrintLine(NewFileNum, TextLine)
