@@ -43,7 +43,7 @@ Partial Module IOFILES
             Loop
 
             'if EOF and haven't found Tab Style Preferences, add to file
-            If EOF(FL) Then
+            If Line1 <> "[Tab Style Preferences]" Then
                 ' If the header was not found, a blank line and the header are appended, so the
                 ' new section goes at the end of the file.
                 PrintLine(SKF, " ")
@@ -61,6 +61,8 @@ Partial Module IOFILES
                 'create new INI file
                 FileOpen(FL, INI_FileName, OpenMode.Output)
                 FileClose(FL)
+                PrintLine(SKF, "[Tab Style Preferences]")
+                FileOpen(FL, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
             End If
         End Try
 
@@ -78,7 +80,7 @@ Partial Module IOFILES
             Loop
 
             'May have found another good section, or found EOF
-            If Not EOF(FL) Then
+            If Not String.IsNullOrEmpty(Line1) AndAlso Line1.Substring(0, 1) = "[" Then
                 'Setting Line1 as next header descriptor will allow reading this header next time function is called
                 PrintLine(SKF, Line1)
 
