@@ -16,6 +16,7 @@ Partial Module IOFILES
         'Insted of letting Openfile do it, we look at the databse locations to
         '   make sure they exist
         '-----------------------------------------------------------------------
+        On Error Resume Next
         Err.Clear()
         Dim Saveto, badbackuplocation As String
         Dim Index As Integer
@@ -33,18 +34,18 @@ Partial Module IOFILES
             If Err.Number > 0 Then
                 'Shift all the elements down
                 If String.IsNullOrEmpty(badbackuplocation) = True Then
-                    badbackuplocation = COMPDATA.GeneralPref.DatabaseLocations(Index)
+                    badbackuplocation = COMPDATA.GeneralPref.BackupLocations(Index)
                 Else
-                    badbackuplocation &= Chr(13) & Chr(10) & COMPDATA.GeneralPref.DatabaseLocations(Index)
+                    badbackuplocation &= Chr(13) & Chr(10) & COMPDATA.GeneralPref.BackupLocations(Index)
                 End If
-                SwapStrings(COMPDATA.GeneralPref.DatabaseLocations(COMPDATA.GeneralPref.NumBackupLocations), COMPDATA.GeneralPref.DatabaseLocations(Index))
+                SwapStrings(COMPDATA.GeneralPref.BackupLocations(COMPDATA.GeneralPref.NumBackupLocations), COMPDATA.GeneralPref.BackupLocations(Index))
                 COMPDATA.GeneralPref.NumBackupLocations = COMPDATA.GeneralPref.NumBackupLocations - 1
                 If COMPDATA.GeneralPref.NumBackupLocations = 0 Then
                     ' When no locations remain, the array is erased rather than resized, because
                     ' ReDim to 0 would still leave one element.
-                    Erase COMPDATA.GeneralPref.DatabaseLocations
+                    Erase COMPDATA.GeneralPref.BackupLocations
                 Else
-                    ReDim Preserve COMPDATA.GeneralPref.DatabaseLocations(COMPDATA.GeneralPref.NumBackupLocations)
+                    ReDim Preserve COMPDATA.GeneralPref.BackupLocations(COMPDATA.GeneralPref.NumBackupLocations)
                 End If
                 ' Clears the error so the next location is not treated as failed too.
                 Err.Clear()
@@ -160,7 +161,7 @@ ReadError:
 			PrintLine(np, s)
 		Loop
 		'If file doesn't have heading then add to end of file
-		If EOF(fp) = True Then
+		If s <> "[Module Startup]" Then
 			PrintLine(np, " ")
             PrintLine(np, "[Module Startup]")
 		End If
@@ -175,7 +176,7 @@ ReadError:
         Do Until (String.IsNullOrEmpty(temp) = False AndAlso temp.Substring(0, 1) = "[") Or EOF(fp)
             temp = LineInput(fp)
         Loop
-        If EOF(fp) = False Then
+        If String.IsNullOrEmpty(temp) = False AndAlso temp.Substring(0, 1) = "[" Then
             PrintLine(np, temp)
             temp = ""
             Do Until EOF(fp)
