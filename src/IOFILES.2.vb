@@ -76,6 +76,7 @@ Partial Module IOFILES
             Else
                 'first look for this information from the base file
                 rslt = InLine
+                i = 18
 
             End If
             k = -1
@@ -94,8 +95,8 @@ Partial Module IOFILES
             LocalVRDataUDT.UseClosedSymbols = ColorArray(10)                '(Use Closed Symbols in Visual Report: 1 to use; 0 to not use)
             LocalVRDataUDT.UseClosedStyle = ColorArray(11)                  '(Use box if pipe is closed: 1 to use box; 0 to use jog)
 
-            ' i is the counter left by the merge loop, 18 once that loop completes, so all three
-            ' blocks below run after a merge. Anything that reuses i above this point changes
+            ' i is the counter left by the merge loop, 18 once that loop completes or when there is
+            ' no parent string, so all three blocks below run. Anything that reuses i above this point changes
             ' which flags are stored.
             If i > 11 Then
                 LocalVRDataUDT.ShowBackgroundPicture = ColorArray(12)           '(Show background picture - 0 or 1)

@@ -113,6 +113,22 @@ Public Class VisualReportTests
         Assert.Equal(If(digits > 0, CStr(digits), ""), digitsText)
     End Sub
 
+    ' The display options window's Recall reads a file's visual report preferences with no parent show
+    ' string: the background picture, grid, scenario name and time flags in the file are taken too.
+    <Fact>
+    Public Sub RecalledPreferencesKeepTheGridAndBackgroundFlags()
+        TestProgram.SetUpProgram()
+        VisualOutput.ShowBackgroundPicture = 0
+        VisualOutput.ShowGrid = 0
+        ' The section's lines as LoadHeadingData stores them from the file.
+        PutLinesStored(1, {"", "VRShowOptions"}, {"", "0,0,0,0,1,1,1,1,0,0,0,1,1,1,1,0,0"})
+        Dim msg As String = ""
+        BuildVRControlData(-1, VisualOutput, "", msg)
+
+        Assert.Equal(1, VisualOutput.ShowBackgroundPicture)
+        Assert.Equal(1, VisualOutput.ShowGrid)
+    End Sub
+
     ' Ticks the row of the pipe results list whose text starts with Name, as a click on its check
     ' box does, and returns the row's text.
     Private Shared Function PickPipeParameter(ByVal f As VisualOptionsForm, ByVal Name As String) As String
