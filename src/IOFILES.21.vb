@@ -184,6 +184,7 @@ Partial Module IOFILES
                 LocalTransType = TransObjTypeEnum.TransObjTypeSlurry
             Case Else
                 DataCount = -1
+                Exit Sub
         End Select
 
         If ExcelExportTransFile(TransFileIndex).FileIsOpen Then
