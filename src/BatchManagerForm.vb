@@ -957,9 +957,9 @@ Partial Friend Class BatchManagerForm
 
     ' The loop above already consumed the next section's header, so that header must be written
     ' before the remaining lines are copied.
-    If Not EOF(fromFileIndex) Then
+    If LineOfText.Length > 0 AndAlso LineOfText.Substring(0, 1) = "[" Then
       PrintLine(toFileIndex, LineOfText)
-      'Not at end of file, so we've reached the beginning of the next section.
+      'We've reached the beginning of the next section.
       'Add the remaining records to the new file.
       LineOfText = ""
       Do While Not EOF(fromFileIndex)

@@ -378,7 +378,7 @@ CantFind:
             '[ is at the beginning of every heading in .ini files
             tempstring = LineInput(INIFileRef)
         Loop
-        If Not EOF(INIFileRef) Then
+        If Not String.IsNullOrEmpty(tempstring) AndAlso tempstring.Substring(0, 1) = "[" Then
             PrintLine(NewFileRef, tempstring)
 
             'now copy over any other headings padded with blanks that are after this section
@@ -444,7 +444,7 @@ CantFind:
             '[ is at the beginning of every heading in .ini files
             tempstring = LineInput(INIFileRef)
         Loop
-        If Not EOF(INIFileRef) Then
+        If Not String.IsNullOrEmpty(tempstring) AndAlso tempstring.Substring(0, 1) = "[" Then
             PrintLine(NewFileRef, tempstring)
 
             'now copy over any other headings padded with blanks that are after this section

@@ -272,7 +272,7 @@ Not_Found:
         Do Until (Not String.IsNullOrEmpty(Msg) AndAlso Msg.Substring(0, 1) = "[") Or EOF(INI_File)
             Msg = LineInput(INI_File)
         Loop
-        If Not EOF(INI_File) Then
+        If Not String.IsNullOrEmpty(Msg) AndAlso Msg.Substring(0, 1) = "[" Then
             PrintLine(INI_File_Temp, Msg)
             Msg = ""
             While EOF(INI_File) = False
@@ -346,7 +346,7 @@ Write_INI_Layout_Err:
         Do Until (Not String.IsNullOrEmpty(Msg) AndAlso Msg.Substring(0, 1) = "[") Or EOF(INI_File)
             Msg = LineInput(INI_File)
         Loop
-        If Not EOF(INI_File) Then
+        If Not String.IsNullOrEmpty(Msg) AndAlso Msg.Substring(0, 1) = "[" Then
             PrintLine(INI_File_Temp, Msg)
             Msg = ""
             While EOF(INI_File) = False
@@ -398,7 +398,7 @@ Write_INI_Primary_Err:
         Do Until (Not String.IsNullOrEmpty(msg) AndAlso msg.Substring(0, 1) = "[") Or EOF(INI_File)
             msg = LineInput(INI_File)
         Loop
-        If Not EOF(INI_File) Then
+        If Not String.IsNullOrEmpty(msg) AndAlso msg.Substring(0, 1) = "[" Then
             PrintLine(INI_File_Temp, msg)
             msg = ""
             While EOF(INI_File) = False

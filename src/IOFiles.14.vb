@@ -173,7 +173,7 @@ Partial Module IOFILES
 
         ' When end of file was reached while skipping, the replaced section was the last one and
         ' nothing follows it.
-        If EOF(FN) = False Then
+        If Not String.IsNullOrEmpty(filestring) AndAlso filestring.Substring(0, 1) = "[" Then
             PrintLine(FNtemp, filestring) 'Print the [ xxxxxxxx]Section
             filestring = ""
             Do While EOF(FN) = False
@@ -244,7 +244,7 @@ Partial Module IOFILES
         Do Until (Not String.IsNullOrEmpty(filestring) AndAlso filestring.Substring(0, 1) = "[") Or EOF(FN)
             filestring = LineInput(FN)
         Loop
-        If EOF(FN) = False Then
+        If Not String.IsNullOrEmpty(filestring) AndAlso filestring.Substring(0, 1) = "[" Then
             PrintLine(FNtemp, filestring) 'Print the [ xxxxxxxx]Section
             filestring = ""
             Do While EOF(FN) = False

@@ -247,7 +247,7 @@ Partial Module IOFILES
             Loop
 
             ' The remaining sections are copied, starting with the header that ended the skip.
-            If Not EOF(NewFileNum) Then
+            If Not String.IsNullOrEmpty(FirstLine) AndAlso FirstLine.Substring(0, 1) = "[" Then
                 PrintLine(TempFileNum, FirstLine)
                 FirstLine = ""
                 Do Until EOF(NewFileNum)
