@@ -905,7 +905,7 @@ Partial Friend Class BatchManagerForm
     Loop
 
     'Add section header to the INI file if it doesn't exist already
-    If EOF(fromFileIndex) Then
+    If LineOfText <> HeaderStr Then
       PrintLine(toFileIndex, " ")
       PrintLine(toFileIndex, HeaderStr)
     End If

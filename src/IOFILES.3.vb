@@ -358,9 +358,9 @@ CantFind:
             PrintLine(NewFileRef, tempstring)
         End While
 
-        ' Reaching end of file is taken as the heading being absent, so a new section is appended
+        ' Ending the loop without the heading means it is absent, so a new section is appended
         ' after a blank line.
-        If EOF(INIFileRef) Then
+        If tempstring <> linetoget Then
             'if we looped throught the file but never find the heading - need to add a blank line then the linetoget
             PrintLine(NewFileRef, " ")
             PrintLine(NewFileRef, linetoget)
@@ -429,7 +429,7 @@ CantFind:
             PrintLine(NewFileRef, tempstring)
         End While
 
-        If EOF(INIFileRef) Then
+        If tempstring <> linetoget Then
             'if we looped throught the file but never find the heading - need to add a blank line then the linetoget
             PrintLine(NewFileRef, " ")
             PrintLine(NewFileRef, linetoget)

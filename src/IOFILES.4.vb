@@ -128,9 +128,9 @@ Partial Module IOFILES
 			PrintLine(TempFileNum, Line)
 		Loop
 
-		' Reaching EOF here means the heading was not found, so a new section is added at the end
-		' of the file.
-		If EOF(FileNum) Then
+		' Ending the loop without the heading means it was not found, so a new section is added at
+		' the end of the file.
+		If Line <> HeadingName Then
 			PrintLine(TempFileNum, " ")
 			PrintLine(TempFileNum, HeadingName)
 		End If
@@ -149,7 +149,7 @@ Partial Module IOFILES
 		Loop
 		' The line that ended the skip is the next section's heading. It and all later lines are
 		' copied back, trimmed.
-		If Not EOF(FileNum) Then
+		If (Not String.IsNullOrEmpty(Line)) AndAlso Line.Substring(0, 1) = "[" Then
 			PrintLine(TempFileNum, Line)
 			Line = ""
 			Do Until EOF(FileNum)
@@ -352,7 +352,7 @@ LeaveThisSub:
 			PrintLine(TempFileNum, Line)
 		Loop
 
-		If EOF(FileNum) Then
+		If Line <> HeadingName Then
 			PrintLine(TempFileNum, " ")
 			PrintLine(TempFileNum, HeadingName)
 		End If
@@ -365,7 +365,7 @@ LeaveThisSub:
 				 EOF(FileNum)
 			Line = LineInput(FileNum)
 		Loop
-		If Not EOF(FileNum) Then
+		If (Not String.IsNullOrEmpty(Line)) AndAlso Line.Substring(0, 1) = "[" Then
 			PrintLine(TempFileNum, Line)
 			Line = ""
 			Do Until EOF(FileNum)

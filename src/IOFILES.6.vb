@@ -309,7 +309,7 @@ Partial Module IOFILES
         Loop
 
         'Add the current settings escept for Toolbox
-        If EOF(INIFileNum) Then
+        If TempLine <> DatabaseObj(6).GetDBSectionHeader(6) Then
             ' If the toolbox header was never found, the whole INI has been copied and a new
             ' toolbox section is appended at the end.
             PrintLine(TempFileNum, " ")

@@ -246,7 +246,7 @@ Not_Found:
             Msg = Trim(Msg)
             PrintLine(INI_File_Temp, Msg)
         End While
-        If EOF(INI_File) Then PrintLine(INI_File_Temp, "[Layout]")
+        If Msg <> "[Layout]" Then PrintLine(INI_File_Temp, "[Layout]")
 
         Dim opts = FORMMDI
         PrintLine(INI_File_Temp, "MDI LAYOUT=" & ToSTR(opts.WindowState) & "," & ToSTR(opts.Left) & "," & ToSTR(opts.Top) & "," & ToSTR(opts.Width) & "," & ToSTR(opts.Height))
@@ -315,7 +315,7 @@ Write_INI_Layout_Err:
             Msg = Trim(Msg)
             PrintLine(INI_File_Temp, Msg)
         End While
-        If EOF(INI_File) Then PrintLine(INI_File_Temp, "[Primary]")
+        If Msg <> "[Primary]" Then PrintLine(INI_File_Temp, "[Primary]")
 
         Dim forminstance As MDI_Form = FORMMDI
         PrintLine(INI_File_Temp, "ShowJctTooltips= " & ToSTR(forminstance.ShowTooltipsOnJunctions))
