@@ -327,7 +327,7 @@ Partial Module IOFILES
         Do Until (Not String.IsNullOrEmpty(TempLine) AndAlso TempLine.Substring(0, 1) = "[") Or EOF(INIFileNum)
             TempLine = LineInput(INIFileNum)
         Loop
-        If EOF(INIFileNum) = False Then
+        If Not String.IsNullOrEmpty(TempLine) AndAlso TempLine.Substring(0, 1) = "[" Then
             ' The heading that ended the skip has already been read, so it is written here before
             ' the rest of the file.
             PrintLine(TempFileNum, TempLine)
