@@ -183,6 +183,7 @@ Partial Module IOFILES
                             DatabaseObj(NumDatabases).ParseDBInfo(Temp, DBFullName)
 
                         Else
+                            sMsg.Clear()
                             sMsg.Append(ProjectDatabase.Description)
                             sMsg.Append(" - is not an available database.")
                             sMsg.AppendLine(" Could not connect to database.")
@@ -225,6 +226,7 @@ Partial Module IOFILES
 
                         'Make sure engineering cost databases are connected to active engineering database.
                         If DatabaseObj(NumDatabases).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost And DatabaseObj(NumDatabases).DBParentFileName = "None" Then
+                            sMsg.Clear()
                             sMsg.AppendLine("Could not connect to database.")
                             sMsg.AppendLine()
                             sMsg.Append(ProjectDatabase.Description).AppendLine(" cost database does not have an available engineering database.")
@@ -276,6 +278,7 @@ Partial Module IOFILES
             End With
             ' The report is not shown in batch mode.
             If BatchMode = False Then Report.ShowDialog()
+            Report.Dispose()
 
         End If
 
