@@ -421,7 +421,7 @@ LoadError:
       Line = Line.Trim
       ' Each entry is the slot digit, one separator character, then the path taken from index 2
       ' on. For example, "2=D:\x.prj" stores "D:\x.prj" in LastFile(2).
-      If Line.Substring(0, 1) = "1" Then
+      If Line.Length >= 2 AndAlso Line.Substring(0, 1) = "1" Then
         Line = Line.Substring(2)
         LastFile(1) = Line
         Line = LineInput(FNum)
@@ -429,19 +429,19 @@ LoadError:
       End If
       ' Entries are read only in ascending order. A slot may be skipped, but an entry placed after
       ' a higher one is not loaded. Slots not found keep their earlier value.
-      If Line.Substring(0, 1) = "2" Then
+      If Line.Length >= 2 AndAlso Line.Substring(0, 1) = "2" Then
         Line = Line.Substring(2)
         LastFile(2) = Line
         Line = LineInput(FNum)
         Line = Line.Trim
       End If
-      If Line.Substring(0, 1) = "3" Then
+      If Line.Length >= 2 AndAlso Line.Substring(0, 1) = "3" Then
         Line = Line.Substring(2)
         LastFile(3) = Line
         Line = LineInput(FNum)
         Line = Line.Trim
       End If
-      If Line.Substring(0, 1) = "4" Then
+      If Line.Length >= 2 AndAlso Line.Substring(0, 1) = "4" Then
         Line = Line.Substring(2)
         LastFile(4) = Line
         Line = LineInput(FNum)
