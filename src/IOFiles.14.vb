@@ -137,6 +137,7 @@ Partial Module IOFILES
         Dim TempfileName As String, filestring As String
 
         TempfileName = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
+        Try
         ' FreeFile returns the lowest number not yet in use, so each call must follow the FileOpen
         ' of the previous number. Calling it twice before opening would give both files the same
         ' number.
@@ -154,9 +155,9 @@ Partial Module IOFILES
             PrintLine(FNtemp, filestring)
         Loop
 
-        ' Reaching end of file means no header was found, so the section is appended at the end
-        ' after a blank separator line.
-        If EOF(FN) = True Then
+        ' Reaching end of file without the header means none was found, so the section is appended
+        ' at the end after a blank separator line.
+        If EOF(FN) = True And filestring <> "[Annotation Defaults]" Then
             PrintLine(FNtemp, " ")
             PrintLine(FNtemp, "[Annotation Defaults]")
         End If
@@ -189,6 +190,11 @@ Partial Module IOFILES
         FileCopy(TempfileName, INI_FileName)
         Kill(TempfileName)
         BackupFile(CPathObj.pathtypeEnum.pathtypeINIFile)
+        Finally
+            If FNtemp > 0 Then FileClose(FNtemp)
+            If FN > 0 Then FileClose(FN)
+            If FileExists(TempfileName) Then Kill(TempfileName)
+        End Try
 
     End Sub
 
@@ -218,6 +224,7 @@ Partial Module IOFILES
 
         'Get the INI section for output language preferences
         TempfileName = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
+        Try
         FNtemp = FreeFile()
         FileOpen(FNtemp, TempfileName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
         FN = FreeFile()
@@ -230,7 +237,7 @@ Partial Module IOFILES
             PrintLine(FNtemp, filestring)
         Loop
 
-        If EOF(FN) = True Then
+        If EOF(FN) = True And filestring <> "[Language Preferences]" Then
             PrintLine(FNtemp, " ")
             PrintLine(FNtemp, "[Language Preferences]")
         End If
@@ -258,6 +265,11 @@ Partial Module IOFILES
         FileCopy(TempfileName, INI_FileName)
         Kill(TempfileName)
         BackupFile(CPathObj.pathtypeEnum.pathtypeINIFile)
+        Finally
+            If FNtemp > 0 Then FileClose(FNtemp)
+            If FN > 0 Then FileClose(FN)
+            If FileExists(TempfileName) Then Kill(TempfileName)
+        End Try
 
     End Sub
 
