@@ -230,7 +230,7 @@ Partial Module IOFILES
             Loop
             ' If no section exists, a blank line and a new header are appended after the
             ' copied lines.
-            If EOF(NewFileNum) Then
+            If FirstLine <> "[PrintPageConfig]" Then
                 PrintLine(TempFileNum, " ")
                 PrintLine(TempFileNum, "[PrintPageConfig]")
             End If
