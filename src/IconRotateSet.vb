@@ -114,6 +114,7 @@ Partial Friend Class IconRotateSet
             Me.Text = "Icon Rotations (" & cc * 8 & ")"
             Cursor = Cursors.Default
         Catch ex As Exception
+            Cursor = Cursors.Default
             ShowMessage(ex, Me, "")
         End Try
     End Sub
@@ -135,6 +136,7 @@ Partial Friend Class IconRotateSet
         f.Controls.Add(t)
         f.StartPosition = FormStartPosition.CenterScreen
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
