@@ -353,6 +353,7 @@ Partial Friend Class ImportMaterialForm
                         NonFluidDimension2Units = CMB_DiameterUnits.Text
                         'in this case this is the hydraulic diameter of the annulus
                         HydraulicDimension = UNITS.Convert_From_Feet(CMB_DiameterUnits.Text) * Me.CalcHydraulicDiameterFeet(NonFluidDimension1, NonFluidDimension1Units, NonFluidDimension2, NonFluidDimension2Units)
+                        If (HydraulicDimension <= 0) Then Continue Do
                 End Select
 
                 'wall thickness
@@ -379,10 +380,10 @@ Partial Friend Class ImportMaterialForm
                 RoughnessText = Clean_String(RoughnessText)
                 RoughnessUnitsText = Clean_String(RoughnessUnitsText)
 
-                'the first data row also stores the friction data set
-                If (CurrentLineNumber = 1) Then
+                'the first stored data row also stores the friction data set
+                If (String.IsNullOrEmpty(JunctionFieldLabel)) Then
 
-                    ' The first data row is written twice: here as the friction data set record
+                    ' The first stored data row is written twice: here as the friction data set record
                     ' (name followed by six empty columns), and again below as an ordinary
                     ' material row.
                     ProposedDataRow = CriticalDimensionText & New String(","c, 6)
@@ -567,8 +568,8 @@ Partial Friend Class ImportMaterialForm
                 StringToDisplay = StringToDisplay & Chr(13) & Chr(10) & "5) Wetted Perimeter"
                 StringToDisplay = StringToDisplay & Chr(13) & Chr(10) & "6) Wall Thickness (optional)"
                 LBL_DiameterUnits.Text = "Wetted Perimeter Units:"
-                LBL_NonCylinder1.Enabled = False
-                CMB_NonCylinder1Units.Enabled = False
+                LBL_NonCylinder1.Enabled = True
+                CMB_NonCylinder1Units.Enabled = True
 
             Case geometryEnumType.VARIABLE_VOID_DIAMETER
                 StringToDisplay = StringToDisplay & Chr(13) & Chr(10) & "1) Material Name"
