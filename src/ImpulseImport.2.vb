@@ -493,8 +493,8 @@ Partial Module ImpulseImport
 
             ' The stored VR label values are offsets from the junction's left and top. Keep this
             ' after the center assignments, which position the junction.
-            .VRLabelX = LocalJctObj.GoJunction.Left + .VRLabelX 'set using virtual coordinates
-            .VRLabelY = LocalJctObj.GoJunction.Top + .VRLabelY 'set using virtual coordinates
+            If VRLabelX > -999999 Then .VRLabelX = LocalJctObj.GoJunction.Left + .VRLabelX 'set using virtual coordinates
+            If VRLabelY > -999999 Then .VRLabelY = LocalJctObj.GoJunction.Top + .VRLabelY 'set using virtual coordinates
 
             .SetLoadFlagForObj(0)
 
