@@ -391,7 +391,7 @@ AddConfigData_Goto1:
 
                 'NOW BUILD THE CONFIGURATION DATA USED IN COMPONENT TYPE
                 '   ASSEMBLAGE FOR THE SCENARIO
-                For NumScen = 1 To ScenarioNumPipes
+                For NumScen = 1 To Math.Abs(ScenarioNumPipes)
                     Call Config.ParseData(ScenarioString, IPos, SepType, ScenarioDataVer, ErrFlag)
                     TempStr = TempStr & Config.BuildData(9999)
                 Next NumScen
