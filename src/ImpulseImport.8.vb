@@ -166,9 +166,9 @@ Partial Module ImpulseImport
             Next
 
             ' The CurrentIPos values only label fields. Each pass consumes the next field from
-            ' both strings whatever its number, so going from 27 to 29 skips no data. Only the
-            ' check for 4 in the first loop reads CurrentIPos.
-            For CurrentIPos = 27 To 27
+            ' both strings whatever its number. Only the check for 4 in the first loop reads
+            ' CurrentIPos.
+            For CurrentIPos = 27 To 28
                 'Get the next set of information
                 '
                 Call GetStringData(ScenarioString, IScenario, ScenarioStringInt, ScenarioStr, ScenarioInt, True)
