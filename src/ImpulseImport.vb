@@ -185,11 +185,10 @@ Partial Module ImpulseImport
 
         'Next data section identifies branch structure
         ErrInfo = 10
-        ' VB binds And tighter than Or, so this reads as (branch counts differ) Or (counters
-        ' differ And NumCounterPos >= 0). A branch count mismatch enters this path even with a
-        ' negative NumCounterPos; the scenario copy loop then runs zero times while the parent
-        ' entries are still skipped.
-        If (scenarioNumBranches <> parentNumBranches) Or NumCounterPos <> NumParentCounterPos And NumCounterPos >= 0 Then
+        ' This path needs a non-negative NumCounterPos and either differing branch counts or
+        ' differing counters. A negative NumCounterPos goes to the parent copy path instead, which
+        ' also skips the unused scenario entries.
+        If ((scenarioNumBranches <> parentNumBranches) Or NumCounterPos <> NumParentCounterPos) And NumCounterPos >= 0 Then
             'Copy scenario data for the scenario branches
             'and then skip over the parent branches
             For LCV = 1 To NumCounterPos
