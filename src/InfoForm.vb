@@ -154,7 +154,7 @@ Exception:
         End With
 
         My.Computer.Clipboard.Clear()
-        My.Computer.Clipboard.SetText(s)
+        If Not String.IsNullOrEmpty(s) Then My.Computer.Clipboard.SetText(s)
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
 
