@@ -456,6 +456,10 @@ Partial Module INPUTMOD
             FORMInput.LST_JctRawData.Items.Add("No curve data")
         End If
 
+        If FORMInput.TAB_MDJunctions.TabPages.Contains(FORMInput.TAB_MDJunctions.TabPageFromKey("Curve_Data")) Then
+            FORMInput.LST_JctRawData.Visible = True
+        End If
+
     End Sub
 
 End Module
