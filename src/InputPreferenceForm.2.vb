@@ -149,7 +149,7 @@ Partial Friend Class InputPreferenceForm
       If GRD_ScenarioColors.Rows > 1 Then
         TempRow = GRD_ScenarioColors.Rows - 1
         TempColor = GetGridCellColor(GRD_ScenarioColors, TempRow, 1)
-        SetGridCellColor(GRD_DataChangeFormat, TempColor, 3, 0, 3, 1)
+        SetGridCellColor(GRD_DataChangeFormat, TempColor, 3, 0, 3, 2)
 
         If TempRow > 1 Then
           TempRow = TempRow - 1
@@ -450,10 +450,10 @@ Partial Friend Class InputPreferenceForm
         ' The two lists are matched by value ID, not position, because their orders can differ.
         Index = LST_ShowJcts.AFTListGetIndex(ValueID)
 
-        If .LST_ShowJcts.GetItemChecked(J) Then
-          .LST_ShowJcts.SetItemChecked(Index, True)
+        If LST_ShowJcts.GetSelected(Index) Then
+          .LST_ShowJcts.SetItemChecked(J, True)
         Else
-          .LST_ShowJcts.SetItemChecked(Index, False)
+          .LST_ShowJcts.SetItemChecked(J, False)
         End If
       Next J
     End With
@@ -498,12 +498,12 @@ Partial Friend Class InputPreferenceForm
 
       For J = 0 To .LST_ShowPipes.AFTList.Count - 1
         ValueID = .LST_ShowPipes.AFTList(J).Value
-        Index = .LST_ShowPipes.AFTListGetIndex(ValueID)
+        Index = LST_ShowPipes.AFTListGetIndex(ValueID)
 
-        If .LST_ShowPipes.GetItemChecked(J) Then
-          .LST_ShowPipes.SetItemChecked(Index, True)
+        If LST_ShowPipes.GetSelected(Index) Then
+          .LST_ShowPipes.SetItemChecked(J, True)
         Else
-          .LST_ShowPipes.SetItemChecked(Index, False)
+          .LST_ShowPipes.SetItemChecked(J, False)
         End If
       Next J
     End With
