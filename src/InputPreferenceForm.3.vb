@@ -73,8 +73,8 @@ Partial Friend Class InputPreferenceForm
             End With
         ElseIf eventArgs.Modifiers = (System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Alt) And eventArgs.KeyCode = System.Windows.Forms.Keys.Down Then 'Down arrow - move selected pipe down one
             With LST_PipeInputs
-                ' With 5 items, only indices 0 to 2 pass this test.
-                If .SelectedIndex >= 0 And .SelectedIndex < .AFTList.Count - 2 Then
+                ' With 5 items, only indices 0 to 3 pass this test.
+                If .SelectedIndex >= 0 And .SelectedIndex < .AFTList.Count - 1 Then
                     ScenarioName = LST_PipeInputs.AFTListSelectedNameText
                     ScenarioID = LST_PipeInputs.AFTListSelectedValue
                     .AFTList.RemoveAt(.SelectedIndex)
@@ -84,7 +84,7 @@ Partial Friend Class InputPreferenceForm
                 End If
             End With
             With LST_JctInputs
-                If .SelectedIndex >= 0 And .SelectedIndex < .AFTList.Count - 2 Then
+                If .SelectedIndex >= 0 And .SelectedIndex < .AFTList.Count - 1 Then
                     ScenarioName = LST_JctInputs.AFTListSelectedNameText
                     ScenarioID = LST_JctInputs.AFTListSelectedValue
                     .AFTList.RemoveAt(.SelectedIndex)
@@ -149,7 +149,7 @@ Partial Friend Class InputPreferenceForm
 		ActiveJctType = 0
 		JUNCTION.LoadJctTypes(CMB_JunctionTypes, False)
 		If CMB_JunctionTypes.AFTList.Count > 0 Then
-			CMB_JunctionTypes.SelectedItem = 0
+			CMB_JunctionTypes.SelectedIndex = 0
 			' Called directly to fill LST_JctInputs for the first type.
 			CMB_JunctionTypes_SelectedIndexChanged(CMB_JunctionTypes, New System.EventArgs())
 		Else
@@ -350,6 +350,7 @@ Partial Friend Class InputPreferenceForm
             Exit Sub
         End If
 
+		Try
 		'Read Model Data section heading
 		Call LoadHeadingData(FFN, DatabaseObj(1).GetDBSectionHeader(9, False), BufferCount, False, False)
 		
@@ -364,6 +365,10 @@ Partial Friend Class InputPreferenceForm
 		
 		Status = 0
 		MDPrefRead(Status, ReadBuffer, appNumbers.appNumberCurrent, 0)
+		Catch
+			FileClose(FFN)
+			Throw
+		End Try
 		
 		' Closed before the lists are refilled.
 		FileClose(FFN)
