@@ -200,6 +200,7 @@ Partial Friend Class InsulationEditListForm
 				End If
 			End If
 Exit_Button: 
+			Call CommonControls.DisposeControls(WithForm)
 		End If
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -306,10 +307,10 @@ Exit_Button:
                     .LBL_Text_2.Text = GetInsulationPropertyText(PropertyIndex, True) & "(T) = a + bT + cT^2 + dT^3 + eT^4"
                     For i = 0 To CurrentInsulationObj.NumCurveFitConsts(PropertyIndex) - 1
 
-                        Select Case i
+                        Select Case i + 3
                             Case 3
-                                ' 97 is the character 'a', so i = 3 gives 'd'. Only indices 3 and
-                                ' up get a label here.
+                                ' 97 is the character 'a', so i = 0 gives 'a'. Constants 0 to 4
+                                ' fill labels 3 to 7.
                                 .LBL_Text_3.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
                             Case 4
                                 .LBL_Text_4.Text = Convert.ToChar(97 + i) & ": " & CommonStrings.ToSTR(CurrentInsulationObj.CurveFitConstant(PropertyIndex, i))
@@ -329,7 +330,7 @@ Exit_Button:
 				Case CurveFitTypes.fitInterpData
 					.LBL_Text_1.Text = "X-Y Interpolated Data, " & GetInsulationPropertyText(PropertyIndex, True) & " (" & CurrentInsulationObj.PropertyUnits(PropertyIndex) & ") vs. " & DataString
 					WithRawDataSet = CurrentInsulationObj.RawDataSet
-					ClrIndex = PropertyIndex
+					ClrIndex = CurrentInsulationObj.InterpolatedColumn(PropertyIndex)
 
 			End Select
 
@@ -385,6 +386,7 @@ Exit_Button:
                 .GRA_Curve.AxisY.Title.Text = GetInsulationPropertyText(PropertyIndex, True) & " (" & CurrentInsulationObj.PropertyUnits(PropertyIndex) & ")"
 
 				.ShowDialog()
+				Call CommonControls.DisposeControls(WithForm)
 			Else
 				.Close()
 			End If
