@@ -64,11 +64,11 @@ Partial Module JUNCTION
             Case baseAreaEnum.baseAreaOriginalUP
             Case baseAreaEnum.baseAreaReducedUp
                 UserAreaFeet = PipeObj(UpPipeIndex).Area(diaChangeEnum.diaInputReduced)
-            ' OriginalDOWN and ReducedDown both read the reduced downstream area. Without a
-            ' downstream pipe the ratio stays 1.
+            ' OriginalDOWN reads the input downstream area and ReducedDown the reduced one.
+            ' Without a downstream pipe the ratio stays 1.
             Case baseAreaEnum.baseAreaOriginalDOWN
                 If DownPipeIndex > 0 Then
-                    UserAreaFeet = PipeObj(DownPipeIndex).Area(diaChangeEnum.diaInputReduced)
+                    UserAreaFeet = PipeObj(DownPipeIndex).Area(diaChangeEnum.diaInput)
                 End If
             Case baseAreaEnum.baseAreaReducedDown
                 If DownPipeIndex > 0 Then
@@ -215,7 +215,7 @@ Partial Module JUNCTION
 
         ' Trimming drops trailing line breaks, so blank trailing lines never add rows. Exactly one
         ' CrLf is put back below.
-        ImportFileString = ImportFileString.Trim
+        ImportFileString = ImportFileString.TrimEnd
         If String.IsNullOrEmpty(ImportFileString) Then Exit Sub
 
         'Put a <CR> at the end of the last line if the line
@@ -307,6 +307,7 @@ Partial Module JUNCTION
                 OffsetValue = CSingle(OffsetForm.TXT_Name.Text, False, False)
             End If
         End If
+        OffsetForm.Dispose()
 
         'DailySpecialWindowAddTimeOffset - correct time entries by the given offset
         Cursor.Current = Cursors.Default
@@ -459,10 +460,14 @@ Partial Module JUNCTION
         FormatForm.ShowDialog()
 
         ' Cancelling the format dialog leaves the grid unchanged.
-        If FormatForm.DialogResult = DialogResult.Cancel Then Exit Sub
+        If FormatForm.DialogResult = DialogResult.Cancel Then
+            FormatForm.Dispose()
+            Exit Sub
+        End If
 
         Separator = FormatForm.Separator
         IgnoreFirstLine = FormatForm.IgnoreFirstLine
+        FormatForm.Dispose()
 
         Row = -1
         ' Data is read up to the grid's last column. Non-numeric cells are then removed, as in the
@@ -722,8 +727,8 @@ Partial Module JUNCTION
         'EXISTING: GetTurbineModelString
 
         Select Case Index
-            Case TurbineModelEnum.turbineModelShutDown : GetTurbineModelText = "Startup - Initial Speed is Zero"
-            Case TurbineModelEnum.turbineModelStartUp : GetTurbineModelText = "Shutdown - Initial Speed is Specified"
+            Case TurbineModelEnum.turbineModelShutDown : GetTurbineModelText = "Shutdown - Initial Speed is Specified"
+            Case TurbineModelEnum.turbineModelStartUp : GetTurbineModelText = "Startup - Initial Speed is Zero"
             Case TurbineModelEnum.turbineModelNormal : GetTurbineModelText = "Normal - Gates May Open or Close"
             Case TurbineModelEnum.turbineModelNone : GetTurbineModelText = "None"
         End Select
