@@ -326,6 +326,7 @@ Partial Module JUNCTION
                                 TooManyPipes = True            'RETURN THE ERROR STATUS OBJECT FOR TOO MANY PIPES CONNECTED
                             Else
                                 Dim DNPumpFound As Boolean = False
+                                DownstreamPumpIndex = 0
                                 ' The branch's pipe list is 1-based. The first pipe whose
                                 ' downstream end is the partner pump is taken as the path to that
                                 ' pump.
