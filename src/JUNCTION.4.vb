@@ -40,6 +40,7 @@ Partial Module JUNCTION
             ' This runs for every event type. Switching away from multi-condition therefore drops
             ' the nested panel, and choosing multi-condition again starts from an empty frame.
             LocalFrame.Controls.Remove(E_Image)
+            E_Image.Dispose()
         End If
 
         With LocalForm
