@@ -311,9 +311,10 @@ Partial Module JUNCTION
         ' the combo lists them; otherwise the box is left as it is.
         If ParameterData.ElevationSpecified = 2 _
                                          AndAlso UnitsExist(ParameterData.LastElevationUnits) Then
-            ' The index only gates the text; the combo's selection is not changed here.
+            ' The index gates the text and selects the stored units in the combo.
             Dim UnitIndex As Integer = ElevCombo.AFTListGetIndex(ParameterData.LastElevationUnits)
             If UnitIndex >= 0 Then
+                ElevCombo.SelectedIndex = UnitIndex
                 ElevText.Text = ToSTR(ParameterData.LastElevation)
             End If
         End If
@@ -664,6 +665,7 @@ Partial Module JUNCTION
             End If
 
         End With
+        DiamForm.Dispose()
 
     End Sub
 
@@ -1072,6 +1074,7 @@ SkipErrRoutine:
             TempJctObject.IconRotation = -1
 
         End If
+        ChangeIconForm.Dispose()
 
         Cursor.Current = Cursors.Default
 
