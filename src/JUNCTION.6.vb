@@ -57,7 +57,7 @@ badTemperature:
             GoTo badEnthalpy
         End If
         EnthalpyUnits = CMB_EnthalpyUnits.Text
-        RValue = UNITS.Convert_To_Btu_p_lbm(EnthalpyUnits)
+        RValue = Enthalpy * UNITS.Convert_To_Btu_p_lbm(EnthalpyUnits)
         If RValue < 0.0F And UnitsExist(EnthalpyUnits) Then
             ErrorMsg = "Negative absolute Enthalpies are not physically possible."
             ErrorMsg = ErrorMsg & " Please enter a new Enthalpy."
@@ -434,6 +434,8 @@ badEnthalpy:
         Exit Sub
 ReadError:
         ErrorFlag = -3
+        If Infile > 0 Then FileClose(Infile)
+        GRD_Data.Visible = True
 
     End Sub
 
