@@ -54,7 +54,7 @@ Partial Module JUNCTION
                 Case 1, 2, 3, 4, 7, 11, 16, 19, 22, 23, 24, 25, 27
                     IsElevationModeled = True
                 Case Else
-                    IsElevationModeled = True
+                    IsElevationModeled = False
             End Select
 
             LoadElevationData(CurrentForm.cTXT_Elevation, CurrentForm.cCMB_ElevationUnits, _

@@ -68,6 +68,22 @@ Public Class ValveWindowTests
         End Try
     End Sub
 
+    ' A valve with an outlet elevation of its own shows it in its window, "Same as Inlet" unticked.
+    <Fact>
+    Public Sub ValveWindowShowsItsOutletElevation()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        With JctObj(1)
+            .SecondElevationUsed = 1 : .ElevationUnits = "feet" : .Elevation = 10 : .ElevationOut = 12
+        End With
+        Try
+            Dim f As ValveForm = CType(OpenAndRead(1), ValveForm)
+            Assert.Equal("12 False", f.TXT_ElevationOut.Text & " " & f.CHK_ElevationSame.Checked)
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' The valve window sets up its Cv vs. time tool with the valve's open percent profile
     ' (SetUpFormBeforeLoad, as ValveForm does before showing it): the tool's open percent table
     ' lists every point of the profile and takes the last Cv as the full open Cv.
