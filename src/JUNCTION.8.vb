@@ -172,7 +172,7 @@ Partial Module JUNCTION
                             Case GeometryConstants.GeomRectangular
                                 If UnitsExist(.NonCylinderDimension1Units) Then
                                     'first dimension is squared, units are squared
-                                    BaseArea = CSng(0.785398175 * (.NonCylinderDimension1 ^ 2 - UNITS.Convert_From_Feet(.NonCylinderDimension1Units) * UNITS.Convert_To_Feet(.NonCylinderDimension2Units) * .NonCylinderDimension2 ^ 2))
+                                    BaseArea = CSng(0.785398175 * (.NonCylinderDimension1 ^ 2 - (UNITS.Convert_From_Feet(.NonCylinderDimension1Units) * UNITS.Convert_To_Feet(.NonCylinderDimension2Units) * .NonCylinderDimension2) ^ 2))
                                     GetBaseArea(PipeObj(BaseAreaPipe).NonCylinderDimension1Units, BaseArea, AreaUnits)
                                 Else : BaseArea = 0.0# : AreaUnits = ""
                                 End If
