@@ -169,6 +169,7 @@ ErrHandler:
                             Case 4 'Efficiency
                                 FormImageCtrl.Image = My.Resources.eqEFF_Q
                             Case 5 'Single phase required flow
+                                FormImageCtrl.Image = My.Resources.eqQR_Q
                             Case 6 'Single phase required head
                                 FormImageCtrl.Image = My.Resources.eqQR_Q
                             Case 8 'Pressure
@@ -190,6 +191,7 @@ ErrHandler:
                             Case 4 'Efficiency
                                 FormImageCtrl.Image = My.Resources.eqEFF_M
                             Case 5 'Single phase required flow
+                                FormImageCtrl.Image = My.Resources.eqQR_M
                             Case 6 'Single phase required head
                                 FormImageCtrl.Image = My.Resources.eqQR_M
                             Case 8 'Pressure
