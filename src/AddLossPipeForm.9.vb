@@ -46,7 +46,7 @@ Partial Class AddLossPipeForm
             ' only moves when row 0 is not already the top row.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -56,7 +56,7 @@ Partial Class AddLossPipeForm
         With Me.GRD_AddLoss_CheckValves
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -66,7 +66,7 @@ Partial Class AddLossPipeForm
         With Me.GRD_AddLoss_EntranceExits
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -76,7 +76,7 @@ Partial Class AddLossPipeForm
         With Me.GRD_AddLoss_Flanges
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -86,7 +86,7 @@ Partial Class AddLossPipeForm
         With Me.GRD_AddLoss_Orifices
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -96,7 +96,7 @@ Partial Class AddLossPipeForm
         With Me.GRD_AddLoss_Others
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -106,7 +106,7 @@ Partial Class AddLossPipeForm
         With Me.GRD_AddLoss_Valves
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With

@@ -377,7 +377,7 @@ Partial Friend Class AnnotationManagerForm
 			' Each wheel event scrolls five rows, whatever the size of Delta.
 			If (e.Delta > 0) And (.TopRow >= 1) Then
 				.TopRow = .TopRow - 5
-			ElseIf (e.Delta < 0) And (.BottomRow < .Rows) Then
+			ElseIf (e.Delta < 0) And (.BottomRow < .Rows - 1) Then
 				.TopRow = .TopRow + 5
 			End If
 		End With

@@ -170,10 +170,10 @@ Partial Class BranchForm
         With GRD_PipeData
             ' Each wheel event scrolls five rows, whatever the size of Delta. It scrolls up only
             ' while TopRow is at least 1, and down only while the bottom visible row is below the
-            ' row count.
+            ' last row.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -183,7 +183,7 @@ Partial Class BranchForm
         With GRD_TransientData_FirstTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -193,7 +193,7 @@ Partial Class BranchForm
         With GRD_TransientData_SecondTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With

@@ -157,7 +157,7 @@ Partial Friend Class CalcCvVsTime
             ' TopRow is at least 1, and down only while rows remain below the visible area.
             If eventArgs.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
 
@@ -174,7 +174,7 @@ Partial Friend Class CalcCvVsTime
 
             If eventArgs.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With

@@ -575,7 +575,7 @@ Partial Friend Class ControlValveForm
             ' transient grids below follow the same rule.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -585,7 +585,7 @@ Partial Friend Class ControlValveForm
         With GRD_ControlTransientData_SecondTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -595,7 +595,7 @@ Partial Friend Class ControlValveForm
         With GRD_FailureTransientData_ClosingTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -605,7 +605,7 @@ Partial Friend Class ControlValveForm
         With GRD_FailureTransientData_OpeningTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With
@@ -618,7 +618,7 @@ Partial Friend Class ControlValveForm
         With GRD_PctOpen
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 3
             End If
         End With
@@ -631,7 +631,7 @@ Partial Friend Class ControlValveForm
         With GRD_RateLimits
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 3
             End If
         End With

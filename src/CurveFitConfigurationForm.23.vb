@@ -310,7 +310,7 @@ Partial Friend Class CurveFitConfigurationForm
             With Me.GRD_Constants
                 If e.Delta > 0 And .TopRow >= 1 Then
                     .TopRow -= 3
-                ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                     .TopRow += 3
                 End If
             End With
@@ -323,7 +323,7 @@ Partial Friend Class CurveFitConfigurationForm
             With Me.GRD_Data
                 If e.Delta > 0 And .TopRow >= 1 Then
                     .TopRow -= 5
-                ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                     .TopRow += 5
                 End If
             End With
@@ -333,7 +333,7 @@ Partial Friend Class CurveFitConfigurationForm
             With Me.GRD_FluidConstants
                 If e.Delta > 0 And .TopRow >= 1 Then
                     .TopRow -= 3
-                ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                     .TopRow += 3
                 End If
             End With
@@ -346,7 +346,7 @@ Partial Friend Class CurveFitConfigurationForm
             With Me.GRD_MeshData
                 If e.Delta > 0 And .TopRow >= 1 Then
                     .TopRow -= 5
-                ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                     .TopRow += 5
                 End If
             End With
@@ -356,7 +356,7 @@ Partial Friend Class CurveFitConfigurationForm
             With Me.GRD_PressDensity
                 If e.Delta > 0 And .TopRow >= 1 Then
                     .TopRow -= 3
-                ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                     .TopRow += 3
                 End If
             End With
@@ -366,7 +366,7 @@ Partial Friend Class CurveFitConfigurationForm
             With Me.GRD_PressEnthalpy
                 If e.Delta > 0 And .TopRow >= 1 Then
                     .TopRow -= 3
-                ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+                ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                     .TopRow += 3
                 End If
             End With

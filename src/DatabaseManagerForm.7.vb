@@ -372,10 +372,10 @@ Partial Friend Class DatabaseManagerForm
     Private Sub GRD_GlobalMultipliers_MouseWheel(sender As Object, e As MouseEventArgs) Handles GRD_GlobalMultipliers.MouseWheel
         With GRD_GlobalMultipliers
             ' Each wheel event scrolls three rows. It scrolls up only while TopRow is at least 1
-            ' and down only while BottomRow is below Rows.
+            ' and down only while BottomRow is below the last row.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3 'mouse up
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3 'mouse down
             End If
         End With

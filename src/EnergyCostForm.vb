@@ -1909,7 +1909,7 @@ Partial Friend Class EnergyCostForm
             ' Scrolls five rows per wheel notch.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -1920,7 +1920,7 @@ Partial Friend Class EnergyCostForm
         With GRD_GlobalMultipliers
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -1930,7 +1930,7 @@ Partial Friend Class EnergyCostForm
         With GRD_ScaleTable
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

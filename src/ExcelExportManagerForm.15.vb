@@ -427,7 +427,7 @@ Partial Friend Class ExcelExportManagerForm
             ' Each wheel notch scrolls 5 rows, whatever the size of the delta.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
 

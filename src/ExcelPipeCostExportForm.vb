@@ -337,7 +337,7 @@ Partial Friend Class ExcelPipeCostExportForm
             ' Scrolls five rows per wheel event.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

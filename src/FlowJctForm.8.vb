@@ -45,9 +45,9 @@ Partial Class FlowJctForm
     Private Sub GRD_TransientData_FirstTransient_MouseWheel(sender As Object, e As MouseEventArgs) Handles GRD_TransientData_FirstTransient.MouseWheel
         With GRD_TransientData_FirstTransient
             ' Each wheel event moves five rows. Scrolling up happens only while TopRow is 1 or
-            ' more, and scrolling down only while the last visible row is below the row count.
+            ' more, and scrolling down only while the last visible row is above the last row.
             If e.Delta > 0 And .TopRow >= 1 Then .TopRow -= 5 _
-            Else If e.Delta < 0 And .BottomRow < .Rows Then .TopRow += 5
+            Else If e.Delta < 0 And .BottomRow < .Rows - 1 Then .TopRow += 5
         End With
     End Sub
 
@@ -55,7 +55,7 @@ Partial Class FlowJctForm
         With GRD_TransientData_SecondTransient
             ' This scrolls five rows per wheel event, the same as the first transient grid.
             If e.Delta > 0 And .TopRow >= 1 Then .TopRow -= 5 _
-            Else If e.Delta < 0 And .BottomRow < .Rows Then .TopRow += 5
+            Else If e.Delta < 0 And .BottomRow < .Rows - 1 Then .TopRow += 5
         End With
     End Sub
 End Class

@@ -285,13 +285,13 @@ SkipAll:
     ''' <summary>
     ''' Each wheel event scrolls 5 rows whatever the size of Delta, for example TopRow 10 becomes 5
     ''' on a wheel up. It scrolls up only while TopRow is at least 1 and down only while BottomRow
-    ''' is below Rows.
+    ''' is below the last row.
     ''' </summary>
     Private Sub GRD_Goals_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_Goals.MouseWheel
         With GRD_Goals
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -304,7 +304,7 @@ SkipAll:
         With GRD_ScaleTable
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -317,7 +317,7 @@ SkipAll:
         With GRD_Variables
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

@@ -491,7 +491,7 @@ Partial Friend Class GlobalJctForm
             ' Delta picks the direction.
             If e.Delta > 0 And CBool(.TopRow >= 1) Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And CBool(.BottomRow < .Rows) Then
+            ElseIf e.Delta < 0 And CBool(.BottomRow < .Rows - 1) Then
                 .TopRow = .TopRow + 5
             End If
         End With

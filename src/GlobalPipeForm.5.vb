@@ -238,7 +238,7 @@ Partial Class GlobalPipeForm
             ' scrolls up, for example TopRow 12 becomes 7.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With

@@ -267,10 +267,10 @@ Partial Friend Class GraphDataForm
     Private Sub GRD_ForcesGraphData_MouseWheel(sender As Object, e As MouseEventArgs) Handles GRD_ForcesGraphData.MouseWheel
         With GRD_ForcesGraphData
             ' Each wheel event scrolls a fixed 3 rows whatever the Delta size, e.g. 120 or 240. Up
-            ' only while TopRow is at least 1, down only while BottomRow is below Rows.
+            ' only while TopRow is at least 1, down only while BottomRow is below the last row.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With
@@ -279,7 +279,7 @@ Partial Friend Class GraphDataForm
         With GRD_GradelinePipes
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With
@@ -289,7 +289,7 @@ Partial Friend Class GraphDataForm
         With GRD_ProfilePipes
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With

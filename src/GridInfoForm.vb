@@ -668,7 +668,7 @@ Partial Public Class GridInfoForm
         With GRD_Info
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

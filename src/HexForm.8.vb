@@ -497,7 +497,7 @@ RET1:
             ' or more, and scrolling down only while rows remain below the visible area.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -507,7 +507,7 @@ RET1:
         With GRD_HeatRateConstants
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -518,7 +518,7 @@ RET1:
             ' This grid scrolls 3 rows per notch, with the same limits as the constants grids.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With

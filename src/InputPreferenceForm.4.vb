@@ -195,7 +195,7 @@ Partial Friend Class InputPreferenceForm
             ' once TopRow reaches 0.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 2
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 2
             End If
         End With
@@ -205,7 +205,7 @@ Partial Friend Class InputPreferenceForm
             ' Same as the data-change grid, but five rows per notch.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

@@ -268,7 +268,7 @@ Partial Friend Class ScreenForm
                 ' Each wheel notch scrolls five rows. Scrolling up stops once TopRow is below 1,
                 ' and scrolling down stops once the last row is visible.
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -282,7 +282,7 @@ Partial Friend Class ScreenForm
                 ' Each wheel notch scrolls three rows, within the same limits as the constants
                 ' grid.
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With

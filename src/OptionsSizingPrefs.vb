@@ -215,7 +215,7 @@ Exit_Proc:
             ' Scrolls three rows per wheel notch.
             If e.Delta > 0 And .TopRow >= 1 Then '//Up
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then '//Down
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then '//Down
                 .TopRow += 3
             End If
         End With

@@ -404,7 +404,7 @@ Partial Friend Class OptionsUnitSystem
             ' Only the sign of Delta is used. Each wheel event scrolls five rows.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow = .TopRow - 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With

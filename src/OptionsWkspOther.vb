@@ -242,7 +242,7 @@ Partial Friend Class OptionsWkspOther
 
                 .TopRow -= 5
 
-            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then
 
                 .TopRow += 5
 

@@ -74,7 +74,7 @@ Partial Friend Class OrificeForm
             ' while rows remain below.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With 'GRD_Constants 
@@ -85,7 +85,7 @@ Partial Friend Class OrificeForm
         With GRD_LossMultiplier
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With 'GRD_LossMultiplier 

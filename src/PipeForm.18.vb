@@ -410,7 +410,7 @@ Partial Friend Class PipeForm
             ' Each wheel event scrolls a fixed 5 rows whatever the size of e.Delta.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -420,7 +420,7 @@ Partial Friend Class PipeForm
         With GRD_Fluid
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -430,7 +430,7 @@ Partial Friend Class PipeForm
         With GRD_HeatTransfer
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -441,7 +441,7 @@ Partial Friend Class PipeForm
             If e.Delta > 0 And .TopRow >= 1 Then
                 ' The elevation grid scrolls 3 rows per wheel event, not 5.
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With

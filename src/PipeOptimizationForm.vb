@@ -1752,7 +1752,7 @@ Partial Friend Class PipeOptimizationForm
 
                 .TopRow -= 5
 
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 
                 .TopRow += 5
 

@@ -40,7 +40,7 @@ Partial Friend Class PressureJctForm
             ' once TopRow is 0, and scrolling down stops once BottomRow reaches Rows.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
 
@@ -52,7 +52,7 @@ Partial Friend Class PressureJctForm
             ' Same rule as the pipe table, but five rows per wheel event.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
 
@@ -63,7 +63,7 @@ Partial Friend Class PressureJctForm
         With GRD_TransientData_SecondTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
 

@@ -55,7 +55,7 @@ Partial Friend Class PressureNotDefinedForm
             ' is at least 1, down only while rows remain below the view.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

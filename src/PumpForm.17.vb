@@ -310,7 +310,7 @@ Partial Class PumpForm
             ' at the top or once the last row is visible.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -320,7 +320,7 @@ Partial Class PumpForm
         With GRD_EfficiencyData
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 2
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 2
             End If
         End With
@@ -329,7 +329,7 @@ Partial Class PumpForm
         With GRD_TransientData_FirstTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -338,7 +338,7 @@ Partial Class PumpForm
         With GRD_TransientData_SecondTransient
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

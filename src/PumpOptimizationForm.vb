@@ -1025,7 +1025,7 @@ Partial Friend Class PumpOptimizationForm
             If (e.Delta > 0) And (.TopRow >= 1) Then
                 ' Wheel moved up.
                 .TopRow = .TopRow - 5
-            ElseIf (e.Delta < 0) And (.BottomRow < .Rows) Then
+            ElseIf (e.Delta < 0) And (.BottomRow < .Rows - 1) Then
                 ' Wheel moved down.
                 .TopRow = .TopRow + 5
             End If

@@ -404,10 +404,10 @@ Partial Friend Class PumpSuggestForm
     Private Sub GRD_Pumps_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_Pumps.MouseWheel
         With GRD_Pumps
             ' Each wheel notch moves three rows, whatever the size of Delta. Scrolling up needs
-            ' TopRow >= 1, and scrolling down stops once BottomRow reaches the row count.
+            ' TopRow >= 1, and scrolling down stops once BottomRow reaches the last row.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With

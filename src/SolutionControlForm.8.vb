@@ -92,7 +92,7 @@ Partial Friend Class SolutionControlForm
 			' the top, and down only while the last row is not yet shown.
 			If e.Delta > 0 And .TopRow >= 1 Then
 				.TopRow -= 5
-			ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+			ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 				.TopRow += 5
 			End If
 		End With

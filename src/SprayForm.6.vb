@@ -367,10 +367,10 @@ Partial Friend Class SprayForm
 	Private Sub GRD_Constants_MouseWheel(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles GRD_Constants.MouseWheel
 		With GRD_Constants
 			' Each wheel notch moves a fixed five rows in either direction, regardless of the
-			' delta size. Scrolling down stops once the bottom row reaches the row count.
+			' delta size. Scrolling down stops once the bottom row reaches the last row.
 			If eventArgs.Delta > 0 And .TopRow >= 1 Then 'scroll up
 				.TopRow = .TopRow - 5
-			ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then 
+			ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then 
 				.TopRow = .TopRow + 5
 			End If
 		End With
@@ -381,7 +381,7 @@ Partial Friend Class SprayForm
 			If eventArgs.Delta > 0 And .TopRow >= 1 Then 'scroll up
 				' The pipe data grid scrolls three rows per notch instead of five.
 				.TopRow = .TopRow - 3
-			ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then 
+			ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then 
 				.TopRow = .TopRow + 3
 			End If
 		End With
@@ -391,7 +391,7 @@ Partial Friend Class SprayForm
 		With GRD_TransientData_FirstTransient
 			If eventArgs.Delta > 0 And .TopRow >= 1 Then 'scroll up
 				.TopRow = .TopRow - 5
-			ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then 
+			ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then 
 				.TopRow = .TopRow + 5
 			End If
 		End With
@@ -401,7 +401,7 @@ Partial Friend Class SprayForm
         With GRD_TransientData_SecondTransient
             If eventArgs.Delta > 0 And .TopRow >= 1 Then 'scroll up
                 .TopRow = .TopRow - 5
-            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow = .TopRow + 5
             End If
         End With

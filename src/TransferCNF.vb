@@ -358,7 +358,7 @@ Partial Friend Class TransferCNF
             If e.Delta > 0 And .TopRow >= 1 Then
                 ' Each wheel notch scrolls the grid by five rows.
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

@@ -169,7 +169,7 @@ Partial Friend Class TransferPipeLayout
             ' Each wheel notch scrolls five rows, whatever the size of Delta.
             If e.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With

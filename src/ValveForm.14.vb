@@ -521,7 +521,7 @@ Partial Friend Class ValveForm
 			If e.Delta > 0 And .TopRow >= 1 Then
 				' The transient grids scroll five rows per wheel notch.
 				.TopRow -= 5
-			ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+			ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 				.TopRow += 5
 			End If
 
@@ -531,7 +531,7 @@ Partial Friend Class ValveForm
 		With Me.GRD_TransientData_SecondTransient
 			If e.Delta > 0 And .TopRow >= 1 Then
 				.TopRow -= 5
-			ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+			ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 				.TopRow += 5
 			End If
 
@@ -542,7 +542,7 @@ Partial Friend Class ValveForm
 			If e.Delta > 0 And .TopRow >= 1 Then
 				' The other grids scroll three rows per notch.
 				.TopRow -= 3
-			ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+			ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 				.TopRow += 3
 			End If
 
@@ -552,7 +552,7 @@ Partial Friend Class ValveForm
 		With Me.GRD_LossMultiplier
 			If e.Delta > 0 And .TopRow >= 1 Then
 				.TopRow -= 3
-			ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+			ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 				.TopRow += 3
 			End If
 		End With
@@ -561,7 +561,7 @@ Partial Friend Class ValveForm
 		With Me.GRD_Constants
 			If e.Delta > 0 And .TopRow >= 1 Then
 				.TopRow -= 3
-			ElseIf e.Delta < 0 And .BottomRow < .Rows Then
+			ElseIf e.Delta < 0 And .BottomRow < .Rows - 1 Then
 				.TopRow += 3
 			End If
 		End With

@@ -464,7 +464,7 @@ Partial Friend Class VenturiForm
             ' 12 becomes 7 on scroll up. Scrolling down stops once the last row is visible.
             If eventArgs.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 5
-            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 5
             End If
         End With
@@ -476,7 +476,7 @@ Partial Friend Class VenturiForm
             ' 12 becomes 9 on scroll up.
             If eventArgs.Delta > 0 And .TopRow >= 1 Then
                 .TopRow -= 3
-            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows Then
+            ElseIf eventArgs.Delta < 0 And .BottomRow < .Rows - 1 Then
                 .TopRow += 3
             End If
         End With
