@@ -13,13 +13,13 @@ Partial Friend Module JUNCTION
     ''' </summary>
     Private EquivLengthEnglishValues_Valves(,) As Single = {{-999, -1, -1, -1, -1, -1, 6, 7, 10, -1, 12, 9, 10, 12, 19, 21}, _
                                                            {-999, -1, -1, -1, -1, -1, 1, 1, 1, 1, 2, 2, 3, 4, 5, 6}, _
-                                                           {-999, -1, -1, 5, 7, 8, 11, 14, 16, 19, 22, 27, 32, 45, 55, 65}}
+                                                           {-999, -1, -1, 5, 7, 9, 11, 14, 16, 19, 22, 27, 32, 45, 55, 65}}
     ''' <summary>
     ''' Same layout as the English table, with -1 in exactly the same cells.
     ''' </summary>
     Private EquivLengthMetricValues_Valves(,) As Single = {{-999, -1, -1, -1, -1, -1, 1.8, 2.1, 3, -1, 3.7, 2.7, 3, 3.7, 5.8, 6.4}, _
                                                            {-999, -1, -1, -1, -1, -1, 0.3, 0.3, 0.3, 0.3, 0.6, 0.6, 0.9, 1.2, 1.5, 1.8}, _
-                                                           {-999, -1, -1, 1.5, 2.1, 2.7, 3.4, 4.3, 4.9, 5.8, 6.7, 8.2, 9.3, 13.7, 16.8, 20}}
+                                                           {-999, -1, -1, 1.5, 2.1, 2.7, 3.4, 4.3, 4.9, 5.8, 6.7, 8.2, 9.8, 13.7, 16.8, 20}}
     ''' <summary>
     ''' Rows are elbow types 0 to 2 of EquivLengthLossTypeText_Elbows, and columns follow
     ''' EquivLengthDiameters.
