@@ -66,8 +66,11 @@ Partial Friend Class MDIFormDockLayer
         rct = New Rectangle(TabbedView1.Bounds.Width, 0, Me.Width - TabbedView1.Bounds.Width, 2)
         grBrush = New System.Drawing.Drawing2D.LinearGradientBrush(pt1, pt2, ControlPaint.Dark(FORMMenus.MDIBackColor), FORMMDI.MDIBackColorLight)
         e.Graphics.FillRectangle(grBrush, e.ClipRectangle)
+        grBrush.Dispose()
 
-        e.Graphics.FillRectangle(New SolidBrush(FORMMDI.MDIBackColorLight), rct)
+        Using sBrush As New SolidBrush(FORMMDI.MDIBackColorLight)
+            e.Graphics.FillRectangle(sBrush, rct)
+        End Using
     End Sub
     ''' <summary>
     ''' Captions carry leading spaces (for example "  Model Data" and " Sizing"), so they are
@@ -477,7 +480,7 @@ Partial Friend Class MDIFormDockLayer
                 Case PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
                     FORMMDI.SetActiveForm(FormGraphTabber)
                 Case PrimaryWindowEnum.SIZING_WINDOW
-                    FORMMDI.SetActiveForm(FormGraphTabber)
+                    FORMMDI.SetActiveForm(FORMSizingPanel)
             End Select
         End If
     End Sub
