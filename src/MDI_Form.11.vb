@@ -690,7 +690,7 @@ Partial Friend Class MDI_Form
         Dim barbutton As DevExpress.XtraBars.BarButtonItem
         Dim Item As SolvaDex = e.Item
 
-        For Each link As DevExpress.XtraBars.BarItemLink In FORMMenus.tb_Optimization_ColorLinks.CommandLinks
+        For Each link As DevExpress.XtraBars.BarItemLink In FORMMenus.tb_View_ColorDRs.CommandLinks
             barbutton = CType(link.Item, DevExpress.XtraBars.BarButtonItem)
             barbutton.Down = False
         Next
