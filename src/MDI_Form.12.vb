@@ -464,7 +464,7 @@ Partial Friend Class MDI_Form
         Next I
 
         ' With nothing counted, only the explanatory message is shown and no unit conversion runs.
-        If NumFlowJcts > 0 Then
+        If NumFlowJcts > 0 AndAlso (ParameterData.FlowType <> COMPDATA.FlowType.VOLUMETRICFLOW OrElse Density <> 0) Then
 
             ' Determine the preferred output of total flow for the model
             If (ParameterData.FlowType = COMPDATA.FlowType.VOLUMETRICFLOW) Then
@@ -489,6 +489,10 @@ Partial Friend Class MDI_Form
                 Message = Message & vbCrLf & vbCrLf & "WARNING! This model assumes variable fluid density exists. Some of the selected flow junctions have volumetric flow rate input. The total flow shown above may be in error."
 
             End If
+
+        ElseIf NumFlowJcts > 0 Then
+
+            Message = "The total flow cannot be shown in volumetric units because the fluid density is not set."
 
         Else
 
