@@ -339,7 +339,7 @@ Exit_OnlyObjectsIncomplete:
             ' status label are not updated here.
             FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.WORKSPACE_WINDOW
 
-            Dim frmUndefinedObjectsForm As New UndefinedObjectsForm
+            Dim frmUndefinedObjectsForm As UndefinedObjectsForm = FORMWorkspace.UndefinedObjectsForm1
             FORMWorkspace.Splitter_Undefined.Visible = True
             FORMWorkspace.pnlUndefined.Visible = True
             ' The undefined-objects panel opens 300 pixels wide, and the diagram fills the rest.
@@ -382,6 +382,7 @@ Exit_OnlyObjectsIncomplete:
                     frmGoalSeekCtrl.SetInitialInfo()
                     ' Show the GSC Form
                     frmGoalSeekCtrl.ShowDialog(Me)
+                    frmGoalSeekCtrl.Dispose()
                     ' Runs after the modal dialog closes, so the labels reflect changes made in
                     ' it.
                     UpdateWorkspaceLabels(0)
@@ -620,7 +621,7 @@ Exit_OnlyObjectsIncomplete:
         AnnotationMgr.SetZorders()
 
         'update the status bar scenario names
-        If ScenarioMgr.ActiveScenario IsNot Nothing Then
+        If ScenarioMgr.ActiveScenario IsNot Nothing AndAlso CurrentStatusBarText IsNot Nothing Then
             ' Replaces the caption WindowPrimary cleared with the active scenario's path.
             CurrentStatusBarText.Caption = ScenarioMgr.ActiveScenario.FullPath
         End If
