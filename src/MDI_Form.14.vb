@@ -25,7 +25,11 @@ Partial Friend Class MDI_Form
 
         Dim bmOriginal As Object = New Bitmap(SourceImage)
 
-        Return ResizeImage(bmOriginal, TargetWidth, TargetHeight)
+        Try
+            Return ResizeImage(bmOriginal, TargetWidth, TargetHeight)
+        Finally
+            bmOriginal.Dispose()
+        End Try
 
     End Function
 
@@ -288,7 +292,7 @@ CleanUp:
 
         ' The object arrays start at index 1. An empty slot 1, or an array with nothing past index
         ' 0, counts as a model with no pipes.
-        If PipeObj.Length > 1 Then
+        If PipeObj IsNot Nothing AndAlso PipeObj.Length > 1 Then
             If PipeObj(1) Is Nothing Then PipeOK = True
         Else
             PipeOK = True
@@ -296,7 +300,7 @@ CleanUp:
         If JctObj Is Nothing Then
             JctOK = True
         Else
-            If JctObj(1) Is Nothing Then JctOK = True
+            If JctObj.Length <= 1 OrElse JctObj(1) Is Nothing Then JctOK = True
         End If
 
         ' Import is allowed only in the base scenario, number 1, and only into a model with no
