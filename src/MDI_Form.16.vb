@@ -72,6 +72,7 @@ Partial Friend Class MDI_Form
             SaveMDIShowTitles = MDIShowTitles
             SaveWorkspaceToolBarStyle = WorkspaceToolBarStyle
             SaveGridStyle = GridStyle
+            SaveScenarioPanelDock = ScenarioPanelDock
             SaveOutputHeaderColor = OutputData.HeaderColor
             SaveOutputFixedColor = OutputData.FixedColColor
             SaveMDHeaderColor = MDPref.HeaderColor
