@@ -1449,17 +1449,20 @@ Partial Class MDI_Form
         Dim grid As New AncestralData
         grid.AncestralDataSelect.SetupSelectionFor(AncestralDataSelect_UC.ScenarioCompareMode.compareModeCustom, -1)
         grid.ShowDialog()
+        grid.Dispose()
 
       Case c Is tb_CompareScen_Parent, c Is tb_Tools_MeVsParent
         Dim grid As New AncestralData
         grid.AncestralDataSelect.SetupSelectionFor(AncestralDataSelect_UC.ScenarioCompareMode.compareModeParent, -1)
         grid.ShowDialog()
+        grid.Dispose()
 
 
       Case c Is tb_CompareScen_Ancestors, c Is tb_Tools_MyAncestors
         Dim grid As New AncestralData
         grid.AncestralDataSelect.SetupSelectionFor(AncestralDataSelect_UC.ScenarioCompareMode.compareModeAncestors, -1)
         grid.ShowDialog()
+        grid.Dispose()
 
       Case c Is tb_P_CreateForceSet
         MNU_CreateForceSet()
