@@ -369,17 +369,20 @@ Partial Friend Class MDI_Form
         compScenario.AncestralDataSelect.SetupSelectionFor(AncestralDataSelect_UC.ScenarioCompareMode.compareModeSibling, bbiHolder.UserData)
 
         compScenario.ShowDialog()
+        compScenario.Dispose()
 
     End Sub
 
     Private Sub MNU_Developer_DiagnosticWindow_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles MNU_Developer_DiagnosticWindow.ItemClick
         Dim frm As New ModelDiagnostics()
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
     Private Sub MNU_Tools_ModelDiagnostics_Click()
         Dim frm As New ModelDiagnostics()
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
 
