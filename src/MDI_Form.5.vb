@@ -608,6 +608,7 @@ Partial Friend Class MDI_Form
         Dim formGraphFormat As New GraphFormattingForm
 
         formGraphFormat.ShowDialog()
+        formGraphFormat.Dispose()
 
     End Sub
 
@@ -673,7 +674,7 @@ Partial Friend Class MDI_Form
 
         If PathTest.Length > 0 Then
             NoThanks = True
-            If PathTest.Substring(0, 7) = "http://" Or PathTest.Substring(0, 8) = "https://" Then
+            If PathTest.StartsWith("http://", StringComparison.CurrentCultureIgnoreCase) OrElse PathTest.StartsWith("https://", StringComparison.CurrentCultureIgnoreCase) Then
                 BasePath = GetStringBeforeDelimiter(PathTest, 0)
             End If
         End If
@@ -738,7 +739,7 @@ Partial Friend Class MDI_Form
             ' address is kept.
             If n >= 0 Then
                 n = n + 2
-                If PathTest.Substring(n, 7) = "mailto:" Then
+                If PathTest.Substring(n).StartsWith("mailto:", StringComparison.CurrentCultureIgnoreCase) Then
                     BasePath = GetStringBeforeDelimiter(PathTest, n)
                 End If
             End If
