@@ -253,6 +253,7 @@ Partial Friend Class MDI_Form
         ' Non-zero only if the path lookup above raised an error under Resume Next.
         If Err.Number > 0 Then
             Dim Message As String = "Could not reset. Default toolbar file '" & Filename & "' was not found."
+            Call ShowMessage(Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
         Else
             For index = 1 To 5
             Next index
