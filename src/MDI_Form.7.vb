@@ -140,6 +140,9 @@ Partial Friend Class MDI_Form
                 'Switch to Base Scenario
                 Cursor.Current = Cursors.WaitCursor
                 ScenarioMgr.UpdateCurrentScenario(True)
+                FORMMDI.ScenarioMgrControl1.TVW_Scenarios.SelectedNode = FORMMDI.ScenarioMgrControl1.TVW_Scenarios.Nodes(0)
+                ScenarioMgr.LoadNewScenario(ScenarioMgr.Scenario(1).FullPath, False, False)
+                FORMMDI.ScenarioMgrControl1.SetScenarioTreeToBase()
 
                 Call ShowMessage("The Base Scenario is now shown on the Workspace.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 
@@ -565,6 +568,7 @@ Partial Friend Class MDI_Form
                     bmpMulti = New Bitmap(rec.Width, rec.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                     g = System.Drawing.Graphics.FromImage(bmpMulti)
                     g.CopyFromScreen(CInt(pf.X), CInt(pf.Y), 0, 0, rec.Size, CopyPixelOperation.SourceCopy)
+                    g.Dispose()
 
                     System.Windows.Forms.Application.DoEvents()
                     FORMGraph.PrintPReview = False

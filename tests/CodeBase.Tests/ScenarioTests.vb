@@ -96,4 +96,36 @@ Public Class ScenarioTests
         End Try
     End Sub
 
+    ' Edit > Renumber Wizard in a child scenario, answered "Switch to Base Scenario", loads the base.
+    <Fact>
+    Public Sub RenumberWarningSwitchesToTheBaseScenario()
+        TestProgram.SetUpProgram()
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    For Each f As GeneralOptionsForm In Application.OpenForms.OfType(Of GeneralOptionsForm).ToList()
+                                        If f.Text = "Renumber Options" Then f.OPT_GeneralOptions_Option2.Checked = True : f.BTN_OK.PerformClick() Else f.Close()
+                                    Next
+                                End Sub
+        Answer.Start()
+        Try
+            SolverTests.BuildTwoTanksModel()
+            Dim BasePath As String = ScenarioMgr.CurrentPathName
+            Dim ChildPath As String = BasePath & ScenarioMgr.ScenarioPathSeparator & "Child"
+            ScenarioMgr.UpdateCurrentScenario(True)
+            ScenarioMgr.AddScenario("Child", ChildPath, BasePath, "", 0, False, False, 0, 0, False)
+            Dim Child As Integer = ScenarioMgr.GetScenarioIndex(ChildPath)
+            ScenarioMgr.Scenario(Child).CopyMeFrom(ScenarioMgr.Scenario(1), False)
+            ScenarioMgr.SetRawDataRefForScenarios(Child)
+            ScenarioMgr.UpdateCurrentScenario(True)
+            ScenarioMgr.CurrentPathName = ChildPath
+            ScenarioMgr.LoadNewScenario(ChildPath, False)
+            BatchMode = True
+            GetType(MDI_Form).GetMethod("RenumberWarning", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, Nothing)
+            Assert.Equal(BasePath, ScenarioMgr.CurrentPathName)
+        Finally
+            Answer.Stop()
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
 End Class
