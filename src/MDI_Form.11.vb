@@ -301,6 +301,7 @@ Partial Friend Class MDI_Form
             frmPrintFormat.SetUpFormBeforeLoad()
             frmPrintFormat.FormatType = FormatOutputEnum.Export
             frmPrintFormat.ShowDialog(Me)
+            frmPrintFormat.Dispose()
 
         End If
 
@@ -322,6 +323,7 @@ Partial Friend Class MDI_Form
             frmPrintFormat.SetUpFormBeforeLoad()
             frmPrintFormat.FormatType = FormatOutputEnum.Export
             frmPrintFormat.ShowDialog(Me)
+            frmPrintFormat.Dispose()
 
         End If
 

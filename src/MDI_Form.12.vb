@@ -621,6 +621,7 @@ Partial Friend Class MDI_Form
         FormPrint = New PrintFormatForm
         FormPrint.SetUpFormBeforeLoad()
         Call FormPrint.ShowDialog(Me)
+        FormPrint.Dispose()
 
         'UPDATE EDIT MENU
         FORMWorkspace.UndoFlag = editEnum.EditNone
@@ -635,6 +636,7 @@ Partial Friend Class MDI_Form
         FormPrint = New PrintFormatForm
         FormPrint.SetUpFormBeforeLoad()
         Call FormPrint.ShowDialog(Me)
+        FormPrint.Dispose()
 
     End Sub
 

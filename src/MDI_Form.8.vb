@@ -122,14 +122,14 @@ Partial Friend Class MDI_Form
 
                 RetVal = .ShowDialog
 
+                If (RetVal <> Windows.Forms.DialogResult.OK) Then
+                    Exit Sub
+                End If
+
                 ' OptChosen is zero-based: 0 is Option1 (both), 1 is Option2, and 2 is Option3.
                 If (.OptChosen = 0) Or (.OptChosen = 1) Then
                     Cancel = UserCancelCheck(False)
                     If Cancel Then Exit Sub
-                End If
-
-                If (RetVal <> Windows.Forms.DialogResult.OK) Then
-                    Exit Sub
                 End If
 
                 ' GSC values are transferred before the results are saved as initial guesses. When
@@ -261,6 +261,7 @@ Partial Friend Class MDI_Form
 
         PrintForm.FormatType = FormatOutputEnum.SaveText
         PrintForm.ShowDialog(Me)
+        PrintForm.Dispose()
 
     End Sub
 
@@ -273,6 +274,7 @@ Partial Friend Class MDI_Form
 
         PrintForm.FormatType = FormatOutputEnum.SaveTextAs
         PrintForm.ShowDialog(Me)
+        PrintForm.Dispose()
 
     End Sub
 
