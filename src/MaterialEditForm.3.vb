@@ -121,8 +121,10 @@ Partial Friend Class MaterialEditForm
 				
 				' Cancelling returns before the wait cursor is set and before anything is
 				' modified.
-				If CommonControls.FormWasCancelled(FORM) Then Exit Sub
-				If Not Answer = System.Windows.Forms.DialogResult.OK Then Exit Sub
+				If CommonControls.FormWasCancelled(FORM) OrElse Not Answer = System.Windows.Forms.DialogResult.OK Then
+					FORM.Dispose()
+					Exit Sub
+				End If
 				
 				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 				
@@ -133,9 +135,16 @@ Partial Friend Class MaterialEditForm
 				valueString = Clean_String(.TXT_FrictionDescription.Text)
 				
 			End With 'FORM
+			FORM.Dispose()
 			
 			'modify the friciton data set
+			Changed2 = False
 			Changed2 = OBJ.ModifyFrictionDataSet(mstring, valueString, frictionValue, unitsString, i)
+			If Not Changed2 Then
+				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+				ShowMessage("An unknown error occurred changing the Friction Data Set: " & mstring, 0, MsgBoxStyle.Exclamation, Me)
+				Exit Sub
+			End If
 			
 			' The row is updated in place first, and then the reload below rebuilds the list from
 			' the stored data.

@@ -300,6 +300,7 @@ Partial Friend Class MaterialEditForm
                 DBChanged = True
             End If
         End With
+		W.Dispose()
 		
 		W = Nothing
 		MaterialObj = Nothing
