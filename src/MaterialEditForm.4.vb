@@ -100,7 +100,10 @@ Partial Friend Class MaterialEditForm
             DResult = MatNameD.ShowDialog
         End With
         ' A cancel returns before anything changes, so DBChanged stays as it was.
-        If DResult <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If DResult <> Windows.Forms.DialogResult.OK Then
+            MatNameD.Dispose()
+            Exit Sub
+        End If
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -110,6 +113,7 @@ Partial Friend Class MaterialEditForm
             DatabaseText = .CMB_InsulationDatabase.Text
             Description = Clean_String(.TXT_InsulationDescription.Text)
         End With
+        MatNameD.Dispose()
 
         'Modify Insulation data set in object
         DataOK = SearchObj.ModifyInsulationDataSet(ID, Description, Thickness, UnitsText, DatabaseText)
@@ -288,10 +292,12 @@ Partial Friend Class MaterialEditForm
         ElseIf Material_Index > 0 Then 'Only happens for a User Modified material
             MSE = PipeMaterialList(Material_Index)
 
-            ' Each pass removes PipeSize(1), so this loop ends only if every RemoveSize call
-            ' lowers NumSizes.
-            While MSE.NumSizes > 0
-                Temp = MSE.RemoveSize(MSE.PipeSize(1).Name, 2)
+            ' Each pass removes PipeSize(i); a size that cannot be removed is skipped, so the
+            ' loop ends once every remaining size has been tried.
+            i = 1
+            While MSE.NumSizes >= i
+                Temp = MSE.RemoveSize(MSE.PipeSize(i).Name, 2)
+                If Temp = 0 Then i = i + 1
             End While
 
             ' The material is dropped only once all its sizes are gone. Indexes run from 1 to

@@ -368,6 +368,7 @@ Partial Friend Class MaterialEditForm
                 DBChanged = True
             End If
         End With
+		W.Dispose()
 		
 		W = Nothing
 		MaterialObj = Nothing
