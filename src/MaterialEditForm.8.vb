@@ -159,10 +159,12 @@ Partial Friend Class MaterialEditForm
                 'Geometry is only shown for other than Default cylinder
                 If (MatObject.MaterialGeometry > PipeGeomEnum.pipeGeomCylindrical) Then
                     TempStr = "Geometry= " + PIPEMod.GeometryText(MatObject.MaterialGeometry)
+                    .AFTListAdd(TempStr, -1)
                 End If
 
                 'Material Database and Name
                 TempStr = "Material= " & MatObject.MaterialName
+                .AFTListAdd(TempStr, -1)
                 .AFTListAdd("Size=     " & MatObject.Name, -1)
                 .AFTListAdd("All Types", -1)
 
@@ -194,8 +196,10 @@ Partial Friend Class MaterialEditForm
                 'Geometry is only shown for other than Default cylinder
                 If (MatObject.Geometry > PipeGeomEnum.pipeGeomCylindrical) Then
                     TempStr = "Geometry= " & PIPEMod.GeometryText(MatObject.Geometry)
+                    .AFTListAdd(TempStr, -1)
                 End If
                 TempStr = "Material= " & MatObject.Name
+                .AFTListAdd(TempStr, -1)
 
                 ' these two extra are here to provide a 3-item listbox to the user so that the
                 ' listbox resizes the same, which prevents the listbox from flashing. This is because
@@ -231,6 +235,7 @@ Partial Friend Class MaterialEditForm
                 ' The root "All Materials" node returns here. The data set lists stay empty,
                 ' and the Graph, grid and data set buttons keep the disabled state set above.
                 TempStr = "All Materials"
+                .AFTListAdd(TempStr, -1)
                 .AFTListAdd("All Sizes", -1)
                 .AFTListAdd("All Types", -1)
 
@@ -242,6 +247,7 @@ Partial Friend Class MaterialEditForm
                 BTN_Edit.Text = "R&ename Material..."
                 BTN_Delete.Text = "&Delete Material..."
 
+                .BindEnd()
                 Exit Sub
 
             End If

@@ -66,6 +66,19 @@ Public Class DatabaseTests
                          End Sub)
     End Sub
 
+    ' Database > Material Edit: picking a material lists its name in the summary, above its sizes and types.
+    <Fact>
+    Public Sub MaterialEditSummaryNamesThePickedMaterial()
+        WithUserDatabase(Sub()
+                             Using f As New MaterialEditForm
+                                 f.Show()
+                                 Application.DoEvents()
+                                 f.TVW_Materials.SelectedNode = f.TVW_Materials.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Copper Tube")
+                                 Assert.Equal("Material= Copper Tube|All Sizes|All Types", String.Join("|", f.LST_Summary.Items.Cast(Of Object)().Take(3)))
+                             End Using
+                         End Sub)
+    End Sub
+
     ' Database > Insulation Edit lists the insulation and names its first property as its units say.
     <Fact>
     Public Sub InsulationEditListsTheInsulationAndNamesItsProperties()
