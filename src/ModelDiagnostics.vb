@@ -91,7 +91,13 @@ Partial Public Class ModelDiagnostics
     ''' Tells CloseTransFile whether this form opened the transient output file. It is set in
     ''' OpenTransFile whenever that method opens the file.
     ''' </summary>
-    Private Property OutFileWasClosed As Boolean = True
+    Private Property OutFileWasClosed As Boolean = False
+
+    ''' <summary>
+    ''' Set when the user closes the form while the worker is busy, so the form closes once the
+    ''' worker has completed.
+    ''' </summary>
+    Private CloseAfterWorker As Boolean = False
 
     ''' <summary>
     ''' The diagnostics only run when the model is fully defined. Otherwise the form tells the
@@ -155,6 +161,7 @@ Partial Public Class ModelDiagnostics
     Private Sub RunTestsBackgroundWorkder_RunWorkerCompleted() Handles RunTestsBackgroundWorker.RunWorkerCompleted
         FormatTreeView()
         ProgressPanel1.Hide()
+        If CloseAfterWorker Then Me.Close()
     End Sub
 
     ''' <summary>
@@ -1149,11 +1156,12 @@ Partial Public Class ModelDiagnostics
         Dim LenUnits As String = PipeObj(PipeIndex).LengthUnits
         Dim IDUnits As String = PipeObj(PipeIndex).IDUnits
 
-        'True if length < 6", ID >= 50% of length, or ID < 1"
-        IsTooSlender = (sngTotalLengthFeet < 0.5 OrElse sngSlenderness >= 50 OrElse sngIDFeet < 1)
+        'True if length < 6" (10 ft for apps 9 and 20), ID >= 50% of length, or ID < 1"
+        Dim MinLengthFeet As Single = If(GetAppNumber("") = 9 OrElse GetAppNumber("") = 20, 10.0F, 0.5F)
+        IsTooSlender = (sngTotalLengthFeet < MinLengthFeet OrElse sngSlenderness >= 50 OrElse sngIDFeet < 1)
 
-        ' Flags a length under 0.5 ft, a slenderness of 50% or more, or a diameter under 1
-        ' inch, for every app that runs this test.
+        ' Flags a length under 0.5 ft (10 ft for apps 9 and 20), a slenderness of 50% or
+        ' more, or a diameter under 1 inch.
         Return IsTooSlender
 
     End Function
@@ -1610,10 +1618,12 @@ Partial Public Class ModelDiagnostics
     ''' RunWorkerCompleted still runs afterwards.
     ''' </summary>
     Private Sub ModelDiagnostics_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        If RunTestsBackgroundWorker IsNot Nothing Then
+        If RunTestsBackgroundWorker IsNot Nothing AndAlso RunTestsBackgroundWorker.IsBusy Then
             RunTestsBackgroundWorker.CancelAsync()
+            ' The form stays open until the worker completes, then closes from there.
+            CloseAfterWorker = True
+            e.Cancel = True
         End If
-        Me.Close()
     End Sub
 
     ''' <summary>
