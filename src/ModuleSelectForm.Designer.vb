@@ -295,7 +295,7 @@ Partial Class ModuleSelectForm
         '
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
-        Me.BTN_Help.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BTN_Help.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
         Me.BTN_Help.Image = My.Resources.Resources.aft16_Help
         Me.BTN_Help.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft

@@ -231,4 +231,19 @@ Public Class EventAndCheckTests
         Assert.Equal("False|False", seen)
     End Sub
 
+    ' Help in the module window leaves the window open with the user's choices.
+    <Fact>
+    Public Sub ModuleWindowStaysOpenAfterHelp()
+        TestProgram.SetUpProgram()
+        Dim result As DialogResult = DialogResult.Abort
+        WithTimer(Sub(f)
+                      Dim m = TryCast(f, ModuleSelectForm)
+                      If m Is Nothing Then Return
+                      m.BTN_Help.PerformClick()
+                      result = m.DialogResult
+                      m.BTN_Cancel.PerformClick()
+                  End Sub, Sub() ClickMenu(FORMMDI.tb_Options_Modules))
+        Assert.Equal(DialogResult.None, result)
+    End Sub
+
 End Class
