@@ -643,6 +643,8 @@ Exit_and_Cleanup:
             'SET POSITION JUST ABOVE CONTROL BUTTON WHICH PROMPTED THIS
             Me.StartPosition = Windows.Forms.FormStartPosition.Manual
 
+            ' The width is fitted to the OK button's right edge plus 22 pixels.
+            Me.Width = BTN_OK.Left + BTN_OK.Width + 22
             'slide the form over
             If FORMMDI.DockLayer.DockPanelScenario.Dock = DevExpress.XtraBars.Docking.DockingStyle.Left Then
                 ' If the scenario panel is docked left, the form's left edge sits at X. Otherwise
@@ -654,8 +656,6 @@ Exit_and_Cleanup:
             Me.Top = location.Y
             CHK_AlwaysShow.Visible = FALSE
             Call CommonControls.SetFormHeight(Me, FRM_Modules, 10)
-            ' The width is fitted to the OK button's right edge plus 22 pixels.
-            Me.Width = BTN_OK.Left + BTN_OK.Width + 22
             ' Top is set again once the height is final, so the form's bottom sits at location.Y.
             ' Example: Y = 600 and Height = 180 gives Top = 420.
             Me.Top = location.Y - Me.Height
