@@ -268,7 +268,7 @@ Partial Module OUTPUT
             For i = 1 To .TabPages.Count
                 If Not (String.IsNullOrEmpty(TabKey)) Then
                     ' Option Compare Text makes this caption match case-insensitive.
-                    If .TabPages(i).Text = TabKey Then
+                    If .TabPages(i - 1).Text = TabKey Then
                         T = i
                         Exit For
                     End If
@@ -276,7 +276,7 @@ Partial Module OUTPUT
                     ' -9999 is the default meaning no tag was given, so tags at or below it are
                     ' never matched.
                     If TabTag > -9999 Then
-                        If .TabPages(i).Tag = TabTag Then
+                        If .TabPages(i - 1).Tag = TabTag Then
                             T = i
                             Exit For
                         End If
