@@ -595,7 +595,10 @@ NEXTLOOP:
         Combo.BindStart()
         With PipeOutputParams(Index)
             'Check for NULL units
-            If .UnitType = -1 Then GoTo CLEANUP
+            If .UnitType = -1 Then
+                Combo.BindEnd()
+                GoTo CLEANUP
+            End If
             'Load unit strings for pipe
             CodeBase.UNITS.LoadUnitsInCombo(Combo, .UnitType)
             Combo.BindEnd()
