@@ -32,7 +32,7 @@ Partial Module OUTPUT
         Combo.BindStart
         Param = PipeTransOutputParams(Index)
         ' A UnitType of -1 marks an output with no units, so no unit list is loaded.
-        If Param.UnitType = -1 Then Exit Sub 'param not available
+        If Param.UnitType = -1 Then Combo.BindEnd : Exit Sub 'param not available
 
         LoadUnitsInCombo(Combo, Param.UnitType)
         Combo.BindEnd
@@ -54,7 +54,7 @@ Partial Module OUTPUT
         Dim Param As COutputParam
         Combo.BindStart
         Param = JctOutputParams(Index)
-        If Param.UnitType = -1 Then Exit Sub
+        If Param.UnitType = -1 Then Combo.BindEnd : Exit Sub
 
         LoadUnitsInCombo(Combo, Param.UnitType)
         If UnitsExist(Units) Then
