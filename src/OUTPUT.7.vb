@@ -252,6 +252,7 @@ Partial Module OUTPUT
             ' Frequency must be positive. A Step of 0 never advances the loop.
             For Time = 0 To COMPDATA.TransientControl.TotalTimeSteps Step COMPDATA.TransientControl.Frequency
                 TimeValue = TimeString & GlobalMod.FORMOutput.CurrentTimeText(Time, True)
+                MaxWidth = Math.Max(MaxWidth, System.Windows.Forms.TextRenderer.MeasureText(TimeValue, SysOutForm.Font).Width)
             Next Time
 
             SysOutForm.LBL_TimeStep.Width = MaxWidth + 150
@@ -283,6 +284,7 @@ Partial Module OUTPUT
             TimeString = GlobalMod.LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Time", "", "", "", "") & ": "
             For Time = 0 To COMPDATA.TransientControl.TotalTimeSteps Step COMPDATA.TransientControl.Frequency
                 TimeValue = TimeString & GlobalMod.FORMOutput.CurrentTimeText(Time, True)
+                MaxWidth = Math.Max(MaxWidth, System.Windows.Forms.TextRenderer.MeasureText(TimeValue, SysVisForm.Font).Width)
             Next Time
 
             SysVisForm.LBL_TimeStep.Width = MaxWidth + 150
@@ -328,6 +330,7 @@ Partial Module OUTPUT
                     TimeIndex = TimeString_Renamed.IndexOf("d")
                     If TimeIndex >= 0 Then
                         Days = CSingle(TimeString_Renamed.Substring(0, TimeIndex), False, False)
+                        TimeString_Renamed = TimeString_Renamed.Substring(TimeIndex + 1)
                     End If
 
                 Case 3
