@@ -140,6 +140,7 @@ Partial Friend Module OUTPUT
             If StepID > TransientControl.TotalTimeSteps Then StepID = TransientControl.TotalTimeSteps
         Else
             StepID = NearLong((Time - TransientControl.StartTimeSeconds) / TransientControl.TimeStepSeconds)
+            If StepID > TransientControl.TotalTimeSteps Then StepID = TransientControl.TotalTimeSteps
             ' Snaps the step to a multiple of Frequency so only every Frequency-th step is picked
             ' when the actual simulation time is not requested.
             Dim AdjSteps As Integer = NearLong(StepID / TransientControl.Frequency)
