@@ -1098,7 +1098,7 @@ Partial Class OptSummaryForm
 			Next PipeIndex
 			''
 			If NoGroupCount > 0 Then
-				NewTreeNode = TVW_RangeSets.Nodes.Item(PipeCR & ToSTR(0))
+				NewTreeNode = FindTreeNodeByNameKey(TVW_RangeSets, PipeCR & ToSTR(0))
 				If NoGroupCount = 1 Then
 					NewTreeNode.Text = "Pipes With An Invalid Common Size Group (1 pipe)"
 				Else
