@@ -340,7 +340,7 @@ Partial Module Optimization
                     RPRM(9) = RPRM(9) / 4
                     RPRM(10) = RPRM(10) / 2
                 End If
-                If NearLong(GSCData.DOTCtrlData(21).ParamVal, True) <= 0 Then
+                If NearLong(OptimizationData.DOTCtrlData(21).ParamVal, True) <= 0 Then
                     IPRM(2) = -1
                 End If
 
@@ -512,7 +512,7 @@ Partial Module Optimization
                 Dim NRWKD As Integer
                 Dim NRWKMN As Integer
 
-                DOTSTR(NumDesignVariables, NumConstraints, Method, NRWK, NRWKMN, NRWKD, NRWMX, NRIWK, NSTORE, NGMAX, DesignVariableLowerBound(1), DesignVariableUpperBound(1), MAXINT, 0, ERRCOD)
+                DOTSTR(NumDesignVariables, NumConstraints, Method, NRWK, NRWKMN, NRWKD, NRWMX, NRIWK, NSTORE, NGMAX, DesignVariableLowerBound(1), DesignVariableUpperBound(1), MAXINT, ERRCOD, 0)
                 If ERRCOD = 0 Then
                     NRWK = CInt(Maximum(NRWKD, NRWMX))
                     IPRM(6) = NGMAX
