@@ -502,9 +502,11 @@ Partial Module Optimization
                                             Case ctlpcImpellerRatio   '2  'impeller ratio
                                                 DesignVariableValue(NumDesignVariables) = .ControlValueSolver
                                             Case ctlpcSizePercent     '3  'impeller size % of max
+                                                DesignVariableValue(NumDesignVariables) = .ControlValueSolver
                                             Case ctlpcSizeDiscrete    '4  'impeller size (discrete)
                                                 DesignVariableValue(NumDesignVariables) = .ControlValueSolver
                                             Case ctlpcSizeContinuous  '5  'impeller size (continuous)
+                                                DesignVariableValue(NumDesignVariables) = .ControlValueSolver
                                             Case ctlpcNone            '6  'no control
                                                 DesignVariableValue(NumDesignVariables) = .ControlValueSolver
                                         End Select
