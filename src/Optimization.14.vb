@@ -582,10 +582,12 @@ Partial Module Optimization
                     ErrInfo.ShowDialog()
                     ' Cancelling returns -31 straight away and skips the rest of the function.
                     If .Cancelled Then  'Stop
+                        ErrInfo.Dispose()
                         SetAndCheckJctCosts = -31
                         Exit Function
                     End If
                 End With
+                ErrInfo.Dispose()
 
             Else
 
