@@ -213,7 +213,7 @@ Partial Module Optimization
                                         'show all addl losses
                                         IOBJ = PipeObj(IPIPE).AddLossObj.LossIndex(IAddLoss)
                                         InfoMsgs(NumPipesNoCost) = _
-                                            CostMsgStr & CostMsgStr & "Fitting Loss: " & AddLossMgr.AddLossItem(IOBJ).GetDisplayName(2) & " - " & NoPipeCostMsg
+                                            CostMsgStr & CostMsgStr & "Fitting Loss: " & If(IOBJ > 0, AddLossMgr.AddLossItem(IOBJ).GetDisplayName(2) & " - ", "") & NoPipeCostMsg
                                     End If
                                 End If
                             Next
@@ -243,7 +243,6 @@ Partial Module Optimization
                                         End If
                                         'show all addl losses
                                         IOBJ = PipeObj(IPIPE).AddLossObj.LossIndex(IAddLoss)
-                                        InfoMsgs(NumPipesNoCost) = CostMsgStr & " Fitting Loss: " & AddLossMgr.AddLossItem(IOBJ).GetDisplayName(2) & " - " & NoPipeCostMsg
                                         If IOBJ > 0 Then
                                             InfoMsgs(NumPipesNoCost) = CostMsgStr & " Fitting Loss: " & AddLossMgr.AddLossItem(IOBJ).GetDisplayName(2) & " - " & NoPipeCostMsg
                                         Else
@@ -312,11 +311,13 @@ Partial Module Optimization
                     InfoForm.ShowDialog()
                     If .Cancelled Then
                         CheckForPipeCosts = -30
+                        InfoForm.Dispose()
                         Exit Function
                     End If
                 Else
                     BatchFileError = True
                     CheckForPipeCosts = -30
+                    InfoForm.Dispose()
                     Exit Function
                 End If
             End With
@@ -327,6 +328,7 @@ Partial Module Optimization
                 Next
             End With
         End If
+        InfoForm.Dispose()
         ' 0 lets the optimization continue; -30 is returned only on cancel or in batch mode.
         CheckForPipeCosts = 0
     End Function
