@@ -539,7 +539,7 @@ Partial Module Optimization
                 End With
             End If
             'currently, this program converts old size range pipe to a different material.
-            If OrigFileAppNum = GlobalMod.appNumbers.appNumberMercury And OrigFileVer <= 7 Then
+            If OrigFileAppNum = GlobalMod.appNumbers.appNumberMercury And OrigFileVer <= 7 AndAlso Not FoundMatch AndAlso PipeSizeRange(NumberOfProjectPipeSizeRanges).NumDiscreteSizes > 0 Then
                 'converting very old size range numbers to new ones
                 With PipeSizeRange(NumberOfProjectPipeSizeRanges)
                     MaterialName = .Material
