@@ -488,7 +488,6 @@ Partial Module Optimization
                     CPSO(Info, valnInitRandom, valnPointsInPop, X_User(0), valnMaxIters, NumDesignVariables,
                          NumConstraints, DesignVariableLowerBound_Base0(0), DesignVariableUpperBound_Base0(0), X_Ref(0), NumDesignVariables, DiscreteSetArray(0),
                          IPRM_GA(0), RPRM_GA(0), X_Generated(0), X_Objectives(0), ConstraintValue_Base0(0))
-                    Stop
                 Catch ex As Exception
                     ShowMessage(ex, Nothing, "")
                 End Try
