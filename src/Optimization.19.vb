@@ -220,8 +220,8 @@ Partial Module Optimization
             Next
 
         End If
-        ' This runs for both branches. When ToFile is False, unit was never assigned and is 0.
-        FileClose(unit)
+        ' Only the ToFile branch opens a unit. When ToFile is False, unit was never assigned and is 0.
+        If unit <> 0 Then FileClose(unit)
     End Sub
 
 End Module
