@@ -87,6 +87,7 @@ Partial Module Optimization
                     ' junction checks do not run, and nothing is removed.
                     If .ResponseYesorNo = DialogResult.None Then
                         ChkPipeAndJctCostDBs = -30
+                        ErrForm.Dispose()
                         Exit Function
                     End If
                     If .ResponseYesorNo = DialogResult.Yes Then
@@ -96,6 +97,7 @@ Partial Module Optimization
                         Next 'NdX
                     End If
                 End With
+                ErrForm.Dispose()
             End If
         End If
         '**** END CHECKING ALL SIZE GROUPS THAT CONTAIN USER-DEFINED CATALOGS FOR DISCONNECTED DBs
@@ -157,6 +159,7 @@ Partial Module Optimization
                 ErrForm.ShowDialog()
                 If .ResponseYesorNo = DialogResult.None Then
                     ChkPipeAndJctCostDBs = -30
+                    ErrForm.Dispose()
                     Exit Function
                 End If
                 If .ResponseYesorNo = DialogResult.Yes Then
@@ -166,6 +169,7 @@ Partial Module Optimization
                     Next 'NdX
                 End If
             End With
+            ErrForm.Dispose()
         End If
         '**** END CHECKING ALL PIPES THAT CONTAIN USER-DEFINED CATALOGS FOR DISCONNECTED DBs
 
@@ -206,6 +210,7 @@ Partial Module Optimization
                 ErrForm.ShowDialog()
                 If .ResponseYesorNo = DialogResult.None Then
                     ChkPipeAndJctCostDBs = -31
+                    ErrForm.Dispose()
                     Exit Function
                 End If
                 If .ResponseYesorNo = DialogResult.Yes Then
@@ -215,6 +220,7 @@ Partial Module Optimization
                     Next 'NdX
                 End If
             End With
+            ErrForm.Dispose()
         End If
         '**** END CHECKING ALL JUNCTIONS THAT CONTAIN USER-DEFINED CATALOGS FOR DISCONNECTED DBs
 
