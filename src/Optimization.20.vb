@@ -16,8 +16,6 @@ Partial Module Optimization
 		'allow easier checking of size range limits.
 		'---------------------------------------------------------------
 
-		If NumDesignVariables = 0 Then Exit Sub
-
 		Dim I As Integer
 		Dim J As Integer
 		Dim K As Integer
@@ -40,7 +38,7 @@ Partial Module Optimization
 		Next I
 
 		' For method 5 the pipes keep only the zeroed values set above.
-		If OptimizationData.Method = 5 Then Exit Sub
+		If OptimizationData.Method = 5 Or NumDesignVariables = 0 Then Exit Sub
 
 		'assign the data to design variables
 		For J = 1 To NumDesignVariables
