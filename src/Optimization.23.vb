@@ -313,7 +313,7 @@ Partial Module Optimization
         Dim SelectedPipeIndices() As Integer = Graph.GetSelectedPipeTags()
         ' Selected pipe tags are replaced in place with their PipeObj indices by a linear search.
         ' A tag with no matching pipe stays as it is.
-        For i = 1 To SelectedPipeIndices.Length - 1
+        For i = 0 To SelectedPipeIndices.Length - 1
             For iIndex = 1 To PipeObj.Length - 1
                 If PipeObj(iIndex).Number = SelectedPipeIndices(i) Then
                     SelectedPipeIndices(i) = iIndex
@@ -375,7 +375,7 @@ Partial Module Optimization
         End Select
 
         'For workspace changes get pipe index from selected pipe tag and pass to routine
-        For i = 1 To SelectedPipeIndices.Length - 1
+        For i = 0 To SelectedPipeIndices.Length - 1
             For iIndex = 1 To PipeObj.Length - 1
                 If PipeObj(iIndex).Number = SelectedPipeIndices(i) Then
                     SelectedPipeIndices(i) = iIndex
@@ -394,7 +394,7 @@ Partial Module Optimization
         'purposes, we do not want to include these pipes when sizing is not changed.
         Dim NumPipeGetsZeroCost As Integer = 0
         ' Flag 1 pipes are counted so that their rows can be left out of the summary.
-        For i = 1 To SelectedPipeIndices.Length - 1
+        For i = 0 To SelectedPipeIndices.Length - 1
             If PipeObj(SelectedPipeIndices(i)).OptimizeFlag = 1 Then
                 NumPipeGetsZeroCost += 1
             End If
@@ -406,14 +406,14 @@ Partial Module Optimization
         OutHeadArray(1) = "Pipe Number"
         OutHeadArray(2) = "Old Sizing Option"
         OutHeadArray(3) = "New Sizing Option"
-        ' Row 0 is unused. Rows cover selected entries from 1 on, minus the flag 1 pipes. For
-        ' example, Length 5 with one flag 1 pipe gives an upper bound of 3, so rows 1 to 3 are
+        ' Row 0 is unused. Rows cover the selected entries, minus the flag 1 pipes. For
+        ' example, Length 5 with one flag 1 pipe gives an upper bound of 4, so rows 1 to 4 are
         ' filled.
-        Dim OutArray(SelectedPipeIndices.Length - 1 - NumPipeGetsZeroCost + 1 - 1, 3) As String
+        Dim OutArray(SelectedPipeIndices.Length - NumPipeGetsZeroCost, 3) As String
 
         Dim OutRow As Integer = 0
 
-        For i = 1 To SelectedPipeIndices.Length - 1
+        For i = 0 To SelectedPipeIndices.Length - 1
 
             If PipeObj(SelectedPipeIndices(i)).OptimizeFlag = 1 Then
                 'We do not want to store these values because they do not change; we have an output
@@ -458,7 +458,7 @@ Partial Module Optimization
         If FORMInfo.DialogResult = System.Windows.Forms.DialogResult.OK Then
 
             ' Flag 1 pipes are never reassigned.
-            For i = 1 To SelectedPipeIndices.Length - 1
+            For i = 0 To SelectedPipeIndices.Length - 1
 
                 'Exclude pipes whose optimize flag is 1;
                 'this is an internal value used to hold value of ZeroCostIfOptIsInitial
