@@ -287,6 +287,7 @@ Partial Module Optimization
         For iChildScenario = 1 To COMPDATA.ScenarioMgr.NumScenarios
             'only need to process descendant scenarios for active scenario (which has an undisconnected parent)
             If COMPDATA.ScenarioMgr.IsScenarioADescendantOf(COMPDATA.ScenarioMgr.Scenario(iChildScenario).FullPath, COMPDATA.ScenarioMgr.ActiveScenario.FullPath) And (Not COMPDATA.ScenarioMgr.Scenario(iChildScenario).DisconnectedFlag) Then
+                ObjInGroup = False
                 'from where is obj moving?
                 If OldGroupIndex = -1 Then
                     'check if obj is currently in parent of group
@@ -353,7 +354,7 @@ Partial Module Optimization
                         Case CGroup.grouptypeEnum.grouptypeCommonSize
                             COMPDATA.ScenarioMgr.Scenario(iChildScenario).ScenarioGroup(iNewChildGroup).AddPipe(ObjTag)
                         Case Else
-                            COMPDATA.ScenarioMgr.Scenario(iChildScenario).ScenarioGroup(iNewChildGroup).AddPipe(ObjTag)  '22-aug-08
+                            COMPDATA.ScenarioMgr.Scenario(iChildScenario).ScenarioGroup(iNewChildGroup).AddJct(ObjTag)  '22-aug-08
                     End Select
                     COMPDATA.ScenarioMgr.Scenario(iChildScenario).ScenarioGroupDataIsDirty = True
                 End If
@@ -452,6 +453,7 @@ Partial Module Optimization
         End Select
 
         FORMSizingPanel.SetModelSaveFlag()
+        Return True
 
     End Function
 
