@@ -228,9 +228,11 @@ Partial Module Optimization
                 If OtherOptInfo.GACtrlData(i) IsNot Nothing Then GACtrlData(i) = New OptCtrlInfo(OtherOptInfo.GACtrlData(i))
             Next
 
-            ' The dictionary itself is new, but it holds the same OptCtrlInfo entries as
-            ' OtherOptInfo's dictionary.
-            PSCtrlData = New Dictionary(Of PSCtrlEnum, OptCtrlInfo)(OtherOptInfo.PSCtrlData)
+            ' The dictionary is new and holds its own copies of OtherOptInfo's OptCtrlInfo entries.
+            PSCtrlData = New Dictionary(Of PSCtrlEnum, OptCtrlInfo)
+            For Each entry As KeyValuePair(Of PSCtrlEnum, OptCtrlInfo) In OtherOptInfo.PSCtrlData
+                PSCtrlData.Add(entry.Key, If(entry.Value Is Nothing, Nothing, New OptCtrlInfo(entry.Value)))
+            Next
 
             CommonSizeGroupType = OtherOptInfo.CommonSizeGroupType
             LockAfterRun = OtherOptInfo.LockAfterRun

@@ -217,6 +217,22 @@ Public Class EventAndCheckTests
         Assert.Equal("True|False", seen)
     End Sub
 
+    ' Sizing Control (as opened when sizing is in use), sizing chosen, Default, then Cancel leaves the
+    ' particle swarm settings as they were.
+    <Fact>
+    Public Sub SizingControlCancelKeepsTheSwarmSettings()
+        TestProgram.SetUpProgram()
+        OptimizationData.PSCtrlData(PSCtrlEnum.PSCtrlnPointsInPop).ParamVal = 7
+        WithTimer(Sub(f)
+                      Dim o = TryCast(f, OptimizationControlForm)
+                      If o Is Nothing Then Return
+                      o.OPT_Optimize_Discrete.Checked = True
+                      o.BTN_Default.PerformClick()
+                      o.BTN_Cancel.PerformClick()
+                  End Sub, Sub() Call New OptimizationControlForm().ShowOptimization(FORMMDI))
+        Assert.Equal(7.0, OptimizationData.PSCtrlData(PSCtrlEnum.PSCtrlnPointsInPop).ParamVal)
+    End Sub
+
     ' Options > Modules opens the module window; its licence checks leave the Viewer's modules off.
     <Fact>
     Public Sub OptionsModulesOpensTheModuleWindow()
