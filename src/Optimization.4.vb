@@ -122,6 +122,7 @@ Partial Module Optimization
         End With
 
         Dlg.ShowDialog()
+        Dlg.Dispose()
 
 EXIT_SUB:
 
