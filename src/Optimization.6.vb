@@ -865,7 +865,7 @@ Partial Module Optimization
                 If CurrVal > 0.0! Or DontShowZeroCost = False Then
                     CommonControls.SetGridCellBold(FORMOutput.GRD_CostReport, True, PrevGroupsRowIndex, 0, PrevGroupsRowIndex, .Cols - 1)
 
-                    CommonControls.SetGridCellAlignment(FORMOutput.GRD_CostReport, C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, PrevGroupsRowIndex, 0)
+                    CommonControls.SetGridCellAlignment(FORMOutput.GRD_CostReport, C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, PrevGroupsRowIndex, FirstParamCol - 1)
 
                     If LowDetail = False Or LastRowStartedPrevRowAdded = False Then
                         .Select(PrevGroupsRowIndex, 0, PrevGroupsRowIndex, .Cols - 1)
