@@ -49,9 +49,9 @@ Partial Module Optimization
             If PipeObj(pipeIndex).OptimizeFlag >= 2 Then
                 PipeValue = PipeObj(pipeIndex)
                 NumPipeCodes = 0
-                ' Cost types set to None are not counted toward the column total.
+                ' Cost types set to None or Operation are not counted toward the column total.
                 For I = 1 To PipeValue.NumCostTypeAmounts(objtypesEnum.objtypePipe)
-                    If PipeValue.CostType(I) = optobjCostTypeEnum.optobjCostTypeNone Then Continue For
+                    If PipeValue.CostType(I) = optobjCostTypeEnum.optobjCostTypeNone OrElse PipeValue.CostType(I) = optobjCostTypeEnum.optobjCostTypeOperation Then Continue For
                     NumPipeCodes = NumPipeCodes + 1
                 Next
 
@@ -64,18 +64,20 @@ Partial Module Optimization
                 ReDim HeadText(NumPipeCodes)
                 ReDim HeadRow(NumPipeCodes)
                 ReDim costtypeindex(NumPipeCodes)
+                Dim CodePos As Integer = 0
                 For I = 1 To PipeValue.NumCostTypeAmounts(objtypesEnum.objtypePipe)
                     CostTypeEnumObj = PipeValue.CostType(I)
-                    If CostTypeEnumObj = optobjCostTypeEnum.optobjCostTypeOperation Then Continue For 'skip this cost type
-                    HeadText(I) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe", "", "", "", "") & _
+                    If CostTypeEnumObj = optobjCostTypeEnum.optobjCostTypeOperation OrElse CostTypeEnumObj = optobjCostTypeEnum.optobjCostTypeNone Then Continue For 'skip this cost type
+                    CodePos = CodePos + 1
+                    HeadText(CodePos) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe", "", "", "", "") & _
                         vbNewLine & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CostTypeEnumObj, False), "", "", "", "")
-                    HeadRow(I) = objtypesEnum.objtypePipe
-                    costtypeindex(I) = CostTypeEnumObj
+                    HeadRow(CodePos) = objtypesEnum.objtypePipe
+                    costtypeindex(CodePos) = CostTypeEnumObj
                     If AddlLossText Then
-                        HeadText(I + NumAddLossCodes - 1) = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Fittings", "", "", "", "") & _
+                        HeadText(CodePos + NumAddLossCodes - 1) = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Fittings", "", "", "", "") & _
                             vbNewLine & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CostTypeEnumObj, False), "", "", "", "")
-                        HeadRow(I + NumAddLossCodes - 1) = objtypesEnum.objtypeAddLoss
-                        costtypeindex(I + NumAddLossCodes - 1) = CostTypeEnumObj
+                        HeadRow(CodePos + NumAddLossCodes - 1) = objtypesEnum.objtypeAddLoss
+                        costtypeindex(CodePos + NumAddLossCodes - 1) = CostTypeEnumObj
                     End If
                 Next
                 ' Only the first pipe with an OptimizeFlag of 2 or more sets the column layout.
