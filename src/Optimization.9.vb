@@ -119,11 +119,11 @@ Partial Module Optimization
     Friend Function RecurringCostItem(ByRef InString As String) As Boolean
         Dim IsRecurring As Boolean
         ' The name is matched with the suffix attached, so InString must carry " (NR)" or " (R)".
-        ' Any other type, Downtime included, writes a log entry and returns False.
+        ' Any other type writes a log entry and returns False.
         Select Case GetObjectiveCostTypeFromName(InString, True)
             Case optobjCostTypeEnum.optobjCostTypeMaterial, optobjCostTypeEnum.optobjCostTypeInstallation
                 IsRecurring = False
-            Case optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeOperation
+            Case optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeOperation, optobjCostTypeEnum.optobjCostTypeDowntime
                 IsRecurring = True
             Case Else
                 CommonFiles.WriteLog()
