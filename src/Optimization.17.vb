@@ -462,6 +462,7 @@ Partial Module Optimization
         Dim valnInitRandom As Integer
         Dim valnPointsInPop As Integer
         Dim valnMaxIters As Integer
+        Dim EngineFailed As Boolean
 
         valnPointsInPop = IPRM(1)
         valnInitRandom = 0
@@ -490,6 +491,7 @@ Partial Module Optimization
                          IPRM_GA(0), RPRM_GA(0), X_Generated(0), X_Objectives(0), ConstraintValue_Base0(0))
                 Catch ex As Exception
                     ShowMessage(ex, Nothing, "")
+                    EngineFailed = True
                 End Try
 
 
@@ -499,6 +501,10 @@ Partial Module Optimization
                 ShiftArrayBase(ConstraintValue, ConstraintValue_Base0, False, 0)
                 ShiftArrayBase(IWK, IWK_Base0, False, 0)
                 ShiftArrayBase(WK, WK_Base0, False, 0)
+                If EngineFailed Then
+                    ' No usable generation was produced, so the run ends here.
+                    Info = 0
+                Else
                 CallPSO = 1
 
                 ' A value of -1, set by InitializeGA, means stall counting has not started, and
@@ -528,6 +534,7 @@ Partial Module Optimization
                         ' with the 1-based range 1..NumDesignVariables.
                         System.Array.Copy(bestGADiscretes, DesignVariableValue, NumDesignVariables + 1)
                     End If
+                End If
                 End If
 
             End If

@@ -23,6 +23,7 @@ Partial Module Optimization
         
         Dim Dtemp As Single
         Dim Ntype As Integer
+        Dim EngineFailed As Boolean
         
         Dim pFemaleOut As Integer = IPRM(1)
         Dim pChildOut As Integer
@@ -63,9 +64,9 @@ Partial Module Optimization
                     CNSGA2(Info, Ntype, pFemaleOut, X_User(0), pChildOut, NumDesignVariables, NumConstraints, NumObjectives, DesignVariableLowerBound_Base0(0), DesignVariableUpperBound_Base0(0), _
                             X_Ref(0), NumDesignVariables, DiscreteSetArray(0), IPRM_GA(0), RPRM_GA(0), X_Generated(0), X_Objectives(0), ConstraintValue_Base0(0), _
                             valnParetoArray(0), valdParetoDvars(0), valdParetoWorstCons(0), valdParetoObjs(0))
-                    System.Diagnostics.Debugger.Break()
                 Catch e As Exception
                     COMMON.ShowMessage(e, Nothing, "")
+                    EngineFailed = True
                 End Try
                 ShiftArrayBase(DesignVariableLowerBound, DesignVariableLowerBound_Base0, False, 0)
                 ShiftArrayBase(DesignVariableUpperBound, DesignVariableUpperBound_Base0, False, 0)
@@ -75,6 +76,10 @@ Partial Module Optimization
                 ShiftArrayBase(IWK, IWK_Base0, False, 0)
                 ShiftArrayBase(WK, WK_Base0, False, 0)
                 
+                If EngineFailed Then
+                    ' No usable generation was produced, so the run ends here.
+                    Info = 0
+                Else
                 CallGA = 1
                 ' A negative NumGenSinceImproveGA leaves the count off; EraseOptParameters starts
                 ' it at 0.
@@ -96,6 +101,7 @@ Partial Module Optimization
                     If ConstraintViolated(Dtemp, True) Then
                         Array.Copy(bestGADiscretes, DesignVariableValue, NumDesignVariables + 1)
                     End If
+                End If
                 End If
 
             End If
