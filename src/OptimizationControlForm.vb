@@ -459,14 +459,16 @@ Partial Friend Class OptimizationControlForm
 
         ' Transfer first, so the read starts from the form's current values rather than those at
         ' dialog open; the reload below then shows the result.
-        Call Me.Transfer_OptimizationData()
-        Call ReadOptimizationControlFromFile(OptimizationData, InpFile)
+        Try
+            Call Me.Transfer_OptimizationData()
+            Call ReadOptimizationControlFromFile(OptimizationData, InpFile)
+        Finally
+            FileClose(InpFile)
 
-        FileClose(InpFile)
 
-
-        Call Me.Load_OptimizationData()
-        Windows.Forms.Cursor.Current = Cursors.Default
+            Call Me.Load_OptimizationData()
+            Windows.Forms.Cursor.Current = Cursors.Default
+        End Try
 
         With BTN_OK
             If .Visible And .Enabled Then .Focus()
