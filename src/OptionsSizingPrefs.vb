@@ -150,10 +150,10 @@ Partial Friend Class OptionsSizingPrefs
         With Me.GRD_SizingColors
             If .Row <= 0 Then GoTo Exit_Proc
 
-            If .Col = 1 Then
-                '// if in the read only column (column 1)
-                '// jump to the write/editable column (column 0)
-                .Col = 0
+            If .Col = 0 Then
+                '// if in the read only column (column 0)
+                '// jump to the write/editable column (column 1)
+                .Col = 1
                 '// this selects the background Color by default
                 .Select(.Row, .Col)
             End If
