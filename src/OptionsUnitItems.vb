@@ -247,6 +247,7 @@ Partial Class OptionsUnitItems
                     ' Update unit description label
                     UpdateUnitDescription(False)
                 End If
+                .Dispose()
             End With
         End If
     End Sub
