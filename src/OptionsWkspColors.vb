@@ -434,6 +434,8 @@ Partial Friend Class OptionsWkspColors
                 COMMON.ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 
             End If
+        Finally
+            CMFont.Dispose()
         End Try
 
     End Sub
