@@ -578,6 +578,7 @@ Partial Friend Class OrificeForm
 
 		Dim myfrm As New GeneralJunctionOptimizationForm
 		myfrm.ShowDialog(Me)
+		myfrm.Dispose()
 
 		'----------------------save list state
 		'save checked state
@@ -626,6 +627,7 @@ Partial Friend Class OrificeForm
 
 		Dim newform As New OptSummaryForm
 		newform.ShowDialog(Me)
+		newform.Dispose()
 
 	End Sub
 
@@ -645,6 +647,7 @@ Partial Friend Class OrificeForm
 		' Index 0 ties the manager to JctObj(0), the slot filled above.
 		Call newform.SetupForm(objtypesEnum.objtypeJct, 0)
 		anslbl = newform.ShowDialog(Me)
+		newform.Dispose()
 		If anslbl = Windows.Forms.DialogResult.OK Then
 			' Values are copied back from slot 0 only on OK. On Cancel, FormJctObj keeps its edits
 			' and the cost list is not refilled.

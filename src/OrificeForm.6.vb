@@ -685,6 +685,7 @@ Err_TXT_R_D:
         DAManager.HideObjectList = True
 
         DAManager.ShowDialog(Me)
+        DAManager.Dispose()
 
         'Fill list with all design alerts
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
