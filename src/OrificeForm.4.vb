@@ -101,6 +101,7 @@ Partial Friend Class OrificeForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            DisposeControls(AnotherFrm)
             Exit Sub
         End If
 
@@ -126,6 +127,7 @@ Partial Friend Class OrificeForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            DisposeControls(AnotherFrm)
             Exit Sub
         End If
 
@@ -158,6 +160,7 @@ Partial Friend Class OrificeForm
             MyBase.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        DisposeControls(AnotherFrm)
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
 
