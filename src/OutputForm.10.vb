@@ -308,6 +308,8 @@ Partial Friend Class OutputForm
                 Next RowLoop
         End Select
 
+        If dlg1 IsNot Nothing Then dlg1.Dispose()
+
     End Sub
 
     Private Sub mFindOnWorkspace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mFindOnWorkspace.Click
@@ -416,9 +418,8 @@ Partial Friend Class OutputForm
                  objtypesEnum.objtypeTankTransient,
                  objtypesEnum.objtypePipeRangeSet
 
-                ' Stop breaks into an attached debugger; when execution continues, the menu below
-                ' is still shown.
-                Stop
+                ' These types cannot be graphed, so the menu below is not shown.
+                Exit Sub
             Case Else
                 'for debugging only
                 Stop
