@@ -42,7 +42,7 @@ Partial Friend Class OutputForm
         If TypeOf sender Is RENVEVIAGrid Then
             Dim Grid As RENVEVIAGrid = CType(sender, RENVEVIAGrid)
             With Grid
-                GraphLocation = New Point(e.X + .Left, e.Y + .Top)
+                GraphLocation = New Point(e.X, e.Y)
                 .Focus()        'removed placing focus on mdi form
                 'this must have been placing  form in edit mode in summary output grids - we must remove 30 Nov 2003
                 .MouseDownRow = .MouseRow
@@ -526,7 +526,7 @@ Partial Friend Class OutputForm
             'Set Quick Graph Parameters
             If SetupQuickGraph(Grid, COMPDATA.objtypesEnum.objtypePipe, SlurryPipeNumber) Then
                 'select row ok
-                ShowQuickGraph(Grid, COMPDATA.objtypesEnum.objtypePipe, e.X + Grid.Left, e.Y + Grid.Top)
+                ShowQuickGraph(Grid, COMPDATA.objtypesEnum.objtypePipe, e.X, e.Y)
             End If
         End If
 
@@ -553,7 +553,7 @@ Partial Friend Class OutputForm
             'Set Quick Graph Parameters
             If SetupQuickGraph(Grid, COMPDATA.objtypesEnum.objtypePipe, SlurryPipeNumber) Then
                 'select row ok that is not a junction
-                ShowQuickGraph(Grid, COMPDATA.objtypesEnum.objtypePipe, e.X + Grid.Left, e.Y + Grid.Top)
+                ShowQuickGraph(Grid, COMPDATA.objtypesEnum.objtypePipe, e.X, e.Y)
             End If
         End If
 
@@ -609,8 +609,8 @@ Partial Friend Class OutputForm
                 If OutputParameterIndex = -1 Then Exit Sub
                 ' Text-only columns get no menu from this handler.
                 If PipeInternalParams(OutputParameterIndex).TextOnlyOutput Then Exit Sub           'text format
-                X = e.X + GRD_PipeInternal.Left
-                Y = e.Y + GRD_PipeInternal.Top
+                X = e.X
+                Y = e.Y
                 With mQuickGraphUnits
                     ' Column 1 hides Quick Graph but still opens the menu.
                     If GRD_PipeInternal.MouseDownCol = 1 Then
