@@ -109,14 +109,14 @@ Partial Friend Class OutputForm
                     RepeatedForce = True
                 End If
             Case GridTagPipeMaxMinSummary
-                If GridData.Rows > 100 Then
-                    CancelForm.LBL_Info.Text = "Sorting Pipe Transient Max/Min Table by " & PipeTransOutputParams(OutputData.DisplayOrderPipeTrans(SortCol).ParamID).HeaderNoUnits
-                    CancelForm.Show()
-                    CancelForm.Refresh()
-                End If
                 ' Each parameter in the Max/Min table spans six columns, so the column is mapped
                 ' back to its parameter. For example, columns 7 to 12 give Ceiling(n / 6) = 2.
                 Dim SortColTrans As Integer = Math.Ceiling(SortCol / 6)
+                If GridData.Rows > 100 Then
+                    CancelForm.LBL_Info.Text = "Sorting Pipe Transient Max/Min Table by " & PipeTransOutputParams(OutputData.DisplayOrderPipeTrans(SortColTrans).ParamID).HeaderNoUnits
+                    CancelForm.Show()
+                    CancelForm.Refresh()
+                End If
                 If PipeTransOutputParams(OutputData.DisplayOrderPipeTrans(SortColTrans).ParamID).TextOnlyOutput = True Then
                     RepeatedForce = True
                 End If
