@@ -390,6 +390,7 @@ Partial Friend Class OutputForm
 					Dim ResultsDiagram As ResultsDiagramForm = New ResultsDiagramForm
 					ResultsDiagram.SetupPumpData(SNumber, iLocalCol)
 					ResultsDiagram.ShowDialog(FORMOutput)
+					ResultsDiagram.Dispose()
 				End If
 
 			ElseIf (.MouseDownRow = 0) And (.MouseDownCol = 0) Then
@@ -442,6 +443,7 @@ Partial Friend Class OutputForm
 					' The grid is moved to row 0 before the dialog opens.
 					gGrid.Row = 0
 					UnitChangeForm.ShowDialog(Me)
+					UnitChangeForm.Dispose()
 				End If
 			End If
 		End With

@@ -40,6 +40,7 @@ Partial Friend Class OutputForm
                     FormResDiag = New ResultsDiagramForm
                     FormResDiag.SetupPumpData(JctIndex, RowIndex)
                     FormResDiag.ShowDialog(FORMOutput)
+                    FormResDiag.Dispose()
                     Exit Sub
                 End If
             End If
@@ -156,6 +157,7 @@ Partial Friend Class OutputForm
                 End With
                 CType(sender, SummaryGrid).Row = 0
                 form_Renamed.ShowDialog(Me)
+                form_Renamed.Dispose()
                 OutParam = Nothing
             End If
 
@@ -279,6 +281,7 @@ Partial Friend Class OutputForm
                 End With
                 GRD_PipeSlurry.Row = 0
                 Form.ShowDialog(Me)
+                Form.Dispose()
             End If
         End With
 
@@ -354,6 +357,7 @@ Partial Friend Class OutputForm
                 End With
                 GRD_PipeSlurryTransient.Row = 0
                 Form.ShowDialog(Me)
+                Form.Dispose()
             End If
         End With
 

@@ -553,6 +553,7 @@ Partial Friend Class OutputForm
                     'Clear selection
                     GRD_JunctionTransient.Row = 0
                     crgForm.ShowDialog(Me)
+                    crgForm.Dispose()
                 End If
             End If
         End With

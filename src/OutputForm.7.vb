@@ -28,6 +28,7 @@ Partial Friend Class OutputForm
 				FORM_Diag = New ResultsDiagramForm
 				FORM_Diag.SetupPipeHeatTransfer(DataObjIndex)
 				FORM_Diag.ShowDialog((GlobalMod.FORMOutput))
+				FORM_Diag.Dispose()
 			ElseIf .MouseDownRow = 0 And .MouseDownCol = 0 Then 'collapse/expand button clicked
 				If .GridCollapsed Then
 					CommonControls.ExpandEntireGrid(GRD_PipeHeatTransfer)
@@ -77,6 +78,7 @@ Partial Friend Class OutputForm
 						' unit dialog opens.
 						.Row = 0
 						PipeChange.ShowDialog(Me)
+						PipeChange.Dispose()
 					End If
 				End If
 			End If
@@ -133,6 +135,7 @@ Partial Friend Class OutputForm
 					End With
 					.Row = 0
 					PipeChange.ShowDialog(Me)
+					PipeChange.Dispose()
 				End If
 			End If
 		End With
@@ -214,6 +217,7 @@ Partial Friend Class OutputForm
 					End With
 					.Row = 0
 					PipeChange.ShowDialog(Me)
+					PipeChange.Dispose()
 				End If
 			End If
 		End With
@@ -358,6 +362,7 @@ Partial Friend Class OutputForm
 					End With
 					.Row = 0
 					PipeChange.ShowDialog(Me)
+					PipeChange.Dispose()
 				End If
 			End If
 		End With
@@ -457,6 +462,7 @@ Partial Friend Class OutputForm
 					End With
 					GRD_TransientPipeOutput.Row = 0
 					PipeChange.ShowDialog(Me)
+					PipeChange.Dispose()
 				End If
 			End If
 		End With

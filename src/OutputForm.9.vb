@@ -123,6 +123,7 @@ Partial Friend Class OutputForm
 						Dim FD As New ResultsDiagramForm
 						FD.SetupPipeHeatTransfer(TaggedPipe)
 						FD.ShowDialog(FORMOutput)
+						FD.Dispose()
 					End If
 				End With
 			Case mPumpResultsDiagram.Name
@@ -140,6 +141,7 @@ Partial Friend Class OutputForm
 							Dim FD As New ResultsDiagramForm
 							FD.SetupPumpData(TaggedPump, TaggedJunction)
 							FD.ShowDialog(FORMOutput)
+							FD.Dispose()
 						End If
 					End With
 				Catch ex As Exception
