@@ -28,7 +28,11 @@ Partial Class OutputForm
         ' again.
         If Cell.NoteId < 1 Then
             mNoteAdd.Visible = True
+            mNoteEdit.Visible = False
+            mNoteCopy.Visible = False
+            mNoteDelete.Visible = False
         Else
+            mNoteAdd.Visible = False
             mNoteEdit.Visible = True
             mNoteCopy.Visible = True
             mNoteDelete.Visible = True
