@@ -420,7 +420,7 @@ Partial Friend Class OutputForm
 					ShowJctSpecForm(1, iReturn, specwinUsageEnum.specwinUsageDataReview, SNumber)
 				End If
 
-			Else
+			ElseIf (.MouseDownRow = 0) And (.MouseDownCol > 0) Then
 				iLocalCol = .MouseDownRow
 				ColInd = .MouseDownCol
 				Dim Index As Integer

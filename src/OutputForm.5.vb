@@ -334,7 +334,7 @@ Partial Friend Class OutputForm
                     FORMWorkspace.WorkspacePipeIndex = PipeIndex
                     OpenSpecWindow(-1, -1, specwinUsageEnum.specwinUsageDataReview)
                 End If
-            Else
+            ElseIf .MouseDownRow = 0 And .MouseDownCol > 0 Then
                 RowIndex = .MouseDownRow
                 ColIndex = .MouseDownCol
                 ' The parameter is looked up with the transient slurry type, so the index applies

@@ -535,7 +535,7 @@ Partial Friend Class OutputForm
                     End With
                     ShowJctSpecForm(1, True, specwinUsageEnum.specwinUsageDataReview, vJctIndex)
                 End If
-            Else    'mousedownrow = 0 and MOUSEDOWNCOL > 0 (column header)
+            ElseIf .MouseDownRow = 0 And .MouseDownCol > 0 Then    'column header
                 Dim vRow As Int32 = .MouseDownRow
                 Dim vCol As Int32 = .MouseDownCol
                 ' -1 means the column has no output parameter, and then no unit form is shown.

@@ -298,6 +298,7 @@ Partial Friend Class OutputForm
 					NameEntry.ShowDialog()
 					If NameEntry.DialogResult = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
 					OutputParam = CommonNumbers.CInteger(NameEntry.TXT_Name.Text, False)
+					If OutputParam <= 0 Or OutputParam > UBound(COMPDATA.PipeOutputParams) Then Exit Sub
 					
 					ReDim x(GlobalMod.MaxPipeIndex)
 					OutputUnit = ""
@@ -345,9 +346,9 @@ Partial Friend Class OutputForm
 				Row = .MouseDownRow
 				ColHold = .MouseDownCol
 				
-				' The Else branch also catches negative indices, which give no parameter lookup
-				' for column 0.
-				If ColHold = 0 Then Exit Sub
+				' The Else branch also catches negative indices, which, like column 0, give no
+				' parameter lookup.
+				If ColHold <= 0 Or Row <> 0 Then Exit Sub
 				
 				DataObjIndex = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipe, ColHold)
 				If DataObjIndex <> -1 Then
@@ -446,7 +447,7 @@ Partial Friend Class OutputForm
 					End With
 					WORKMOD.OpenSpecWindow(-1, -1, GlobalMod.specwinUsageEnum.specwinUsageDataReview)
 				End If
-			Else
+			ElseIf .MouseDownRow = 0 And .MouseDownCol > 0 Then
 				Row = .MouseDownRow
 				ColHold = .MouseDownCol
 				DataObjIndex = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipeTransient, ColHold)

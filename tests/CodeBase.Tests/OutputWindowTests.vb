@@ -33,6 +33,35 @@ Public Class OutputWindowTests
         End Try
     End Sub
 
+    ' A double-click on the pipe table below its last row (no cell there) opens no units window.
+    <Fact>
+    Public Sub DoubleClickBelowPipeTableOpensNoUnitsWindow()
+        TestProgram.SetUpProgram()
+        Dim file As String = OpenSavedResults()
+        Dim opened As Boolean = False
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   For Each u As UnitChangeForm In Application.OpenForms.OfType(Of UnitChangeForm)().ToList()
+                                       opened = True
+                                       u.Close()
+                                   Next
+                               End Sub
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Application.DoEvents()
+            FORMOutput.GRD_PipeOutput.MouseDownRow = -1
+            FORMOutput.GRD_PipeOutput.MouseDownCol = 1
+            timer.Start()
+            GetType(OutputForm).GetMethod("GRD_PipeOutput_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput, New Object() {FORMOutput.GRD_PipeOutput, EventArgs.Empty})
+            Assert.False(opened)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+            CloseSavedResults(file)
+        End Try
+    End Sub
+
     ' Output > Sort Table By: the junction table sorted descending by its stagnation pressure loss
     ' (tank 1 loses 50 psi, -50; tank 2 19.99) lists junction 2 first, and the progress window closes.
     <Fact>
