@@ -235,7 +235,7 @@ Partial Friend Class OutputForm
                 For L = 1 To OutputData.DisplayOrderPipeTrans.Length - 1
                     With OutputData.DisplayOrderPipeTrans(L)
                         If OutputData.DisplayOrderPipeTrans(L).TransMaxMinGridCol <> 0 Then '0 means no let's map it to a displayed grid col
-                            Dim Booby As Integer = Integer.MinValue
+                            Dim Booby As Integer = Integer.MaxValue
                             Dim DisplayOrderPipeTransNextIdx As Integer
                             For DisplayOrderPipeTransNextIdx = L + 1 To OutputData.DisplayOrderPipeTrans.Length
                                 If DisplayOrderPipeTransNextIdx = OutputData.DisplayOrderPipeTrans.Length Then Exit For
@@ -429,6 +429,7 @@ Partial Friend Class OutputForm
 			' Output is cleared only when a change was accepted. Cancel leaves it as is.
 			Call ClearOutputWindows(False, True, False, False, False)
 		End If
+		GenOptForm.Dispose()
 	End Sub
 
 	Private Sub BTN_TimeStep_ToBeginning_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_TimeStep_ToBeginning.Click
