@@ -3414,7 +3414,7 @@ Partial Module OUTPUT
                         .SetHeaderText("LMTD")
                         .VRText = "LMTD="
                         .Description = "Log Mean Temperature Difference between two sides of heat exchanger"
-                        .UnitType = UnitsCategoryEnum.ucTemperature
+                        .UnitType = UnitsCategoryEnum.ucTemperatureLoss
                         ' LMTD is hidden at ComplexityLevel 100 or above but stays archived, so
                         ' its transient copy is hidden too.
                         If ComplexityLevel >= 100 Then
