@@ -23,10 +23,10 @@ Partial Friend Class OutputPreferenceForm
             For i = 0 To .LST_ShowPipes.AFTList.Count - 1
                 PipeNum = .LST_ShowPipes.AFTList.Item(i).Value
                 Row = LST_ShowPipes.AFTListGetIndex(PipeNum)
-                If (LST_ShowPipes.GetItemChecked(i)) Then
-                    .LST_ShowPipes.SetItemChecked(Row, True)
+                If (LST_ShowPipes.GetItemChecked(Row)) Then
+                    .LST_ShowPipes.SetItemChecked(i, True)
                 Else
-                    .LST_ShowPipes.SetItemChecked(Row, False)
+                    .LST_ShowPipes.SetItemChecked(i, False)
                 End If
             Next
 
@@ -38,7 +38,10 @@ Partial Friend Class OutputPreferenceForm
         'SHOW THE FORM--ONLY CONTINUE IF NOT CANCELLED
         self.ShowDialog()
         ' On cancel, this list and the pipe count label keep their previous state.
-        If FormWasCancelled(self) Then GoTo EventExitSub
+        If FormWasCancelled(self) Then
+            self.Dispose()
+            GoTo EventExitSub
+        End If
 
         'RE SYNCH
         LST_ShowPipes.Visible = False
@@ -60,6 +63,7 @@ Partial Friend Class OutputPreferenceForm
         LST_ShowPipes.Visible = True
 
         'AVOID LEAKAGE
+        self.Dispose()
         self = Nothing
 
         'UPDATE DISPLAY FOR SELECTED PIPES
