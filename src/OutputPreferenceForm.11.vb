@@ -291,6 +291,7 @@ Partial Friend Class OutputPreferenceForm
         Dim ParamValue As Integer
         With LST_OutputTypeParameters
             LVW_OutParamDescription.Items.Clear()
+            If .SelectedItem Is Nothing Then Exit Sub
             ParamValue = LST_OutputTypeParameters.SelectedItem.Value
             ShowOutputParamDiscription(ParamValue)
         End With

@@ -158,6 +158,36 @@ Public Class OutputControlTests
         Assert.Matches("^[1-9][0-9]* of ", tanks)
     End Sub
 
+    ' A click on the parameter list where no parameter is selected shows no description and raises
+    ' no error.
+    <Fact>
+    Public Sub ParameterListClickWithNoSelection()
+        TestProgram.SetUpProgram()
+        Dim err As Exception = Nothing
+        Dim done As Boolean = False
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As OutputPreferenceForm = Application.OpenForms.OfType(Of OutputPreferenceForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse done Then Return
+                                   done = True
+                                   f.LST_OutputTypeParameters.SelectedIndex = -1
+                                   Try
+                                       GetType(OutputPreferenceForm).GetMethod("LST_OutputTypeParameters_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.LST_OutputTypeParameters, EventArgs.Empty})
+                                   Catch ex As Reflection.TargetInvocationException
+                                       err = ex.InnerException
+                                   End Try
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        FORMMDI.MNU_AnalysisOutput()
+        timer.Stop()
+        timer.Dispose()
+
+        Assert.True(done)
+        Assert.Null(err)
+    End Sub
+
 End Class
 
 ' Edit > Transfer Results to Initial on a model opened with its results: answered Yes, the pipe's
