@@ -95,6 +95,8 @@ EventExitSub:
 		Dim ScrollString As String
 		Dim ScrollValue As Integer
 		Dim CurrentIndex As Integer
+		Dim i As Integer
+		Dim StepDir As Integer
 		' Does nothing when no delta is selected or when ScrollFlag is 0.
 		If (LST_Deltas.SelectedIndex < 0) Or (ScrollFlag = 0) Then Exit Sub
 		CurrentIndex = LST_Deltas.SelectedIndex
@@ -108,13 +110,17 @@ EventExitSub:
 		End With
 		
 		' TempDelta is 1-based while LST_Deltas is 0-based, hence the +1. The type, units, UpJct
-		' and DownJct are exchanged between the old and new positions, field by field.
-		SwapIntegers(TempDelta(CurrentIndex + 1).DeltaType, TempDelta(newScrollValue + 1).DeltaType)
-		ScrollString = TempDelta(CurrentIndex + 1).JctDeltaUnits
-		TempDelta(CurrentIndex + 1).JctDeltaUnits = TempDelta(newScrollValue + 1).JctDeltaUnits
-		TempDelta(newScrollValue + 1).JctDeltaUnits = ScrollString
-		SwapIntegers(TempDelta(CurrentIndex + 1).UpJct, TempDelta(newScrollValue + 1).UpJct)
-		SwapIntegers(TempDelta(CurrentIndex + 1).DownJct, TempDelta(newScrollValue + 1).DownJct)
+		' and DownJct are moved from the old to the new position one step at a time, field by
+		' field, so the entries in between shift as they do in the list.
+		If newScrollValue >= CurrentIndex Then StepDir = 1 Else StepDir = -1
+		For i = CurrentIndex To newScrollValue - StepDir Step StepDir
+			SwapIntegers(TempDelta(i + 1).DeltaType, TempDelta(i + StepDir + 1).DeltaType)
+			ScrollString = TempDelta(i + 1).JctDeltaUnits
+			TempDelta(i + 1).JctDeltaUnits = TempDelta(i + StepDir + 1).JctDeltaUnits
+			TempDelta(i + StepDir + 1).JctDeltaUnits = ScrollString
+			SwapIntegers(TempDelta(i + 1).UpJct, TempDelta(i + StepDir + 1).UpJct)
+			SwapIntegers(TempDelta(i + 1).DownJct, TempDelta(i + StepDir + 1).DownJct)
+		Next i
 	End Sub
 	
 	Private Sub VSC_ReorderShowParams_Change(ByVal newScrollValue As Integer)
@@ -282,6 +288,7 @@ EventExitSub:
         With Me.GRD_ScenarioColors
             If .Row = .Rows - 1 Then Exit Sub
             .RowPosition(.Row) = .Row + 1
+            .Row = .Row + 1
             .ShowCell(.Row, 0)
         End With
         With GRD_ScenarioColors
@@ -305,6 +312,7 @@ EventExitSub:
         With Me.GRD_ScenarioColors
             If .Row = 1 Then Exit Sub
             .RowPosition(.Row) = .Row - 1
+            .Row = .Row - 1
             .ShowCell(.Row, 0)
         End With
         With GRD_ScenarioColors
