@@ -185,7 +185,7 @@ Partial Friend Class OutputPreferenceForm
         LoadFlag = True
         TBS_OutputType_Click(TBS_OutputType, New System.EventArgs)
         LoadFlag = False
-        Windows.Forms.Cursor.Current = Cursors.Default
+        Me.Cursor = Cursors.Default
         With BTN_OK
             ' Focus returns to OK only when it can take focus.
             If .Visible = True And .Enabled = True Then .Focus()
