@@ -204,13 +204,14 @@ Exit_BTN_Change_Color:
 
 
         OptionClicked = MyOptionsForm.OptChosen
+        MyOptionsForm.Dispose()
 
-        ' Option 1 limits the change to the current output type. Any other value from OptChosen
-        ' applies it to all output types.
+        ' OptChosen is 0 for the first option (the current output type only) and 1 for the
+        ' second (all output types). Cancel leaves it at -1, which changes nothing.
         Select Case OptionClicked
             Case 1
                 SetAllUnitsForFamily(UFamID, DefaultUnits, True)
-            Case Else
+            Case 0
                 SetAllUnitsForFamily(UFamID, DefaultUnits, False)
         End Select
 
@@ -228,7 +229,7 @@ Exit_BTN_Change_Color:
             dctColorDictionary = New Dictionary(Of Integer, Color)
             ' A new empty dictionary makes every scenario row get a fresh automatic colour, and
             ' row 1 goes back to white.
-            DetermineAutoColors(dctColorDictionary, GRD_ScenarioColors.Rows - 1)
+            If GRD_ScenarioColors.Rows > 1 Then DetermineAutoColors(dctColorDictionary, GRD_ScenarioColors.Rows - 1)
         End If
 
     End Sub
@@ -294,8 +295,10 @@ Exit_BTN_Change_Color:
 
         ' Cancelling leaves the grid and its colours unchanged.
         If SelectScenarioF.DialogResult = Windows.Forms.DialogResult.Cancel Then
+            SelectScenarioF.Dispose()
             Exit Sub
         End If
+        SelectScenarioF.Dispose()
 
         ' Every flag is cleared first, and only rows that match a selected scenario ID in RowData
         ' are set back to 1.
@@ -342,11 +345,11 @@ Exit_BTN_Change_Color:
 
             'Renumber the rows and re-add the colors
             If CompToDelete = True Then
-                ' After deletions, the kept colours are re-keyed 1 to n in the order the
-                ' dictionary enumerates them, so the keys count up from the first row again.
+                ' After deletions, the kept colours are re-keyed 1 to n in ascending order of
+                ' their old row numbers, so the keys count up from the first row again.
                 NewColorDictionary = New Dictionary(Of Integer, Color)
                 NewRowCount = 0
-                For Each SourceKeyValuePair In ColorDictionary
+                For Each SourceKeyValuePair In ColorDictionary.OrderBy(Function(p) p.Key)
                     NewRowCount = NewRowCount + 1
                     NewColorDictionary.Add(NewRowCount, SourceKeyValuePair.Value)
                 Next SourceKeyValuePair
@@ -511,6 +514,7 @@ NextScenario:
         RGBString3 = RawString.Substring(BracketIndexes(2) + 3, RawString.Length - (BracketIndexes(2) + 3))
 
         PickARandomColor = System.Drawing.Color.FromArgb(255, CInt(RGBString1), CInt(RGBString2), CInt(RGBString3))
+        RNGCryptoServer.Dispose()
 
     End Function
 

@@ -188,6 +188,45 @@ Public Class OutputControlTests
         Assert.Null(err)
     End Sub
 
+    ' A pressure row of the pipe page is given bar and Make Same Units is pressed; cancelling the
+    ' dialog that asks how far to apply it leaves every pipe parameter's units as they were.
+    <Fact>
+    Public Sub CancelledMakeSameUnitsLeavesUnits()
+        TestProgram.SetUpProgram()
+        Dim before As String = Nothing
+        Dim after As String = Nothing
+        Dim units As Func(Of String) = Function() String.Join("|", Enumerable.Range(1, COMPDATA.OutputData.NumPipeParamsUsed).Select(Function(i) COMPDATA.OutputData.DisplayOrderPipe(i).OutputDisplayUnits))
+        ' A second timer answers the dialog, as a timer does not tick again inside its own tick.
+        Dim cancel As New Timer()
+        cancel.Interval = 300
+        AddHandler cancel.Tick, Sub()
+                                    Dim o As GeneralOptionsForm = Application.OpenForms.OfType(Of GeneralOptionsForm)().FirstOrDefault()
+                                    If o IsNot Nothing Then o.DialogResult = DialogResult.Cancel
+                                End Sub
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As OutputPreferenceForm = Application.OpenForms.OfType(Of OutputPreferenceForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse before IsNot Nothing Then Return
+                                   before = units()
+                                   With f.GRD_OutputTypeParamsShown
+                                       .Row = Enumerable.Range(1, .Rows - 1).First(Function(r) .TextMatrix(r, 2) = "psia")
+                                       .TextMatrix(.Row, 2) = "bar"
+                                   End With
+                                   cancel.Start()
+                                   GetType(OutputPreferenceForm).GetMethod("BTN_MakeSameUnits_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.BTN_MakeSameUnits, EventArgs.Empty})
+                                   after = units()
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        FORMMDI.MNU_AnalysisOutput()
+        timer.Dispose()
+        cancel.Dispose()
+
+        Assert.Contains("psia", before)
+        Assert.Equal(before, after)
+    End Sub
+
 End Class
 
 ' Edit > Transfer Results to Initial on a model opened with its results: answered Yes, the pipe's
