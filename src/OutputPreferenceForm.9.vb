@@ -354,17 +354,20 @@ Partial Friend Class OutputPreferenceForm
             For MainLoop = 0 To .LST_ShowJcts.AFTList.Count - 1
                 MainIndex = .LST_ShowJcts.AFTList(MainLoop).Value
                 index = Me.LST_ShowJcts.AFTListGetIndex(MainIndex)
-                If Me.LST_ShowJcts.GetItemChecked(MainLoop) = True Then
-                    .LST_ShowJcts.SetItemChecked(index, True)
+                If Me.LST_ShowJcts.GetItemChecked(index) = True Then
+                    .LST_ShowJcts.SetItemChecked(MainLoop, True)
                 Else
-                    .LST_ShowJcts.SetItemChecked(index, False)
+                    .LST_ShowJcts.SetItemChecked(MainLoop, False)
                 End If
             Next MainLoop
 
             Cursor.Current = Cursors.Default
             WorkJctDispFrm.ShowDialog()
 
-            If FormWasCancelled(WorkJctDispFrm) = True Then Exit Sub
+            If FormWasCancelled(WorkJctDispFrm) = True Then
+                WorkJctDispFrm.Dispose()
+                Exit Sub
+            End If
 
             ' The list is hidden while the checks are set, so it is not redrawn for each item.
             Me.LST_ShowJcts.Visible = False
@@ -383,6 +386,7 @@ Partial Friend Class OutputPreferenceForm
             Me.LST_ShowJcts.SelectedIndex = -1
             Me.LST_ShowJcts.Visible = True
         End With
+        WorkJctDispFrm.Dispose()
 
         ' The count label is refreshed only after a confirmed pick.
         Me.LBL_JctCount.Text = BuildSelectedItemCountDescription(Me.LST_ShowJcts, MaxJctIndex, "Selected:")
