@@ -89,11 +89,11 @@ Friend Class PCFObject
 
     Public Sub PropertiesAdd(name As String)
 
-        ' Only the first two tokens are kept, so a value with spaces is cut at its first
-        ' space. A blank line still adds an empty property.
-        Dim nameparts = name.Split({" "}, StringSplitOptions.RemoveEmptyEntries)
+        ' The first token is the name and the rest of the line is the value, so a value with
+        ' spaces is kept whole. A blank line still adds an empty property.
+        Dim nameparts = name.Trim.Split({" "}, 2, StringSplitOptions.RemoveEmptyEntries)
         If nameparts.Length > 1 Then
-            PCFProperties.Add(New PCFProperty(nameparts(0), nameparts(1)))
+            PCFProperties.Add(New PCFProperty(nameparts(0), nameparts(1).Trim))
         ElseIf nameparts.Length > 0 Then
             PCFProperties.Add(New PCFProperty(nameparts(0), ""))
         Else
@@ -195,9 +195,9 @@ Friend Class PCFObject
             s += "Length: " + FormatNumber(PropLength, 2) + " " + PropLengthUnits + vbCrLf
             s += "Diameter: " + FormatNumber(PropDiameter, 2) + " " + PropDiameterUnits + vbCrLf + vbCrLf
         Else
-            ' An Out elevation of 0 is shown as a single elevation, because
-            ' FindPropertyElevation leaves Out unset for single-point objects.
-            If PropElevationIn = PropElevationOut Or PropElevationOut = 0 Then
+            ' An Out elevation of 0 on an object with fewer than two points is shown as a single
+            ' elevation, because FindPropertyElevation leaves Out unset for single-point objects.
+            If PropElevationIn = PropElevationOut Or (PropElevationOut = 0 And PCFPoints.Count < 2) Then
                 s += "Elevation: " + FormatNumber(PropElevationIn, 2) + " " + PropElevationUnits + vbCrLf + vbCrLf
             Else
                 s += "Elevation In: " + FormatNumber(PropElevationIn, 2) + " " + PropElevationUnits + vbCrLf

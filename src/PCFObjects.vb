@@ -420,10 +420,10 @@ Class PCFObjects
                 itemcode = work.FindItemCode
                 For Each itemcoderecord As PCFObject In Me
                     If itemcoderecord.PCFObjectType = PCFObjectTypeEnum.ItemCode Then
-                        ' The second token of an ITEM-CODE header is the code. The scan does not
-                        ' stop, so the last matching record wins. A header with one token throws,
-                        ' which skips the remaining steps for this object.
-                        If itemcoderecord.PCFOriginalType.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(1) = itemcode Then
+                        ' The rest of an ITEM-CODE header after its keyword is the code. The scan
+                        ' does not stop, so the last matching record wins. A header with one token
+                        ' throws, which skips the remaining steps for this object.
+                        If itemcoderecord.PCFOriginalType.Split(New String() {" "}, 2, StringSplitOptions.RemoveEmptyEntries)(1).Trim = itemcode Then
                             material = itemcoderecord.GetMaterialName
                         End If
                     End If
