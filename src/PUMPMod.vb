@@ -114,6 +114,8 @@ Module PUMPMod
 
         If CH < 100 Then
             CHSolids = 1 - CH / 100
+        ElseIf CH >= 100 Then
+            CHSolids = 0
         Else
             CHSolids = 1
         End If
@@ -445,6 +447,7 @@ Module PUMPMod
                     RootPolyNoGradientAnother = CommonNumbers.FindAnotherRoot(Constants, CurveOrder, DeltaP, x1, Direction)
                     If RootPolyNoGradientAnother = rootEnum.rootNone Then ' not good, there are no other positive roots, will go below zero after unique first root
                         Discriminant = False
+                        GoTo ResumeLine
                     End If
                 End If
 
@@ -1259,7 +1262,7 @@ ResumeLine:
 
         ' Zero is caught here so log10 is never taken of 0.
         If (ViscousFlow = 0) Then
-            GetCE = 1
+            GetCE = 100
             Exit Function
         End If
         Dim ViscousFlowX As Single = log10(ViscousFlow)
