@@ -257,8 +257,8 @@ Partial Friend Class PipeForm
                     For J = 1 To .NumDiscreteSizes
                         NewSize = False
                         If CMB_Size.Text = .DiscreteSizeList(J).MSize Then
-                            For I = 0 To CMB_Size.AFTList.Count - 1
-                                If CMB_Type.Text = .DiscreteSizeList(J).MType Then
+                            For I = 0 To CMB_Type.AFTList.Count - 1
+                                If CMB_Type.AFTList(I).Name = .DiscreteSizeList(J).MType Then
                                     NewSize = True
                                     Exit For
                                 End If
