@@ -87,7 +87,7 @@ Partial Friend Class PipeForm
                 Optimization.PipeConstraints.LoadConstraintList(LST_Constraints, -2)
                 For Ctr = 1 To .NumConstraints
                     Ptr = Find_ListBox_ListIndex(LST_Constraints, .ConstraintName(Ctr), False, False)
-                    LST_Constraints.SetItemChecked(Ptr, CBool(1))
+                    If Ptr >= 0 Then LST_Constraints.SetItemChecked(Ptr, CBool(1))
                 Next Ctr
                 'do radios and buttons
                 BTN_SelectConstraint_All.Enabled = (LST_Constraints.Items.Count > 0)
