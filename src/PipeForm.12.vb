@@ -672,6 +672,7 @@ TXT_InnerDiameter_Leave_Error:
                     If CAnswer = Windows.Forms.DialogResult.No Then
                         'Do this if NO is chosen reset the loss coefficient to current data value
                         KeyCode = 0
+                        eventArgs.SuppressKeyPress = True
                         TXT_TotalLosses.Text = ToSTR(FormPipeObj.Losses)
                         CloseFormFlag = False
                         Exit Sub
