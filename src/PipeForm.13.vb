@@ -172,7 +172,7 @@ Partial Friend Class PipeForm
                 End With
             End If
             ' This overrides everything. If all three match then reset the Friction Data to the saved value
-            If (MaterialName = CMB_Material.Text) And (PipeSizeName = CMB_Size.Text) And ([CType] = CMB_Type.Text) Then
+            If (MaterialName = CMB_Material.Text) And (PipeSizeName = CMB_Size.Text) And ([CType] = MSTTrimSTD(CMB_Type.Text)) Then
                 ResetFrictionData(FrictionDataBaseType, FrictionDataSet, FrictionModel, FrictionValue, FrictionValueUnits)
             End If
         End With
@@ -543,7 +543,7 @@ Partial Friend Class PipeForm
 
                         For i = 1 To NumberKSource
                             If .InsulationDescription(i) = .InsulationDataSetDefault Then
-                                SelectIndex = i - 1
+                                SelectIndex = Array.IndexOf(NameArray, .InsulationDescription(i) & .InsulationDatabaseNameAppend(i), 1, NumberKSource) - 1
                                 Exit For
                             End If
                         Next
@@ -603,7 +603,7 @@ Partial Friend Class PipeForm
             If SelectIndex <> -1 Then
                 .SelectedItem = .AFTList(SelectIndex)
             Else
-                If InsulationDataName <> -1 And KSourceIndex(CMB_InsulationDataSource.Text) <> KSourceEnum.Typical Then
+                If InsulationDataName <> -1 And InsulationDataName < .AFTList.Count And KSourceIndex(CMB_InsulationDataSource.Text) <> KSourceEnum.Typical Then
                     .SelectedItem = .AFTList(InsulationDataName)
                 Else
                     .SelectedItem = .AFTList(0)
