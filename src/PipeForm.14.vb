@@ -52,14 +52,15 @@ Partial Class PipeForm
             CustomPresent = False
         End If
 
-        ' The old selection is kept as a list position, not a value, before the list is rebuilt;
-        ' -1 means nothing was selected and a default is picked below.
+        ' The old selection is kept as a source value before the list is rebuilt; -1 means
+        ' nothing was selected or the old source is no longer offered, and a default is picked below.
         H = Me.CMB_InsulationDataSource
         If H.SelectedItem Is Nothing Then
             I = -1
         Else
-            I = H.AFTListGetIndex(H.AFTListSelectedValue)
+            I = H.AFTListSelectedValue
         End If
+        If (I = Database And Not DataBasePresent) Or (I = 2 And Not CustomPresent) Then I = -1
 
 
         H.BindStart()
@@ -71,7 +72,7 @@ Partial Class PipeForm
 
             H.BindEnd()
             If I <> -1 Then
-                H.SelectedItem = H.AFTList(I)
+                H.AFTListSetSelectedItem(I, True)
             Else
                 H.AFTListSetSelectedItem(Database, True)
             End If
@@ -81,7 +82,7 @@ Partial Class PipeForm
             H.AFTListAdd(Me(0), 0)
             H.BindEnd()
             If I <> -1 Then
-                H.SelectedItem = H.AFTList(I)
+                H.AFTListSetSelectedItem(I, True)
             Else
                 H.AFTListSetSelectedItem(Database, True)
             End If
@@ -91,7 +92,7 @@ Partial Class PipeForm
             H.AFTListAdd(Me(0), 0)
             H.BindEnd()
             If I <> -1 Then
-                H.SelectedItem = H.AFTList(I)
+                H.AFTListSetSelectedItem(I, True)
             Else
                 H.AFTListSetSelectedItem(2, True)
             End If
@@ -99,7 +100,7 @@ Partial Class PipeForm
             H.AFTListAdd(Me(0), 0)
             H.BindEnd()
             If I <> -1 Then
-                H.SelectedItem = H.AFTList(I)
+                H.AFTListSetSelectedItem(I, True)
             Else
                 H.AFTListSetSelectedItem(0, True)
             End If
@@ -155,7 +156,7 @@ Partial Class PipeForm
             .TextMatrix(3, Col) = "Pipe Wall"
             For I = 3 To 5
                 .RowData(I + 1) = 0
-                .TextMatrix(I + 1, Col) = "Insulation #" & ToSTR(I - 3) & " (external)"
+                .TextMatrix(I + 1, Col) = "Insulation #" & ToSTR(I - 2) & " (external)"
             Next I
 
             Col = 0
@@ -404,13 +405,17 @@ Partial Class PipeForm
                         Case 2
                             CheckParameterMagnitude(TXT_NonCylinder1, "Coil Diameter", 0, magnitudeValueTypeEnum.GreaterThanOrEqual, 0, magnitudeValueTypeEnum.GreaterThan, Error_Renamed, False)
                             If Error_Renamed Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Coil Length", 0, magnitudeValueTypeEnum.GreaterThanOrEqual, 0, magnitudeValueTypeEnum.GreaterThan, Error_Renamed, False)
+                            If Error_Renamed Then Exit Sub
                             ' The first field is converted as an area and the second as a length,
                             ' so 4 * Area1 / Area2 has the 4A/P form; e.g. 2 ft² and 8 ft give 1
                             ' ft.
                             Area1 = Convert_To_Feet_Squared(Me.CMB_NonCylinder1Units.Text) * CSingle(Me.TXT_NonCylinder1.Text, False, False) 'coil diameter
                             Area2 = Convert_To_Feet(Me.CMB_NonCylinder2Units.Text) * CSingle(Me.TXT_NonCylinder2.Text, False, False) 'coil length
 
-                            HydraulicDiameter = Convert_From_Feet(Me.CMB_InnerDiameterUnits.Text) * (4 * Area1 / Area2)
+                            If Area2 > 0 Then
+                                HydraulicDiameter = Convert_From_Feet(Me.CMB_InnerDiameterUnits.Text) * (4 * Area1 / Area2)
+                            End If
 
                         Case 4
                             CheckParameterMagnitude(TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.GreaterThanOrEqual, 0, magnitudeValueTypeEnum.GreaterThan, Error_Renamed, False)
