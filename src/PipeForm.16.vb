@@ -160,7 +160,7 @@ Partial Friend Class PipeForm
                 Ret1 = KSourceIndex(.Cell(CellPropertySettings.flexcpText, Cnt1, 2))
                 Call LoadInsulationDataSources(Ret1, MatIndex, SizeIndex, TypeIndex)
                 Ret1 = KSourceIndex(.Cell(CellPropertySettings.flexcpText, Cnt1, 2))
-                Call LoadInsulationDataNames(Ret1, ToSTR(KSourceIndex(.Cell(CellPropertySettings.flexcpText, Cnt1, 3))), MatIndex, SizeIndex, TypeIndex)
+                Call LoadInsulationDataNames(Ret1, .TextMatrix(Cnt1, 3), MatIndex, SizeIndex, TypeIndex)
                 ' Set after the name list is loaded, so the grid's name is shown even when it is
                 ' not in the reloaded list.
                 CMB_InsulationDataName.Text = .TextMatrix(Cnt1, 3)
