@@ -537,7 +537,8 @@ Partial Class PipeForm
             newValue = CStr(Me.GRD_Equivalent_Lengths.Cell(CellPropertySettings.flexcpText, eventArgs.Row, eventArgs.Col))
             ' Int rounds toward minus infinity after CSng: "2.7" becomes 2, "0.9" becomes 0 and
             ' "-0.5" becomes -1.
-            Dim intValue As Integer = Int(CSng(newValue))
+            Dim intValue As Integer = 0
+            If IsNumeric(newValue) Then intValue = Int(CSng(newValue))
             ' A code of zero or below is stored as a blank cell instead of a number.
             If intValue <= 0 Then
                 newLength = ""
