@@ -281,7 +281,7 @@ Partial Friend Class PipeForm
             ' form only when CurrentPipeIndex is positive.
             PipeObj(0) = Nothing
             PipeObj(0) = New CPipe
-            If IsAutomatedSizingUsedAny() Then
+            If Not IsAutomatedSizingUsedAny() Then
                 TransferOptimizationData()
             End If
             PipeObj(0).CopyMeFrom(FormPipeObj, 2)
