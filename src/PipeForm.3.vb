@@ -578,7 +578,7 @@ Partial Friend Class PipeForm
                             End If
                         ' Column 3 edits re-derive thickness only when the row's source in column
                         ' 2 is Database.
-                        Case 3, 4, 5
+                        Case 3, 4, 5, 6
                             If KSourceIndex(.TextMatrix(eventArgs.Row, 2)) = Database Then
                                 SetThicknessInGrid(eventArgs.Row)
                             End If
