@@ -323,7 +323,7 @@ Partial Friend Class PipeForm
             End If
           End If
         Case INSULATION_THICKNESS_ROW To LAST_PROP_ROW
-          If KSourceIndex(.TextMatrix(Row, HEAT_TRANS_CON_AIR_VAL)) = 1 Then
+          If KSourceIndex(.TextMatrix(Row, HEAT_TRANS_CON_AIR_VAL)) = 1 AndAlso TypeIndex > 0 Then
             PipeType = CompData.PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
             InsulDataSetIndex = PipeType.InsulationDataSetIndex(GRD_HeatTransfer.TextMatrix(Row, DESC), -1, True)
             ' No matching insulation data set gives thickness 0, which leaves the cell
