@@ -484,7 +484,9 @@ Partial Friend Class PipeForm
 		' For coiled tubing, the tube diameter must be smaller than the coil diameter, with both
 		' compared in feet. Equal values are rejected too.
 		If getGeometryIndex() = 3 And Not TXT_NonCylinder1.Text = vbNullString And Not TXT_InnerDiameter.Text = vbNullString Then
-			InnerDiameterFeet = Convert_To_Feet(CMB_InnerDiameterUnits.Text) * CSingle(TXT_InnerDiameter.Text, False, False)
+			CurrText = CMB_InnerDiameterUnits.Text
+			If IsMSTSelected And CStr(CMB_InnerDiameterUnits.Tag) <> "" Then CurrText = CStr(CMB_InnerDiameterUnits.Tag)
+			InnerDiameterFeet = Convert_To_Feet(CurrText) * CSingle(TXT_InnerDiameter.Text, False, False)
 			NonCylinder1Feet = Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text, False, False)
 			If InnerDiameterFeet >= NonCylinder1Feet Then
 				prompt = "A tube diameter greater than a coil diameter is not physically meaningful. Please select a tube diameter that is smaller than the coil diameter."
