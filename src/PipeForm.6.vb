@@ -651,7 +651,7 @@ Partial Friend Class PipeForm
 			
 			If SelectedIndex >= 0 Then
 				.SelectedItem = .AFTList.Item(SelectedIndex)
-			ElseIf Not .SelectedItem Is Nothing And CMB_Material.Text = "Steel - ANSI" Then 
+			ElseIf .SelectedItem Is Nothing And CMB_Material.Text = "Steel - ANSI" Then 
 				SelectedIndex = Find_ComboBox_ListIndex(CMB_Type, STD_Renamed, True, False)
 				If SelectedIndex >= 0 Then
 					.SelectedItem = .AFTList.Item(SelectedIndex)
