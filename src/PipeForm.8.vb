@@ -52,8 +52,8 @@ Partial Friend Class PipeForm
 			Else
 				
 				If ColOnFocus = 0 And RowOnFocus = 0 Then
-					ColOnFocus = eventArgs.Row
-					RowOnFocus = eventArgs.Col
+					ColOnFocus = eventArgs.Col
+					RowOnFocus = eventArgs.Row
 				End If
 				
 			End If
@@ -121,7 +121,7 @@ Partial Friend Class PipeForm
 		CheckParameterMagnitude(TXT_DesignFactorHeatTransfer, "Design Factor", 0, magnitudeValueTypeEnum.GT_Value, 0, magnitudeValueTypeEnum.None, SpecWinError, False)
 		
 		' A zero ratio is accepted here, unlike the design factors, which must be above zero.
-		CheckParameterMagnitude(TXT_HTAreaRatio, "Heat Transfer Area Ratio", 0, magnitudeValueTypeEnum.GTE_Value, 0, magnitudeValueTypeEnum.None, CloseFormFlag, False)
+		CheckParameterMagnitude(TXT_HTAreaRatio, "Heat Transfer Area Ratio", 0, magnitudeValueTypeEnum.GTE_Value, 0, magnitudeValueTypeEnum.None, SpecWinError, False)
 		
 		If OPT_Wavespeed_User.Checked Then
 			

@@ -75,6 +75,56 @@ Public Class DataFormTests
         Assert.True(expected.All(Function(t) texts.Contains(t)) AndAlso texts(0) = "PipeForm", String.Join("|", texts))
     End Sub
 
+    ' A negative heat transfer area ratio typed in a pipe's window fails the window's check on OK.
+    <Fact>
+    Public Sub PipeWindowRefusesNegativeAreaRatio()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        MaxPipeIndex = MaxPipeIndex + 1
+        ReDim Preserve PipeObj(MaxPipeIndex)
+        PipeObj(MaxPipeIndex) = New CPipe
+        With PipeObj(MaxPipeIndex)
+            .PipeIndex = MaxPipeIndex
+            .ScenarioName = COMPDATA.ScenarioMgr.CurrentPathName
+            .Number = FindAvailPipeNum(-1)
+            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
+            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
+            .GoPipe.RealLink.AddPoint(New PointF(JctObj(1).CenterX, JctObj(1).CenterY))
+            .GoPipe.RealLink.AddPoint(New PointF(JctObj(2).CenterX, JctObj(2).CenterY))
+            .AddLengthSegment(120, 0)
+            .LengthUnits = "feet"
+        End With
+        AutoConnectAll(False)
+        Dim result As Object = Nothing
+        ' A second timer closes the message boxes, as a timer does not tick again inside its own tick.
+        Dim boxes As New Timer()
+        boxes.Interval = 300
+        AddHandler boxes.Tick, Sub()
+                                   Dim b As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.GetType().Name.Contains("MessageBox") OrElse (o.Modal AndAlso Not TypeOf o Is PipeForm))
+                                   If b IsNot Nothing Then b.Close()
+                               End Sub
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As PipeForm = Application.OpenForms.OfType(Of PipeForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse result IsNot Nothing Then Return
+                                   f.TXT_HTAreaRatio.Text = "-1"
+                                   boxes.Start()
+                                   result = GetType(PipeForm).GetMethod("DataOnCloseOK", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub
+        FORMWorkspace.WorkspacePipeIndex = MaxPipeIndex
+        timer.Start()
+        OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageDataReview)
+        timer.Dispose()
+        boxes.Dispose()
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        FORMMDI.MNU_FileNew()
+
+        Assert.Equal(0, CInt(result))
+    End Sub
+
     <Fact>
     Public Sub CancelledJunctionWindowLeavesItsDesignAlerts()
         TestProgram.SetUpProgram()
