@@ -258,8 +258,9 @@ Partial Friend Class PipeOptimizationForm
     End Sub
 
     Private Sub LoadConstraintSet()
+        Dim idx As Integer
+        Dim fileOpen As Boolean = False
         Try
-            Dim idx As Integer
             Dim fName As String
 
             If (DisplayOpenFileDialog("Load Design Requirement", "Data Files (*.dat)|*.dat|All Files (*.*)|*.*", ".dat", "*.dat", Me, Nothing) = Windows.Forms.DialogResult.Cancel) Then Exit Sub
@@ -276,6 +277,7 @@ Partial Friend Class PipeOptimizationForm
             fName = FORMMDI.CMDialogOpen.FileName
             idx = newFreeFile()
             NewFileOpen(idx, fName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared, Nothing)
+            fileOpen = True
             Dim n As Integer
             ' A nonzero n means the heading was not found. The file is closed before returning.
             NEWFindHeading(idx, "[PIPE CONSTRAINT SETS]", n, False, False)
@@ -290,9 +292,11 @@ Partial Friend Class PipeOptimizationForm
             Call cm.ReadConstraintSetsFromFile(idx, n)
             cm.LoadConstraintList(LST_ConstraintDataSets, -2)
             cm = Nothing
+            fileOpen = False
             NewFileClose(idx, Nothing, Nothing, Nothing, Nothing)
 
         Catch ex As Exception
+            If fileOpen Then NewFileClose(idx, Nothing, Nothing, Nothing, Nothing)
             ShowMessage(ex, Me, "")
         End Try
     End Sub
@@ -1691,6 +1695,7 @@ Partial Friend Class PipeOptimizationForm
                 sErr.AppendLine()
                 sErr.AppendLine("This material is not currently available from any connected database. This common size group data set is thus not valid.")
                 ShowMessage(sErr, MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+                LST_PipeSizeRangeDataSets.Tag = -1
                 Exit Sub
             End If
 
