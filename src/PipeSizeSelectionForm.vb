@@ -288,7 +288,7 @@ ExitRoutine:
                                     ScheduleText = .PipeType(TypeIndex).Name
                                 End With
                             Else
-                                SizeText = .TVW_MaterialSizes.Nodes(IndexSchedule).Text
+                                SizeText = .TVW_MaterialSizes.SelectedNode.Nodes(IndexSchedule).Text
                                 ScheduleText = .TVW_MaterialSizes.SelectedNode.Text
                             End If
                         End If
@@ -316,8 +316,6 @@ ExitRoutine:
                     Call GetPipeMST(MaterialName, .TVW_MaterialSizes.SelectedNode.Text, _
                         .TVW_MaterialSizes.SelectedNode.Parent.Text, CoMatIndex, SizeIndex, TypeIndex)
                     ListItemText = .TVW_MaterialSizes.SelectedNode.Text & ", " & .TVW_MaterialSizes.SelectedNode.Parent.Text
-                    TrueDiameter = GetMaterialID_Feet(MaterialName, .TVW_MaterialSizes.SelectedNode.Text, _
-                        .TVW_MaterialSizes.SelectedNode.Parent.Text)
                     If CoMatIndex > 0 And SizeIndex > 0 And TypeIndex > 0 Then
                         With PipeMaterialList(CoMatIndex).PipeSize(SizeIndex)
                             SizeText = .Name
@@ -325,8 +323,9 @@ ExitRoutine:
                         End With
                     Else
                         SizeText = .TVW_MaterialSizes.SelectedNode.Text
-                        ScheduleText = .TVW_MaterialSizes.Nodes(IndexSchedule).Text
+                        ScheduleText = .TVW_MaterialSizes.SelectedNode.Parent.Text
                     End If
+                    TrueDiameter = GetMaterialID_Feet(MaterialName, SizeText, ScheduleText)
                     If CoMatIndex > 0 And SizeIndex > 0 And TypeIndex > 0 Then
                         With PipeMaterialList(CoMatIndex).PipeSize(SizeIndex)
                             If LST_PipeDataSet.AFTListcontains(SizeText & ", " & ScheduleText, _
@@ -543,7 +542,7 @@ ExitRoutine:
         LI_PipeDataSetList = Me.LST_PipeDataSet
 
         With LI_PipeDataSetList
-            If .AFTList.Count = 0 Or .SelectedIndex = -1 Then Exit Function
+            If .AFTList.Count = 0 Then Exit Function
         End With
 
         With PipeSizeRange(rsIndex)
