@@ -70,7 +70,6 @@ Partial Friend Class GraphDataForm
                 Dim newHeight As Integer
                 newWidth = Me.Width + 6
                 If ctrl Is Nothing Then
-                    newWidth = Me.Width + 6
                     newHeight = Me.Height - 42 + 2
 
                     pnlBottom.Height = 42

@@ -497,8 +497,8 @@ Partial Friend Class GraphForm
               procn += 1
               pnid = 0
               lstData.Nodes.Add(nd1)
+              psid = psid + 1
             End If
-            If selectNode Then psid = psid + 1
           Next SeriesIDX
 
         End If

@@ -519,7 +519,6 @@ Partial Friend Class GraphForm
 
 
     Public Sub DrawBorder(e As PaintEventArgs)
-        Dim clip As Rectangle = e.ClipRectangle
 
         ' we need to have a different color for the new graph and the edited graph
         ' the new graph has no name

@@ -51,7 +51,7 @@ Partial Module IOFILES
 
         ' If the header was not found, it is appended after a blank line, so the new section still
         ' sits under its own header.
-        If EOF(filenumTemp) AndAlso CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
+        If CommonStrings.ToUpperAFT(CurLine) <> DBSectionHeader Then
             PrintLine(fileNumINI, " ")
             PrintLine(fileNumINI, DBSectionHeader)
         End If

@@ -157,7 +157,7 @@ Partial Module IOFILES
 
         ' Reaching end of file without the header means none was found, so the section is appended
         ' at the end after a blank separator line.
-        If EOF(FN) = True And filestring <> "[Annotation Defaults]" Then
+        If filestring <> "[Annotation Defaults]" Then
             PrintLine(FNtemp, " ")
             PrintLine(FNtemp, "[Annotation Defaults]")
         End If
@@ -237,7 +237,7 @@ Partial Module IOFILES
             PrintLine(FNtemp, filestring)
         Loop
 
-        If EOF(FN) = True And filestring <> "[Language Preferences]" Then
+        If filestring <> "[Language Preferences]" Then
             PrintLine(FNtemp, " ")
             PrintLine(FNtemp, "[Language Preferences]")
         End If

@@ -138,7 +138,6 @@ Partial Friend Class MaterialEditForm
 			FORM.Dispose()
 			
 			'modify the friciton data set
-			Changed2 = False
 			Changed2 = OBJ.ModifyFrictionDataSet(mstring, valueString, frictionValue, unitsString, i)
 			If Not Changed2 Then
 				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
