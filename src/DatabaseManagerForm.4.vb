@@ -351,16 +351,6 @@ Partial Friend Class DatabaseManagerForm
                             Loop
                         End If
 
-                        ' The last line read has already been written above.
-                        InFileLine = ""
-
-                        '3. Copy the rest of the file at until the next section
-                        If Not String.IsNullOrEmpty(InFileLine) Then
-                            If InFileLine.Substring(0, 1) = "[" Then
-                                PrintLine(tmpFileNum, InFileLine)
-                            End If
-                        End If
-
                 End Select
 
         End Select

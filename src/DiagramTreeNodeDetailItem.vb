@@ -870,7 +870,6 @@ Friend Class DiagramTreeNodeDetailItem
     ''' </summary>
     Public Sub DrawDetailText(ByRef g As System.Drawing.Graphics, ByVal startY As Single)
         Dim strDetailString As String
-        Dim stBoldFont As Font
         Dim sf As StringFormat
         Dim sizeLeft As SizeF
         Dim start_y As Single = startY
@@ -895,8 +894,6 @@ Friend Class DiagramTreeNodeDetailItem
                 Else
                     trimmed_sub_left = strDetailString
                 End If
-                stBoldFont = New Font(Font.FontFamily, Font.SizeInPoints, FontStyle.Bold)
-                stBoldFont.Dispose()
                 sizeLeft = TextRenderer.MeasureText(trimmed_sub_left, Font)
 
                 sf = New StringFormat()

@@ -732,7 +732,6 @@ Module FLUID
         ' Load this information into an array called ChempakFluid, defined in Fluid.bas.
         If (GeneralDebugFlag = gendebugEnum.gendebugCPLoad) Then WriteDebugLineToFile("Opening CPFluidInfoFilename = " & CPFluidInfoFilename, 0, "", 1, 0, False)
         On Error Resume Next
-        Err.Clear()
         CPFluidInfoFileNum = FreeFile()
         FileOpen(CPFluidInfoFileNum, CPFluidInfoFilename, OpenMode.Random, , , 40)
         If Err.Number > 0 Then ' Cannot open the file.

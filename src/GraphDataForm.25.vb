@@ -505,7 +505,6 @@ Partial Friend Class GraphDataForm
                     ErrorFlag = True
                     error_string = "You need to select a Parameter (Max/Min, Animation, Steady-State) to show a graph."
                     MsgBoxtoErrorMsg(error_string, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
-                    If CalcNumPlotsOnly = True Then GlobalMod.TransOutFile.CloseFile(False) : Exit Sub
                     GoTo CleanUp
                 End If
 

@@ -493,7 +493,7 @@ Partial Friend Class GraphDataForm
         ValidateMe()
     End Sub
     Private Sub opt_PvSFlowRangeAutomatic_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles opt_PvSFlowRangeAutomatic.CheckedChanged
-        Dim PipeIndex, NumMatching, PumpDataIndex As Integer
+        Dim PipeIndex, PumpDataIndex As Integer
         Dim EndFlow As Single
         'Setup the flow automatically based on the various pump curves:
         If opt_PvSFlowRangeAutomatic.Checked = True Then
@@ -512,10 +512,8 @@ Partial Friend Class GraphDataForm
                         End If
                     Case 1 'total head
                         EndFlow = 0
-                        NumMatching = 0
                         With chklst_PvSMultiplePumps
                             For LBoxCount = 0 To .Items.Count - 1
-                                NumMatching = NumMatching + 1
                                 If .GetItemChecked(LBoxCount) Then
                                     ' The checked item's tag is used to find the PumpData
                                     ' index. For total head the end flows are summed, so
@@ -527,10 +525,8 @@ Partial Friend Class GraphDataForm
                         End With
                     Case 2 'total efficiency
                         EndFlow = 0
-                        NumMatching = 0
                         With chklst_PvSMultiplePumps
                             For LBoxCount = 0 To .Items.Count - 1
-                                NumMatching = NumMatching + 1
                                 If .GetItemChecked(LBoxCount) Then
                                     ' Total efficiency takes only the first checked pump's end
                                     ' flow.

@@ -17,7 +17,6 @@ Partial Friend Class GraphForm
     Dim Pow As Integer
     Dim strTEMP, strText As String
     Dim CurKey As Integer
-    Dim b As System.Drawing.Bitmap
 
     ' Designer hosting stops here, before any workspace or solver data is read.
     If DesignMode Then Exit Sub
@@ -28,8 +27,6 @@ Partial Friend Class GraphForm
     sld_AnimateSpeed.ColorElapsedOuter = SystemColors.ControlDark
 
     AddHandler GraphGraphset.PropertiesChanged, AddressOf GraphPropertiesChanged
-    b = New System.Drawing.Bitmap(FORMMenus.tb_Window_GraphResults.Image)
-    b.Dispose()
     clear(False)
 
     ' The toolbar is shown only when this control sits inside a GraphTilerGraphUC.
