@@ -7,6 +7,7 @@ Partial Public Class PopUpPanel_UC
     Private _hasPictureBox As Boolean = False      'pic box is present- set label to not present
     Private _ClickToClose As Boolean = True    'Click the pic/label to close it - TRUE
     Private _ShowAtCursor As Boolean = True
+    Private _messageFont As Font = Nothing
     Public Sub New()
 
         ' This call is required by the Windows Form Designer.
@@ -69,7 +70,10 @@ Partial Public Class PopUpPanel_UC
     Friend Sub SetForMessage(ByVal LabelText As String, Optional ByVal _TextSize As Single = 8.5, Optional ByVal _FontStyle As FontStyle = FontStyle.Regular)
         Me.HasLabel = True
         Me.LBL_Message.Text = LabelText
-        LBL_Message.Font = New Font("Microsoft Sans Serif", _TextSize, _FontStyle)
+        Dim previousFont As Font = _messageFont
+        _messageFont = New Font("Microsoft Sans Serif", _TextSize, _FontStyle)
+        LBL_Message.Font = _messageFont
+        If previousFont IsNot Nothing Then previousFont.Dispose()
         Me.LBL_Message.AutoSize = True
         Me.BorderStyle = BorderStyle.FixedSingle
     End Sub
