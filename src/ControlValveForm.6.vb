@@ -509,6 +509,7 @@ Partial Friend Class ControlValveForm
 			Call FormJctObj.CopyMeFrom(JctObj(0), 9)
 			Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		fmCostApply.Dispose()
 	End Sub
 
 	Private Sub CHK_DefaultFailure_CheckStateChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles CHK_DefaultFailure.CheckStateChanged

@@ -496,6 +496,7 @@ Partial Friend Class DeadendForm
         Else
             'do not copy back
         End If
+        CostApplyForm.Dispose()
     End Sub
 
     Private Sub TXT_Notes_Leave(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles TXT_Notes.Leave

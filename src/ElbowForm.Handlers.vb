@@ -40,6 +40,7 @@ Partial Friend Class ElbowForm
                 FormJctObj.CopyMeFrom(JctObj(0), 9)
                 Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
             End If
+            .Dispose()
         End With
 
     End Sub

@@ -126,6 +126,7 @@ Partial Friend Class GeneralComponentForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        NewJctCostFrm.Dispose()
     End Sub
 
     Private Sub GRD_LossMultiplier_AfterEdit(ByVal eventSender As System.Object,

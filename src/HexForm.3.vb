@@ -145,6 +145,7 @@ Partial Friend Class HexForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             JUNCTION.FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        SpecCostForm.Dispose()
 
     End Sub
 

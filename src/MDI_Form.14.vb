@@ -177,6 +177,7 @@ Partial Friend Class MDI_Form
         End If
 
         dlgResult = frmSelectComponentToCost.ShowDialog(Me)
+        frmSelectComponentToCost.Dispose()
     End Sub
 
     Friend Sub MNU_DatabaseFittingsAndLosses()

@@ -299,6 +299,7 @@ Partial Friend Class PipeForm
             FillPipeCostInfo(LST_CostsInfo, FormPipeObj)
 
         End If
+        FormCost.Dispose()
 
     End Sub
     Private Sub BTN_ShowElevGraph_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles BTN_ShowElevGraph.Click

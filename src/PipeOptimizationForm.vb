@@ -1433,6 +1433,7 @@ Partial Friend Class PipeOptimizationForm
                 FillPipeRangeSetCostInfo(LST_CostsInfo, RangeIDX)
             End If
         End With
+        Dlg.Dispose()
     End Sub
 
     Private Sub TAB_ConstraintSets_MouseDown(sender As Object, e As MouseEventArgs) Handles TAB_ConstraintSets.MouseDown

@@ -227,6 +227,7 @@ Partial Friend Class PressureJctForm
         Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
       End If
     End With
+    frmCostApf.Dispose()
   End Sub
 
 	Private Sub CHK_Periodic_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_Periodic.CheckStateChanged

@@ -154,6 +154,7 @@ Partial Friend Class ReliefValveForm
 			FormJctObj.CopyMeFrom(JctObj(0), 9)
 			JUNCTION.FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		frmcost.Dispose()
 
 	End Sub
 	Private Sub mEditGrid_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mEditGrid.ItemClicked

@@ -28,6 +28,7 @@ Partial Friend Class SprayForm
                 FormJctObj.CopyMeFrom(JctObj(0), 9)
                 Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
             End If
+            .Dispose()
         End With
 
     End Sub

@@ -439,6 +439,7 @@ Partial Friend Class TeeWyeForm
 			FormJctObj.CopyMeFrom(JctObj(0), JunctionMemberEnum.JctWholeClass)
 			Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		CostForm.Dispose()
 	End Sub
 	
 	Private Sub CMB_Pipes_a_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_Pipes_a.DropDownClosed

@@ -111,6 +111,7 @@ ValveErrHandler:
 			FormJctObj.CopyMeFrom(JctObj(0), 9)
 			Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		JCostMgrForm.Dispose()
 	End Sub
 	
 	

@@ -674,6 +674,7 @@ Partial Class VenturiForm
                 FillJctCostInfo(LST_CostsInfo, FormJctObj)
             End With
         End If
+        tempform.Dispose()
     End Sub
 
     Private Sub CHK_ElevationSame_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_ElevationSame.CheckStateChanged
