@@ -650,6 +650,7 @@ Partial Friend Class BranchForm
             If Not UnloadJctData Then
                 JumpToJctIndex = 0
                 JumpToPipeIndex = 0
+                .Dispose()
                 Exit Sub
             End If
 
@@ -702,6 +703,7 @@ Partial Friend Class BranchForm
                     Me.Close()
                 End If
             End If
+            .Dispose()
 
         End With
 

@@ -98,12 +98,14 @@ Partial Friend Class CheckValveForm
         JumpFrm.ShowDialog(Me)
         If JumpFrm.DialogResult = System.Windows.Forms.DialogResult.Cancel Or JumpFrm.JumpToJctIndex = CurrentJctIndex Then
             BTN_Cancel.Enabled = False
+            JumpFrm.Dispose()
             Exit Sub
         End If
         JumpToJctIndex = JumpFrm.JumpToJctIndex
         JumpToPipeIndex = JumpFrm.JumpToPipeIndex
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
+        JumpFrm.Dispose()
     End Sub
 
 End Class

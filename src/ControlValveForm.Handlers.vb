@@ -28,6 +28,7 @@ Partial Friend Class ControlValveForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            AnotherFrm.Dispose()
             Exit Sub
         End If
 
@@ -51,6 +52,7 @@ Partial Friend Class ControlValveForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            AnotherFrm.Dispose()
             Exit Sub
         End If
 
@@ -82,6 +84,7 @@ Partial Friend Class ControlValveForm
             MyBase.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        AnotherFrm.Dispose()
     End Sub
 
     Private Sub CMB_SameAs_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CMB_SameAs.KeyPress

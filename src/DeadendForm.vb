@@ -517,6 +517,7 @@ Partial Friend Class DeadendForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            JumpForm.Dispose()
             Exit Sub
         End If
 
@@ -578,6 +579,7 @@ Partial Friend Class DeadendForm
             'created a loop on itself
 
         End If
+        JumpForm.Dispose()
 
 
     End Sub

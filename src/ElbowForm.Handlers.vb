@@ -235,6 +235,7 @@ Partial Friend Class ElbowForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            AnotherFrm.Dispose()
             Exit Sub
         End If
 
@@ -256,6 +257,7 @@ Partial Friend Class ElbowForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            AnotherFrm.Dispose()
             Exit Sub
         End If
 
@@ -271,6 +273,7 @@ Partial Friend Class ElbowForm
         End If
         MyBase.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
+        AnotherFrm.Dispose()
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click

@@ -104,6 +104,7 @@ Partial Friend Class FlowJctForm
 		If Not UnloadJctData() Then
 			JumpToJctIndex = 0
 			JumpToPipeIndex = 0
+			f.Dispose()
 			Exit Sub
 		End If
 		
@@ -133,6 +134,7 @@ Partial Friend Class FlowJctForm
 			BTN_Cancel.Enabled = False
 			JumpToPipeIndex = 0
 			JumpToJctIndex = 0
+			f.Dispose()
 			Exit Sub
 		End If
 		
@@ -178,6 +180,7 @@ Partial Friend Class FlowJctForm
 			Me.Close()
 			
 		End If
+		f.Dispose()
 	End Sub
 	
 	''' <summary>

@@ -369,6 +369,7 @@ Partial Friend Class GeneralComponentForm
         If UnloadJctData() = False Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            JumpForm.Dispose()
             Exit Sub
         End If
 
@@ -436,6 +437,7 @@ Partial Friend Class GeneralComponentForm
             DialogResult = DialogResult.OK
             Me.Close()
         End If
+        JumpForm.Dispose()
 
     End Sub
 

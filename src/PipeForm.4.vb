@@ -530,10 +530,11 @@ Partial Friend Class PipeForm
       ' starts from the graphics picker.
       JumpToJctIndex = 0
       JumpToPipeIndex = 0
+      Frm.Dispose()
       Exit Sub
     End If
     If FormUsage = specwinUsageEnum.specwinUsageNormal Then
-      If UserCancelCheck(False) Then Exit Sub
+      If UserCancelCheck(False) Then Frm.Dispose() : Exit Sub
     End If
 
     'Modified below to transact pipe Exterior convection message
@@ -554,6 +555,7 @@ Partial Friend Class PipeForm
           ShowMessage(TempString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
           FormPipeObj.CopyMeFrom(TempPipe, pipeAll)
           TempPipe = Nothing
+          Frm.Dispose()
           Exit Sub  'Return pipe object to nearly original condition
         End If
       End With
@@ -592,6 +594,7 @@ Partial Friend Class PipeForm
         BTN_Cancel.Enabled = False
         JumpToPipeIndex = 0
         JumpToJctIndex = 0
+        Frm.Dispose()
         Exit Sub
       End If
 
@@ -610,8 +613,10 @@ Partial Friend Class PipeForm
         SelectObjectGraphics(JumpToJctIndex, False)
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
+        Frm.Dispose()
         Exit Sub
       End If
+    Frm.Dispose()
   End Sub
 
   Private Sub BTN_SizingSummary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SizingSummary.Click

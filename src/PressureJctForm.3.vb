@@ -232,6 +232,7 @@ Partial Friend Class PressureJctForm
         If UnloadJctData() = False Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            FindFrm.Dispose()
             Exit Sub
         End If
         OldJctIndex = CurrentJctIndex
@@ -287,6 +288,7 @@ Partial Friend Class PressureJctForm
             End If
         End If
 
+        FindFrm.Dispose()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

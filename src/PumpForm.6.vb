@@ -96,6 +96,7 @@ Partial Friend Class PumpForm
         If UnloadJctData() = False Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            FindForm.Dispose()
             Exit Sub
         End If
 
@@ -160,6 +161,7 @@ Partial Friend Class PumpForm
                 Me.Close()
             End If
         End If
+        FindForm.Dispose()
 
     End Sub
 

@@ -357,6 +357,7 @@ Partial Friend Class ScreenForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            AnotherFrm.Dispose()
             Exit Sub
         End If
 
@@ -378,6 +379,7 @@ Partial Friend Class ScreenForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            AnotherFrm.Dispose()
             Exit Sub
         End If
 
@@ -393,6 +395,7 @@ Partial Friend Class ScreenForm
         End If
         MyBase.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
+        AnotherFrm.Dispose()
     End Sub
 
 End Class

@@ -78,6 +78,7 @@ Partial Friend Class SprayForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            Dlog.Dispose()
             Exit Sub
         End If
 
@@ -102,6 +103,7 @@ Partial Friend Class SprayForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            Dlog.Dispose()
             Exit Sub
         End If
 
@@ -152,6 +154,7 @@ Partial Friend Class SprayForm
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        Dlog.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

@@ -317,6 +317,7 @@ Partial Friend Class TankForm
 		If Not UnloadJctData() Then
 			JumpToJctIndex = 0
 			JumpToPipeIndex = 0
+			TheObj.Dispose()
 			Exit Sub
 		End If
 
@@ -373,6 +374,7 @@ Partial Friend Class TankForm
 				Close()
 			End If
 		End If
+		TheObj.Dispose()
 	End Sub
 
 	Private Sub BTN_ChangeIcon_Click(eventSender As Object, eventArgs As EventArgs) Handles BTN_ChangeIcon.Click

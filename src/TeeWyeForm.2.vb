@@ -133,6 +133,7 @@ Partial Friend Class TeeWyeForm
             JumpToJctIndex = 0
 
             JumpToPipeIndex = 0
+            DoFind.Dispose()
             Exit Sub
         End If
 
@@ -187,6 +188,7 @@ Partial Friend Class TeeWyeForm
                 Me.Close()
             End If
         End If
+        DoFind.Dispose()
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
         ChangeJctIcon(IMG_Icon, FormJctObj)

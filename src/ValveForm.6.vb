@@ -454,6 +454,7 @@ BTN_Jump.Click
         If Not UnloadJctData Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            JumpFrm.Dispose()
             Exit Sub
         End If
 
@@ -522,6 +523,7 @@ BTN_Jump.Click
 
             End If
         End If
+        JumpFrm.Dispose()
 
     End Sub
 

@@ -345,6 +345,7 @@ Partial Friend Class VenturiForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            FindForm.Dispose()
             Exit Sub
         End If
         Index = CurrentJctIndex 'Store the junction number of the current junction.
@@ -395,6 +396,7 @@ Partial Friend Class VenturiForm
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        FindForm.Dispose()
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
         ChangeJctIcon(IMG_Icon, FormJctObj)

@@ -174,6 +174,7 @@ Partial Module WORKMOD
     Friend Sub FindObject()
         Dim FindForm As New FindFrm
         FindForm.ShowFind(FindForm)
+        FindForm.Dispose()
     End Sub
 
     Friend Sub UpdateJctImages()
