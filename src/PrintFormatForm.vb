@@ -836,6 +836,7 @@ Partial Friend Class PrintFormatForm
 
             Catch ex As Exception
                 ShowMessage(ex)
+                Exit Sub
             End Try
 
 
@@ -843,7 +844,7 @@ Partial Friend Class PrintFormatForm
             Exit Sub
         End If
 
-        ' This is reached after the Try block even when its Catch has already shown an error.
+        ' This is reached only when the Try block completes without an error.
         ShowMessage("Export Complete.")
         ShowStatus("Export Complete")
         Me.Close()
