@@ -23,7 +23,7 @@ Imports CodeBase.VS
 ''' <summary>
 ''' Options dialog used in three modes (print, copy, export) chosen by ShowPrint, ShowCopy or
 ''' ShowFile. Losing focus cancels and closes it, except while the print-format child dialog is
-''' open.
+''' open or when Print or Preview closes it.
 ''' </summary>
 Partial Friend Class PrintSpecialForm
 	Inherits System.Windows.Forms.Form
@@ -39,6 +39,7 @@ Partial Friend Class PrintSpecialForm
     End Enum
 	Private mvarPrimaryWindow As Integer
     Private PrintFormatCall As Boolean
+    Private ActionClose As Boolean
 	
 	''' <summary>
 	''' Set True only by BTN_Cancel_Click, which the Deactivate handler also calls. Load resets it
@@ -70,6 +71,7 @@ Partial Friend Class PrintSpecialForm
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
 		PrintSetup()
+		ActionClose = True
 		Me.Close()
 	End Sub
 
@@ -82,6 +84,7 @@ Partial Friend Class PrintSpecialForm
         End If
 
         PrintSetup()
+        ActionClose = True
         Me.Close()
     End Sub
 	
@@ -93,6 +96,7 @@ Partial Friend Class PrintSpecialForm
         Dim FRM_PrintFormat As New PrintFormatForm
 		FRM_PrintFormat.SetUpFormBeforeLoad()
         FRM_PrintFormat.ShowDialog(Me)
+        FRM_PrintFormat.Dispose()
 		PrintFormatCall = False
 	End Sub
 
@@ -129,7 +133,7 @@ Partial Friend Class PrintSpecialForm
 
     Private Sub PrintSpecialForm_Deactivate(eventSender As Object, eventArgs As EventArgs) Handles Me.Deactivate
         ' Any loss of activation, such as switching to another window, counts as Cancel.
-        If Not PrintFormatCall Then
+        If Not PrintFormatCall And Not ActionClose Then
             BTN_Cancel_Click(BTN_Cancel, New System.EventArgs())
         End If
     End Sub
@@ -151,6 +155,7 @@ Partial Friend Class PrintSpecialForm
 
         SetFonts(Me)
         Me.Cancelled = False
+        ActionClose = False
     End Sub
 	
     Private Sub PrintSpecialForm_FormClosed(eventSender As Object, eventArgs As FormClosedEventArgs) Handles MyBase.FormClosed
@@ -354,10 +359,10 @@ Partial Friend Class PrintSpecialForm
         CHK_PrintGrid.CheckState = 0
         FRM = Nothing
 
-        FRM_PrintSpecial = New PrintSpecialForm
+        FRM_PrintSpecial = Me
 
 
-        FRM_PrintSpecial.ShowDialog(Me)
+        FRM_PrintSpecial.ShowDialog()
     End Sub
 	
 	Friend Sub ShowFile()
@@ -413,9 +418,9 @@ Partial Friend Class PrintSpecialForm
         CHK_PrintGrid.CheckState = 0
         FRM = Nothing
 
-        FRM_PrintSpecial = New PrintSpecialForm()
+        FRM_PrintSpecial = Me
 
-        FRM_PrintSpecial.ShowDialog(Me)
+        FRM_PrintSpecial.ShowDialog()
     End Sub
 
     ''' <summary>
