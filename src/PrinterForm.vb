@@ -397,7 +397,7 @@ Partial Friend Class PrinterForm
     Dim LastRows As Integer = 3
     Dim LastCols As Integer = 3
     Private Sub bbiFitCustom_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiFitCustom.ItemClick
-        Dim dialog As New PrinterFormPages
+        Using dialog As New PrinterFormPages
         dialog.loadCombos()
         dialog.ComboBox1.SelectedIndex = LastCols
         dialog.ComboBox2.SelectedIndex = LastRows
@@ -407,6 +407,7 @@ Partial Friend Class PrinterForm
             ' The selected items are converted to Integer at runtime when passed in.
             FitToPages(dialog.ComboBox1.SelectedItem, dialog.ComboBox2.SelectedItem)
         End If
+        End Using
     End Sub
 
     ''' <summary>
