@@ -348,21 +348,21 @@ Module PrinterMod
                     End If
                 Next
                 pd.Print()
+                If goImageWS.Image IsNot Nothing Then goImageWS.Image.Dispose()
                 ' Each view prints from a clone of its own page configuration and saves the clone
                 ' back afterwards, so layout changes made during printing are kept for that view
                 ' only.
                 PrintPageConfigs(1) = pd.AFTPageConfiguration.Clone()
             Case PrimaryWindowEnum.VISUAL_REPORT_WINDOW
+                Dim wtemp As New GoText
+                Dim utemp As New GoText
                 Try
                     If FORMVisual.DiagramVR.BackgroundImage Is Nothing Then
 
                     Else
-                        ' The bitmap size used here is read from the workspace diagram's
-                        ' background image, not from the visual report's, even though the markers
-                        ' are added to the visual report document.
-                        Dim bm1 As Bitmap = CType(FORMWorkspace.DiagramWS.BackgroundImage, Bitmap)
-                        Dim wtemp As New GoText
-                        Dim utemp As New GoText
+                        ' The bitmap size used here is read from the visual report's own
+                        ' background image, and the markers are removed again after printing.
+                        Dim bm1 As Bitmap = CType(FORMVisual.DiagramVR.BackgroundImage, Bitmap)
                         utemp.Bordered = False
                         utemp.Top = 0
                         utemp.Left = 0
@@ -381,6 +381,8 @@ Module PrinterMod
                 FORMVisual.DiagramVR.AFTPageConfiguration = PrintPageConfigs(5).Clone()
                 FORMVisual.DiagramVR.AFTPageConfiguration.ExportAs = exportAs
                 FORMVisual.DiagramVR.Print()
+                If utemp.Document IsNot Nothing Then FORMVisual.DiagramVR.Document.Remove(utemp)
+                If wtemp.Document IsNot Nothing Then FORMVisual.DiagramVR.Document.Remove(wtemp)
                 PrintPageConfigs(5) = FORMVisual.DiagramVR.AFTPageConfiguration.Clone()
             Case PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
                 If FORMGraph.docGraphTiler.Graphs.Count = 0 Then
@@ -424,6 +426,7 @@ Module PrinterMod
                     Dim bm As New Bitmap(frameRect.Width, frameRect.Height, Drawing.Imaging.PixelFormat.Format32bppRgb)
                     Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
                     g.CopyFromScreen(CInt(pointFrameInAFTMDI.X), CInt(pointFrameInAFTMDI.Y), 0, 0, frameRect.Size, Drawing.CopyPixelOperation.SourceCopy)
+                    g.Dispose()
                     Application.DoEvents()
                     FORMGraph.PrintPReview = False
                     FORMGraph.pnlMultiGraph.Invalidate()
@@ -484,6 +487,8 @@ Module PrinterMod
 
                         End Select
                     End If
+                    frmOptions.Dispose()
+                    bm.Dispose()
                 End If
             Case PrimaryWindowEnum.MODEL_DATA_WINDOW
                 Dim p As New PrinterForm
