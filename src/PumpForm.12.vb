@@ -293,9 +293,9 @@ Partial Class PumpForm
     ''' </summary>
     Private Sub BTN_UpdateGraph_Efficiency_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_UpdateGraph_Efficiency.Click
         With FormJctObj.JPump
-            If .CurrentConfig > 0 Then
-                ' CSng is applied to the text directly here, with no error trap in this
-                ' handler.
+            If .CurrentConfig > 0 AndAlso IsNumeric(TXT_MaxAxisValue_Efficiency.Text) Then
+                ' CSng is applied to the text only when it is numeric, since this handler
+                ' has no error trap.
                 .PumpConfig(.CurrentConfig).MaxGraphX = CSng(TXT_MaxAxisValue_Efficiency.Text)
             End If
         End With
@@ -309,7 +309,7 @@ Partial Class PumpForm
 
     Private Sub BTN_UpdateGraph_NPSHR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_UpdateGraph_NPSHR.Click
         With FormJctObj.JPump
-            If .CurrentConfig > 0 Then
+            If .CurrentConfig > 0 AndAlso IsNumeric(TXT_MaxAxisValue_NPSHR.Text) Then
                 .PumpConfig(.CurrentConfig).MaxGraphX = CSng(TXT_MaxAxisValue_NPSHR.Text)
             End If
         End With
@@ -323,7 +323,7 @@ Partial Class PumpForm
 
     Private Sub BTN_UpdateGraph_Pump_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_UpdateGraph_Pump.Click
         With FormJctObj.JPump
-            If .CurrentConfig > 0 Then
+            If .CurrentConfig > 0 AndAlso IsNumeric(TXT_MaxAxisValue_Pump.Text) Then
                 .PumpConfig(.CurrentConfig).MaxGraphX = CSng(TXT_MaxAxisValue_Pump.Text)
             End If
         End With
