@@ -393,6 +393,7 @@ Partial Friend Class ControlValveForm
         ' The dialog is modal. The list is rebuilt only after it closes, so it shows whatever the
         ' manager left behind.
         DA_Mgr_Frm.ShowDialog(Me)
+        DA_Mgr_Frm.Dispose()
 
         'initialize the presorted Design alert list here
         COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, DAObjectType.Valve, True)

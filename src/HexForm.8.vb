@@ -353,6 +353,7 @@ ERR1:
 
         DesignAlertMgrForm.HideObjectList = True
         DesignAlertMgrForm.ShowDialog(Me)
+        DesignAlertMgrForm.Dispose()
 
         ' The list is refilled after the manager closes, because alerts may have been added or
         ' removed there. The junction's alerts are then checked again below.

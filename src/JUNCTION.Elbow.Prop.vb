@@ -235,6 +235,7 @@ Partial Friend Class ElbowForm
         Dim dam As DesignAlertMgrFrm = New DesignAlertMgrFrm
         dam.HideObjectList = True
         dam.ShowDialog(Me)
+        dam.Dispose()
 
         ' After the modal manager closes, the list is filled again and the junction's stored alert
         ' IDs are re-checked; IDs no longer in the list return below 0 and are skipped.

@@ -269,6 +269,7 @@ CleanUp:
 
         Dim dormFrm As New DesignAlertMgrFrm
         dormFrm.ShowDialog()
+        dormFrm.Dispose()
 
     End Sub
 

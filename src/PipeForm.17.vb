@@ -507,6 +507,7 @@ Partial Class PipeForm
             .HideObjectList = True
             .ShowDialog(Me)
         End With
+        DAMgr.Dispose()
         ' Repopulating drops the current checks, so the pipe's alert sets are reapplied below.
         Call DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 2, False) 'repopulate
 

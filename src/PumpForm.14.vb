@@ -439,9 +439,10 @@ Partial Friend Class PumpForm
     Private Sub BTN_DAManager_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_DAManager.Click
         Dim index As Integer
         Dim selectedidx As Integer
-        Dim alertsetIDS As New DesignAlertMgrFrm
-        alertsetIDS.HideObjectList = True
-        alertsetIDS.ShowDialog(Me)
+        Using alertsetIDS As New DesignAlertMgrFrm
+            alertsetIDS.HideObjectList = True
+            alertsetIDS.ShowDialog(Me)
+        End Using
         ' Refilling the list drops every check mark, so the junction's stored alerts are
         ' re-checked below. Alerts no longer in the list give an index below zero and are skipped.
         COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 21, True)

@@ -333,6 +333,7 @@ Partial Friend Class SprayForm
         Dim DAMgrForm As New DesignAlertMgrFrm
         DAMgrForm.HideObjectList = True
         DAMgrForm.ShowDialog(Me)
+        DAMgrForm.Dispose()
         'refresh alerts after the design alert manager
         COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
         'add in the alerts for this junction

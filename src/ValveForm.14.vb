@@ -28,7 +28,7 @@ Partial Friend Class ValveForm
         Dim DesignAlertMgr As New DesignAlertMgrFrm
         DesignAlertMgr.HideObjectList = True
         DesignAlertMgr.ShowDialog(Me)
-        DesignAlertMgr.Close()
+        DesignAlertMgr.Dispose()
         ' Reload list box
         COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
 
