@@ -94,7 +94,7 @@ Partial Friend Class PumpForm
             include2ndParagraph = True
         ElseIf OPT_MultiplePumps_Series.Checked Then
             sbText.Append("\par " & " " & " " & " " & CMB_NumPumps.SelectedItem.ToString & " compressor(s) will be simulated in series.")
-            include2ndParagraph = False
+            include2ndParagraph = True
         End If
 
         ' The design factor is reported only when it is not near 1.
@@ -272,7 +272,7 @@ Partial Friend Class PumpForm
             Else
                 animStepRot += 2
             End If
-            If animStepRot = 20 Then animStepRot = 0
+            If animStepRot >= 20 Then animStepRot -= 20
 
 
             'sets arrow fade
@@ -388,7 +388,9 @@ Partial Friend Class PumpForm
         Dim g3 As System.Drawing.Graphics
         ' Each call starts from a fresh copy of the blank and reference images so layers from the
         ' previous frame do not pile up.
-        newMain = New Bitmap(My.Resources.pmpfrm_diagramBlank_306x123)
+        Using blankImage As Bitmap = My.Resources.pmpfrm_diagramBlank_306x123
+            newMain = New Bitmap(blankImage)
+        End Using
         g1 = System.Drawing.Graphics.FromImage(newMain)
 
         Dim newRef As Bitmap
@@ -404,10 +406,13 @@ Partial Friend Class PumpForm
         GetActiveCurveQuadrants(q1_2, q1_4, q2_1, q2_3, q3_2)
 
         'change quadrants
+        Dim old4QImage As Image = IMG_4Q.Image
         If Not OPT_HydroModel_MC.Checked = True Or OPT_Category_PAT.Checked Then
 
             Dim oldGraph As Bitmap
-            oldGraph = New Bitmap(My.Resources.pmpfrm_graph4Q)
+            Using graphImage As Bitmap = My.Resources.pmpfrm_graph4Q
+                oldGraph = New Bitmap(graphImage)
+            End Using
             g = System.Drawing.Graphics.FromImage(oldGraph)
             ' Quadrant cells are 38x35: Q1 at (53,10), Q2 at (14,10), lower Q3 at (14,46), lower
             ' Q4 at (53,46); the upper strips are 10 px wide at x=43.
@@ -420,30 +425,31 @@ Partial Friend Class PumpForm
             Dim q4RectangleLower As New Rectangle(New Point(53, 46), quadSize)
 
 
+            Dim dimBrush As New SolidBrush(Color.FromArgb(200, SystemColors.Control))
             If OPT_Category_PAT.Checked = False Then
                 ' Unused quadrants are greyed with the control colour at alpha 200 so the graph
                 ' stays faintly visible beneath.
-                If q1_2 = False Then g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q1Rectangle)
+                If q1_2 = False Then g.FillRectangle(dimBrush, q1Rectangle)
                 If q1_4 = False And q2_1 = False Then
-                    g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q2Rectangle)
+                    g.FillRectangle(dimBrush, q2Rectangle)
                 ElseIf q1_4 = False And q2_1 = True Then
                     ' Narrowing by 9 px makes Q2 span 14 to 43, leaving the strip next to Q1
                     ' undimmed.
                     q2Rectangle.Width -= 9
-                    g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q2Rectangle)
+                    g.FillRectangle(dimBrush, q2Rectangle)
                 End If
                 If q2_3 = False Then
-                    g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q3RectangleLower)
+                    g.FillRectangle(dimBrush, q3RectangleLower)
                 ElseIf q2_1 = True Then
                     q3RectangleLower.Width -= 9
-                    g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q3RectangleLower)
+                    g.FillRectangle(dimBrush, q3RectangleLower)
                 End If
-                If q3_2 = False Then g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q4RectangleLower)
+                If q3_2 = False Then g.FillRectangle(dimBrush, q4RectangleLower)
             Else
                 'turns all off for '4 only'
-                g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q1Rectangle)
-                g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q2Rectangle)
-                g.FillRectangle(New SolidBrush(Color.FromArgb(200, SystemColors.Control)), q4RectangleLower)
+                g.FillRectangle(dimBrush, q1Rectangle)
+                g.FillRectangle(dimBrush, q2Rectangle)
+                g.FillRectangle(dimBrush, q4RectangleLower)
             End If
 
             'animate red box for quadrant change
@@ -452,7 +458,7 @@ Partial Friend Class PumpForm
 
             ' Pen alpha follows _4qRedBoxHilite, which the stop handler sets to 0, so the box
             ' disappears when the animation is stopped.
-            Dim myPen2 As System.Drawing.Pen = New System.Drawing.Pen(New SolidBrush(Color.FromArgb(redBoxHighlight, Color.Red)), 1)
+            Dim myPen2 As System.Drawing.Pen = New System.Drawing.Pen(Color.FromArgb(redBoxHighlight, Color.Red), 1)
             myPen2.DashStyle = Drawing2D.DashStyle.Dash
             Dim hiLite4Q As New Rectangle(New Point(0, 0), New Size(0, 0))
 
@@ -480,6 +486,9 @@ Partial Friend Class PumpForm
             End If
 
             g.DrawRectangle(myPen2, hiLite4Q)
+            myPen2.Dispose()
+            dimBrush.Dispose()
+            g.Dispose()
 
             'draw into 4Q graph diagram view
             IMG_4Q.Image = oldGraph
@@ -495,6 +504,7 @@ Partial Friend Class PumpForm
             End If
 
         End If
+        If old4QImage IsNot Nothing AndAlso old4QImage IsNot IMG_4Q.Image Then old4QImage.Dispose()
 
         'begin drawing
         If checkSubmerged And OPT_Category_PAT.Checked = False Then
@@ -528,6 +538,7 @@ Partial Friend Class PumpForm
             If OPT_Category_Centrifugal.Checked = True AndAlso (Not hoverTank And Not FRM_SubmergedPump.RENVEVIAChecked) Then
                 Dim pumpImpeller As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(newMain)
                 DrawPumpDiagramComponent(pumpImpeller, PumpForm.pumpDiagramItem.pumpDiagramImpeller, checkSubmerged, False)
+                pumpImpeller.Dispose()
                 DrawPumpDiagramComponent(g1, PumpForm.pumpDiagramItem.pumpDiagramImpellerCover, checkSubmerged, False)
             End If
 
@@ -637,11 +648,19 @@ Partial Friend Class PumpForm
 
         If FRM_CloseVelocity.RENVEVIAChecked Or hoverValve Then DrawPumpDiagramComponent(g3, PumpForm.pumpDiagramItem.pumpDiagramValve, checkSubmerged, False)
 
+        g1.Dispose()
+        g2.Dispose()
+        g3.Dispose()
+
         'Apply changes to image
+        Dim oldMainImage As Image = IMG_Diagram.Image
+        Dim oldRefImage As Image = IMG_DiagramReference.Image
         IMG_Diagram.Image = newMain
         ' Both images are assigned only after all drawing is finished, so the controls receive
         ' complete frames.
         IMG_DiagramReference.Image = newRef
+        If oldMainImage IsNot Nothing Then oldMainImage.Dispose()
+        If oldRefImage IsNot Nothing Then oldRefImage.Dispose()
 
     End Sub
 
