@@ -83,7 +83,11 @@ Partial Friend Class PumpForm
                 ' The cover is left off when the pump is submerged or the tank is hovered, so the
                 ' submerged view shows through.
                 If Submerged = False And hoverTank = False Then
-                    g.DrawImage(New Bitmap(My.Resources.pmpfrm_diagramImpellerCover), New Point(0, 0))
+                    Using coverRes As Bitmap = My.Resources.pmpfrm_diagramImpellerCover
+                        Using coverImg As New Bitmap(coverRes)
+                            g.DrawImage(coverImg, New Point(0, 0))
+                        End Using
+                    End Using
                 End If
 
             Case pumpDiagramItem.pumpDiagramFlowForward
