@@ -132,20 +132,20 @@ Partial Class PumpForm
                     End Select
                     MaxEfficiency = .MaxEfficiency
                 Else
-                    ' -1 marks that no best-efficiency data exist; the calculation below still
-                    ' runs on these values.
+                    ' -1 marks that no best-efficiency data exist; no specific speed can be
+                    ' calculated, so Nothing is returned.
                     BEPFlow = -1
                     BEPHead = -1
                     MaxEfficiency = -1
+                    Return SpecificSpeeds
                 End If
             End With
 
             FourQuadInfo = New FourQuadEntryInfo
-            ' This conversion sits outside the Try, so a pump speed that cannot be parsed is not
-            ' caught by the handler below.
-            FourQuadInfo.LoadInfoInto4QInfoObj(FormJctObj, Convert.ToSingle(TXT_Inert_PumpSpeed.Text), FourQuadSSOPOnEntry)
 
             Try
+                ' A pump speed that cannot be parsed is caught by the handler below.
+                FourQuadInfo.LoadInfoInto4QInfoObj(FormJctObj, Convert.ToSingle(TXT_Inert_PumpSpeed.Text), FourQuadSSOPOnEntry)
                 PumpSpeed = CommonNumbers.CSingle(TXT_Inert_PumpSpeed.Text, False, False)
                 LocalDensity = Density
                 ' A ratio of 1 makes the affinity scaling of flow and head below leave the values
@@ -241,9 +241,9 @@ Partial Class PumpForm
                 ReDim OutputValues(1)
                 JctIndices(1) = FormJctObj.JctIndex
                 SolveMod.GetPumpSumOutputVars(1, JctIndices, OutputValues, If(FormJctObj.JPump.FlowType = 0, GlobalMod.pumpsumOutputEnum.pumpsumVolFlow, GlobalMod.pumpsumOutputEnum.pumpsumMassFlow), FormJctObj.JPump.FlowUnits, 0, False, True, -1, False)
-                ' A steady flow below 1 falls back to mid-range instead of placing the thumb near
-                ' zero.
-                If Convert.ToDouble(OutputValues(1)) < 1 Then
+                ' A steady flow below 1 or above the trackbar maximum falls back to mid-range
+                ' instead of placing the thumb near zero or out of range.
+                If Convert.ToDouble(OutputValues(1)) < 1 OrElse CInt(FormatNumber(OutputValues(1), 2)) > TRK_4QOP.Maximum Then
                     TRK_4QOP.Value = CInt(Math.Floor(TRK_4QOP.Maximum / 2))
                 Else
                     ' The flow is rounded to two decimals as text, then CInt rounds to an integer,
@@ -371,8 +371,9 @@ Partial Class PumpForm
 
         myImg = New Bitmap(20, 3)
         Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(myImg)
-            Dim myFillColor As Brush = New SolidBrush(e.LegendDrawOptions.Color)
-            g.FillRectangle(myFillColor, rc)
+            Using myFillColor As Brush = New SolidBrush(e.LegendDrawOptions.Color)
+                g.FillRectangle(myFillColor, rc)
+            End Using
         End Using
 
         e.LegendMarkerImage = myImg
@@ -531,7 +532,9 @@ Partial Class PumpForm
                 graphicsObj.RotateTransform(rotationDegree * 3)
                 graphicsObj.TranslateTransform(-centerX, -centerY)
                 graphicsObj.DrawEllipse(circlePen, arrTail)
+                graphicsObj.TranslateTransform(centerX, centerY)
                 graphicsObj.RotateTransform(rotationDegree * -3)
+                graphicsObj.TranslateTransform(-centerX, -centerY)
             End If
         End Sub
 
