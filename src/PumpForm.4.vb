@@ -372,6 +372,7 @@ Partial Friend Class PumpForm
         frm = New CostApplyMgrForm
         frm.SetupForm(objtypesEnum.objtypeJct, 0)
         dlgResult = frm.ShowDialog(Me)
+        frm.Dispose()
         ' Cost changes reach the form's junction only on OK. Cancel leaves FormJctObj and the cost
         ' list unchanged.
         If dlgResult = System.Windows.Forms.DialogResult.OK Then
