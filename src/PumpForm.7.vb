@@ -247,6 +247,15 @@ Partial Friend Class PumpForm
                 Me.TXT_EventValue_FirstEvent.BackColor = OrigBackColor
                 Me.TXT_EventValue_SecondEvent.BackColor = OrigBackColor
 
+                'Accessory Head Data
+                If FRM_PDAccHead.RENVEVIAChecked = True Then
+                    If CMB_AccHead_PumpType.AFTListSelectedValue = 0 Then Me.TXT_AccHead_C.BackColor = OrigBackColor
+                    If CMB_AccHead_FluidType.AFTListSelectedValue = 0 Then Me.TXT_AccHead_K.BackColor = OrigBackColor
+                    Me.TXT_AccHead_SpeedRPM.BackColor = OrigBackColor
+                End If
+
+                If FRM_SubmergedPump.RENVEVIACheckBox.CheckState = CheckState.Checked Then Me.TXT_SubmergedPressure.BackColor = OrigBackColor
+
 
                 If Not GetOption(Me.FRM_Speed, -1) = 1 Then
                     Me.TXT_ControlSetpoint.BackColor = BackColor
