@@ -25,7 +25,7 @@ Partial Friend Class PumpForm
 
         On Error GoTo ErrorHandler
 
-        ' LoadFlag stays True for the whole load and is cleared only at the end. The
+        ' LoadFlag stays True for the whole load and is cleared only at the end or on an error. The
         ' transient-header and pump-curve steps clear it briefly and then restore it.
         LoadFlag = True
 
@@ -781,11 +781,11 @@ Partial Friend Class PumpForm
         LoadFlag = False
         Exit Sub
 
-' Execution resumes at the statement after the failing one. A failed step leaves its controls
-' partly filled, and loading carries on.
+' Loading stops at the failing statement, LoadFlag is cleared, and the error is passed on to
+' the caller.
 ErrorHandler:
-        Stop
-        Resume Next
+        LoadFlag = False
+        Err.Raise(Err.Number, Err.Source, Err.Description)
 
     End Sub
 
