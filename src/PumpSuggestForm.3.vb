@@ -114,6 +114,9 @@ Partial Friend Class PumpSuggestForm
 		Exit Sub
 
 ErrHandler:
+		LoadFlag = False
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		Call ShowMessage("The following error occurred while loading the form: " & Err.Description, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 	End Sub
 
 #End Region
@@ -739,7 +742,7 @@ ErrHandler:
 						GRD_Pumps.TextMatrix(X, 2) = RPMText
 						GRD_Pumps.TextMatrix(X, 3) = ImpDiaText
 
-						DisplayValue = GetPumpRisePSID(ValidDBPumps(PumpIndex)) * Convert_From_Feet(ParameterData.PreferredUnits(0))
+						DisplayValue = ConvertPressure(GetPumpRisePSID(ValidDBPumps(PumpIndex)), "psid", ParameterData.PreferredUnits(11), -1)
 						GRD_Pumps.TextMatrix(X, 4) = FormattedNumber(DisplayValue, DisplayValue, DisplayValue, OutputData.Digits)
 
 						BEPFlowCfs = GetPumpBEP_CFS(ValidDBPumps(PumpIndex))
