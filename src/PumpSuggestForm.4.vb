@@ -216,6 +216,7 @@ Partial Friend Class PumpSuggestForm
             ' The tag text runs from "<" through "=" when there is one, or through ">" for a bare
             ' tag line.
             pos1 = InputString.IndexOf("<")
+            If pos1 < 0 Then pos1 = 0
             pos2 = InputString.IndexOf("=") + 1
 
             If pos2 = 0 Then
@@ -673,13 +674,13 @@ Partial Friend Class PumpSuggestForm
 
         With TempPump(NumTempPumps)(1)
 
-            ' The NPSH and efficiency arrays are indexed with the head point count, so all three
-            ' curves are expected to have the same number of points.
+            ' The NPSH and efficiency arrays are indexed with the head point count, up to their own
+            ' last point when those curves have fewer points.
             For LineIndex = 0 To HeadNumberOfPoints - 1
                 'addXYdata default searchandreplace = true,reset = false
                 .AddXYData(HeadXPoints(LineIndex), HeadYPoints(LineIndex), 1, -3, False)
-                .AddXYData(NPSHXPoints(LineIndex), NPSHYPoints(LineIndex), 2, -3, False)
-                .AddXYData(EffXPoints(LineIndex), EffYPoints(LineIndex), 3, -3, False)
+                If LineIndex <= UBound(NPSHXPoints) Then .AddXYData(NPSHXPoints(LineIndex), NPSHYPoints(LineIndex), 2, -3, False)
+                If LineIndex <= UBound(EffXPoints) Then .AddXYData(EffXPoints(LineIndex), EffYPoints(LineIndex), 3, -3, False)
 
 
             Next LineIndex
