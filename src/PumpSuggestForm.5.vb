@@ -50,6 +50,7 @@ Partial Friend Class PumpSuggestForm
             ' The tag runs from the first "<" through the first ">" on the line. For example, for
             ' "<Speed>..." StartPos is 0 and EndPos is 6 + 1 = 7, so TagText is "<Speed>".
             StartPos = LineText.IndexOf("<")
+            If StartPos < 0 Then Continue For
             EndPos = LineText.IndexOf(">") + 1
             TagText = LineText.Substring(StartPos, EndPos - StartPos)
             ' The node title only has to appear somewhere in the tag, so attributes may follow it.
@@ -142,9 +143,9 @@ Partial Friend Class PumpSuggestForm
         If EXE_Mode Then
             On Error Resume Next
         End If
-        ' CheckedChanged also fires when this option is unchecked. While it is still the recent
-        ' source, that call ends here and nothing is cleared.
-        If RecentDatabase = dbmSourceDBType.dbmSourceAllAvailable Then
+        ' CheckedChanged also fires when this option is unchecked. That call, or one while it is
+        ' still the recent source, ends here and nothing is cleared.
+        If RecentDatabase = dbmSourceDBType.dbmSourceAllAvailable Or Not OPT_SourceDBType_AllAvailable.Checked Then
             Exit Sub
         End If
         Dim Answer As DialogResult
@@ -185,7 +186,7 @@ Partial Friend Class PumpSuggestForm
         If EXE_Mode Then
             On Error Resume Next
         End If
-        If RecentDatabase = dbmSourceDBType.dbmSourceAllConnected Then
+        If RecentDatabase = dbmSourceDBType.dbmSourceAllConnected Or Not OPT_SourceDBType_AllConnected.Checked Then
             Exit Sub
         End If
         Dim Answer As DialogResult
@@ -221,7 +222,7 @@ Partial Friend Class PumpSuggestForm
         End If
         ' An external file has no pumps until one is chosen. The grid is cleared and the select
         ' button gets focus instead of Search.
-        If RecentDatabase = dbmSourceDBType.dbmSourceAvailable Then
+        If RecentDatabase = dbmSourceDBType.dbmSourceAvailable Or Not OPT_SourceDBType_AvailableExternal.Checked Then
             Exit Sub
         End If
         Dim Answer As DialogResult
@@ -296,7 +297,7 @@ Partial Friend Class PumpSuggestForm
         If EXE_Mode Then
             On Error Resume Next
         End If
-        If RecentDatabase = dbmSourceDBType.dbmSourceUser Then
+        If RecentDatabase = dbmSourceDBType.dbmSourceUser Or Not OPT_SourceDBType_LocalUserDB.Checked Then
             Exit Sub
         End If
         Dim Answer As DialogResult
@@ -334,7 +335,7 @@ Partial Friend Class PumpSuggestForm
         If EXE_Mode Then
             On Error Resume Next
         End If
-        If RecentDatabase = dbmSourceDBType.dbmSourceOtherExt Then
+        If RecentDatabase = dbmSourceDBType.dbmSourceOtherExt Or Not OPT_SourceDBType_Other.Checked Then
             Exit Sub
         End If
         Dim Answer As DialogResult
