@@ -156,7 +156,7 @@ Module READMOD
         BinaryLine = InputString(FileNum, LenBinLine)
 
         'check to see if it's a quoted string, if so then strip off the quotes
-        If (AFTtoAsc(BinaryLine.Substring(0, 1)) = 34) And (AFTtoAsc(BinaryLine.Substring(BinaryLine.Length() - 1)) = 34) Then
+        If BinaryLine.Length() > 0 AndAlso (AFTtoAsc(BinaryLine.Substring(0, 1)) = 34) AndAlso (AFTtoAsc(BinaryLine.Substring(BinaryLine.Length() - 1)) = 34) Then
             LenBinLine = BinaryLine.Length()
             If LenBinLine > 2 Then BinaryLine = BinaryLine.Substring(1, LenBinLine - 2)
         End If
@@ -660,7 +660,7 @@ Module READMOD
             ' A heading line is consumed and only the marker is returned, so its text does not
             ' reach the caller. The '[' must be the first character, because trimming happens
             ' only afterwards.
-            If WholeLine.Substring(0, 1) = "[" Then
+            If WholeLine.Length > 0 AndAlso WholeLine.Substring(0, 1) = "[" Then
                 Return ("*$*[")     'start new section, return now
             Else
                 Return (WholeLine.Trim)     'all is well
@@ -898,6 +898,7 @@ Module READMOD
 
         ' Any error from reading or converting, including reading past end of file, is caught
         ' and reported as ErrFlag 1.
+        ErrFlag = 0
         Try
             'read whole line, and find the equals sign
             If IsEncryptFile Then
@@ -984,10 +985,11 @@ Module READMOD
     Public Function NewLineInput(filenum As Integer) As String
 
         Try
-            ' An exception is logged and the function then returns Nothing.
+            ' An exception is logged and the function then returns an empty string.
             NewLineInput = AFTFiles(filenum).Readline
         Catch ex As Exception
             WriteLog(ex)
+            NewLineInput = ""
         End Try
     End Function
     Public Function NewEOF(filenum As Integer) As Boolean
@@ -1003,6 +1005,7 @@ Module READMOD
         Dim DescriptionFromFile As String
 
         'begin code
+        ErrFlag = 0
         'read whole line, and find the equals sign
         WholeLine = NewLineInput(FileNum)
 
@@ -1149,10 +1152,10 @@ Module READMOD
         If NewEOF(FileNum) Then
             Return ("*$*EOF")       'end of file
         Else
-            WholeLine = NewLineInput(FileNum)
+            WholeLine = If(NewLineInput(FileNum), "")
             ' A heading line is consumed and only the marker is returned. The '[' must be the
             ' first character, because trimming happens only afterwards.
-            If WholeLine.Substring(0, 1) = "[" Then
+            If WholeLine.Length > 0 AndAlso WholeLine.Substring(0, 1) = "[" Then
                 Return ("*$*[")     'start new section, return now
             Else
                 Return (WholeLine.Trim)     'all is well
@@ -1168,6 +1171,7 @@ Module READMOD
         Dim DescriptionFromFile As String
 
         ' Any error from reading or converting is logged and reported as ErrFlag 1.
+        ErrFlag = 0
         Try
             'read whole line, and find the equals sign
             If IsEncryptFile Then
