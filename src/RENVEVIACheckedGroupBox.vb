@@ -109,7 +109,9 @@
             Dim mVarCheckBoxCenter As Integer = mVarCheckBox.Top + mVarCheckBox.Height \ 2 - 1
             ' DrawRectangle covers width + 1 and height + 1 pixels, so the -1 keeps the right and
             ' bottom edges inside the client area.
-            e.Graphics.DrawRectangle(New System.Drawing.Pen(New System.Drawing.SolidBrush(mVarLineColor)), 0, mVarCheckBoxCenter, Me.Width - 1, Me.Height - mVarCheckBoxCenter - 1)
+            Using mVarBrush As New System.Drawing.SolidBrush(mVarLineColor), mVarPen As New System.Drawing.Pen(mVarBrush)
+                e.Graphics.DrawRectangle(mVarPen, 0, mVarCheckBoxCenter, Me.Width - 1, Me.Height - mVarCheckBoxCenter - 1)
+            End Using
         End If
 
     End Sub
