@@ -49,14 +49,14 @@ Friend Class RENVEVIADiagramAnnotation
         End Set
     End Property
     ''' <summary>
-    ''' The replacement pen carries only the current line colour and the chosen dash style.
+    ''' The replacement pen carries the current line colour and width and the chosen dash style.
     ''' </summary>
     Friend Property LineStyle As Integer
         Get
             LineStyle = mLine.Pen.DashStyle
         End Get
         Set(value As Integer)
-            Dim LinPen As New Pen(mLine.PenColor)
+            Dim LinPen As New Pen(mLine.PenColor, mLine.PenWidth)
             LinPen.DashStyle = value
             mLine.Pen = LinPen
         End Set
@@ -455,15 +455,15 @@ Friend Class RENVEVIADiagramAnnotation
     ''' <summary>
     ''' Returns the rectangle inscribed in the ellipse filling x,y,w,h. The offset factor is mu
     ''' = 1 - 1/sqrt(2), about 0.293, and the size factor is diW = sqrt(2), about 1.414. For
-    ''' w=100, x=0 and border 2: left = 14.64 + 1 = 15.64 and width = 70.71 - 1 = 69.71. The
-    ''' origin moves by half the border, but the size shrinks by only half the border in total.
+    ''' w=100, x=0 and border 2: left = 14.64 + 1 = 15.64 and width = 70.71 - 2 = 68.71. The
+    ''' origin moves by half the border and the size shrinks by the whole border, so each edge is inset by half.
     ''' </summary>
     Friend Function GetEllipseRectangle(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal borderWidth As Integer) As RectangleF
         Dim hW As Single = w / 2
         Dim hH As Single = h / 2
         Dim mu As Single = 1 - 1 / Math.Sqrt(2)
         Dim diW As Single = 2 / Math.Sqrt(2)
-        GetEllipseRectangle = New RectangleF(New PointF(hW * mu + x + borderWidth / 2, hH * mu + y + borderWidth / 2), New SizeF(hW * diW - borderWidth / 2, hH * diW - borderWidth / 2))
+        GetEllipseRectangle = New RectangleF(New PointF(hW * mu + x + borderWidth / 2, hH * mu + y + borderWidth / 2), New SizeF(hW * diW - borderWidth, hH * diW - borderWidth))
     End Function
 
     ''' <summary>
