@@ -84,6 +84,7 @@ Module RENVEVIADiagramGlobal
         Dim u As Single
         Try
             lineLength = Distance(LineStart, LineEnd)
+            If lineLength = 0 Then Return LineStart
 
             u = distanceFromLineStart / lineLength
             Dim x As Single = (1 - u) * LineStart.X + u * LineEnd.X
@@ -96,14 +97,14 @@ Module RENVEVIADiagramGlobal
     End Function
     ''' <summary>
     ''' Intersection of two infinite lines, found from u along the first line. Parallel lines give a
-    ''' zero determinant and return PointF.Empty, which is (0,0).
+    ''' zero determinant and return a point with NaN coordinates, which no rectangle contains.
     ''' </summary>
     Private Function LinesIntersect(ByVal X1 As Single, ByVal Y1 As Single, ByVal X2 As Single, ByVal Y2 As Single, ByVal A1 As Single, ByVal B1 As Single, ByVal A2 As Single, ByVal B2 As Single) As PointF
         Dim Ax As Single = X2 - X1
         Dim dX As Single = Y2 - Y1
         Dim Bx As Single = A2 - A1
         Dim dY As Single = B2 - B1
-        If (Bx * dX - dY * Ax) = 0 Then Return PointF.Empty ' Lines are parallel 
+        If (Bx * dX - dY * Ax) = 0 Then Return New PointF(Single.NaN, Single.NaN) ' Lines are parallel 
         Dim t As Single = ((Ax * (B1 - Y1)) + (dX * (X1 - A1))) / (Bx * dX - dY * Ax)
         Dim u As Single = ((Bx * (Y1 - B1)) + (dY * (A1 - X1))) / (dY * Ax - Bx * dX)
 
