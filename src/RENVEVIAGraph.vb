@@ -151,8 +151,8 @@ Partial Class RENVEVIAGraph
 
     ''' <summary>
     ''' xMax, XMin and NumPoints are ByRef, so the corrections made here reach the caller. The loop
-    ''' runs from 0 to NumPoints, which adds NumPoints + 1 points. Example: 0..10 with 11 points
-    ''' gives a step of 1, and the twelfth point is clamped back onto 10.
+    ''' runs from 0 to NumPoints - 1, which adds NumPoints points. Example: 0..10 with 11 points
+    ''' gives a step of 1, and the eleventh point lands on 10.
     ''' </summary>
     Public Sub DrawCurve(ByVal curvetype As GlobalMod.curvefittypeEnums, ByVal NumConstants As Integer, ByVal LocalConst() As Single, ByRef xMax As Single, ByRef XMin As Single, ByRef NumPoints As Integer, Optional ByVal IsOverlay As Boolean = False, Optional ByVal EndOfCurve As Single = 0.0!, Optional ByVal SeriesName As String = "")
 
@@ -174,7 +174,7 @@ Partial Class RENVEVIAGraph
 
         Dim xdelta As Single = (xMax - XMin) / (NumPoints - 1)
         Dim xval As Single = XMin
-        For i As Single = 0 To NumPoints
+        For i As Single = 0 To NumPoints - 1
             ' The clamps apply only when xMax or EndOfCurve is positive. Points past EndOfCurve
             ' collapse onto it, which repeats that X value.
             If xval > xMax And xMax > 0 Then xval = xMax
@@ -300,8 +300,8 @@ Partial Class RENVEVIAGraph
 
     ''' <summary>
     ''' Builds tab-separated rows, one for each point index, with one row per entry of the longest
-    ''' series. There is no newline after the last row. The first series must have at least one
-    ''' point, because its first argument is read unconditionally.
+    ''' series. There is no newline after the last row. If the first series has no points, every
+    ''' series writes its own X column.
     ''' </summary>
     Public Function GetDataString(Optional ByVal ParentForm As Form = Nothing) As String
 
@@ -316,8 +316,8 @@ Partial Class RENVEVIAGraph
         Dim numberOfPoints As Integer = 0
         ' useMaxArg stays True only if every point of every series has the same argument as the
         ' first point. In that case, only the first series writes an X column.
-        Dim useMaxArg As Boolean = True
-        Dim maxArg As Double = Series(0).Points(0).NumericalArgument
+        Dim useMaxArg As Boolean = Series(0).Points.Count > 0
+        Dim maxArg As Double = If(useMaxArg, Series(0).Points(0).NumericalArgument, 0)
         For idx As Integer = 0 To maxSeriesIndex
             maxcount = Math.Max(maxcount, Series(idx).Points.Count - 1)
             If useMaxArg Then
@@ -398,6 +398,7 @@ Partial Class RENVEVIAGraph
         Next
 
         newseries.Visible = True
+        newseries.ShowInLegend = ShowInLegend
         pv.Color = Color.Black
         pv.PointMarkerOptions.Kind = MarkerKind.Cross
 
