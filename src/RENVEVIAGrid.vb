@@ -337,7 +337,7 @@ Public Class RENVEVIAGrid
     Friend Function AddGridRowAt(ByRef RowText As String, Optional ByVal AddRowAt As Integer = -1)
         If AddRowAt = -1 Then
             AddItem(RowText)
-            InitCellDataStructForRow(Me.Row - 1)
+            InitCellDataStructForRow(Rows - 1)
         Else
             AddItem(RowText, AddRowAt)
             ' The inserted row's cells get fresh default data.
@@ -536,6 +536,10 @@ Public Class RENVEVIAGrid
                 brush = Nothing
             End If
 
+            If modFont Then
+                ft.Dispose()
+            End If
+
             ' Draw the border using current RENVEVIA Document settings
             If e.Row < FixedRows Or e.Col < FixedCols Then
                 ' The grid's standard border is drawn first so the custom borders below paint over
@@ -649,6 +653,7 @@ Public Class RENVEVIAGrid
             myGraphicsPath.CloseFigure()
 
             e.Graphics.FillPath(Brushes.Red, myGraphicsPath)
+            myGraphicsPath.Dispose()
 
         Catch ex As Exception
         End Try
