@@ -209,7 +209,7 @@ Module RefProp
     Private AlreadyCached As Boolean = False
     ''' <summary>
     ''' This holds the file name of the pure fluid last set up, and SetupPureFluid skips SETUPdll
-    ''' when asked for this name again. SetupMixture and IsMixtureValid leave it unchanged.
+    ''' when asked for this name again. SetupMixture and IsMixtureValid reset it to "None".
     ''' </summary>
     Private CurrentFluid As String = "None"
     ''' <summary>
@@ -316,7 +316,7 @@ Module RefProp
         ' An unknown IR is reported, recorded once in FluidIRsNotFound, and returns without
         ' touching the DLL setup. FluidName stays Nothing if no project fluid carries that IR, so
         ' the message shows an empty name.
-        If Not RefPropFluidDataList.ContainsKey(FluidInIR) Then
+        If RefPropFluidDataList Is Nothing OrElse Not RefPropFluidDataList.ContainsKey(FluidInIR) Then
             'could not find the fluid in the list - throw a message to the user
             For FluidIndex = 1 To COMPDATA.SystemData.NumberOfProjectFluids
                 If COMPDATA.SystemData.ProjectFluid(FluidIndex).CPFluid_IR = FluidInIR Then
@@ -371,7 +371,7 @@ Module RefProp
     ''' result as an index.
     ''' </summary>
     Friend Function PropIndex(ByVal PropertyString As String) As Integer
-        Dim Units As String
+        Dim Units As String = "".PadLeft(255)
         Dim Index As Integer
         Dim Ierr As Integer
 
@@ -574,7 +574,7 @@ Module RefProp
 
                     For ProjectFluidIndex = 1 To NumberOfPureFluids
                         PureFluidIR(ProjectFluidIndex) = FluidCollection.Item(ProjectFluidIndex - 1)
-                        PureFluidNames(ProjectFluidIndex) = RefPropFluidDataList.Item(FluidCollection.Item(ProjectFluidIndex - 1)).ShortName
+                        PureFluidNames(ProjectFluidIndex) = If(RefPropFluidDataList.ContainsKey(FluidCollection.Item(ProjectFluidIndex - 1)), RefPropFluidDataList.Item(FluidCollection.Item(ProjectFluidIndex - 1)).ShortName, "-")
                         PureFluidNameAlias(ProjectFluidIndex) = FLUID.GetFluidAlias(PureFluidNames(ProjectFluidIndex))
                     Next ProjectFluidIndex
 
@@ -764,6 +764,13 @@ Module RefProp
                 ' The whole file is read at once. An unreadable file throws out of CacheFromDisk
                 ' with AlreadyCached still False, so the next caller rescans the directory.
                 Dim fldLines13 As String() = IO.File.ReadAllLines(fldPath13)
+
+                FluidShortName = ""
+                FluidFullName = ""
+                ChemicalFormulaStructure = ""
+                ChemicalFormula = ""
+                Synonym = ""
+                HashNum = ""
 
                 For Each sLineSplitLine In fldLines13
                     Select Case True
@@ -956,12 +963,13 @@ Module RefProp
         SETPATHdll(RefpropFluidsPathFortran, 255)
 
         SETUPdll(NumberOfComponents, RefPropFluid, MixFile, FluidReference, ErrorNumber, ErrorString, 10000, 255, 3, 255)
+        CurrentFluid = "None"
 
     End Sub
 
     ''' <summary>
     ''' Validates by actually setting the mixture up, so on return the DLL holds these fluids (or a
-    ''' failed setup) and CurrentFluid is unchanged. Callers must set up the intended fluids again
+    ''' failed setup) and CurrentFluid is reset to "None". Callers must set up the intended fluids again
     ''' afterwards. Any nonzero ErrorNumber returns False, including the 117 that SetupPureFluid
     ''' tolerates.
     ''' </summary>
@@ -983,6 +991,7 @@ Module RefProp
         RefPropFluid &= "".PadLeft(10000 - RefPropFluid.Length)
         SETPATHdll(RefpropFluidsPathFortran, 255)
         SETUPdll(NumberOfComponents, RefPropFluid, MixFile, FluidReference, ErrorNumber, ErrorString, 10000, 255, 3, 255)
+        CurrentFluid = "None"
 
         If ErrorNumber = 0 Then
             Return True
@@ -1560,8 +1569,8 @@ Module RefProp
                 Case .Z.PropertyIndex
                     SolverValue = RefPropValue
                 Case .R.PropertyIndex
-                    ' R is divided by molecular weight only, with no further unit factor.
-                    SolverValue = RefPropValue / MolecularWeight_g_mol
+                    ' R is converted from J/mol-K to Btu/lbm-°R in the same way as Cp.
+                    SolverValue = RefPropValue / MolecularWeight_g_mol * 1000 * 0.00023884585558014526
                 Case .SaturationTemperature.PropertyIndex
                     ' K × 1.8 = °R, so 300 K gives 540 °R.
                     SolverValue = RefPropValue * 1.8
@@ -1960,7 +1969,7 @@ Module RefProp
                 FluidPhaseREFPROP = 2
         End Select
 
-        DPTSATKdll(CompositionArray(FluidIndex), InTempInK, FluidPhaseREFPROP, VapPressureInMPa, DensLiq, DensVap, DpDtSat, ErrorNumber, ErrorString, 255)
+        DPTSATKdll(CLng(FluidIndex), InTempInK, FluidPhaseREFPROP, VapPressureInMPa, DensLiq, DensVap, DpDtSat, ErrorNumber, ErrorString, 255)
         VapPressureInMPa *= 0.1450377
         VapPressureInPsi = VapPressureInMPa
         Return VapPressureInPsi
