@@ -72,7 +72,7 @@ Partial Friend Class ReliefValveForm
                 End If
             End With
             Call SizeGridGeneric(GRD_Constants, 10, 0, False, False)
-            TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
+            If Not IsAutomatedSizingUsedAny() Then TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
             ' Toggling twice leaves highlighting in the state it started in.
             If HighlightOn Then ToggleHighlightTwice()
             ' Clearing content also clears header text, so the headers are loaded again straight

@@ -220,7 +220,7 @@ Partial Friend Class VenturiForm
             End If
 
             SizeGridGeneric(GRD_Constants, 10, 0, False, False)
-            TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
+            If Not IsAutomatedSizingUsedAny() Then TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
 
             If HighlightOn = -1 Then ToggleHighlightTwice()
 
