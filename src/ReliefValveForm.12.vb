@@ -712,6 +712,8 @@ Partial Friend Class ReliefValveForm
 
         Dim I As Integer
 
+        If OPT_Loss_CdAConstant.Checked = False Then Exit Sub
+
         FRM_Loss.Visible = False
         FRM_CdALoss.Visible = True
         FRM_CdALoss.Top = FRM_LossModel.Top
