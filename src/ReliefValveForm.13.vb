@@ -152,8 +152,10 @@ Partial Friend Class ReliefValveForm
         GRD = GRD_Cv_Xt
 
         For J = 1 To GRD.Rows - 1
-            ReadCv = CSingle(GRD.TextMatrix(J, 1))
-            If ReadCv > MaxCv Then MaxCv = ReadCv
+            If IsNumeric(GRD.TextMatrix(J, 1)) Then
+                ReadCv = CSingle(GRD.TextMatrix(J, 1))
+                If ReadCv > MaxCv Then MaxCv = ReadCv
+            End If
         Next
 
         If MaxCv = Single.MinValue Then
@@ -176,8 +178,10 @@ Partial Friend Class ReliefValveForm
         GRD = GRD_Cv_Xt
 
         For J = 1 To GRD.Rows - 1
-            ReadXt = CSingle(GRD.TextMatrix(J, 2))
-            If ReadXt > MaxXt Then MaxXt = ReadXt
+            If IsNumeric(GRD.TextMatrix(J, 2)) Then
+                ReadXt = CSingle(GRD.TextMatrix(J, 2))
+                If ReadXt > MaxXt Then MaxXt = ReadXt
+            End If
         Next
 
         If MaxXt = Single.MinValue Then
