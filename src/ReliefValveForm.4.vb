@@ -175,6 +175,10 @@ Partial Friend Class ReliefValveForm
 
                 If OPT_Loss_CvConstant.Checked = True Or OPT_Loss_KvConstant.Checked = True Then _
                         TXT_xt.BackColor = NormalColor
+                Select Case CommonControls.GetOption(FRM_LossModel, -1)
+                    Case 0, 5, 7, 8
+                        TXT_xt.BackColor = NormalColor
+                End Select
 
                 With TXT_BlowdownPressure
                     If .Enabled = True Then
