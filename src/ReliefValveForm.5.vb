@@ -268,9 +268,8 @@ Partial Friend Class ReliefValveForm
                         End If
                     End If
 
-                    ' Columns 4, 6 and 8 are filled or blanked by the test on Y column 1, not on
-                    ' their own values, so a flagged first value blanks all three.
-                    If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then 'specialoutputconstant
+                    ' Columns 4, 6 and 8 are filled or blanked by the test on their own values.
+                    If .YValue(i, 3) > GetSpecialOutputFlags(0, True) Then 'specialoutputconstant
                         GRD_LossMultiplier.TextMatrix(i, 4) = ToSTR(.YValue(i, 3))
                     Else
                         GRD_LossMultiplier.TextMatrix(i, 4) = ""
@@ -283,7 +282,7 @@ Partial Friend Class ReliefValveForm
                         End If
                     End If
 
-                    If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then 'specialoutputconstant
+                    If .YValue(i, 5) > GetSpecialOutputFlags(0, True) Then 'specialoutputconstant
                         GRD_LossMultiplier.TextMatrix(i, 6) = ToSTR(.YValue(i, 5))
                     Else
                         GRD_LossMultiplier.TextMatrix(i, 6) = ""
@@ -296,7 +295,7 @@ Partial Friend Class ReliefValveForm
                         End If
                     End If
 
-                    If .YValue(i, 1) > GetSpecialOutputFlags(0, True) Then 'specialoutputconstant
+                    If .YValue(i, 7) > GetSpecialOutputFlags(0, True) Then 'specialoutputconstant
                         GRD_LossMultiplier.TextMatrix(i, 8) = ToSTR(.YValue(i, 7))
                     Else
                         GRD_LossMultiplier.TextMatrix(i, 8) = ""
