@@ -186,7 +186,7 @@ Partial Friend Class ReliefValveForm
 			Case mClear.Name
 				'clear grid
 				Grid.Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
-				If TAB_Specs.SelectedTab Is TAB_ValveModel Then
+				If TAB_Specs.SelectedTab Is TAB_LossModel Then
 					Select Case CommonControls.GetOption(FRM_LossModel, -1)
 						Case 0
 							SpecWindowLoadMultiplierHeaders(Me, True, "Cv", True, True, True, 21)
