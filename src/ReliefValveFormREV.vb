@@ -352,6 +352,7 @@ Partial Friend Class ReliefValveForm
 		If UnloadJctData = False Then
 			JumpToJctIndex = 0
 			JumpToPipeIndex = 0
+			thisjumpform.Dispose()
 			Exit Sub
 		End If
 
@@ -374,6 +375,7 @@ Partial Friend Class ReliefValveForm
 			Me.BTN_Cancel.Enabled = False
 			JumpToPipeIndex = 0
 			JumpToJctIndex = 0
+			thisjumpform.Dispose()
 			Exit Sub
 		Else
 			If thisjumpform.JumpToJctIndex > 0 Then
@@ -391,6 +393,7 @@ Partial Friend Class ReliefValveForm
 					JumpToPipeIndex = 0
 					JumpToJctIndex = 0
 
+					thisjumpform.Dispose()
 					Exit Sub
 				Else
 					JumpToJctIndex = thisjumpform.JumpToJctIndex
@@ -399,6 +402,7 @@ Partial Friend Class ReliefValveForm
 					SelectObjectGraphics(JumpToJctIndex, False)
 					Me.DialogResult = System.Windows.Forms.DialogResult.OK
 					Me.Close()
+					thisjumpform.Dispose()
 					Exit Sub
 				End If
 			Else
@@ -409,6 +413,7 @@ Partial Friend Class ReliefValveForm
 				SelectObjectGraphics(-JumpToPipeIndex, False)
 				Me.DialogResult = System.Windows.Forms.DialogResult.OK
 				Me.Close()
+				thisjumpform.Dispose()
 				Exit Sub
 			End If
 		End If
