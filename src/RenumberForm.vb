@@ -14,11 +14,11 @@ Partial Friend Class RenumberForm
         With CMB_Increment
             If String.IsNullOrEmpty(.Text) Then Exit Sub
             If Not IsNumeric(.Text) Then Exit Sub
-            If CShort(.Text) < 0 Then
+            If CDbl(.Text) < 0 Then
                 ' Negative increments are made positive and values above 1000 are capped. Empty or
                 ' non-numeric text is left alone until OK parses it.
-                .Text = ToSTR(Math.Abs(CShort(.Text)))
-            ElseIf CShort(.Text) > 1000 Then
+                .Text = ToSTR(Math.Abs(CDbl(.Text)))
+            ElseIf CDbl(.Text) > 1000 Then
                 .Text = "1000"
             End If
         End With
@@ -76,6 +76,10 @@ Partial Friend Class RenumberForm
         CanceoSearch = False
         Dim cmbIncrement_case = CMB_Increment.Text
         IncVal = CInteger(cmbIncrement_case, CanceoSearch)
+        If IncVal <= 0 Then
+            Call ShowMessage("Invalid increment. Please enter a number between 1 and " & ToSTR(1000) & ".", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Me, -1, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
+        End If
 
         numSelected = GetNumberSelected()
         ThisTag = LowTagPipeIndex()

@@ -128,4 +128,19 @@ Public Class ScenarioTests
         End Try
     End Sub
 
+    ' Edit > Renumber's increment typed above the 1000 it allows, past what a 16-bit number holds,
+    ' is cut back to 1000.
+    <Fact>
+    Public Sub RenumberIncrementAboveTheLimitIsCutTo1000()
+        TestProgram.SetUpProgram()
+        Dim Form As New RenumberForm()
+        Try
+            Form.Show()
+            Form.CMB_Increment.Text = "40000"
+            Assert.Equal("1000", Form.CMB_Increment.Text)
+        Finally
+            Form.Close()
+        End Try
+    End Sub
+
 End Class
