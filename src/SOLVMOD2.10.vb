@@ -248,9 +248,9 @@ Partial Module SOLVMOD2
 
                             ' Only set at higher level if flow is into jct
                             If SolverLegObj(LegtoJ_SN2).FlowLeg * Math.Sign(JctObj(JctTemp).LegsAtJctSigned(index)) < 0 Then
-                                ' This lowers the group only while it is still at the starting
-                                ' value of 5. A group already reduced to 3 or 4 is left as is.
-                                If NewGroupType > 4 Then
+                                ' This lowers the group to 2 unless it is already at 2 or
+                                ' below.
+                                If NewGroupType > 2 Then
                                     NewGroupType = 2
                                 End If
                             End If
