@@ -495,10 +495,10 @@ Partial Module SOLVMOD2
                             Case 7 'Isothermal with straight pipe equation
                                 TempMach = MachIsothermalFromfL_D(Mach1, 2, Gamma, LmnLD, MachFlag, -1.0, 1.0)
                                 Ostemp = Ttemp
-                                TstagTemp = TStag(i, Ostemp, Ptemp, TempMach, Gamma, PipeObj(i).OutputRg(1), -1.0)
                                 ' Isothermal flow keeps pressure times Mach constant. For example,
                                 ' 100 at Mach 0.3 gives 75 at Mach 0.4.
                                 Ptemp = Yo * Mach1 / TempMach
+                                TstagTemp = TStag(i, Ostemp, Ptemp, TempMach, Gamma, PipeObj(i).OutputRg(1), -1.0)
                                 Htemp = H_From_T(Ostemp, Ptemp, i)
                                 SonicVel = a_sonic(i, Ostemp, Ptemp, Z, Gamma, PipeObj(i).OutputRg(1))
                                 ' A property error stops the routine, so the remaining sections
