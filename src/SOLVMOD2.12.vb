@@ -463,6 +463,7 @@ ExitSub:
 
                 DJunction = 0
                 MomRestoreFlowRate = 0
+                PipeIndex = 0
 
                 'Weight junction enthalpies if junction runs THERMAL MIXING MODEL  
                 If (.NumOpenLegsAtJct > 1) And (JctFluidSource(J) = False Or .JctType = 1) And (.IsDynamicMixture = False) Then
