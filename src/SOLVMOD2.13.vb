@@ -291,6 +291,7 @@ Partial Module SOLVMOD2
                         OutLegMassFractiondef(iPipe) = OutLegMassFractiondef(iPipe) * SumMassFlows /
                                                        OutLegsum
                     Next
+                    If OutLegsum <> 0 Then OutLegMassFractiondef(0) = OutLegMassFractiondef(0) * SumMassFlows / OutLegsum
 
                     'At this point we  want to Subtract the Pdelta/Rhoi   from the total stag enthalpy at the JunStagEnthalpyOld.
                     JunStagEnthalpyOld = JunStagEnthalpy
@@ -422,7 +423,7 @@ Partial Module SOLVMOD2
                                         End If
 
                                         dSign = dSign + JctObj(iJunction).GetSavedConc(iPureFluid) *
-                                                Abs(JctObj(iJunction).FlowJct) * DictVal
+                                                OutLegMassFractiondef(0) * DictVal
                                     End If
                                 Next
                             End If
@@ -439,6 +440,7 @@ Partial Module SOLVMOD2
                                         If Diffold = TstaticMustMatch(2) Then
                                             'We may never get anywhere if it hits here
                                             Diffold = 0.0
+                                            ny = JunctionTstag
                                         Else
                                             ny = Interpolate_Y_Double(0, Diffold, TstaticMustMatch(2), JunctionTstag,
                                                                       JunctionTstatic(2))
@@ -447,6 +449,7 @@ Partial Module SOLVMOD2
                                         If Diffold = TstaticMustMatch(1) Then
                                             'We may never get anywhere if it hits here
                                             Diffold = 0.0
+                                            ny = JunctionTstag
                                         Else
                                             ny = Interpolate_Y_Double(0, Diffold, TstaticMustMatch(1), JunctionTstag,
                                                                       JunctionTstatic(1))
@@ -507,11 +510,11 @@ Partial Module SOLVMOD2
                             JunctionTstag = TemperatureLimit(JunctionTstag)
                         Loop
 
-                        ' Exit Sub leaves the remaining junctions unprocessed and skips the
-                        ' concentration restore at the end of this routine.
+                        ' Exit For leaves the remaining junctions unprocessed, but the
+                        ' concentration restore at the end of this routine still runs.
                         If Ienditer > 1000 Then
                             SolverError = SolverErrorEnum.MIXTURE_ENTHALPY_CONVERGENCE_ERROR
-                            Exit Sub
+                            Exit For
                         End If
 
                         ' JonTemp now carries the converged mixed temperature.
@@ -683,7 +686,7 @@ Partial Module SOLVMOD2
                                         End If
 
                                         dSign = dSign + JctObj(iJunction).GetSavedConc(iPureFluid) *
-                                                Abs(JctObj(iJunction).FlowJct) * DictValJ
+                                                OutLegMassFractiondef(0) * DictValJ
                                     End If
                                 Next
                             End If
@@ -761,7 +764,7 @@ Partial Module SOLVMOD2
                         ' This is the same exit as in the temperature search.
                         If Ienditer > 1000 Then
                             SolverError = SolverErrorEnum.MIXTURE_ENTHALPY_CONVERGENCE_ERROR
-                            Exit Sub
+                            Exit For
                         End If
 
                         .OutputEnthalpyStag = JEnthalpyOld
