@@ -611,7 +611,7 @@ Partial Module SOLVMOD2
             If Not ChangedAlotDouble(T1, T_Sub, 0.000005) Then
                 T1 = T_Sub
             End If
-            If Not ChangedAlotDouble(P1, Po_Old, 0.000005) Then
+            If Not ChangedAlotDouble(Po1, Po_Old, 0.000005) Then
                 Po1 = Po_Old
             End If
 
