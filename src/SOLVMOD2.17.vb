@@ -305,8 +305,8 @@ UnbalancedCheck:
                 iter = 0
                 Err0 = 1
                 Errcrit = 0.00001
-                Pstat = Pe
                 If (Pe <= 0.0#) Or (Pe > Pm) Then Pe = Pm * 0.9 'Make initial estimate if Pe <= 0.
+                Pstat = Pe
 
                 Iter1 = 0
                 Do
