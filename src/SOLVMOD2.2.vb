@@ -362,6 +362,7 @@ Partial Module SOLVMOD2
                         If (IsStdNormFlow(.ControlUnits)) Then
 							PipeIndex = JctObj(j).PipeIndex(1)
 							Chempak.AFTSetConcentrations(NumberOfPureFluids, PipeIndex, objtypesEnum.objtypePipe, True)
+                            UpdateSTPConditions(PipeIndex, objtypesEnum.objtypePipe)
                             JctObj(j).FlowJct = .ControlValue * Convert_To_lbm_s(.ControlUnits) 'lbm/s
                         End If 'control flows with units STD or NORM are converted to Scfh and Nflowfh in chempak
                     End If
