@@ -251,7 +251,7 @@ Partial Module SOLVMOD2
                     ' Any junction loss means the source stagnation state no longer holds at the
                     ' pipe inlet, so the enthalpy-based property call is used instead.
                     If PressureDropFromKFactor <> 0 Then logic4 = False
-                ElseIf (SolverLegObj(Leg).LocationInLeg(MidPipe) + 1 = SolverLegObj(Leg).LocationInLeg(iPipe)) Then
+                ElseIf (SolverLegObj(Leg).LocationInLeg(MidPipe) + SaveSign = SolverLegObj(Leg).LocationInLeg(iPipe)) Then
                     InletPres = GlobalMod.JctObj(Jct1).OutputPressureStag
                 Else
                     PipeIndexAndEndPointForJctKFactor(iPipe, Jct1, StartPipe, EndPipe)
@@ -480,7 +480,7 @@ Partial Module SOLVMOD2
             Else
                 PipeIndexAndEndPointForJctKFactor(iPipe, Jct2, StartPipe, EndPipe)
                 PressureDropFromKFactor = KJct(Jct2, iPipe, cSign * Abs(LocalMdot), 0, -1, 0) * DynPressureInPipe_Arrow(Jct2, StartPipe, LocalMdot, False, True)
-                If PressureDropFromKFactor < 0 Then SolverLegObj(Leg).AddedTYPressureInLeg = SolverLegObj(Leg).AddedTYPressureInLeg + Abs(PressureDropFromKFactor)
+                If PressureDropFromKFactor < 0 Then SolverLegObj(Leg).AddedTYPressureInLeg = SolverLegObj(Leg).AddedTYPressureInLeg + PressureDropFromKFactor
                 Po_Last = GlobalMod.PipeObj(iPipe).OutputPressureStag(mSign) - PressureDropFromKFactor
                 With GlobalMod.JctObj(Jct2)
                     ' A modified tee takes the full outlet state. X, Y and mixing junctions take
