@@ -200,6 +200,7 @@ Partial Module SOLVMOD2
             Do
                 Converged = False
                 Counter = 0
+                LengthChanged = 0
                 MaxIterationCount = 0
                 ErrorLocation = -1
                 OldHorizontalStep = SectionLength
@@ -242,7 +243,6 @@ Partial Module SOLVMOD2
                     End If
                 End If
                 ' Counters are reset for every new section, so the retry limits apply per section.
-                LengthChanged = 0
                 MarchCounter = 0
                 While Not Converged And MaxIterationCount <= SolutionData.Max_Local_Iterations And M2 <= TempMaxMach
                     MaxIterationCount += 1
@@ -251,7 +251,7 @@ Partial Module SOLVMOD2
                         ' Rotation uses the acceleration at the section midpoint height.
                         HydroError = Math.Sign(Mdot_pipe) * SectionLength * PipeObj(Pipe).SinePipe
                         If SystemData.AccelerationSource = 1 Then
-                            SectionHeight = Height + (SectionLength1 + SectionLength / 2.0) * PipeObj(Pipe).SinePipe
+                            SectionHeight = Height + If(Mdot_pipe >= 0, 1.0, -1.0) * (SectionLength1 + SectionLength / 2.0) * PipeObj(Pipe).SinePipe
                             RateAtVx = N1 * RotationalAcceleration(SectionHeight)
                         End If
                     End If
@@ -324,7 +324,7 @@ Partial Module SOLVMOD2
                             If SecondPass Then
                                 HydroError = Math.Sign(Mdot_pipe) * PipeObj(Pipe).SinePipe * SectionLength
                                 If SystemData.AccelerationSource = 1 Then
-                                    SectionHeight = Height + (SectionLength1 + SectionLength / 2.0) * PipeObj(Pipe).SinePipe
+                                    SectionHeight = Height + If(Mdot_pipe >= 0, 1.0, -1.0) * (SectionLength1 + SectionLength / 2.0) * PipeObj(Pipe).SinePipe
                                     RateAtVx = N1 * RotationalAcceleration(SectionHeight)
                                 End If
                             End If
@@ -462,7 +462,7 @@ ResetSolutionMethod:
                         SolutionMethod = SolutionData.SolutionMethod
                         With PipeObj(Pipe)
                             If SolutionMethod = 4 Then
-                                MaxHorizontalStep = HorizontalStep / .NumCompSections
+                                MaxHorizontalStep = HorizontalStep / .NumCompSectionsMin
                             End If
                             'only set the mach to add to be one step more each time
                             M2 = M1 + DeltaM
@@ -654,7 +654,7 @@ ResetSolutionMethod:
                         ReDim Preserve InternalPipeResults(MaxPipeIndex, MaxPipeResultsSegments)
                     End If
                     If MocGridMarch Then
-                        If SectionLength1 = HorizontalStep * SectionCounter Then SaveInternalPipeResults(SectionCounter, HorizontalStep * SectionCounter, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, DPHydroSection, F2, ConvD1, ConvD2, GeoFriction2)
+                        If SectionLength1 > CDbl(HorizontalStep) * SectionCounter * LocalHardLimit And SectionLength1 < CDbl(HorizontalStep) * SectionCounter / LocalHardLimit Then SaveInternalPipeResults(SectionCounter, HorizontalStep * SectionCounter, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, DPHydroSection, F2, ConvD1, ConvD2, GeoFriction2)
                     Else
                         SaveInternalPipeResults(LengthCounter, SectionLength1, Pipe, Mdot_pipe, Po_2, To_2, Ho_2, M2, T2, P2, Z2, DPHydroSection, F2, ConvD1, ConvD2, GeoFriction2)
                     End If
