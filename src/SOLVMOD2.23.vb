@@ -288,6 +288,7 @@ Partial Module SOLVMOD2
             If MachNumber >= Cstar Then
                 CalcProp_Known_Ho_M(Pipe, SolverLegObj(Leg).FlowLeg, Po, HoStag, GlobalMod.PipeObj(Pipe).OutputEnthalpyStag(Pend), Po_in, Ts, Cstar, StagZ, StagGamma)
                 GlobalMod.JctObj(jct).JPresKnown.StaticKChoked = True
+                MachNumber = Cstar
             End If
 
             'Calculate the exit velocity.
@@ -296,9 +297,9 @@ Partial Module SOLVMOD2
                 SonicVel = MachNumber * a_sonic(Pipe, Ts, .OutputPressureStatic, StagZ, StagGamma, Rg)
                 'Knowing the velocity and the translated temperature, solve for the static enthalpy.
                 .OutputEnthalpyStag = H_From_T(.OutputTemperatureStatic, .OutputPressureStatic, Pipe) + 0.5 * SonicVel ^ 2.0# / 25036.849038259825
-                ' TStag is given the Mach number at the pipe end, not Cstar.
+                ' TStag is given the Mach number at the pipe end, held at Cstar when choked.
                 .OutputTemperatureStag = TStag(Pipe, .OutputTemperatureStatic, .OutputPressureStatic, MachNumber, StagGamma, Rg, -1)
-                If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Function
+                If SolverError = SolverErrorEnum.STMCALC_ERROR Then Po_From_Ho_P = SolverError : Exit Function
             End With
         End If
         Po_From_Ho_P = SolverError
@@ -587,7 +588,7 @@ Partial Module SOLVMOD2
             If mdot > -1.2157665459056929E+19 Then
                 mdot_Pipe = Abs(mdot)
             Else
-                mdot_Pipe = .OutputFlowPipe
+                mdot_Pipe = Abs(.OutputFlowPipe)
             End If
             If EndPoint > 0 Then
                 VelPipe = Abs(VelocityInPipe(Pipe, EndPoint))
