@@ -88,7 +88,7 @@ Partial Module SOLVMOD2
                 If JctObj(JctIndex).NumberOfPipes = 1 Then
                     GetChokedJctStagPressureDrop = PipeObj(PipeIndex).OutputPressureStag(LocalPipeIndex) - P_Exit(JctIndex)
                 Else
-                    GetChokedJctStagPressureDrop = JctObj(JctIndex).OutputPressureStag - P_Exit(AssociatedPipeIndex)
+                    GetChokedJctStagPressureDrop = JctObj(JctIndex).OutputPressureStag - P_Exit(JctIndex)
                 End If
             Case 21
                 ' A relief valve type not listed here leaves the result at 0.
@@ -473,9 +473,9 @@ Partial Module SOLVMOD2
                                 Dim MatchingEndIndex As Integer
                                 Dim downstreamPipe As CPipe
 
-                                ' Forward or zero flow uses the first pipe slot, reverse flow the
-                                ' second.
-                                If mdotLocal >= 0 Then PipeIndex = JctObj(jct).PipeIndex(1) Else PipeIndex = JctObj(jct).PipeIndex(2)
+                                ' Forward or zero flow uses the second pipe slot, reverse flow the
+                                ' first.
+                                If mdotLocal >= 0 Then PipeIndex = JctObj(jct).PipeIndex(2) Else PipeIndex = JctObj(jct).PipeIndex(1)
                                 MatchingEndIndex = FindPipeEndpoint(PipeIndex, jct)
                                 downstreamPipe = PipeObj(PipeIndex)
                                 ' z2 receives the static pressure from GetPandTStatic, and
@@ -580,7 +580,7 @@ Partial Module SOLVMOD2
                             Dim MatchingEndIndex As Integer
                             Dim downstreamPipe As CPipe
 
-                            If mdotLocal >= 0 Then PipeIndex = JctObj(jct).PipeIndex(1) Else PipeIndex = JctObj(jct).PipeIndex(2)
+                            If mdotLocal >= 0 Then PipeIndex = JctObj(jct).PipeIndex(2) Else PipeIndex = JctObj(jct).PipeIndex(1)
                             MatchingEndIndex = FindPipeEndpoint(PipeIndex, jct)
                             downstreamPipe = PipeObj(PipeIndex)
                             GetPandTStatic(PipeIndex, JctObj(jct).OutputPressureStag, JctObj(jct).OutputTemperatureStag, downstreamPipe.OutputMachNumber(MatchingEndIndex), downstreamPipe.OutputGamma(MatchingEndIndex), downstreamPipe.OutputRg(MatchingEndIndex), z2, TStatic2)
