@@ -158,12 +158,12 @@ Partial Module SOLVMOD2
                         ' This valve uses the special curve model.  If flow is chocked, recalculate CV factor
                         If Is_Exit_Type(JctIndex) Then
                             ' For an exit-type valve the ratio uses the junction's own stagnation
-                            ' pressure. Otherwise it is the ratio of the two ends of the same
-                            ' pipe.
+                            ' pressure. Otherwise it is the ratio of the pressures across the
+                            ' valve, from the upstream pipe to the downstream pipe.
                             CVPressureRatio = PipeObj(PipeIndex).OutputPressureStag(2) / .OutputPressureStag
                         Else
                             UpJctIndex = .PipeIndex(2)
-                            CVPressureRatio = PipeObj(PipeIndex).OutputPressureStag(2) / PipeObj(PipeIndex).OutputPressureStag(1)
+                            CVPressureRatio = PipeObj(PipeIndex).OutputPressureStag(2) / PipeObj(UpJctIndex).OutputPressureStag(1)
                         End If
                         RG = PipeObj(PipeIndex).OutputRg(2)
                         Z1 = PipeObj(PipeIndex).OutputZ(2)
