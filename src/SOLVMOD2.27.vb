@@ -24,7 +24,7 @@ Partial Module SOLVMOD2
                     PipeIndex1 = .PipeIndex(1)
                 ElseIf .PipeIndexSigned(2) > 0 Then
                     MinPipe = 2
-                    PipeIndex1 = .PipeIndex(1)
+                    PipeIndex1 = .PipeIndex(2)
                 End If
                 ' If neither leg sign matched, PipeIndex1 stays 0 and StatPress1 remains 0, so the
                 ' result is the negative of the downstream pressure.
@@ -35,7 +35,7 @@ Partial Module SOLVMOD2
                 End If
                 If .PipeIndexSigned(1) < 0 Then
                     MaxPipe = 1
-                    PipeIndex = .PipeIndex(2)
+                    PipeIndex = .PipeIndex(1)
                 ElseIf .PipeIndexSigned(2) < 0 Then
                     MaxPipe = 1
                     PipeIndex = .PipeIndex(2)
