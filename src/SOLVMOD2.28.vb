@@ -214,13 +214,13 @@ Partial Module SOLVMOD2
         PRatio = (PStat - PStatOut) / PStat
         ' Below r*XT the flow is subcritical and the expansion factor falls linearly with the
         ' pressure ratio. For example, r=1, XT=0.7 and PRatio=0.3 give FF = 1 - 0.3/2.1 =
-        ' 0.857. Above that limit the flow is choked: FF is pinned at 0.667 and PRatio at XT,
+        ' 0.857. Above that limit the flow is choked: FF is pinned at 0.667 and PRatio at r*XT,
         ' so a lower outlet pressure no longer raises the flow.
         If PRatio <= r * (XT) Then
             FF = 1 - PRatio / (3 * r * XT)
         Else
             FF = 0.667
-            PRatio = XT
+            PRatio = r * XT
         End If
 
         ' Gas flow from Cv per Crane; dividing by 3600 turns an hourly rate into a per-second
@@ -235,9 +235,9 @@ Partial Module SOLVMOD2
             FL2 = 1.7
             Dim k_A As Double = 890
 
-            ' Molecular weight is a fixed constant over the pipe's Rg at PipeEnd, so an Rg of
-            ' zero would divide by zero.
-            MolWt = 1.9858532979618 / PipeObj(i).OutputRg(PipeEnd)
+            ' Molecular weight is a fixed constant over the pipe's Rg at its end on this
+            ' junction, so an Rg of zero would divide by zero.
+            MolWt = 1.9858532979618 / PipeObj(i).OutputRg(FindPipeEndpoint(i, JctIndex))
 
             ' Picks the Kv correlation by comparing Cv/d² with 0.016*DPMax = 10.32. For
             ' example, Cv=20 and d=2 in give 5, so Kv = 1 + 1.7*5^(2/3) ≈ 5.97.
