@@ -90,7 +90,7 @@ Partial Module SOLVMOD2
                         OutputPipeEndpoint = FindPipeEndpoint(OutputPipeIndex, JctIndex)
 
                         With PipeObj(OutputPipeIndex)
-                            P1 = PStatic(InputPipeIndex, .OutputPressureStag(OutputPipeEndpoint), .OutputMachNumber(OutputPipeEndpoint), .OutputGamma(OutputPipeEndpoint), .OutputRg(OutputPipeEndpoint), .OutputTemperatureStag(OutputPipeEndpoint), .OutputTemperatureStatic(OutputPipeEndpoint), -1)
+                            P1 = PStatic(OutputPipeIndex, .OutputPressureStag(OutputPipeEndpoint), .OutputMachNumber(OutputPipeEndpoint), .OutputGamma(OutputPipeEndpoint), .OutputRg(OutputPipeEndpoint), .OutputTemperatureStag(OutputPipeEndpoint), .OutputTemperatureStatic(OutputPipeEndpoint), -1)
                         End With
 
                         ' Order matters: JctCal_Closed returns MaxCv even when the junction state
@@ -118,7 +118,7 @@ Partial Module SOLVMOD2
                         OutputPipeEndpoint = FindPipeEndpoint(OutputPipeIndex, JctIndex)
 
                         With PipeObj(OutputPipeIndex)
-                            P1 = PStatic(InputPipeIndex, .OutputPressureStag(OutputPipeEndpoint), .OutputMachNumber(OutputPipeEndpoint), .OutputGamma(OutputPipeEndpoint), .OutputRg(OutputPipeEndpoint), .OutputTemperatureStag(OutputPipeEndpoint), .OutputTemperatureStatic(OutputPipeEndpoint), -1)
+                            P1 = PStatic(OutputPipeIndex, .OutputPressureStag(OutputPipeEndpoint), .OutputMachNumber(OutputPipeEndpoint), .OutputGamma(OutputPipeEndpoint), .OutputRg(OutputPipeEndpoint), .OutputTemperatureStag(OutputPipeEndpoint), .OutputTemperatureStatic(OutputPipeEndpoint), -1)
                         End With
 
                         ' Get outlet side pressure
