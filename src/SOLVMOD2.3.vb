@@ -32,7 +32,7 @@ Partial Module SOLVMOD2
         'Check whether an error for this object has already been stored.
 		If FoundIt > 0 Then
             'Don't store the same local iteration error twice
-            If LocalIterationValue(FoundIt) > LocalError Then
+            If LocalIterationValue(FoundIt) < LocalError Then
                 'If the value stored is larger, allow the new value to be stored.
                 'This saves the smallest (most converged) value.
                 Exit Sub
