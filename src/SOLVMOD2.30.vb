@@ -109,6 +109,12 @@ Partial Module SOLVMOD2
          JctObj(UpstreamJct).OutputPressureStag = dPInc * (NextPressureStag - SolverLegObj(Leg).dPAddLeg())
       End If
 
+      If mdot1 > 0 Then
+         LegPipeIndex = SolverLegObj(Leg).LastPipeIndex(False)
+      Else
+         LegPipeIndex = SolverLegObj(Leg).PipeIndex(1)
+      End If
+
       Do Until (ChokeMode = -1) Or (IterateCount > SolutionData.Max_Local_Iterations)
 
          IterateCount += 1
