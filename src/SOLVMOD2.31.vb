@@ -73,6 +73,8 @@ Partial Module SOLVMOD2
         Dim NoPrevPipes As Long
 
 
+        WidePrint = FORMOutput.GRD_PipeInternal.Visible
+
         Try
 
             FORMMDI.displayStatus("Preparing Output -- Pipe Axial Points")
@@ -194,7 +196,7 @@ Partial Module SOLVMOD2
                         If DisplayValues(i) > GetSpecialOutputFlags(0, True) Then
                             StrTemp(n + i) = StrTemp(n + i) & Constants.vbTab & FormattedNumber(DisplayValues(i), MaxValue, MinValue, OutputData.Digits)
                         Else
-                            If PipeObj(j).SolutionStatus Then
+                            If PipeObj(PipeRow(i)).SolutionStatus Then
                                 StrTemp(n + i) = StrTemp(n + i) & Constants.vbTab & LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_STATUS, "No Solution", "", "", "", "")
                             Else
                                 StrTemp(n + i) = StrTemp(n + i) & Constants.vbTab & GetSpecialOutputText(DisplayValues(i))
@@ -312,7 +314,10 @@ Partial Module SOLVMOD2
             End With
 
         Catch ex As Exception
-
+            With FORMOutput.GRD_PipeInternal
+                .SupressDrawing = False
+                .Visible = WidePrint
+            End With
         End Try
 
     End Sub
