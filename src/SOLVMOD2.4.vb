@@ -295,7 +295,7 @@ Partial Module SOLVMOD2
                                 HeatTransferCoefficientModel.BuriedPipe Then
                                     If PipeObj(j).HTResistance(HTResistanceParams.InternalPipeHT).Applied Then
                                         ff = "Internal pipe convection was selected for pipe " & Trim(Str(PipeObj(j).Number)) & ","
-                                        ff = ff + " but no thermal conductivity has been entered for the fluid " + SystemData.ProjectFluid(1).FluidName + "."
+                                        ff = ff + " but no thermal conductivity has been entered for the fluid " + SystemData.ProjectFluid(i).FluidName + "."
                                         ff = ff + " Cannot run model."
                                         Beep()
                                         ShowMessage(ff, 64)
