@@ -351,7 +351,7 @@ Partial Module SOLVMOD2
 							Myrg = .OutputRg(EndPoint2)
 							gamma2 = .OutputGamma(EndPoint2)
 							mach2 = .OutputMachNumber(EndPoint2)
-							vel = a_sonic(Pipe1, AmbientTemperature, AmbientPressure, MyZ, gamma2, Myrg)
+							vel = a_sonic(Pipe2, AmbientTemperature, AmbientPressure, MyZ, gamma2, Myrg)
 							If SolverError = SolverErrorEnum.STMCALC_ERROR Then
 								Exit Function
 							Else
