@@ -181,6 +181,7 @@ Partial Module SOLVMOD2
         ' This also runs when the shortcut above found zero flow, and it then sums over every pipe
         ' at the junction.
         If JctObj(JctIndex).NumberOfPipes > 2 Or TotalMassflow = 0.0# Then
+            gamma = 0.0#
             For k As Integer = 1 To JctObj(JctIndex).NumberOfPipes
                 PipeNumber = JctObj(JctIndex).PipeIndex(k)
                 i = FindPipeEndpoint(PipeNumber, JctIndex)
@@ -269,6 +270,7 @@ Partial Module SOLVMOD2
         End If
 
         If JctObj(JctIndex).NumberOfPipes > 2 Or TotalMassFlow = 0.0# Then
+            gamma = 0.0#
             For k As Integer = 1 To JctObj(JctIndex).NumberOfPipes
                 PipeNumber = JctObj(JctIndex).PipeIndex(k)
                 i = FindPipeEndpoint(PipeNumber, JctIndex)
@@ -363,6 +365,8 @@ Partial Module SOLVMOD2
         End If
 
         If JctObj(JctIndex).NumberOfPipes > 2 Or TotalMassFlow = 0.0# Then
+            gamma = 0.0#
+            Z1 = 0.0#
             For k As Integer = 1 To JctObj(JctIndex).NumberOfPipes
                 PipeNumber = JctObj(JctIndex).PipeIndex(k)
                 i = FindPipeEndpoint(PipeNumber, JctIndex)
@@ -558,7 +562,7 @@ Partial Module SOLVMOD2
                 Else
                     InitialAltitude = JctObj(.JctIndexAtPipeEnd(2)).JctElevation(1)
                 End If
-                Altitude = InitialAltitude + .LengthTotalFeet / 2 * .SinePipe
+                Altitude = InitialAltitude + .LengthTotalFeet / 2 * .SinePipe * If(.OutputFlowPipe >= 0.0#, 1, -1)
                 Acceleration = CSng(RotationalAcceleration(Altitude))
             End With
         End If
@@ -665,7 +669,7 @@ Partial Module SOLVMOD2
         If Phase > 0 Then
             Loop1 += 1
             ' Loop1 is already 1 on entry, so there are at most 25 retries. Only HighPressure
-            ' changes between calls; a liquid result sets it to 900 every time.
+            ' changes between calls; a liquid result lowers it by a tenth each time.
             Do Until Phase = 0 Or Loop1 > 25
                 If Phase = ChempakPhaseEnum.chempakSolid Then
                     HighPressure = HighPressure + 14.7
@@ -674,7 +678,7 @@ Partial Module SOLVMOD2
                 ElseIf Phase = ChempakPhaseEnum.chempakGas Then
                     HighPressure = HighPressure + 100
                 ElseIf Phase = ChempakPhaseEnum.chempakLiquid Then
-                    HighPressure = LowPressure * 0.9
+                    HighPressure = HighPressure * 0.9
                 End If
 
                 Constant = RENVEVIAGetChempakPropertyPT(ChempakPropertiesEnum.chempakDensity, HighPressure, _
