@@ -306,7 +306,7 @@ CancelExit:
                     .C_Total = TotalCIterations
                     If HistoryNumber > 1 Then
                         .P_Local = History(HistoryNumber - 1).P_Local
-                        .TH_Total = History(HistoryNumber - 1).TH_Total
+                        .TH_Local = History(HistoryNumber - 1).TH_Local
                     End If
                     .MaxResAbs = MaxAbsResidualValue
                     .MaxResRel = MaxRelResidualValue
