@@ -28,7 +28,7 @@ Partial Module SOLVMOD2
                     End If
             End Select
             If Leg > 0 Then
-                If SolverLegObj(Leg).FlowGroup <> CLegObject.leggroupEnum.leggroupInflow Then
+                If SolverLegObj(Leg).FlowGroup <> CLegObject.leggroupEnum.leggroupOutflow Then
                     Leg = 0
                 End If
             End If
@@ -38,8 +38,8 @@ Partial Module SOLVMOD2
                 ReDim LegMap(NumSolverLegObjs)
                 Ok = FindRefPressureAndSetFlowGroup(LegMap, Leg, JctLoop)
                 If Ok Then
-                    ' A leg that started in the inflow group is returned to it if the search
-                    ' reassigned it to outflow.
+                    ' An outflow leg whose search finds an upstream reference is returned to the
+                    ' inflow group.
                     If SolverLegObj(Leg).FlowGroup = CLegObject.leggroupEnum.leggroupOutflow Then
                         SolverLegObj(Leg).FlowGroup = CLegObject.leggroupEnum.leggroupInflow
                     End If
