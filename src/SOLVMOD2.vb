@@ -381,7 +381,7 @@ Partial Module SOLVMOD2
                             PressureDifference = withClause.OutputPressureStag - P_Exit(JctIndex)
                         End If
 
-                        If (PressureDifference <> 0) Then
+                        If (PressureDifference <> 0 And withClause.JSpray.RSpray > 0) Then
                             'FLIP SIGN OF PRESSURE DIFFERENCE IN SQRT
                             withClause.JSpray.FlowOut = Sign(PressureDifference) * Sqrt(Abs(PressureDifference / withClause.JSpray.RSpray))
                         Else
@@ -684,7 +684,7 @@ Partial Module SOLVMOD2
                 ' 491.67 is 0 °C on the Rankine scale, so NORMAL_DENSITY is taken at normal
                 ' temperature and STP pressure.
                 Z_temp = Z_Fluid(1, STP_PRESSURE, 491.67, 1, True)
-                If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
+                If SolverError = SolverErrorEnum.STMCALC_ERROR Then IgnoreTPLimits = False : Exit Sub
                 NORMAL_DENSITY = STP_PRESSURE / 491.67 / (Z_temp * Rg1) / 5.40395279239963
 
             Case 2
@@ -697,7 +697,7 @@ Partial Module SOLVMOD2
                 STP_DENSITY = STP_PRESSURE / STP_TEMPERATURE / (Z_temp * Rg1) / 5.40395279239963
 
                 Z_temp = Z_Fluid(1, STP_PRESSURE, 491.67, 1, True)
-                If SolverError = SolverErrorEnum.STMCALC_ERROR Then Exit Sub
+                If SolverError = SolverErrorEnum.STMCALC_ERROR Then IgnoreTPLimits = False : Exit Sub
                 NORMAL_DENSITY = STP_PRESSURE / 491.67 / (Z_temp * Rg1) / 5.40395279239963
 
 
