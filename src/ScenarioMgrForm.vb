@@ -138,12 +138,13 @@ ErrHandler:
                 .SelectionLength = NewScenarioName.Length
             End With
             Dim DialogResult = .ShowDialog
-            If Not (DialogResult = System.Windows.Forms.DialogResult.OK) Then Exit Sub 'Cancel was clicked - do nothing
+            If Not (DialogResult = System.Windows.Forms.DialogResult.OK) Then .Dispose() : Exit Sub 'Cancel was clicked - do nothing
             'Get the new name
             NewScenarioName = .TXT_Name.Text.Trim
         End With
 
         NameForm.Close()
+        NameForm.Dispose()
         Dim NewScenarioNum As Integer = ScenarioMgr.CloneScenario(ScenarioNum, NewParentName, IncludeChildren, NewScenarioName)
 
         mvarCurrentScenarioPath = ScenarioMgr.Scenario (NewScenarioNum).FullPath
@@ -331,17 +332,19 @@ ErrHandler:
             .LBL_Header.Text = "New Child Scenario Name"
             .CharsNotAllowed = ScenarioMgr.ScenarioPathSeparator
             Temp = .ShowDialog
-            If Not (Temp = System.Windows.Forms.DialogResult.OK) Then Exit Sub 'Cancel was clicked - do nothing
+            If Not (Temp = System.Windows.Forms.DialogResult.OK) Then .Dispose() : Exit Sub 'Cancel was clicked - do nothing
             'Get the new name
             NewScenarioName = .TXT_Name.Text.Trim
             ' The name is trimmed first, so a name of only spaces is rejected too.
             If String.IsNullOrEmpty(NewScenarioName) Then
                 Call ShowMessage("You must specify a name for the scenario.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+                .Dispose()
                 Exit Sub
             End If
         End With
 
         NameForm.Close()
+        NameForm.Dispose()
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -552,6 +555,7 @@ done:
         Exit Sub
 
 ErrHandler:
+        If FileNum > 0 Then FileClose(FileNum)
         GoTo done
     End Sub
 
@@ -577,12 +581,13 @@ ErrHandler:
             ' blocked, as in Rename.
             If (ScenarioNum = 1) Then .DontAllowOnlyNumericNames = True
             Temp = .ShowDialog
-            If Not (Temp = System.Windows.Forms.DialogResult.OK) Then Exit Sub 'Cancel was clicked - do nothing
+            If Not (Temp = System.Windows.Forms.DialogResult.OK) Then .Dispose() : Exit Sub 'Cancel was clicked - do nothing
             'Get the new name
             NewScenarioName = .TXT_Name.Text.Trim
         End With
 
         NameForm.Close()
+        NameForm.Dispose()
 
         NewScenarioNum = ScenarioMgr.InsertScenaroAbove(ScenarioNum, NewScenarioName)
         If NewScenarioNum > 0 Then mvarCurrentScenarioPath = ScenarioMgr.Scenario (NewScenarioNum).FullPath
@@ -633,12 +638,13 @@ ErrHandler:
             End With
 
             Temp = .ShowDialog
-            If Not (Temp = System.Windows.Forms.DialogResult.OK) Then Exit Sub 'Cancel was clicked - do nothing
+            If Not (Temp = System.Windows.Forms.DialogResult.OK) Then .Dispose() : Exit Sub 'Cancel was clicked - do nothing
             'Get the new name
             NewScenarioName = .TXT_Name.Text.Trim
         End With
 
         NameForm.Close()
+        NameForm.Dispose()
 
         ErrNum = ScenarioMgr.RenameScenario(ScenarioNum, NewScenarioName, True, False)
 
@@ -966,10 +972,10 @@ ErrHandler:
                 mvarCurrentScenarioPath = ScenarioMgr.Scenario (NextScenarioIndex).FullPath
 
                 LoadScenarioTreeView()
-            End If
 
-            'Mark model unsaved
-            ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
+                'Mark model unsaved
+                ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
+            End If
 
         End If
     End Sub
@@ -1018,10 +1024,10 @@ ErrHandler:
                 ' whichever scenario SwitchScenarioOrder leaves at that index.
                 mvarCurrentScenarioPath = ScenarioMgr.Scenario (PrevScenarioIndex).FullPath
                 LoadScenarioTreeView()
-            End If
 
-            'Mark model unsaved
-            ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
+                'Mark model unsaved
+                ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
+            End If
         End If
     End Sub
 
@@ -1076,9 +1082,15 @@ ErrHandler:
 
         ErrNum = ScenarioMgr.RenameScenario(ScenarioNum, e.Label, True, False)
         If ErrNum = 0 Then
-            mvarCurrentScenarioPath = ScenarioMgr.CurrentPathName
+            mvarCurrentScenarioPath = ScenarioMgr.Scenario(ScenarioNum).FullPath
+            If mvarWorkspaceScenarioPath = CurrentScenarioName Then
+                mvarWorkspaceScenarioPath = mvarCurrentScenarioPath
+            End If
 
             LoadScenarioTreeView()
+
+            'Mark model unsaved
+            ModelSavedFlag = ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
 
         Else
             e.CancelEdit = True
@@ -1163,7 +1175,7 @@ ErrHandler:
         Dim tn As System.Windows.Forms.TreeNode = TVW_Scenarios.GetNodeAt(e.Location)
         'This is required to ensure that 
         'the treenode under the mouse is selected 
-        TVW_Scenarios.SelectedNode = tn
+        If tn IsNot Nothing Then TVW_Scenarios.SelectedNode = tn
 
         If e.Button = Windows.Forms.MouseButtons.Right And Not ViewerVersion Then
             ' The menu is shared with Other Actions, which hides this item. Each opener sets its
