@@ -576,6 +576,7 @@ Partial Friend Class ScreenForm
         formSelect = New GeneralJunctionOptimizationForm
         ' Modal. The list is read and reloaded only after the dialog closes.
         formSelect.ShowDialog(Me)
+        formSelect.Dispose()
 
         TempCount = 0
         With LST_Constraints
@@ -614,6 +615,7 @@ Partial Friend Class ScreenForm
         formSize = New OptSummaryForm
         ' Modal. Nothing is read back from the summary form after it closes.
         formSize.ShowDialog(Me)
+        formSize.Dispose()
     End Sub
 
 End Class
