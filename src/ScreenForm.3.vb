@@ -46,6 +46,7 @@ Partial Friend Class ScreenForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             JUNCTION.FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CommonControls.DisposeControls(NewCostForm)
     End Sub
 
 #End Region
