@@ -61,6 +61,7 @@ Partial Friend Class ScreenForm
 					msg = "Standard losses cannot be modified. To enter a custom loss coefficient select the Custom type screen."
 					ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 					KeyCode = 0
+					eventArgs.Handled = True
 				End If
 				
 			End If
@@ -538,9 +539,10 @@ Partial Friend Class ScreenForm
 	
 	Private Sub TXT_R_D_Leave_Error(ByVal msg As String)
 		ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+		Dim R_D As Single
 		With TXT_R_D
-			If (CSingle(.Text) < 0) Then
-				.Text = ToSTR(-CSingle(.Text))
+			If (Single.TryParse(.Text, R_D) AndAlso R_D < 0) Then
+				.Text = ToSTR(-R_D)
 			Else	
 				.Text = ""
 			End If
