@@ -182,6 +182,7 @@ Partial Friend Class SearchUserControl
     Friend Sub SelectItem()
 
         tooltip.Hide(Me)
+        prevttext = Nothing
         Dim row As Integer = GRD_Search.Row
         ' Row 0 is the hidden header, so anything below 1 means no item is picked.
         If row < 1 Then
@@ -261,14 +262,16 @@ Partial Friend Class SearchUserControl
     End Sub
     ''' <summary>
     ''' Looks in column 0 of every grid on the tab for the number, then for the number with an "X"
-    ''' prefix. Each grid that matches is scrolled to that row and the whole row is selected.
+    ''' prefix, then for the number followed by " - " (the rows of the ancestors display). Each grid
+    ''' that matches is scrolled to that row and the whole row is selected.
     ''' </summary>
     Sub FindInGrid(ByVal tab As WeltaRenPage, ByVal findInt As Integer)
         For Each ctrl As Control In tab.Controls
             If TypeOf ctrl Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
                 Dim grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = ctrl
-                Dim row As Integer = grid.FindRow(findInt.ToString, 0, 0, False, False)
-                If row = -1 Then row = grid.FindRow("X" & findInt.ToString, 0, 0, False, False)
+                Dim row As Integer = grid.FindRow(findInt.ToString, 0, 0, False, True)
+                If row = -1 Then row = grid.FindRow("X" & findInt.ToString, 0, 0, False, True)
+                If row = -1 Then row = grid.FindRow(findInt.ToString & " - ", 0, 0, False, False)
                 If row > -1 Then
                     grid.TopRow = row
                     grid.Select(row, 0, row, grid.Cols - 1, True)
@@ -398,8 +401,10 @@ Partial Friend Class SearchUserControl
         ' Selected rows keep the grid's default drawing.
         If GRD_Search.Selection.ContainsRow(e.Row) Then Exit Sub
         If GRD_Search.Row = e.Row And GRD_Search.Col = e.Col Then
-            e.Graphics.FillRectangle(New SolidBrush(GRD_Search.BackColorSel), e.Bounds)
-            e.Graphics.DrawString(e.Text, Me.GRD_Search.Font, New SolidBrush(GRD_Search.ForeColorSel), e.Bounds.Location)
+            Using selBack As New SolidBrush(GRD_Search.BackColorSel), selFore As New SolidBrush(GRD_Search.ForeColorSel)
+                e.Graphics.FillRectangle(selBack, e.Bounds)
+                e.Graphics.DrawString(e.Text, Me.GRD_Search.Font, selFore, e.Bounds.Location)
+            End Using
         Else
             ' Pipe rows are light blue and junction rows light yellow; the current cell uses the
             ' selection colours.
@@ -415,5 +420,6 @@ Partial Friend Class SearchUserControl
 
     Private Sub SearchUserControl_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         tooltip.Hide(Me)
+        prevttext = Nothing
     End Sub
 End Class
