@@ -307,6 +307,7 @@ Partial Friend Class SelectScenarioForm
                 GRD_SelectScenarios.Cell(CellPropertySettings.flexcpChecked, e.Row, 0) = CellCheckedSettings.flexChecked
             End If
         End If
+        UpdateSelectedCount()
     End Sub
 
     ''' <summary>
