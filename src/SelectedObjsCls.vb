@@ -734,12 +734,13 @@ Class SelectedObjsCls
         Friend Sub AnnotationEndResize()
             Dim ResizeOffsets As New List(Of Tuple(Of PointF, PointF, SizeF, SizeF))
 
-            For Each iAnnot As Integer In AnnotationResize.Keys
-                ResizeOffsets.Add(Tuple.Create(Of PointF, PointF, SizeF, SizeF)(
+            For Each iAnnot As Integer In New List(Of Integer)(AnnotationResize.Keys)
+                AnnotationResize(iAnnot) = Tuple.Create(Of PointF, PointF, SizeF, SizeF)(
                                AnnotationResize(iAnnot).Item1,           ' OrigLocation
                                COMPDATA.AnnotationMgr(iAnnot).GoAnnotation.Location,    ' NewLocation
                                AnnotationResize(iAnnot).Item3,           ' OrigSize
-                               CType(COMPDATA.AnnotationMgr(iAnnot).GoAnnotation, Northwoods.Go.GoObject).Size))       ' NewSize
+                               CType(COMPDATA.AnnotationMgr(iAnnot).GoAnnotation, Northwoods.Go.GoObject).Size)       ' NewSize
+                ResizeOffsets.Add(AnnotationResize(iAnnot))
             Next
 
             AddAnnotationResizeToUndoMgr()
