@@ -58,6 +58,10 @@ Partial Friend Class SizingCandidateSetsUC
     ''' </summary>
     Private MouseRow_Apply As Integer = 0
     Private MouseCol_Apply As Integer = 0
+    ''' <summary>
+    ''' Set while SetupCandidateSetApplicationGrid fills the grid, so pipe cost DBs are left alone.
+    ''' </summary>
+    Private ApplyGridBuilding As Boolean = False
     Private CellLeft As Integer
     Private CellWidth As Integer
     Private CellHeight As Integer
@@ -233,6 +237,10 @@ Partial Friend Class SizingCandidateSetsUC
             Exit Sub
         End If
         ReadPipeSizeRangesFromFile(ResistTag, appNumbers.appNumberCurrent, 0.0F)
+        If Err.Number Then
+            ShowMessage("The following error occurred while reading data file:" & vbCrLf & vbCrLf & "      " & Err.Description, MessageBoxButtons.OK, MessageBoxIcon.Error, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+            Err.Clear()
+        End If
 
         ' Both grids and the set menu are rebuilt so the sets just read appear in them.
         SetupCandidateSetGrid()
@@ -418,9 +426,16 @@ Partial Friend Class SizingCandidateSetsUC
 
         ResistTag = FreeFile()
         FileOpen(ResistTag, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
+        If Err.Number Then
+            ShowMessage("The following error occurred while saving data:" & vbCrLf & vbCrLf & "      " & Err.Description, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
+        End If
         PrintLine(ResistTag, AFTAppNameVer & " Pipe Candidate Set")
         SavePipeOptParameters(ResistTag, highIndex, lowIndex, 0, 0)
         FileClose(ResistTag)
+        If Err.Number Then
+            ShowMessage("The following error occurred while saving data:" & vbCrLf & vbCrLf & "      " & Err.Description, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+        End If
 
     End Sub
 
@@ -661,6 +676,8 @@ Partial Friend Class SizingCandidateSetsUC
         Dim CSGPipeList(MaxPipeIndex) As Boolean
 
         Dim pipeslabeled As Boolean
+
+        ApplyGridBuilding = True
 
         'Dimension a list that tracks if a pipe has been added
         'flip to true when added and when all added, exit procedure
@@ -921,6 +938,8 @@ Partial Friend Class SizingCandidateSetsUC
 
         End With
 
+        ApplyGridBuilding = False
+
     End Sub
 
     Private Sub DrawSetApplicationGridLines()
@@ -1060,9 +1079,9 @@ Partial Friend Class SizingCandidateSetsUC
                                 PipeObj(pipeindex).PipeSizeRangeName = txt
                                 'Only if we are changing a pipe to a candidate set
                                 'instead of clearing it to none
-                                If MouseCol_Apply <> 1 And CandidateSetIndex > 0 Then
-                                    ' MouseCol_Apply is the column the mouse last entered, and
-                                    ' column 1 is No Set. Cost DBs are replaced rather than
+                                If Not ApplyGridBuilding And CandidateSetIndex > 0 Then
+                                    ' Cost DBs are left alone while the grid is being built.
+                                    ' Cost DBs are replaced rather than
                                     ' merged, and only when a real set (index above 0) is
                                     ' assigned.
                                     With PipeObj(pipeindex)
@@ -1094,8 +1113,8 @@ Partial Friend Class SizingCandidateSetsUC
                             PipeObj(pipeindex).PipeSizeRangeName = txt
                             Call SetGridRadioButtonState(GRD_SetApplication, C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked, CurrentRow, groupcolumn)
                             ' Same cost DB rule as for group rows: replaced only for a real set
-                            ' when the mouse is not on No Set.
-                            If MouseCol_Apply <> 1 And CandidateSetIndex > 0 Then
+                            ' when the grid is not being built.
+                            If Not ApplyGridBuilding And CandidateSetIndex > 0 Then
                                 With PipeObj(pipeindex)
                                     .ClearAllCostDBs()
                                     For pipecounter = 1 To PipeSizeRange(CandidateSetIndex).NumCostDBsUsed
@@ -1110,7 +1129,7 @@ Partial Friend Class SizingCandidateSetsUC
                                 ' Dependent design case pipes get the same set name and cost DBs
                                 ' as their parent pipe.
                                 PipeObj(icw).PipeSizeRangeName = txt
-                                If MouseCol_Apply <> 1 And CandidateSetIndex > 0 Then
+                                If Not ApplyGridBuilding And CandidateSetIndex > 0 Then
                                     With PipeObj(icw)
                                         .ClearAllCostDBs()
                                         For pipecounter = 1 To PipeSizeRange(CandidateSetIndex).NumCostDBsUsed
@@ -1525,7 +1544,9 @@ Partial Friend Class SizingCandidateSetsUC
             For rw = 1 To .Rows - 1
                 If .IsSelected(rw) Then
                     ' RowData of the selected set row is the set index passed on.
+                    Dim setCount As Integer = NumberOfProjectPipeSizeRanges
                     DeletePipeSizeRangeDataSet(CInt(.RowData(rw)))
+                    If NumberOfProjectPipeSizeRanges < setCount Then FORMSizingPanel.SetModelSaveFlag()
                     Exit For
                 End If
             Next rw
@@ -2084,6 +2105,8 @@ Partial Friend Class SizingCandidateSetsUC
                 ShowRowSetAssignmentImages(setAssignmentType.byIndividualPipe, CInt(If(NoSet, -1, e.ClickedItem.Tag)), rw)
             End If
         Next rw
+
+        FORMSizingPanel.SetModelSaveFlag()
 
     End Sub
 
