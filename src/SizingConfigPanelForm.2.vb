@@ -112,6 +112,9 @@ Partial Friend Class SizingConfigPanelForm
             End If
 
         Next
+        For i = SplitContainerControl1.Panel1.Controls.Count - 1 To 0 Step -1
+            SplitContainerControl1.Panel1.Controls(i).Dispose()
+        Next
         SplitContainerControl1.Panel1.Controls.Clear()
         SplitContainerControl1.Panel1.ShowCaption = False
 

@@ -10,6 +10,8 @@ Partial Friend Class SizingCostDatabaseUC
 
     Private Sub BTN_AddCBD_Click(sender As Object, e As EventArgs) Handles BTN_AddCDB.Click
         CostDBCreate()
+        ' Closing the form reloads the sizing panel, which disposes this control.
+        If IsDisposed Then Exit Sub
         ' Resetting the counter gives a fresh 21-tick flash window even if a flash is already
         ' running.
         FlashTicks = 0
@@ -26,6 +28,7 @@ Partial Friend Class SizingCostDatabaseUC
     End Sub
     Private Sub BTN_DBManager_Click(sender As Object, e As EventArgs) Handles BTN_DBManager.Click
         DBManager()
+        If IsDisposed Then Exit Sub
         FlashTicks = 0
         TIM_Flash.Start()
         Setup_Grids(selectedTab)
