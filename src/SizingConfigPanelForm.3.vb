@@ -13,7 +13,9 @@ Partial Friend Class SizingConfigPanelForm
 
     Private Sub SizingConfigPanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Me.Icon = Icon.FromHandle(My.Resources.aft16_Ruler.GetHicon())
+        Dim hIcon As IntPtr = My.Resources.aft16_Ruler.GetHicon()
+        Me.Icon = CType(Icon.FromHandle(hIcon).Clone(), Icon)
+        WorkspaceForm.DestroyIcon(hIcon)
         CommonControls.SetFonts(Me)
         CommonControls.SetFormStyles(Me, 0)
         Me.ControlBox = True
