@@ -223,7 +223,7 @@ Partial Friend Class SizingConfigPanelForm
                             LockObjects = True
                         ElseIf (changeType = WorkspaceSizingChangeEnum.workspaceJctChanged Or _
                          changeType = WorkspaceSizingChangeEnum.workspaceJctAndPipeChanged) And _
-                         mostRecentDRObjectType <> sizingpanelObjectTypes.sizingpanelPipes Then
+                         mostRecentDDCObjectType <> sizingpanelObjectTypes.sizingpanelPipes Then
                             LockObjects = True
                         End If
                         If LockObjects Then
