@@ -313,6 +313,7 @@ Partial Friend Class SizingConfigPanelForm
                     blendedImage.DrawImage(Me.UndefinedImage, New Point(0, 25))
             End Select
 
+            blendedImage.Dispose()
             Me.PNL_SizingButtonPanel.Buttons(i).Properties.Image = iconNew
 
         Next
@@ -424,6 +425,7 @@ Partial Friend Class SizingConfigPanelForm
         Dim blendedGrpImage As Drawing.Graphics = Drawing.Graphics.FromImage(newGrpImage)
         blendedGrpImage.DrawImage(If(status = True, My.Resources.Sizing_16x16_Defined, My.Resources.Sizing_16x16_Undefined), New Point(0, 0))
         blendedGrpImage.DrawImage(panelIcon, New Point(18, 0))
+        blendedGrpImage.Dispose()
         group.SmallImage = newGrpImage
     End Sub
 
