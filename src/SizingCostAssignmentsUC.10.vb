@@ -107,6 +107,7 @@ Partial Class SizingCostAssignmentsUC
             Case sizecostTypeEnum.sizecostPipes
                 mAutoAlwaysInclude.Text = "Move Selected to: Auto Size - Always Include"
                 mAutoSizeChanges.Text = "Move Selected to: Auto Size - Include if Size Changes"
+                mAutoSizeChanges.Visible = True
                 mDoNotSizeInclude.Text = "Move Selected to: Do Not Size - Include"
                 mDoNotSizeNotInclude.Text = "Move Selected to: Do Not Size - Do Not Include"
                 ' Move items are enabled only while at least one grid row is selected.
@@ -165,9 +166,11 @@ Partial Class SizingCostAssignmentsUC
                                 ' A ZeroCostIfOptIsInitial of 0 means the pipe's cost always
                                 ' counts. The size-changes item below writes -1.
                                 PipeObj(iObj).ZeroCostIfOptIsInitial = 0
+                                FORMSizingPanel.SetModelSaveFlag()
                                 ShowRowCostImages(sizecostTypeEnum.sizecostPipes, iObj, indx)
                             Case Else
                                 JctObj(iObj).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+                                FORMSizingPanel.SetModelSaveFlag()
                                 ShowRowCostImages(sizecostTypeEnum.sizecostJcts, iObj, indx)
                         End Select
                         GRD_SizeCostAssignments.Refresh()
@@ -181,6 +184,7 @@ Partial Class SizingCostAssignmentsUC
                             Case sizecostTypeEnum.sizecostPipes
                                 PipeObj(iObj).OptimizeFlag = optlevelEnum.optlevelDiscrete
                                 PipeObj(iObj).ZeroCostIfOptIsInitial = -1
+                                FORMSizingPanel.SetModelSaveFlag()
                                 ShowRowCostImages(sizecostTypeEnum.sizecostPipes, iObj, indx)
                         End Select
                         GRD_SizeCostAssignments.Refresh()
@@ -199,6 +203,7 @@ Partial Class SizingCostAssignmentsUC
                                 ShowRowCostImages(sizecostTypeEnum.sizecostPipes, iObj, indx)
                             Case Else
                                 JctObj(iObj).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+                                FORMSizingPanel.SetModelSaveFlag()
                                 ShowRowCostImages(sizecostTypeEnum.sizecostJcts, iObj, indx)
                         End Select
                         GRD_SizeCostAssignments.Refresh()
@@ -215,6 +220,7 @@ Partial Class SizingCostAssignmentsUC
                                 ShowRowCostImages(sizecostTypeEnum.sizecostPipes, iObj, indx)
                             Case Else
                                 JctObj(iObj).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelNone
+                                FORMSizingPanel.SetModelSaveFlag()
                                 ShowRowCostImages(sizecostTypeEnum.sizecostJcts, iObj, indx)
                         End Select
                         GRD_SizeCostAssignments.Refresh()
