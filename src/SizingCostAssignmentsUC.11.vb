@@ -184,6 +184,7 @@ Partial Friend Class SizingCostAssignmentsUC
 
         Call SetButtonsSelected()
 CleanUpAndQuit:
+        frmSelectSpecial.Dispose()
     End Sub
 
     Private Sub PIC_RenameGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
