@@ -232,10 +232,10 @@ Partial Friend Class SizingCostAssignmentsUC
         Call PlaceSortIcon(False) 'show the sortcolumn arrow
 
         ' This applies only to compressors/fans and control valves, and only when the grid has
-        ' exactly 4 rows. It hides every column from grdcolMaterialStart through
+        ' exactly 3 rows. It hides every column from grdcolMaterialStart through
         ' grdcolMaintenanceStart along with the group button holder.
         If (ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Or ActiveSizeCostObjType = sizecostTypeEnum.sizecostCVs) _
-            AndAlso GRD_SizeCostAssignments.Rows = 4 Then 'status currently has no rows
+            AndAlso GRD_SizeCostAssignments.Rows = 3 Then 'status currently has no rows
             For RowNum = grdcolMaterialStart To grdcolMaintenanceStart
                 GRD_SizeCostAssignments.ColHidden(RowNum) = True
             Next

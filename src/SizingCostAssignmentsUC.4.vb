@@ -438,7 +438,7 @@ Partial Class SizingCostAssignmentsUC
                         BTN_MoveSelected.Visible = False
                     End If
                     If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Or ActiveSizeCostObjType = sizecostTypeEnum.sizecostCVs Then
-                        If GRD_SizeCostAssignments.Rows = 4 Then
+                        If GRD_SizeCostAssignments.Rows = 3 Then
                             FRM_ButtonHolder.Visible = False
                         Else
                             FRM_ButtonHolder.Visible = True
