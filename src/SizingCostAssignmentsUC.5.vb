@@ -198,6 +198,7 @@ Partial Friend Class SizingCostAssignmentsUC
                         icol = grdcolStartGroupNames - 1
                         For i = 1 To COMPDATA.WkspGroups.NumGroups
                             .DrawRightBorder(2, icol, 1)
+                            icol = icol + 1
                         Next i
                     End If
 
