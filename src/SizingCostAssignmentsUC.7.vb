@@ -325,6 +325,7 @@ Partial Class SizingCostAssignmentsUC
                 Case Else
             End Select
         End If
+        mdialog.Dispose()
 
     End Sub
 
@@ -368,10 +369,6 @@ Partial Class SizingCostAssignmentsUC
         Else
             SizingRow = 1
         End If
-        If OptimizationData.PanelLockStatus(1) Then
-            MouseX = e.X + 7    'makes the lock seem more around the mouse click
-            MouseY = e.Y - 7
-        End If
         With GRD_SizeCostAssignments
             If e.Button = MouseButtons.Right Then
                 ' Header geometry is measured only on right clicks, the only case in which Click
@@ -396,6 +393,10 @@ Partial Class SizingCostAssignmentsUC
                 MouseY = e.Y
             End If
         End With
+        If OptimizationData.PanelLockStatus(1) Then
+            MouseX = e.X + 7    'makes the lock seem more around the mouse click
+            MouseY = e.Y - 7
+        End If
     End Sub
 
     Private Sub GRD_SizeCostAssignments_MouseEnter(sender As System.Object, e As System.EventArgs) Handles GRD_SizeCostAssignments.MouseEnter
@@ -557,7 +558,7 @@ Partial Class SizingCostAssignmentsUC
                 mDeleteGroup.Text = "Delete Maximum Cost Group"
                 mRenameGroup.Text = "Rename Maximum Cost Group"
                 mAddSelectedtoGroup.Visible = False
-                If nSGs > 0 Then
+                If Optimization.GetNumberOfMaxCostGroups(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps) > 0 Then
                     mDeleteGroup.Enabled = True
                     mRenameGroup.Enabled = True
                 Else
