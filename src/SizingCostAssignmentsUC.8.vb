@@ -158,11 +158,13 @@ Partial Class SizingCostAssignmentsUC
                     .TXT_Name.Text = "Group1"
                 End If
                 If NF.ShowDialog() <> DialogResult.OK Then
+                    NF.Dispose()
                     AddNewGroup = False
                     Exit Function
                 End If
                 NewName = .TXT_Name.Text.Trim
             End With
+            NF.Dispose()
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -255,7 +257,7 @@ Partial Class SizingCostAssignmentsUC
         Dim ColNum As Integer
         Dim grouptype As CGroup.grouptypeEnum
 
-        Dim NF As NameForm = New NameForm
+        Using NF As NameForm = New NameForm
 
         'setup the dialog
         With NF
@@ -368,6 +370,7 @@ Partial Class SizingCostAssignmentsUC
             PlaceSortIcon(True)
             FORMSizingPanel.SetModelSaveFlag()
         End With
+        End Using
     End Sub
 
     Private Sub mRenameGroup_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mRenameGroup.DropDownItemClicked
