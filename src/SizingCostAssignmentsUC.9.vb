@@ -87,7 +87,7 @@ Partial Friend Class SizingCostAssignmentsUC
                         ' Row 2 holds the group-name headers, and the deleted group's column is
                         ' found by that text.
                         For i = grdcolStartGroupNames To grdcolStartGroupNames + NumGroups - 1
-                            If .TextMatrix(2, i) = GroupName Then
+                            If (.TextMatrix(2, i) = GroupName) Or (.TextMatrix(2, i) = "    " & GroupName) Then
                                 ColumnNumberForGroup = i
                                 GroupNum = CType(.ColData(i), Integer)
                                 Exit For
