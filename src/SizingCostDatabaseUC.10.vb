@@ -23,15 +23,15 @@ Partial Friend Class SizingCostDatabaseUC
         'check if this is a new type of cost group (for pipes only and when not optimizing)
         If selectedTab = dbObjectTypeEnum.dbPipes And OptimizationData.OptimizeLevel <> 2 Then
             'he user can't edit the group name
-            If GRD_DBModify.RowData(mouseRow) = dbGRDModifyPipeRowTypeEnum.rowCostGroup AndAlso GRD_DBModify.RowData(mouseRow + 1) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
+            If GRD_DBModify.RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowCostGroup AndAlso e.Row + 1 < GRD_DBModify.Rows AndAlso GRD_DBModify.RowData(e.Row + 1) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
                 ' A group header directly followed by a "no pipes in group" row is an empty group
-                ' and cannot be edited. These two row checks read the row under the mouse, not
+                ' and cannot be edited. These two row checks read the row being edited,
                 ' e.Row.
                 e.Cancel = True
                 Exit Sub
             End If
 
-            If GRD_DBModify.RowData(mouseRow) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
+            If GRD_DBModify.RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
                 e.Cancel = True
                 Exit Sub
             End If
