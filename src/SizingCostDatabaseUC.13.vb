@@ -101,11 +101,11 @@ Partial Friend Class SizingCostDatabaseUC
                         End Try
 NextStep:
                         ' Reached by pipe rows and, through GoTo, by header and empty-group rows;
-                        ' only pipe rows pass this test. Every column from the multiplier start to
-                        ' end column is scaled, not only the four fields sent to the object.
+                        ' only pipe rows pass this test. Every numeric cell from the multiplier start
+                        ' to end column is scaled, not only the four fields sent to the object.
                         If selectedTab = dbObjectTypeEnum.dbPipes And GridObject.RowData(i) <> dbGRDModifyPipeRowTypeEnum.rowCostGroup And GridObject.RowData(i) <> dbGRDModifyPipeRowTypeEnum.rowNoCostGroup And GridObject.RowData(i) <> dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
                             For j = GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colMultipliersStartCol) To GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colMultipliersEndCol)
-                                GridObject.TextMatrix(i, j) = CStr(CSng(CDbl(GridObject.TextMatrix(i, j)) * 100))
+                                If IsNumeric(GridObject.TextMatrix(i, j)) Then GridObject.TextMatrix(i, j) = CStr(CSng(CDbl(GridObject.TextMatrix(i, j)) * 100))
                             Next
                         End If
                     Next
@@ -175,7 +175,7 @@ NextStep:
 NextStep1:
                         If selectedTab = dbObjectTypeEnum.dbPipes And GridObject.RowData(i) <> dbGRDModifyPipeRowTypeEnum.rowCostGroup And GridObject.RowData(i) <> dbGRDModifyPipeRowTypeEnum.rowNoCostGroup And GridObject.RowData(i) <> dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup Then
                             For j = GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colMultipliersStartCol) To GetModifyGridObjectColFromGeneralCol(dbGRDModifyGeneralColEnum.colMultipliersEndCol)
-                                GridObject.TextMatrix(i, j) = CStr(CSng(CDbl(GridObject.TextMatrix(i, j)) / 100))
+                                If IsNumeric(GridObject.TextMatrix(i, j)) Then GridObject.TextMatrix(i, j) = CStr(CSng(CDbl(GridObject.TextMatrix(i, j)) / 100))
                             Next
                         End If
                     Next
