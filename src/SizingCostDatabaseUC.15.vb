@@ -16,7 +16,7 @@ Partial Friend Class SizingCostDatabaseUC
             ' No disable hint is shown while OptimizeLevel is 2.
             If Optimization.OptimizationData.OptimizeLevel <> 2 Then
                 ' Column 1 holds the enable check box, and rows 0 to 2 are never cost groups. The
-                ' hint shows only for an unchecked cost-group row, that is, a disabled one.
+                ' hint shows only for a cost-group row with no check box, a group with no pipes.
                 If e.Col > 1 And e.Row > 2 Then
                     If GRD_DBModify.RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowCostGroup Then
                         If GRD_DBModify.GetCellCheck(e.Row, 1) = C1.Win.C1FlexGrid.CheckEnum.None Then
@@ -56,6 +56,7 @@ Partial Friend Class SizingCostDatabaseUC
         unitForm.ShowDialog()
 
         MultiplierUnits = unitForm.LBL_Grid.Text
+        unitForm.Dispose()
 
         compdata = MultiplierUnits
         ' LBL_Grid holds "cancel" when the dialog was dismissed, so a change is reflected only
@@ -85,6 +86,7 @@ Partial Friend Class SizingCostDatabaseUC
         unitForm.ShowDialog()
 
         ServiceDurationUnits = unitForm.LBL_Grid.Text
+        unitForm.Dispose()
 
         compdata = ServiceDurationUnits
         ' Same cancel rule as the multiplier units. The old value is restored after the
@@ -120,8 +122,8 @@ Partial Friend Class SizingCostDatabaseUC
 
         With Me.GRD_DBModify
             For i As Integer = 3 To .Rows - 1
-                ' On the pipes tab, unchecked cost groups keep their current state. Expand-all has
-                ' no such filter.
+                ' On the pipes tab, cost groups with no check box (no pipes) keep their current
+                ' state. Expand-all has no such filter.
                 If selectedTab = dbObjectTypeEnum.dbPipes AndAlso .GetCellCheck(i, 1) = C1.Win.C1FlexGrid.CheckEnum.None Then Continue For
 
                 If .RowData(i) = dbGRDModifyPipeRowTypeEnum.rowCostGroup Or .RowData(i) = dbGRDModifyPipeRowTypeEnum.rowNoCostGroup Then
