@@ -1267,7 +1267,9 @@ Partial Friend Class SizingCandidateSetsUC
     Private Sub timer_tick() Handles TIM_ShowLock.Tick
         ' The alpha falls linearly with the countdown: 20/20 × 255 = 255, 10 gives 127, and 1
         ' gives 12. With the 50 ms timer interval the icon fades out in about one second.
+        Dim oldImage As Image = Me.PIC_LockMouseIcon.Image
         Me.PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay = LockShowDelay - 1
         If LockShowDelay = 0 Then
             TIM_ShowLock.Stop()

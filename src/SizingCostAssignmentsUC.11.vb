@@ -280,7 +280,9 @@ CleanUpAndQuit:
         ' Alpha is LockShowDelay as a share of LockDelayMax, scaled to 0-255. If LockDelayMax is
         ' 20, the first tick gives Floor(20/20*255) = 255, the next gives Floor(19/20*255) = 242,
         ' and the last drawn frame gives Floor(1/20*255) = 12.
+        Dim oldImage As Image = PIC_LockMouseIcon.Image
         PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, Math.Floor((LockShowDelay / LockDelayMax) * 255))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay -= 1
 
         ' The countdown is checked only after the decrement, so a frame at alpha 0 is never drawn.

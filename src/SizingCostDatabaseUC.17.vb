@@ -22,6 +22,7 @@ Partial Friend Class SizingCostDatabaseUC
     Private Sub BTN_AddEDB_Click(sender As Object, e As EventArgs) Handles BTN_AddEDB.Click
         Dim f As New EnergyCostForm
         f.ShowDialog(Me)
+        f.Dispose()
         FlashTicks = 0
         TIM_Flash.Start()
         Setup_Grids(selectedTab)
@@ -127,7 +128,9 @@ Partial Friend Class SizingCostDatabaseUC
     Private Sub timer_tick() Handles TIM_ShowLock.Tick
         ' "/" is floating division, so the ratio is not truncated to zero. For example, 10 of 20
         ' remaining gives alpha 127, and the icon fades as LockShowDelay counts down.
+        Dim oldImage As Image = PIC_LockMouseIcon.Image
         PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay = LockShowDelay - 1
         ' The icon is hidden when the countdown reaches zero, so the last frame drawn is at
         ' 1/LockDelayMax opacity.
