@@ -217,11 +217,11 @@ Partial Friend Class SizingCostDatabaseUC
                                     ' column 6 greys columns 9 and 10.
                                     If .GetCellCheck(GetModifyGridParentGroupRowIndexFromChildRowIndex(i), 1) = CheckEnum.Checked Then
                                         SetGridTextColor(GRD_DBModify, System.Drawing.SystemColors.ControlDarkDark, i, 2, i, 5)
-                                        SetGridCellItalic(GRD_DBModify, True, mouseRow, 9, mouseRow, 10)
+                                        SetGridCellItalic(GRD_DBModify, True, i, 2, i, 5)
                                     End If
                                     If .GetCellCheck(GetModifyGridParentGroupRowIndexFromChildRowIndex(i), 6) = CheckEnum.Checked Then
                                         SetGridTextColor(GRD_DBModify, System.Drawing.SystemColors.ControlDarkDark, i, 9, i, 10)
-                                        SetGridCellItalic(GRD_DBModify, True, mouseRow, 9, mouseRow, 10)
+                                        SetGridCellItalic(GRD_DBModify, True, i, 9, i, 10)
                                     End If
                                     ' Columns 1 and 6 hold the group checkboxes read above, so on
                                     ' child rows they get their own shade.
