@@ -269,9 +269,9 @@ ExitForm:
     End Sub
 
     ''' <summary>
-    ''' This returns False for text that does not parse as a number or for a negative value, after
-    ''' showing a message and reopening the cell editor. Zero passes for both multipliers and
-    ''' durations.
+    ''' This returns False for text that does not parse as a number, for a negative value or for an
+    ''' end interval before its start, after showing a message and reopening the cell editor. Zero
+    ''' passes for both multipliers and durations.
     ''' </summary>
     Private Function ValidateGRDModifyEdit(row As Integer, col As Integer, validateType As dbGRDModifyModifierType) As Boolean
         Dim titel As String
@@ -313,6 +313,7 @@ ExitForm:
                                 inhoud = "End interval cannot be before start interval"
                                 COMMON.ShowMessage(inhoud, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                                 GRD_DBModify.StartEditing(row, col)
+                                Return False
                             End If
                         End If
 
@@ -322,6 +323,7 @@ ExitForm:
                                 inhoud = "End interval cannot be before start interval"
                                 COMMON.ShowMessage(inhoud, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                                 GRD_DBModify.StartEditing(row, col)
+                                Return False
                             End If
                         End If
 
@@ -333,6 +335,7 @@ ExitForm:
                                 inhoud = "End interval cannot be before start interval"
                                 COMMON.ShowMessage(inhoud, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                                 GRD_DBModify.StartEditing(row, col)
+                                Return False
                             End If
                         End If
                 End Select
