@@ -249,7 +249,8 @@ Partial Friend Class SizingDependentDesignCaseUC
 
     ''' <summary>
     ''' With child rows present, the info panel shrinks to 80 and the label gets the note on
-    ''' synchronized parameters. Otherwise the label and panel grow to 224 and 251.
+    ''' synchronized parameters. Otherwise the label gets back its designer text, and the label and
+    ''' panel grow to 224 and 251.
     ''' </summary>
     Private Sub Finalize_Load()
 
@@ -261,6 +262,7 @@ Partial Friend Class SizingDependentDesignCaseUC
 
         Else
 
+            LBL_Info.Text = New System.ComponentModel.ComponentResourceManager(GetType(SizingDependentDesignCaseUC)).GetString("LBL_Info.Text")
             LBL_Info.Height = 224
             PNL_Info.Height = 251
 
@@ -406,6 +408,8 @@ Partial Friend Class SizingDependentDesignCaseUC
                 .FixedRows = 1
                 .AllowDragging = C1.Win.C1FlexGrid.AllowDraggingEnum.None
 
+                DDC_Objs_Exist = False
+
                 Select Case SelectedTab
 
                     Case selectedTabEnum.tabPipes
@@ -468,10 +472,9 @@ Partial Friend Class SizingDependentDesignCaseUC
 
                                 For Each DDCPipe As Integer In PipeIndicesList
 
-                                    ' DDC_Objs_Exist is only ever set to True, here and in the
-                                    ' junction loops, and never cleared. Once any build has added
-                                    ' a child row, Finalize_Load keeps the short note for later
-                                    ' tab switches.
+                                    ' DDC_Objs_Exist is cleared before each build and set to True
+                                    ' here and in the junction loops, so Finalize_Load reflects
+                                    ' only the child rows of the current build.
                                     DDC_Objs_Exist = True
 
                                     'ADD GROUPING ROWS AND CHILD ROWS
