@@ -11,7 +11,7 @@ Partial Friend Class SizingDesignRequirementsUC
             With GRD_DesignRequirements
                 If .Row > 0 Then
                     ' Grid row N is constraint set N, since row 0 is the header. The same number
-                    ' is used as the column in the assignment grid.
+                    ' is used as the column in the assignment grid, plus one for junction sets.
                     ConstraintIndex = .Row
                     Dim ExistingDR As String = .TextMatrix(.Row, 1)
                     Dim Response As System.Windows.Forms.DialogResult
@@ -130,8 +130,10 @@ Partial Friend Class SizingDesignRequirementsUC
                     GRD_DesignRequirements.TextMatrix(GRD_DesignRequirements.Row, 1) = newname
                     GRD_DesignRequirements.AutoSizeCol(1)
                     '-Rename constraint on top of Assign Design Requirements to Objects grid
-                    GRD_DesignReqApplication.TextMatrix(0, ConstraintIndex) = newname
-                    GRD_DesignReqApplication.AutoSizeCol(ConstraintIndex)
+                    Dim AppCol As Integer = ConstraintIndex
+                    If ActiveDesignReqObjType = constraintTypeEnum.constraintJcts Then AppCol = ConstraintIndex + 1
+                    GRD_DesignReqApplication.TextMatrix(0, AppCol) = newname
+                    GRD_DesignReqApplication.AutoSizeCol(AppCol)
                 Else
                     ShowMessage("Please select a name of the design requirement to change.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 End If
