@@ -139,6 +139,7 @@ Partial Friend Class SizingDesignRequirementsUC
 
         reqGridRow = CInt(GRD_DesignReqApplication.RowData(DRA_MouseRow)) 'get the current row af the application grid
         For j = DRA_MouseRow To 1 Step -1 'search up the grid to find the header checkbox. When the section number is zero, this is the last check box above the current row
+            reqGridRow = CInt(GRD_DesignReqApplication.RowData(j))
             If reqGridRow = 0 Then
                 applyGridRow = j
                 Exit For
@@ -299,7 +300,9 @@ Partial Friend Class SizingDesignRequirementsUC
 
         ' Alpha is Int(LockShowDelay / LockDelayMax * 255): 255 on the first tick, 242 at 19, down
         ' to 12 at 1.
+        Dim oldImage As Drawing.Image = PIC_LockMouseIcon.Image
         PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, Int((LockShowDelay / LockDelayMax) * 255))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay -= 1
         ' The icon is hidden after 20 ticks, once the counter reaches 0.
         If LockShowDelay = 0 Then
