@@ -294,6 +294,7 @@ Partial Friend Class SizingDesignRequirementsUC
         Dim Subtitle As String
         Dim Result As DialogResult
         Dim OutputString As StringBuilder
+        Dim FileIsOpen As Boolean = False
         Try
 
             'Sets the file type filter property for the dialog.
@@ -321,6 +322,7 @@ Partial Friend Class SizingDesignRequirementsUC
             FileNumber = newFreeFile()
             'Open the file for read
             NewFileOpen(FileNumber, FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared, Nothing)
+            FileIsOpen = True
 
             'Find the location of the pipe heading
             NEWFindHeading(FileNumber, "[DESIGN REQUIREMENTS]", Index, False, False)
@@ -342,6 +344,7 @@ Partial Friend Class SizingDesignRequirementsUC
             'Close the file
             NewFileClose(FileNumber, Nothing, Nothing, Nothing, Nothing)
         Catch ex As Exception
+            If FileIsOpen Then NewFileClose(FileNumber, Nothing, Nothing, Nothing, Nothing)
             ShowMessage(ex, Me, "")
         End Try
 
@@ -363,12 +366,15 @@ Partial Friend Class SizingDesignRequirementsUC
 
             ' Cancel or a blank name leaves every set and pipe unchanged.
             If Result = Windows.Forms.DialogResult.Cancel Or String.IsNullOrWhiteSpace(.TXT_Name.Text) Then
-
+                .Dispose()
                 Exit Sub
             End If
             ' The name is stored trimmed, so leading and trailing spaces never reach the set or
             ' the pipes.
             Dim NewName As String = .TXT_Name.Text.Trim()
+            .Dispose()
+            index = CurrentDesignReqIndex
+            CurrentConstraintFamily = PipeConstraints.ConstraintSet(index).SetName
 
             PipeConstraints.ConstraintSet(index).SetName = NewName
 
@@ -425,6 +431,7 @@ Partial Friend Class SizingDesignRequirementsUC
             'First Check what should be printed out
             If Index = 0 Then
                 'save a single constraint for a pipe in pipeproperties
+                minConstraints = CurrentDesignReqIndex
                 maxConstraints = minConstraints
             Else
                 'save all constraints for all pipes (version 1)
