@@ -191,7 +191,7 @@ Partial Class SizingDesignRequirementsUC
                                     ' contents, so free merging joins them into one band
                                     ' beside the label.
                                     rgDDC = GRD_DesignReqApplication.GetCellRange(StartPoint, 1, StartPoint, DReqGrid.Cols - 1)
-                                    rgDDC.Data = ""
+                                    If DReqGrid.Cols > 1 Then rgDDC.Data = ""
 
                                     SetGridCellColor(GRD_DesignReqApplication, ControlPaint.LightLight(ControlPaint.Light(SizingPrefs.SizingColors(sizingColorsEnum.sizingColorCSG))), StartPoint, 0, StartPoint, DReqGrid.Cols - 1)
                                     ' The "DDC" data string is what tells the marker row apart
@@ -305,7 +305,7 @@ Partial Class SizingDesignRequirementsUC
 
                                 rgDDC2 = New C1.Win.C1FlexGrid.CellRange
                                 rgDDC2 = GRD_DesignReqApplication.GetCellRange(StartPoint, 1, StartPoint, DReqGrid.Cols - 1)
-                                rgDDC2.Data = ""
+                                If DReqGrid.Cols > 1 Then rgDDC2.Data = ""
                                 ' Same marker layout as in the groups, but coloured with the
                                 ' not-in-group colour instead of the common-size group colour.
                                 SetGridCellColor(GRD_DesignReqApplication, ControlPaint.LightLight(ControlPaint.Light(SizingPrefs.SizingColors(sizingColorsEnum.sizingColorNotInGroup))), StartPoint, 0, StartPoint, DReqGrid.Cols - 1)
@@ -509,8 +509,10 @@ Partial Class SizingDesignRequirementsUC
                         DReqGrid.TextMatrix(StartPoint, 0) = "  *Dependent Design Case"
 
                         rgDDC4 = New C1.Win.C1FlexGrid.CellRange
-                        rgDDC4 = GRD_DesignReqApplication.GetCellRange(StartPoint, 1, StartPoint, DReqGrid.Cols - 1)
-                        rgDDC4.Data = ""
+                        If DReqGrid.Cols > 1 Then
+                            rgDDC4 = GRD_DesignReqApplication.GetCellRange(StartPoint, 1, StartPoint, DReqGrid.Cols - 1)
+                            rgDDC4.Data = ""
+                        End If
 
                         SetGridCellColor(GRD_DesignReqApplication, ControlPaint.LightLight(ControlPaint.Light(SizingPrefs.SizingColors(sizingColorsEnum.sizingColorNotInGroup))), StartPoint, 0, StartPoint, DReqGrid.Cols - 1)
 
@@ -603,7 +605,7 @@ Partial Class SizingDesignRequirementsUC
                             rgDDC5.Data = "  *Dependent Design Case"
 
                             rgDDC5 = GRD_DesignReqApplication.GetCellRange(StartPoint, 2, StartPoint, DReqGrid.Cols - 1)
-                            rgDDC5.Data = ""
+                            If DReqGrid.Cols > 2 Then rgDDC5.Data = ""
 
                             SetGridCellColor(GRD_DesignReqApplication, ControlPaint.LightLight(ControlPaint.Light(SizingPrefs.SizingColors(sizingColorsEnum.sizingColorNotInGroup))), StartPoint, 0, StartPoint, DReqGrid.Cols - 1)
                             SetGridCellDataString(GRD_DesignReqApplication, "DDC", StartPoint, 0)
