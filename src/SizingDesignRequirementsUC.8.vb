@@ -114,6 +114,7 @@ Partial Friend Class SizingDesignRequirementsUC
                     LongestNameLength = TempGraphicsObject.MeasureString(TempCurrentValue, CMB_DesignReqEditor.Font).Width + 10
                     If CMB_DesignReqEditor.DropDownWidth < LongestNameLength Then CMB_DesignReqEditor.DropDownWidth = CInt(LongestNameLength)
                 Next
+                TempGraphicsObject.Dispose()
             End If
 
 		End If
@@ -323,6 +324,8 @@ Partial Friend Class SizingDesignRequirementsUC
             GRD_DesignRequirements.Focus()
         Catch ex As Exception
             ShowMessage(ex, Me, "")
+        Finally
+            NameForm.Dispose()
         End Try
     End Sub
 
