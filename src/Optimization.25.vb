@@ -540,7 +540,7 @@ Partial Module Optimization
         ''' appended, move this alias and NumDOTCtrlData along with it.
         ''' </summary>
         LastEnumMember = DOTCtrlDiscMultOnAdditionalIter
-        DOTCtrlCDIJ = 30
+        DOTCtrlCDIJ = DOTCtrlIGRAD
         DOTCtrlIDEBUG = 31
     End Enum
 

@@ -15,10 +15,13 @@ Partial Friend Class SizingMethodAdvancedOptionsUC
         AdvancedControlParametersGroup.Expanded = False
 
         ' This sets the gradient radio buttons from CDIJ before InitializeOptimizationData runs,
-        ' and that routine then checks OPT_GradientMethodForward.
+        ' and that routine then checks OPT_GradientMethodForward, so central is restored after it.
         ArrangeAdvancedOptionControls()
 
         InitializeOptimizationData(SizingParametersDefaultButtonEnum.None)
+        If OptimizationData.DOTCtrlData(Optimization.DOTCtrlEnum.DOTCtrlCDIJ).ParamVal = -1 Then
+            OPT_GradientMethodCentral.Checked = True
+        End If
 
         If OptimizationData.ShowOnlyCommonSizingMethods Then
             OPT_ShowCommon.Checked = True
