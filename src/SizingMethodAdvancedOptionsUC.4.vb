@@ -324,7 +324,7 @@ Partial Class SizingMethodAdvancedOptionsUC
     End Sub
 
     Private Sub TXT_GAPopulation_Leave(sender As Object, e As EventArgs) Handles TXT_GAPopulation.Leave
-        CheckParameterValuesOkayOnLeave(sender, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum, True)
+        CheckParameterValuesOkayOnLeave(sender, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMinimum, False)
     End Sub
 
     Private Sub TXT_GAPopulationMultiplier_Enter(sender As Object, e As EventArgs) Handles TXT_GAPopulationMultiplier.Enter
