@@ -96,7 +96,7 @@ Partial Friend Class SizingObjectiveUC
             SetGridFixedBackColor(GRD_CostTypes, Windows.Forms.ControlPaint.Light(COMPDATA.SizingPrefs.SizingColors(GlobalMod.sizingColorsEnum.sizingColorSized)), 0, 1)
             ' The header color of each column is a lighter version of the color used for the cells
             ' beneath it.
-            SetGridFixedBackColor(GRD_CostTypes, Windows.Forms.ControlPaint.LightLight(COMPDATA.SizingPrefs.SizingColors(GlobalMod.sizingColorsEnum.sizingColorSized)), 0, 2)
+            SetGridFixedBackColor(GRD_CostTypes, Windows.Forms.ControlPaint.Light(COMPDATA.SizingPrefs.SizingColors(GlobalMod.sizingColorsEnum.sizingColorCostOnly)), 0, 2)
             SetGridFixedBackColor(GRD_CostTypes, Windows.Forms.ControlPaint.Light(COMPDATA.SizingPrefs.SizingColors(GlobalMod.sizingColorsEnum.sizingColorNotSized)), 0, 3)
             'make the appearance colors for each of rows
             For RowIDX = 0 To .Rows - 1
