@@ -371,7 +371,7 @@ SkipOutSave:
 
         FORMSizingPanel.SetModelSaveFlag()
         If IsNumeric(TXT_EnergyCost.Text) Then
-            UpdateSizingPeriodData()
+            UpdateEnergyCostData()
         End If
         ToggleHighlightTwice()
         If Not StatusUpdateQueued Then SetOptControlStatus()
