@@ -102,9 +102,15 @@ Partial Class SizingObjectiveUC
         With GRD_CostTypes
             'Disable mouse click over 'fixed settings'
             If OPT_NoSizing.Checked Then
-                If mouseCol < 3 Then Exit Sub
+                If mouseCol < 3 Then
+                    StatusUpdateQueued = False
+                    Exit Sub
+                End If
             ElseIf OPT_CostReport.Checked Then
-                If mouseCol < 2 Then Exit Sub
+                If mouseCol < 2 Then
+                    StatusUpdateQueued = False
+                    Exit Sub
+                End If
             End If
 
             ' Checks under correct column - Must be 1,2 or 3
