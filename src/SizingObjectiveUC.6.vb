@@ -113,6 +113,7 @@ NextCost2:
 
         Else 'In sizing mode, both columns are available. Preserve checked state.
             For cost = costGridRowEnum.costGridMaterial To GRD_CostTypes.Rows - 1
+                If cost = costGridRowEnum.costGridRecurHeader Then GoTo NextCost3
                 ' A box removed by another mode comes back unchecked. Any cell that still has a
                 ' box keeps its state.
                 If GetGridRadioButtonState(GRD_CostTypes, cost, costGridColEnum.costGridColObjective) = CellCheckedSettings.flexNoCheckbox Then
@@ -127,6 +128,7 @@ NextCost2:
                 'Color cells by setting cell color
                 SetGridCellColor(GRD_CostTypes, System.Windows.Forms.ControlPaint.LightLight(COMPDATA.SizingPrefs.SizingColors(GlobalMod.sizingColorsEnum.sizingColorSized)), cost, costGridColEnum.costGridColObjective)
                 SetGridCellColor(GRD_CostTypes, System.Windows.Forms.ControlPaint.LightLight(COMPDATA.SizingPrefs.SizingColors(GlobalMod.sizingColorsEnum.sizingColorCostOnly)), cost, costGridColEnum.costGridColCostReport)
+NextCost3:
             Next cost
 
         End If
@@ -259,7 +261,9 @@ NextCost2:
         ' The fade level is LockShowDelay / LockDelayMax scaled to 0–255 and floored. With
         ' LockDelayMax at 20, a delay of 20 gives 255 and a delay of 10 gives 127. The last image
         ' is drawn at delay 1, so it never reaches 0 before the icon is hidden.
+        Dim oldImage As System.Drawing.Image = PIC_LockMouseIcon.Image
         PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor((LockShowDelay / LockDelayMax) * 255)))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay = LockShowDelay - 1
         If LockShowDelay = 0 Then
             TIM_ShowLock.Stop()
