@@ -128,7 +128,7 @@ Partial Friend Class SizingSummary
                                                     DTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(LoopPipeTag), True)
 
                                                     TempNode = AddNodeToTreeView(TVW_CostDBs, RangeSetNodeKey,
-                                                                                 PipeNodeKey, PipeNode.NumberAndName(True, 1, False),
+                                                                                 AddLossNodeKey, AddLossStr,
                                                                                  7, Nothing)
                                                     TempNode.Tag = DTreeNode
 
@@ -138,7 +138,7 @@ Partial Friend Class SizingSummary
                                                     DTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(LoopPipeTag), True)
 
                                                     TempNode = AddNodeToTreeView(TVW_CostDBs, RangeSetNodeKey,
-                                                                                 PipeNodeKey, PipeNode.NumberAndName(True, 1, False),
+                                                                                 AddLossNodeKey, AddLossStr,
                                                                                  10, Nothing)
                                                     TempNode.Tag = DTreeNode
 
@@ -213,7 +213,7 @@ Partial Friend Class SizingSummary
                                                 'Add the Loss Coefficient to the list
                                                 DTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(LoopPipeTag), True)
 
-                                                TempNode = AddNodeToTreeView(TVW_CostDBs, SectionKey, PipeNodeKey, PipeNode.NumberAndName(True, 1, False), 7, Nothing)
+                                                TempNode = AddNodeToTreeView(TVW_CostDBs, SectionKey, AddLossNodeKey, AddLossStr, 7, Nothing)
                                                 TempNode.Tag = DTreeNode
 
                                             Else    'Not in database
@@ -221,7 +221,7 @@ Partial Friend Class SizingSummary
                                                 'Add the Loss Coefficient to the list
                                                 DTreeNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CStr(LoopPipeTag), True)
 
-                                                TempNode = AddNodeToTreeView(TVW_CostDBs, SectionKey, PipeNodeKey, PipeNode.NumberAndName(True, 1, False) & "  **no data**", 10, Nothing)
+                                                TempNode = AddNodeToTreeView(TVW_CostDBs, SectionKey, AddLossNodeKey, AddLossStr & "  **no data**", 10, Nothing)
                                                 TempNode.Tag = DTreeNode
 
                                             End If
@@ -248,6 +248,7 @@ Partial Friend Class SizingSummary
                     ' Flags above 2 are labelled by their common size group, but only when that
                     ' group name resolves to a range. Flag 2 is labelled by its own material and
                     ' size.
+                    Identifier = ""
                     If PipeNode.OptimizeFlag > 2 Then
                         RangeSetIndex = GetPipeSizeRangeNumber(PipeNode.PipeSizeRangeName)
                         If RangeSetIndex > 0 Then
