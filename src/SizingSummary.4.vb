@@ -251,7 +251,7 @@ Partial Friend Class SizingSummary
         '
         For ijunc = 1 To GlobalMod.MaxJctIndex
             ijct = JctIndexes(ijunc)
-            If GlobalMod.JctObj(ijunc).JctType = 17 Then
+            If GlobalMod.JctObj(ijct).JctType = 17 Then
                 ' Only the material group is read, and its name decides placement under all three
                 ' headings. It must not be Nothing, since ContainsKey throws ArgumentNullException
                 ' on a null key.
@@ -313,7 +313,7 @@ Partial Friend Class SizingSummary
                     Dim ijib As Integer
                     ' The tag holds the position ijunc, as in the size and cost tree.
                     ijib = ijunc
-                    nd2 = New System.Windows.Forms.TreeNode(GlobalMod.JctObj(ijunc).NumberAndName(True, 1, False))
+                    nd2 = New System.Windows.Forms.TreeNode(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
                     dtjib = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, ijib, True)
                     nd2.Tag = dtjib
                     Nodes(j).Nodes.Add(nd2)
@@ -322,7 +322,7 @@ Partial Friend Class SizingSummary
             End If
             ' This is a separate If, not ElseIf. Types 17 and 9 cannot both match, so a junction
             ' goes into at most one root, and junctions of any other type appear in neither.
-            If GlobalMod.JctObj(ijunc).JctType = 9 Then
+            If GlobalMod.JctObj(ijct).JctType = 9 Then
                 Group = GlobalMod.JctObj(ijct).GetMaxCostGroup(GlobalMod.optobjCostTypeEnum.optobjCostTypeMaterial)
                 If groupdictPump.ContainsKey(Group) Then
                     ' do nothing
@@ -372,7 +372,7 @@ Partial Friend Class SizingSummary
                     Dim dtjib As DiagramTreeNode
                     Dim ijib As Integer
                     ijib = ijunc
-                    nd2 = New System.Windows.Forms.TreeNode(GlobalMod.JctObj(ijunc).NumberAndName(True, 1, False))
+                    nd2 = New System.Windows.Forms.TreeNode(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
                     dtjib = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, ijib, True)
                     nd2.Tag = dtjib
                     Nodes(j).Nodes.Add(nd2)
