@@ -349,7 +349,7 @@ Partial Friend Class SizingSummary
 								ConstraintSetIndex = PumpConstraints.GetConstraintSetIndex(.ConstraintName(i))
 								Key = ConstraintSetPumpKey & CommonStrings.ToSTR(ConstraintSetIndex)
 								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, PipeIndex, True)
-								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(j), JctObj(JctIndex).NumberAndName(True, 1, False), 6, Nothing)
+								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 6, Nothing)
 								pn.Tag = nd
 							Next i
 						End With
@@ -378,7 +378,7 @@ Partial Friend Class SizingSummary
 								ConstraintSetIndex = Optimization.CVConstraints.GetConstraintSetIndex(.ConstraintName(i))
 								Key = ConstraintSetCVKey & CommonStrings.ToSTR(ConstraintSetIndex)
 								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, PipeIndex, True)
-								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(j), JctObj(JctIndex).NumberAndName(True, 1, False), 7, Nothing)
+								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 7, Nothing)
 								pn.Tag = nd
 							Next i
 						End With
@@ -409,7 +409,7 @@ Partial Friend Class SizingSummary
 								ConstraintSetIndex = JctConstraints.GetConstraintSetIndex(.ConstraintName(i))
 								Key = ConstraintSetJctKey & CommonStrings.ToSTR(ConstraintSetIndex)
 								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, PipeIndex, True)
-								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(j), JctObj(JctIndex).NumberAndName(True, 1, False), 8, Nothing)
+								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 8, Nothing)
 								pn.Tag = nd
 							Next i
 						End If
