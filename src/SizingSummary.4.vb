@@ -69,23 +69,22 @@ Partial Friend Class SizingSummary
                     ' include-when-changed node.
                     If GlobalMod.PipeObj(ipipe).ZeroCostIfOptIsInitial = 0 Then
                         nd4 = nd1.Nodes.Add(GlobalMod.PipeObj(ipipe).NumberAndName(True, 1, False))
-                        ' The tag stores the position i, not ipipe, so whoever reads it must map
-                        ' back through PipeIndexes.
-                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, i, True)
+                        ' The tag stores the PipeObj index ipipe, which the diagram reads.
+                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ipipe, True)
                         nd4.Tag = dn4
                     Else
                         nd5 = nd2.Nodes.Add(GlobalMod.PipeObj(ipipe).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, i, True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ipipe, True)
                         nd5.Tag = dn5
                     End If
                 Case 2, 3
                     nd5 = nd3.Nodes.Add(GlobalMod.PipeObj(ipipe).NumberAndName(True, 1, False))
-                    dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, i, True)
+                    dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ipipe, True)
                     nd5.Tag = dn5
 
                 Case Else
                     nd5 = ndJunction.Nodes.Add(GlobalMod.PipeObj(ipipe).NumberAndName(True, 1, False))
-                    dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, i, True)
+                    dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ipipe, True)
                     nd5.Tag = dn5
 
             End Select
@@ -103,16 +102,16 @@ Partial Friend Class SizingSummary
                     '
                     Case GlobalMod.optlevelEnum.optlevelCostInObjective
                         nd4 = nd1.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        ' The tag stores the position ijunc, not ijct.
-                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CInt(ijunc), True)
+                        ' The tag stores the JctObj index ijct, not the position ijunc.
+                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CInt(ijct), True)
                         nd4.Tag = dn4
                     Case GlobalMod.optlevelEnum.optlevelCostReportOnly
                         nd5 = nd3.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CInt(ijunc), True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CInt(ijct), True)
                         nd5.Tag = dn5
                     Case GlobalMod.optlevelEnum.optlevelNone
                         nd5 = ndJunction.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CInt(ijunc), True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, CInt(ijct), True)
                         nd5.Tag = dn5
                     ' Unlike pipes, a junction whose flag is outside the three listed levels is
                     ' left out of the tree altogether.
@@ -125,15 +124,15 @@ Partial Friend Class SizingSummary
                     '
                     Case GlobalMod.optlevelEnum.optlevelCostInObjective
                         nd4 = nd1.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CInt(ijunc), True)
+                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CInt(ijct), True)
                         nd4.Tag = dn4
                     Case GlobalMod.optlevelEnum.optlevelCostReportOnly
                         nd5 = nd3.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CInt(ijunc), True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CInt(ijct), True)
                         nd5.Tag = dn5
                     Case GlobalMod.optlevelEnum.optlevelNone
                         nd5 = ndJunction.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CInt(ijunc), True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, CInt(ijct), True)
                         nd5.Tag = dn5
                     Case Else
                         ' do nothing
@@ -145,15 +144,15 @@ Partial Friend Class SizingSummary
                     '
                     Case GlobalMod.optlevelEnum.optlevelCostInObjective
                         nd4 = nd1.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CInt(ijunc), True)
+                        dn4 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CInt(ijct), True)
                         nd4.Tag = dn4
                     Case GlobalMod.optlevelEnum.optlevelCostReportOnly
                         nd5 = nd3.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CInt(ijunc), True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CInt(ijct), True)
                         nd5.Tag = dn5
                     Case GlobalMod.optlevelEnum.optlevelNone
                         nd5 = ndJunction.Nodes.Add(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
-                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CInt(ijunc), True)
+                        dn5 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, CInt(ijct), True)
                         nd5.Tag = dn5
                     Case Else
                         ' do nothing
@@ -311,8 +310,8 @@ Partial Friend Class SizingSummary
                     Dim nd2 As System.Windows.Forms.TreeNode
                     Dim dtjib As DiagramTreeNode
                     Dim ijib As Integer
-                    ' The tag holds the position ijunc, as in the size and cost tree.
-                    ijib = ijunc
+                    ' The tag holds the JctObj index ijct, as in the size and cost tree.
+                    ijib = ijct
                     nd2 = New System.Windows.Forms.TreeNode(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
                     dtjib = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, ijib, True)
                     nd2.Tag = dtjib
@@ -371,7 +370,7 @@ Partial Friend Class SizingSummary
                     Dim nd2 As System.Windows.Forms.TreeNode
                     Dim dtjib As DiagramTreeNode
                     Dim ijib As Integer
-                    ijib = ijunc
+                    ijib = ijct
                     nd2 = New System.Windows.Forms.TreeNode(GlobalMod.JctObj(ijct).NumberAndName(True, 1, False))
                     dtjib = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, ijib, True)
                     nd2.Tag = dtjib

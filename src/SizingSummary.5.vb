@@ -60,12 +60,12 @@ Partial Friend Class SizingSummary
 					' LinkData -1 marks a pipe that heads its own group. Any other value <= 0 puts
 					' the pipe under "Not In Group and Sized".
 					If .LinkData = -1 Then
-						nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeCommonSizeGroup, GetPipeCommonSizeGroupName(ParentPipeIndex), True)
-						PtrNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ParentPipeIndex, True)
+						nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeCommonSizeGroup, GetPipeCommonSizeGroupName(CurrentPipeIndex), True)
+						PtrNode = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CurrentPipeIndex, True)
 						Dim pn1 As TreeNode
 						' A head pipe with tag 12 gets group node "B12" and pipe node "D12". A
 						' pipe whose LinkData is 12 is later placed under "B12".
-						pn1 = CommonControls.AddNodeToTreeView(TVW_Links, CommonSizeGroupKey, GroupNodeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), GetPipeCommonSizeGroupName(ParentPipeIndex), 1, Nothing)
+						pn1 = CommonControls.AddNodeToTreeView(TVW_Links, CommonSizeGroupKey, GroupNodeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), GetPipeCommonSizeGroupName(CurrentPipeIndex), 1, Nothing)
 						pn1.Tag = nd
 						Dim pn2 As TreeNode
 						pn2 = CommonControls.AddNodeToTreeView(TVW_Links, GroupNodeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), GroupPipeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), .NumberAndName(True, 1, False), 0, Nothing)
@@ -79,7 +79,7 @@ Partial Friend Class SizingSummary
 							SizedNotInGroupNode = CommonControls.AddNodeToTreeView(TVW_Links, CommonSizeGroupKey, "NoCommonSizeGroup1", "", 1, Nothing)
 							SizedNotInGroupNode.Tag = PtrNode
 						End If
-						nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ParentPipeIndex, True)
+						nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CurrentPipeIndex, True)
 						CommonControls.AddNodeToTreeView(TVW_Links, "NoCommonSizeGroup1", PipeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), .NumberAndName(True, 1, False), 2, Nothing).Tag = nd
 					End If
 
@@ -91,7 +91,7 @@ Partial Friend Class SizingSummary
 						NotSizedNotInGroupNode = CommonControls.AddNodeToTreeView(TVW_Links, CommonSizeGroupKey, "NoCommonSizeGroup2", "", 1, Nothing)
 						NotSizedNotInGroupNode.Tag = PtrNode
 					End If
-					nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ParentPipeIndex, True)
+					nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CurrentPipeIndex, True)
 					CommonControls.AddNodeToTreeView(TVW_Links, "NoCommonSizeGroup2", PipeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), .NumberAndName(True, 1, False), 2, Nothing).Tag = nd
 
 				End If
@@ -173,7 +173,7 @@ Partial Friend Class SizingSummary
 							NodeKey = GroupPipeKey & CommonStrings.ToSTR(.LinkData)
 						End If
 						If CommonControls.FindTreeNodeByNameKey(TVW_Links, NodeKey) IsNot Nothing Then
-							nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, ParentPipeIndex, True)
+							nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, CurrentPipeIndex, True)
 							ParentNode = CommonControls.AddNodeToTreeView(TVW_Links, NodeKey, GroupPipeKey & CommonStrings.ToSTR(PipeTags(ParentPipeIndex)), .NumberAndName(True, 1, False) & " -- Dependent Design Link", 4, Nothing)
 							ParentNode.Tag = nd
 						Else
@@ -348,7 +348,7 @@ Partial Friend Class SizingSummary
 							For i = 1 To .NumConstraints
 								ConstraintSetIndex = PumpConstraints.GetConstraintSetIndex(.ConstraintName(i))
 								Key = ConstraintSetPumpKey & CommonStrings.ToSTR(ConstraintSetIndex)
-								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, PipeIndex, True)
+								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePump, JctIndex, True)
 								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 6, Nothing)
 								pn.Tag = nd
 							Next i
@@ -377,7 +377,7 @@ Partial Friend Class SizingSummary
 							For i = 1 To .NumConstraints
 								ConstraintSetIndex = Optimization.CVConstraints.GetConstraintSetIndex(.ConstraintName(i))
 								Key = ConstraintSetCVKey & CommonStrings.ToSTR(ConstraintSetIndex)
-								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, PipeIndex, True)
+								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeControlValve, JctIndex, True)
 								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 7, Nothing)
 								pn.Tag = nd
 							Next i
@@ -408,7 +408,7 @@ Partial Friend Class SizingSummary
 							For i = 1 To .NumConstraints
 								ConstraintSetIndex = JctConstraints.GetConstraintSetIndex(.ConstraintName(i))
 								Key = ConstraintSetJctKey & CommonStrings.ToSTR(ConstraintSetIndex)
-								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, PipeIndex, True)
+								nd = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeGeneralJunction, JctIndex, True)
 								pn = CommonControls.AddNodeToTreeView(TVW_Constraints, Key, Key & CommonStrings.ToSTR(JctIndex), JctObj(JctIndex).NumberAndName(True, 1, False), 8, Nothing)
 								pn.Tag = nd
 							Next i

@@ -93,7 +93,7 @@ Partial Friend Class SizingSummary
                         ' Pipes that are in a group are not added here. They arrive through the
                         ' group nodes attached above.
                         If GetPipeCommonSizeGroupName(PipeNumber) = "None" Then
-                            NodeData = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeIndex, False)
+                            NodeData = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypePipe, PipeNumber, False)
                             nodX = AddNodeToTreeView(TVW_RangeSets, "NoCommonSizeGroup" & CommonStrings.ToSTR(PipeSizeRangeNumber), RangeSetKey & CommonStrings.ToSTR(PipeNumber), PipeObj(PipeNumber).NumberAndName(True, 1, False), 2, Nothing)
                             nodX.Tag = NodeData
                         End If
