@@ -31,11 +31,19 @@ Public Class SkyfallPhysics
             JctItem = JctObj(J)
             ' Every link is taken off the junction's port and its port end cleared, so moving a
             ' junction no longer drags pipe ends with it and pipe points can be set freely.
+            Dim SrcLinks As New List(Of AFTDiagramPipe)
             For Each Link As AFTDiagramPipe In CType(JctItem.GoJunction, GoNode).SourceLinks
+                SrcLinks.Add(Link)
+            Next
+            For Each Link As AFTDiagramPipe In SrcLinks
                 JctItem.GoJunction.Port.RemoveLink(Link)
                 Link.ToPort = Nothing
             Next
+            Dim DestLinks As New List(Of AFTDiagramPipe)
             For Each Link As AFTDiagramPipe In CType(JctItem.GoJunction, GoNode).DestinationLinks
+                DestLinks.Add(Link)
+            Next
+            For Each Link As AFTDiagramPipe In DestLinks
                 JctItem.GoJunction.Port.RemoveLink(Link)
                 Link.FromPort = Nothing
             Next
@@ -331,7 +339,7 @@ Public Class SkyfallPhysics
             Dim Known3rd As Integer
             ' Batches run when numTicks is a multiple of 3 (ticks 3, 6, 9 ...).
             System.Math.DivRem(SkyfallRenderer.numTicks, 3, Known3rd)
-            If Known3rd = 0 Then
+            If Known3rd = 0 AndAlso Jcts.Count > 0 Then
                 Do While Not DeletesDone
                     ' The upper bound is exclusive, giving 0 to MaxJctIndex-1, the positions in
                     ' Jcts. A pick that lands on a hidden junction counts for nothing, and the
