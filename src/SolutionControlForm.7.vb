@@ -289,9 +289,8 @@ Partial Friend Class SolutionControlForm
             If e.Col = 2 Then
                 Select Case .RowData(e.Row)
                     Case grdAdvancedEnum.grdAdvResRelTol
-                        ' An empty entry passes without checks. A non-number or a value of 0 or
-                        ' below keeps the editor open through e.Cancel. No upper limit is checked
-                        ' here.
+                        ' An empty entry passes without checks. A non-number, a value of 0 or
+                        ' below, or a value above 1 keeps the editor open through e.Cancel.
                         If Not (String.IsNullOrEmpty(.EditText)) Then
                             If Not Single.TryParse(.EditText, sValue) Then
                                 sMsg = "Only real numbers are allowed for the tolerance. Please enter a new tolerance."
@@ -300,6 +299,11 @@ Partial Friend Class SolutionControlForm
                                 Return
                             ElseIf sValue <= 0 Then
                                 sMsg = "The tolerance must be greater than 0. Please enter a new tolerance."
+                                ShowMessage(sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+                                e.Cancel = True
+                                Return
+                            ElseIf sValue > 1 Then
+                                sMsg = "The tolerance must not be greater than 1. Please enter a new tolerance."
                                 ShowMessage(sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                                 e.Cancel = True
                                 Return
