@@ -795,13 +795,14 @@ Partial Module SolveMod
                                     Else
                                         Row = RowPumpIndex(j)
                                     End If
-                                    ' The inlet or outlet elevation read here is passed to
-                                    ' ConvertPressure as its fourth argument.
+                                    ' The inlet or outlet elevation read here is turned into the
+                                    ' ambient pressure passed to ConvertPressure as its fourth argument.
                                     If StnIndex = 1 Then
                                         Call GetJctIndexOrValueFromOutFile(Index, Row, JctInputData.OutputElevIn, TimeStep, OutputBool, CompIndex, ScaleFactor2)
                                     Else
                                         Call GetJctIndexOrValueFromOutFile(Index, Row, JctInputData.OutputElevOut, TimeStep, OutputBool, CompIndex, ScaleFactor2)
                                     End If
+                                    ScaleFactor2 = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, ScaleFactor2, 0)
                                 Else
                                     ScaleFactor2 = 0
                                 End If
