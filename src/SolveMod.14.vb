@@ -293,8 +293,12 @@ Partial Module SolveMod
                     ElseIf TimeStep = 0 Then
                         TempArray(I) = 0
                     ElseIf JctIndex > 0 Then
-                        If TempArray(I) > COMMON.GetSpecialOutputFlags(0, True) Then
+                        If JctValues Is Nothing Then
+                            TempArray(I) = COMMON.GetSpecialOutputFlags(3, False)
+                        ElseIf JctValues(JctIndex) > COMMON.GetSpecialOutputFlags(0, True) Then
                             TempArray(I) = ConvFactor * JctValues(JctIndex)
+                        Else
+                            TempArray(I) = JctValues(JctIndex)
                         End If
                     Else
                         If TransValue > COMMON.GetSpecialOutputFlags(0, True) Then
