@@ -347,7 +347,7 @@ Partial Module SolveMod
                         With JctObj(CurrentJct).JPump
                             ' Only PumpType 0 can show an impeller size. Every other pump type
                             ' shows the flag 3 text.
-                            If .PumpType <> 0 Then
+                            If .PumpType = 0 Then
                                 TempStrArray(PumpCnt) = GetSpecialOutputText(GetSpecialOutputFlags(3))
                                 ' Config numbers start at 1. The diameter is shown only when at
                                 ' least one config exists and one is selected. Each config can
@@ -397,7 +397,9 @@ Partial Module SolveMod
                     End If
                 Next PumpCnt
             Case pumpsumOutputEnum.pumpsumSteadyCurveType
-                TempStrArray(PumpCnt) = GetSpecialOutputTextNA
+                For PumpCnt = JObjCnt To JPCnt 'Loop though all/one pump in datass
+                    TempStrArray(PumpCnt) = GetSpecialOutputTextNA
+                Next PumpCnt
             Case Else
                 For PumpCnt = JObjCnt To JPCnt 'Loop though all/one pump in datass
                     TempStrArray(PumpCnt) = GetSpecialOutputTextNA()
