@@ -537,7 +537,7 @@ Partial Module SolveMod
                             Case eventEnum.eventVelocity
 
                             Case eventEnum.eventTimeDiff
-                                CurrentValue = CurrentTime
+                                CurrentValue = CurrentTime - JctObj(JctIndex).TimeLastEvent
                                 ThresholdValue = .EventValueSolver
                                 CurrentOperator = .EventOperator
 
@@ -594,6 +594,8 @@ Partial Module SolveMod
                         End Select
 
                     Catch exData As Exception
+                        ' A subcondition that cannot be read counts as not met.
+                        CurrentOperator = -1
                     End Try
 
                 End With
