@@ -273,10 +273,10 @@ Partial Module SolveMod
                 Else
                     Select Case ChempakProperty
                         Case Is < Values(2)
-                            Values(3) = Values(2)
+                            Values(1) = Values(2)
                             ChempakTempsArray(1) = ChempakTempsArray(2)
                         Case Is > Values(2)
-                            Values(1) = Values(2)
+                            Values(3) = Values(2)
                             ChempakTempsArray(3) = ChempakTempsArray(2)
                         Case Else
                             TrialTemp2 = TrialTemp1
@@ -448,6 +448,7 @@ Partial Module SolveMod
         ' so extend the search range up to the maximum temperature
         If Known > SecondValue = IncreasingStateType Then
 
+            FirstValue = SecondValue
             EvensOutTheTemps = MaxTemp
 
             SecondValue = Chempak.RENVEVIAGetChempakPropertyPT(KnownStateType, PKnown, EvensOutTheTemps, 0, FoundState, 0, True, 1)
@@ -516,6 +517,7 @@ Partial Module SolveMod
             If j > 9 Then
                 SolverError = SolverErrorEnum.CHEMPAK_TEMP_ITERATION_ERROR
                 XStream_ChempakTempFromP_Any = AutoDetectMultiplier
+                Exit Function
             End If
 
 
