@@ -155,13 +155,12 @@ Partial Module SolveMod
                     ObjectOrderArray(TotalValue) = 5 'Pipes losses (additional losses)
                     ObjectPosArray(TotalValue) = i 'Pipes
 
-                    If i > 1 Then 'check for change of pipe tag
+                    If ObjectOrderArray(TotalValue - 1) = 5 Then 'check for change of pipe tag
                         If MSPipeOutput.ObjTag(ObjectPosArray(TotalValue)) <> MSPipeOutput.ObjTag(ObjectPosArray(TotalValue - 1)) Then
                             DispGroupNum = DispGroupNum + 1 'increase disp group num
                         End If
                     Else
-                        ' When pipe 1 has losses, its losses row always opens a new group after
-                        ' the junctions.
+                        ' The first losses row always opens a new group after the junctions.
                         DispGroupNum = DispGroupNum + 1
                     End If
                     SubTotalArray(TotalValue) = DispGroupNum
