@@ -275,7 +275,7 @@ Partial Module SolveMod
                                            'Set the Units String 
                                            Units = .Units
                                            Select Case FORMMDI.AnalysisType
-                                               Case analysisTypeEnum.analysisTypeSteady
+                                               Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                                                    If ParamID >= 0 Then 'Added to avoid returning state
                                                        Call GetJctOutputVars(JctOutputParam, ParamID, Units, ROW_Renamed, True, -1, False, 3)
                                                    End If

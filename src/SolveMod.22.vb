@@ -107,7 +107,7 @@ Partial Module SolveMod
 									'Use the Units of the first group. Since the Design Alert constraint page requires all units to be the
 									'same for all groups, using subsequent group units would be an identical value.
 									Select Case FORMMDI.AnalysisType
-										Case analysisTypeEnum.analysisTypeSteady  'Steady State
+										Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH  'Steady State
 											' A steady run gives one value, so the current value
 											' and the run extremes are the same.
 											If ParamID >= 0 Then Call GetHexSumOutputVars(1, (New Integer() {0, JctID}), TmpDbl, ParamID, Units, 1, True, TimeStep, False)
