@@ -213,7 +213,7 @@ Partial Module SolveMod
                             If AlertParam And Not SetupDesAlert Then
                                 Units = AlertParamPtr.Units
                                 Select Case FORMMDI.AnalysisType
-                                    Case analysisTypeEnum.analysisTypeSteady
+                                    Case analysisTypeEnum.analysisTypeSteady, analysisTypeEnum.analysisTypeTransientWH
                                         If AlertParam >= 0 Then
                                             ' ValveParam is 1-based and holds one valve, whose
                                             ' signed entry is passed unchanged.
