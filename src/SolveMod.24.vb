@@ -496,6 +496,7 @@ Partial Module SolveMod
             .ShowData(0, 0, True)
         End With
         xf.ShowDialog()
+        xf.Dispose()
 
     End Sub
     ''' <summary>
