@@ -425,6 +425,7 @@ ShowTransientResults:
             Optimization.CheckLimitingPipeSizes(PipeIndexFromRow)
         End If
 
+        If SetupOutput Then
         GridTab = FORMOutput.TAB_PipeOutput
         GridTabPage = New WeltaRenPage
         GridTabPage.Name = "Database_Sources"
@@ -435,6 +436,7 @@ ShowTransientResults:
         FORMOutput.GRD_PipeDBSource.Dock = DockStyle.Fill
         GridTab.TabPages.Add(GridTabPage)
         GridTab = Nothing
+        End If
 
         Optimization.DisplayPipeDBSources(PipeIndexFromRow)
 
@@ -549,6 +551,8 @@ ShowTransientResults:
                                                         Else
                                                             TempArray(RowIndex) = COMMON.GetSpecialOutputFlags(3, False)
                                                         End If
+                                                    Else
+                                                        TempArray(RowIndex) = COMMON.GetSpecialOutputFlags(3, False)
                                                     End If
                                                 Else
                                                     TempArray(RowIndex) = TempArray(RowIndex) * Rg_Prop(ThisFluidIndex) / PipeObj(RowIndex).OutputRg(1)
