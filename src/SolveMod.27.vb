@@ -196,8 +196,8 @@ Partial Module SolveMod
                 Else
                     SetGridColAlignment(FORMOutput.GRD_PipeOptOutput, C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, i, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
                 End If
-                If PipeOutputParams(ColIndex(i)).UnitType >= 0 Then
-                    OutputUnitIndex = GetUnitIndex(PipeOutputParams(ColIndex(i)).UnitType, UnitsText(i))
+                If PipeOptOutputParams(ColIndex(i)).UnitType >= 0 Then
+                    OutputUnitIndex = GetUnitIndex(PipeOptOutputParams(ColIndex(i)).UnitType, UnitsText(i))
                 Else
                     OutputUnitIndex = -1
                 End If
