@@ -289,7 +289,7 @@ Partial Module SolveMod
                         TimeText = FORMOutput.CurrentTimeText(tstep, False)
                         ' The closed symbol is chosen per time step, because a junction can close
                         ' and reopen during the transient.
-                        CurFlag = GetSpecCondAndStatus(objtypesEnum.objtypeJct, JNum, 61, tstep)
+                        CurFlag = GetSpecCondAndStatus(objtypesEnum.objtypeJct, JctIndexFromTag(ClosedArray(JNum)), 61, tstep)
                         Dim ClosedSymbol As String
                         If CurFlag = SolverStatEnum.solverstatusJunctionManuallyClosed Or CurFlag = SolverStatEnum.solverstatusJunctionAutoClosed Then
                             ClosedSymbol = WorkspacePref.ClosedJctSymbol.ToString.Trim
@@ -434,7 +434,7 @@ Partial Module SolveMod
                         x = (CSng(.JSpray.RSpray) * PipeObj(BeginningPipeIndex).OutputFlowPipe ^ 2)
                     End If
                 End If
-            ElseIf .JctType = JunctionTypeEnum.jTypeChoking_Restriction And ((.SpecialCondition <> .SpecialCondition) = 0) Then
+            ElseIf .JctType = JunctionTypeEnum.jTypeChoking_Restriction And .SpecialCondition = SpecialConditionSolverEnum.speccondothCloseValve Then
                 x = GetSpecialOutputFlags(3, False)
             ElseIf .JctType = JunctionTypeEnum.jTypeChoking_Restriction And ((.NumberOfPipes > 1)) Then
                 'Valve with spill line is 'open' approaching 1
