@@ -444,7 +444,7 @@ Partial Module SolveMod
             ' 100000 gives 100000^0.05, about 1.78.
             If PipeObj(ipipe).Geometry = PipeGeo.flxCoil And mdot > PipeObj(ipipe).TransLaminar_MassFlow Then
                 ' f factor for coils without Newton correction
-                f_factor = f_factor * (mdot * PipeObj(ipipe).ReynoldsConstant * PipeObj(ipipe).Coil_D_Ratio ^ 2) ^ 0.05
+                f_factor = f_factor * (mdot / PipeObj(ipipe).ReynoldsConstant * PipeObj(ipipe).Coil_D_Ratio ^ 2) ^ 0.05
             End If
 
             ' The laminar branch has already applied the design factor and exited, so the factor
@@ -500,7 +500,7 @@ Partial Module SolveMod
             ' value. Example: Re_Crit = 100000 gives 0.184/10 = 0.0184, and 10000 gives 0.3164/10
             ' = 0.03164.
             If .RoughnessTypeSelect(diaChangeEnum.diaSolver) = FlxRoughnessEnum.flxClassicBlasius AndAlso UseAlternateSmoothFriction Then
-                If Re > 20000 Then
+                If Abs(Re) > 20000 Then
                     ' use constant for Re >20000
                     f_factor = .DesignFactor(diaChangeEnum.diaInput) * 0.184 / Re_Crit ^ 0.2
                 Else
