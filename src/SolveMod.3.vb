@@ -199,7 +199,7 @@ Partial Module SolveMod
         For j = 1 To NumGridRows
             ' Tags each row with its block number for the separator test below. With N = 3 the
             ' counter steps at rows 1, 4, 7 and so on, so rows 1-3 get 1 and rows 4-6 get 2.
-            If j Mod MSOutputNumScenarios = 1 Then GroupPtr += 1
+            If (j - 1) Mod MSOutputNumScenarios = 0 Then GroupPtr += 1
             objcategory(j) = GroupPtr
         Next j
 
