@@ -155,7 +155,7 @@ Partial Module SolveMod
                         ' K is rebuilt from the stagnation pressure drop between the pipe end and
                         ' the junction, using the density and area at that pipe end.
                         FlowVariable = 9266.124261289926 * (PipeObj(EndPointIndex).OutputPressureStag(K) - _
-                                       JctObj(JctIndex).OutputPressureStag) * SOLVMOD2.DensityStaticInPipe(EndPointIndex, 2, -1.0E+20) _
+                                       JctObj(JctIndex).OutputPressureStag) * SOLVMOD2.DensityStaticInPipe(EndPointIndex, K, -1.0E+20) _
                                        * PipeObj(EndPointIndex).Area(GlobalMod.diaChangeEnum.diaSolver) ^ 2 / PipeObj(EndPointIndex).OutputFlowPipe ^ 2
                     Else
                         FlowVariable = 0.0!
@@ -364,6 +364,7 @@ Partial Module SolveMod
                         End If
                         ' The pressure drop becomes K as 2·DP·rho·A²/(pCon·mdot²). With zero flow
                         ' that would divide by zero, so G is used instead.
+                        EndPoint = FindPipeEndpoint(PipeIndex, JctIndex)
                         If mdot <> 0.0# Then
                             KSaved = CSng(2.0! * XYInterp / pCon * SOLVMOD2.DensityStaticInPipe(PipeIndex, EndPoint, mdot) * (PipeAreaForLoss ^ 2) / (mdot ^ 2))  '092410 246 line fix
                         Else
