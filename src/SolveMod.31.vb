@@ -43,6 +43,12 @@ Partial Module SolveMod
         'Get the flows and directions out of the pipes at this joint
         If TimeStep < 0 Then
             FullFlow = Math.Abs(PipeObj(PipeIndex).OutputFlowPipe)
+            If TransientFlow Then
+                ReDim PipeFlowArray(0 To MaxPipeIndex)
+                For i = 1 To 3
+                    PipeFlowArray(JctObj(JctIndex).PipeIndex(i)) = PipeObj(JctObj(JctIndex).PipeIndex(i)).OutputFlowPipe
+                Next
+            End If
         Else
             ' For a time step, flows come from the transient output table for that step rather
             ' than from the solver legs.
