@@ -840,7 +840,7 @@ Partial Module SolveMod
                             If JctObj(JctIndex).CdASolver(True) = 0.0 Then
                                 TempArray(i) = GetSpecialOutputFlags(3, False)
                             ElseIf TempSound = 0 Then
-                                TempArray(i) = DensityStaticInPipe(PipeIndex, 2, -1.0E+20)
+                                TempArray(i) = UnitConvert * DensityStaticInPipe(PipeIndex, 2, -1.0E+20)
                             ElseIf JctObj(JctIndex).JctEqnNumber > 0 Then
                                 TempTStatic = JctObj(JctIndex).OutputTemperatureStatic
                                 TempReynolds = TempSound * a_calc(TempTStatic, Dummy, PipeObj(PipeIndex).OutputGamma(2), PipeObj(PipeIndex).OutputRg(2))
