@@ -2244,7 +2244,7 @@ Partial Module SolveMod
                             If .OutputFlowPipe <> 0.0# Then
                                 ' Residence time is length over a velocity from Avg_D, e.g. 300 ft
                                 ' at 30 ft/s gives 10 s. A pipe with no flow shows 0.
-                                TempArray(Count) = Factor * (.LengthTotalFeet / Avg_D(VelocityInPipe(Count2, 0), VelocityInPipe(Count2, 1)))
+                                TempArray(Count) = Factor * (.LengthTotalFeet / Avg_D(VelocityInPipe(Count2, 1), VelocityInPipe(Count2, 2)))
                             Else
                                 TempArray(Count) = 0.0#
                             End If

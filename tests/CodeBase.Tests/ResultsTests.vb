@@ -31,6 +31,23 @@ Public Class ResultsTests
         SolverTests.NewModel()
     End Sub
 
+    ' The pipe output's residence time (parameter 128, in seconds) is the pipe's length over the mean
+    ' of its inlet and outlet velocities; the air speeds up along the pipe, so the two differ.
+    <Fact>
+    Public Sub ResidenceTimeUsesInletAndOutletVelocity()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("ResidenceTests.aro")
+
+        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+        Dim Values(1) As Double
+        GetPipeOutputVars(Values, 128, "seconds", 1, False, False)
+        Dim MeanVelocity As Double = (VelocityInPipe(1, 1) + VelocityInPipe(1, 2)) / 2
+        Assert.True(Math.Abs(Values(1) * MeanVelocity / PipeObj(1).LengthTotalFeet - 1) < 0.0001, "the residence time is not length over the mean velocity: " & Values(1) & " s for " & PipeObj(1).LengthTotalFeet & " ft at " & MeanVelocity & " ft/s")
+
+        SolverTests.NewModel()
+    End Sub
+
     <Fact>
     Public Sub SavedResultsShowWhenTheModelOpens()
         TestProgram.SetUpProgram()
