@@ -303,8 +303,8 @@ Partial Module SolveMod
 					'******************** GENERAL PUMP LINKAGE
 					If PumpCtrlState(JctIndex) >= 5 Then
 						' Only pumps with control state 5 or above link their pressure to a leg.
-						' Both branches require the leg to hold pipe 2.
-						If LegIndex = PipeObj(.PipeIndex(2)).PipeInWhichLeg Then
+						' The leg must hold pipe 1 or pipe 2. Each branch then checks its own pipe.
+						If LegIndex = PipeObj(.PipeIndex(2)).PipeInWhichLeg Or LegIndex = PipeObj(.PipeIndex(1)).PipeInWhichLeg Then
 							If JctIsControlDischargePressurePump(JctIndex) Then
 								If LegIndex = PipeObj(.PipeIndex(2)).PipeInWhichLeg Then
 									LegIsSet = True
