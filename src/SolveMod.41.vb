@@ -354,7 +354,7 @@ Partial Module SolveMod
         End If
         Dim Msg, Ext As String
         If COMPDATA.OutputData.OutputToFile = 1 Then
-            If Not String.IsNullOrEmpty(OutputFilePathName) Then
+            If String.IsNullOrEmpty(OutputFilePathName) Then
                 Ext = "dat"
                 OutputFilePathName = OUTPUT.CreateDefaultOutfileName(Ext)
             End If
