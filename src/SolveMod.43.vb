@@ -30,6 +30,7 @@ Partial Module SolveMod
 
         ' Start Batch Mode
         BatchMode = True
+        SaveCursor = System.Windows.Forms.Cursor.Current
         ' ************************************************
         ReDim BatchErrorArray(1)
         NumBatchErrorArray = 0
