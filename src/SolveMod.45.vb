@@ -484,15 +484,14 @@ Partial Module SolveMod
 
         DetermineLegsNew(InputOnly, LocalObjTypes)
 
-        ' With no legs, the routine exits before the current selection is cleared.
-        If NumSolverLegObjs = 0 Then Exit Sub
-
-
         If OutputData.IsThereOutput = -1 Then
             For JJct = 1 To MaxJctIndex
                 JctObj(JJct).PutJctState(OldJctOnOff(JJct))
             Next
         End If
+
+        ' With no legs, the routine exits before the current selection is cleared.
+        If NumSolverLegObjs = 0 Then Exit Sub
 
         ' The diagram selection and object flags are cleared. SelectedObjs still holds the picks
         ' used below to reselect whole legs.
