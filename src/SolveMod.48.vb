@@ -300,14 +300,16 @@ Partial Module SolveMod
                 Case JunctionType.Orifice 'Orifice
                     With JctObj(JctTypeLoop).JOrifice
 
-                        ' For an exit orifice, back pressure and back temperature are both applied
-                        ' only when heat transfer is modeled and the caller allows setting
-                        ' pressure and temperature.
-                        If (IsHeatTransferModeled() And Is_Exit_Type(JctTypeLoop) And SetPressureTemperature) Then 'Junction is either a terminal or tank junction
+                        ' For an exit orifice, back pressure is applied when the caller allows
+                        ' setting pressure and temperature, and back temperature only when heat
+                        ' transfer is also modeled.
+                        If (Is_Exit_Type(JctTypeLoop) And SetPressureTemperature) Then 'Junction is either a terminal or tank junction
                             JctObj(JctTypeLoop).OutputPressureStag = ConvertPressure(.BackPressure, .BackPressureUnits, "psia", -1.0!)
                             JctObj(JctTypeLoop).OutputPressureStatic = JctObj(JctTypeLoop).OutputPressureStag
-                            JctObj(JctTypeLoop).OutputTemperatureStag = ConvertTemperature(.BackTemperature, .BackTemperatureUnits, "")
-                            JctObj(JctTypeLoop).OutputTemperatureStag = TemperatureLimit(JctObj(JctTypeLoop).OutputTemperatureStag)
+                            If IsHeatTransferModeled() Then
+                                JctObj(JctTypeLoop).OutputTemperatureStag = ConvertTemperature(.BackTemperature, .BackTemperatureUnits, "")
+                                JctObj(JctTypeLoop).OutputTemperatureStag = TemperatureLimit(JctObj(JctTypeLoop).OutputTemperatureStag)
+                            End If
                         End If
 
                     End With
