@@ -432,6 +432,7 @@ Partial Friend Module SolveMod
                             Call ReCalcFlowGroups(CLegObject.leggroupEnum.leggroupOutflow, CLegObject.leggroupEnum.leggroupOutflow, GroupsChanged)
                         End If
                         If COMPDATA.SolutionData.ConcentrationBalance Then
+                            NumConcentrationLoopIterations = NumConcentrationLoopIterations + 1
                             TotalCIterations = TotalCIterations + 1
                             If RunSolverFlag <> runsolverEnum.runsolverGraph Then
                                 Call UpdateConcentrations(ConcentrationsBalanced, NumPressureLoopIterations, NumEnergyLoopIterations, NumConcentrationLoopIterations, NumFlowLoopIterations, True, False)
@@ -492,10 +493,10 @@ Partial Friend Module SolveMod
                 COMPDATA.SolutionData.SolutionMethod = ActualMethodSelected
                 ActualMethodSelected = -1
                 If GlobalMod.FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNone Then
-                    If Optimization.OptimizationData.OptimizeLevel <= 2 And RunSolverFlag <> runsolverEnum.runsolverGraph Then
+                    If Not GlobalMod.FORMMDI.gscAccess = gscAccessEnum.gscAccessUse And RunSolverFlag <> runsolverEnum.runsolverGraph Then
                         AddMessageToIterateForm("Model converged using Lumped Adiabatic method")
                     End If
-                ElseIf Not GlobalMod.FORMMDI.gscAccess = gscAccessEnum.gscAccessUse And RunSolverFlag <> runsolverEnum.runsolverGraph Then
+                ElseIf Optimization.OptimizationData.OptimizeLevel <= 2 And RunSolverFlag <> runsolverEnum.runsolverGraph Then
                     AddMessageToIterateForm("Model converged using Lumped Adiabatic method")
                 End If
                 ClearChokeUniqueLegs()
@@ -616,7 +617,7 @@ Partial Friend Module SolveMod
         '*** If > maxIteration then had a convergence problem,
         '*** In this case, it's not useful to process results,
         '*** tell the user
-        If NumFlowLoopIterations >= maxIter Then
+        If NumFlowLoopIterations > maxIter Then
             If RunSolverFlag = runsolverEnum.runsolverGraph Or _
             (GlobalMod.FORMMDI.gscAccess = gscAccessEnum.gscAccessUse And TotalOptimizationCalls > 0) _
             Or CurrentOptimizationStatus >= 1 Then

@@ -29,6 +29,32 @@ Public Class SolverTests
         NewModel()
     End Sub
 
+    ' A run that converges on the last flow iteration the Solution Control allows is converged: with
+    ' the limit set to the iterations the two tanks model needs, the run ends with no error and the
+    ' same flow.
+    <Fact>
+    Public Sub RunConvergingOnTheLastAllowedIterationHasNoError()
+        TestProgram.SetUpProgram()
+        BuildTwoTanksModel()
+        RunAsBatch("SolverTests.aro")
+        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+        Dim Needed As Integer = TotalFlowIterations
+        Dim Flow As Double = PipeObj(1).OutputFlowPipe
+        Dim Limit As Integer = SolutionData.MaxIterations
+        NewModel()
+
+        BuildTwoTanksModel()
+        SolutionData.MaxIterations = Needed
+        Try
+            RunAsBatch("SolverTests.aro")
+            Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+            Assert.Equal(Flow, PipeObj(1).OutputFlowPipe, 6)
+        Finally
+            SolutionData.MaxIterations = Limit
+            NewModel()
+        End Try
+    End Sub
+
     ' The model: two tanks (50 and 20 psia) joined by one pipe, placed and connected as on the
     ' workspace, with air.
     Friend Shared Sub BuildTwoTanksModel()
