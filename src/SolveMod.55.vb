@@ -280,8 +280,9 @@ Partial Module SolveMod
                         Exit Function
                     Else
                         Dim PipeK As Integer = PipeC
-                        EndPoint = FindPipeEndpoint(PipeK, JctIndex)
-                        Dim VelK As Single = FlowPipeTee(3) / PipeObj(PipeK).Area(diaChangeEnum.diaSolverReduced) / DensityStaticInPipe(PipeK, EndPoint, FlowPipeTee(3))
+                        EndPointK = FindPipeEndpoint(PipeK, JctIndex)
+                        Dim VelK As Single = FlowPipeTee(3) / PipeObj(PipeK).Area(diaChangeEnum.diaSolverReduced) / DensityStaticInPipe(PipeK, EndPointK, FlowPipeTee(3))
+                        EndPoint = FindPipeEndpoint(PipeIndex, JctIndex)
                         Dim DensityRatio As Single
                         If PipeIndex = PipeA Then
                             If FlowPipeTee(1) < MinFlow * FlowPipeTee(3) Then
