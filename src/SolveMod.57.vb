@@ -20,6 +20,7 @@ Partial Friend Module SolveMod
     Dim PipeIndex As Integer
     Dim PipeNumber As Integer
     Dim JctIndex As Integer
+    Dim PipeVisited() As Boolean
 
     SumPipeList = New CJctPump.PDAccHeadItem
     ' Sized to MaxPipeIndex so any pipe index along the path can be read.
@@ -27,6 +28,7 @@ Partial Friend Module SolveMod
 
     For PumpIndex = 1 To COMPDATA.NumberOfComponentTypes(JctTypeEnum.PumpType)
       PipeToSum = 0
+      ReDim PipeVisited(MaxPipeIndex)
       With JctPump(PumpIndex).JPump
         JctPump(PumpIndex).JPump.PDAccHeadPipeList.Clear()
         Try
@@ -35,6 +37,7 @@ Partial Friend Module SolveMod
             .OutputAccHeadTotal = 0
             'Find Upstream pipe
             PipeIndex = JctPump(PumpIndex).GetUpstreamPipeIndex
+            PipeVisited(PipeIndex) = True
             PipeNumber = PipeObj(PipeIndex).Number
             Call GetPipeOutputVars(PumpFlownt, 7, "feet/sec", PipeIndex, False, True, -1, False, 3)
 
@@ -66,6 +69,7 @@ Partial Friend Module SolveMod
                       If CommonNumbers.Sign(JctObj(JctIndex).PipeNumber(i) * PumpFlownt(JctObj(JctIndex).PipeIndex(i)), True) > 0 Then
                         potentialPipe = potentialPipe + 1
                         potentialJct = JctObj(JctIndex).PipeIndex(i)
+                        PathDirectionMatch = JctObj(JctIndex).PipeNumber(i) > 0
                       End If
                     End If
                   End If
@@ -88,6 +92,8 @@ Partial Friend Module SolveMod
 
               Else
                 'just find the next pipe...
+                nextPipeIndex = PipeIndex
+                nextPipeNumber = PipeNumber
                 For i = 1 To JctObj(JctIndex).NumberOfPipes
                   If JctObj(JctIndex).PipeIndex(i) <> PipeIndex Then
                     nextPipeIndex = JctObj(JctIndex).PipeIndex(i)
@@ -104,6 +110,15 @@ Partial Friend Module SolveMod
                 PipeIndex = nextPipeIndex
                 PipeNumber = nextPipeNumber
               End If
+              If PipeVisited(PipeIndex) Then
+                PipeToSum = PipeToSum + 1
+                SumPipeList.PipeTag = -3
+                SumPipeList.PDAccHead = JctIndex
+                .PDAccHeadPipeList.Add(PipeToSum, SumPipeList)
+                .OutputAccHeadTotal = COMMON.GetSpecialOutputFlags(4, False)
+                Exit Do
+              End If
+              PipeVisited(PipeIndex) = True
               Call GetPipeOutputVars(PumpFlownt, 7, "feet/sec", PipeIndex, False, True, -1, False, 3)
 
               OutputAccHeadPipe = CSng(PipeObj(PipeIndex).LengthTotalFeet * Math.Abs(PumpFlownt(PipeIndex)) * .PDAccHead_SpeedRPM * .PDAccHead_C / .PDAccHead_K / 32.17404)
