@@ -91,7 +91,7 @@ Partial Module SolveMod
                             ' Only the row of the current scenario is recorded in OutputGridRow.
                             ' Rows for the other compared scenarios are not linked back to the
                             ' pipe.
-                            If MSOutputScenarioIndex(ScenIndex) = ScenarioMgr.CurrentNumber Then
+                            If SNIndex > 0 AndAlso MSOutputScenarioIndex(ScenIndex) = ScenarioMgr.CurrentNumber Then
                                 If LocalGridType = COMPDATA.objtypesEnum.objtypePipe Then PipeObj(PI).OutputGridRow = LocalOutGridObj.NumItems
                             End If
                         Next ScenIndex
@@ -130,7 +130,7 @@ NextPipe:
                                 End If
                                 LocalOutGridObj.AddGridItem(SNIndex, JctIndex, (JctObj(JctIndex).Number), MSOutputScenarioIndex(ScenIndex), ScenIndex, LabelStr)
                             End If
-                            If MSOutputScenarioIndex(ScenIndex) = ScenarioMgr.CurrentNumber Then
+                            If SNIndex > 0 AndAlso MSOutputScenarioIndex(ScenIndex) = ScenarioMgr.CurrentNumber Then
                                 If LocalGridType = COMPDATA.objtypesEnum.objtypeJct Then JctObj(JctIndex).OutputGridRow = LocalOutGridObj.NumItems
                             End If
                         Next ScenIndex
@@ -312,7 +312,7 @@ NextJct:
                                 LabelStr = Format(.Number, "###0") & " " & CommonStrings.AddBrackets("P" & CommonStrings.ToSTR(System.Math.Abs(.PipeNumber(3))), False)
                                 ' The second row's record is read from the index right after the
                                 ' first one in the transfer file.
-                                TransIndex = TransIndex + 1
+                                If TransIndex > 0 Then TransIndex = TransIndex + 1
                                 ' The second row of a check valve is keyed by the negated junction
                                 ' index and negated number, so the two rows of one valve get
                                 ' different keys while both still carry the positive JctIndex.
@@ -349,7 +349,7 @@ NextJct:
                                         Else
                                             LabelStr &= ScenarioMgr.Scenario(MSOutputScenarioIndex(ScenIndex)).FullPath
                                         End If
-                                        TransIndex = TransIndex + 1
+                                        If TransIndex > 0 Then TransIndex = TransIndex + 1
                                         ' In multi-scenario mode, the second row of a check valve
                                         ' is keyed by the negated scenario index (-SNIndex) and
                                         ' carries TransIndex + 1, the same pattern used in the
