@@ -67,10 +67,10 @@ Partial Module SolveMod
 							TagPipeOrJct = BuildString.Substring(0, TagIndex)
 							BuildString = BuildString.Substring(TagIndex)
 						End If
-						' A tag is appended only when its text is not already found anywhere in
+						' A tag is appended only when it is not already present as a whole tag in
 						' ClosedByTag. Changed is only ever set to -1 (True) here and is never
 						' cleared.
-						If ClosedByTag.IndexOf(TagPipeOrJct) = -1 Then
+						If (ClosedByTag & "J").IndexOf(TagPipeOrJct & "J") = -1 And (ClosedByTag & "J").IndexOf(TagPipeOrJct & "P") = -1 Then
 							ClosedByTag = ClosedByTag & TagPipeOrJct
 							Changed = -1
 						End If
