@@ -344,13 +344,13 @@ Partial Module SolveMod
                 'Junctions at ends of each leg can be in other legs - these are handled here
                 If JctObj(JctInd).NumLegsAtJct >= JctObj(JctInd).NumberOfPipes Then
                     If JctObj(JctInd).NumLegsAtJct > 1 Then
-                        ' Stays -1 unless this leg is not closed and another leg meets at the
+                        ' Stays -1 unless another leg that is not closed meets at the
                         ' junction; in that case the junction is left at status 0.
                         NumOpenLegsAtJct = -1
                         For PipeCount = 1 To JctObj(JctInd).NumLegsAtJct
                             LegNumber = JctObj(JctInd).LegsAtJct(PipeCount)
 
-                            If LegInd <> LegNumber And SolverLegObj(LegInd).LegType <> CLegObject.legtypeEnum.legtypeClosed Then
+                            If LegInd <> LegNumber And SolverLegObj(LegNumber).LegType <> CLegObject.legtypeEnum.legtypeClosed Then
                                 NumOpenLegsAtJct = 0
                                 Exit For
                             End If
