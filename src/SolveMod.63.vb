@@ -33,6 +33,9 @@ Partial Module SolveMod
 			' cannot produce a message here.
 			VarVOK = False
 			VarVHI = False
+			CFactor = 0
+			MinValue = 0
+			MaxValue = 0
 			Jct = JctObj(JctInd)
 			' A non-empty JctClosedBy marks the junction as closed, so it is skipped without a
 			' message.
