@@ -167,6 +167,7 @@ Partial Module SolveMod
                     .RowData(j) = MSHexSumOutput.CurrentScenarioObjIndex(j)
                 Next j
 
+                ObjID = 0
                 'Alternate the grid background color by comp
                 For j = 1 To NumItems
 
