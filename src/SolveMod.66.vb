@@ -233,7 +233,7 @@ Partial Module SolveMod
                     End If
                 End If
                 If Not NearRealNumbers(MinPipeInletPress, h2, 0.99999) Then
-                    If h2 < MinPipeInletPress Then
+                    If h2 < MinPipeInletPress AndAlso h2 > GetSpecialOutputFlags(0) Then
                         MinPipeInletPress = h2
                         MinPipe = PipeObj(Pipe).Number
                         MinEnd = 3
