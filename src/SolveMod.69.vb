@@ -452,11 +452,6 @@ Partial Module SolveMod
                                         ' error is pending.
                                         If LRhoAtJct > 0 And SolverError = SolverErrorEnum.NO_ERRORS Then
                                             .RSpray = 1 / (2 * Math.Pow(LcDa, 2) * LRhoAtJct * 32.17404 / 0.0069444438888889)
-
-                                            If JctObj(I).JctEqnNumber > 0 Then
-                                                ' adjustable with Kc source
-                                                .RSpray = JctObj(I).DesignFactor * .RSpray
-                                            End If
                                         Else
                                             .RSpray = 1
                                             ' Only a STMCALC_ERROR raised during the density
@@ -523,7 +518,7 @@ Partial Module SolveMod
                                     End If
                                     JctConstant(I, 0) = K_From_Cv_Or_Kv_Arrow(I, PipeObj(JctPipeIndex).OutputFlowPipe, -1, -1)
                                     If .SpecialLossType <> 0 Then
-                                        JctConstant(JoNum, 0) = 0
+                                        JctConstant(I, 0) = 0
                                     End If
                                 Case LOSSTYPEENUM.CV_LOSS
                                     If JctObj(I).PipeIndexSigned(1) > 0 Then
@@ -533,7 +528,7 @@ Partial Module SolveMod
                                     End If
                                     JctConstant(I, 0) = K_From_Cv_Or_Kv_Arrow(I, PipeObj(JctPipeIndex).OutputFlowPipe, -1, -1)
                                     If .SpecialLossType <> 0 Then
-                                        JctConstant(JoNum, 0) = 0
+                                        JctConstant(I, 0) = 0
                                     End If
                                 Case LOSSTYPEENUM.KC_LOSS_SOURCE
                                     ' Handbook valves use the solver-diameter loss; any other
