@@ -686,7 +686,7 @@ Partial Module SolveMod
 
         With FORMOutput.LST_GeneralWarnings     'for the web, set a list box pointer outside of all loops
 
-            FirstWarning = True
+            FirstWarning = False
 
             For i = 1 To MaxJctIndex
 
