@@ -107,12 +107,12 @@ Partial Module SolveMod
                      ' Zero flow falls to the reverse-flow branch, because the test is strictly
                      ' greater than zero.
                      If PipeObj(PipeIndexDS).OutputFlowPipe > 0 Then
-                        ' With forward flow, a PSV regains control once the downstream pressure
-                        ' reaches the set pressure, and a PRV once the upstream pressure drops to
+                        ' With forward flow, a PSV regains control once the upstream pressure
+                        ' reaches the set pressure, and a PRV once the downstream pressure drops to
                         ' it.
-                        If Valve.ValveType = CJctControlValve.valvetypeEnum.valvetypePSV And PrDownstream >= PrSet Then
+                        If Valve.ValveType = CJctControlValve.valvetypeEnum.valvetypePSV And PrUpstream >= PrSet Then
                            ControlValveXTSRegainControl = True
-                        ElseIf Valve.ValveType = CJctControlValve.valvetypeEnum.valvetypePRV And PrUpstream <= PrSet Then
+                        ElseIf Valve.ValveType = CJctControlValve.valvetypeEnum.valvetypePRV And PrDownstream <= PrSet Then
                            ControlValveXTSRegainControl = True
                         End If
                      Else
@@ -437,7 +437,7 @@ NextJct:
 
 
 
-      ListOutputHeaderWritten = True
+      ListOutputHeaderWritten = False
       For RowIndex = 1 To MaxJctIndex
          ' Rows are mapped to junction indices, so warnings appear in row order rather than index
          ' order.
@@ -445,7 +445,7 @@ NextJct:
          If JctObj(JctIndex).JctType = CJctCommon.jcttypeEnum.jcttypeCONTROLVALVE Then
             Valid = True
             If JctObj(JctIndex).ModelStatus = CJctCommon.modelStatusEnum.STATUS_ALONEADDED Or JctObj(JctIndex).ModelStatus = CJctCommon.modelStatusEnum.STATUS_ALONEDELETED Then
-               Exit For
+               Continue For
             End If
 
             Select Case FORMMDI.AnalysisType
@@ -489,7 +489,7 @@ NextJct:
                   ElseIf (MinOpenPercent < 0.0) And (MinOpenPercent > GetSpecialOutputFlags(0, True)) Then       'This skips over -999999 values that appear if the valve is closed
                      Valid = False
                      ValveXTSTime = MinXTSTime
-                     ValveOpenPercent = CSng(MinOpenPercent)
+                     ValveOpenPercent = CSng(MinOpenPercent * AutoDetectMultiplier)
                   End If
             End Select
 
