@@ -384,7 +384,7 @@ Public Overrides Sub SetPoint(i As Integer, p As PointF)
     End If
     If FORMWorkspace.DiagramWS.Selection.Count = 1 And FORMWorkspace.DiagramWS.Selection.Contains(Me.Parent) Then
       If TypeOf FORMWorkspace.DiagramWS.Tool Is GoToolResizing Then
-        If i > 0 And i < Me.PointsCount Then
+        If i > 0 And i < Me.PointsCount - 1 Then
           Try
             p1 = GetPoint(i - 1)
             p2 = GetPoint(i + 1)
