@@ -70,8 +70,8 @@ Partial Friend Class PrintSpecialForm
         ' Set before PrintSetup so the wait cursor shows while printing runs.
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-		PrintSetup()
 		ActionClose = True
+		PrintSetup()
 		Me.Close()
 	End Sub
 
@@ -83,8 +83,8 @@ Partial Friend Class PrintSpecialForm
             Exit Sub
         End If
 
-        PrintSetup()
         ActionClose = True
+        PrintSetup()
         Me.Close()
     End Sub
 	

@@ -740,7 +740,6 @@ Class SelectedObjsCls
                                COMPDATA.AnnotationMgr(iAnnot).GoAnnotation.Location,    ' NewLocation
                                AnnotationResize(iAnnot).Item3,           ' OrigSize
                                CType(COMPDATA.AnnotationMgr(iAnnot).GoAnnotation, Northwoods.Go.GoObject).Size)       ' NewSize
-                ResizeOffsets.Add(AnnotationResize(iAnnot))
             Next
 
             AddAnnotationResizeToUndoMgr()
