@@ -314,7 +314,6 @@ Partial Class GraphForm
         Try
             If GraphGraphset.GraphType = GraphDataForm.formusageEnum.formusagePFA Then 'draw user markers for PFAManager
                 If Not COMPDATA.ScenarioMgr.ActiveScenario.ScenarioTypeFlag = 1 Then
-                    Dim fntMarkers As New Font(Me.Font.FontFamily.Name, 8)
                     For Each PRec As SeriesAndPointIndex In PFARecords
                         Dim DiaOld As SwiftPlotDiagram = GRA_Data.Diagram
                         ' Series and PointIndex must be valid for the chart. A bad index throws
@@ -357,7 +356,6 @@ Partial Class GraphForm
                             End If
                         End If
                     Next
-                    fntMarkers.Dispose()
                 End If
             End If
         Catch ex As Exception
@@ -368,7 +366,6 @@ Partial Class GraphForm
             If GraphGraphset.GraphType = GraphDataForm.formusageEnum.formusagePumpSystemCurve Or GraphGraphset.GraphType = GraphDataForm.formusageEnum.formusageSystemCurves Then
 
                 'draw user markers for MSTarPointsManager, SysCurvesManagerPSC
-                Dim fntMarkers As New Font(Me.Font.FontFamily.Name, 8)
                 ' These crosses are 8 by 8 in the series colour and are never moved on overlap,
                 ' but they are still recorded with their record.
                 For Each PRec In PFARecords
@@ -399,12 +396,10 @@ Partial Class GraphForm
                             newRect.point = PRec
                             JCTrects.Add(newRect)
 
-                            Dim solidbrush1 As New SolidBrush(GRA_Data.Series(PRec.Series).View.Color)
                             Dim pen1 As New Pen(GRA_Data.Series(PRec.Series).View.Color, 2)
                             ' The two diagonals of the square form the cross.
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Bottom, textRect.Right, textRect.Top)
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Y, textRect.Right, textRect.Bottom)
-                            solidbrush1.Dispose()
                             pen1.Dispose()
 
                         End If
@@ -431,17 +426,14 @@ Partial Class GraphForm
                             newRect.point = PRec
                             JCTrects.Add(newRect)
 
-                            Dim solidbrush1 As New SolidBrush(GRA_Data.Series(PRec.Series).View.Color)
                             Dim pen1 As New Pen(GRA_Data.Series(PRec.Series).View.Color, 2)
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Bottom, textRect.Right, textRect.Top)
                             e.Graphics.DrawLine(pen1, textRect.X, textRect.Y, textRect.Right, textRect.Bottom)
-                            solidbrush1.Dispose()
                             pen1.Dispose()
 
                         End If
                     End If
                 Next
-                fntMarkers.Dispose()
 
             End If
         Catch ex As Exception

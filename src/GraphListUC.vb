@@ -1060,7 +1060,6 @@ Partial Friend Class GraphListUC
                 PrintPageConfigs(4) = pToPrint.AFTPageConfiguration.Clone
                 pToPrint.Print()
             Catch ex As Exception
-                hShowdlg.Dispose()
                 ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
             End Try
             hShowdlg.Dispose()

@@ -257,6 +257,7 @@ ErrHandler:
                                 Case 4 'Efficiency
                                     FormImageCtrl.Image = My.Resources.eqXY_EFF_Q
                                 Case 5 'Single phase required flow
+                                    FormImageCtrl.Image = My.Resources.eqQR_Q
                                 Case 6 'Single phase required head
                                     FormImageCtrl.Image = My.Resources.eqQR_Q
                                 Case 8 'Pressure
@@ -278,6 +279,7 @@ ErrHandler:
                                 Case 4 'Efficiency
                                     FormImageCtrl.Image = My.Resources.eqXY_EFF_M
                                 Case 5 'Single phase required flow
+                                    FormImageCtrl.Image = My.Resources.eqQR_M
                                 Case 6 'Single phase required head
                                     FormImageCtrl.Image = My.Resources.eqQR_M
                                 Case 8 'Pressure

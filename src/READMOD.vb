@@ -1152,7 +1152,7 @@ Module READMOD
         If NewEOF(FileNum) Then
             Return ("*$*EOF")       'end of file
         Else
-            WholeLine = If(NewLineInput(FileNum), "")
+            WholeLine = NewLineInput(FileNum)
             ' A heading line is consumed and only the marker is returned. The '[' must be the
             ' first character, because trimming happens only afterwards.
             If WholeLine.Length > 0 AndAlso WholeLine.Substring(0, 1) = "[" Then

@@ -109,7 +109,7 @@
             Dim mVarCheckBoxCenter As Integer = mVarCheckBox.Top + mVarCheckBox.Height \ 2 - 1
             ' DrawRectangle covers width + 1 and height + 1 pixels, so the -1 keeps the right and
             ' bottom edges inside the client area.
-            Using mVarBrush As New System.Drawing.SolidBrush(mVarLineColor), mVarPen As New System.Drawing.Pen(mVarBrush)
+            Using mVarPen As New System.Drawing.Pen(mVarLineColor)
                 e.Graphics.DrawRectangle(mVarPen, 0, mVarCheckBoxCenter, Me.Width - 1, Me.Height - mVarCheckBoxCenter - 1)
             End Using
         End If
