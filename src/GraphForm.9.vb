@@ -85,7 +85,7 @@ Partial Friend Class GraphForm
             End If
         Catch ex As Exception
             RecordAnimation = False
-            MessageBox.Show(ex.Message)
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
             Exit Sub
         End Try
 

@@ -81,20 +81,7 @@ Public Class DataFormTests
         TestProgram.SetUpProgram()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
-        MaxPipeIndex = MaxPipeIndex + 1
-        ReDim Preserve PipeObj(MaxPipeIndex)
-        PipeObj(MaxPipeIndex) = New CPipe
-        With PipeObj(MaxPipeIndex)
-            .PipeIndex = MaxPipeIndex
-            .ScenarioName = COMPDATA.ScenarioMgr.CurrentPathName
-            .Number = FindAvailPipeNum(-1)
-            .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
-            FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
-            .GoPipe.RealLink.AddPoint(New PointF(JctObj(1).CenterX, JctObj(1).CenterY))
-            .GoPipe.RealLink.AddPoint(New PointF(JctObj(2).CenterX, JctObj(2).CenterY))
-            .AddLengthSegment(120, 0)
-            .LengthUnits = "feet"
-        End With
+        SolverTests.AddPipe(JctObj(1), JctObj(2))
         AutoConnectAll(False)
         Dim result As Object = Nothing
         ' A second timer closes the message boxes, as a timer does not tick again inside its own tick.

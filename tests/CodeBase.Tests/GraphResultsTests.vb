@@ -78,18 +78,7 @@ Public Class GraphResultsTests
             FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, x, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
         Next
         For Each toJct As Integer In {1, 3}
-            MaxPipeIndex = MaxPipeIndex + 1
-            ReDim Preserve PipeObj(MaxPipeIndex)
-            PipeObj(MaxPipeIndex) = New CPipe
-            With PipeObj(MaxPipeIndex)
-                .PipeIndex = MaxPipeIndex
-                .ScenarioName = ScenarioMgr.CurrentPathName
-                .Number = FindAvailPipeNum(-1)
-                .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
-                FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
-                .GoPipe.RealLink.AddPoint(New Drawing.PointF(JctObj(2).CenterX, JctObj(2).CenterY))
-                .GoPipe.RealLink.AddPoint(New Drawing.PointF(JctObj(toJct).CenterX, JctObj(toJct).CenterY))
-            End With
+            SolverTests.AddPipe(JctObj(2), JctObj(toJct))
         Next
         AutoConnectAll(False)
         Try

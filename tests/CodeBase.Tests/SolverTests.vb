@@ -103,7 +103,7 @@ Public Class SolverTests
     End Sub
 
     ' A pipe drawn from the centre of one junction to the centre of the other.
-    Private Shared Sub AddPipe(ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
+    Friend Shared Sub AddPipe(ByVal FromJct As CJctCommon, ByVal ToJct As CJctCommon)
         MaxPipeIndex = MaxPipeIndex + 1
         ReDim Preserve PipeObj(MaxPipeIndex)
         PipeObj(MaxPipeIndex) = New CPipe
