@@ -137,7 +137,7 @@ Partial Module SolveMod
                     For I = 1 To JctSymbolsOnly
                         ' Status is refreshed at every saved step, so the No Solution test below
                         ' reflects this step.
-                        GlobalMod.JctObj(System.Math.Abs(JctRowOrder(I))).SolutionStatus = GetSpecCondAndStatus(COMPDATA.objtypesEnum.objtypePumpSummary, I, 60, J)
+                        GlobalMod.JctObj(System.Math.Abs(JctRowOrder(I))).SolutionStatus = GetSpecCondAndStatus(COMPDATA.objtypesEnum.objtypePumpSummary, JctColOrder(I), 60, J)
                     Next I
                     For k = 1 To NumCols
                         ' Cells are appended column by column, so the order of k must match the

@@ -86,7 +86,7 @@ Partial Module SolveMod
         For T = 0 To COMPDATA.TransientControl.TotalTimeSteps Step COMPDATA.TransientControl.Frequency
             LastCol = LastCol + 1
             For ScenIndex = 1 To ScenTankRow
-                GlobalMod.JctObj(System.Math.Abs(TankJctNum(ScenIndex))).SolutionStatus = GetSpecCondAndStatus(COMPDATA.objtypesEnum.objtypeTankSummary, (ScenIndex), 60, T)
+                GlobalMod.JctObj(System.Math.Abs(TankJctNum(ScenIndex))).SolutionStatus = GetSpecCondAndStatus(COMPDATA.objtypesEnum.objtypeTankSummary, TankRowTagIndex(ScenIndex), 60, T)
             Next ScenIndex
             For P = 1 To TransientTankParamCountUsed
                 If COMPDATA.TankTransSumOutputParams(TransientTankParamIndex(P)).TextOnlyOutput Then

@@ -97,7 +97,7 @@ Partial Module SolveMod
                 TempJctObj = GlobalMod.JctObj(Math.Abs(JctElementIndex(Index)))
                 ' Status must be set for this time step before the values are read, because the
                 ' "No Solution" check below depends on it.
-                TempJctObj.SolutionStatus = CInt(GetSpecCondAndStatus(COMPDATA.objtypesEnum.objtypeHexSummary, (Index), 60, ICase))
+                TempJctObj.SolutionStatus = CInt(GetSpecCondAndStatus(COMPDATA.objtypesEnum.objtypeHexSummary, JctRowOutputStartIndex(Index), 60, ICase))
             Next Index
 
             For K = 1 To NumParamsUsed
