@@ -182,9 +182,8 @@ Partial Module SolveMod
                         ' Then valve K falls way below what it needed to pass upstream pressure
                         Kcv = GetCtrlVlvKValue(JctIndex, False)
                         If Kcv < .JControlValve.FullyOpenK(JctIndex, Fin) * KFullOpen And .JControlValve.ValveState = 0 Then
-                            ' Here the flag marks the outlet end (2) while the cause names the
-                            ' inlet.
-                            ValveFailedFlag = 2
+                            ' Here the flag marks the inlet end (1), matching the cause.
+                            ValveFailedFlag = 1
                             ControlValveStateChange = True
                             SolverFailureState = CVFailedCause.CVFailedInletAddPressureNeeded
                             PressureDeficit = PresDropNeeded
