@@ -362,7 +362,7 @@ Partial Module SolveMod
 										Else
 											FlowArea = 1
 										End If
-										JctConstant(JctIndex, 0) = .LossValue(diaChangeEnum.diaInput) * FlowArea * PipeObj(JctObj(JctIndex).PipeIndex(1)).Area(diaChangeEnum.diaSolverReduced) * .LossMultiplierValue
+										JctConstant(JctIndex, 0) = .LossValue(diaChangeEnum.diaSolver) * FlowArea * PipeObj(JctObj(JctIndex).PipeIndex(1)).Area(diaChangeEnum.diaSolverReduced) * .LossMultiplierValue
 										If .ValveType = CKValveObject.ValveTypeEnum.vtypeSpray Then
 											If JctObj(JctIndex).PipeIndexSigned(1) > 0 Then
 												PipeIndex = JctObj(JctIndex).PipeIndex(1)
@@ -543,7 +543,7 @@ Partial Module SolveMod
 			' junctions they contain.
 			For LegIndex = 1 To NumSolverLegObjs
 				With SolverLegObj(LegIndex)
-					If .LegType = CLegObject.LegTypeEnum.LegTypeSet Or .LegType = CLegObject.LegTypeEnum.LegTypeSetExternal Then
+					If .LegType = CLegObject.LegTypeEnum.LegTypeSet Or .LegType = CLegObject.LegTypeEnum.LegTypeSetExternal Or .LegType = CLegObject.LegTypeEnum.LegTypeSetInternal Then
 						.FlowLeg = FindKnownFlowInLeg(LegIndex)
 					End If
 				End With
