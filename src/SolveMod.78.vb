@@ -82,6 +82,7 @@ Partial Module SolveMod
                 .Height = 15
 
                 .Enabled = False
+                If Not SetupOutput Then .Redraw = 1
                 Exit Sub
             Else
 
