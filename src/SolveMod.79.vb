@@ -79,6 +79,9 @@ Partial Module SolveMod
         If RowCount = 1 Then
             gscGrid.Height = 15
             gscGrid.Enabled = False
+            If Not SetupOutput Then
+                gscGrid.Redraw = C1.Win.C1FlexGrid.Classic.RedrawSettings.flexRDDirect
+            End If
         Else
             If GSCManager.NumAppliedGoals > 0 Then
                 ' Index 0 is left unused so GoalsArray(k) lines up with grid row k. Row 0 is the
