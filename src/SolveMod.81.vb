@@ -324,7 +324,7 @@ Partial Module SolveMod
                             JctObj(JctIdx).OutputPressureStag = PipeObj(PipeIdx).OutputPressureStag(InEnd) + DP_JctHydro(JctIdx)
                             Pressure = JctObj(JctIdx).OutputPressureStag
                         Else
-                            JctObj(JctIdx).OutputPressureStag = PipeObj(PipeIdx).OutputPressureStag(OutEnd) - HToP(PipeIdx, G, True, False) * (JctObj(JctIdx).PipeElevationFeet(PipeObj(PipeIdx).Number) - JctObj(JctIdx).JctElevation(1))
+                            JctObj(JctIdx).OutputPressureStag = PipeObj(PipeIdx).OutputPressureStag(InEnd) + HToP(PipeIdx, G, True, False) * (JctObj(JctIdx).PipeElevationFeet(PipeObj(PipeIdx).Number) - JctObj(JctIdx).JctElevation(1))
                             Pressure = JctObj(JctIdx).OutputPressureStag
                         End If
                         JctObj(JctIdx).SolutionStatus = 0
