@@ -204,7 +204,7 @@ Partial Module SolveMod
                         ' Roughness goes to feet and then times 12 to inches; 0.00015 ft gives
                         ' 0.0018 in, inside the 0.0008 to 0.0048 band, so no flag.
                         If UnitsExist(PipeObj(PipeIndex).RoughnessUnits) Then IAFT = PipeObj(PipeIndex).Roughness * Convert_To_Feet(PipeObj(PipeIndex).RoughnessUnits) * 12
-                        If IAFT > 0.0048 Or IAFT < 0.0008 Then
+                        If UnitsExist(PipeObj(PipeIndex).RoughnessUnits) AndAlso (IAFT > 0.0048 Or IAFT < 0.0008) Then
                             Flag2 = True
                             Exit For
                         End If
@@ -429,7 +429,7 @@ Partial Module SolveMod
         PumpJctOrdinalList = New List(Of Integer)
         Dim SourceJctIndexList As New List(Of Integer)
         TargetJctIndexList = New List(Of Integer)
-        ' ErrorFlag 4 means a zero group or differing outlets, 3 differing inlets and 2 a group
+        ' ErrorFlag 4 means a zero group, no pumps or differing outlets, 3 differing inlets and 2 a group
         ' with subgroups; PumpStationInfo is written only when every pump shares one inlet and one
         ' outlet.
         ErrorFlag = 0
@@ -470,6 +470,10 @@ Partial Module SolveMod
                 SourceJctIndexList.Add(InletJctIndex)
             Next
             'now make sure they are all the same
+            If SourceJctIndexList.Count = 0 Then
+                ErrorFlag = 4
+                Exit Sub
+            End If
             InletJctIndex = SourceJctIndexList(0)
             For Ordinal = 1 To SourceJctIndexList.Count - 1
                 If InletJctIndex <> SourceJctIndexList(Ordinal) Then
