@@ -166,7 +166,7 @@ Partial Module SolveMod
                         r_internal = .IDFeet(diaChangeEnum.diaSolverReduced) / 2
 
                         'Start of the first HT resistance (internal wall)
-                        R = r_internal + .HTResistance(.HTResistanceOrder(2))(diaChangeEnum.diaSolver)
+                        R = r_internal
 
                         ' d stays at the inner radius, so every layer resistance below is
                         ' expressed per unit of inner surface.
@@ -244,7 +244,7 @@ Partial Module SolveMod
                                     ' The factor d/R converts the outer-surface film resistance to
                                     ' the inner-surface basis. For example, d = 0.5, R = 0.75 and
                                     ' h = 2 give 0.333.
-                                    HTResistanceData(.HTResistanceOrder(6)) = d / R / hExternallocal / .HTResistance(.HTResistanceOrder(1)).HTAreaRatio
+                                    HTResistanceData(.HTResistanceOrder(6)) = d / R / hExternallocal / .HTResistance(.HTResistanceOrder(6)).HTAreaRatio
                                     Rtot = Rtot + HTResistanceData(.HTResistanceOrder(6))
                                 End If
                             End If 'above or buried
@@ -599,7 +599,9 @@ Partial Module SolveMod
                     twpndx = CommonNumbers.CInteger(WarnLine, False)
                     If twpndx > 0 Then
                         twpitag = JctIndexFromTag(twpndx)
-                        JctObj(twpitag).TransientDataExtrapolated = True
+                        If twpitag > 0 Then
+                            JctObj(twpitag).TransientDataExtrapolated = True
+                        End If
                     End If
                 End While
         End Select

@@ -55,6 +55,34 @@ Public Class SolverTests
         End Try
     End Sub
 
+    ' The heat transfer through a jacketed pipe whose only layer is its wall: the 2 in pipe's 0.5 in
+    ' wall of 10 Btu/hr-ft-R is a shell from the 1 in inner radius out to 1.5 in, so its conductance
+    ' on the inner surface is k / (r ln(1.5 / 1)).
+    <Fact>
+    Public Sub JacketWallConductanceIsThatOfTheWallShell()
+        TestProgram.SetUpProgram()
+        BuildTwoTanksModel()
+        Try
+            With PipeObj(1)
+                .ResetPipeIDandArea()
+                .ResistanceGeometry = ResistanceGeomEnum.geompipe_jacket
+                .DesignFactorHeatTransfer = 1
+                .UpdateHTResistanceOrder()
+                .HTResistance(2).Applied = True
+                .HTResistance(2).ThicknessUnits = "inches"
+                .HTResistance(2).Thickness = 0.5
+                .WallConductivityConstantData(2) = 10
+            End With
+            Dim Profile(6) As Double
+            Dim U As Single, SumQSumR As Double, hInternal As Single, hExternal As Single
+            SolveMod.CalcWallTemperatureProfile(1, 0, 600, 20, 500, Profile, U, SumQSumR, hInternal, hExternal, False)
+            Dim Expected As Double = 10 / (1 / 12 * Math.Log(1.5))
+            Assert.True(Math.Abs(U - Expected) < 0.001 * Expected, "the wall's conductance is not that of the shell from 1 in to 1.5 in: " & U & " against " & Expected)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
     ' The model: two tanks (50 and 20 psia) joined by one pipe, placed and connected as on the
     ' workspace, with air.
     Friend Shared Sub BuildTwoTanksModel()
