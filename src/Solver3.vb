@@ -1145,7 +1145,7 @@ NextRegulator:
 
                 FORMOutput.WarningLevel = 3 'WarningIndicatorEnum.warnOutputRedFlag
 
-                If .Items.Count = 0 Then
+                If Not warning01Occurred Then
                     CommonControls.AddBlankLineIfNeeded(FORMOutput.LST_GeneralWarnings)
                     warning01Occurred = True
                 End If
@@ -1909,7 +1909,7 @@ NextRegulator:
             densitytest = False
             With JctObj(jct)
                 For leg = 1 To .NumberOfPipes
-                    If CInt(String.IsNullOrEmpty(PipeObj(.PipeIndex(leg)).PipeClosedBy)) > 0 Then
+                    If String.IsNullOrEmpty(PipeObj(.PipeIndex(leg)).PipeClosedBy) Then
                         If Not densitytest Then
                             density = PipeObj(.PipeIndex(leg)).rho
                             fluidname = PipeObj(.PipeIndex(leg)).FluidName
@@ -2300,9 +2300,9 @@ NextRegulator:
                         ' equivalent-length entries are checked.
                         If (PipeObj(PipeIndex).IDFeet(diaChangeEnum.diaSolver) * 12 < 1 Or PipeObj(PipeIndex).IDFeet(diaChangeEnum.diaSolver) * 12 > 12) Then
                             numitems = numitems + 1
-                        End If
-                        If numitems = 1 Then
-                            firstitem = PipeIndex
+                            If numitems = 1 Then
+                                firstitem = PipeIndex
+                            End If
                         End If
                     End If
                 Next
