@@ -215,6 +215,7 @@ Partial Friend Class SortOutputForm
 			Application.DoEvents()
 			
 			If Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+				.Visible = True
 				Cancel.Close()
 				BTN_Close_Click(BTN_Close, New System.EventArgs())
 			Else
@@ -237,6 +238,7 @@ Partial Friend Class SortOutputForm
 				' A cancel here still leaves the grid rows as they were, since nothing has been
 				' rebuilt yet.
 				If Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+					.Visible = True
 					Cancel.Close()
 					BTN_Close_Click(BTN_Close, New System.EventArgs())
 				Else

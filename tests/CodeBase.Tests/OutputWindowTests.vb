@@ -85,6 +85,35 @@ Public Class OutputWindowTests
         End Try
     End Sub
 
+    ' Cancel in the sort's progress window (clicked once the sort has hidden the pipe table) leaves
+    ' the pipe table on screen.
+    <Fact>
+    Public Sub CancelledSortKeepsTheTableShown()
+        TestProgram.SetUpProgram()
+        Dim file As String = OpenSavedResults()
+        Dim clickCancel As EventHandler = Sub(sender, e)
+                                              If FORMOutput.GRD_PipeOutput.Visible Then Return
+                                              For Each c As CancelForm In Application.OpenForms.OfType(Of CancelForm)().Where(Function(o) o.Visible).ToList()
+                                                  c.BTN_Cancel.PerformClick()
+                                              Next
+                                          End Sub
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Dim f As New SortOutputForm()
+            f.Show()
+            Application.DoEvents()
+            f.OPT_PipeSort_Descending.Checked = True
+            AddHandler FORMOutput.GRD_PipeOutput.VisibleChanged, clickCancel
+            f.BTN_Sort.PerformClick()
+            Application.DoEvents()
+
+            Assert.True(FORMOutput.GRD_PipeOutput.Visible, "pipe table not on screen")
+        Finally
+            RemoveHandler FORMOutput.GRD_PipeOutput.VisibleChanged, clickCancel
+            CloseSavedResults(file)
+        End Try
+    End Sub
+
     ' File > Export to PDF (the print preview's pages) with the Output tab shown: the PDF holds the
     ' pages of the general, pipe and junction tables.
     <Fact>
