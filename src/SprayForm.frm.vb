@@ -230,12 +230,11 @@ Partial Friend Class SprayForm
             If FormJctObj.JSpray.TransientData(0).YDataVaries(1) <> .JSpray.TransientData(0).YDataVaries(1) Then
                 GraphicsChange = True
             End If
+            If (Not FormJctObj.ImageSize = JctObj(CurrentJctIndex).ImageSize) And (JctObj(CurrentJctIndex).Selected) Then
+                GraphicsChange = True
+            End If
             .CopyMeFrom(FormJctObj, 2)
         End With
-
-        If (Not FormJctObj.ImageSize = JctObj(CurrentJctIndex).ImageSize) And (JctObj(CurrentJctIndex).Selected) Then
-            GraphicsChange = True
-        End If
 
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then
             DoFinalJctSpecXfer(CurrentJctIndex)
