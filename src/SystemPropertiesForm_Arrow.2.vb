@@ -19,6 +19,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		' Element 0 is never used. Fluids are indexed from 1 to NumberOfProjectFluids.
 		ReDim COMPDATA.SystemData.ProjectFluid(1)
 		COMPDATA.SystemData.ProjectFluid(1) = New CFluid
+		COMPDATA.SystemData.NumberOfProjectFluids = 0
 		COMPDATA.SystemData.DatabaseSource = GlobalMod.DatabaseSourceTypeEnum.Database_AFTStandard
 		COMPDATA.SystemData.StateModel = GlobalMod.StateModelEnum.StateModelRedlichKwong
 		COMPDATA.SystemData.EnthalpyModel = GlobalMod.EnthalpyModelEnum.EnthalpyModelGeneralized
