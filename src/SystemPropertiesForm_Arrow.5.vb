@@ -31,8 +31,11 @@ Partial Friend Class SystemPropertiesForm_Arrow
     Private Sub SSTab_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SSTab.SelectedPageChanged
         ' PreviousTab is Static, so it keeps the tab shown before this change across calls. The
         ' rule kept is that only the selected page's folder panel is enabled.
-        Static PreviousTab As Integer = SSTab.SelectedIndex
+        Static PreviousTab As Integer = -1
         Select Case PreviousTab
+            Case -1
+                _FRM_TabFolder_0.Enabled = False
+                _FRM_TabFolder_1.Enabled = False
             Case 0
                 _FRM_TabFolder_0.Enabled = False
             Case 1
