@@ -7,7 +7,9 @@ Friend Class TSRenderer
         ' buttons keep the standard look.
         If b IsNot Nothing And b.Name.StartsWith("tbc") Then
             Dim rc As New Rectangle(Point.Empty, e.Item.Size)
-            e.Graphics.FillRectangle(New SolidBrush(b.BackColor), rc)
+            Using br As New SolidBrush(b.BackColor)
+                e.Graphics.FillRectangle(br, rc)
+            End Using
         Else
             MyBase.OnRenderButtonBackground(e)
         End If
