@@ -239,6 +239,7 @@ Partial Friend Class TeeWyeForm
             shape.TranslateTransform(-15 - Tee_AngleUGDLoc.X, -15 - Tee_AngleUGDLoc.Y)
         End If
         shape.DrawImage(My.Resources.Tee_Angle, Tee_AngleUGDLoc)
+        shape.Dispose()
         GetArrangementDiagram = Background
     End Function
 
