@@ -274,7 +274,11 @@ Partial Friend Class TeeWyeForm
                     End If
                 Next
 
-                ' No connected pipe has this junction as its downstream end, so 'a' cannot be
+                ' The pipe opposite the empty quadrant is always 'c', so it cannot be 'a'.
+                Dim BranchPipes() As List(Of Integer) = {PipesPosXPosY, PipesPosXNegY, PipesNegXNegY, PipesNegXPosY}
+                If BranchPipes(Upstream - 1)(0) = UpstreamPipe Then UpstreamPipe = -1
+
+                ' No side pipe has this junction as its downstream end, so 'a' cannot be
                 ' chosen.
                 If UpstreamPipe = -1 Then
                     LBL_ArrangeWarning.Visible = True
