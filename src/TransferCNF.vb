@@ -56,12 +56,12 @@ Partial Friend Class TransferCNF
 
     End Sub
     Public Sub CheckBounds(ByVal pt As PointF)
-        If pt.X > FORMWorkspace.DiagramWS.Bounds.X Then
-            FORMWorkspace.DiagramWS.SetBounds(0, 0, CInt(pt.X + 0.1 * pt.X), FORMWorkspace.DiagramWS.Bounds.Y)
+        If pt.X > FORMWorkspace.DiagramWS.Bounds.Width Then
+            FORMWorkspace.DiagramWS.SetBounds(0, 0, CInt(pt.X + 0.1 * pt.X), FORMWorkspace.DiagramWS.Bounds.Height)
         End If
 
-        If pt.Y > FORMWorkspace.DiagramWS.Bounds.Y Then
-            FORMWorkspace.DiagramWS.SetBounds(0, 0, FORMWorkspace.DiagramWS.Bounds.X, CInt(pt.Y + 0.1 * pt.Y))
+        If pt.Y > FORMWorkspace.DiagramWS.Bounds.Height Then
+            FORMWorkspace.DiagramWS.SetBounds(0, 0, FORMWorkspace.DiagramWS.Bounds.Width, CInt(pt.Y + 0.1 * pt.Y))
         End If
     End Sub
 #End Region
@@ -87,7 +87,7 @@ Partial Friend Class TransferCNF
             ' The Points column stays hidden, but its text is still read by the points-only
             ' filter, so it must keep being filled.
             .ColHidden(grdCNFObjectColEnum.CNFObjectPoints) = True
-            .AutoSizeCols(grdCNFObjectColEnum.CNFObjectIndex, grdCNFObjectColEnum.CNFObjectMax, 20)
+            .AutoSizeCols(grdCNFObjectColEnum.CNFObjectIndex, grdCNFObjectColEnum.CNFObjectMax - 1, 20)
         End With
     End Sub
 
@@ -284,6 +284,7 @@ Partial Friend Class TransferCNF
 
         pipeindex = 0
 
+        If CNFObjs Is Nothing Then Exit Sub
         For Each obj In CNFObjs
             Select Case obj.CNFObjectType
                 Case CNFObjectTypeEnum.Pipe
