@@ -570,6 +570,9 @@ Partial Friend Class EPANetFile
         ' change any valves with an ID Number < oldnum to a new number starting at oldnum
         For i = 1 To valves.Length - 1
             If valves(i).Number < oldnum Then
+                Do While TransferEPA.IsValveOrPumpNumber(oldnum, valves, pumps)
+                    oldnum += 1
+                Loop
                 ' Dictionary.Add throws ArgumentException if the same original number is corrected
                 ' twice, such as a valve and a pump sharing it.
                 corrections.Add(CStr(valves(i).Number), oldnum)
@@ -583,6 +586,9 @@ Partial Friend Class EPANetFile
             ' too. For example, a highest node number of 40 gives 41. Valves 5 and 50 become 41
             ' and 50 (kept). A pump numbered 41 is then below 42 and becomes 42.
             If pumps(i).Number < oldnum Then
+                Do While TransferEPA.IsValveOrPumpNumber(oldnum, valves, pumps)
+                    oldnum += 1
+                Loop
                 corrections.Add(CStr(pumps(i).Number), oldnum)
                 pumps(i).Number = oldnum
                 oldnum = oldnum + 1

@@ -43,6 +43,9 @@ Partial Friend Class TransferEPA
         ' All these arrays are read from index 1; element 0 is never used.
         For loop1 = 1 To jcts.Length - 1
             jctcoord = FindCoord(jcts(loop1).Number, import)
+            If jctcoord Is Nothing Then
+                Continue For
+            End If
             tempemit = FindEmitterIndex(jcts(loop1).Number, import)
             ' An emitter index of 0 means the junction has no emitter, so it is added as a
             ' plain junction. The loop index is passed as the node's index into its source
@@ -471,8 +474,8 @@ Partial Friend Class TransferEPA
     ''' <summary>
     ''' Finds the highest node number among junctions, reservoirs and tanks, leaving out
     ''' bookends. Every valve, then every pump, numbered below the next free number is moved to
-    ''' consecutive numbers past it. Each move is recorded in corrections as old number
-    ''' (converted to a string key) to new number.
+    ''' the following numbers past it that no valve or pump holds. Each move is recorded in
+    ''' corrections as old number (converted to a string key) to new number.
     ''' </summary>
     Friend Sub FixSpecialJunctionNumbers(jcts() As EPANetFile.EPA_Jct, resvrs() As EPANetFile.EPA_Reservoir, tanks() As EPANetFile.EPA_Tank, valves() As EPANetFile.EPA_Valve, pumps() As EPANetFile.EPA_Pump, ByRef corrections As Dictionary(Of String, Integer), ByRef import As EPA_Info)
         Dim loop1 As Integer
@@ -502,6 +505,9 @@ Partial Friend Class TransferEPA
         maxnum += 1
         For loop1 = 1 To valves.Length - 1
             If valves(loop1).Number < maxnum Then
+                Do While IsValveOrPumpNumber(maxnum, valves, pumps)
+                    maxnum += 1
+                Loop
                 ' Add throws if the old number is already a key, for example when a valve and
                 ' a pump both had number 12.
                 corrections.Add(valves(loop1).Number, maxnum)
@@ -511,12 +517,30 @@ Partial Friend Class TransferEPA
         Next
         For loop1 = 1 To pumps.Length - 1
             If pumps(loop1).Number < maxnum Then
+                Do While IsValveOrPumpNumber(maxnum, valves, pumps)
+                    maxnum += 1
+                Loop
                 corrections.Add(pumps(loop1).Number, maxnum)
                 pumps(loop1).Number = maxnum
                 maxnum += 1
             End If
         Next
     End Sub
+
+    Friend Shared Function IsValveOrPumpNumber(num As Integer, valves() As EPANetFile.EPA_Valve, pumps() As EPANetFile.EPA_Pump) As Boolean
+        Dim i As Integer
+        For i = 1 To valves.Length - 1
+            If valves(i).Number = num Then
+                Return True
+            End If
+        Next
+        For i = 1 To pumps.Length - 1
+            If pumps(i).Number = num Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' Messages accumulate in Errortext, each followed by a newline.

@@ -156,6 +156,52 @@ Public Class EPANetTests
         End Try
     End Sub
 
+    ' An .inp file whose junction 3 has no coordinate (EPANET draws such a junction nowhere): the
+    ' import places the rest, junctions 1 and 2 and the pipe between them.
+    <Fact>
+    Public Sub ImportPlacesTheRestOfAFileWithAJunctionWithoutCoordinate()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetNoCoord" & Process.GetCurrentProcess().Id & ".inp")
+        System.IO.File.WriteAllLines(file, {"[JUNCTIONS]", " 1	10	0", " 2	4	0", " 3	4	0",
+                                            "[PIPES]", " 1	1	2	100	2	0.0018	0", " 2	2	3	100	2	0.0018	0",
+                                            "[OPTIONS]", "Units	GPM",
+                                            "[COORDINATES]", " 1	0	0", " 2	400	0", "[END]"})
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+            Assert.True(MaxJctIndex = 2 AndAlso MaxPipeIndex = 1, "junctions, pipes imported: " & MaxJctIndex & ", " & MaxPipeIndex & "; messages: " & String.Join(vbLf, messages))
+            Assert.Equal({1, 2}, {JctObj(1).Number, JctObj(2).Number})
+        Finally
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ' Valve 6 and valve 3 of an .inp file whose nodes run up to 5: valve 3 shares its number with
+    ' junction 3, so it is numbered anew, with a number no other valve has.
+    <Fact>
+    Public Sub ImportNumbersTwoValvesApart()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetValves" & Process.GetCurrentProcess().Id & ".inp")
+        System.IO.File.WriteAllLines(file, {"[JUNCTIONS]", " 2	10	0", " 3	8	0", " 4	6	0", " 5	4	0",
+                                            "[RESERVOIRS]", " 1	200",
+                                            "[PIPES]", " 1	1	2	100	2	0.0018	0", " 7	3	4	100	2	0.0018	0",
+                                            "[VALVES]", " 6	2	3	2	PRV	50	0", " 3	4	5	2	PRV	40	0",
+                                            "[OPTIONS]", "Units	GPM",
+                                            "[COORDINATES]", " 1	0	0", " 2	100	0", " 3	200	0", " 4	300	0", " 5	400	0", "[END]"})
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+            ' The reservoir, the four junctions and the two valves.
+            Assert.Equal({1, 2, 3, 4, 5, 6, 7}, JctObj.Skip(1).Select(Function(j) j.Number).OrderBy(Function(n) n).ToArray())
+        Finally
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
     ' Opens the EPANET transfer window through the given MDI_Form routine; a timer names the file
     ' in it as its browse button names one, clicks its Export or Import button, and reads and
     ' closes every message and list the program shows after it. True when the window opened.
