@@ -166,7 +166,7 @@ Partial Friend Class TransferPipeLayout
         ' ObjectsExist is set when the model already holds a pipe or a junction.
         If PipeObj.Length > 1 AndAlso PipeObj(1) Is Nothing = False Then ObjectsExist = True
         If ObjectsExist = False Then
-            If JctObj IsNot Nothing AndAlso JctObj(1) Is Nothing = False Then ObjectsExist = True
+            If JctObj IsNot Nothing AndAlso JctObj.Length > 1 AndAlso JctObj(1) Is Nothing = False Then ObjectsExist = True
         End If
 
         SetForImport(True)
