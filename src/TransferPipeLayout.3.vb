@@ -36,7 +36,7 @@ Partial Friend Class TransferPipeLayout
         ' stored by grid row index, so they land on the right component only if the rebuilt list
         ' keeps the same order.
         If LastFile = LastT Then
-            For i As Integer = 2 To grdPCFObjects.Rows - 1
+            For i As Integer = 1 To grdPCFObjects.Rows - 1
                 lastpcfobj = DirectCast(grdPCFObjects.RowData(i), PCFObject)
                 ' -1 means no override, so only changed rows are kept.
                 If lastpcfobj.PCFObjectTypeOverride <> -1 Then SavedChanges.Add(i, lastpcfobj.PCFObjectTypeOverride)
@@ -166,6 +166,8 @@ Partial Friend Class TransferPipeLayout
             Next
 
             For Each crow In SavedChanges.Keys
+                ' A shorter rebuilt list drops overrides past its last row.
+                If crow > grdPCFObjects.Rows - 1 Then Continue For
                 lastpcfobj = grdPCFObjects.RowData(crow)
                 lastpcfobj.PCFObjectTypeOverride = SavedChanges(crow)
                 Dim NewType As String = ""
