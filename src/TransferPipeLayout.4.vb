@@ -30,7 +30,7 @@ Partial Class TransferPipeLayout
         frmProps.MaximizeBox = False
         frmProps.ControlBox = False
 
-        frmProps.Height = Me.Height - grdPCFObjects.PointToScreen(New Drawing.Point(0, 0)).Y
+        frmProps.Height = Me.PointToScreen(New Drawing.Point(0, 0)).Y + Me.Height - grdPCFObjects.PointToScreen(New Drawing.Point(0, 0)).Y
         ' Width is only raised to at least 400, so a wider size the user chose is kept.
         If frmProps.Width < 400 Then
             frmProps.Width = 400
