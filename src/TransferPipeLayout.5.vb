@@ -169,7 +169,7 @@ Partial Friend Class TransferPipeLayout
                 node.PointEnd = NodePoints(node.ToNode)
                 ' Elevation is taken from Y, the vertical axis of these coordinates.
                 node.PointStart.Elevation = node.PointStart.Y
-                node.PointEnd.Elevation = node.PointStart.Y
+                node.PointEnd.Elevation = node.PointEnd.Y
                 nodesFrom.Add(sKey, node)
             End If
             For Each toNode As Cnode In node.ToNodes
@@ -402,7 +402,7 @@ Partial Friend Class TransferPipeLayout
                 Dim NodeReducer As PCFObject = Nothing
                 'get the cross object
                 For Each ipcfobj As PCFObject In PCFObjs
-                    If ipcfobj.PCFFromNode = ilockId Then
+                    If ipcfobj.PCFFromNode = ilockId AndAlso ipcfobj.PCFToNode <> ilockId Then
                         NodeReducer = ipcfobj
                         currentReducer.PCFPoints.Add(New PCFPoint("CENTRE-POINT", CSng(NodeReducer.PCFPoints.Item(0).X),
                                                                  CSng(NodeReducer.PCFPoints.Item(0).Y),
