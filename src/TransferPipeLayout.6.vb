@@ -292,6 +292,9 @@ Partial Friend Class TransferPipeLayout
         Catch ex As Exception
             ShowMessage(ex, Me, "")
         End Try
+        If csMsgs.Count > 0 Then
+            ShowMessage(String.Join(vbCrLf, csMsgs), MessageBoxButtons.OK, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+        End If
         ' This runs even after either loop failed, so it finalizes whatever objects were added.
         PCFObjs.FinalizePFCProperties()
 
@@ -300,8 +303,8 @@ Partial Friend Class TransferPipeLayout
 
     Private Sub grdPCFObjects_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdPCFObjects.AfterEdit
 
-        ' Only rows after row 1 are handled. CheckSelections still runs for every edit.
-        If grdPCFObjects.Row > 1 Then
+        ' Only rows after the header row are handled. CheckSelections still runs for every edit.
+        If grdPCFObjects.Row > 0 Then
             Select Case e.Col
                 Case 0
                 Case 2
