@@ -349,9 +349,10 @@ Partial Friend Class TransferPipeLayout
                                         Case "LPM"
                                             .JFlowKnown.FlowUnits = "liter/min"
                                         Case "MLD"
-                                            .JFlowKnown.Flow = .JFlowKnown.Flow * 1000000.0#
-                                        Case "CMH"
+                                            .JFlowKnown.Flow = .JFlowKnown.Flow * 1000.0#
                                             .JFlowKnown.FlowUnits = "m3/day"
+                                        Case "CMH"
+                                            .JFlowKnown.FlowUnits = "m3/hr"
                                     End Select
 
                                 End If
@@ -384,9 +385,10 @@ Partial Friend Class TransferPipeLayout
                                 Case "LPM"
                                     .JSpray.FlowUnits = "liter/min"
                                 Case "MLD"
-
+                                    .JSpray.LossValue = .JSpray.LossValue * 1000.0#
+                                    .JSpray.FlowUnits = "m3/day"
                                 Case "CMH"
-                                    .JSpray.FlowUnits = "cm3/hr"
+                                    .JSpray.FlowUnits = "m3/hr"
                             End Select
                             If UnitType = EPA_UnitType.Imperial Then
                                 .JSpray.PressureUnits = "psid"
@@ -526,7 +528,7 @@ Partial Friend Class TransferPipeLayout
                                             .JPump.FlowUnits = "m3/hr"
                                         End If
                                     Case "CMH"
-                                        .JPump.FlowUnits = "cm3/hr"
+                                        .JPump.FlowUnits = "m3/hr"
 
 
                                 End Select
