@@ -624,6 +624,7 @@ nextcomponentinsert:
         If e.ClipRectangle.IsEmpty Then Exit Sub
         Dim LGB As New Drawing2D.LinearGradientBrush(e.ClipRectangle, c.BackColor, ControlPaint.Dark(c.BackColor, 0.5), Angle)
         e.Graphics.FillRectangle(LGB, e.ClipRectangle)
+        LGB.Dispose()
     End Sub
 
     Private Sub PanelContracted(p As AFTPanelXpand) Handles pnl1.PanelContracted, pnl2.PanelContracted, pnl3.PanelContracted
@@ -631,7 +632,7 @@ nextcomponentinsert:
 
     End Sub
 
-    Private Sub PanelExpanded(p As AFTPanelXpand) Handles pnl1.PanelExpanded, pnl2.PanelExpanded
+    Private Sub PanelExpanded(p As AFTPanelXpand) Handles pnl1.PanelExpanded, pnl2.PanelExpanded, pnl3.PanelExpanded
         Checkpanels(p)
     End Sub
 
