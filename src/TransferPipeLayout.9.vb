@@ -144,6 +144,7 @@ Partial Friend Class TransferPipeLayout
         For Each s As String In lstProperties.Items
             str = str & s
         Next
+        If String.IsNullOrEmpty(str) Then Exit Sub
         Clipboard.SetText(str)
         COMMON.ShowMessage("Information copied to clipboard.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
 
