@@ -234,7 +234,7 @@ Partial Friend Class TransferPipeLayoutCNFProperties
                     TXT_Output.Text = CNF.Restraints(Me.LST_Objects.SelectedIndex).ToString
                 Case "Displacement"
                     TXT_Output.Text = CNF.Displacements(Me.LST_Objects.SelectedIndex).ToString
-                Case "ForceMovement"
+                Case "ForceMoment"
                     TXT_Output.Text = CNF.ForceMoments(Me.LST_Objects.SelectedIndex).ToString
                 Case "UniformLoad"
                     TXT_Output.Text = CNF.UniformLoads(Me.LST_Objects.SelectedIndex).ToString
