@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Text.RegularExpressions
 
 Module TransientEventMod
     ''' <summary>
@@ -84,7 +85,7 @@ Module TransientEventMod
 
                 Else
                     If TransientEventMultiConditionListLocal.ContainsKey(EventID) Then
-                        TransientEventString &= "".PadLeft(ioffset * 2) & TransientEventMultiConditionListLocal.Item(EventID).Name
+                        TransientEventString &= "".PadLeft(ioffset * 2) & TransientEventMultiConditionListLocal.Item(EventID).Name & vbCrLf
                     Else
                         TransientEventString &= "".PadLeft(ioffset * 2) & "Event Deleted" & vbCrLf
                     End If
@@ -140,7 +141,7 @@ Module TransientEventMod
                 ' Recursion stops at Level 6, so multi-condition events that refer to each other
                 ' cannot recurse without end. Nested entries past that depth are skipped.
                 If Level < 6 Then
-                    Return CheckMultiEventConsistent(jct, Val(EventKey.Replace("M", "")), Level + 1, EventJctErrors)
+                    CheckMultiEventConsistent(jct, Val(EventKey.Replace("M", "")), Level + 1, EventJctErrors)
                 End If
             Else
                 If TransientEventSimpleList.ContainsKey(EventKey) Then
@@ -152,6 +153,8 @@ Module TransientEventMod
                     ' error message.
                     sJcttxt = COMPDATA.JunctionTypeText(jct.JctType) & " J" & jct.Number & " (" & jct.Name & ") "
                 Else
+                    sEventtxt = "Multi-condition Event <" & MEvent.Name & "> " & vbCrLf & "     Simple Event <" & EventKey & "> Error --> "
+                    sJcttxt = COMPDATA.JunctionTypeText(jct.JctType) & " J" & jct.Number & " (" & jct.Name & ") "
                     AddEventJctError(sEventtxt & " Simple Event does not exist", sJcttxt, EventJctErrors)
                     Return False
                 End If
@@ -241,7 +244,7 @@ Module TransientEventMod
                                 End If
                                 If .EventSecondObjectIndex > 0 Then
                                 Else
-                                    AddEventJctError(sEventtxt & " Pipe " & .EventFirstObject & " does not exist", sJcttxt, EventJctErrors)
+                                    AddEventJctError(sEventtxt & " Pipe " & .EventSecondObject & " does not exist", sJcttxt, EventJctErrors)
                                 End If
                             Case eventEnum.eventPipeDiffStagPress
                                 If .EventFirstObjectIndex > 0 Then
@@ -250,7 +253,7 @@ Module TransientEventMod
                                 End If
                                 If .EventSecondObjectIndex > 0 Then
                                 Else
-                                    AddEventJctError(sEventtxt & " Pipe " & .EventFirstObject & " does not exist", sJcttxt, EventJctErrors)
+                                    AddEventJctError(sEventtxt & " Pipe " & .EventSecondObject & " does not exist", sJcttxt, EventJctErrors)
                                 End If
                             Case eventEnum.eventPipeDiffHGL
                             Case eventEnum.eventPipeDiffEGL
@@ -474,6 +477,7 @@ Module TransientEventMod
     Public Sub SetupMultiEventsForSolver()
         Try
             For Each SEvent As TransientEventSimple In TransientEventSimpleList.Values
+                Try
                 ' Both first and second indices are resolved even when the parameter uses only one
                 ' object.
                 Select Case EventParameterType(SEvent.Data.EventParameter)
@@ -560,6 +564,8 @@ Module TransientEventMod
                     Case Else
                         SEvent.Data.EventValueSolver = SEvent.Data.EventValue
                 End Select
+                Catch exEvent As Exception
+                End Try
             Next
         Catch ex As Exception
 
@@ -662,9 +668,9 @@ Module TransientEventMod
             End If
         End With
 
-        ' Text "-1" is removed wherever it appears, such as an unset number printed as -1. The
+        ' A standalone "-1" is removed, such as an unset number printed as -1. The
         ' spaces it leaves behind are then collapsed.
-        GenerateTransientEventString = sb.ToString.Replace("-1", "").Replace("  ", " ")
+        GenerateTransientEventString = Regex.Replace(sb.ToString, "(?<![\w.])-1(?![\w.,])", "").Replace("  ", " ")
 
     End Function
 

@@ -188,6 +188,14 @@ Public Class EventAndCheckTests
         Assert.Equal("No Event Selected", seen)
     End Sub
 
+    ' A junction's event text (the junction reports) keeps a negative threshold as entered.
+    <Fact>
+    Public Sub JunctionEventTextKeepsANegativeThreshold()
+        TestProgram.SetUpProgram()
+        Dim data As New TransientEventData(eventEnum.eventStaticPressure, operatorEnum.operatorLessThan, -12.5!, "psig", 1, 1)
+        Assert.Equal("Pressure Static at Pipe 1 (Inlet) Less Than -12.5 psig", GenerateTransientEventString(data))
+    End Sub
+
     ' Tools > Design Alerts lists a maximum velocity alert line with the whole parameter name.
     <Fact>
     Public Sub DesignAlertLineKeepsTheWholeParameterName()
