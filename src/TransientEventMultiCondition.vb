@@ -9,6 +9,7 @@ Class TransientEventMultiCondition
 	Implements ITransientEvent
 	Friend Const Prefix As String = "M"
 	Dim EventVersion As Integer = 1
+	Dim Validating As Boolean = False
 
 	Friend Property Name As String
 	Friend Property EventID As String Implements ITransientEvent.EventID
@@ -49,7 +50,8 @@ Class TransientEventMultiCondition
 
 		Me.EventID = MultiConditionEvent.EventID
 		Me.Oper = MultiConditionEvent.Oper
-		Me.Events = New List(Of String)
+		Me.Name = MultiConditionEvent.Name
+		Me.Events = New List(Of String)(MultiConditionEvent.Events)
 
 	End Sub
 
@@ -125,7 +127,9 @@ Class TransientEventMultiCondition
 	''' returns False.
 	''' </summary>
 	Friend Function IsValid() As Boolean Implements ITransientEvent.IsValid
+		If Validating Then Return False
 		Try
+			Validating = True
 
 			If Me.Events.Count = 0 Then Return False
 
@@ -134,7 +138,7 @@ Class TransientEventMultiCondition
 					If Event_ID = Me.EventID Then Return False
 					If EventType(Event_ID) = TransientEventType.MultiCondition AndAlso Event_ID <> Me.EventID Then
 						If TransientEventMultiConditionList.ContainsKey(Event_ID) Then
-							Return TransientEventMultiConditionList(Event_ID).IsValid
+							If Not TransientEventMultiConditionList(Event_ID).IsValid Then Return False
 						Else
 							Return False
 						End If
@@ -147,6 +151,8 @@ Class TransientEventMultiCondition
 			Return True
 		Catch ex As Exception
 			Return False
+		Finally
+			Validating = False
 		End Try
 	End Function
 
