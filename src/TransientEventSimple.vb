@@ -137,7 +137,7 @@ Class TransientEventSimple
         Output.Append(JUNCTION.GetEventText(Me.Data.EventParameter, True))
         ' Location 1 is shown as Inlet and 2 as Outlet; any other location adds nothing.
         If Me.Data.EventFirstObject IsNot Nothing Then
-            Output.Append(" " & Me.Data.EventFirstObject.ToString())
+            Output.Append(" " & If(Me.Data.EventFirstObject.ToString() = "-1", "", Me.Data.EventFirstObject.ToString()))
             If Me.Data.EventFirstLocation IsNot Nothing Then
                 If Me.Data.EventFirstLocation = 1 Then
                     Output.Append(" (Inlet)")
@@ -146,7 +146,7 @@ Class TransientEventSimple
                 End If
             End If
             If Me.Data.EventSecondObject IsNot Nothing Then
-                Output.Append(" and " & Me.Data.EventSecondObject.ToString())
+                Output.Append(" and " & If(Me.Data.EventSecondObject.ToString() = "-1", "", Me.Data.EventSecondObject.ToString()))
                 If Me.Data.EventSecondLocation IsNot Nothing Then
                     If Me.Data.EventSecondLocation = 1 Then
                         Output.Append(" (Inlet)")
@@ -167,7 +167,7 @@ Class TransientEventSimple
             End If
         End If
 
-        Return CStr(Output.ToString.Replace("-1", "").Replace("  ", " "))
+        Return CStr(Output.ToString.Replace("  ", " "))
 
     End Function
 

@@ -196,6 +196,14 @@ Public Class EventAndCheckTests
         Assert.Equal("Pressure Static at Pipe 1 (Inlet) Less Than -12.5 psig", GenerateTransientEventString(data))
     End Sub
 
+    ' Tools > Multi Condition Events: a simple event's text keeps a negative threshold as entered.
+    <Fact>
+    Public Sub SimpleEventTextKeepsANegativeThreshold()
+        TestProgram.SetUpProgram()
+        Dim data As New TransientEventData(eventEnum.eventStaticPressure, operatorEnum.operatorLessThan, -12.5!, "psig", 1, 1)
+        Assert.EndsWith("Less Than -12.5 psig", New TransientEventSimple("S001", data, "Low").GenerateString())
+    End Sub
+
     ' Tools > Design Alerts lists a maximum velocity alert line with the whole parameter name.
     <Fact>
     Public Sub DesignAlertLineKeepsTheWholeParameterName()
