@@ -460,9 +460,9 @@ Partial Module UNITS
             Case "s-R/Btu"
                 Convert_From_hr_R_p_Btu = 3600
             Case "K/kW"
-                Convert_From_hr_R_p_Btu = 0.00014636599
+                Convert_From_hr_R_p_Btu = 1896.9033
             Case "K/W"
-                Convert_From_hr_R_p_Btu = 0.00000014636599
+                Convert_From_hr_R_p_Btu = 1.8969033
             Case Else
                 Call ShowUnitsConversionErrorMessage("thermal resistance", Units)
                 Convert_From_hr_R_p_Btu = 1
