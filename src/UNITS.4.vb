@@ -492,7 +492,7 @@ Partial Module UNITS
             Case "cm/sec2"
                 ConversionFactor = 0.0328084
             Case "cm/min2"
-                ConversionFactor = 1.5189075E-07
+                ConversionFactor = 9.113444E-06
             Case "feet/sec2"
                 ConversionFactor = 1
             Case "feet/min2"
@@ -500,11 +500,11 @@ Partial Module UNITS
             Case "meters/sec2"
                 ConversionFactor = 3.28084
             Case "meters/min2"
-                ConversionFactor = 1.51890745E-05
+                ConversionFactor = 0.0009113444
             Case "inches/sec2"
                 ConversionFactor = 0.08333333
             Case "inches/min2"
-                ConversionFactor = 3.8580245E-07
+                ConversionFactor = 2.3148148E-05
             Case Else
                 ShowUnitsConversionErrorMessage("acceleration", Units)
                 ConversionFactor = 1
@@ -525,10 +525,10 @@ Partial Module UNITS
             Case "s-R/Btu"
                 ConversionFactor = 0.00027777778
             Case "K/kW"
-                ConversionFactor = 6832.1885
-            ' K/W is K/kW times 1000, so 6832.1885 times 1000 gives 6832188.5.
+                ConversionFactor = 0.000527175
+            ' K/W is K/kW times 1000, so 0.000527175 times 1000 gives 0.527175.
             Case "K/W"
-                ConversionFactor = 6832188.5
+                ConversionFactor = 0.527175
             Case Else
                 ShowUnitsConversionErrorMessage("thermal resistance", Units)
                 ConversionFactor = 1
