@@ -315,7 +315,7 @@ Partial Module UNITS
             Case "Pascals/m"
                 Convert_To_PsiaPerFt = 4.420749 * 0.00001
             Case "Pascals/100 m"
-                Convert_To_PsiaPerFt = 4.420749 * 0.000001
+                Convert_To_PsiaPerFt = 4.420749 * 0.0000001
             Case "psf/ft"
                 Convert_To_PsiaPerFt = 1 / 144
             ' 12 in/ft ÷ 144 psf/psi = 1/12.

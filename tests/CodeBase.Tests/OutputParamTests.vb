@@ -44,10 +44,12 @@ Public Class OutputParamTests
     End Sub
 
     ' A value changed from one unit of a family to another takes the family's factor: per minute
-    ' squared is per second squared over 3600, and one K/W is 0.527 hr-R/Btu.
+    ' squared is per second squared over 3600, one K/W is 0.527 hr-R/Btu, and a gradient per 100 m
+    ' is a hundredth of the same per metre.
     <Theory>
     <InlineData(41, "meters/min2", "meters/sec2", 1 / 3600.0)>
     <InlineData(23, "K/W", "hr-R/Btu", 0.527175)>
+    <InlineData(13, "Pascals/100 m", "Pascals/m", 0.01)>
     Public Sub UnitFamiliesConvertByTheirFactors(ByVal Family As Integer, ByVal OldUnits As String, ByVal NewUnits As String, ByVal Expected As Double)
         TestProgram.SetUpProgram()
         Assert.InRange(UNITS.GetConversionFactor(Family, OldUnits, NewUnits) / Expected, 0.9999, 1.0001)
