@@ -210,6 +210,7 @@ Friend Class UndoRedoMgr
                 Return NumActionsTakenForRetVal
             End If
         Next idx
+        SuppressClearOutput = False
     End Function
 #End Region
 
@@ -290,6 +291,7 @@ Friend Class UndoRedoMgr
                 Return NumActionsTakenForRetVal
             End If
         Next idx
+        SuppressClearOutput = False
     End Function
 #End Region
 
@@ -317,7 +319,9 @@ Friend Class UndoRedoMgr
                 ActionSetTypeEnum.actionSetPipeSplit, _
                 ActionSetTypeEnum.actionSetJctMorph, _
                 ActionSetTypeEnum.actionSetMoveToParent, _
-                ActionSetTypeEnum.actionSetWkspcScaleFlip
+                ActionSetTypeEnum.actionSetWkspcScaleFlip, _
+                ActionSetTypeEnum.actionSetSplitPipeIntermediateElev, _
+                ActionSetTypeEnum.actionSetJoinPipesJcts
                 ModelChangeEffect(-1, False, False)
                 AutoConnectAll(False)
                 SetModelStatus(False, False, True)
