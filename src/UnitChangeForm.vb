@@ -96,7 +96,7 @@ Partial Friend Class UnitChangeForm
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         ' In sizing-cost mode the chosen unit name is left in LBL_Grid.Text as the result.
         If mvarFormUsage = formusageEnum.formUsageSizingCostDB Then
-            LBL_Grid.Text = LST_Units.Items(LST_Units.SelectedIndex).ToString
+            If LST_Units.SelectedIndex > -1 Then LBL_Grid.Text = LST_Units.Items(LST_Units.SelectedIndex).ToString
             Close()
         End If
         ' ObjType selects the grid: 2 pipe, 31 pipe transient, 1 junction, 32 junction transient,
@@ -496,13 +496,16 @@ Partial Friend Class UnitChangeForm
                 OldRow = COMPDATA.TransientControl.TotalTimeSteps \ COMPDATA.TransientControl.Frequency + 1
 
             Case Else
+                If SolveMSFlag Then CloseMSOutputFiles()
                 Exit Sub
 
         End Select
         ' The Select Case above has already stored the new units when these checks return.
-        If EmptyString(OldDisplayUnits) Then Exit Sub
         'don't continue if units not changed
-        If OldDisplayUnits = DisplayUnits Then Exit Sub
+        If EmptyString(OldDisplayUnits) OrElse OldDisplayUnits = DisplayUnits Then
+            If SolveMSFlag Then CloseMSOutputFiles()
+            Exit Sub
+        End If
 
         Dim ViscousCorrections As Boolean
         Dim OutputParameterTemp As GlobalMod.pumpsumOutputEnum
@@ -1151,6 +1154,7 @@ Partial Friend Class UnitChangeForm
             Next i
 
             .Row = 0
+            .Col = col
             If COMPDATA.OutputData.WrapHeaders = 0 Then
                 .Text = COMPDATA.PipeInternalParams(OutputParameter).HeaderText(DisplayUnits)
             Else
@@ -1222,13 +1226,13 @@ Partial Friend Class UnitChangeForm
                             ' Pressure and temperature use their own converters because a plain
                             ' factor cannot carry an offset between scales.
                             Case 6, 11, 12
-                                CurrPressure = CSingle(.Text, False, False)
+                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
                                 ValuesArray(i) = UNITS.ConvertPressure(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits, -1)
                             Case 7
-                                CurrPressure = CSingle(.Text, False, False)
+                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
                                 ValuesArray(i) = UNITS.ConvertTemperature(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits)
                             Case Else
-                                ValuesArray(i) = ConversionFactor * CSingle(.Text, False, False)
+                                ValuesArray(i) = ConversionFactor * CSingle(StripThousandSep(.Text), False, False)
                         End Select
                 End Select
             Next i
@@ -1313,13 +1317,13 @@ Partial Friend Class UnitChangeForm
                             ' Pressure and temperature use their own converters because a plain
                             ' factor cannot carry an offset between scales.
                             Case 6, 11, 12
-                                CurrPressure = CSingle(.Text, False, False)
+                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
                                 ValuesArray(i) = UNITS.ConvertPressure(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits, -1)
                             Case 7
-                                CurrPressure = CSingle(.Text, False, False)
+                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
                                 ValuesArray(i) = UNITS.ConvertTemperature(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits)
                             Case Else
-                                ValuesArray(i) = ConversionFactor * CSingle(.Text, False, False)
+                                ValuesArray(i) = ConversionFactor * CSingle(StripThousandSep(.Text), False, False)
                         End Select
                 End Select
             Next i
@@ -1391,8 +1395,14 @@ Partial Friend Class UnitChangeForm
         Select Case mvarObjType
             Case 2
                 ObjParam = COMPDATA.PipeOutputParams(OutputParameter)
+            Case 31
+                ObjParam = COMPDATA.PipeTransOutputParams(OutputParameter)
             Case 1
                 ObjParam = COMPDATA.JctOutputParams(OutputParameter)
+            Case 32
+                ObjParam = COMPDATA.JctTransOutputParams(OutputParameter)
+            Case 11
+                ObjParam = COMPDATA.PipeInternalParams(OutputParameter)
             Case 12
                 ObjParam = COMPDATA.PipeOptOutputParams(OutputParameter)
             Case 30
