@@ -556,8 +556,6 @@ Partial Module UNITS
         Next
 
         ' Design alert sets and their parameters are 1-based. A count of 0 skips the loop.
-        For iParam = 1 To COMPDATA.DesignAlertMgr.NumDesignAlertSets
-
             For bb = 1 To COMPDATA.DesignAlertMgr.NumDesignAlertSets
 
                 With COMPDATA.DesignAlertMgr.DesignAlertSet(bb)
@@ -576,7 +574,8 @@ Partial Module UNITS
                                     key = COMPDATA.SlurryOutputParams(Math.Abs(.DesignAlertParam(pp).Parameter)).UnitType
                                 End If
 
-
+                            Case Else
+                                Continue For
                         End Select
 
                         strNumb = .DesignAlertParam(pp).Units
@@ -588,7 +587,6 @@ Partial Module UNITS
                     Next pp
                 End With
             Next bb
-        Next
 
 
     End Sub
