@@ -395,6 +395,7 @@ Partial Module UNITS
             If DiaUnits = "None" Then
                 BaseArea = 0.0!
                 BaseAreaUnits = ""
+                Exit Sub
             End If
             FullUnitString = ""
             With UnitFamily(1)
@@ -563,7 +564,7 @@ Partial Module UNITS
             Case "kg/cm2", "kPa", "mm Hg", "mm H2O std.", _
                  "MPa", "Pascals", "m H2O std.", "cm H2O std."
                 IsPressAbsolute = -1
-            Case "psia", "psfa", "psid", "psfd", "psi"
+            Case "psia", "psfa", "psid", "psfd", "psi", "psf"
                 IsPressAbsolute = -1
             ' "None" counts as absolute, so no ambient offset is ever applied to it.
             Case "None"
