@@ -435,10 +435,10 @@ Module UserLog
         'force LogFilePath to be set to y/m file
         YearNum = Year(Now)
         MonthNum = Month(Now)
-        ' Looks in the file for the current year and month without creating it. A session whose
+        ' Looks in the file for the current year and month, creating it if missing. A session whose
         ' log-on went into an earlier month's file finds either no key or a different record under
         ' its UserN key here, so it is counted as a log error.
-        Call GetLogFilePathName(LogFileType, ErrLogFilePath, ErrLogTypeProtection, YearNum, MonthNum, False)
+        Call GetLogFilePathName(LogFileType, ErrLogFilePath, ErrLogTypeProtection, YearNum, MonthNum)
 
         If ErrLogFilePath = "***error***" Then
             Exit Sub
@@ -512,7 +512,7 @@ Module UserLog
             ' The usage record written by LogUserUsage has the current-user count appended after
             ' the contact location. Only the leading part, made of the seven rebuilt fields, is
             ' compared with Data.
-            If TempString.Substring(0, Data.Length) <> Data Then
+            If Not TempString.StartsWith(Data, StringComparison.Ordinal) Then
                 ErrorFound = True
             End If
         End If
@@ -1093,6 +1093,8 @@ Module UserLog
         Dim OverallLogCntr As Integer
         Dim NumCurrentUsers As Integer
         Dim NextUserNumber As Integer
+
+        On Error Resume Next
 
         Err.Clear()
         FreeFileNum = FreeFile()
@@ -2273,6 +2275,7 @@ Module UserLog
 
         End With
 
+        MainForm.Dispose()
         MainForm = Nothing
 
         'remove fluid commas
