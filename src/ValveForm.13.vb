@@ -288,14 +288,16 @@ Partial Class ValveForm
         ' Control 2 and Alt 4. For example, Ctrl+Delete is &H2002E, which gives 2.
         iModifier = e.KeyData \ &H10000
         If OPT_ValveSource_Darby3K.Checked Then
-            If iKeyCode = Keys.Delete Or iKeyCode = Keys.Insert Then
+            If (iKeyCode = Keys.Delete Or iKeyCode = Keys.Insert) AndAlso CMB_AltLoss.AFTListSelectedValue <> alternateLoss3KValveEnum.user3KValve Then
                 ShowMessage("3-K valve losses cannot be modified. To enter custom loss coefficients select the User Defined 3-K type.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 iKeyCode = 0
+                e.SuppressKeyPress = True
             End If
         ElseIf OPT_ValveSource_EquivLength.Checked Then
             If iKeyCode = Keys.Delete Or iKeyCode = Keys.Insert Then
                 ShowMessage("Adjusted Equivalent Length valve losses cannot be modified.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 iKeyCode = 0
+                e.SuppressKeyPress = True
             End If
         End If
     End Sub
@@ -329,10 +331,11 @@ Partial Class ValveForm
 		Dim iModifier As Integer
 
 		iModifier = e.KeyData \ &H10000
-        If OPT_ValveSource_Handbook.Checked Then
-            If iKeyCode = Keys.Delete Or iKeyCode = Keys.Insert Then
+        If OPT_ValveSource_Darby3K.Checked Then
+            If (iKeyCode = Keys.Delete Or iKeyCode = Keys.Insert) AndAlso CMB_AltLoss.AFTListSelectedValue <> alternateLoss3KValveEnum.user3KValve Then
                 ShowMessage("3-K valve losses cannot be modified. To enter custom loss coefficients select the User Defined 3-K type.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 iKeyCode = 0
+                e.SuppressKeyPress = True
             End If
         End If
     End Sub
@@ -442,9 +445,10 @@ Partial Class ValveForm
     End Sub
 
 	''' <summary>
-	''' This handler has no Checked test, so it also runs when the option is cleared.
+	''' Unchecking the option exits at once, so the layout is only built when this source is chosen.
 	''' </summary>
 	Private Sub OPT_ValveSource_EquivLength_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_ValveSource_EquivLength.CheckedChanged
+		If Not OPT_ValveSource_EquivLength.Checked Then Exit Sub
 		TAB_Curve.Visible = False
         CHK_RedPortLoss.Visible = False
         FRM_RedPortLoss.Visible = False
@@ -471,14 +475,14 @@ Partial Class ValveForm
 
         LBL_Loss.Top = FRM_LossModel.Top + 12
         LBL_Loss.Text = "Equivalent Length (Table):"
-        ' Width and Left are shifted, not set, so each run widens the label by another 111 and
-        ' moves the box another 115 to the right.
-        LBL_Loss.Width += 111
+        ' Width and Left are set, not shifted (111 wider and 115 further right than designed), so
+        ' choosing this source again places them as the first time.
+        LBL_Loss.Width = 147
         TXT_Loss.Top = FRM_LossModel.Top + 10
-        TXT_Loss.Left += 115
+        TXT_Loss.Left = 352
 
         LBL_Loss2.Text = "Equivalent Length (Adjusted):"
-        LBL_Loss2.Width += 111
+        LBL_Loss2.Width = 141
         LBL_Loss2.Left = LBL_Loss.Left
         ' Rows are stacked with each label 8 below the one above and each box 2 below, which keeps
         ' labels level with their boxes.
