@@ -234,9 +234,14 @@ Partial Friend Class ValveForm
                 If strLoss <> "" Then
                     Dim strXt As String = GRD_PctOpen.TextMatrix(i, 4)
 
-                    ' Loss values in the table must be distinct, because a repeated key makes Add
-                    ' throw. A row with a loss but no Xt is stored as -1, which marks it as
+                    ' Loss values in the table must be distinct, because a repeated key cannot be
+                    ' added. A row with a loss but no Xt is stored as -1, which marks it as
                     ' missing.
+                    If Loss_vs_Xt.ContainsKey(CommonNumbers.CSingle(strLoss, False, False)) Then
+                        Dim MsgString As String = "Loss values in Open Percentage table must be distinct."
+                        ShowMessage(MsgString)
+                        Exit Sub
+                    End If
                     Loss_vs_Xt.Add(CommonNumbers.CSingle(strLoss, False, False), If(strXt <> "", CommonNumbers.CSingle(strXt, False, False), -1))
 
                 End If

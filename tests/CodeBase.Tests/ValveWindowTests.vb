@@ -84,6 +84,35 @@ Public Class ValveWindowTests
         End Try
     End Sub
 
+    ' Fill Xt From Open Percent Table on a valve whose Cv stays at 100 from 90 to 100 percent open,
+    ' with a Cv entered in the first transient: the button's work ends without an exception
+    ' (messages go to the batch list, as in a batch run).
+    <Fact>
+    Public Sub FillXtSurvivesARepeatedCvInTheOpenPercentTable()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        With JctObj(1).JValve
+            .AddOpenPct_Arrow(50, 80, CSng(GetSpecialOutputFlags(3)), 0.7)
+            .AddOpenPct_Arrow(90, 100, CSng(GetSpecialOutputFlags(3)), 0.7)
+            .AddOpenPct_Arrow(100, 100, CSng(GetSpecialOutputFlags(3)), 0.7)
+        End With
+        Dim click As Reflection.MethodInfo = GetType(ValveForm).GetMethod("BTN_FillXtFromOpenPctTable_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim thrown As Exception = Nothing
+        Try
+            BatchMode = True
+            OpenAndRead(1, Sub(f)
+                               Dim v As ValveForm = CType(f, ValveForm)
+                               v.GRD_TransientData_FirstTransient.TextMatrix(1, 1) = "0"
+                               v.GRD_TransientData_FirstTransient.TextMatrix(1, 2) = "90"
+                               thrown = Record.Exception(Sub() click.Invoke(v, New Object() {v.BTN_FillXtFromOpenPctTable, EventArgs.Empty}))
+                           End Sub)
+            Assert.Null(thrown)
+        Finally
+            BatchMode = False
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' The valve window sets up its Cv vs. time tool with the valve's open percent profile
     ' (SetUpFormBeforeLoad, as ValveForm does before showing it): the tool's open percent table
     ' lists every point of the profile and takes the last Cv as the full open Cv.
@@ -127,8 +156,9 @@ Public Class ValveWindowTests
     End Sub
 
     ' Opens junction JctIndex's window as the workspace double-click in the Viewer does and returns
-    ' it once loaded; a timer closes it, as the user does, after it has been shown.
-    Private Shared Function OpenAndRead(ByVal JctIndex As Integer) As Form
+    ' it once loaded; a timer closes it, as the user does, after it has been shown (and after
+    ' WhileOpen, when given, has run on it).
+    Private Shared Function OpenAndRead(ByVal JctIndex As Integer, Optional ByVal WhileOpen As Action(Of Form) = Nothing) As Form
         Dim shown As Form = Nothing
         Dim read As Form = Nothing
         Dim timer As New Timer()
@@ -141,6 +171,7 @@ Public Class ValveWindowTests
                                        Return
                                    End If
                                    read = f
+                                   If WhileOpen IsNot Nothing Then WhileOpen(f)
                                    f.DialogResult = DialogResult.Cancel
                                End Sub
         FORMWorkspace.WorkspaceJctIndex = JctIndex
