@@ -274,13 +274,12 @@ Partial Friend Class OrificeForm
             If ((.RawDataFileName = FormJctObj.RawDataFileName) = False) And EmptyString(.RawDataFileName) = False Then 'Something changed
                 Call RawDataManager.RemoveRawDataReference(.RawDataFileName, .Number, ScenarioMgr.CurrentNumber)
             End If
+            'if the image size has changed then reflect the change on the screen.
+            If FormJctObj.ImageSize <> .ImageSize And .Selected Then
+                GraphicsChange = True
+            End If
             .CopyMeFrom(FormJctObj, 2)
         End With
-
-        'if the image size has changed then reflect the change on the screen.
-        If FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then
-            GraphicsChange = True
-        End If
 
 
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then Call JUNCTION.DoFinalJctSpecXfer(CurrentJctIndex)

@@ -61,9 +61,9 @@ Partial Friend Class ValveForm
                 ' This is compared before CopyMeFrom, because after the copy both objects hold the
                 ' same value and the change could no longer be seen.
                 If FormJctObj.JValve(0).YDataVaries(1) <> .JValve(0).YDataVaries(1) Then GraphicsChange = True
+                If (FormJctObj.ImageSize <> .ImageSize) And .Selected Then GraphicsChange = True
                 .CopyMeFrom(FormJctObj, 2)
             End With
-            If (FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize) And JctObj(CurrentJctIndex).Selected Then GraphicsChange = True
 
             If FormUsage = GlobalMod.specwinUsageEnum.specwinUsageNormal Then JUNCTION.DoFinalJctSpecXfer(CurrentJctIndex)
             With JctObj(CurrentJctIndex)
