@@ -89,6 +89,7 @@ Partial Friend Class ElbowForm
             ' multipliers that Transfer_Elbow_Data reads from columns 2 to 5. Values at or below
             ' the special output flag are shown blank.
             With .LossMultipliers
+                GRD_LossMultiplier.Clear(C1.Win.C1FlexGrid.Classic.ClearWhereSettings.flexClearScrollable, C1.Win.C1FlexGrid.Classic.ClearWhatSettings.flexClearText)
                 For Index1 = 1 To .NumDataPoints
                     GRD_LossMultiplier.TextMatrix(Index1, 1) = ToSTR(.XValue(Index1))
                     For FMI = 1 To 4

@@ -197,6 +197,7 @@ Partial Friend Class GeneralComponentForm
             End If
 
             With FormJctObj.JGenComp.LossMultipliers
+                GRD_LossMultiplier.Clear(C1.Win.C1FlexGrid.Classic.ClearWhereSettings.flexClearScrollable, C1.Win.C1FlexGrid.Classic.ClearWhatSettings.flexClearText)
 
                 For MultiplierIndex = 1 To .NumDataPoints
                     GRD_LossMultiplier.set_TextMatrix(MultiplierIndex, 1, ToSTR(.XValue(MultiplierIndex)))

@@ -110,6 +110,7 @@ Partial Friend Class HexForm
             End If
 
             With .LossMultipliers
+                GRD_LossMultiplier.Clear(C1.Win.C1FlexGrid.Classic.ClearWhereSettings.flexClearScrollable, C1.Win.C1FlexGrid.Classic.ClearWhatSettings.flexClearText)
                 For PtIdx As Integer = 1 To .NumDataPoints
                     GRD_LossMultiplier.TextMatrix(PtIdx, 1) = ToSTR(.XValue(PtIdx))
                     ' Y values at or below the special output flag are shown as blank cells.

@@ -249,6 +249,7 @@ Partial Friend Class ReliefValveForm
             End If
 
             With FormJctObj.JReliefValve.LossMultipliers
+                GRD_LossMultiplier.Clear(C1.Win.C1FlexGrid.Classic.ClearWhereSettings.flexClearScrollable, C1.Win.C1FlexGrid.Classic.ClearWhatSettings.flexClearText)
                 ' Each row fills column 1 from X, columns 2, 4, 6 and 8 from Y columns 1, 3, 5 and
                 ' 7, and columns 3, 5, 7 and 9 from Y columns 2, 4, 6 and 8. The odd columns are
                 ' written only when there is more than one Y group and the grid has that column.

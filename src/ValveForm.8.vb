@@ -25,6 +25,7 @@ Partial Friend Class ValveForm
         CType(GRD_TransientData_FirstTransient, C1.Win.C1FlexGrid.C1FlexGridBase).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
         CType(GRD_TransientData_SecondTransient, C1.Win.C1FlexGrid.C1FlexGridBase).Clear(C1.Win.C1FlexGrid.ClearFlags.Content) '*** 3/12/05
         CType(GRD_PctOpen, C1.Win.C1FlexGrid.C1FlexGridBase).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
+        GRD_LossMultiplier.Clear(C1.Win.C1FlexGrid.Classic.ClearWhereSettings.flexClearScrollable, C1.Win.C1FlexGrid.Classic.ClearWhatSettings.flexClearText)
 
         JUNCTION.SetupJctName(CType(Me, JUNCTION.iCommonJunctionForm))
         ' The string is reset so a non-custom valve compares against empty.
@@ -245,10 +246,13 @@ Partial Friend Class ValveForm
 
             '** Set Special Curve
             If SpecialValveCurve = True Then
-                ' The check box is only ever checked here, never unchecked. The uncheck comes from
-                ' the content being cleared earlier.
+                ' The check box is checked or unchecked here to match the special loss type.
                 CHK_Special.Visible = True
-                If .SpecialLossType > 0 Then CHK_Special.CheckState = System.Windows.Forms.CheckState.Checked
+                If .SpecialLossType > 0 Then
+                    CHK_Special.CheckState = System.Windows.Forms.CheckState.Checked
+                Else
+                    CHK_Special.CheckState = System.Windows.Forms.CheckState.Unchecked
+                End If
             End If
 
             ' xt, FD, FL and ID belong only to the Cv and Kv types (0 and 7). The other types load
@@ -306,9 +310,9 @@ Partial Friend Class ValveForm
                         End If
                     End If
 
-                    ' The condition tests Y group 1, and the written value comes from Y group 3.
+                    ' The condition tests Y group 3, and the written value comes from Y group 3.
                     ' Columns 2, 4, 6 and 8 follow this pattern for groups 1, 3, 5 and 7.
-                    If .YValue(Index1, 1) > GetSpecialOutputFlags(0) Then
+                    If .YValue(Index1, 3) > GetSpecialOutputFlags(0) Then
                         GRD_LossMultiplier.TextMatrix(Index1, 4) = CommonStrings.ToSTR(.YValue(Index1, 3))
                     Else
                         GRD_LossMultiplier.TextMatrix(Index1, 4) = ""
@@ -322,7 +326,7 @@ Partial Friend Class ValveForm
                         End If
                     End If
 
-                    If .YValue(Index1, 1) > GetSpecialOutputFlags(0) Then
+                    If .YValue(Index1, 5) > GetSpecialOutputFlags(0) Then
                         GRD_LossMultiplier.TextMatrix(Index1, 6) = CommonStrings.ToSTR(.YValue(Index1, 5))
                     Else
                         GRD_LossMultiplier.TextMatrix(Index1, 6) = ""
@@ -336,7 +340,7 @@ Partial Friend Class ValveForm
                         End If
                     End If
 
-                    If .YValue(Index1, 1) > GetSpecialOutputFlags(0) Then
+                    If .YValue(Index1, 7) > GetSpecialOutputFlags(0) Then
                         GRD_LossMultiplier.TextMatrix(Index1, 8) = CommonStrings.ToSTR(.YValue(Index1, 7))
                     Else
                         GRD_LossMultiplier.TextMatrix(Index1, 8) = ""

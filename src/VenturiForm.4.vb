@@ -484,6 +484,7 @@ PROC_ERR:
             Call FindAreaDimensions()
 
             With .LossMultipliers
+                GRD_LossMultiplier.Clear(C1.Win.C1FlexGrid.Classic.ClearWhereSettings.flexClearScrollable, C1.Win.C1FlexGrid.Classic.ClearWhatSettings.flexClearText)
                 For index = 1 To .NumDataPoints
                     GRD_LossMultiplier.TextMatrix(index, 1) = ToSTR(.XValue(index))
                     ' Values at or below the special output flag are shown as blank cells.

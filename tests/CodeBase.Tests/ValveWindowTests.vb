@@ -84,6 +84,27 @@ Public Class ValveWindowTests
         End Try
     End Sub
 
+    ' A valve whose loss multiplier table holds a loss multiplier alone (the other columns stored as
+    ' missing, as the window stores empty cells) shows that multiplier and leaves the other columns
+    ' blank.
+    <Fact>
+    Public Sub ValveWindowLeavesMissingMultipliersBlank()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        With JctObj(1).JValve.LossMultipliers
+            Dim row As Integer = .AddXYData(4, 1.2, 1, -2, False)
+            For g As Integer = 2 To 8
+                .AddXYData(4, CSng(GetSpecialOutputFlags(3)), g, row, False)
+            Next
+        End With
+        Try
+            Dim f As ValveForm = CType(OpenAndRead(1), ValveForm)
+            Assert.Equal("4|1.2|||", String.Join("|", {1, 2, 4, 6, 8}.Select(Function(c) f.GRD_LossMultiplier.TextMatrix(1, c))))
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' Fill Xt From Open Percent Table on a valve whose Cv stays at 100 from 90 to 100 percent open,
     ' with a Cv entered in the first transient: the button's work ends without an exception
     ' (messages go to the batch list, as in a batch run).
