@@ -238,7 +238,7 @@ Partial Friend Class ValveForm
 
         ElseIf OPT_ValveSource_Darby3K.Checked Then
             'if there is an attempt just to call up/down arrow no message is issued
-            If KeyCode = 46 Or KeyCode = 45 Then 'Delete key was pressed
+            If (KeyCode = 46 Or KeyCode = 45) AndAlso CMB_AltLoss.AFTListSelectedValue <> 11 Then 'Delete key was pressed
                 ' Darby3K Valve type must be UserDefined
                 ShowMessage("3-K valve losses cannot be modified. To enter custom loss coefficients select the User Defined 3-K type.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 KeyCode = 0
@@ -246,7 +246,7 @@ Partial Friend Class ValveForm
         ElseIf OPT_ValveSource_EquivLength.Checked Then
             ' equivalent length value cannot be modified with delete button
             ' and cannot be changed with all arrow buttons for user defined NOT selection
-            If KeyCode = 46 Or KeyCode = 45 Then 'Delete key was pressed
+            If (KeyCode = 46 Or KeyCode = 45) AndAlso CMB_AltLoss.AFTListSelectedValue <> 3 Then 'Delete key was pressed
                 ShowMessage("Equivalent Length valve losses cannot be modified. To enter custom equivalent length value " & _
                             "select the User Defined Equivalent Loss type.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
                 KeyCode = 0

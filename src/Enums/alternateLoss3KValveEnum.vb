@@ -1,4 +1,5 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them. The user-defined type is 11, its place in the valve 3-K type list
+' (JUNCTION.LoadDarby3KLossTypeText_Valves).
 Public Enum alternateLoss3KValveEnum
-    user3KValve
+    user3KValve = 11
 End Enum
