@@ -500,7 +500,7 @@ PROC_ERR:
                             GRD_LossMultiplier.TextMatrix(index, 3) = ""
                         End If
                     End If
-                    If .YValue(index, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(index, 3) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.TextMatrix(index, 4) = ToSTR(.YValue(index, 3))
                     Else
                         GRD_LossMultiplier.TextMatrix(index, 4) = ""
@@ -605,13 +605,13 @@ PROC_ERR:
     End Sub
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
         If OPT_IncludeCost_DoNotInclude.Checked Then
-            ' Each sizing option passes its own pair of values along with the selected constraint
+            ' Each sizing option passes its own pair of values along with the checked constraint
             ' count.
-            CheckOptimizationOnTab(TAB_Sizing, -1, 0, LST_Constraints.SelectedItems.Count)
+            CheckOptimizationOnTab(TAB_Sizing, -1, 0, LST_Constraints.CheckedItems.Count)
         ElseIf OPT_IncludeCost_CostReportOnly.Checked Then
-            CheckOptimizationOnTab(TAB_Sizing, 0, 1, LST_Constraints.SelectedItems.Count)
+            CheckOptimizationOnTab(TAB_Sizing, 0, 1, LST_Constraints.CheckedItems.Count)
         ElseIf OPT_IncludeCost_All.Checked Then
-            CheckOptimizationOnTab(TAB_Sizing, 1, 2, LST_Constraints.SelectedItems.Count)
+            CheckOptimizationOnTab(TAB_Sizing, 1, 2, LST_Constraints.CheckedItems.Count)
         End If
 
     End Sub
