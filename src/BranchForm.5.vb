@@ -114,6 +114,7 @@ Partial Class BranchForm
         Dim DlgDesignAlertMgr As New DesignAlertMgrFrm
         DlgDesignAlertMgr.HideObjectList = True
         DlgDesignAlertMgr.ShowDialog(Me)
+        DlgDesignAlertMgr.Dispose()
         Dim i As Integer
         ' The manager dialog may have changed the alert set, so the list is rebuilt and then
         ' rechecked from the junction's stored alerts.

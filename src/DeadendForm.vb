@@ -1540,6 +1540,7 @@ Partial Friend Class DeadendForm
         Dim DesignAlertForm As New DesignAlertMgrFrm
         DesignAlertForm.HideObjectList = True
         DesignAlertForm.ShowDialog(Me)
+        DesignAlertForm.Dispose()
 
 
         'Rebuild Design Alert List

@@ -146,6 +146,7 @@ Partial Friend Class ScreenForm
         'Pop the Manager Modally
         Temp_ScreenForm.HideObjectList = True
         Temp_ScreenForm.ShowDialog(Me)
+        Temp_ScreenForm.Dispose()
 
         'Refresh the Alerts List
         COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)

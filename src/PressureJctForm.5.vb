@@ -692,6 +692,7 @@ Partial Friend Class PressureJctForm
 
         MyDesignAlertForm.HideObjectList = True
         MyDesignAlertForm.ShowDialog(Me)
+        MyDesignAlertForm.Dispose()
         ' The list is refilled after the manager closes, because alerts may have been added or
         ' removed there. The junction's stored alerts are then re-checked.
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)

@@ -336,6 +336,7 @@ Partial Friend Class TankForm
 		Dim DesignAlertMgrObj As New DesignAlertMgrFrm
 		DesignAlertMgrObj.HideObjectList = True
 		DesignAlertMgrObj.ShowDialog(Me)
+		DesignAlertMgrObj.Dispose()
 		' The manager dialog can change the alert set, so the list is refilled, then the
 		' junction's own alerts are checked again.
 		DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 26, True)

@@ -308,6 +308,7 @@ Partial Friend Class TeeWyeForm
 
         DAMgrForm.HideObjectList = True
         DAMgrForm.ShowDialog(Me)
+        DAMgrForm.Dispose()
         ' Refilling rebuilds the list with nothing checked, so the junction's alerts are
         ' re-checked below. Each SetItemChecked raises ItemCheck, which writes the same state back
         ' to the junction.

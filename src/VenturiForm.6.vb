@@ -440,6 +440,7 @@ Partial Friend Class VenturiForm
         frm = New DesignAlertMgrFrm
         frm.HideObjectList = True
         frm.ShowDialog(Me)
+        frm.Dispose()
         ' The list is rebuilt after the manager closes, because alerts may have been added or
         ' removed there.
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1)
