@@ -207,7 +207,12 @@ Partial Friend Class VisualForm
 
         Dim btm As System.Drawing.Bitmap
         btm = New System.Drawing.Bitmap(FORMMenus.tb_Window_VisualReport.Image)
-        Me.Icon = System.Drawing.Icon.FromHandle(btm.GetHicon)
+        Dim hIcon As IntPtr = btm.GetHicon
+        Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+            Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
+        End Using
+        WorkspaceForm.DestroyIcon(hIcon)
+        btm.Dispose()
 
 
         AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Visual_Report)
@@ -271,7 +276,7 @@ Partial Friend Class VisualForm
             VisualReportMode = visualReportModeEnum.visualreportModeNone
         End If
 
-        If eventSender.Button = System.Windows.Forms.MouseButtons.Left Then
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Left Then
 
             AnnotationMgr.HideHandles(WinEnum.WndVR)
 
@@ -723,7 +728,7 @@ Partial Friend Class VisualForm
             If TypeOf DiagramVR.Tool Is Northwoods.Go.GoToolRubberBanding Then
             ElseIf TypeOf DiagramVR.Tool Is Northwoods.Go.GoToolDragging Then
             End If
-            If StartPoint.X < e.X Then
+            If StartPoint.X < docpoint.X Then
                 DiagramVR.SelectInRectangleStyle = Northwoods.Go.GoPickInRectangleStyle.SelectableOnlyContained
             Else
                 DiagramVR.SelectInRectangleStyle = Northwoods.Go.GoPickInRectangleStyle.SelectableOnlyIntersectsBounds
