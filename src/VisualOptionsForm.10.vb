@@ -253,7 +253,7 @@ Partial Friend Class VisualOptionsForm
             Next
         End If
         If selector = 5 Or selector = 0 Then
-            SetPipeGrid(0)
+            SetJctGrid(0)
             For j = 1 To MaxJctIndex
                 JctObj(j).ShowOnVR = tempShowOnJctVR(j)
             Next
