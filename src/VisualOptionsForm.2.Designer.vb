@@ -732,7 +732,7 @@ Partial Class VisualOptionsForm
         '
         Me.BTN_DefaultLocation.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_DefaultLocation.Cursor = System.Windows.Forms.Cursors.Default
-        Me.BTN_DefaultLocation.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BTN_DefaultLocation.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BTN_DefaultLocation.ForeColor = System.Drawing.SystemColors.ControlText
         Me.BTN_DefaultLocation.Image = My.Resources.Resources.aft16_Undo
         Me.BTN_DefaultLocation.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -793,6 +793,7 @@ Partial Class VisualOptionsForm
         '
         Me.BTN_Cancel.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.BTN_Cancel.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BTN_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.BTN_Cancel.ForeColor = System.Drawing.SystemColors.ControlText
         Me.BTN_Cancel.Image = My.Resources.Resources.aft16_db_cancel_2
         Me.BTN_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -2449,7 +2450,7 @@ Partial Class VisualOptionsForm
         Me.AcceptButton = Me.BTN_Show
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.BTN_DefaultLocation
+        Me.CancelButton = Me.BTN_Cancel
         Me.ClientSize = New System.Drawing.Size(1191, 641)
         Me.ControlBox = False
         Me.Controls.Add(Me.FRM_Animate)
