@@ -161,6 +161,7 @@ Partial Friend Class VisualOptionsForm
                         Case OutputParamGroupEnum.paramGroupPipeDR
                             'Process Pipe Design Requirement parameters only
                             If (ANSEnabled) Then
+                                ThisRowOutputDisplayOrderIndex = GetOutputDataDisplayOrderIndexFromRowData(GRD_PipeResults, i)
                                 PipeDRCounter = PipeDRCounter + 1
                                 VisualOutput.PipeDesignRequirements(InOutType, PipeDRCounter) = ThisRowOutputDisplayOrderIndex
                             End If
@@ -353,7 +354,7 @@ Partial Friend Class VisualOptionsForm
     ''' whether it was already open.
     ''' </summary>
     Friend Sub FindVRColorMapMaxMin(ByVal InOutType As GRAPHICS.VRModeEnum, ByRef LocalParam As Integer, ByRef LocalUnits As String)
-        Dim GOHOLD As Boolean
+        Dim GOHOLD As Boolean = True
         Dim i As Integer
         Dim PipeIDTrans As Integer
         Dim MaxValue() As Double
