@@ -323,6 +323,7 @@ Partial Friend Class VisualOptionsForm
 
         'Lets make sure that we disable the special item select if needed.
         CheckGrdChecks(grdSelectSpecial)
+        sSelectSpecialForm.Dispose()
 
     End Sub
 
@@ -468,7 +469,7 @@ Partial Friend Class VisualOptionsForm
                 ' cleared.
                 For C = 1 To LocalTabStop - 1
 
-                    SPtr = Txt1.IndexOf(" ", SPtr)
+                    SPtr = Txt1.IndexOf(" ", If(C = 1, 0, SPtr + 1))
 
                 Next C
 
