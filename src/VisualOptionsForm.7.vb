@@ -245,7 +245,7 @@ Partial Friend Class VisualOptionsForm
             txtSearchP.Width = ChkPipeNum.Left - chkwidth * 2
 
 
-            txtSearchJ.RENVEVIATextBoxSearch1.RENVEVIAEmptyText = "<Filter Junctions>"
+            txtSearchP.RENVEVIAEmptyText = "<Filter Pipes>"
 
             BTN_WorkSpcPipe.Left = txtSearchP.Left
             BTN_WorkSpcPipe.Width = txtSearchP.Width
@@ -290,7 +290,7 @@ Partial Friend Class VisualOptionsForm
 
             Dim G As System.Drawing.Graphics = e.Graphics
             With e
-                Dim sf As New StringFormat
+                Using sf As New StringFormat
                 sf.LineAlignment = StringAlignment.Center
                 Select Case .Col
                     Case 5
@@ -340,6 +340,7 @@ Partial Friend Class VisualOptionsForm
                         End If
 
                 End Select
+                End Using
             End With
 
         Catch ex As System.Exception
@@ -451,7 +452,7 @@ Partial Friend Class VisualOptionsForm
         If OPT_InputOutput_Input.Checked Then
 
             LoadParamGridGroupFromParamObject("Pipe Input", OutputParamGroupEnum.paramGroupPipe, 172, PipeOutputParams, True, True)
-            LoadParamGridGroupFromParamObject("Junction Output", OutputParamGroupEnum.paramGroupJct, 66, JctOutputParams, True, False)
+            LoadParamGridGroupFromParamObject("Junction Input", OutputParamGroupEnum.paramGroupJct, 66, JctOutputParams, True, False)
         ElseIf OPT_InputOutput_Output.Checked Then
 
             If OPT_FilterParams_OutputControl.Checked Then
