@@ -408,6 +408,8 @@ Friend Partial Class VisualOptionsForm
                 End If
                 ColorMapOperator(e.Row) = NewOperator
                 SortGridAndArrays(e.Row, NewOperator, NewValue)
+                ' The grid was rebuilt, so the editor commits the text now shown in this row.
+                GRD_ColorMap.Editor.Text = GRD_ColorMap.Cell(CellPropertySettings.flexcpText, e.Row, e.Col)
             Case 2
 
                 If GRD_ColorMap.Editor.Text = GRD_ColorMap.Cell(CellPropertySettings.flexcpText, e.Row, 2) Then Exit Sub
@@ -427,6 +429,7 @@ Friend Partial Class VisualOptionsForm
                     Exit Sub
                 End If
                 SortGridAndArrays(e.Row, NewOperator, NewValue)
+                GRD_ColorMap.Editor.Text = GRD_ColorMap.Cell(CellPropertySettings.flexcpText, e.Row, e.Col)
         End Select
     End Sub
     Private Function DetermineOperatorInteger(ByVal OperatorString As String) As Integer

@@ -129,6 +129,52 @@ Public Class VisualReportTests
         Assert.Equal(1, VisualOutput.ShowGrid)
     End Sub
 
+    ' The display options window's color map: three conditions > 50, > 30 and > 10 are added, and
+    ' the last one's value is edited to 60, which sorts it to the top. Each row then shows its own
+    ' condition, the same as the map the report uses.
+    <Fact>
+    Public Sub ColorMapRowsShowTheirConditionsAfterAnEditMovesOne()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+
+        Dim values As String = Nothing
+        Dim fault As String = ""
+        Dim timer As New Timer()
+        timer.Interval = 500
+        AddHandler timer.Tick, Sub()
+                                   Dim f As VisualOptionsForm = Application.OpenForms.OfType(Of VisualOptionsForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse values IsNot Nothing Then Return
+                                   values = ""
+                                   Try
+                                       f.OPT_Operation_GreaterThan.Checked = True
+                                       For Each v As String In {"50", "30", "10"}
+                                           ' Each condition has its own color, as Set Colors... picks it.
+                                           GetType(VisualOptionsForm).GetField("ActiveColor", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, CInt(v))
+                                           f.TXT_Value.Text = v
+                                           GetType(VisualOptionsForm).GetMethod("BTN_AddColor_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.BTN_AddColor, EventArgs.Empty})
+                                       Next
+                                       Dim GRD As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = f.GRD_ColorMap
+                                       GRD.StartEditing(3, 2)
+                                       GRD.Editor.Text = "60"
+                                       GRD.FinishEditing(True)
+                                       For Row As Integer = 1 To GRD.Rows - 1
+                                           values &= GRD.TextMatrix(Row, 1) & GRD.TextMatrix(Row, 2) & " "
+                                       Next
+                                   Catch ex As Exception
+                                       fault = ex.ToString()
+                                   End Try
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        FORMMDI.MNU_ViewVisualReport()
+        timer.Stop()
+        timer.Dispose()
+        SolverTests.NewModel()
+
+        Assert.True(fault = "", fault)
+        Assert.Equal(">60 >50 >30", values.TrimEnd())
+    End Sub
+
     ' Ticks the row of the pipe results list whose text starts with Name, as a click on its check
     ' box does, and returns the row's text.
     Private Shared Function PickPipeParameter(ByVal f As VisualOptionsForm, ByVal Name As String) As String
