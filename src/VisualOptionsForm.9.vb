@@ -182,7 +182,7 @@ Partial Friend Class VisualOptionsForm
                     ' Each pass moves LocTab1 to the next space, so after the loop it points at
                     ' the space that ends the field before the one being replaced.
                     For Long_Index = 1 To LocalTabStop - 1
-                        LocTab1 = STR1.IndexOf(" ", LocTab1)
+                        LocTab1 = STR1.IndexOf(" ", If(Long_Index = 1, LocTab1, LocTab1 + 1))
                     Next Long_Index
                     If LocalTabStop > 0 Then
                         STRVR = STR1.Substring(0, LocTab1)
