@@ -320,6 +320,7 @@ Partial Module WORKMOD
             ' The cursor is forced to the default arrow while the dialog is up and is restored
             ' here, whether or not the dialog was shown.
             System.Windows.Forms.Cursor.Current = oldCursor
+            .Dispose()
         End With
 
 SetOrthoProperty:
@@ -381,6 +382,7 @@ SetOrthoProperty:
                 End If
             End If
             System.Windows.Forms.Cursor.Current = oldCursor
+            .Dispose()
         End With
 
 SetIsoProperty:
@@ -536,6 +538,7 @@ SetIsoProperty:
                             DuplicatePipeVertices = True
                             If RemoveVertices Then
                                 .RemoveVertex(i)
+                                Exit For
                             End If
                         End If
                     End If
