@@ -104,7 +104,7 @@ Partial Module WORKMOD
                         Dim Found As Boolean = False
                         ' On a match the loop exits with RowIndex left on the pipe's row, and the
                         ' column loop below reads that same row.
-                        For RowIndex = 1 To GRD.Rows
+                        For RowIndex = 1 To GRD.Rows - 1
                             If GRD.RowData(RowIndex) = Pipe.PipeIndex Then
                                 Found = True
                                 Exit For
@@ -311,7 +311,8 @@ SkipOutput:
         BuildClipString(NewUndoString, ReturnCode)
         If ReturnCode Then
             NewUndoString = ""
-            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            WorkspacePref.SnapToGrid = LastSnapToGridSetting
+            System.Windows.Forms.Cursor.Current = OldCursor
             Exit Sub
         End If
         FORMWorkspace.UndoString = NewUndoString
@@ -336,6 +337,31 @@ SkipOutput:
         Dim BoundMaxY As Single
 
         With SelectedObjs
+
+            BoundMinX = Single.MaxValue
+            BoundMinY = Single.MaxValue
+            BoundMaxX = Single.MinValue
+            BoundMaxY = Single.MinValue
+            For PipeIndex = 1 To .NumSelectedPipes
+                i = .GetSelectedPipe(PipeIndex)
+                With PipeObj(i)
+                    For idx = 1 To .NumVerticies
+                        BoundMinX = Min(BoundMinX, .Xwksp(idx))
+                        BoundMaxX = Max(BoundMaxX, .Xwksp(idx))
+                        BoundMinY = Min(BoundMinY, .Ywksp(idx))
+                        BoundMaxY = Max(BoundMaxY, .Ywksp(idx))
+                    Next idx
+                End With
+            Next PipeIndex
+            For AnnotationIndex = 1 To .NumSelectedAnnotations
+                i = .GetSelectedAnnotation(AnnotationIndex)
+                With AnnotationMgr(i)
+                    BoundMinX = Min(BoundMinX, Min(.X1, .X2))
+                    BoundMaxX = Max(BoundMaxX, Max(.X1, .X2))
+                    BoundMinY = Min(BoundMinY, Min(.Y1, .Y2))
+                    BoundMaxY = Max(BoundMaxY, Max(.Y1, .Y2))
+                End With
+            Next AnnotationIndex
 
             CenterX = (BoundMaxX + BoundMinX) / 2.0!
             CenterY = (BoundMaxY + BoundMinY) / 2.0!
@@ -389,14 +415,16 @@ SkipOutput:
                     dy = avgPY - CenterY
                     X = (-Direction * dy)
                     Y = Direction * dx
-                    .X1 = CenterX + X
-                    .X2 = CenterX + X
-                    .Y1 = CenterY + Y
-                    .Y2 = CenterY + Y
-                    .LineX1 = CenterX + X
-                    .LineX2 = CenterX + X
-                    .LineY1 = CenterY + Y
-                    .LineY2 = CenterY + Y
+                    X = CenterX + X - avgPX
+                    Y = CenterY + Y - avgPY
+                    .X1 = .X1 + X
+                    .X2 = .X2 + X
+                    .Y1 = .Y1 + Y
+                    .Y2 = .Y2 + Y
+                    .LineX1 = .LineX1 + X
+                    .LineX2 = .LineX2 + X
+                    .LineY1 = .LineY1 + Y
+                    .LineY2 = .LineY2 + Y
 
                     If .X1 < 0.0! Then _
                         MinX = MAXIMUM(MinX, Abs(.X1))
