@@ -381,12 +381,16 @@ Partial Module WORKMOD
         Else
             tmpStr = "J" & ToSTR(ObjTag)
         End If
-        ' The search looks for the prefixed tag anywhere in the string.
-        If LocalClosedByString.IndexOf(tmpStr) >= 0 Then
-            Return True
-        Else
-            Return False
-        End If
+        ' The search looks for the prefixed tag anywhere in the string, not followed by another digit.
+        Dim pos As Integer = LocalClosedByString.IndexOf(tmpStr)
+        Do While pos >= 0
+            Dim nextPos As Integer = pos + tmpStr.Length
+            If nextPos >= LocalClosedByString.Length OrElse Not Char.IsDigit(LocalClosedByString(nextPos)) Then
+                Return True
+            End If
+            pos = LocalClosedByString.IndexOf(tmpStr, pos + 1)
+        Loop
+        Return False
     End Function
 
     Public Sub SelectionMoved(ByVal Diagram As AFTDiagram)
