@@ -110,7 +110,7 @@ Partial Module WORKMOD
 
         If idx = 5 Then
 
-            FORMMenus.tb_View_ZoomCustom.Text = "Zoom Custom " & AddParen(ToSTR(CShort(100 * FORMVisual.Zoom)) & "%", False) & "..."
+            FORMMenus.tb_View_ZoomCustom.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupMENUS, "Zoom Custom", "", "", "", "") & " " & AddParen(ToSTR(CShort(100 * FORMVisual.Zoom)) & "%", False) & "..."
             Exit Sub
 
         Else
