@@ -352,7 +352,7 @@ Partial Module WORKMOD
 
         If JctLoadStatus <> 0 Then
 
-            If UseImageIndex = 0 Then
+            If UseImageIndex <= 0 Then
                 MaxImageIndex = MaxImageIndex + 1
             End If
 
