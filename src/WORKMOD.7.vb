@@ -171,7 +171,7 @@ Partial Module WORKMOD
         Dim MinY As Single
 
         Dim MapSW_Height As Single = FORMWorkspace.Height
-        Dim MapSW_Width As Single
+        Dim MapSW_Width As Single = FORMWorkspace.Width
 
         Dim NewZoomX As Single
         Dim NewZoomY As Single
