@@ -251,6 +251,7 @@ Partial Module WORKMOD
                     If (FORMWorkspace.DiagramWS.Document.UndoManager.RedoPresentationName.StartsWith("Insert")) Then
                         FORMWorkspace.DiagramWS.Redo()
                         WorkspaceUndoDelete(wrkspace)
+                        FORMWorkspace.UndoFlag = editEnum.EditGO
                     Else
                         FORMWorkspace.DiagramWS.Redo()
                     End If
@@ -909,6 +910,7 @@ Partial Module WORKMOD
                     FORMWorkspace.WorkspacePipeIndex = 0
                     FORMWorkspace.WorkspaceJctIndex = 0
                 End If
+                FORM_Pipe.Dispose()
 
 				'end pipe dialog box
                 
