@@ -475,6 +475,7 @@ Partial Module WORKMOD
                 End If
             Next JunctionIndex
 
+            SavedSelectedAnnotations.Clear()
             For Each AnnotationIndex As Integer In SelectedObjs.GetSelectedAnnotations
                 If AnnotationIndex > 0 And AnnotationIndex <= AnnotationMgr.NumAnnotations Then
                     SavedSelectedAnnotations.Add(AnnotationIndex)
@@ -562,6 +563,7 @@ Partial Module WORKMOD
                 End With
                 FORMWorkspace.LBL_ColoredPipes.Caption = "Pipes Colored by Common Size Group: " & COMPDATA.WkspGroups(ModeFlag).GroupName & " (" & COMPDATA.WkspGroups(ModeFlag).NumPipes & " pipes)"
                 FORMWorkspace.LBL_ColoredPipes.Visibility = BarItemVisibility.Always
+                FORMWorkspace.LBL_ColoredPipes.Links(0).Visible = True
 
             End If
         End If

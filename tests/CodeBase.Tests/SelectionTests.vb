@@ -54,6 +54,37 @@ Public Class SelectionTests
         End Try
     End Sub
 
+    ' An annotation, then tank 2, then tank 1 selected in turn: Edit > Select Last Selection brings
+    ' back tank 2 alone, not the annotation selected before it.
+    <Fact>
+    Public Sub SelectLastSelectionBringsBackOnlyThePreviousSelection()
+        PlaceTwoTanks()
+        Try
+            Dim Note As CAnnotation = COMPDATA.AnnotationMgr.CreateNew(New RENVEVIADiagramAnnotation)
+            Note.ShowInAllScenarios = -1
+            FORMWorkspace.DiagramWS.Document.Add(Note.GoAnnotation)
+            JctObj(1).Selected = False
+            Note.Selected = True
+            SetSelectedArraysForDiagram()
+            SetSelectedArrays()
+            Note.Selected = False
+            JctObj(2).Selected = True
+            SetSelectedArraysForDiagram()
+            SetSelectedArrays()
+            JctObj(2).Selected = False
+            JctObj(1).Selected = True
+            SetSelectedArraysForDiagram()
+            SetSelectedArrays()
+
+            ReloadPreviousSelection()
+            Assert.Equal(0, SelectedObjs.NumSelectedAnnotations())
+            Assert.Equal(1, SelectedObjs.NumSelectedJcts())
+            Assert.Equal(2, SelectedObjs.GetSelectedJct(1))
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub HeldRightPressShowsTheJunctionsData()
         PlaceTwoTanks()
