@@ -172,6 +172,7 @@ Public Class WeltaRenPage
   End Sub
 
   Protected Overrides Sub Dispose(disposing As Boolean)
+    MyBase.Dispose(disposing)
   End Sub
 
 End Class
