@@ -202,6 +202,7 @@ Partial Friend Class WorkspaceForm
         End With
         ' The shortcut list is modal, so the workspace cannot be used until it is closed.
         hintsForm.ShowDialog()
+        hintsForm.Dispose()
     End Sub
     Friend Sub BTN_CloseWizard_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         ' The close button runs the same command as the renumber wizard menu item.
