@@ -373,6 +373,7 @@ Partial Friend Class WorkspaceForm
                         'No Action
                 End Select
             End With
+            GEN_ResetLabel.Dispose()
 
             ' Runs after the dialog whatever was chosen, including no action.
             NoItemsSelected(False)
@@ -522,8 +523,8 @@ Partial Friend Class WorkspaceForm
         Dim RenumberSelPipeCGObject As GoObject
         Dim RenumberSelPipePenWidth As Single
 
-        ' Only objects wholly inside the small box are picked, and the pick stops at 1000 objects.
-        RenumberActiveObjects = DiagramRenumber.Observed.PickObjectsInRectangle(True, True, RenumberActivePipeObjRect, GoPickInRectangleStyle.AnyContained, Nothing, 1000)
+        ' Objects whose bounds touch the small box are picked, and the pick stops at 1000 objects.
+        RenumberActiveObjects = DiagramRenumber.Observed.PickObjectsInRectangle(True, True, RenumberActivePipeObjRect, GoPickInRectangleStyle.AnyIntersectsBounds, Nothing, 1000)
 
         ' Option 0 sets RenumberChoosePipe to True. In that state only junctions and images are
         ' highlighted, and the junction cursor is used further down.
@@ -584,7 +585,7 @@ Partial Friend Class WorkspaceForm
             DiagramRenumber.DefaultCursor = CursorRenumberJct
         Else
             DiagramRenumber.Cursor = CursorRenumberPipe
-            DiagramRenumber.DefaultCursor = CursorRenumberJct
+            DiagramRenumber.DefaultCursor = CursorRenumberPipe
         End If
 
         ' Repaints the overview so the changed highlight shows at once.
