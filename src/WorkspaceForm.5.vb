@@ -181,10 +181,10 @@ Partial Friend Class WorkspaceForm
             ' The selection holds exactly one item, so a single MoveNext lands on it.
             selEnum = DiagramWS.Selection.GetEnumerator : selEnum.MoveNext()
             If TypeOf selEnum.Current Is AFTDiagramLabel Then
-                If (TypeOf selEnum.Current Is AFTDiagramJunction) Then
-                    CType(selEnum.Current.Parent, AFTDiagramJunction).AFTPipe.WSLabelDefaultLocation = False
-                ElseIf (TypeOf selEnum.Current Is AFTDiagramPipe) Then
-                    CType(selEnum.Current.Parent, AFTDiagramPipe).AFTJunction.WSLabelDefaultLocation = False
+                If (TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is AFTDiagramJunction) Then
+                    CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, AFTDiagramJunction).AFTJunction.WSLabelDefaultLocation = False
+                ElseIf (TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is AFTDiagramPipe) Then
+                    CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, AFTDiagramPipe).AFTPipe.WSLabelDefaultLocation = False
                 End If
                 DiagramWS.Selection.Clear()
                 DiagramWS.Refresh()
@@ -540,7 +540,8 @@ Partial Friend Class WorkspaceForm
                                 ' A Shift or Ctrl click on a selected object removes it. A plain
                                 ' click keeps the whole selection, so a multi-object drag can
                                 ' start from any member.
-                                If DiagramWS.Selection.Contains(vgObjects) Then
+                                If vgObjects Is Nothing Then
+                                ElseIf DiagramWS.Selection.Contains(vgObjects) Then
 
                                     If My.Computer.Keyboard.ShiftKeyDown Or My.Computer.Keyboard.CtrlKeyDown Then
                                         DiagramWS.Selection.Remove(vgObjects)
