@@ -317,6 +317,7 @@ End Sub
         frm.StartPosition = FormStartPosition.CenterScreen
         frm.LoadOld = Old
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -427,11 +428,11 @@ End Sub
             End If
         Next
 
-        ' A junction or image wins over a pipe. If neither was hit, Tmp still holds the last
-        ' picked object from the loop, which is how a label click reaches the label case. If
-        ' nothing was picked, Tmp is Nothing and nothing is renumbered.
+        ' A junction or image wins over a pipe, and a pipe wins over a label. If none of them
+        ' was hit, Tmp is Nothing and nothing is renumbered.
         If Junction Is Nothing Then
             If Pipe Is Nothing Then
+                Tmp = Label
             Else
                 Tmp = Pipe
             End If

@@ -143,4 +143,35 @@ Public Class ScenarioTests
         End Try
     End Sub
 
+    ' Edit > Renumber Wizard with Pipes Only: a click off a slanting pipe's line, though inside the box
+    ' round it, and on no junction or label, renumbers nothing.
+    <Fact>
+    Public Sub RenumberWizardClickBesideAPipeRenumbersNothing()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.DiagramWS.DocScale = 1
+        FORMWorkspace.DiagramWS.DocPosition = New Drawing.PointF(0, 0)
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 400, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SolverTests.AddPipe(JctObj(1), JctObj(2))
+        AutoConnectAll(False)
+        Dim Number As Integer = PipeObj(1).Number
+        FORMMDI.MNU_EditRenumberWizard()
+        Try
+            FORMMDI.Renumberer.OPT_ObjectRenumber_PipesOnly.Checked = True
+            FORMMDI.Renumberer.TXT_NextNumber.Text = "50"
+            Dim View As Northwoods.Go.GoOverview = FORMWorkspace.DiagramRenumber
+            Dim p As Drawing.Point = View.ConvertDocToView(New Drawing.PointF(450, 150))
+            For Each Name As String In {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View,
+                    New Object() {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+            Next
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(View, New Object() {EventArgs.Empty})
+            Assert.Equal(Number, PipeObj(1).Number)
+        Finally
+            FORMMDI.SetForRenumber(False)
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
 End Class
