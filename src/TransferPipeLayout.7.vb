@@ -102,7 +102,11 @@ Partial Friend Class TransferPipeLayout
                                 .RoughnessType = 3
                             ElseIf EPA.EPAInfo.options.HeadLossModel = "D-W" Then
                                 .RoughnessType = 0
-                                .RoughnessUnits = "feet"
+                                If UnitType = EPA_UnitType.Imperial Then
+                                    .RoughnessUnits = "feet"
+                                Else
+                                    .RoughnessUnits = "mm"
+                                End If
                             End If
                             .Losses = pobj.EPAPipe.MinorLoss
 

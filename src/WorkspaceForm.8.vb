@@ -179,7 +179,8 @@ Partial Friend Class WorkspaceForm
                                         Case "LPM"
                                             .JFlowKnown.FlowUnits = "liter/min"
                                         Case "MLD"
-                                            .JFlowKnown.Flow *= 10 ^ 6
+                                            .JFlowKnown.Flow *= 10 ^ 3
+                                            .JFlowKnown.FlowUnits = "m3/day"
                                         Case "CMH"
                                             .JFlowKnown.FlowUnits = "m3/hr"
                                     End Select
@@ -213,7 +214,8 @@ Partial Friend Class WorkspaceForm
                                 Case "LPM"
                                     .JSpray.FlowUnits = "liter/min"
                                 Case "MLD"
-                                    'No metric supported
+                                    .JSpray.LossValue *= 10 ^ 3
+                                    .JSpray.FlowUnits = "m3/day"
                                 Case "CMH"
                                     .JSpray.FlowUnits = "m3/hr"
                             End Select
@@ -472,7 +474,11 @@ Partial Friend Class WorkspaceForm
                                 .RoughnessType = RoughnessTypeEnum.HAZEN_WILLIAMS
                             ElseIf import.options.HeadLossModel = "D-W" Then
                                 .RoughnessType = RoughnessTypeEnum.COLEBROOK
-                                .RoughnessUnits = "feet"
+                                If Unit = EPA_UnitType.Imperial Then
+                                    .RoughnessUnits = "feet"
+                                Else
+                                    .RoughnessUnits = "mm"
+                                End If
                             End If
                             .Losses = EpaPipe.MinorLoss
                             ' Only a positive minor loss builds PipeLossString. Zero or negative

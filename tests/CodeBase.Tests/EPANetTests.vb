@@ -202,6 +202,55 @@ Public Class EPANetTests
         End Try
     End Sub
 
+    ' Junction 3 of an .inp file lies on junction 2 and joins pipe 1 (from junction 1) to pipe 2
+    ' (to junction 4): the import merges it into junction 2, and both pipes come in joined to it.
+    <Fact>
+    Public Sub ImportJoinsBothPipesOfAnOverlaidJunction()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetOverlaid" & Process.GetCurrentProcess().Id & ".inp")
+        System.IO.File.WriteAllLines(file, {"[JUNCTIONS]", " 1	10	0", " 2	4	0", " 3	4	0", " 4	2	0",
+                                            "[PIPES]", " 1	1	3	100	2	0.0018	0", " 2	3	4	100	2	0.0018	0",
+                                            "[OPTIONS]", "Units	GPM",
+                                            "[COORDINATES]", " 1	0	0", " 2	400	0", " 3	400	0", " 4	800	0", "[END]"})
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+            Assert.True(MaxPipeIndex = 2, "pipes imported: " & MaxPipeIndex & "; messages: " & String.Join(vbLf, messages))
+            AutoConnectAll(False)
+            Assert.Equal("1-2|2-4", String.Join("|", PipeObj.Skip(1).OrderBy(Function(p) p.Number).Select(Function(p) JctObj(p.UpstreamJctIndex).Number & "-" & JctObj(p.DownstreamJctIndex).Number)))
+        Finally
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ' A metric .inp file in MLD (million litres a day) with the D-W head loss: the demand of 2.5 MLD
+    ' comes in as 2500 m3/day and the pipe's roughness of 0.26 as millimetres, as the file means them.
+    <Fact>
+    Public Sub ImportTakesMLDDemandsAndMetricRoughness()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetMLD" & Process.GetCurrentProcess().Id & ".inp")
+        System.IO.File.WriteAllLines(file, {"[JUNCTIONS]", " 1" & vbTab & "10" & vbTab & "2.5", " 2" & vbTab & "4" & vbTab & "0",
+                                            "[PIPES]", " 1" & vbTab & "1" & vbTab & "2" & vbTab & "100" & vbTab & "50" & vbTab & "0.26" & vbTab & "0",
+                                            "[OPTIONS]", "Units" & vbTab & "MLD", "Headloss" & vbTab & "D-W",
+                                            "[COORDINATES]", " 1" & vbTab & "0" & vbTab & "0", " 2" & vbTab & "400" & vbTab & "0", "[END]"})
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+
+            Dim msg As String = "messages: " & String.Join(vbLf, messages)
+            Assert.True(MaxJctIndex = 2 AndAlso MaxPipeIndex = 1, "junctions, pipes imported: " & MaxJctIndex & ", " & MaxPipeIndex & "; " & msg)
+            Dim demand As CJctCommon = JctObj.First(Function(j) j IsNot Nothing AndAlso j.Number = 1)
+            Assert.Equal("2500 m3/day", Math.Round(demand.JFlowKnown.Flow, 3) & " " & demand.JFlowKnown.FlowUnits)
+            Assert.Equal("0.26 mm", Math.Round(PipeObj(1).Roughness, 3) & " " & PipeObj(1).RoughnessUnits)
+        Finally
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
     ' Opens the EPANET transfer window through the given MDI_Form routine; a timer names the file
     ' in it as its browse button names one, clicks its Export or Import button, and reads and
     ' closes every message and list the program shows after it. True when the window opened.
