@@ -189,15 +189,21 @@ Partial Friend Class WorkspaceForm
 
     Private Sub Splitter_Undefined_Paint(sender As Object, e As PaintEventArgs) Handles Splitter_Undefined.Paint
         Dim G As System.Drawing.Graphics = e.Graphics
-        Dim PD As Pen = New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor)))
+        Dim BD As SolidBrush = New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))
+        Dim PD As Pen = New Pen(BD)
 
         G.DrawLine(PD, New Point(e.ClipRectangle.Location), New Point(e.ClipRectangle.Left, e.ClipRectangle.Bottom))
+        PD.Dispose()
+        BD.Dispose()
         G = e.Graphics
-        PD = New Pen(New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor)))
+        BD = New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))
+        PD = New Pen(BD)
 
         ' Width - 1 keeps the right-hand line inside the clip area. Together with the left line,
         ' this draws a dark edge on both sides of the region being painted.
         G.DrawLine(PD, New Point(e.ClipRectangle.Left + e.ClipRectangle.Width - 1, e.ClipRectangle.Top), New Point(e.ClipRectangle.Left + e.ClipRectangle.Width - 1, e.ClipRectangle.Bottom))
+        PD.Dispose()
+        BD.Dispose()
     End Sub
 
 
@@ -295,9 +301,9 @@ Partial Friend Class WorkspaceForm
 
         Dim WksPLinkClr As Color
         While Items.MoveNext
-            ' Colors are written to a copy of each pipe, not to the item in the document.
+            ' Colors are written to each pipe item in the document.
             If TypeOf Items.Current Is AFTDiagramPipe Then
-                PipeCpy = CType(CType(Items.Current, AFTDiagramPipe).Copy, AFTDiagramPipe)
+                PipeCpy = CType(Items.Current, AFTDiagramPipe)
                 WksPLinkClr = CType(Items.Current, AFTDiagramPipe).AFTPipe.WkspLinkPipeColor
 
                 ' A non-empty workspace link color wins. Otherwise the pipe's pen color is kept as
