@@ -95,7 +95,7 @@ Class WorkspacePrePaste
         OriginalLocation = New PointF(Bounds.Left, Bounds.Top)
 
         'go down to base rectangle and add red or green 
-        Dim r1 As New RectangleF(Bounds.Left - DeltaX, Bounds.Top - DeltaY, (Bounds.Right - (Bounds.Left - DeltaX)) + Selection.View.GridCellSize.Width, (Bounds.bottom - (Bounds.Top - DeltaX)) + Selection.View.GridCellSize.Height)
+        Dim r1 As New RectangleF(Bounds.Left - DeltaX, Bounds.Top - DeltaY, (Bounds.Right - (Bounds.Left - DeltaX)) + Selection.View.GridCellSize.Width, (Bounds.bottom - (Bounds.Top - DeltaY)) + Selection.View.GridCellSize.Height)
         Dim o As GoObject
         For Each o In Selection
 
@@ -184,6 +184,7 @@ Class WorkspacePrePaste
             Return True
         Else
             Me.Visible = True
+            timer.Start()
             Return False
         End If
     End Function
@@ -220,10 +221,12 @@ Class WorkspacePrePaste
         FORMMDI.SetForPrePaste(False)
         WorkspacePasteCopy(RENVEVIAView, ProcessClipStrOffsetEnum.PrePasteLocation, 0)
         Me.Visible = False
+        timer.Stop()
     End Sub
     Public Sub btnCancelAction(ByVal o As Object, ByVal e As GoInputEventArgs)
         FORMMDI.SetForPrePaste(False)
         Me.Visible = False
+        timer.Stop()
     End Sub
 
 
@@ -290,6 +293,7 @@ Class WorkspacePrePaste
         End If
         p1.Width = 2
         g.DrawRectangle(p1, Me.Bounds.X, Me.Bounds.Y, Me.Bounds.Width, Me.Bounds.Height)
+        p1.Dispose()
         Dim hb1 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Percent20, ColorCurrent, Color.Transparent)
         Dim hb2 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Percent25, ColorCurrent, Color.Transparent)
 
@@ -298,6 +302,8 @@ Class WorkspacePrePaste
         Else
             g.FillRectangle(hb2, Me.Bounds.X, Me.Bounds.Y, Me.Bounds.Width, Me.Bounds.Height)
         End If
+        hb1.Dispose()
+        hb2.Dispose()
         ' Base paint comes last, so the image and buttons draw over the hatch.
         MyBase.Paint(g, view)
     End Sub
