@@ -48,7 +48,7 @@ Partial Friend Class WrkspaceRenumberUC
     ''' </summary>
     Private Sub TXT_NextNumber_TextChanged(sender As Object, e As EventArgs) Handles TXT_NextNumber.TextChanged
         With TXT_NextNumber
-            If Not IsNumeric(.Text) Then
+            If Not IsNumeric(.Text) OrElse .Text.Trim("0123456789".ToCharArray()).Length > 0 Then
                 'strip all characters, leaving only characters which qualify as numerics
                 Dim NumString As String = ""
                 Dim Character As Char
@@ -69,7 +69,7 @@ Partial Friend Class WrkspaceRenumberUC
 
             If .Text.Length = 0 Then
             Else
-                If CInt(.Text) > 99999 Then .Text = 99999
+                If CDbl(.Text) > 99999 Then .Text = 99999
                 If CInt(.Text) < 1 Then .Text = "1"
             End If
             ' Reassigning Text moves the caret to the start, so it is put back at the end for
@@ -91,7 +91,7 @@ Partial Friend Class WrkspaceRenumberUC
     ''' </summary>
     Private Sub TXT_RenumberIncrement_TextChanged(sender As Object, e As EventArgs) Handles TXT_RenumberIncrement.TextChanged
         With TXT_RenumberIncrement
-            If Not IsNumeric(.Text) Then
+            If Not IsNumeric(.Text) OrElse .Text.Trim("0123456789".ToCharArray()).Length > 0 Then
                 'strip all characters, leaving only characters which qualify as numerics
                 Dim NumString As String = ""
                 Dim Character As Char
@@ -110,7 +110,7 @@ Partial Friend Class WrkspaceRenumberUC
 
             If .Text.Length = 0 Then
             Else
-                If CInt(.Text) > 99999 Then .Text = 99999
+                If CDbl(.Text) > 99999 Then .Text = 99999
                 If CInt(.Text) < 1 Then .Text = "1"
             End If
             .SelectionStart = .Text.Length

@@ -174,4 +174,19 @@ Public Class ScenarioTests
         End Try
     End Sub
 
+    ' The Renumber Wizard's next number pasted with more digits than a 32-bit number holds is cut
+    ' to 99999.
+    <Fact>
+    Public Sub RenumberWizardNextNumberPastTheLimitIsCutTo99999()
+        TestProgram.SetUpProgram()
+        Dim Form As New WrkspaceRenumberUC()
+        Try
+            Form.Show()
+            Form.TXT_NextNumber.Text = "123456789012"
+            Assert.Equal("99999", Form.TXT_NextNumber.Text)
+        Finally
+            Form.Close()
+        End Try
+    End Sub
+
 End Class
