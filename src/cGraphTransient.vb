@@ -832,9 +832,9 @@ Friend Class cGraphTransient
                 If AnimationPlots.ContainsKey(x_Dim) Then
                     Try
                         ' Rows are numbered from 1 and series from 0, and each scenario adds
-                        ' ProfilePlots.Count - 1 series. For example, with ProfilePlots.Count = 4,
+                        ' one series per row of x. For example, with 3 rows,
                         ' scenario 2 and row 3, the series used is 3 * 2 + 3 - 1 = 8.
-                        Dim sr As DevExpress.XtraCharts.Series = FRMGraph.GRA_Data.Series(((ProfilePlots.Count - 1) * ScenarioIndex) + x_Dim - 1)
+                        Dim sr As DevExpress.XtraCharts.Series = FRMGraph.GRA_Data.Series((x.GetUpperBound(0) * ScenarioIndex) + x_Dim - 1)
                         ' Hiding the series while its points are replaced avoids redrawing after
                         ' each point. The earlier visibility is then restored.
                         Dim visible As Boolean = sr.Visible
@@ -851,7 +851,7 @@ Friend Class cGraphTransient
                         Next
                         sr.Visible = visible
                     Catch ex As Exception
-
+                        WriteLog(ex)
                     End Try
                 End If
             Next
@@ -1045,7 +1045,7 @@ Friend Class cGraphTransient
                                 'get the values for this computed path versus all other nonComputed paths
                                 PathIndex2 = Me.ProfileFlowPathIndexForPlot(j)
                                 'use this path as 2
-                                If PathIndex2 <> PathIndex1 And ProfileFlowPaths(PathIndex2).FlowPathLengthFeetOffSet < 0 AndAlso ProfileFlowPaths(PathIndex1).PipeIndexCommon = ProfileFlowPaths(PathIndex2).PipeIndexCommon Then
+                                If PathIndex2 >= 0 AndAlso PathIndex2 <> PathIndex1 AndAlso ProfileFlowPaths(PathIndex2).FlowPathLengthFeetOffSet < 0 AndAlso ProfileFlowPaths(PathIndex1).PipeIndexCommon = ProfileFlowPaths(PathIndex2).PipeIndexCommon Then
                                     stillSolving = True
                                     If (ProfileFlowPaths(PathIndex1).PipeIndexCommon = ProfileFlowPaths(PathIndex1).PipeIndexFirst) And (ProfileFlowPaths(PathIndex2).PipeIndexCommon = ProfileFlowPaths(PathIndex2).PipeIndexFirst) Then
                                         'upstream pipes are the same so align the working path with the next path
@@ -1075,7 +1075,7 @@ Friend Class cGraphTransient
                                 'get the values for this computed path versus all other nonComputed paths
                                 PathIndex2 = Me.ProfileFlowPathIndexForPlot(j)
                                 'use this path as 2
-                                If PathIndex2 <> PathIndex1 And ProfileFlowPaths(PathIndex2).FlowPathLengthFeetOffSet < 0 AndAlso ProfileFlowPaths(PathIndex1).PipeIndexCommon = ProfileFlowPaths(PathIndex2).PipeIndexCommon Then
+                                If PathIndex2 >= 0 AndAlso PathIndex2 <> PathIndex1 AndAlso ProfileFlowPaths(PathIndex2).FlowPathLengthFeetOffSet < 0 AndAlso ProfileFlowPaths(PathIndex1).PipeIndexCommon = ProfileFlowPaths(PathIndex2).PipeIndexCommon Then
                                     If MaxLength > 0 Then
                                         ProfileFlowPaths(PathIndex2).FlowPathLengthFeetOffSet = MaxLength - ProfileFlowPaths(PathIndex2).PathLengthFeet
                                     Else
