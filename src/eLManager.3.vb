@@ -184,7 +184,9 @@ Partial Friend Class eLManager
 	End Sub
 
 	Private Sub cmdCopyActCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyActCert.Click
-		My.Computer.Clipboard.SetText(txtRemoteActivationCertificate.Text)
+		If txtRemoteActivationCertificate.Text <> "" Then
+			My.Computer.Clipboard.SetText(txtRemoteActivationCertificate.Text)
+		End If
 
 	End Sub
 
@@ -471,9 +473,8 @@ Partial Friend Class eLManager
 			End If
 		End If
 
-		' The split separator is passed where a Char is expected, so it may not split on the full
-		' CR LF pair. Check the pieces before relying on the line breaks.
-		strMyTemp = elProxyInfo.Split(vbCrLf)
+		' The proxy info is split on the full CR LF pair, one status line per piece.
+		strMyTemp = elProxyInfo.Split(New String() {vbCrLf}, StringSplitOptions.None)
 		For Each strTemp In strMyTemp
 			ShowStatus(strTemp)
 		Next strTemp

@@ -198,7 +198,9 @@ Partial Friend Class eLManager
     End Sub
 
     Private Sub Button5_Click_1(sender As Object, e As EventArgs) Handles btnCopyDeActivationCert.Click
-        My.Computer.Clipboard.SetText(txtRemoteDeActivationCertificate.Text)
+        If txtRemoteDeActivationCertificate.Text <> "" Then
+            My.Computer.Clipboard.SetText(txtRemoteDeActivationCertificate.Text)
+        End If
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkActivate.LinkClicked
