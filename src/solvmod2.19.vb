@@ -290,9 +290,9 @@ Partial Module SOLVMOD2
                         End If
 
 Skip:
-                        ' Also reached on convergence. The floor keeps the flow nonzero and signed
-                        ' by d.
-                        If Math.Abs(MdotHi) < SolveMod.FlowRateMinAllowed Then MdotHi = d * SolveMod.FlowRateMinAllowed
+                        ' Also reached on convergence. The floor keeps the flow nonzero; d is
+                        ' applied later.
+                        If Math.Abs(MdotHi) < SolveMod.FlowRateMinAllowed Then MdotHi = SolveMod.FlowRateMinAllowed
                     End If
 
                     If CancelSolver() = -1 Then GoTo Finish
@@ -304,9 +304,9 @@ Skip:
                 End If
 
                 With SolverLegObj(Leg)
-                    ' The sign here follows the pressure comparison alone, without the regulator
-                    ' condition used above.
-                    If JctObj(.FirstJctIndex).OutputPressureStag + .dPAddLeg >= JctObj(.LastJctIndex).OutputPressureStag Then
+                    ' The sign here follows the same pressure and regulator condition used
+                    ' above.
+                    If JctObj(.FirstJctIndex).OutputPressureStag + .dPAddLeg >= JctObj(.LastJctIndex).OutputPressureStag Or .LegType >= MiscLeg.FLOW_REGULATOR And .FlowLeg > 0.0 Then
                         Qtemp = MdotHi
                     Else
                         Qtemp = -MdotHi
