@@ -74,7 +74,7 @@ Partial Friend Class EPANetFile
         End Function
 
         Friend Sub CombineOverlaidJcts()
-            Dim pipeEnd As String
+            Dim keptName As String
             Dim q As New Queue
             Dim qFirst As New Queue
             Dim j As Integer
@@ -95,23 +95,17 @@ Partial Friend Class EPANetFile
             ' name that this element overlays. The elements held in q can still be read after they
             ' are removed from coord below.
             For Each coordElement In q
-                coordPipeIndex = -1  'not a pipe
-                coordPipeIndex = FindPipeFromUpstreamName(coordElement.Name)
-                If coordPipeIndex <> 0 Then
-                    pipeEnd = "up"
-                Else
-                    coordPipeIndex = FindPipeFromDownstreamName(coordElement.Name)
-                    pipeEnd = "down"
-                End If
-                If pipeEnd = "up" Then
-                    ' The earlier name must belong to a junction in jcts, or there is no Number to
-                    ' read.
-                    pipes(coordPipeIndex).UpstreamNumber = FindJctFromNameInFile(qFirst.Dequeue).Number
-                ElseIf coordPipeIndex <> 0 Then
-                    pipes(coordPipeIndex).DownstreamNumber = FindJctFromNameInFile(qFirst.Dequeue).Number
-                Else
-                    qFirst.Dequeue()
-                End If
+                keptName = CStr(qFirst.Dequeue)
+                ' Every pipe end that names the later element is pointed at the earlier one, whose
+                ' name must belong to a junction in jcts, or there is no Number to read.
+                For coordPipeIndex = 1 To pipes.Length - 1
+                    If pipes(coordPipeIndex).UpstreamName = coordElement.Name Then
+                        pipes(coordPipeIndex).UpstreamNumber = FindJctFromNameInFile(keptName).Number
+                    End If
+                    If pipes(coordPipeIndex).DownstreamName = coordElement.Name Then
+                        pipes(coordPipeIndex).DownstreamNumber = FindJctFromNameInFile(keptName).Number
+                    End If
+                Next
                 ' The later name is dropped from allJcts (as its "Branch " entry) and from coord.
                 ' Only the earlier junction remains at that spot.
                 RemoveCommonJctUsingName(coordElement.Name)

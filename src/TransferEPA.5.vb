@@ -76,7 +76,7 @@ Partial Friend Class TransferEPA
 
 #Region "Methods to add objects to various arrays"
         ''' <summary>
-        ''' Merges junctions that sit on exactly the same X and Y. For each later duplicate, the
+        ''' Merges junctions that sit on exactly the same X and Y. For each later duplicate, every
         ''' pipe end that named it is pointed at the earlier junction's number, and the duplicate's
         ''' common junction and coordinate are dropped.
         ''' </summary>
@@ -94,7 +94,7 @@ Partial Friend Class TransferEPA
             Dim pipeIndex As Integer
             Dim i, j As Integer
 
-            Dim UpOrDown As String
+            Dim NewJctName As String
             For i = 1 To coord.Length - 1
                 For j = i + 1 To coord.Length - 1
                     If coord(j).X = coord(i).X And coord(j).Y = coord(i).Y And Not j = i Then
@@ -104,25 +104,17 @@ Partial Friend Class TransferEPA
                 Next
             Next
             For Each CurrentCoord In CoordsToRemove
-                pipeIndex = -1
-
-
-                ' These lookups return 0 when no pipe matches, and 0 is the unused slot, so 0
-                ' means "not connected as upstream".
-                pipeIndex = FindPipeFromUpstreamName(CurrentCoord.Name)
-                If pipeIndex <> 0 Then
-                    UpOrDown = "up"
-                Else
-                    pipeIndex = FindPipeFromDownstreamName(CurrentCoord.Name)
-                    UpOrDown = "down"
-                End If
-                If UpOrDown = "up" Then
-                    pipes(pipeIndex).UpstreamNumber = FindJctFromNameInFile(CoordsNewJct.Dequeue).Number
-                ElseIf pipeIndex <> 0 Then
-                    pipes(pipeIndex).DownstreamNumber = FindJctFromNameInFile(CoordsNewJct.Dequeue).Number
-                Else
-                    CoordsNewJct.Dequeue()
-                End If
+                NewJctName = CStr(CoordsNewJct.Dequeue)
+                ' Every pipe end that names the duplicate is pointed at the kept junction. Slot 0
+                ' is the unused slot, so the scan starts at 1.
+                For pipeIndex = 1 To pipes.Length - 1
+                    If pipes(pipeIndex).UpstreamName = CurrentCoord.Name Then
+                        pipes(pipeIndex).UpstreamNumber = FindJctFromNameInFile(NewJctName).Number
+                    End If
+                    If pipes(pipeIndex).DownstreamName = CurrentCoord.Name Then
+                        pipes(pipeIndex).DownstreamNumber = FindJctFromNameInFile(NewJctName).Number
+                    End If
+                Next
                 ' Common junctions are stored under "Branch " plus the junction name, so the bare
                 ' coordinate name is passed and the prefix is added there.
                 RemoveCommonJctUsingName(CurrentCoord.Name)
@@ -381,6 +373,7 @@ Partial Friend Class TransferEPA
             Dim currentYPoint As Double
             Dim isGoodX As Boolean = False
             Dim isGoodY As Boolean = False
+            Dim pointIndex As Integer = 1
             Dim xUnits As String = volumeCurve.XUnits
             Dim yUnits As String = volumeCurve.YUnits(1)
             ReDim Preserve curves(curves.Length)
@@ -398,15 +391,16 @@ Partial Friend Class TransferEPA
                 isGoodY = currentYPoint > GetSpecialOutputFlags(0, True)
 
                 If (isGoodX And isGoodY) Then
-                    ' Pair positions follow the raw point number i - 1, and a new slot is added
-                    ' for every point after the first.
-                    If i - 1 <> 0 Then
+                    ' Pair positions follow the accepted point count pointIndex - 1, and a new slot
+                    ' is added for every accepted point after the first.
+                    If pointIndex - 1 <> 0 Then
                         curves(curves.Length - 1).addPair()
                     End If
                     'convert to feet units
                     currentXPoint = currentXPoint * Convert_To_Feet(xUnits)
                     currentYPoint = currentYPoint * Convert_To_Feet_Cubed(yUnits)
-                    curves(curves.Length - 1).setPair(i - 1, currentXPoint, currentYPoint)
+                    curves(curves.Length - 1).setPair(pointIndex - 1, currentXPoint, currentYPoint)
+                    pointIndex += 1
                 End If
             Next
         End Sub
