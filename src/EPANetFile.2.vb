@@ -762,6 +762,7 @@ Partial Friend Class EPANetFile
                                     strAry(J) = strAry(J).Trim
                                 Next
 
+                                strAry = TransferEPA.JoinKeyFields(strAry, New String() {"HYDRAULIC TIMESTEP", "QUALITY TIMESTEP", "PATTERN TIMESTEP", "PATTERN START", "REPORT TIMESTEP", "REPORT START", "START CLOCKTIME"})
                                 ' Time values are stored as the text from the file, with no
                                 ' conversion.
                                 Select Case strAry(0).ToUpper
@@ -807,6 +808,7 @@ Partial Friend Class EPANetFile
                                     strAry(J) = strAry(J).Trim
                                 Next
 
+                                strAry = TransferEPA.JoinKeyFields(strAry, New String() {"SPECIFIC GRAVITY", "DEMAND MULTIPLIER", "EMITTER EXPONENT"})
                                 ' Numeric options are converted here, so a value that is not a
                                 ' number throws and ends the import.
                                 Select Case strAry(0).ToUpper

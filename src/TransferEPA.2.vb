@@ -582,6 +582,7 @@ Partial Friend Class TransferEPA
                                         s(i) = s(i).Trim
                                     Next
 
+                                    s = JoinKeyFields(s, New String() {"HYDRAULIC TIMESTEP", "QUALITY TIMESTEP", "PATTERN TIMESTEP", "PATTERN START", "REPORT TIMESTEP", "REPORT START", "START CLOCKTIME"})
                                     Select Case s(0).ToUpper
                                         Case "DURATION"
                                             ' Only the second field is stored, as text, so
@@ -621,6 +622,7 @@ Partial Friend Class TransferEPA
                                     For i = 0 To s.Length - 1
                                         s(i) = s(i).Trim
                                     Next
+                                    s = JoinKeyFields(s, New String() {"SPECIFIC GRAVITY", "DEMAND MULTIPLIER", "EMITTER EXPONENT"})
                                     t = s(0).ToUpper
 
                                     ' Numeric options are converted with CSng, CInt or CDbl. A
@@ -739,6 +741,23 @@ Partial Friend Class TransferEPA
 
 
     End Sub
+
+    ''' <summary>
+    ''' When the first two fields form one of the given two-word keys and a value follows,
+    ''' returns the fields with that key joined into the first field, in upper case.
+    ''' </summary>
+    Friend Shared Function JoinKeyFields(ByVal s() As String, ByVal keys() As String) As String()
+        If s.Length > 2 Then
+            Dim key As String = (s(0) & " " & s(1)).ToUpper
+            If Array.IndexOf(keys, key) >= 0 Then
+                Dim joined(s.Length - 2) As String
+                joined(0) = key
+                Array.Copy(s, 2, joined, 1, s.Length - 2)
+                Return joined
+            End If
+        End If
+        Return s
+    End Function
 #End Region
 
 End Class
