@@ -1,4 +1,5 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
+' Members as the code uses them. VenturiForm makes its working junction with InitializeJctType(VenturiType),
+' so VenturiType is the venturi junction type, 13 (JctType.jctVenturi).
 Public Enum eFieldDataType
-    VenturiType
+    VenturiType = 13
 End Enum

@@ -126,6 +126,22 @@ Public Class JunctionWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub VenturiWindowShowsItsLoss()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VENTURI, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
+        JctObj(1).JVenturi.LossType = GlobalMod.lossTypeEnum.lossKminor
+        JctObj(1).JVenturi.LossValueUser = 0.7
+        Try
+            Dim f As VenturiForm = CType(OpenAndRead(1), VenturiForm)
+            Assert.True(f.OPT_Loss_KConstant.Checked)
+            Assert.Equal("0.7", f.TXT_Loss.Text)
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     Private Shared Sub PlaceTankBranchSpray()
         TestProgram.SetUpProgram()
         SolverTests.NewModel()
