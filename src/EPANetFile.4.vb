@@ -583,8 +583,9 @@ Partial Friend Class EPANetFile
 
         For i = 1 To pumps.Length - 1
             ' This compares with the advanced oldnum, so numbers already handed to valves count
-            ' too. For example, a highest node number of 40 gives 41. Valves 5 and 50 become 41
-            ' and 50 (kept). A pump numbered 41 is then below 42 and becomes 42.
+            ' too, and a number a valve or pump holds is passed over. For example, a highest node number
+            ' of 40 gives 41. With a pump numbered 41, valves 5 and 50 become 42 and 50 (kept), and the
+            ' pump is then below 43 and becomes 43.
             If pumps(i).Number < oldnum Then
                 Do While TransferEPA.IsValveOrPumpNumber(oldnum, valves, pumps)
                     oldnum += 1

@@ -1226,13 +1226,13 @@ Partial Friend Class UnitChangeForm
                             ' Pressure and temperature use their own converters because a plain
                             ' factor cannot carry an offset between scales.
                             Case 6, 11, 12
-                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
+                                CurrPressure = CSingle(.Text, False, False)
                                 ValuesArray(i) = UNITS.ConvertPressure(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits, -1)
                             Case 7
-                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
+                                CurrPressure = CSingle(.Text, False, False)
                                 ValuesArray(i) = UNITS.ConvertTemperature(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits)
                             Case Else
-                                ValuesArray(i) = ConversionFactor * CSingle(StripThousandSep(.Text), False, False)
+                                ValuesArray(i) = ConversionFactor * CSingle(.Text, False, False)
                         End Select
                 End Select
             Next i
@@ -1317,13 +1317,13 @@ Partial Friend Class UnitChangeForm
                             ' Pressure and temperature use their own converters because a plain
                             ' factor cannot carry an offset between scales.
                             Case 6, 11, 12
-                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
+                                CurrPressure = CSingle(.Text, False, False)
                                 ValuesArray(i) = UNITS.ConvertPressure(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits, -1)
                             Case 7
-                                CurrPressure = CSingle(StripThousandSep(.Text), False, False)
+                                CurrPressure = CSingle(.Text, False, False)
                                 ValuesArray(i) = UNITS.ConvertTemperature(CurrPressure, OldPipeDisplayUnits, PipeDisplayUnits)
                             Case Else
-                                ValuesArray(i) = ConversionFactor * CSingle(StripThousandSep(.Text), False, False)
+                                ValuesArray(i) = ConversionFactor * CSingle(.Text, False, False)
                         End Select
                 End Select
             Next i

@@ -208,9 +208,7 @@ Partial Friend Class VisualForm
         Dim btm As System.Drawing.Bitmap
         btm = New System.Drawing.Bitmap(FORMMenus.tb_Window_VisualReport.Image)
         Dim hIcon As IntPtr = btm.GetHicon
-        Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
-            Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
-        End Using
+        Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
         WorkspaceForm.DestroyIcon(hIcon)
         btm.Dispose()
 

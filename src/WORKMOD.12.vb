@@ -382,15 +382,11 @@ Partial Module WORKMOD
             tmpStr = "J" & ToSTR(ObjTag)
         End If
         ' The search looks for the prefixed tag anywhere in the string, not followed by another digit.
-        Dim pos As Integer = LocalClosedByString.IndexOf(tmpStr)
-        Do While pos >= 0
-            Dim nextPos As Integer = pos + tmpStr.Length
-            If nextPos >= LocalClosedByString.Length OrElse Not Char.IsDigit(LocalClosedByString(nextPos)) Then
-                Return True
-            End If
-            pos = LocalClosedByString.IndexOf(tmpStr, pos + 1)
-        Loop
-        Return False
+        If System.Text.RegularExpressions.Regex.IsMatch(LocalClosedByString, tmpStr & "(?!\d)") Then
+            Return True
+        Else
+            Return False
+        End If
     End Function
 
     Public Sub SelectionMoved(ByVal Diagram As AFTDiagram)

@@ -189,21 +189,17 @@ Partial Friend Class WorkspaceForm
 
     Private Sub Splitter_Undefined_Paint(sender As Object, e As PaintEventArgs) Handles Splitter_Undefined.Paint
         Dim G As System.Drawing.Graphics = e.Graphics
-        Dim BD As SolidBrush = New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))
-        Dim PD As Pen = New Pen(BD)
+        Dim PD As Pen = New Pen(ControlPaint.Dark(Splitter_Undefined.BackColor))
 
         G.DrawLine(PD, New Point(e.ClipRectangle.Location), New Point(e.ClipRectangle.Left, e.ClipRectangle.Bottom))
         PD.Dispose()
-        BD.Dispose()
         G = e.Graphics
-        BD = New SolidBrush(ControlPaint.Dark(Splitter_Undefined.BackColor))
-        PD = New Pen(BD)
+        PD = New Pen(ControlPaint.Dark(Splitter_Undefined.BackColor))
 
         ' Width - 1 keeps the right-hand line inside the clip area. Together with the left line,
         ' this draws a dark edge on both sides of the region being painted.
         G.DrawLine(PD, New Point(e.ClipRectangle.Left + e.ClipRectangle.Width - 1, e.ClipRectangle.Top), New Point(e.ClipRectangle.Left + e.ClipRectangle.Width - 1, e.ClipRectangle.Bottom))
         PD.Dispose()
-        BD.Dispose()
     End Sub
 
 

@@ -179,7 +179,7 @@ Public Class EPANetTests
     End Sub
 
     ' Valve 6 and valve 3 of an .inp file whose nodes run up to 5: valve 3 shares its number with
-    ' junction 3, so it is numbered anew, with a number no other valve has.
+    ' junction 3, so it is numbered anew, with a number no other junction has.
     <Fact>
     Public Sub ImportNumbersTwoValvesApart()
         TestProgram.SetUpProgram()

@@ -91,10 +91,12 @@ Public Class OutputWindowTests
     Public Sub CancelledSortKeepsTheTableShown()
         TestProgram.SetUpProgram()
         Dim file As String = OpenSavedResults()
+        Dim clicked As Boolean = False
         Dim clickCancel As EventHandler = Sub(sender, e)
                                               If FORMOutput.GRD_PipeOutput.Visible Then Return
                                               For Each c As CancelForm In Application.OpenForms.OfType(Of CancelForm)().Where(Function(o) o.Visible).ToList()
                                                   c.BTN_Cancel.PerformClick()
+                                                  clicked = True
                                               Next
                                           End Sub
         Try
@@ -107,6 +109,7 @@ Public Class OutputWindowTests
             f.BTN_Sort.PerformClick()
             Application.DoEvents()
 
+            Assert.True(clicked, "the sort's progress window was not cancelled")
             Assert.True(FORMOutput.GRD_PipeOutput.Visible, "pipe table not on screen")
         Finally
             RemoveHandler FORMOutput.GRD_PipeOutput.VisibleChanged, clickCancel

@@ -131,7 +131,7 @@ Public Class VisualReportTests
 
     ' The display options window's color map: three conditions > 50, > 30 and > 10 are added, and
     ' the last one's value is edited to 60, which sorts it to the top. Each row then shows its own
-    ' condition, the same as the map the report uses.
+    ' condition.
     <Fact>
     Public Sub ColorMapRowsShowTheirConditionsAfterAnEditMovesOne()
         TestProgram.SetUpProgram()
