@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of CDatabaseObject that its callers use and no file of the first commit declares.
+' Members of CDatabaseObject that its callers use.
 Partial Class CDatabaseObject
 
     ''' <summary>

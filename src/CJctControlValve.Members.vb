@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of CJctControlValve that its callers use and no file of the first commit declares.
+' Members of CJctControlValve that its callers use.
 Partial Class CJctControlValve
 
     ''' <summary>

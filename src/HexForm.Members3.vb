@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of HexForm that its pieces call and no file of the first commit declares.
+' Members of HexForm that its pieces call.
 Partial Friend Class HexForm
 
     '--------------------------------------------------------------------------------

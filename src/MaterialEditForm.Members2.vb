@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of MaterialEditForm that its pieces use and no file of the first commit declares.
+' Members of MaterialEditForm that its pieces use.
 Partial Friend Class MaterialEditForm
 
     ' The material whose physical properties were last shown, so they are shown again only when

@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of the Optimization module that its callers (CPipe, the sizing routines) use and no
-' file of the first commit declares.
+' Members of the Optimization module that its callers (CPipe, the sizing routines) use.
 Partial Module Optimization
 
     ''' <summary>

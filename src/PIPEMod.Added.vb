@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Routines about pipes that the forms and modules call as PIPEMod.X or unqualified and no file of
-' the first commit declares.
+' Routines about pipes that the forms and modules call as PIPEMod.X or unqualified.
 Partial Module PIPEMod
 
     ''' <summary>

@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Routines of PIPEMod that the pipe class, the pipe and heat exchanger forms and the importers use
-' and no file of the first commit declares.
+' Routines of PIPEMod that the pipe class, the pipe and heat exchanger forms and the importers use.
 Partial Module PIPEMod
 
     ''' <summary>

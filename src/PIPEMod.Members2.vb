@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Routines of PIPEMod that the material, insulation and curve fit forms use and no file of the
-' first commit declares.
+' Routines of PIPEMod that the material, insulation and curve fit forms use.
 Partial Module PIPEMod
 
     ''' <summary>

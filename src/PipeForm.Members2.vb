@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of PipeForm that its pieces use and no file of the first commit declares.
+' Members of PipeForm that its pieces use.
 Partial Friend Class PipeForm
 
     ''' <summary>

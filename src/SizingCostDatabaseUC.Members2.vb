@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of SizingCostDatabaseUC that its pieces use and no file of the first commit declares.
+' Members of SizingCostDatabaseUC that its pieces use.
 Partial Friend Class SizingCostDatabaseUC
 
     ''' <summary>

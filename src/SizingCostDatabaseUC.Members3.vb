@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of SizingCostDatabaseUC that its pieces call and no file of the first commit declares:
+' Members of SizingCostDatabaseUC that its pieces call:
 ' the per-child-row edits that ApplyEditToChildPipes applies to the pipes of a cost group on the
 ' Modify grid. Each is an Edit (Function(childRow As Integer) As Object) and returns Nothing.
 Partial Friend Class SizingCostDatabaseUC

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' The windows whose designer code issue 15 wrote, opened from where the program opens them: the main
+' Windows built by their designer code, opened from where the program opens them: the main
 ' menu items are clicked as the menu bar clicks them, the check valve window as the workspace
 ' double-click opens it. Each must show as its own type with its key controls created and visible; a
 ' modal window is read and closed from a timer, as the user closes it.
