@@ -1,4 +1,0 @@
-Partial Class SprayForm
-    Inherits System.Windows.Forms.Form
-
-End Class
