@@ -579,7 +579,7 @@ Friend Class ActionSet
         Select Case NumberOfSegments
             Case 0
                 NumberOfSegmentsToAdd = If(Me.ListType = UndoRedoMgr.actionListEnum.actionListUndo,
-                                                                                        RubberbandLoc, CInt(0))
+                                                                                        RubberbandLoc, 0)
                 SegmentPipes(NumberOfSegmentsToAdd, FORMWorkspace.DiagramWS, SegmentCornerLoc, True,
                                         UndoRedoMgr.ActionSetTypeEnum.actionSetPipeAddVertex)
 

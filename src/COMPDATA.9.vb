@@ -100,11 +100,11 @@ Partial Module COMPDATA
                     ' Method codes outside 2 to 7 leave the text as "Method = " with nothing after
                     ' it.
                     Select Case SolutionMethod
-                        Case 2 : strSolutionMethod += CStr("Mach Number March")
-                        Case 3 : strSolutionMethod += CStr("Length March")
-                        Case 4 : strSolutionMethod += CStr("Mach Number March With Mach Number Limits")
-                        Case 5 : strSolutionMethod += CStr("Length March With Mach Number Limits")
-                        Case 6 : strSolutionMethod += CStr("Lumped Adiabatic")
+                        Case 2 : strSolutionMethod += "Mach Number March"
+                        Case 3 : strSolutionMethod += "Length March"
+                        Case 4 : strSolutionMethod += "Mach Number March With Mach Number Limits"
+                        Case 5 : strSolutionMethod += "Length March With Mach Number Limits"
+                        Case 6 : strSolutionMethod += "Lumped Adiabatic"
                         Case 7 : strSolutionMethod += CStr("Lumped Isothermal - Temp = " & IsothermalTemperature & " " & IsothermalTemperatureUnits)
                     End Select
 

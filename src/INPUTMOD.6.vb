@@ -82,7 +82,7 @@ Partial Module INPUTMOD
           .Name = "TAB_GoalSeekControl"
           .Text = "Goal Seek and Control"
           .Tag = ToSTR(0)
-          .Padding = New Padding(CInt(8))
+          .Padding = New Padding(8)
           .Controls.Add(FORMInput.LST_GeneralGSC)
           .BackColor = System.Drawing.SystemColors.Control
         End With

@@ -509,7 +509,7 @@ Partial Friend Class MDI_Form
             ' stay stable for saved files to read back.
             PrintLine(FileNum, "GridStyle= " + CStr(.GridStyle))
 
-            PrintLine(FileNum, "StatusBarStyle= " + CStr(CInt("0")))
+            PrintLine(FileNum, "StatusBarStyle= " + "0")
 
             ' CStr on a Boolean writes "True" or "False".
             PrintLine(FileNum, "ShowWindowTitles= " + CStr(.MDIShowTitles))

@@ -28,7 +28,7 @@ Partial Friend Class PipeForm
         ' Defaults are reset before the flag-driven choices below, because those choices only set
         ' the radios and selections that apply.
         If IsAutomatedSizingUsedAny() Then
-            OPT_Optimize_DoNotOptimize.Checked = CBool(1)
+            OPT_Optimize_DoNotOptimize.Checked = True
             CommonControls.ClearListBoxSelections(LST_Constraints, False)
         End If
 
@@ -87,7 +87,7 @@ Partial Friend Class PipeForm
                 Optimization.PipeConstraints.LoadConstraintList(LST_Constraints, -2)
                 For Ctr = 1 To .NumConstraints
                     Ptr = Find_ListBox_ListIndex(LST_Constraints, .ConstraintName(Ctr), False, False)
-                    If Ptr >= 0 Then LST_Constraints.SetItemChecked(Ptr, CBool(1))
+                    If Ptr >= 0 Then LST_Constraints.SetItemChecked(Ptr, True)
                 Next Ctr
                 'do radios and buttons
                 BTN_SelectConstraint_All.Enabled = (LST_Constraints.Items.Count > 0)
@@ -107,16 +107,16 @@ Partial Friend Class PipeForm
                 ' value, 4 included, only reach WriteLog and keep the defaults set above.
                 Select Case .OptimizeFlag
                     Case 0
-                        OPT_Optimize_DoNotOptimize.Checked = CBool(1)
+                        OPT_Optimize_DoNotOptimize.Checked = True
                         OPT_IncludeCost_DoNotInclude.Checked = True
                     Case 1
-                        OPT_Optimize_Optimize.Checked = CBool(1)
+                        OPT_Optimize_Optimize.Checked = True
                         OPT_IncludeCost_DoNotInclude.Checked = True
                         If EmptyString(.PipeSizeRangeName) Then
                             'leave it blank
                         Else
                             Ptr = Find_ListBox_ListIndex(LST_SizeRanges, .PipeSizeRangeName, False, False)
-                            LST_SizeRanges.SetSelected(Ptr, CBool(1))
+                            LST_SizeRanges.SetSelected(Ptr, True)
                         End If
                         If Optimization.OptimizationData.OptimizeLevel > 2 Then
                             'if optimizing nominal diameter and material
@@ -136,12 +136,12 @@ Partial Friend Class PipeForm
                         End If
 
                     Case 2
-                        OPT_Optimize_DoNotOptimize.Checked = CBool(1)
+                        OPT_Optimize_DoNotOptimize.Checked = True
                         OPT_IncludeCost_ReportOnly.Checked = True
                     Case 3
                         Call WriteLog()
                     Case 5
-                        OPT_Optimize_Optimize.Checked = CBool(1)
+                        OPT_Optimize_Optimize.Checked = True
                         OPT_IncludeCost_All.Checked = True
                         If EmptyString(.PipeSizeRangeName) Then
                             'leave it blank
@@ -157,11 +157,11 @@ Partial Friend Class PipeForm
                         ' link when the index is not positive.
                         Select Case .LinkData
                             Case 0
-                                OPT_Linking_NoLink.Checked = CBool(1)
+                                OPT_Linking_NoLink.Checked = True
                             Case -1
-                                OPT_Linking_LinkBasis.Checked = CBool(1)
+                                OPT_Linking_LinkBasis.Checked = True
                             Case Else
-                                OPT_Linking_LinkToPipe.Checked = CBool(1)
+                                OPT_Linking_LinkToPipe.Checked = True
                                 tag = WORKMOD.PipeIndexFromTag(.LinkData)
                                 'LINKDATA: 0 = not linked; 1 = linked to other pipe; -1 = linked on basis; < -1 = linked to option other than this one
                                 If tag > 0 Then
@@ -184,13 +184,13 @@ Partial Friend Class PipeForm
                 ' except 0 shows as report-only.
                 Select Case .OptimizeFlag
                     Case 0
-                        OPT_Optimize_DoNotOptimize.Checked = CBool(1)
+                        OPT_Optimize_DoNotOptimize.Checked = True
                         OPT_IncludeCost_DoNotInclude.Checked = True
                     Case 2
-                        OPT_Optimize_DoNotOptimize.Checked = CBool(1)
+                        OPT_Optimize_DoNotOptimize.Checked = True
                         OPT_IncludeCost_ReportOnly.Checked = True
                     Case Else
-                        OPT_Optimize_DoNotOptimize.Checked = CBool(1)
+                        OPT_Optimize_DoNotOptimize.Checked = True
                         OPT_IncludeCost_ReportOnly.Checked = True
                 End Select
             End If
@@ -204,9 +204,9 @@ Partial Friend Class PipeForm
 
             ' Values other than 0 and 1 leave both radios as they were.
             If .SpecialCondition = 0 Then
-                OPT_SpecialCondition_None.Checked = CBool(1)
+                OPT_SpecialCondition_None.Checked = True
             ElseIf .SpecialCondition = 1 Then
-                OPT_SpecialCondition_Closed.Checked = CBool(1)
+                OPT_SpecialCondition_Closed.Checked = True
             End If
 
             'Load wksp text options
@@ -294,7 +294,7 @@ Partial Friend Class PipeForm
                 ' (PtrX below 0) are skipped.
                 If FormPipeObj.DesignAlertVersion(Ctr) >= 2 Then
                     PtrX = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, FormPipeObj.DesignAlertSetID(Ctr))
-                    If PtrX >= 0 Then LST_DesignAlerts.SetItemChecked(PtrX, CBool(1))
+                    If PtrX >= 0 Then LST_DesignAlerts.SetItemChecked(PtrX, True)
                 End If
             Next Ctr
 
@@ -303,9 +303,9 @@ Partial Friend Class PipeForm
                 Select Case .WavespeedSource
                     ' Other sources leave both wavespeed radios unchanged.
                     Case 0
-                        OPT_Wavespeed_User.Checked = CBool(1)
+                        OPT_Wavespeed_User.Checked = True
                     Case 1
-                        OPT_Wavespeed_Calculated.Checked = CBool(1)
+                        OPT_Wavespeed_Calculated.Checked = True
 
                 End Select
 
@@ -516,7 +516,7 @@ Partial Friend Class PipeForm
             With PipeObj(CurrentPipeIndex)
                 ' This runs on the stored pipe before the copy, so whatever it sets is carried
                 ' into FormPipeObj and read below.
-                removeme = .SetConnectedJcts(CBool(1))
+                removeme = .SetConnectedJcts(True)
                 FormPipeObj.CopyMeFrom(PipeObj(CurrentPipeIndex), 1)
             End With
             TXT_PipeNumber.Text = ToSTR(FormPipeObj.Number)
@@ -546,7 +546,7 @@ Partial Friend Class PipeForm
             .AFTListAdd("Upstream", 1)
             .AFTListAdd("Downstream", 2)
             .BindEnd()
-            .AFTListSetSelectedItem(1, CBool(1))
+            .AFTListSetSelectedItem(1, True)
         End With
 
         Call LoadOtherPipeNums()

@@ -8,15 +8,15 @@ Partial Friend Class SizingCostDatabaseUC
     Private Sub BoldAssignmentGridHeader(ByVal objectType As dbObjectTypeEnum)
         Dim i As Integer
         For i = 0 To GRD_DBAssignments.Cols - 1
-            CommonControls.SetGridCellBold(GRD_DBAssignments, True, CInt(0), i)
-            CommonControls.SetGridCellBold(GRD_DBAssignments, True, CInt(1), i)
+            CommonControls.SetGridCellBold(GRD_DBAssignments, True, 0, i)
+            CommonControls.SetGridCellBold(GRD_DBAssignments, True, 1, i)
         Next i
         ' Junctions bold both identifying columns. Control valves and pumps bold column 0 only.
         ' Pipes bold only the two header rows.
         If objectType = dbObjectTypeEnum.dbJcts Then
             For i = 0 To GRD_DBAssignments.Rows - 1
-                CommonControls.SetGridCellBold(GRD_DBAssignments, True, i, CInt(0))
-                CommonControls.SetGridCellBold(GRD_DBAssignments, True, i, CInt(1))
+                CommonControls.SetGridCellBold(GRD_DBAssignments, True, i, 0)
+                CommonControls.SetGridCellBold(GRD_DBAssignments, True, i, 1)
             Next i
         ElseIf objectType = dbObjectTypeEnum.dbCVs Or objectType = dbObjectTypeEnum.dbPumps Then
             For i = 0 To GRD_DBAssignments.Rows - 1
@@ -28,21 +28,21 @@ Partial Friend Class SizingCostDatabaseUC
     Private Sub BoldModifyGridHeader(ByVal objectType As dbObjectTypeEnum)
         Dim i As Integer
         For i = 0 To GRD_DBModify.Cols - 1
-            CommonControls.SetGridCellBold(GRD_DBModify, True, CInt(0), i)
-            CommonControls.SetGridCellBold(GRD_DBModify, True, CInt(1), i)
+            CommonControls.SetGridCellBold(GRD_DBModify, True, 0, i)
+            CommonControls.SetGridCellBold(GRD_DBModify, True, 1, i)
         Next i
         If objectType = dbObjectTypeEnum.dbJcts Then
             For i = 0 To GRD_DBModify.Rows - 1
-                CommonControls.SetGridCellBold(GRD_DBModify, True, i, CInt(0))
+                CommonControls.SetGridCellBold(GRD_DBModify, True, i, 0)
                 ' Header text is forced to black whatever fore colour the cell had.
-                GRD_DBModify.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, i, CInt(0)) = System.Drawing.Color.Black
-                CommonControls.SetGridCellBold(GRD_DBModify, True, i, CInt(1))
-                GRD_DBModify.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, i, CInt(1)) = System.Drawing.Color.Black
+                GRD_DBModify.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, i, 0) = System.Drawing.Color.Black
+                CommonControls.SetGridCellBold(GRD_DBModify, True, i, 1)
+                GRD_DBModify.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, i, 1) = System.Drawing.Color.Black
             Next i
         ElseIf objectType = dbObjectTypeEnum.dbCVs Or objectType = dbObjectTypeEnum.dbPumps Then
             For i = 0 To GRD_DBModify.Rows - 1
                 CommonControls.SetGridCellBold(GRD_DBModify, True, i, 0)
-                GRD_DBModify.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, i, CInt(0)) = System.Drawing.Color.Black
+                GRD_DBModify.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, i, 0) = System.Drawing.Color.Black
             Next i
         End If
 

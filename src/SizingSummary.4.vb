@@ -41,11 +41,11 @@ Partial Friend Class SizingSummary
         nd3 = New System.Windows.Forms.TreeNode("Not Sized - Include in Cost")
         ndJunction = New TreeNode("Not Sized - Do Not Include in Cost")
         ' Category nodes carry id 0 because they stand for no single pipe or junction.
-        dnpipe = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCost, CInt(0), True)
-        dn1 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostAutoSizeInclude, CInt(0), True)
-        dn2 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostAutoSizeIncludeWhenChanged, CInt(0), True)
-        dn3 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostNoSizeInclude, CInt(0), True)
-        dnJunction = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostNoSizeExclude, CInt(0), True)
+        dnpipe = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCost, 0, True)
+        dn1 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostAutoSizeInclude, 0, True)
+        dn2 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostAutoSizeIncludeWhenChanged, 0, True)
+        dn3 = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostNoSizeInclude, 0, True)
+        dnJunction = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeSizeCostNoSizeExclude, 0, True)
         nd.Tag = dnpipe
         nd1.Tag = dn1
         nd2.Tag = dn2
@@ -210,15 +210,15 @@ Partial Friend Class SizingSummary
         '
         ' get the diagram nodes
         '
-        dT = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroupsPump, CInt(0), True)
-        dtmatrl = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, CInt(0), True)
-        dtInstall = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, CInt(0), True)
-        dtOandM = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, CInt(0), True)
+        dT = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroupsPump, 0, True)
+        dtmatrl = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, 0, True)
+        dtInstall = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, 0, True)
+        dtOandM = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, 0, True)
         '
-        dtPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroupsControlValve, CInt(0), True)
-        dtmatrlPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, CInt(0), True)
-        dtInstallPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, CInt(0), True)
-        dtOandMPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, CInt(0), True)
+        dtPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroupsControlValve, 0, True)
+        dtmatrlPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, 0, True)
+        dtInstallPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, 0, True)
+        dtOandMPump = New DiagramTreeNode(DiagramTreeNodeTypeEnum.TreeNodeTypeMaxCostGroup, 0, True)
         '
         ht2.Tag = dT
         htmatrl.Tag = dtmatrl
