@@ -232,7 +232,7 @@ Partial Friend Class PumpForm
         hoverTank = False
     End Sub
 
-    ' The check boxes of the three frames share these two handlers (AddHandler in PumpForm.7.vb).
+    ' The check boxes of the three frames share these two handlers (AddHandler in PumpForm.FormLoadKeyDown.vb).
     Private Sub SpecwinCheckbox_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
         If sender Is FRM_CloseVelocity.RENVEVIACheckBox Then
             FRM_CloseVelocityCHK_MouseEnter()
