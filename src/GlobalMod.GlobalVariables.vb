@@ -3054,7 +3054,7 @@ Partial Module GlobalMod
         BLOCKED_CHECK_VALVE = 5
         CHOKED = 6
         CHOKED_DIFFUSER = 7
-        CHOKED_NOZZLE = 0 ' the leg CalcFlow_Arrow solves as not choked (SOLVMOD2.10.vb)
+        CHOKED_NOZZLE = 0 ' the leg CalcFlow_Arrow solves as not choked (SOLVMOD2.UpdateLegWithKnownFlow.vb)
         CHOKED_SONIC_KNOWN = 9
         CHOKED_SONIC_UNKNOWN = 10
         CHOKE_DEP = 11
