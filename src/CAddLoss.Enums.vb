@@ -1,6 +1,6 @@
 Partial Class CAddLoss
     ' Fitting categories. 1 bends, 2 valves, 3 check valves, 4 orifices, 5 entrances and exits, 6 other,
-    ' 7 flanges (AddLossPipeForm.6.vb); Special (0) comes before Elbow in the loop Special To Flange
+    ' 7 flanges (AddLossPipeForm.SetPreviousData.vb); Special (0) comes before Elbow in the loop Special To Flange
     ' (CAddLossMgr.vb). The four area-change items of the special category carry RefNum 1 to 4, the
     ' numbers that GetAddLossCatText reads as "Area Change".
     Public Enum addlossCatEnum

@@ -1,5 +1,5 @@
 ' Constants that the code of CExcelExportManager uses and no file declares. A value the code shows (a comment, the junction
-' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.SetUpUnitArray.vb, a table size) is given with its
 ' reason; the others are numbered in order of first use within their family (the routine they are passed to,
 ' or their common prefix).
 Partial Class CExcelExportManager
@@ -28,7 +28,7 @@ Partial Class CExcelExportManager
     Private Const optobjVelocityTerminal As Integer = 9
     Private Const optobjSizeMass As Integer = 10
     Private Const optobjSizeVolume As Integer = 11
-    ' Source key "All" of the Excel export grid: ExcelExportManagerForm.6.vb's GetKeyFromSource and
+    ' Source key "All" of the Excel export grid: ExcelExportManagerForm.ParameterUnitsAndSources.vb's GetKeyFromSource and
     ' GetObjectFromKey map ALL_STRING to and from -1000.
     Friend Const ALL_COMPONENTS As Integer = -1000
 End Class

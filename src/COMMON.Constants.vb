@@ -1,5 +1,5 @@
 ' Constants that the code of COMMON uses and no file declares. A value the code shows (a comment, the junction
-' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.SetUpUnitArray.vb, a table size) is given with its
 ' reason; the others are numbered in order of first use within their family (the routine they are passed to,
 ' or their common prefix).
 Partial Module COMMON
@@ -8,7 +8,7 @@ Partial Module COMMON
     Private Const SECONDS_PER_HOUR As Integer = 3600
     Private Const SECONDS_PER_MIN As Integer = 60
     ' Heat exchanger types (CJctHeatExch.HexType). CJctHeatExch.SetupInitialSolverData treats types 0, 7, 8,
-    ' 10, 11 and 12 as having no second stream and all others (1 to 6, 9) as having one; SolveMod.15.vb's
+    ' 10, 11 and 12 as having no second stream and all others (1 to 6, 9) as having one; SolveMod.HexSumOutputVars.vb's
     ' Select Case arms split the names into the same two groups of six and seven, taken here in their order.
     Friend Const hexTypeNone As Integer = 0
     Friend Const hexTypeFINT As Integer = 7
@@ -23,7 +23,7 @@ Partial Module COMMON
     Friend Const hexTypeINTS As Integer = 5
     Friend Const hexTypeINTF As Integer = 6
     Friend Const hexTypeDistillation As Integer = 9
-    ' Heat exchanger summary output types, the OutType of SolveMod.15.vb's Select Case. Its literal arms
+    ' Heat exchanger summary output types, the OutType of SolveMod.HexSumOutputVars.vb's Select Case. Its literal arms
     ' take 6, 9, 10, 11, 14, 15, 21 and 22; the named ones are numbered in order of first use over the
     ' numbers left free, the blank column first (0).
     Friend Const hexSumNotDefined As Integer = 0

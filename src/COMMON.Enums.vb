@@ -26,7 +26,7 @@ Partial Module COMMON
     Public Enum PipeFluidSourceEnum
         CoolPropDB
     End Enum
-    ' OutputType of GetSpecialOutputFlags. PumpSuggestForm.3.vb starts a missing NPSH value from it and shows
+    ' OutputType of GetSpecialOutputFlags. PumpSuggestForm.SourceDBAndValidPumps.vb starts a missing NPSH value from it and shows
     ' it as the placeholder of a pump without speed or impeller data: the N/A sentinel, type 3 (COMMON.vb's
     ' GetSpecialOutputText labels type 3 "N/A").
     Public Enum SpecialOutputEnum

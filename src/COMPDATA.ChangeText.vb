@@ -3,7 +3,7 @@ Option Explicit On
 
 ' The texts that the change-from-spreadsheet report shows for a parameter, a change code and an error.
 ' The parameter and change-code texts are the spreadsheet labels that GetExcelParamForPipe (COMPDATAMOD.vb),
-' GetExcelParamForJctType (COMPDATA.2.vb) and GetExcelChangeCodeFromText read; where several labels give one
+' GetExcelParamForJctType (COMPDATA.ExcelJctTypeParams.vb) and GetExcelChangeCodeFromText read; where several labels give one
 ' code, the first one listed there is shown.
 Partial Friend Module COMPDATA
 

@@ -236,7 +236,7 @@ Partial Module COMPDATA
         FlowKnown = 3
         FlowVar = 3
         IsMeterJct = 3
-        PressureBoundary = 2 ' the property (pressure and temperature) boundary of SolveMod.7, a tank
+        PressureBoundary = 2 ' the property (pressure and temperature) boundary of SolveMod.ControlParameterAndLegs, a tank
         PressureKnown = 4
         AreaChange = 5
         Tee = 7
@@ -276,8 +276,8 @@ Partial Module COMPDATA
         SPECIFIED_FLOW = 111
         REAL_GAS_COMPRESSIBLE = 112
     End Enum
-    ' Indices of a control valve's control transients in its TransientData: ControlValveForm.9.vb loads
-    ' transient 0 into the first grid and repeat box and 1 into the second; ControlValveForm.6.vb's arms for
+    ' Indices of a control valve's control transients in its TransientData: ControlValveForm.LoadControlValveData.vb loads
+    ' transient 0 into the first grid and repeat box and 1 into the second; ControlValveForm.ArrangeAndTransferTransient.vb's arms for
     ' 2 and 3 are the failure transients.
     Public Enum JctInfo
         InletControlTransIndex = 0

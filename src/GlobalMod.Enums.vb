@@ -241,7 +241,7 @@ Partial Module GlobalMod
         HEATMODEL_ADIABATIC
     End Enum
     ' The values are the ones the literal tests in the solver read (DatabaseSource = 1 user fluids,
-    ' 2 Chempak, 4 steam, 6 REFPROP, SOLVMOD2.26.vb, SOLVMOD2.24.vb, CScenario.16.vb).
+    ' 2 Chempak, 4 steam, 6 REFPROP, SOLVMOD2.FLDSonicAreaKFactor.vb, SOLVMOD2.CompressorDP.vb, CScenario.BuildSysPropsArchives.vb).
     Public Enum DatabaseSourceTypeEnum
         Database_AFTStandard = 1
         Database_RefProp = 6
@@ -317,8 +317,8 @@ Partial Module GlobalMod
     Public Enum PumpCurveTypeEnum
         CUBIC
     End Enum
-    ' Reduced-port valve types: the value of the CMB_RedPortType item. ValveForm.11.vb names them by valve
-    ' (redport*) and ValveForm.10.vb by their Crane figures (RedPort_*); both follow the order of
+    ' Reduced-port valve types: the value of the CMB_RedPortType item. ValveForm.ValveSourceBaseDiameter.vb names them by valve
+    ' (redport*) and ValveForm.InfoButtonsAndRedPortK.vb by their Crane figures (RedPort_*); both follow the order of
     ' CJctValve.RedPortTypeEnum (gate 0-1, globe 2-3, angle 4-6, lift check 7-8, stop check 9-14, ball 15,
     ' plug 16-18), the figures in ascending order.
     Public Enum RedPortTypeEnum

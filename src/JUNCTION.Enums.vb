@@ -37,7 +37,7 @@ Partial Module JUNCTION
         PressureClose
         NeverClose
     End Enum
-    ' Values from the code: ReliefValveForm.7.vb writes 1 for the inlet and 2 for the outlet, and CJctReliefValve.6.vb reads them so.
+    ' Values from the code: ReliefValveForm.TransferReliefValveData.vb writes 1 for the inlet and 2 for the outlet, and CJctReliefValve.FillJctTypeMDGrid.vb reads them so.
     Public Enum remotelocationtypeEnum
         remoteinlet = 1
         remoteoutlet = 2

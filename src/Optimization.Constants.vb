@@ -1,5 +1,5 @@
 ' Constants that the code of Optimization uses and no file declares. A value the code shows (a comment, the junction
-' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.SetUpUnitArray.vb, a table size) is given with its
 ' reason; the others are numbered in order of first use within their family (the routine they are passed to,
 ' or their common prefix).
 Partial Module Optimization
@@ -81,8 +81,8 @@ Partial Module Optimization
     Private Const ptCompressor As Integer = 1
     ' CJctPump codes the impeller variation as 0 base, 1 ratio, 2 diameter.
     Private Const ImpellerDiameter As Integer = 2
-    ' Pump ControlType (CJctPump.15): 0 speed, 1 vol. flow, 2 mass flow, 3 disch. head, 4 disch. pressure,
-    ' 5 suction head, 6 suction pressure. The suction controls are the ones Optimization.13 cannot design.
+    ' Pump ControlType (CJctPump.TakeoffPumpsAndGridItems): 0 speed, 1 vol. flow, 2 mass flow, 3 disch. head, 4 disch. pressure,
+    ' 5 suction head, 6 suction pressure. The suction controls are the ones Optimization.UpdateObjectiveAndVariables cannot design.
     Private Const DeltaP As Integer = 5
     Private Const VarSpeedCtrl As Integer = 0
     Private Const PressureCtrl As Integer = 4
@@ -103,6 +103,6 @@ Partial Module Optimization
     Private Const optparamCodeSPMANUF As Integer = 0
     Private Const optparamCodeJCTMANUFACTURER As Integer = 0
     Private Const optlevelContinuous As Integer = 0
-    ' Pump ControlType 6, suction pressure (CJctPump.15.vb names types 0 to 6; 6 is "Suction Pressure").
+    ' Pump ControlType 6, suction pressure (CJctPump.TakeoffPumpsAndGridItems.vb names types 0 to 6; 6 is "Suction Pressure").
     Private Const Pressure06 As Integer = 6
 End Module

@@ -36,7 +36,7 @@ Partial Module Optimization
     End Enum
 
     ' Energy cost source of the cost settings (CostInfoType.EnergyCostSource): DiagramTreeNodeDetailItem.vb
-    ' shows the "Fixed Energy Cost" line when it is 1, as SolveMod.11.vb does for fixedcostvalue.
+    ' shows the "Fixed Energy Cost" line when it is 1, as SolveMod.GenCostInfo.vb does for fixedcostvalue.
     Partial Friend Structure CostInfoType
         Public Enum EnergyCostSourceEnum
             fixedcostvalue = 1

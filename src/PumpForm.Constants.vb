@@ -1,5 +1,5 @@
 ' Constants that the code of PumpForm uses and no file declares. A value the code shows (a comment, the junction
-' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.7.vb, a table size) is given with its
+' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.SetUpUnitArray.vb, a table size) is given with its
 ' reason; the others are numbered in order of first use within their family (the routine they are passed to,
 ' or their common prefix).
 Partial Class PumpForm
@@ -51,6 +51,6 @@ Partial Class PumpForm
     Private Const PMP_FANBLOWER As Integer = 3
     Private Const PMP_PAT As Integer = 4
     Private Const PRESSURE_STAGNATION As Integer = 1
-    ' SystemData.VariableProperties: 0 (False) keeps the system density (SolveMod.58.vb tests it = False).
+    ' SystemData.VariableProperties: 0 (False) keeps the system density (SolveMod.ResetOutputGridInformation.vb tests it = False).
     Private Const DensityConstant As Integer = 0
 End Class

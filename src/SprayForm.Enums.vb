@@ -1,6 +1,6 @@
 ' Enums of SprayForm that the code uses and no file declares.
 Partial Class SprayForm
-    ' A junction's PctDependentValues: 0 absolute, 1 relative (ControlValveForm.6.vb stores 0 for its
+    ' A junction's PctDependentValues: 0 absolute, 1 relative (ControlValveForm.ArrangeAndTransferTransient.vb stores 0 for its
     ' Absolute option and 1 for Relative; CJctTank compares it with BOOL_FALSE for absolute values).
     ' Declared here so that it is not taken for System.ValueType.
     Private Enum ValueType

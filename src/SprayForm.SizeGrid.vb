@@ -3,7 +3,7 @@ Option Explicit On
 
 ' The spray form's pipe grid layout, as its sibling junction forms with the same four-column
 ' pipe grid (PressureJctForm, TankForm) lay theirs out: column 0 pipe, 1 direction, 2 and 3 the
-' K into and out of the pipe that SprayForm.4 fills.
+' K into and out of the pipe that SprayForm.LoadSprayData fills.
 Partial Friend Class SprayForm
 
     ''' <summary>NRows counts data rows only; more than four gets a vertical scrollbar.</summary>

@@ -1,4 +1,4 @@
-' COutputParam.DisplayStatus: negative hides the column, 0 leaves it to the user (Output.9.vb).
+' COutputParam.DisplayStatus: negative hides the column, 0 leaves it to the user (OUTPUT.OutputParamsForANS.vb).
 Public Enum DisplayStatusEnum
     DisplayStatusOff = -1
     DisplayStatusAutomatic = 0

@@ -1,5 +1,5 @@
 ' The values are the ones SystemData.DatabaseSource holds (DatabaseSourceTypeEnum: 1 standard database,
-' 2 Chempak, 4 steam, 6 REFPROP), which SystemPropertiesForm_Arrow.4.vb and OUTPUT.2.vb compare them with.
+' 2 Chempak, 4 steam, 6 REFPROP), which SystemPropertiesForm_Arrow.LoadSystemDataFluids.vb and OUTPUT.GeneralFluidSystemInfo.vb compare them with.
 Public Enum FluidDataBaseEnum
     AFTFluid = 1
     ChemPakFluid = 2

@@ -1,7 +1,7 @@
 ' Pipe output parameter IDs: the index into PipeOutputParams (1 to 172). Each value is the ID whose literal case
 ' computes that quantity in SolveMod.GetPipeOutputVars (text columns: GetPipeInputVars), e.g. 4 mass flow,
 ' 8-15 static/stagnation pressures by MaxMinPipePress range, 83-85 Mach number, 105-115 the text inputs.
-' Literal cases in OutputMain.SetUpOutputParamObjects take 92, 140, 141, 143-145, 160 and 161; Output.9.vb
+' Literal cases in OutputMain.SetUpOutputParamObjects take 92, 140, 141, 143-145, 160 and 161; OUTPUT.OutputParamsForANS.vb
 ' names 112 and 113 (sized nominal size and schedule), 121 (cost) and 169-171 (the original size, schedule and
 ' cost); the transient copy keeps ID 114 (the pipe name).
 Public Enum OP_PIPE

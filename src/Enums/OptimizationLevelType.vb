@@ -1,4 +1,4 @@
-' Value from the code: SizingCostDatabaseUC.6.vb compares OptimizeLevel with Components where SizingCostDatabaseUC.9.vb and .10.vb make the same pipe-group test against 2.
+' Value from the code: SizingCostDatabaseUC.LoadAssignGridCheckBoxes.vb compares OptimizeLevel with Components where SizingCostDatabaseUC.ModifyGridAfterEdit.vb and SizingCostDatabaseUC.GridBeforeEditAndClick.vb make the same pipe-group test against 2.
 Public Enum OptimizationLevelType
     Components = 2
 End Enum

@@ -1,4 +1,4 @@
-' COutputParam.DisplayStatus: a negative status hides the column (IOFILES.18.vb, Optimization.3.vb), 0 shows it
+' COutputParam.DisplayStatus: a negative status hides the column (IOFILES.BuildOutputData.vb, Optimization.SetOptControlStatus.vb), 0 shows it
 ' when chosen.
 Public Enum OutputDisplayStatusEnum
     dsNeverDisplay = -1

@@ -1,6 +1,6 @@
-' COutputParam.OutputGroup: the output groups 1 to 12 (OutputPreferenceForm.4.vb). Group 0 holds the type and
+' COutputParam.OutputGroup: the output groups 1 to 12 (OutputPreferenceForm.LoadOutputTypeParams.vb). Group 0 holds the type and
 ' name of the cost report and group 10 its costs (OutputMain.vb); the sized cost goes to group 11
-' (Output.9.vb).
+' (OUTPUT.OutputParamsForANS.vb).
 Public Enum OutputGroupEnum
     MassFlowGroup = 1
     PressureGroup

@@ -1,4 +1,4 @@
-' Members as the code uses them, with the values of SystemPropertyParameterID (Compdata.8.vb), by which
+' Members as the code uses them, with the values of SystemPropertyParameterID (COMPDATA.SystemPropertyParameterValues.vb), by which
 ' GetSystemPropertyParameterValue reads each one.
 Public Enum ParamSysPropEnum
     sysprop_fluidname = 1

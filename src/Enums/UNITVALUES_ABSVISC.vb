@@ -1,5 +1,5 @@
-' Units.10.vb passes each value as a unit family: UnitFamily(UNITVALUES_x.y).
-' Unit family numbers: the slots of UNITS.UnitFamily and ParameterData.PreferredUnits that UNITS.7.vb fills
+' UNITS.CheckModelUnits.vb passes each value as a unit family: UnitFamily(UNITVALUES_x.y).
+' Unit family numbers: the slots of UNITS.UnitFamily and ParameterData.PreferredUnits that UNITS.SetUpUnitArray.vb fills
 ' (0 length, 1 area, 2 volume, 3 velocity, 4 volume flow, 5 mass flow, 6 pressure, 7 temperature, 8 density,
 ' 9 power, 10 diameter, 11 pressure difference, 12 absolute pressure, 13 pressure gradient, 14 heat flux,
 ' 15 conductivity, 16 specific heat, 17 convection coefficient, 18 resistance, 19 viscosity, 20 money,

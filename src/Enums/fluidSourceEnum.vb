@@ -1,5 +1,5 @@
 ' Members as the code uses them. StandardProgramDatabase is stored in SystemData.DatabaseSource
-' (COMPDATA.5.vb LoadSysDataDefaults), where 1 is the standard database; no line shows the others' values.
+' (COMPDATA.OutputPrefDefaults.vb LoadSysDataDefaults), where 1 is the standard database; no line shows the others' values.
 Public Enum fluidSourceEnum
     fluidSourceREFPROP9
     fluidSourceREFPROP10

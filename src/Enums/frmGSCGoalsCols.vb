@@ -1,4 +1,4 @@
-' Columns of GSCForm.GRD_Goals, as GSCForm.4.vb heads them (0 is the unheaded fixed column).
+' Columns of GSCForm.GRD_Goals, as GSCForm.LoadGSCOptParameters.vb heads them (0 is the unheaded fixed column).
 Public Enum frmGSCGoalsCols
     CheckBoxCOL = 1
     GoalTypeCOL = 2

@@ -1,4 +1,4 @@
-' Goal-seek objective form, read back from GSCData.DOTCtrlData(OptObjectiveConstraintType).ParamVal (Optimization.13.vb).
+' Goal-seek objective form, read back from GSCData.DOTCtrlData(OptObjectiveConstraintType).ParamVal (Optimization.UpdateObjectiveAndVariables.vb).
 Public Enum optConstraintTypeEnum
     OptConstraintEquality
     OptConstraintMinimumLeastSquares
