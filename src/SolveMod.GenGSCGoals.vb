@@ -15,8 +15,8 @@ Partial Module SolveMod
 	''' </summary>
 	Private Sub DispGenGSCGoals(Optional ByRef SetupOutput As Boolean = True, Optional ByRef TimeStep As Integer = -1)
 
-		Dim WeltaRen As CodeBase.WeltaRen
-		Dim WeltaRenPage As CodeBase.WeltaRenPage
+		Dim GeneralTab As CodeBase.WeltaRen
+		Dim GSCTab As CodeBase.WeltaRenPage
 		Dim i, k As Integer
 		Dim UseAut, IsDiff As Boolean
 		Dim GoalsArray() As String
@@ -94,10 +94,10 @@ Partial Module SolveMod
             gscGrid.Enabled = True
             gscGrid = Nothing
             If SetupOutput Then
-                WeltaRen = FORMOutput.TAB_GeneralOutput
-                WeltaRen.Visible = False
-                WeltaRenPage = New CodeBase.WeltaRenPage
-                With WeltaRenPage
+                GeneralTab = FORMOutput.TAB_GeneralOutput
+                GeneralTab.Visible = False
+                GSCTab = New CodeBase.WeltaRenPage
+                With GSCTab
                     .Name = "GSC_Goals"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "GSC Goals")
                     .Tag = "GSC Goals"
@@ -106,8 +106,8 @@ Partial Module SolveMod
                     .Controls.Add(FORMOutput.GRD_GSCGoals)
                     .BackColor = SystemColors.Control
                 End With
-                WeltaRen.TabPages.Add(WeltaRenPage)
-                WeltaRen = Nothing
+                GeneralTab.TabPages.Add(GSCTab)
+                GeneralTab = Nothing
 
             End If
 
