@@ -56,7 +56,7 @@ Partial Class AnnotationForm
     Public WithEvents LST_ShowInScenario As CodeBase.AFTCheckedListBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_ScenarioOptions As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Specs As CodeBase.WeltaRen
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents CMD_UseDefault As System.Windows.Forms.Button
     Public WithEvents CMD_SetAsDefault As System.Windows.Forms.Button
@@ -69,7 +69,7 @@ Partial Class AnnotationForm
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AnnotationForm))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.TAB_Specs = New CodeBase.WeltaRen
+        Me.TAB_Specs = New CodeBase.RENVEVIATabControl
         Me.TAB_Text = New CodeBase.WeltaRenPage
         Me.CHK_ShowTextBox = New System.Windows.Forms.CheckBox
         Me.CHK_ShowText = New System.Windows.Forms.CheckBox

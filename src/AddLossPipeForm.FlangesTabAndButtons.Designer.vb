@@ -24,7 +24,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_LossK_Flanges As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
     Public WithEvents TAB_Flanges As WeltaRenPage
-    Public WithEvents TAB_Losses As WeltaRen
+    Public WithEvents TAB_Losses As RENVEVIATabControl
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button

@@ -37,7 +37,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_Abbreviations_CraneMillerIdelchik = New System.Windows.Forms.Label
 		Me.LBL_Abbreviations_AreaRatio_Deg = New System.Windows.Forms.Label
 		Me.LBL_Abbreviations_C_I_M = New System.Windows.Forms.Label
-		Me.TAB_Losses = New CodeBase.WeltaRen
+		Me.TAB_Losses = New CodeBase.RENVEVIATabControl
 		Me.TAB_Summary = New CodeBase.WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.LBL_TotalKTitle_Summary = New System.Windows.Forms.Label

@@ -3,7 +3,7 @@ Partial Class AdvOptCtrl
 
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.TAB_Specs = New WeltaRen()
+        Me.TAB_Specs = New RENVEVIATabControl()
         Me.TAB_GradientMethodControl = New WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_Discrete = New System.Windows.Forms.GroupBox

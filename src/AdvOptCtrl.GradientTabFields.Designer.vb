@@ -1,7 +1,7 @@
 Partial Class AdvOptCtrl
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents TAB_Specs As CodeBase.WeltaRen
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents TAB_GradientMethodControl As CodeBase.WeltaRenPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents FRM_Discrete As System.Windows.Forms.GroupBox

@@ -7,7 +7,7 @@ Partial Friend Class BranchForm
 
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_NeededPipes As System.Windows.Forms.Label
 
 

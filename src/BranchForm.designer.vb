@@ -25,7 +25,7 @@ Partial Class BranchForm
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
-    Public WithEvents TAB_TransientData As WeltaRen
+    Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton

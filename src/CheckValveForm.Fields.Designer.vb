@@ -196,7 +196,7 @@ Partial Friend Class CheckValveForm
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents TAB_ClosingTransient As WeltaRenPage
-    Friend WithEvents TAB_Curve As WeltaRen
+    Friend WithEvents TAB_Curve As RENVEVIATabControl
     Friend WithEvents TAB_Curve_Graph As WeltaRenPage
     Friend WithEvents TAB_DesignAlerts As WeltaRenPage
     Friend WithEvents TAB_LossMultipliers As WeltaRenPage
@@ -205,10 +205,10 @@ Partial Friend Class CheckValveForm
     Friend WithEvents TAB_Optional As WeltaRenPage
     Friend WithEvents TAB_Parameters As WeltaRenPage
     Friend WithEvents TAB_Sizing As WeltaRenPage
-    Friend WithEvents TAB_Specs As WeltaRen
+    Friend WithEvents TAB_Specs As RENVEVIATabControl
     Friend WithEvents TAB_Status As WeltaRenPage
     Friend WithEvents TAB_Transient As WeltaRenPage
-    Friend WithEvents TAB_TransientData As WeltaRen
+    Friend WithEvents TAB_TransientData As RENVEVIATabControl
     Friend WithEvents TAB_ValveModel As WeltaRenPage
     Friend WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox

@@ -109,7 +109,7 @@ Partial Module CommonControls
         Return TicksSolution
     End Function
 
-    Friend Sub RemoveTabFromTabStrip(ByRef LocalTab As WeltaRen, ByRef LocalKey As String)
+    Friend Sub RemoveTabFromTabStrip(ByRef LocalTab As RENVEVIATabControl, ByRef LocalKey As String)
         Try
             Dim CurrentTabPage As WeltaRenPage = LocalTab.TabPageFromKey(LocalKey)
             If CurrentTabPage IsNot Nothing Then

@@ -33,7 +33,7 @@ Partial Module CommonControls
                 EnableControlsInContainer(SourceForm, SourceContainer.Controls(i), ActionFlag, ChangeOnlyIfDifferent, ClearText) 'Recursive call to force disable of user groupbox
             ElseIf TypeOf SourceContainer.Controls(i) Is Panel Then
                 EnableControlsInContainer(SourceForm, SourceContainer.Controls(i), ActionFlag, ChangeOnlyIfDifferent, ClearText) 'Recursive call to force disable of panel
-            ElseIf TypeOf SourceContainer.Controls(i) Is WeltaRen Or TypeOf SourceContainer.Controls(i) Is DevExpress.XtraTab.XtraTabControl Then
+            ElseIf TypeOf SourceContainer.Controls(i) Is RENVEVIATabControl Or TypeOf SourceContainer.Controls(i) Is DevExpress.XtraTab.XtraTabControl Then
                 ' Each tab page is walked separately. The tab control itself was already set
                 ' above.
                 For Each ObjControl In CType(SourceContainer.Controls(i), DevExpress.XtraTab.XtraTabControl).TabPages

@@ -447,10 +447,10 @@ Partial Module CommonControls
         If Not String.IsNullOrEmpty(PreText) Then BuildSelectedItemCountDescription = PreText & " " & BuildSelectedItemCountDescription
     End Function
 
-    Friend Sub DisableTabs(ByVal ts As WeltaRen)
+    Friend Sub DisableTabs(ByVal ts As RENVEVIATabControl)
     End Sub
 
-    Public Sub SetControlBorders(ByVal dt As WeltaRen, Optional ByVal ExtraPadOnHeaderRow As Integer = 0)
+    Public Sub SetControlBorders(ByVal dt As RENVEVIATabControl, Optional ByVal ExtraPadOnHeaderRow As Integer = 0)
 
         ' Only direct children of each tab page are styled, not controls nested inside other
         ' containers.

@@ -24,7 +24,7 @@ Partial Class ControlValveForm
     Public WithEvents GRD_FailureTransientData_OpeningTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_FailureTransientTab_OpeningTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_FailureTransientData_OpeningTransient As WeltaRenPage
-    Public WithEvents TAB_FailureTransientData As WeltaRen
+    Public WithEvents TAB_FailureTransientData As RENVEVIATabControl
     Public WithEvents OPT_AbsoluteTransientFailure_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransientFailure_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents FRM_FailureTransientData As System.Windows.Forms.GroupBox
@@ -39,7 +39,7 @@ Partial Class ControlValveForm
     Public WithEvents TAB_ControlTransientData_FirstTransient As WeltaRenPage
     Public WithEvents FRM_ControlTransientTab_SecondTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_ControlTransientData_SecondTransient As WeltaRenPage
-    Public WithEvents TAB_ControlTransientData As WeltaRen
+    Public WithEvents TAB_ControlTransientData As RENVEVIATabControl
     Public WithEvents FRM_ControlTransientData As System.Windows.Forms.GroupBox
 
 End Class

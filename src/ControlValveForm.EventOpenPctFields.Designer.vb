@@ -35,7 +35,7 @@ Partial Class ControlValveForm
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
-    Public WithEvents TAB_Event As WeltaRen
+    Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton

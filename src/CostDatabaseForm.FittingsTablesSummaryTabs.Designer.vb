@@ -38,7 +38,7 @@ Partial Class CostDatabaseForm
     Public WithEvents BTN_ExpandNode_Summary As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
     Public WithEvents TAB_Summary As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LST_Summary As AFTListBox
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_Legend As System.Windows.Forms.Label

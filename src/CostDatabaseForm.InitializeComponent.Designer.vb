@@ -24,7 +24,7 @@ Partial Friend Class CostDatabaseForm
         Me.mClear = New System.Windows.Forms.ToolStripMenuItem()
         Me.mImport = New System.Windows.Forms.ToolStripMenuItem()
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TAB_Specs = New WeltaRen()
+        Me.TAB_Specs = New RENVEVIATabControl()
         Me.TAB_General = New WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.LBL_CostFilename = New System.Windows.Forms.Label()

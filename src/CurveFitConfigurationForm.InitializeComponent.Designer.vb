@@ -30,7 +30,7 @@ Partial Class CurveFitConfigurationForm
         Me.FRM_ConfigurationMethod = New System.Windows.Forms.GroupBox()
         Me.OPT_ConfigurationMethod_Multiple = New System.Windows.Forms.RadioButton()
         Me.OPT_ConfigurationMethod_Simple = New System.Windows.Forms.RadioButton()
-        Me.TAB_Data = New CodeBase.WeltaRen()
+        Me.TAB_Data = New CodeBase.RENVEVIATabControl()
         Me.TAB_PumpData = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.GRD_Data = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()

@@ -42,7 +42,7 @@ Partial Class CurveFitConfigurationForm
     Public WithEvents TAB_Graph_2 As WeltaRenPage
     Public WithEvents TAB_Graph_3 As WeltaRenPage
     Public WithEvents TAB_Graph_4 As WeltaRenPage
-    Public WithEvents TAB_Data As WeltaRen
+    Public WithEvents TAB_Data As RENVEVIATabControl
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button

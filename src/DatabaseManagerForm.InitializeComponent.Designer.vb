@@ -13,7 +13,7 @@ Partial Friend Class DatabaseManagerForm
         Me.mRemoveSelectedDatabase = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmSameAsParent = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mDatabaseSections = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TAB_Databases = New WeltaRen()
+        Me.TAB_Databases = New RENVEVIATabControl()
         Me.TAB_ConnectToDatabase = New WeltaRenPage()
         Me.TVW_AvailableDB = New System.Windows.Forms.TreeView()
         Me.BTN_ExpandTree_AvailableDB = New System.Windows.Forms.Button()

@@ -47,5 +47,5 @@ Partial Class DatabaseManagerForm
     Public WithEvents LBL_SourceDBFileNameHeader As Label
     Public WithEvents FRM_SourceDB As GroupBox
     Public WithEvents TAB_EditDatabase As WeltaRenPage
-    Public WithEvents TAB_Databases As WeltaRen
+    Public WithEvents TAB_Databases As RENVEVIATabControl
 End Class

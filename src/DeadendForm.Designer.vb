@@ -77,7 +77,7 @@ Partial Class DeadendForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label
     Public WithEvents LBL_CustomList As System.Windows.Forms.Label
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
@@ -106,7 +106,7 @@ Partial Class DeadendForm
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox
         Me.CMB_ElevationUnits = New AFTComboBox
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
-        Me.TAB_Specs = New WeltaRen
+        Me.TAB_Specs = New RENVEVIATabControl
         Me.TAB_Optional = New WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_Display = New System.Windows.Forms.GroupBox

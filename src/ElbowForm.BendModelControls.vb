@@ -31,7 +31,7 @@ Partial Friend Class ElbowForm
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
     Public WithEvents TAB_CurveTab As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Curve As CodeBase.WeltaRen
+    Public WithEvents TAB_Curve As CodeBase.RENVEVIATabControl
     Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox

@@ -25,7 +25,7 @@ Partial Class ElbowForm
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox
-        Me.TAB_Specs = New WeltaRen
+        Me.TAB_Specs = New RENVEVIATabControl
         Me.TAB_BendModel = New WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.LBL_EquivLengthModified_Units = New System.Windows.Forms.Label
@@ -65,7 +65,7 @@ Partial Class ElbowForm
         Me.IMG_Mitre90 = New System.Windows.Forms.PictureBox
         Me.IMG_Standard90 = New System.Windows.Forms.PictureBox
         Me.IMG_Smooth90 = New System.Windows.Forms.PictureBox
-        Me.TAB_Curve = New WeltaRen
+        Me.TAB_Curve = New RENVEVIATabControl
         Me.TAB_CurveTab = New WeltaRenPage
         Me.BTN_EditLossGrid = New AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)

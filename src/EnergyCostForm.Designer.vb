@@ -58,7 +58,7 @@
 	Public WithEvents LBL_TableUnits As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
 	Public WithEvents TAB_ScaleTables As WeltaRenPage
-	Public WithEvents TAB_Specs As WeltaRen
+	Public WithEvents TAB_Specs As RENVEVIATabControl
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
@@ -74,7 +74,7 @@
 		Me.BTN_Save = New System.Windows.Forms.Button
 		Me.BTN_OpenAny = New System.Windows.Forms.Button
 		Me.BTN_SaveAs = New System.Windows.Forms.Button
-		Me.TAB_Specs = New WeltaRen
+		Me.TAB_Specs = New RENVEVIATabControl
 		Me.TAB_General = New WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.TXT_Notes = New System.Windows.Forms.TextBox

@@ -49,7 +49,7 @@ Partial Class FlowJctForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

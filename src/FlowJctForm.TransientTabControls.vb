@@ -14,7 +14,7 @@ Partial Friend Class FlowJctForm
     Public WithEvents GRD_TransientData_SecondTransient As C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
-    Public WithEvents TAB_TransientData As WeltaRen
+    Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     ''' <summary>
     ''' Only one of these start-mode options stays checked, and only if they share a parent
@@ -65,7 +65,7 @@ Partial Friend Class FlowJctForm
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
 
-    Public WithEvents TAB_Event As WeltaRen
+    Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     ''' <summary>
     ''' The three apply-transient options are mutually exclusive under the same rule, so they must

@@ -16,7 +16,7 @@ Partial Class GSCForm
 		Me.BTN_Cancel = New System.Windows.Forms.Button
 		Me.BTN_Help = New System.Windows.Forms.Button
 		Me.BTN_OK = New System.Windows.Forms.Button
-		Me.TAB_Specs = New WeltaRen
+		Me.TAB_Specs = New RENVEVIATabControl
 		Me.TAB_Variables = New WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.BTN_DuplicateVariable = New System.Windows.Forms.Button

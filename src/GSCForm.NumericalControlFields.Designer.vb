@@ -26,6 +26,6 @@ Partial Class GSCForm
     Public WithEvents LBL_Description As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_NumericalControl As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 End Class

@@ -37,7 +37,7 @@ Partial Class GeneralComponentForm
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TAB_ParametersAndConstants As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Curve As CodeBase.WeltaRen
+    Public WithEvents TAB_Curve As CodeBase.RENVEVIATabControl
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_LossModel As CodeBase.WeltaRenPage

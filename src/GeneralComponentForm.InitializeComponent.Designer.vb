@@ -25,7 +25,7 @@ Partial Class GeneralComponentForm
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox
-        Me.TAB_Specs = New CodeBase.WeltaRen
+        Me.TAB_Specs = New CodeBase.RENVEVIATabControl
         Me.TAB_LossModel = New CodeBase.WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox
@@ -40,7 +40,7 @@ Partial Class GeneralComponentForm
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox
         Me.CMB_UserBaseAreaUnits = New CodeBase.AFTComboBox
         Me.TXT_Loss = New System.Windows.Forms.TextBox
-        Me.TAB_Curve = New CodeBase.WeltaRen
+        Me.TAB_Curve = New CodeBase.RENVEVIATabControl
         Me.TAB_LossMultipliers = New CodeBase.WeltaRenPage
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit

@@ -39,7 +39,7 @@ Partial Friend Class GeneralComponentForm
     Public WithEvents LBL_Undefined As Label
     Public WithEvents _FRM_TabFolder_4 As Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As Label
     Public WithEvents LBL_JctNumber As Label
     Public WithEvents LBL_SameAs As Label

@@ -22,7 +22,7 @@ Partial Class GeneralJunctionOptimizationForm
     'Do not modify it using the code editor.
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.SSTab = New WeltaRen()
+        Me.SSTab = New RENVEVIATabControl()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.TAB_ConstraintSets = New WeltaRenPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -353,7 +353,7 @@ Partial Class GeneralJunctionOptimizationForm
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents SSTab As WeltaRen
+    Friend WithEvents SSTab As RENVEVIATabControl
     Friend WithEvents TAB_ConstraintSets As WeltaRenPage
     Public WithEvents OPT_ShowConstraintParams_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowConstraintParams_All As System.Windows.Forms.RadioButton

@@ -34,7 +34,7 @@ Partial Class GeneralTableForm
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem
         Me.BTN_EditTransGrid = New CodeBase.AFTButtonSplit
-        Me.TAB_Specs = New WeltaRen
+        Me.TAB_Specs = New RENVEVIATabControl
         Me.TAB_Chart = New WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.GRA_Curve = New RENVEVIAGraph
@@ -469,7 +469,7 @@ Partial Class GeneralTableForm
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BTN_EditTransGrid As CodeBase.AFTButtonSplit
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents TAB_Chart As WeltaRenPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_Table As WeltaRenPage

@@ -5,7 +5,7 @@ Partial Class HexForm
     Public WithEvents IMG_HeatRateEquation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_HeatRateConstants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TAB_HeatRateCurve_ParametersAndConstants As WeltaRenPage
-    Public WithEvents TAB_HeatRateCurve As WeltaRen
+    Public WithEvents TAB_HeatRateCurve As RENVEVIATabControl
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_ThermalData As WeltaRenPage
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
@@ -53,7 +53,7 @@ Partial Class HexForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

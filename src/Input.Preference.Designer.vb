@@ -17,7 +17,7 @@ Partial Class InputPreferenceForm
 		Me.BTN_LoadControlFormat = New System.Windows.Forms.Button
 		Me.BTN_SaveControlFormat = New System.Windows.Forms.Button
 		Me.CHK_DB = New System.Windows.Forms.CheckBox
-		Me.TAB_Input = New WeltaRen
+		Me.TAB_Input = New RENVEVIATabControl
 		Me.TAB_Parameters = New WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.LBL_JctParamCount = New System.Windows.Forms.Label

@@ -25,10 +25,10 @@ Partial Class InputForm
         Me.components = New System.ComponentModel.Container()
         Me.pnlTabs = New CodeBase.AFTPanel()
         Me.P3 = New CodeBase.AFTPanelXpand()
-        Me.TAB_MDJunctions = New CodeBase.WeltaRen()
+        Me.TAB_MDJunctions = New CodeBase.RENVEVIATabControl()
         Me.s2 = New System.Windows.Forms.Splitter()
         Me.P2 = New CodeBase.AFTPanelXpand()
-        Me.TAB_MDPipes = New CodeBase.WeltaRen()
+        Me.TAB_MDPipes = New CodeBase.RENVEVIATabControl()
         Me.TAB_Pipes = New CodeBase.WeltaRenPage()
         Me.GRD_PipeInput = New CodeBase.RENVEVIAGrid()
         Me.TAB_FittingsAndLosses = New CodeBase.WeltaRenPage()
@@ -39,7 +39,7 @@ Partial Class InputForm
         Me.LST_PipeDesignAlerts = New System.Windows.Forms.ListBox()
         Me.s1 = New System.Windows.Forms.Splitter()
         Me.P1 = New CodeBase.AFTPanelXpand()
-        Me.TAB_MDGeneral = New CodeBase.WeltaRen()
+        Me.TAB_MDGeneral = New CodeBase.RENVEVIATabControl()
         Me.TAB_General = New CodeBase.WeltaRenPage()
         Me.LST_GeneralInput = New System.Windows.Forms.ListBox()
         Me.TAB_Notes = New CodeBase.WeltaRenPage()
@@ -396,15 +396,15 @@ Partial Class InputForm
     Friend WithEvents P2 As AFTPanelXpand
     Friend WithEvents s2 As System.Windows.Forms.Splitter
     Friend WithEvents P3 As AFTPanelXpand
-    Friend WithEvents TAB_MDGeneral As WeltaRen
+    Friend WithEvents TAB_MDGeneral As RENVEVIATabControl
     Friend WithEvents TAB_General As WeltaRenPage
     Friend WithEvents TAB_Notes As WeltaRenPage
-    Friend WithEvents TAB_MDPipes As WeltaRen
+    Friend WithEvents TAB_MDPipes As RENVEVIATabControl
     Friend WithEvents TAB_Pipes As WeltaRenPage
     Friend WithEvents TAB_FittingsAndLosses As WeltaRenPage
     Friend WithEvents TAB_PipeDetail As WeltaRenPage
     Friend WithEvents Pipe_Design_Alerts As WeltaRenPage
-    Friend WithEvents TAB_MDJunctions As WeltaRen
+    Friend WithEvents TAB_MDJunctions As RENVEVIATabControl
     Public WithEvents GRD_PipeInput As RENVEVIAGrid
     Public WithEvents GRD_PipeLossInput As RENVEVIAGrid
     Public WithEvents GRD_PipeElevation As RENVEVIAGrid

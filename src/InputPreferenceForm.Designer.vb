@@ -36,5 +36,5 @@ Partial Class InputPreferenceForm
     Public WithEvents FRM_PipeElevations As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_Other As WeltaRenPage
-    Public WithEvents TAB_Input As WeltaRen
+    Public WithEvents TAB_Input As RENVEVIATabControl
 End Class

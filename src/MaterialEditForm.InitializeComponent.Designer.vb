@@ -14,7 +14,7 @@ Partial Friend Class MaterialEditForm
         Me.BTN_Delete = New System.Windows.Forms.Button()
         Me.BTN_ImportFile = New System.Windows.Forms.Button()
         Me.LST_Summary = New AFTListBox()
-        Me.TAB_Specs = New WeltaRen()
+        Me.TAB_Specs = New RENVEVIATabControl()
         Me.TAB_PipeThermophysicalProperties = New WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.BTN_SpecifyPhysicalProperties = New System.Windows.Forms.Button()

@@ -43,7 +43,7 @@ Partial Class OptSummaryForm
 	Public WithEvents LBL_CostDB As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
 	Public WithEvents SSTab_CostDatabases As CodeBase.WeltaRenPage
-	Public WithEvents SSTab As CodeBase.WeltaRen
+	Public WithEvents SSTab As CodeBase.RENVEVIATabControl
 	Friend WithEvents LST_Summary As CodeBase.AFTListBox
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
@@ -58,7 +58,7 @@ Partial Class OptSummaryForm
 		Me.BTN_Copy = New System.Windows.Forms.Button()
 		Me.BTN_Close = New System.Windows.Forms.Button()
 		Me.BTN_Help = New System.Windows.Forms.Button()
-		Me.SSTab = New CodeBase.WeltaRen()
+		Me.SSTab = New CodeBase.RENVEVIATabControl()
 		Me.SSTab_ConstraintSets = New CodeBase.WeltaRenPage()
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
 		Me.TVW_Constraints = New System.Windows.Forms.TreeView()

@@ -14,7 +14,7 @@ Partial Class OrificeForm
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
-    Public WithEvents TAB_Curve As WeltaRen
+    Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
     Public WithEvents CMB_BackPressureUnits As AFTComboBox
     Public WithEvents OPT_BackPressureType_Head As System.Windows.Forms.RadioButton

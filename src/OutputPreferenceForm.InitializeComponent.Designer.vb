@@ -23,7 +23,7 @@ Partial Friend Class OutputPreferenceForm
         Me.BTN_MoveScenario_Up = New System.Windows.Forms.Button
         Me.BTN_SetGridHeaderColor = New System.Windows.Forms.Button
         Me.BTN_DesignAlertSetColor = New System.Windows.Forms.Button
-        Me.TAB_Output = New CodeBase.WeltaRen
+        Me.TAB_Output = New CodeBase.RENVEVIATabControl
         Me.TAB_DisplayParameters = New CodeBase.WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_Parameters = New System.Windows.Forms.Panel
@@ -39,7 +39,7 @@ Partial Friend Class OutputPreferenceForm
         Me.CHK_OutputFilter_Outlet = New System.Windows.Forms.CheckBox
         Me.CHK_OutputFilter_Average = New System.Windows.Forms.CheckBox
         Me.CHK_OutputFilter_Other = New System.Windows.Forms.CheckBox
-        Me.TAB_OutputTypeParameters = New CodeBase.WeltaRen
+        Me.TAB_OutputTypeParameters = New CodeBase.RENVEVIATabControl
         Me.TAB_OutputTypeParameters_Alphabetical = New CodeBase.WeltaRenPage
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.LST_OutputTypeParameters = New CodeBase.AFTListBox

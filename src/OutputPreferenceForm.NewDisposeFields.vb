@@ -60,7 +60,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents LST_OutputTypeParameters As CodeBase.AFTListBox
     Public WithEvents TAB_OutputTypeParameters_Alphabetical As CodeBase.WeltaRenPage
     Public WithEvents TAB_OutputTypeParameters_Categorized As CodeBase.WeltaRenPage
-    Public WithEvents TAB_OutputTypeParameters As CodeBase.WeltaRen
+    Public WithEvents TAB_OutputTypeParameters As CodeBase.RENVEVIATabControl
     Public WithEvents GRD_OutputTypeParamsShown As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_Reorder_DisplayParameters As System.Windows.Forms.Label
     Public WithEvents LBL_AllOutputTypeParameters As System.Windows.Forms.Label

@@ -10,7 +10,7 @@ Partial Class PipeForm
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
 		Me.BTN_SameAsPrev = New System.Windows.Forms.Button
 		Me.BTN_SetColors = New System.Windows.Forms.Button
-		Me.TAB_Specs = New CodeBase.WeltaRen
+		Me.TAB_Specs = New CodeBase.RENVEVIATabControl
 		Me.TAB_PipeModel = New CodeBase.WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.FRM_Wavespeed = New System.Windows.Forms.GroupBox

@@ -27,7 +27,7 @@ Partial Class PipeForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Specs As CodeBase.WeltaRen
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Public WithEvents CMB_Name As CodeBase.AFTComboBox

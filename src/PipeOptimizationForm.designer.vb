@@ -23,7 +23,7 @@ Partial Class PipeOptimizationForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PipeOptimizationForm))
-        Me.SSTab = New WeltaRen()
+        Me.SSTab = New RENVEVIATabControl()
         Me.TAB_SizeRangeSets = New WeltaRenPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.FRM_DiscreteDiameter = New System.Windows.Forms.GroupBox()
@@ -481,7 +481,7 @@ Partial Class PipeOptimizationForm
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents SSTab As WeltaRen
+    Friend WithEvents SSTab As RENVEVIATabControl
     Friend WithEvents TAB_SizeRangeSets As WeltaRenPage
     Friend WithEvents TAB_ConstraintSets As WeltaRenPage
     Friend WithEvents BTN_EditRangeSet As System.Windows.Forms.Button

@@ -17,7 +17,7 @@ Partial Class PressureJctForm
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
-    Public WithEvents TAB_Event As WeltaRen
+    Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
@@ -31,7 +31,7 @@ Partial Class PressureJctForm
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
-    Public WithEvents TAB_TransientData As WeltaRen
+    Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Transient As WeltaRenPage

@@ -20,7 +20,7 @@ Partial Class PumpForm
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
-    Public WithEvents TAB_Curve As WeltaRen
+    Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents TXT_ImpellerTrim As System.Windows.Forms.TextBox
     Public WithEvents OPT_ImpellerRatio_RatioAsPercent As System.Windows.Forms.RadioButton
     Public WithEvents TXT_ImpellerRatio As System.Windows.Forms.TextBox

@@ -24,7 +24,7 @@ Partial Class PumpForm
 		Me.LBL_ConnectedPipe_Upstream = New System.Windows.Forms.Label
 		Me.LBL_DownstreamPipe = New System.Windows.Forms.Label
 		Me.LBL_UpstreamPipe = New System.Windows.Forms.Label
-		Me.TAB_Specs = New WeltaRen
+		Me.TAB_Specs = New RENVEVIATabControl
 		Me.TAB_PumpModel = New WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.LBL_PAT = New System.Windows.Forms.Label
@@ -127,7 +127,7 @@ Partial Class PumpForm
 		Me.FRM_PumpCurve = New System.Windows.Forms.GroupBox
 		Me.LBL_InterstagePumpCurve = New System.Windows.Forms.Label
 		Me.BTN_PumpConfig = New System.Windows.Forms.Button
-		Me.TAB_Curve = New WeltaRen
+		Me.TAB_Curve = New RENVEVIATabControl
 		Me.TAB_Curve_PumpGraph = New WeltaRenPage
 		Me.pnl_Tab_Curve_PumpGraph = New System.Windows.Forms.Panel
 		Me.TRK_4QOP = New AFTTrackBar
@@ -240,7 +240,7 @@ Partial Class PumpForm
 		Me.CMB_TorqueUnits = New AFTComboBox
 		Me.OPT_AbsoluteTransient_Relative = New System.Windows.Forms.RadioButton
 		Me.OPT_AbsoluteTransient_Absolute = New System.Windows.Forms.RadioButton
-		Me.TAB_TransientData = New WeltaRen
+		Me.TAB_TransientData = New RENVEVIATabControl
 		Me.TAB_TransientData_FirstTransient = New WeltaRenPage
 		Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel
 		Me.BTN_EditTransGrid_FirstTransient = New AFTButtonSplit
@@ -268,7 +268,7 @@ Partial Class PumpForm
 		Me.OPT_StartTransient_Single = New System.Windows.Forms.RadioButton
 		Me.OPT_StartTransient_Time = New System.Windows.Forms.RadioButton
 		Me.OPT_StartTransient_DualCyclic = New System.Windows.Forms.RadioButton
-		Me.TAB_Event = New WeltaRen
+		Me.TAB_Event = New RENVEVIATabControl
 		Me.TAB_Event_FirstEvent = New WeltaRenPage
 		Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel
 		Me.CMB_EventOperator_FirstEvent = New AFTComboBox

@@ -50,7 +50,7 @@ Partial Class PumpForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents CMB_SameAs As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Public WithEvents CMB_Name As AFTComboBox

@@ -9,7 +9,7 @@ Partial Class PumpForm
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
-    Public WithEvents TAB_TransientData As WeltaRen
+    Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents LBL_TorqueUnits As System.Windows.Forms.Label
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton

@@ -9,7 +9,7 @@ Partial Class PumpForm
     Public WithEvents IMG_AngleTypeEnabled_TypeB As System.Windows.Forms.PictureBox
     Public WithEvents FRM_EventTab_InertialData As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_InertialData As WeltaRenPage
-    Public WithEvents TAB_Event As WeltaRen
+    Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton

@@ -23,7 +23,7 @@ Partial Class PumpOptimizationForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PumpOptimizationForm))
-        Me.SSTab = New WeltaRen()
+        Me.SSTab = New RENVEVIATabControl()
         Me.TAB_PumpLists = New WeltaRenPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.LBL_PumpLists = New System.Windows.Forms.Label()
@@ -495,7 +495,7 @@ Partial Class PumpOptimizationForm
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents SSTab As WeltaRen
+    Friend WithEvents SSTab As RENVEVIATabControl
     Friend WithEvents TAB_PumpLists As WeltaRenPage
     Friend WithEvents LBL_PumpLists As System.Windows.Forms.Label
     Friend WithEvents BTN_LoadPumpList As System.Windows.Forms.Button

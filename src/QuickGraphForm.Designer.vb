@@ -38,7 +38,7 @@ Partial Class QuickGraphForm
         Me.LBL_Text_5 = New System.Windows.Forms.Label()
         Me.LBL_Text_6 = New System.Windows.Forms.Label()
         Me.LBL_Text_7 = New System.Windows.Forms.Label()
-        Me.TabControl1 = New WeltaRen()
+        Me.TabControl1 = New RENVEVIATabControl()
         Me.TabPage1 = New WeltaRenPage()
         CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TabControl1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -261,6 +261,6 @@ Partial Class QuickGraphForm
     Friend WithEvents LBL_Text_5 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_6 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_7 As System.Windows.Forms.Label
-    Friend WithEvents TabControl1 As CodeBase.WeltaRen
+    Friend WithEvents TabControl1 As CodeBase.RENVEVIATabControl
     Friend WithEvents TabPage1 As CodeBase.WeltaRenPage
 End Class

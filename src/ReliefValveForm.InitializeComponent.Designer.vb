@@ -22,7 +22,7 @@ Partial Class ReliefValveForm
 		Me.BTN_Cancel = New System.Windows.Forms.Button
 		Me.BTN_Help = New System.Windows.Forms.Button
 		Me.TXT_JctNumber = New System.Windows.Forms.TextBox
-		Me.TAB_Specs = New CodeBase.WeltaRen
+		Me.TAB_Specs = New CodeBase.RENVEVIATabControl
 		Me.TAB_ValveModel = New CodeBase.WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.LBL_DisableInfo_RemoteSensing_NoPipes = New System.Windows.Forms.Label
@@ -89,7 +89,7 @@ Partial Class ReliefValveForm
 		Me.CMB_RemoteSetpointUnits_High = New CodeBase.AFTComboBox
 		Me.TAB_LossModel = New CodeBase.WeltaRenPage
 		Me.Panel4 = New System.Windows.Forms.Panel
-		Me.TAB_Curve = New CodeBase.WeltaRen
+		Me.TAB_Curve = New CodeBase.RENVEVIATabControl
 		Me.TAB_Curve_LossMultipliers = New CodeBase.WeltaRenPage
 		Me.Panel3 = New System.Windows.Forms.Panel
 		Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit
@@ -192,7 +192,7 @@ Partial Class ReliefValveForm
 		Me.FRM_TransientData = New System.Windows.Forms.GroupBox
 		Me.OPT_AbsoluteTransient_Absolute = New System.Windows.Forms.RadioButton
 		Me.OPT_AbsoluteTransient_Relative = New System.Windows.Forms.RadioButton
-		Me.TAB_TransientData = New CodeBase.WeltaRen
+		Me.TAB_TransientData = New CodeBase.RENVEVIATabControl
 		Me.TAB_TransientData_OpeningTransient = New CodeBase.WeltaRenPage
 		Me.FRM_TransientTab_OpeningTransient = New System.Windows.Forms.Panel
 		Me.BTN_EditTransGrid_OpeningTransient = New CodeBase.AFTButtonSplit

@@ -17,7 +17,7 @@ Partial Class ReliefValveForm
     Public WithEvents IMG_Equation As PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
-    Public WithEvents TAB_Curve As WeltaRen
+    Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents _FRM_TabFolder_0 As Panel
     Public WithEvents TAB_ValveModel As WeltaRenPage
     Public WithEvents OPT_ApplyTransient_None As RadioButton
@@ -33,7 +33,7 @@ Partial Class ReliefValveForm
     Public WithEvents GRD_TransientData_ClosingTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_ClosingTransient As Panel
     Public WithEvents TAB_TransientData_ClosingTransient As WeltaRenPage
-    Public WithEvents TAB_TransientData As WeltaRen
+    Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As GroupBox
     Public WithEvents _FRM_TabFolder_1 As Panel
     Public WithEvents TAB_Transient As WeltaRenPage

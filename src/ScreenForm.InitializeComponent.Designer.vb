@@ -28,7 +28,7 @@ Partial Class ScreenForm
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox
-        Me.TAB_Specs = New WeltaRen
+        Me.TAB_Specs = New RENVEVIATabControl
         Me.TAB_LossModel = New WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox
@@ -56,7 +56,7 @@ Partial Class ScreenForm
         Me.LBL_FlowArea = New System.Windows.Forms.Label
         Me.LBL_AreaRatioUpstreamHeader = New System.Windows.Forms.Label
         Me.LBL_AreaRatioUpstream = New System.Windows.Forms.Label
-        Me.TAB_Curve = New WeltaRen
+        Me.TAB_Curve = New RENVEVIATabControl
         Me.TAB_Curve_LossMultipliers = New WeltaRenPage
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.BTN_EditLossGrid = New AFTButtonSplit

@@ -1,7 +1,7 @@
 Partial Class ScreenForm
     Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
-    Public WithEvents TAB_Curve As WeltaRen
+    Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_LossModel As WeltaRenPage
@@ -51,7 +51,7 @@ Partial Class ScreenForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As Label

@@ -12,7 +12,7 @@ Partial Class SizingSummary
         Me.BTN_Copy = New System.Windows.Forms.Button
 		Me.BTN_Close = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button
-        Me.SSTab = New WeltaRen
+        Me.SSTab = New RENVEVIATabControl
         Me.SSTAB_Diagram = New WeltaRenPage
         Me.pnlDiagram = New System.Windows.Forms.Panel
         Me.DiagramTree1 = New CodeBase.DiagramTreeView

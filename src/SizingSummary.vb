@@ -67,7 +67,7 @@ Partial Friend Class SizingSummary
     Public WithEvents LBL_CostDB As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents SSTab_CostDatabases As CodeBase.WeltaRenPage
-    Public WithEvents SSTab As CodeBase.WeltaRen
+    Public WithEvents SSTab As CodeBase.RENVEVIATabControl
 #End Region
 
     '**************************************

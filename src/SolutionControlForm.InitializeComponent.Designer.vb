@@ -15,7 +15,7 @@ Partial Friend Class SolutionControlForm
         Me.mTemperatureLimitData = New System.Windows.Forms.ToolStripMenuItem()
         Me.mAdvancedData = New System.Windows.Forms.ToolStripMenuItem()
         Me.mOtherData = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SSTab = New WeltaRen()
+        Me.SSTab = New RENVEVIATabControl()
         Me.SSTab_SolutionMethod = New WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.OPT_SolutionMethod_LengthMarch = New System.Windows.Forms.RadioButton()

@@ -58,7 +58,7 @@ Partial Class SolutionControlForm
 	Public WithEvents FRM_SolverNonprogress As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
 	Public WithEvents SSTab_OptimizationSpecific As WeltaRenPage
-	Public WithEvents SSTab As WeltaRen
+	Public WithEvents SSTab As RENVEVIATabControl
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button

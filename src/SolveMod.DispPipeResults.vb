@@ -52,7 +52,7 @@ Partial Module SolveMod
         Dim MaxAbsValue As Double
         Dim MinAbsValue As Double
         Dim ScenarioColor As System.Drawing.Color
-        Dim GridTab As WeltaRen
+        Dim GridTab As RENVEVIATabControl
         Dim GridTabPage As WeltaRenPage
 
 

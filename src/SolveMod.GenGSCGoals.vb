@@ -15,7 +15,7 @@ Partial Module SolveMod
 	''' </summary>
 	Private Sub DispGenGSCGoals(Optional ByRef SetupOutput As Boolean = True, Optional ByRef TimeStep As Integer = -1)
 
-		Dim GeneralTab As CodeBase.WeltaRen
+		Dim GeneralTab As CodeBase.RENVEVIATabControl
 		Dim GSCTab As CodeBase.WeltaRenPage
 		Dim i, k As Integer
 		Dim UseAut, IsDiff As Boolean

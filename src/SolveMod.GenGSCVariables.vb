@@ -105,7 +105,7 @@ Partial Module SolveMod
         If SetupOutput Then
 
 
-            Dim GeneralTab As WeltaRen = FORMOutput.TAB_GeneralOutput
+            Dim GeneralTab As RENVEVIATabControl = FORMOutput.TAB_GeneralOutput
 
 
             GeneralTab.Visible = False

@@ -35,7 +35,7 @@ Partial Module SolveMod
 		Dim str, PumpSumText3Lines As String
 		Dim varValues() As Double
 		Dim MaxVal, MinVal As Double
-		Dim tc As WeltaRen
+		Dim tc As RENVEVIATabControl
 		Dim tt As WeltaRenPage
 		Dim dummytext(), PName(), dummyobjname() As String
 		Dim ViscCorrectionsExist As Boolean

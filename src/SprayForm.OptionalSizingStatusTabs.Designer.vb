@@ -4,7 +4,7 @@ Partial Class SprayForm
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Public WithEvents TAB_TransientData_SecondTransient As CodeBase.WeltaRenPage
-    Public WithEvents TAB_TransientData As CodeBase.WeltaRen
+    Public WithEvents TAB_TransientData As CodeBase.RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Transient As CodeBase.WeltaRenPage
@@ -58,7 +58,7 @@ Partial Class SprayForm
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Specs As CodeBase.WeltaRen
+    Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label

@@ -41,7 +41,7 @@ Partial Class SprayForm
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_SecondEvent As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Event As CodeBase.WeltaRen
+    Public WithEvents TAB_Event As CodeBase.RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton

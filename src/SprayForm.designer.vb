@@ -85,7 +85,7 @@ Partial Class SprayForm
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents TAB_Curve_ParametersAndConstants As CodeBase.WeltaRenPage
-    Public WithEvents TAB_Curve As CodeBase.WeltaRen
+    Public WithEvents TAB_Curve As CodeBase.RENVEVIATabControl
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox

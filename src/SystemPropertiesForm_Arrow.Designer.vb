@@ -39,7 +39,7 @@ Partial Class SystemPropertiesForm_Arrow
     Public WithEvents LBL_AtmosphericPressure As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents SSTab_SystemData As WeltaRenPage
-    Public WithEvents SSTab As WeltaRen
+    Public WithEvents SSTab As RENVEVIATabControl
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button

@@ -17,7 +17,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Dim ListViewItem12 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("test 3")
 		Dim TreeNode1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("No Fluid Selected")
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-		Me.SSTab = New CodeBase.WeltaRen
+		Me.SSTab = New CodeBase.RENVEVIATabControl
 		Me.SSTab_FluidData = New CodeBase.WeltaRenPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.TXT_Z = New System.Windows.Forms.TextBox

@@ -26,7 +26,7 @@ Partial Class TankForm
     Public WithEvents LBL_TankTemperature As System.Windows.Forms.Label
     Public WithEvents LBL_TankFluid As System.Windows.Forms.Label
     Public WithEvents CHK_BalanceTankEnergy As System.Windows.Forms.CheckBox
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents CMB_TankConstantVolumeUnits As AFTComboBox
 
 #Region " jct INTERFACE"
@@ -198,7 +198,7 @@ Partial Class TankForm
         End Get
     End Property
     ''' <summary>
-    ''' The interface asks for an WeltaRenPage, but TAB_Specs is declared as WeltaRen, so it cannot be
+    ''' The interface asks for an WeltaRenPage, but TAB_Specs is declared as RENVEVIATabControl, so it cannot be
     ''' returned here. Shared code gets TAB_Notes instead, and anything it does to "the specs page"
     ''' through this member lands on the notes page.
     ''' </summary>

@@ -75,7 +75,7 @@ Partial Class TankForm
 		Me.FRM_TransientData = New System.Windows.Forms.GroupBox
 		Me.OPT_AbsoluteTransient_Relative = New System.Windows.Forms.RadioButton
 		Me.OPT_AbsoluteTransient_Absolute = New System.Windows.Forms.RadioButton
-		Me.TAB_TransientData = New WeltaRen
+		Me.TAB_TransientData = New RENVEVIATabControl
 		Me.TAB_TransientData_FirstTransient = New WeltaRenPage
 		Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel
 		Me.BTN_EditTransGrid_FirstTransient = New AFTButtonSplit
@@ -93,7 +93,7 @@ Partial Class TankForm
 		Me.OPT_StartTransient_Single = New System.Windows.Forms.RadioButton
 		Me.OPT_StartTransient_Time = New System.Windows.Forms.RadioButton
 		Me.OPT_StartTransient_DualCyclic = New System.Windows.Forms.RadioButton
-		Me.TAB_Event = New WeltaRen
+		Me.TAB_Event = New RENVEVIATabControl
 		Me.TAB_Event_FirstEvent = New WeltaRenPage
 		Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel
 		Me.CMB_EventOperator_FirstEvent = New AFTComboBox
@@ -237,7 +237,7 @@ Partial Class TankForm
 		Me.LBL_TankTemperature = New System.Windows.Forms.Label
 		Me.LBL_TankFluid = New System.Windows.Forms.Label
 		Me.CHK_BalanceTankEnergy = New System.Windows.Forms.CheckBox
-		Me.TAB_Specs = New WeltaRen
+		Me.TAB_Specs = New RENVEVIATabControl
 		Me.FRM_Elevation.SuspendLayout()
 		Me.mEditGrid.SuspendLayout()
 		Me.TAB_Status.SuspendLayout()

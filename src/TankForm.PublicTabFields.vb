@@ -61,7 +61,7 @@ Partial Class TankForm
     ''' </summary>
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_TransientData As CodeBase.WeltaRen
+    Public WithEvents TAB_TransientData As CodeBase.RENVEVIATabControl
     Public WithEvents TAB_TransientData_FirstTransient As CodeBase.WeltaRenPage
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox

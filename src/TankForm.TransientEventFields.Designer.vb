@@ -13,7 +13,7 @@ Partial Class TankForm
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_Event As WeltaRen
+    Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox

@@ -26,7 +26,7 @@ Partial Friend Class TankForm
     Friend WithEvents LBL_ZeroDepthMessage As System.Windows.Forms.Label
     Friend WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Friend WithEvents LBL_Name As System.Windows.Forms.Label
-    Friend WithEvents SSTab As WeltaRen
+    Friend WithEvents SSTab As RENVEVIATabControl
     Friend WithEvents SSTabPage1 As CodeBase.WeltaRenPage
     Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem

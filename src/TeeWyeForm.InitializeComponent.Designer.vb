@@ -15,7 +15,7 @@ Partial Class TeeWyeForm
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Jump = New System.Windows.Forms.Button()
-        Me.TAB_Specs = New CodeBase.WeltaRen()
+        Me.TAB_Specs = New CodeBase.RENVEVIATabControl()
         Me.TAB_TeeWyeModel = New CodeBase.WeltaRenPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.LBL_ArrangeWarning = New System.Windows.Forms.Label()

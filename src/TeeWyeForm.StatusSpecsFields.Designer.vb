@@ -9,7 +9,7 @@ Partial Class TeeWyeForm
 
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As WeltaRenPage
-    Public WithEvents TAB_Specs As WeltaRen
+    Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_CustomList As Label
     Public WithEvents LBL_SameAs As Label
     Public WithEvents LBL_ReadOnly As Label

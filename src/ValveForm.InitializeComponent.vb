@@ -35,10 +35,10 @@ Partial Friend Class ValveForm
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
         Me.LBL_ElevationOut = New System.Windows.Forms.Label
         Me.LBL_ElevationIn = New System.Windows.Forms.Label
-        Me.TAB_Specs = New WeltaRen
+        Me.TAB_Specs = New RENVEVIATabControl
         Me.TAB_LossModel = New WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
-        Me.TAB_Curve = New WeltaRen
+        Me.TAB_Curve = New RENVEVIATabControl
         Me.TAB_Curve_LossMultipliers = New WeltaRenPage
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.BTN_EditLossGrid = New AFTButtonSplit
@@ -173,7 +173,7 @@ Partial Friend Class ValveForm
         Me.OPT_StartTransient_Time = New System.Windows.Forms.RadioButton
         Me.OPT_StartTransient_Single = New System.Windows.Forms.RadioButton
         Me.OPT_StartTransient_DualSequential = New System.Windows.Forms.RadioButton
-        Me.TAB_Event = New WeltaRen
+        Me.TAB_Event = New RENVEVIATabControl
         Me.TAB_Event_FirstEvent = New WeltaRenPage
         Me.FRM_EventTab_FirstEvent = New System.Windows.Forms.Panel
         Me.CMB_EventParameter_FirstEvent = New AFTComboBox
@@ -207,7 +207,7 @@ Partial Friend Class ValveForm
         Me.FRM_TransientData = New System.Windows.Forms.GroupBox
         Me.OPT_AbsoluteTransient_Absolute = New System.Windows.Forms.RadioButton
         Me.OPT_AbsoluteTransient_Relative = New System.Windows.Forms.RadioButton
-        Me.TAB_TransientData = New WeltaRen
+        Me.TAB_TransientData = New RENVEVIATabControl
         Me.TAB_TransientData_FirstTransient = New WeltaRenPage
         Me.FRM_TransientTab_FirstTransient = New System.Windows.Forms.Panel
         Me.BTN_EditTransGrid_FirstTransient = New AFTButtonSplit

@@ -4,7 +4,7 @@ Partial Class ValveForm
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
-    Public WithEvents TAB_Curve As WeltaRen
+    Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_BaseAreaType As AFTComboBox

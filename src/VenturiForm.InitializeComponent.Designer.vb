@@ -28,7 +28,7 @@ Partial Class VenturiForm
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox
         Me.CMB_CustomList = New CodeBase.AFTComboBox
-        Me.TAB_Specs = New CodeBase.WeltaRen
+        Me.TAB_Specs = New CodeBase.RENVEVIATabControl
         Me.TAB_LossModel = New CodeBase.WeltaRenPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox
@@ -51,7 +51,7 @@ Partial Class VenturiForm
         Me.OPT_Loss_KConstant = New System.Windows.Forms.RadioButton
         Me.OPT_Loss_Cd = New System.Windows.Forms.RadioButton
         Me.TXT_Loss = New System.Windows.Forms.TextBox
-        Me.TAB_Curve = New CodeBase.WeltaRen
+        Me.TAB_Curve = New CodeBase.RENVEVIATabControl
         Me.TAB_Curve_LossMultipliers = New CodeBase.WeltaRenPage
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.BTN_EditLossGrid = New CodeBase.AFTButtonSplit

@@ -26,7 +26,7 @@ Partial Class VisualOptionsForm
     Public WithEvents BTN_SelectPipeParameters_Invert As Button
     Public WithEvents OPT_FilterParams_OutputControl As RadioButton
     Public WithEvents OPT_FilterParams_AllAvailable As RadioButton
-    Public WithEvents TAB_Output As WeltaRen
+    Public WithEvents TAB_Output As RENVEVIATabControl
     Public WithEvents ComboBoxNumberofConditions As AFTComboBox
     Public WithEvents LabelNumberofConditions As Label
     Public WithEvents ButtonGenerateColorMap As Button

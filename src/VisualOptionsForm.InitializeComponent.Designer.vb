@@ -172,7 +172,7 @@ Partial Class VisualOptionsForm
         Me.BTN_SelectPipeParameters_All = New System.Windows.Forms.Button()
         Me.BTN_SelectPipeParameters_Invert = New System.Windows.Forms.Button()
         Me.FRM_Animate = New System.Windows.Forms.GroupBox()
-        Me.TAB_Output = New CodeBase.WeltaRen()
+        Me.TAB_Output = New CodeBase.RENVEVIATabControl()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.BTN_SameAsParent = New CodeBase.AFTButtonSplit()
         Me.FRM_InputOutputMode.SuspendLayout()

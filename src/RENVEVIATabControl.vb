@@ -2,7 +2,7 @@
 ''' Presents an XtraTabControl under WinForms TabControl-style names (Alignment, SelectedTab,
 ''' ShowTabs, ImageList) and maps each one onto the matching DevExpress property.
 ''' </summary>
-Public Class WeltaRen
+Public Class RENVEVIATabControl
   Inherits DevExpress.XtraTab.XtraTabControl
 
   Public Property Alignment As TabAlignment
@@ -35,7 +35,7 @@ Public Class WeltaRen
   End Property
 
   ''' <summary>
-  ''' Shadows, so callers holding an WeltaRen get the tab pages here rather than the child controls. A
+  ''' Shadows, so callers holding an RENVEVIATabControl get the tab pages here rather than the child controls. A
   ''' reference typed as the base class still sees the base Controls collection.
   ''' </summary>
   Public Shadows ReadOnly Property Controls() As DevExpress.XtraTab.XtraTabPageCollection
@@ -109,12 +109,12 @@ End Class
 Public Class WeltaRenPageCollection
   Inherits DevExpress.XtraTab.XtraTabPageCollection
 
-  Public Sub New(ByVal tabControl As WeltaRen)
+  Public Sub New(ByVal tabControl As RENVEVIATabControl)
     MyBase.New(tabControl)
   End Sub
 
   ''' <summary>
-  ''' Pages created through this collection are always WeltaRenPage, which the WeltaRen members rely on.
+  ''' Pages created through this collection are always WeltaRenPage, which the RENVEVIATabControl members rely on.
   ''' </summary>
   Protected Overrides Function CreatePage() As DevExpress.XtraTab.XtraTabPage
     CreatePage = New WeltaRenPage
