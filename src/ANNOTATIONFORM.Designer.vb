@@ -19,7 +19,7 @@ Partial Class AnnotationForm
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents CHK_ShowText As System.Windows.Forms.CheckBox
-    Public WithEvents TAB_Text As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Text As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_ShowTextBox As System.Windows.Forms.CheckBox
     Public WithEvents CMB_BorderStyle As CodeBase.AFTComboBox
     Public WithEvents CMB_Shape As CodeBase.AFTComboBox
@@ -40,13 +40,13 @@ Partial Class AnnotationForm
     Public WithEvents LBL_LineThickness As System.Windows.Forms.Label
     Public WithEvents FRM_Line As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LinesArrows As CodeBase.WeltaRenPage
+    Public WithEvents TAB_LinesArrows As CodeBase.RENVEVIATabPage
     Public WithEvents CMB_AnchorPipe As CodeBase.AFTComboBox
     Public WithEvents CMB_AnchorJct As CodeBase.AFTComboBox
     Public WithEvents OPT_AnchorTo_Workspace As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AnchorTo_Pipe As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AnchorTo_Junction As System.Windows.Forms.RadioButton
-    Public WithEvents TAB_Anchors As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Anchors As CodeBase.RENVEVIATabPage
     Public WithEvents BTN_SelectAll As System.Windows.Forms.Button
     Public WithEvents BTN_None As System.Windows.Forms.Button
     Public WithEvents OPT_ShowOnlyIn_These As System.Windows.Forms.RadioButton
@@ -55,7 +55,7 @@ Partial Class AnnotationForm
     Public WithEvents OPT_ShowOnlyIn_Current As System.Windows.Forms.RadioButton
     Public WithEvents LST_ShowInScenario As CodeBase.AFTCheckedListBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ScenarioOptions As CodeBase.WeltaRenPage
+    Public WithEvents TAB_ScenarioOptions As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents CMD_UseDefault As System.Windows.Forms.Button
@@ -70,7 +70,7 @@ Partial Class AnnotationForm
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AnnotationForm))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.TAB_Specs = New CodeBase.RENVEVIATabControl
-        Me.TAB_Text = New CodeBase.WeltaRenPage
+        Me.TAB_Text = New CodeBase.RENVEVIATabPage
         Me.CHK_ShowTextBox = New System.Windows.Forms.CheckBox
         Me.CHK_ShowText = New System.Windows.Forms.CheckBox
         Me.pnlBorder = New System.Windows.Forms.GroupBox
@@ -92,7 +92,7 @@ Partial Class AnnotationForm
         Me.Label3 = New System.Windows.Forms.Label
         Me.BTN_SelectColor_Text = New System.Windows.Forms.Button
         Me.BTN_Fonts = New System.Windows.Forms.Button
-        Me.TAB_LinesArrows = New CodeBase.WeltaRenPage
+        Me.TAB_LinesArrows = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.groupbox2 = New System.Windows.Forms.GroupBox
         Me.chkAspect = New System.Windows.Forms.CheckBox
@@ -116,7 +116,7 @@ Partial Class AnnotationForm
         Me.LBL_LineColor = New System.Windows.Forms.Label
         Me.LBL_LineStyle = New System.Windows.Forms.Label
         Me.LBL_LineThickness = New System.Windows.Forms.Label
-        Me.TAB_Anchors = New CodeBase.WeltaRenPage
+        Me.TAB_Anchors = New CodeBase.RENVEVIATabPage
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.rbOrderTop = New System.Windows.Forms.RadioButton
         Me.rbOrderBottom = New System.Windows.Forms.RadioButton
@@ -127,7 +127,7 @@ Partial Class AnnotationForm
         Me.CMB_AnchorJct = New CodeBase.AFTComboBox
         Me.OPT_AnchorTo_Junction = New System.Windows.Forms.RadioButton
         Me.OPT_AnchorTo_Pipe = New System.Windows.Forms.RadioButton
-        Me.TAB_ScenarioOptions = New CodeBase.WeltaRenPage
+        Me.TAB_ScenarioOptions = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
         Me.BTN_SelectAll = New System.Windows.Forms.Button
         Me.BTN_None = New System.Windows.Forms.Button

@@ -27,7 +27,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_KTitle_AreaChanges As System.Windows.Forms.Label
     Public WithEvents LBL_QuantityTitle_AreaChanges As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_AreaChanges As WeltaRenPage
+    Public WithEvents TAB_AreaChanges As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_EntranceExits As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_EntranceExits As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_EntranceExits As System.Windows.Forms.RadioButton
@@ -43,7 +43,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_TotalK_EntranceExits As Label
     Public WithEvents LBL_TitleTotalK_EntranceExits As Label
     Public WithEvents _FRM_TabFolder_6 As Panel
-    Public WithEvents TAB_EntranceExits As WeltaRenPage
+    Public WithEvents TAB_EntranceExits As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Others As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Others As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Others As System.Windows.Forms.RadioButton

@@ -51,7 +51,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_LossHeader As System.Windows.Forms.Label
     Public WithEvents LBL_TotalHeader As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Summary As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Summary As CodeBase.RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Bends As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Bends As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Bends As System.Windows.Forms.RadioButton
@@ -67,7 +67,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_TitleTotalK_Bends As System.Windows.Forms.Label
     Public WithEvents LBL_TotalK_Bends As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Bends As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Bends As CodeBase.RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Valves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Valves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Valves As System.Windows.Forms.RadioButton

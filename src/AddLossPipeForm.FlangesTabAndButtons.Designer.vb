@@ -7,7 +7,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_TotalK_Others As System.Windows.Forms.Label
     Public WithEvents LBL_TitleTotalK_Others As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Others As WeltaRenPage
+    Public WithEvents TAB_Others As RENVEVIATabPage
     Public WithEvents CHK_Flange_Other As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Flange_User As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Source_Flanges As System.Windows.Forms.GroupBox
@@ -23,7 +23,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_ItemLoss_Flanges As System.Windows.Forms.Label
     Public WithEvents LBL_LossK_Flanges As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Flanges As WeltaRenPage
+    Public WithEvents TAB_Flanges As RENVEVIATabPage
     Public WithEvents TAB_Losses As RENVEVIATabControl
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button

@@ -38,7 +38,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_Abbreviations_AreaRatio_Deg = New System.Windows.Forms.Label
 		Me.LBL_Abbreviations_C_I_M = New System.Windows.Forms.Label
 		Me.TAB_Losses = New CodeBase.RENVEVIATabControl
-		Me.TAB_Summary = New CodeBase.WeltaRenPage
+		Me.TAB_Summary = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.LBL_TotalKTitle_Summary = New System.Windows.Forms.Label
 		Me.LBL_PlusDynamicLosses = New System.Windows.Forms.Label
@@ -65,7 +65,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_TotalLossFactor = New System.Windows.Forms.Label
 		Me.LBL_LossHeader = New System.Windows.Forms.Label
 		Me.LBL_TotalHeader = New System.Windows.Forms.Label
-		Me.TAB_Bends = New CodeBase.WeltaRenPage
+		Me.TAB_Bends = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.LBL_LossKd_Bends = New System.Windows.Forms.Label
 		Me.LBL_Kd_Bends = New System.Windows.Forms.Label
@@ -86,7 +86,7 @@ Partial Class AddLossPipeForm
 		Me.IMG_Component_Bends = New System.Windows.Forms.PictureBox
 		Me.LBL_TitleTotalK_Bends = New System.Windows.Forms.Label
 		Me.LBL_TotalK_Bends = New System.Windows.Forms.Label
-		Me.TAB_Valves = New CodeBase.WeltaRenPage
+		Me.TAB_Valves = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
 		Me.LBL_ItemLoss_Valves = New System.Windows.Forms.Label
 		Me.LBL_LossK_Valves = New System.Windows.Forms.Label
@@ -112,7 +112,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_Ki_Valves = New System.Windows.Forms.Label
 		Me.LBL_LossK1_Valves = New System.Windows.Forms.Label
 		Me.LBL_K1_Valves = New System.Windows.Forms.Label
-		Me.TAB_CheckValves = New CodeBase.WeltaRenPage
+		Me.TAB_CheckValves = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
 		Me.LBL_LossKd_CheckValves = New System.Windows.Forms.Label
 		Me.LBL_Kd_CheckValves = New System.Windows.Forms.Label
@@ -135,7 +135,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_TotalK_CheckValves = New System.Windows.Forms.Label
 		Me.IMG_Component_CheckValves = New System.Windows.Forms.PictureBox
 		Me.LBL_LossK_CheckValves = New System.Windows.Forms.Label
-		Me.TAB_Orifices = New CodeBase.WeltaRenPage
+		Me.TAB_Orifices = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
 		Me.CHK_ShowFavorites_Orifice = New System.Windows.Forms.CheckBox
 		Me.FRM_Source_Orifices = New System.Windows.Forms.GroupBox
@@ -151,7 +151,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_TotalK_Orifices = New System.Windows.Forms.Label
 		Me.LBL_TitleTotalK_Orifices = New System.Windows.Forms.Label
 		Me.IMG_Component_Orifices = New System.Windows.Forms.PictureBox
-		Me.TAB_AreaChanges = New CodeBase.WeltaRenPage
+		Me.TAB_AreaChanges = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel
 		Me.FRA_Available = New System.Windows.Forms.GroupBox
 		Me.FRA_AreaChangeTypes = New System.Windows.Forms.GroupBox
@@ -180,7 +180,7 @@ Partial Class AddLossPipeForm
 		Me.LBL_ComponentTitle_AreaChanges = New System.Windows.Forms.Label
 		Me.LBL_KTitle_AreaChanges = New System.Windows.Forms.Label
 		Me.LBL_QuantityTitle_AreaChanges = New System.Windows.Forms.Label
-		Me.TAB_EntranceExits = New CodeBase.WeltaRenPage
+		Me.TAB_EntranceExits = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_6 = New System.Windows.Forms.Panel
 		Me.CHK_ShowFavorites_Entrance = New System.Windows.Forms.CheckBox
 		Me.FRM_Source_EntranceExits = New System.Windows.Forms.GroupBox
@@ -194,7 +194,7 @@ Partial Class AddLossPipeForm
 		Me.IMG_Component_EntranceExits = New System.Windows.Forms.PictureBox
 		Me.LBL_TotalK_EntranceExits = New System.Windows.Forms.Label
 		Me.LBL_TitleTotalK_EntranceExits = New System.Windows.Forms.Label
-		Me.TAB_Others = New CodeBase.WeltaRenPage
+		Me.TAB_Others = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_7 = New System.Windows.Forms.Panel
 		Me.CHK_ShowFavorites_Other = New System.Windows.Forms.CheckBox
 		Me.FRM_Source_Others = New System.Windows.Forms.GroupBox
@@ -211,7 +211,7 @@ Partial Class AddLossPipeForm
 		Me.IMG_Component_Others = New System.Windows.Forms.PictureBox
 		Me.LBL_TotalK_Others = New System.Windows.Forms.Label
 		Me.LBL_TitleTotalK_Others = New System.Windows.Forms.Label
-		Me.TAB_Flanges = New CodeBase.WeltaRenPage
+		Me.TAB_Flanges = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_8 = New System.Windows.Forms.Panel
 		Me.CHK_ShowFavorites_Flange = New System.Windows.Forms.CheckBox
 		Me.FRM_Source_Flanges = New System.Windows.Forms.GroupBox

@@ -8,7 +8,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_TitleTotalK_Valves As System.Windows.Forms.Label
     Public WithEvents LBL_TotalK_Valves As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Valves As WeltaRenPage
+    Public WithEvents TAB_Valves As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_CheckValves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_CheckValves As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_CheckValves As System.Windows.Forms.RadioButton
@@ -26,7 +26,7 @@ Partial Class AddLossPipeForm
     Public WithEvents IMG_Component_CheckValves As System.Windows.Forms.PictureBox
     Public WithEvents LBL_LossK_CheckValves As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_CheckValves As WeltaRenPage
+    Public WithEvents TAB_CheckValves As RENVEVIATabPage
     Public WithEvents OPT_GridCollapseAll_Orifices As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridShowAll_Orifices As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GridCollapseToUsed_Orifices As System.Windows.Forms.RadioButton
@@ -44,7 +44,7 @@ Partial Class AddLossPipeForm
     Public WithEvents LBL_TitleTotalK_Orifices As System.Windows.Forms.Label
     Public WithEvents IMG_Component_Orifices As System.Windows.Forms.PictureBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Orifices As WeltaRenPage
+    Public WithEvents TAB_Orifices As RENVEVIATabPage
     Public WithEvents OPT_AreaChangeType_Cont_to_SmallArea As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AreaChangeType_Exp_to_PipeArea As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AreaChangeType_Cont_to_PipeArea As System.Windows.Forms.RadioButton

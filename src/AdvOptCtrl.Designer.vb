@@ -4,7 +4,7 @@ Partial Class AdvOptCtrl
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.TAB_Specs = New RENVEVIATabControl()
-        Me.TAB_GradientMethodControl = New WeltaRenPage()
+        Me.TAB_GradientMethodControl = New RENVEVIATabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_Discrete = New System.Windows.Forms.GroupBox
         Me.FRM_Penalty = New System.Windows.Forms.GroupBox
@@ -44,7 +44,7 @@ Partial Class AdvOptCtrl
         Me.TXT_RelativeFiniteDifference = New System.Windows.Forms.TextBox
         Me.lbl_GradientMethod = New System.Windows.Forms.Label
         Me.lbl_RelativeFiniteDifference = New System.Windows.Forms.Label
-        Me.TAB_GeneticAlgorithmControl = New WeltaRenPage()
+        Me.TAB_GeneticAlgorithmControl = New RENVEVIATabPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.FRM_Generations = New System.Windows.Forms.GroupBox
         Me.OPT_GAGenerations1 = New System.Windows.Forms.RadioButton

@@ -2,7 +2,7 @@ Partial Class AdvOptCtrl
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
-    Public WithEvents TAB_GradientMethodControl As CodeBase.WeltaRenPage
+    Public WithEvents TAB_GradientMethodControl As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents FRM_Discrete As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Penalty As System.Windows.Forms.GroupBox
@@ -42,7 +42,7 @@ Partial Class AdvOptCtrl
     Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_GradientMethod As System.Windows.Forms.Label
     Public WithEvents lbl_RelativeFiniteDifference As System.Windows.Forms.Label
-    Public WithEvents TAB_GeneticAlgorithmControl As CodeBase.WeltaRenPage
+    Public WithEvents TAB_GeneticAlgorithmControl As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents FRM_Generations As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_GAGenerations1 As System.Windows.Forms.RadioButton

@@ -193,7 +193,7 @@ Partial Friend Class BranchForm
     ''' On this dialog the interface's specs tab is the Notes tab. Shared code that selects, hides
     ''' or fills the specs tab acts on TAB_Notes.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             cTab_Specs = TAB_Notes
         End Get
@@ -439,7 +439,7 @@ Partial Friend Class BranchForm
     ''' labels and combo boxes. Enabling or filling them through the interface changes what the user
     ''' sees.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             cTAB_Event_FirstEvent = TAB_Event_FirstEvent
         End Get
@@ -529,7 +529,7 @@ Partial Friend Class BranchForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_SecondEvent As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             cTAB_Event_SecondEvent = TAB_Event_SecondEvent
         End Get
@@ -635,7 +635,7 @@ Partial Friend Class BranchForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             cTAB_TransientData_FirstTransient = TAB_TransientData_FirstTransient
         End Get
@@ -678,7 +678,7 @@ Partial Friend Class BranchForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_SecondTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             cTAB_TransientData_SecondTransient = TAB_TransientData_SecondTransient
         End Get
@@ -735,11 +735,11 @@ Partial Friend Class BranchForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
             ' A new tab page that is never added to a TabControl. Selecting it or changing its
             ' visibility has no effect on the dialog.
-            Dim ThisThingDoesNotExistOnThisForm As New WeltaRenPage
+            Dim ThisThingDoesNotExistOnThisForm As New RENVEVIATabPage
             cTAB_FailureTransientData_ClosingTransient = ThisThingDoesNotExistOnThisForm
         End Get
     End Property
@@ -776,11 +776,11 @@ Partial Friend Class BranchForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
             ' The opening-transient tab and panel are new unattached controls on each read, like
             ' the closing-transient ones above.
-            Dim ThisThingDoesNotExistOnThisForm As New WeltaRenPage
+            Dim ThisThingDoesNotExistOnThisForm As New RENVEVIATabPage
             cTAB_FailureTransientData_OpeningTransient = ThisThingDoesNotExistOnThisForm
         End Get
     End Property

@@ -126,7 +126,7 @@ Partial Friend Class BranchForm
 
     Private Sub CheckTransientOnTab()
 
-        Dim CheckTab As WeltaRenPage = TAB_Transient
+        Dim CheckTab As RENVEVIATabPage = TAB_Transient
         Dim Varies As Boolean
 
         ' The grid is read into a throwaway one-group dataset, so checking the tab icon never

@@ -12,19 +12,19 @@ Partial Class BranchForm
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossCoefficients As WeltaRenPage
+    Public WithEvents TAB_LossCoefficients As RENVEVIATabPage
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_FirstTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_FirstTransient As RENVEVIATabPage
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton

@@ -26,7 +26,7 @@ Partial Friend Class BranchForm
     Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem

@@ -373,7 +373,7 @@ Friend Class COutputNotesManager  'For output parameter notes
 		' which throws on a key that is already present.
 		lstGrids.Clear()
 
-		Dim Page As WeltaRenPage
+		Dim Page As RENVEVIATabPage
 
 		'First add grids to list
 		For Each Page In FORMOutput.TAB_GeneralOutput.TabPages

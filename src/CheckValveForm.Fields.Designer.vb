@@ -195,21 +195,21 @@ Partial Friend Class CheckValveForm
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents TAB_ClosingTransient As WeltaRenPage
+    Friend WithEvents TAB_ClosingTransient As RENVEVIATabPage
     Friend WithEvents TAB_Curve As RENVEVIATabControl
-    Friend WithEvents TAB_Curve_Graph As WeltaRenPage
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
-    Friend WithEvents TAB_LossMultipliers As WeltaRenPage
-    Friend WithEvents TAB_Notes As WeltaRenPage
-    Friend WithEvents TAB_OpeningTransient As WeltaRenPage
-    Friend WithEvents TAB_Optional As WeltaRenPage
-    Friend WithEvents TAB_Parameters As WeltaRenPage
-    Friend WithEvents TAB_Sizing As WeltaRenPage
+    Friend WithEvents TAB_Curve_Graph As RENVEVIATabPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
+    Friend WithEvents TAB_LossMultipliers As RENVEVIATabPage
+    Friend WithEvents TAB_Notes As RENVEVIATabPage
+    Friend WithEvents TAB_OpeningTransient As RENVEVIATabPage
+    Friend WithEvents TAB_Optional As RENVEVIATabPage
+    Friend WithEvents TAB_Parameters As RENVEVIATabPage
+    Friend WithEvents TAB_Sizing As RENVEVIATabPage
     Friend WithEvents TAB_Specs As RENVEVIATabControl
-    Friend WithEvents TAB_Status As WeltaRenPage
-    Friend WithEvents TAB_Transient As WeltaRenPage
+    Friend WithEvents TAB_Status As RENVEVIATabPage
+    Friend WithEvents TAB_Transient As RENVEVIATabPage
     Friend WithEvents TAB_TransientData As RENVEVIATabControl
-    Friend WithEvents TAB_ValveModel As WeltaRenPage
+    Friend WithEvents TAB_ValveModel As RENVEVIATabPage
     Friend WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Friend WithEvents TXT_Check As System.Windows.Forms.TextBox

@@ -182,7 +182,7 @@ Partial Friend Class CheckValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             cTab_Specs = TAB_Notes
         End Get

@@ -111,7 +111,7 @@ Partial Module CommonControls
 
     Friend Sub RemoveTabFromTabStrip(ByRef LocalTab As RENVEVIATabControl, ByRef LocalKey As String)
         Try
-            Dim CurrentTabPage As WeltaRenPage = LocalTab.TabPageFromKey(LocalKey)
+            Dim CurrentTabPage As RENVEVIATabPage = LocalTab.TabPageFromKey(LocalKey)
             If CurrentTabPage IsNot Nothing Then
                 LocalTab.TabPages.Remove(CType(CurrentTabPage, DevExpress.XtraTab.XtraTabPage))
             End If

@@ -454,7 +454,7 @@ Partial Module CommonControls
 
         ' Only direct children of each tab page are styled, not controls nested inside other
         ' containers.
-        For Each tp As WeltaRenPage In dt.TabPages
+        For Each tp As RENVEVIATabPage In dt.TabPages
             tp.Padding = New Padding(8)
             For Each c As Control In tp.Controls
                 If TypeOf c Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then

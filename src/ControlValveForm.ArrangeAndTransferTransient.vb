@@ -407,7 +407,7 @@ Partial Friend Class ControlValveForm
     End Sub
 
     Private Sub CheckTransientOnTab()
-        Dim tranPage As WeltaRenPage
+        Dim tranPage As RENVEVIATabPage
         Dim tempData As CRawDataSet
         Dim hasData As Boolean
 

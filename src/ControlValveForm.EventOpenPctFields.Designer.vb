@@ -19,7 +19,7 @@ Partial Class ControlValveForm
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
     Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
@@ -34,14 +34,14 @@ Partial Class ControlValveForm
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
     Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As WeltaRenPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
     Public WithEvents CMB_AutofillGrid As AFTComboBox
     Public WithEvents BTN_AutofillGrid As System.Windows.Forms.Button
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox

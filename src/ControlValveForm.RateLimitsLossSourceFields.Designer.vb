@@ -24,7 +24,7 @@ Partial Class ControlValveForm
     Public WithEvents CMB_NumRatePoints As AFTComboBox
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents GRD_RateLimits As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button

@@ -166,7 +166,7 @@ Partial Class ControlValveForm
     ''' <summary>
     ''' When the shared code asks for the specs tab, it gets this window's notes tab page.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -401,7 +401,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_FirstEvent() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
 
             Return TAB_Event_FirstEvent
@@ -492,7 +492,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_SecondEvent() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -595,7 +595,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_ControlTransientData_FirstTransient
         End Get
@@ -631,7 +631,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_ControlTransientData_SecondTransient
         End Get
@@ -679,7 +679,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
             Return TAB_FailureTransientData_ClosingTransient
         End Get
@@ -709,7 +709,7 @@ Partial Class ControlValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As CodeBase.WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As CodeBase.RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
             Return TAB_FailureTransientData_OpeningTransient
         End Get

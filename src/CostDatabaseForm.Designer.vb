@@ -18,7 +18,7 @@ Partial Class CostDatabaseForm
     Public WithEvents LBL_EngineeringFilename As System.Windows.Forms.Label
     Public WithEvents LBL_CostFilename As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_General As WeltaRenPage
+    Public WithEvents TAB_General As RENVEVIATabPage
     Public WithEvents BTN_ExpandTree_PipeMaterials As System.Windows.Forms.Button
     Public WithEvents BTN_CollapseTree_PipeMaterials As System.Windows.Forms.Button
     Public WithEvents BTN_ExpandNode_PipeMaterials As System.Windows.Forms.Button
@@ -32,7 +32,7 @@ Partial Class CostDatabaseForm
     Public WithEvents LBL_CurrentPipe As System.Windows.Forms.Label
     Public WithEvents LBL_MSTHeader As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_PipeMaterials As WeltaRenPage
+    Public WithEvents TAB_PipeMaterials As RENVEVIATabPage
     Public WithEvents BTN_ExpandTree_Junctions As System.Windows.Forms.Button
     Public WithEvents BTN_CollapseTree_Junctions As System.Windows.Forms.Button
     Public WithEvents BTN_ExpandNode_Junctions As System.Windows.Forms.Button
@@ -43,7 +43,7 @@ Partial Class CostDatabaseForm
     Public WithEvents LBL_CurrentJunction As System.Windows.Forms.Label
     Public WithEvents LBL_JctList As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Junctions As WeltaRenPage
+    Public WithEvents TAB_Junctions As RENVEVIATabPage
     Public WithEvents BTN_ExpandTree_FittingsLosses As System.Windows.Forms.Button
     Public WithEvents BTN_CollapseTree_FittingsLosses As System.Windows.Forms.Button
     Public WithEvents BTN_ExpandNode_FittingsLosses As System.Windows.Forms.Button

@@ -12,13 +12,13 @@ Partial Class CostDatabaseForm
     Public WithEvents LBL_CurrentAddLoss As System.Windows.Forms.Label
     Public WithEvents LBL_AddLossList As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FittingsAndLosses As WeltaRenPage
+    Public WithEvents TAB_FittingsAndLosses As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Flanges As WeltaRenPage
+    Public WithEvents TAB_Flanges As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Insulation As WeltaRenPage
+    Public WithEvents TAB_Insulation As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Operational As WeltaRenPage
+    Public WithEvents TAB_Operational As RENVEVIATabPage
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_RenameScaleTable As System.Windows.Forms.Button
@@ -30,14 +30,14 @@ Partial Class CostDatabaseForm
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
     Public WithEvents LBL_TableUnits As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Tables As WeltaRenPage
+    Public WithEvents TAB_Tables As RENVEVIATabPage
     Public WithEvents BTN_Copy As System.Windows.Forms.Button
     Public WithEvents BTN_File As System.Windows.Forms.Button
     Public WithEvents BTN_ExpandTree_Summary As System.Windows.Forms.Button
     Public WithEvents BTN_CollapseTree_Summary As System.Windows.Forms.Button
     Public WithEvents BTN_ExpandNode_Summary As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Summary As WeltaRenPage
+    Public WithEvents TAB_Summary As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LST_Summary As AFTListBox
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label

@@ -26,7 +26,7 @@ Partial Class CurveFitConfigurationForm
     Public WithEvents TXT_SolidBulkMod As System.Windows.Forms.TextBox
     Public WithEvents CMB_SolidBulkModUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_SolidBulkMod As System.Windows.Forms.Label
-    Friend WithEvents TAB_Graph_5 As CodeBase.WeltaRenPage
+    Friend WithEvents TAB_Graph_5 As CodeBase.RENVEVIATabPage
     Friend WithEvents PNL_Graph_5_Controls As System.Windows.Forms.Panel
     Friend WithEvents BTN_CustomGraph_5 As System.Windows.Forms.Button
     Friend WithEvents BTN_PrintGraph_5 As System.Windows.Forms.Button

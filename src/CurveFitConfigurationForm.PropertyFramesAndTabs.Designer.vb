@@ -13,7 +13,7 @@ Partial Class CurveFitConfigurationForm
     Public WithEvents TXT_PoissonRatio As System.Windows.Forms.TextBox
     Public WithEvents FRM_PoissonRatio As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ConfigData As WeltaRenPage
+    Public WithEvents TAB_ConfigData As RENVEVIATabPage
     Public WithEvents TXT_RefEnthalpy As System.Windows.Forms.TextBox
     Public WithEvents TXT_RefTemp As System.Windows.Forms.TextBox
     Public WithEvents BTN_EnthalpyInfo As System.Windows.Forms.Button
@@ -36,12 +36,12 @@ Partial Class CurveFitConfigurationForm
     Public WithEvents GRD_FluidConstants As C1FlexGridClassic
     Public WithEvents FRM_Constants As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_EnthalpyData As WeltaRenPage
-    Public WithEvents TAB_Graph_0 As WeltaRenPage
-    Public WithEvents TAB_Graph_1 As WeltaRenPage
-    Public WithEvents TAB_Graph_2 As WeltaRenPage
-    Public WithEvents TAB_Graph_3 As WeltaRenPage
-    Public WithEvents TAB_Graph_4 As WeltaRenPage
+    Public WithEvents TAB_EnthalpyData As RENVEVIATabPage
+    Public WithEvents TAB_Graph_0 As RENVEVIATabPage
+    Public WithEvents TAB_Graph_1 As RENVEVIATabPage
+    Public WithEvents TAB_Graph_2 As RENVEVIATabPage
+    Public WithEvents TAB_Graph_3 As RENVEVIATabPage
+    Public WithEvents TAB_Graph_4 As RENVEVIATabPage
     Public WithEvents TAB_Data As RENVEVIATabControl
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button

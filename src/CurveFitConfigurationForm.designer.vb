@@ -51,7 +51,7 @@ Partial Class CurveFitConfigurationForm
     Public WithEvents IMG_Equation As PictureBox
     Public WithEvents LBL_RawData As Label
     Public WithEvents _FRM_TabFolder_0 As Panel
-    Public WithEvents TAB_PumpData As CodeBase.WeltaRenPage
+    Public WithEvents TAB_PumpData As CodeBase.RENVEVIATabPage
     Public WithEvents TXT_D50 As System.Windows.Forms.TextBox
     Public WithEvents TXT_D85 As System.Windows.Forms.TextBox
     Public WithEvents CHK_UseMeshData As System.Windows.Forms.CheckBox

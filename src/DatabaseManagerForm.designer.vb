@@ -7,8 +7,8 @@ Partial Class DatabaseManagerForm
     Public WithEvents LBL_ScaleTableFlags As Label
     Public WithEvents LBL_CostDatabases As Label
     Public WithEvents LBL_Global As Label
-    Public WithEvents TAB_CostDatabaseInfo As WeltaRenPage
-    Public WithEvents TAB_Associations As WeltaRenPage
+    Public WithEvents TAB_CostDatabaseInfo As RENVEVIATabPage
+    Public WithEvents TAB_Associations As RENVEVIATabPage
     Public WithEvents BTN_TransferItems_Move As Button
     Public WithEvents BTN_TransferItems_Copy As Button
     Public WithEvents BTN_SelTarget_All As Button
@@ -46,6 +46,6 @@ Partial Class DatabaseManagerForm
     Public WithEvents LBL_SourceItemsHeader As Label
     Public WithEvents LBL_SourceDBFileNameHeader As Label
     Public WithEvents FRM_SourceDB As GroupBox
-    Public WithEvents TAB_EditDatabase As WeltaRenPage
+    Public WithEvents TAB_EditDatabase As RENVEVIATabPage
     Public WithEvents TAB_Databases As RENVEVIATabControl
 End Class

@@ -35,7 +35,7 @@ Partial Friend Class DatabaseManagerForm
     Public WithEvents LBL_FileNameTitle As System.Windows.Forms.Label
     Public WithEvents LBL_ConnectedDB As System.Windows.Forms.Label
     Public WithEvents LBL_DBSelections As System.Windows.Forms.Label
-    Public WithEvents TAB_ConnectToDatabase As WeltaRenPage
+    Public WithEvents TAB_ConnectToDatabase As RENVEVIATabPage
     Public WithEvents CHK_ScaleTableFlags_PumpPower As System.Windows.Forms.CheckBox
     Public WithEvents CHK_ScaleTableFlags_ControlValveCv As System.Windows.Forms.CheckBox
     Public WithEvents BTN_UserCostUnity As System.Windows.Forms.Button

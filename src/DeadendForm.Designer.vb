@@ -59,7 +59,7 @@ Partial Class DeadendForm
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
@@ -68,15 +68,15 @@ Partial Class DeadendForm
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_SameAs As System.Windows.Forms.Label
     Public WithEvents LBL_CustomList As System.Windows.Forms.Label
@@ -107,7 +107,7 @@ Partial Class DeadendForm
         Me.CMB_ElevationUnits = New AFTComboBox
         Me.TXT_Elevation = New System.Windows.Forms.TextBox
         Me.TAB_Specs = New RENVEVIATabControl
-        Me.TAB_Optional = New WeltaRenPage
+        Me.TAB_Optional = New RENVEVIATabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_Display = New System.Windows.Forms.GroupBox
         Me.CHK_DisplayName = New System.Windows.Forms.CheckBox
@@ -127,7 +127,7 @@ Partial Class DeadendForm
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button
         Me.LBL_IconSize = New System.Windows.Forms.Label
         Me.IMG_Icon = New System.Windows.Forms.PictureBox
-        Me.TAB_DesignAlerts = New WeltaRenPage
+        Me.TAB_DesignAlerts = New RENVEVIATabPage
         Me._FRM_DesignAlerts = New System.Windows.Forms.Panel
         Me.Label3 = New System.Windows.Forms.Label
         Me.BTN_DAInvert = New System.Windows.Forms.Button
@@ -135,7 +135,7 @@ Partial Class DeadendForm
         Me.BTN_DANone = New System.Windows.Forms.Button
         Me.BTN_DAManager = New System.Windows.Forms.Button
         Me.LST_DesignAlerts = New AFTCheckedListBox
-        Me.TAB_Sizing = New WeltaRenPage
+        Me.TAB_Sizing = New RENVEVIATabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.LST_CostsInfo = New AFTListBox
         Me.BTN_SetJctCost = New System.Windows.Forms.Button
@@ -144,11 +144,11 @@ Partial Class DeadendForm
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton
         Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton
         Me.LBL_CostDBDesc = New System.Windows.Forms.Label
-        Me.TAB_Notes = New WeltaRenPage
+        Me.TAB_Notes = New RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.BTN_ClearText = New System.Windows.Forms.Button
         Me.TXT_Notes = New System.Windows.Forms.TextBox
-        Me.TAB_Status = New WeltaRenPage
+        Me.TAB_Status = New RENVEVIATabPage
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
         Me.LST_Undefined = New AFTListBox
         Me.LBL_Undefined = New System.Windows.Forms.Label
@@ -1153,7 +1153,7 @@ Partial Class DeadendForm
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button

@@ -216,7 +216,7 @@ Partial Friend Class DeadendForm
     ''' <summary>
     ''' This returns the Notes page, not the TAB_Specs control.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             cTab_Specs = TAB_Notes
         End Get

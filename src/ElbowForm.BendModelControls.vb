@@ -30,7 +30,7 @@ Partial Friend Class ElbowForm
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_CurveTab As CodeBase.WeltaRenPage
+    Public WithEvents TAB_CurveTab As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Curve As CodeBase.RENVEVIATabControl
     Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
@@ -59,7 +59,7 @@ Partial Friend Class ElbowForm
     Public WithEvents IMG_Standard45 As System.Windows.Forms.PictureBox
     Public WithEvents IMG_Smooth45 As System.Windows.Forms.PictureBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_BendModel As CodeBase.WeltaRenPage
+    Public WithEvents TAB_BendModel As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox

@@ -372,7 +372,7 @@ Partial Class ElbowForm
     ''' <summary>
     ''' Returns the Notes tab page, not the Specs tab control.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get

@@ -26,7 +26,7 @@ Partial Class ElbowForm
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox
         Me.TAB_Specs = New RENVEVIATabControl
-        Me.TAB_BendModel = New WeltaRenPage
+        Me.TAB_BendModel = New RENVEVIATabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.LBL_EquivLengthModified_Units = New System.Windows.Forms.Label
         Me.LBL_EquivLengthTable_Units = New System.Windows.Forms.Label
@@ -66,7 +66,7 @@ Partial Class ElbowForm
         Me.IMG_Standard90 = New System.Windows.Forms.PictureBox
         Me.IMG_Smooth90 = New System.Windows.Forms.PictureBox
         Me.TAB_Curve = New RENVEVIATabControl
-        Me.TAB_CurveTab = New WeltaRenPage
+        Me.TAB_CurveTab = New RENVEVIATabPage
         Me.BTN_EditLossGrid = New AFTButtonSplit
         Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mPaste = New System.Windows.Forms.ToolStripMenuItem
@@ -88,7 +88,7 @@ Partial Class ElbowForm
         Me.LBL_Loss = New System.Windows.Forms.Label
         Me.LBL_Loss3 = New System.Windows.Forms.Label
         Me.LBL_EquivLength_Note = New System.Windows.Forms.Label
-        Me.TAB_Optional = New WeltaRenPage
+        Me.TAB_Optional = New RENVEVIATabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.FRM_Display = New System.Windows.Forms.GroupBox
         Me.CHK_DisplayName = New System.Windows.Forms.CheckBox
@@ -111,7 +111,7 @@ Partial Class ElbowForm
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button
         Me.LBL_IconSize = New System.Windows.Forms.Label
         Me.IMG_Icon = New System.Windows.Forms.PictureBox
-        Me.TAB_DesignAlerts = New WeltaRenPage
+        Me.TAB_DesignAlerts = New RENVEVIATabPage
         Me._FRM_DesignAlerts = New System.Windows.Forms.Panel
         Me.Label3 = New System.Windows.Forms.Label
         Me.BTN_DAInvert = New System.Windows.Forms.Button
@@ -119,7 +119,7 @@ Partial Class ElbowForm
         Me.BTN_DANone = New System.Windows.Forms.Button
         Me.BTN_DAManager = New System.Windows.Forms.Button
         Me.LST_DesignAlerts = New AFTCheckedListBox
-        Me.TAB_Sizing = New WeltaRenPage
+        Me.TAB_Sizing = New RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.BTN_Constraints = New System.Windows.Forms.Button
         Me.BTN_SizingSummary = New System.Windows.Forms.Button
@@ -135,11 +135,11 @@ Partial Class ElbowForm
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton
         Me.LBL_Constraints = New System.Windows.Forms.Label
         Me.LBL_CostDBDesc = New System.Windows.Forms.Label
-        Me.TAB_Notes = New WeltaRenPage
+        Me.TAB_Notes = New RENVEVIATabPage
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
         Me.TXT_Notes = New System.Windows.Forms.TextBox
         Me.BTN_ClearText = New System.Windows.Forms.Button
-        Me.TAB_Status = New WeltaRenPage
+        Me.TAB_Status = New RENVEVIATabPage
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
         Me.LST_Undefined = New AFTListBox
         Me.LBL_Undefined = New System.Windows.Forms.Label

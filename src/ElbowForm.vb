@@ -123,7 +123,7 @@ Partial Friend Class ElbowForm
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Friend WithEvents IMG_3KEquation As System.Windows.Forms.PictureBox
-    Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
     Friend WithEvents BTN_EditLossGrid As CodeBase.AFTButtonSplit
 
 #End Region 'Properties

@@ -39,7 +39,7 @@
 	Public WithEvents LBL_Association As System.Windows.Forms.Label
 	Public WithEvents LBL_Global As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-	Public WithEvents TAB_General As WeltaRenPage
+	Public WithEvents TAB_General As RENVEVIATabPage
 	Public WithEvents BTN_DeleteCost As System.Windows.Forms.Button
 	Public WithEvents BTN_NewCostItem As System.Windows.Forms.Button
 	Public WithEvents BTN_DeleteAllCosts As System.Windows.Forms.Button
@@ -48,7 +48,7 @@
 	Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
 	Public WithEvents LBL_Goals As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-	Public WithEvents TAB_EnergyCosts As WeltaRenPage
+	Public WithEvents TAB_EnergyCosts As RENVEVIATabPage
 	Public WithEvents BTN_RenameScaleTable As System.Windows.Forms.Button
 	Public WithEvents BTN_DeleteScaleTable As System.Windows.Forms.Button
 	Public WithEvents CMB_ScaleTableUnits As AFTComboBox
@@ -57,7 +57,7 @@
 	Public WithEvents LBL_Tables As System.Windows.Forms.Label
 	Public WithEvents LBL_TableUnits As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-	Public WithEvents TAB_ScaleTables As WeltaRenPage
+	Public WithEvents TAB_ScaleTables As RENVEVIATabPage
 	Public WithEvents TAB_Specs As RENVEVIATabControl
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
@@ -75,7 +75,7 @@
 		Me.BTN_OpenAny = New System.Windows.Forms.Button
 		Me.BTN_SaveAs = New System.Windows.Forms.Button
 		Me.TAB_Specs = New RENVEVIATabControl
-		Me.TAB_General = New WeltaRenPage
+		Me.TAB_General = New RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.TXT_Notes = New System.Windows.Forms.TextBox
 		Me.TXT_Description = New System.Windows.Forms.TextBox
@@ -90,7 +90,7 @@
 		Me.LBL_MonetaryUnit = New System.Windows.Forms.Label
 		Me.LBL_Association = New System.Windows.Forms.Label
 		Me.LBL_Global = New System.Windows.Forms.Label
-		Me.TAB_EnergyCosts = New WeltaRenPage
+		Me.TAB_EnergyCosts = New RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.BTN_DeleteCost = New System.Windows.Forms.Button
 		Me.BTN_NewCostItem = New System.Windows.Forms.Button
@@ -99,7 +99,7 @@
 		Me.GRD_EnergyCosts = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.LBL_OptionalColor = New System.Windows.Forms.Label
 		Me.LBL_Goals = New System.Windows.Forms.Label
-		Me.TAB_ScaleTables = New WeltaRenPage
+		Me.TAB_ScaleTables = New RENVEVIATabPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
 		Me.BTN_EditTableGrid = New AFTButtonSplit
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)

@@ -290,9 +290,9 @@ Partial Friend Class Event_UC
         End Get
     End Property
 
-    Friend ReadOnly Property cTAB_Event_FirstEvent As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Friend ReadOnly Property cTAB_Event_FirstEvent As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 
@@ -388,9 +388,9 @@ Partial Friend Class Event_UC
     ''' Every second-event member returns a new control, so shared code that touches the second
     ''' event has no effect on this panel.
     ''' </summary>
-    Friend ReadOnly Property cTAB_Event_SecondEvent As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Friend ReadOnly Property cTAB_Event_SecondEvent As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 
@@ -490,9 +490,9 @@ Partial Friend Class Event_UC
         End Get
     End Property
 
-    Friend ReadOnly Property cTAB_TransientData_FirstTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Friend ReadOnly Property cTAB_TransientData_FirstTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 
@@ -526,9 +526,9 @@ Partial Friend Class Event_UC
         End Get
     End Property
 
-    Friend ReadOnly Property cTAB_TransientData_SecondTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Friend ReadOnly Property cTAB_TransientData_SecondTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 
@@ -574,9 +574,9 @@ Partial Friend Class Event_UC
         End Get
     End Property
 
-    Friend ReadOnly Property cTAB_FailureTransientData_ClosingTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Friend ReadOnly Property cTAB_FailureTransientData_ClosingTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 
@@ -604,9 +604,9 @@ Partial Friend Class Event_UC
         End Get
     End Property
 
-    Friend ReadOnly Property cTAB_FailureTransientData_OpeningTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Friend ReadOnly Property cTAB_FailureTransientData_OpeningTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 

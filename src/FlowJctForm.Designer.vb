@@ -71,14 +71,14 @@ Partial Friend Class FlowJctForm
   Public WithEvents OPT_Location_Outflow As System.Windows.Forms.RadioButton
   Public WithEvents FRM_Type As System.Windows.Forms.GroupBox
   Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-  Public WithEvents TAB_FlowModel As CodeBase.WeltaRenPage
+  Public WithEvents TAB_FlowModel As CodeBase.RENVEVIATabPage
   Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
   Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
   Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
   Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
   Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
   Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-  Public WithEvents TAB_TransientData_FirstTransient As CodeBase.WeltaRenPage
+  Public WithEvents TAB_TransientData_FirstTransient As CodeBase.RENVEVIATabPage
   Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
   Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
 End Class

@@ -189,7 +189,7 @@ Partial Friend Class FlowJctForm
     ''' The interface's specs tab maps onto TAB_Notes on this form. Anything a caller places on or
     ''' selects through cTab_Specs ends up on the Notes tab.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -438,7 +438,7 @@ Partial Friend Class FlowJctForm
     ''' The first and second events expose matching sets of controls that differ only by suffix.
     ''' Keep the two sets in step so shared code can treat both events alike.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -528,7 +528,7 @@ Partial Friend Class FlowJctForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -637,7 +637,7 @@ Partial Friend Class FlowJctForm
     ''' Each transient data tab exposes a panel, a grid, an edit button, a graph button and a repeat
     ''' checkbox. The first and second sets mirror each other.
     ''' </summary>
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_TransientData_FirstTransient
         End Get
@@ -676,7 +676,7 @@ Partial Friend Class FlowJctForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_TransientData_SecondTransient
         End Get

@@ -31,7 +31,7 @@ Partial Class FlowJctForm
     Public WithEvents OPT_SpecialCondition_FlowOff As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -40,15 +40,15 @@ Partial Class FlowJctForm
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label

@@ -13,7 +13,7 @@ Partial Friend Class FlowJctForm
     ''' </summary>
     Public WithEvents GRD_TransientData_SecondTransient As C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     ''' <summary>
@@ -43,7 +43,7 @@ Partial Friend Class FlowJctForm
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
 
     '2nd EventTab
     Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
@@ -63,7 +63,7 @@ Partial Friend Class FlowJctForm
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
 
     Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
@@ -87,7 +87,7 @@ Partial Friend Class FlowJctForm
     Public WithEvents FRM_Periodic As System.Windows.Forms.GroupBox
 
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As WeltaRenPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
 
     Public WithEvents CHK_ReferencePressure As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ReferencePressure As System.Windows.Forms.TextBox

@@ -22,9 +22,9 @@ Partial Friend Class FlowJctForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 
@@ -52,9 +52,9 @@ Partial Friend Class FlowJctForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
-            Return New WeltaRenPage
+            Return New RENVEVIATabPage
         End Get
     End Property
 

@@ -27,7 +27,7 @@ Partial Friend Class FlowJctForm
     Friend WithEvents mImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAddTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem

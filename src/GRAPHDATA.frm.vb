@@ -66,7 +66,7 @@ Partial Friend Class GraphDataForm
             lst_TransientJunctions.BindEnd()
             ' TransientDataExists is only ever set True here, so a True from an earlier call
             ' stays.
-            For Each tab_Output As WeltaRenPage In FORMOutput.TAB_PipeOutput.TabPages
+            For Each tab_Output As RENVEVIATabPage In FORMOutput.TAB_PipeOutput.TabPages
                 If tab_Output.Name = "Transient_MaxMin_Table" Then
                     TransientDataExists = True
                     Exit For

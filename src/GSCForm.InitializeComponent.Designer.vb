@@ -17,7 +17,7 @@ Partial Class GSCForm
 		Me.BTN_Help = New System.Windows.Forms.Button
 		Me.BTN_OK = New System.Windows.Forms.Button
 		Me.TAB_Specs = New RENVEVIATabControl
-		Me.TAB_Variables = New WeltaRenPage
+		Me.TAB_Variables = New RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.BTN_DuplicateVariable = New System.Windows.Forms.Button
 		Me.BTN_DeleteAllVariables = New System.Windows.Forms.Button
@@ -29,7 +29,7 @@ Partial Class GSCForm
 		Me.GRD_Variables = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.LBL_VariableInfo = New System.Windows.Forms.Label
 		Me.LBL_Variables = New System.Windows.Forms.Label
-		Me.TAB_Goals = New WeltaRenPage
+		Me.TAB_Goals = New RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.BTN_DuplicateGoal = New System.Windows.Forms.Button
 		Me.BTN_DeleteAllGoals = New System.Windows.Forms.Button
@@ -41,7 +41,7 @@ Partial Class GSCForm
 		Me.GRD_Goals = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.LBL_GoalInfo = New System.Windows.Forms.Label
 		Me.LBL_Goals = New System.Windows.Forms.Label
-		Me.TAB_TransientTables = New WeltaRenPage
+		Me.TAB_TransientTables = New RENVEVIATabPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
 		Me.BTN_EditScaleGrid = New AFTButtonSplit
 		Me.mEditGrid = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -60,7 +60,7 @@ Partial Class GSCForm
 		Me.LBL_TableUnits = New System.Windows.Forms.Label
 		Me.LBL_OptionalColor = New System.Windows.Forms.Label
 		Me.LBL_Tables = New System.Windows.Forms.Label
-		Me.TAB_NumericalControl = New WeltaRenPage
+		Me.TAB_NumericalControl = New RENVEVIATabPage
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
 		Me.FRM_SearchMethod = New System.Windows.Forms.GroupBox
 		Me.TXT_BetaInitial = New System.Windows.Forms.TextBox

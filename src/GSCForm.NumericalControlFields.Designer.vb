@@ -25,7 +25,7 @@ Partial Class GSCForm
     Public WithEvents LBL_NumericalInfo As System.Windows.Forms.Label
     Public WithEvents LBL_Description As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_NumericalControl As WeltaRenPage
+    Public WithEvents TAB_NumericalControl As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 End Class

@@ -5,7 +5,7 @@ Partial Class GSCForm
     Public WithEvents LBL_VariableInfo As System.Windows.Forms.Label
     Public WithEvents LBL_Variables As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Variables As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Variables As CodeBase.RENVEVIATabPage
     Public WithEvents OPT_DisplayGoals_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayGoals_All As System.Windows.Forms.RadioButton
     Public WithEvents BTN_DuplicateGoal As System.Windows.Forms.Button
@@ -19,7 +19,7 @@ Partial Class GSCForm
     Public WithEvents LBL_GoalInfo As System.Windows.Forms.Label
     Public WithEvents LBL_Goals As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Goals As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Goals As CodeBase.RENVEVIATabPage
     Public WithEvents BTN_AddScaleTable As System.Windows.Forms.Button
     Public WithEvents CMB_ScaleTableUnits As CodeBase.AFTComboBox
     Public WithEvents BTN_DeleteScaleTable As System.Windows.Forms.Button
@@ -32,7 +32,7 @@ Partial Class GSCForm
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
     Public WithEvents LBL_Tables As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientTables As CodeBase.WeltaRenPage
+    Public WithEvents TAB_TransientTables As CodeBase.RENVEVIATabPage
     Public WithEvents OPT_GoalWeighting_Normalize As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GoalWeighting_DoNotNormalize As System.Windows.Forms.RadioButton
     Public WithEvents LBL_GoalWeighting As System.Windows.Forms.Label

@@ -161,7 +161,7 @@ Partial Class GeneralComponentForm
     ''' <summary>
     ''' Returns TAB_Notes under the interface's cTab_Specs name.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get

@@ -29,18 +29,18 @@ Partial Class GeneralComponentForm
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.AFTComboBox
-    Public WithEvents TAB_LossMultipliers As CodeBase.WeltaRenPage
+    Public WithEvents TAB_LossMultipliers As CodeBase.RENVEVIATabPage
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_Graph As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Curve_Graph As CodeBase.RENVEVIATabPage
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_ParametersAndConstants As CodeBase.WeltaRenPage
+    Public WithEvents TAB_ParametersAndConstants As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Curve As CodeBase.RENVEVIATabControl
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As CodeBase.WeltaRenPage
+    Public WithEvents TAB_LossModel As CodeBase.RENVEVIATabPage
     Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox

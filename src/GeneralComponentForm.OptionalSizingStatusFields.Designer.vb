@@ -14,7 +14,7 @@ Partial Friend Class GeneralComponentForm
     Public WithEvents IMG_Icon As PictureBox
     Public WithEvents FRM_Icon As GroupBox
     Public WithEvents _FRM_TabFolder_1 As Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents BTN_Constraints As Button
     Public WithEvents BTN_SizingSummary As Button
     Public WithEvents BTN_SelectConstraint_None As Button
@@ -30,15 +30,15 @@ Partial Friend Class GeneralComponentForm
     Public WithEvents LBL_Constraints As Label
     Public WithEvents LBL_CostDBDesc As Label
     Public WithEvents _FRM_TabFolder_2 As Panel
-    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As Button
     Public WithEvents TXT_Notes As TextBox
     Public WithEvents _FRM_TabFolder_3 As Panel
-    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As Label
     Public WithEvents _FRM_TabFolder_4 As Panel
-    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As Label
     Public WithEvents LBL_JctNumber As Label

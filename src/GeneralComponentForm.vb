@@ -119,7 +119,7 @@ Partial Friend Class GeneralComponentForm
     Friend WithEvents mAddTime As ToolStripMenuItem
     Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents TXT_BaseArea As TextBox
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As ToolStripMenuItem

@@ -24,7 +24,7 @@ Partial Class GeneralJunctionOptimizationForm
         Me.components = New System.ComponentModel.Container()
         Me.SSTab = New RENVEVIATabControl()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.TAB_ConstraintSets = New WeltaRenPage()
+        Me.TAB_ConstraintSets = New RENVEVIATabPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.OPT_ShowConstraintParams_Selected = New System.Windows.Forms.RadioButton()
         Me.LBL_ConstraintSets = New System.Windows.Forms.Label()
@@ -354,7 +354,7 @@ Partial Class GeneralJunctionOptimizationForm
 
     End Sub
     Friend WithEvents SSTab As RENVEVIATabControl
-    Friend WithEvents TAB_ConstraintSets As WeltaRenPage
+    Friend WithEvents TAB_ConstraintSets As RENVEVIATabPage
     Public WithEvents OPT_ShowConstraintParams_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowConstraintParams_All As System.Windows.Forms.RadioButton
     Friend WithEvents BTN_EditConstraintSet As System.Windows.Forms.Button

@@ -35,10 +35,10 @@ Partial Class GeneralTableForm
         Me.mChangeMaxDataPoints = New System.Windows.Forms.ToolStripMenuItem
         Me.BTN_EditTransGrid = New CodeBase.AFTButtonSplit
         Me.TAB_Specs = New RENVEVIATabControl
-        Me.TAB_Chart = New WeltaRenPage
+        Me.TAB_Chart = New RENVEVIATabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.GRA_Curve = New RENVEVIAGraph
-        Me.TAB_Table = New WeltaRenPage
+        Me.TAB_Table = New RENVEVIATabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.PNL_Grid = New System.Windows.Forms.Panel
         Me.LBL_UnchartedWarning = New System.Windows.Forms.Label
@@ -470,9 +470,9 @@ Partial Class GeneralTableForm
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BTN_EditTransGrid As CodeBase.AFTButtonSplit
     Public WithEvents TAB_Specs As RENVEVIATabControl
-    Public WithEvents TAB_Chart As WeltaRenPage
+    Public WithEvents TAB_Chart As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Table As WeltaRenPage
+    Public WithEvents TAB_Table As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents PNL_Grid As System.Windows.Forms.Panel

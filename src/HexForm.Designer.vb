@@ -16,18 +16,18 @@ Partial Class HexForm
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_LossMultipliers As WeltaRenPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
-    Public WithEvents TAB_Curve_Graph As WeltaRenPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-    Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As WeltaRenPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents CHK_HeatTransferSecondary As System.Windows.Forms.CheckBox
     Public WithEvents CMB_HeatTransferSecondary As AFTComboBox
     Public WithEvents TXT_Thermal_FlowRate As System.Windows.Forms.TextBox

@@ -1,13 +1,13 @@
 Partial Class HexForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents TAB_HeatRateCurve_Graph As WeltaRenPage
+    Public WithEvents TAB_HeatRateCurve_Graph As RENVEVIATabPage
     Public WithEvents IMG_HeatRateEquation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_HeatRateConstants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_HeatRateCurve_ParametersAndConstants As WeltaRenPage
+    Public WithEvents TAB_HeatRateCurve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_HeatRateCurve As RENVEVIATabControl
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ThermalData As WeltaRenPage
+    Public WithEvents TAB_ThermalData As RENVEVIATabPage
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
@@ -35,7 +35,7 @@ Partial Class HexForm
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -44,15 +44,15 @@ Partial Class HexForm
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label

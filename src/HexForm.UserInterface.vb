@@ -465,7 +465,7 @@ Partial Friend Class HexForm
     End Get
   End Property
 
-  Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+  Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
     Get
 
       Return Me.TAB_Notes

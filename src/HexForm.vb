@@ -25,7 +25,7 @@ Partial Friend Class HexForm
     Friend WithEvents GRA_Curve As RENVEVIAGraph
     Friend WithEvents GRA_HeatRateCurve As RENVEVIAGraph
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem

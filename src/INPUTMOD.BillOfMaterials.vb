@@ -12,7 +12,7 @@ Partial Module INPUTMOD
 
 	Private Sub FillMDBillOfMaterials()
 		Dim IsMDBillOfMaterialsInThere As Boolean
-		Dim NewTab As WeltaRenPage
+		Dim NewTab As RENVEVIATabPage
 		
 		'Add Bill of Materials if needed:
 		With FORMInput.TAB_MDGeneral
@@ -27,7 +27,7 @@ Partial Module INPUTMOD
 		If (MDPref.IncludeBillOfMaterials = 1) And (IsMDBillOfMaterialsInThere = False) Then
 			With FORMInput.TAB_MDGeneral
 				
-				NewTab = New WeltaRenPage
+				NewTab = New RENVEVIATabPage
 				With NewTab
 					.Name = "TAB_BillOfMaterials"
 					.Text = "Bill of Materials"

@@ -252,7 +252,7 @@ Partial Module INPUTMOD
     Friend Sub FillJctDesignAlerts()
 
         Dim Found As Boolean
-        Dim tp As WeltaRenPage
+        Dim tp As RENVEVIATabPage
 
         If (GetTabIndex(FORMInput.TAB_MDJunctions, -9999, "Junction_Design_Alerts") > 0) Then
             Found = True
@@ -264,7 +264,7 @@ Partial Module INPUTMOD
         ' repeat call never adds a second one.
         If MDPref.ShowDesignAlerts = 1 And Not Found Then
             With FORMInput.TAB_MDJunctions
-                tp = New WeltaRenPage
+                tp = New RENVEVIATabPage
                 With tp
                     .Name = "Junction_Design_Alerts"
                     .Text = "Design Alerts"

@@ -77,7 +77,7 @@ Partial Module INPUTMOD
     ' page present just refills the list where it already sits.
     If GSCEnabled And Not FoundGoalSeekTab Then
       With FORMInput.TAB_MDGeneral
-        Dim TempTab As New WeltaRenPage
+        Dim TempTab As New RENVEVIATabPage
         With TempTab
           .Name = "TAB_GoalSeekControl"
           .Text = "Goal Seek and Control"

@@ -45,7 +45,7 @@ Partial Module INPUTMOD
         Dim pipe_elevation_tab_exists As Boolean
         Dim TempLength As Single
         Dim RowTitle As String
-        Dim ThisTab As WeltaRenPage
+        Dim ThisTab As RENVEVIATabPage
         Dim form_parent As InputForm
 
         If FORMInput.TAB_MDPipes.TabPages.Contains(FORMInput.TAB_MDPipes.TabPageFromKey("Pipe_Elevations")) Then
@@ -55,7 +55,7 @@ Partial Module INPUTMOD
         End If
         If COMPDATA.MDPref.PipeElevStyle > 0 And pipe_elevation_tab_exists = False Then
 
-            ThisTab = New WeltaRenPage
+            ThisTab = New RENVEVIATabPage
             With ThisTab
                 .Name = "Pipe_Elevations"
                 .Text = "Pipe Elevations"
@@ -381,7 +381,7 @@ Partial Module INPUTMOD
         Dim JctObjIndex As Integer
         Dim label_text As String
         Dim tab_name As String
-        Dim new_inp_tab_page As WeltaRenPage
+        Dim new_inp_tab_page As RENVEVIATabPage
 
         'Set MDJunctionGrid Properties
         If EXE_Mode Then On Error Resume Next
@@ -420,7 +420,7 @@ Partial Module INPUTMOD
                             'in the form of the user.
 
                             'set up a new tab page for the junction
-                            new_inp_tab_page = New WeltaRenPage
+                            new_inp_tab_page = New RENVEVIATabPage
 
                             tab_name = ScenarioTagList(Index2) & "_Table"
                             ' Spaces become underscores. The same rule is applied when a tab is

@@ -477,7 +477,7 @@ Partial Module INPUTMOD
         Dim i, JctIndex As Integer
         Dim CancelFlag As Boolean
         Dim sa As String
-        Dim NewPage As WeltaRenPage
+        Dim NewPage As RENVEVIATabPage
 
         With FORMInput
 
@@ -486,7 +486,7 @@ Partial Module INPUTMOD
 
             If XTSEnabled And Not existingTab Then  'If transients defined and Transient page is not present in the tab strip
                 With FORMInput.TAB_MDJunctions
-                    NewPage = New WeltaRenPage
+                    NewPage = New RENVEVIATabPage
                     With NewPage
                         .Name = "Junction_Transient_Data"
                         .Text = "Transient Data"

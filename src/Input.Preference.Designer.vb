@@ -18,7 +18,7 @@ Partial Class InputPreferenceForm
 		Me.BTN_SaveControlFormat = New System.Windows.Forms.Button
 		Me.CHK_DB = New System.Windows.Forms.CheckBox
 		Me.TAB_Input = New RENVEVIATabControl
-		Me.TAB_Parameters = New WeltaRenPage
+		Me.TAB_Parameters = New RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.LBL_JctParamCount = New System.Windows.Forms.Label
 		Me.LBL_PipeParamCount = New System.Windows.Forms.Label
@@ -34,7 +34,7 @@ Partial Class InputPreferenceForm
 		Me.BTN_SelectJctParameters_Invert = New System.Windows.Forms.Button
 		Me.LBL_PipeInputs = New System.Windows.Forms.Label
 		Me.LBL_JctInputs = New System.Windows.Forms.Label
-		Me.TAB_ShowSelected = New WeltaRenPage
+		Me.TAB_ShowSelected = New RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.FRA_ShowJcts = New System.Windows.Forms.GroupBox
 		Me.LBL_JctCount = New System.Windows.Forms.Label
@@ -48,7 +48,7 @@ Partial Class InputPreferenceForm
 		Me.BTN_SelectPipes_Invert = New System.Windows.Forms.Button
 		Me.BTN_SelectPipes_All = New System.Windows.Forms.Button
 		Me.BTN_SelectPipes_None = New System.Windows.Forms.Button
-		Me.TAB_ScenarioFormat = New WeltaRenPage
+		Me.TAB_ScenarioFormat = New RENVEVIATabPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
 		Me.FRM_GridHeaderColor = New System.Windows.Forms.GroupBox
 		Me.BTN_SetGridHeaderColor = New System.Windows.Forms.Button
@@ -69,7 +69,7 @@ Partial Class InputPreferenceForm
 		Me.BTN_ClearAllColor = New System.Windows.Forms.Button
 		Me.GRD_ScenarioColors = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 		Me.LBL_AncestorColor = New System.Windows.Forms.Label
-		Me.TAB_Other = New WeltaRenPage
+		Me.TAB_Other = New RENVEVIATabPage
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
 		Me.CHK_BillOfMaterials = New System.Windows.Forms.CheckBox
 		Me.CHK_ShowForceSets = New System.Windows.Forms.CheckBox

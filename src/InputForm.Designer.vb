@@ -29,20 +29,20 @@ Partial Class InputForm
         Me.s2 = New System.Windows.Forms.Splitter()
         Me.P2 = New CodeBase.AFTPanelXpand()
         Me.TAB_MDPipes = New CodeBase.RENVEVIATabControl()
-        Me.TAB_Pipes = New CodeBase.WeltaRenPage()
+        Me.TAB_Pipes = New CodeBase.RENVEVIATabPage()
         Me.GRD_PipeInput = New CodeBase.RENVEVIAGrid()
-        Me.TAB_FittingsAndLosses = New CodeBase.WeltaRenPage()
+        Me.TAB_FittingsAndLosses = New CodeBase.RENVEVIATabPage()
         Me.GRD_PipeLossInput = New CodeBase.RENVEVIAGrid()
-        Me.TAB_PipeDetail = New CodeBase.WeltaRenPage()
+        Me.TAB_PipeDetail = New CodeBase.RENVEVIATabPage()
         Me.LST_PipeDetail = New System.Windows.Forms.ListBox()
-        Me.Pipe_Design_Alerts = New CodeBase.WeltaRenPage()
+        Me.Pipe_Design_Alerts = New CodeBase.RENVEVIATabPage()
         Me.LST_PipeDesignAlerts = New System.Windows.Forms.ListBox()
         Me.s1 = New System.Windows.Forms.Splitter()
         Me.P1 = New CodeBase.AFTPanelXpand()
         Me.TAB_MDGeneral = New CodeBase.RENVEVIATabControl()
-        Me.TAB_General = New CodeBase.WeltaRenPage()
+        Me.TAB_General = New CodeBase.RENVEVIATabPage()
         Me.LST_GeneralInput = New System.Windows.Forms.ListBox()
-        Me.TAB_Notes = New CodeBase.WeltaRenPage()
+        Me.TAB_Notes = New CodeBase.RENVEVIATabPage()
         Me.LST_GeneralNotes = New System.Windows.Forms.ListBox()
         Me.GRD_PipeElevation = New CodeBase.RENVEVIAGrid()
         Me.LST_GeneralGSC = New System.Windows.Forms.ListBox()
@@ -397,13 +397,13 @@ Partial Class InputForm
     Friend WithEvents s2 As System.Windows.Forms.Splitter
     Friend WithEvents P3 As AFTPanelXpand
     Friend WithEvents TAB_MDGeneral As RENVEVIATabControl
-    Friend WithEvents TAB_General As WeltaRenPage
-    Friend WithEvents TAB_Notes As WeltaRenPage
+    Friend WithEvents TAB_General As RENVEVIATabPage
+    Friend WithEvents TAB_Notes As RENVEVIATabPage
     Friend WithEvents TAB_MDPipes As RENVEVIATabControl
-    Friend WithEvents TAB_Pipes As WeltaRenPage
-    Friend WithEvents TAB_FittingsAndLosses As WeltaRenPage
-    Friend WithEvents TAB_PipeDetail As WeltaRenPage
-    Friend WithEvents Pipe_Design_Alerts As WeltaRenPage
+    Friend WithEvents TAB_Pipes As RENVEVIATabPage
+    Friend WithEvents TAB_FittingsAndLosses As RENVEVIATabPage
+    Friend WithEvents TAB_PipeDetail As RENVEVIATabPage
+    Friend WithEvents Pipe_Design_Alerts As RENVEVIATabPage
     Friend WithEvents TAB_MDJunctions As RENVEVIATabControl
     Public WithEvents GRD_PipeInput As RENVEVIAGrid
     Public WithEvents GRD_PipeLossInput As RENVEVIAGrid

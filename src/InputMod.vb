@@ -142,7 +142,7 @@ Partial Module INPUTMOD
             ' filled below even though it is not shown.
             If MDPref.ShowJctRawData > 0 And Not HasPumpData Then
 
-                Dim RawDataTab As New WeltaRenPage
+                Dim RawDataTab As New RENVEVIATabPage
                 With RawDataTab
                     ' This name is the key that TabPageFromKey and RemoveTabFromTabStrip look up,
                     ' so all three must stay the same.

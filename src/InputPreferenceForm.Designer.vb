@@ -11,7 +11,7 @@ Partial Class InputPreferenceForm
     Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ShowSelected As WeltaRenPage
+    Public WithEvents TAB_ShowSelected As RENVEVIATabPage
     Public WithEvents GRD_DataChangeFormat As RENVEVIAGrid
     Public WithEvents BTN_SelectHighlightColor As System.Windows.Forms.Button
     Public WithEvents CMB_DataChangeType As AFTComboBox
@@ -27,7 +27,7 @@ Partial Class InputPreferenceForm
     Public WithEvents GRD_ScenarioColors As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_AncestorColor As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ScenarioFormat As WeltaRenPage
+    Public WithEvents TAB_ScenarioFormat As RENVEVIATabPage
     Public WithEvents CHK_ShowJctRawData As System.Windows.Forms.CheckBox
     Public WithEvents CHK_ShowPipeElev As System.Windows.Forms.CheckBox
     Public WithEvents OPT_ShowPipeElev_All As System.Windows.Forms.RadioButton
@@ -35,6 +35,6 @@ Partial Class InputPreferenceForm
     Public WithEvents OPT_ShowPipeElev_IntermediateOnly As System.Windows.Forms.RadioButton
     Public WithEvents FRM_PipeElevations As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Other As WeltaRenPage
+    Public WithEvents TAB_Other As RENVEVIATabPage
     Public WithEvents TAB_Input As RENVEVIATabControl
 End Class

@@ -41,7 +41,7 @@ Partial Friend Class InputPreferenceForm
     Public WithEvents LBL_PipeInputs As System.Windows.Forms.Label
     Public WithEvents LBL_JctInputs As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Parameters As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Parameters As CodeBase.RENVEVIATabPage
     Public WithEvents LST_ShowJcts As CodeBase.AFTListBox
     Public WithEvents BTN_SelectJcts_Workspace As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button

@@ -36,7 +36,7 @@ Partial Friend Class ElbowForm
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents BTN_Constraints As System.Windows.Forms.Button
     Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
@@ -56,15 +56,15 @@ Partial Friend Class ElbowForm
     Public WithEvents LBL_Constraints As System.Windows.Forms.Label
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label

@@ -28,7 +28,7 @@ Partial Module JUNCTION
         ReadOnly Property cTXT_ElevationOut() As TextBox
         ReadOnly Property cCMB_IconSize() As AFTComboBox
         ReadOnly Property cTXT_Notes() As TextBox
-        ReadOnly Property cTab_Specs() As WeltaRenPage
+        ReadOnly Property cTab_Specs() As RENVEVIATabPage
         ReadOnly Property cLBL_InitialTemperature() As Label
         ReadOnly Property cCHK_DisplayNumber() As CheckBox
         ReadOnly Property cCHK_DisplayName() As CheckBox
@@ -154,12 +154,12 @@ Partial Module JUNCTION
         ReadOnly Property cOPT_StartTransient_DualSequential() As RadioButton
         ReadOnly Property cOPT_StartTransient_Single() As RadioButton
         ReadOnly Property cOPT_StartTransient_Time() As RadioButton
-        ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage
-        ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage
-        ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage
-        ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As WeltaRenPage
-        ReadOnly Property cTAB_TransientData_FirstTransient() As WeltaRenPage
-        ReadOnly Property cTAB_TransientData_SecondTransient() As WeltaRenPage
+        ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage
+        ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage
+        ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage
+        ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage
+        ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage
+        ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage
         ReadOnly Property cTXT_EventValue_FirstEvent() As TextBox
         ReadOnly Property cTXT_EventValue_SecondEvent() As TextBox
     End Interface

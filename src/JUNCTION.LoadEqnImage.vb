@@ -351,7 +351,7 @@ ErrHandler:
     ''' Marks a tab with the notes icon when notes are present. Whitespace-only notes still count as
     ''' present.
     ''' </summary>
-    Friend Sub CheckNotesOnTab(ByRef Tab1 As WeltaRenPage, ByRef NotesText As String)
+    Friend Sub CheckNotesOnTab(ByRef Tab1 As RENVEVIATabPage, ByRef NotesText As String)
         With Tab1
             ' Trimming on every call keeps the tab text from collecting padding when the icon is
             ' toggled repeatedly.

@@ -24,11 +24,11 @@ Partial Class OptSummaryForm
 	Public WithEvents TVW_Constraints As System.Windows.Forms.TreeView
 	Public WithEvents LBL_Constraints As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_ConstraintSets As CodeBase.WeltaRenPage
+	Public WithEvents SSTab_ConstraintSets As CodeBase.RENVEVIATabPage
 	Public WithEvents TVW_RangeSets As System.Windows.Forms.TreeView
 	Public WithEvents LBL_RangeSets As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_RangeSets As CodeBase.WeltaRenPage
+	Public WithEvents SSTab_RangeSets As CodeBase.RENVEVIATabPage
 	Public WithEvents TVW_Links As System.Windows.Forms.TreeView
 	Public WithEvents LBL_LinkHeader As System.Windows.Forms.Label
 	Public WithEvents LBL_NumberOfDesignVariables As System.Windows.Forms.Label
@@ -38,11 +38,11 @@ Partial Class OptSummaryForm
 	Public WithEvents LBL_NumberUnoptimizedPipes As System.Windows.Forms.Label
 	Public WithEvents LBL_DVHeader As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_Linking As CodeBase.WeltaRenPage
+	Public WithEvents SSTab_Linking As CodeBase.RENVEVIATabPage
 	Public WithEvents TVW_CostDBs As System.Windows.Forms.TreeView
 	Public WithEvents LBL_CostDB As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_CostDatabases As CodeBase.WeltaRenPage
+	Public WithEvents SSTab_CostDatabases As CodeBase.RENVEVIATabPage
 	Public WithEvents SSTab As CodeBase.RENVEVIATabControl
 	Friend WithEvents LST_Summary As CodeBase.AFTListBox
 	'NOTE: The following procedure is required by the Windows Form Designer
@@ -59,15 +59,15 @@ Partial Class OptSummaryForm
 		Me.BTN_Close = New System.Windows.Forms.Button()
 		Me.BTN_Help = New System.Windows.Forms.Button()
 		Me.SSTab = New CodeBase.RENVEVIATabControl()
-		Me.SSTab_ConstraintSets = New CodeBase.WeltaRenPage()
+		Me.SSTab_ConstraintSets = New CodeBase.RENVEVIATabPage()
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
 		Me.TVW_Constraints = New System.Windows.Forms.TreeView()
 		Me.LBL_Constraints = New System.Windows.Forms.Label()
-		Me.SSTab_RangeSets = New CodeBase.WeltaRenPage()
+		Me.SSTab_RangeSets = New CodeBase.RENVEVIATabPage()
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
 		Me.TVW_RangeSets = New System.Windows.Forms.TreeView()
 		Me.LBL_RangeSets = New System.Windows.Forms.Label()
-		Me.SSTab_Linking = New CodeBase.WeltaRenPage()
+		Me.SSTab_Linking = New CodeBase.RENVEVIATabPage()
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
 		Me.TVW_Links = New System.Windows.Forms.TreeView()
 		Me.LBL_LinkHeader = New System.Windows.Forms.Label()
@@ -77,7 +77,7 @@ Partial Class OptSummaryForm
 		Me.LBL_NumberUnoptimizedPipesHdr = New System.Windows.Forms.Label()
 		Me.LBL_NumberUnoptimizedPipes = New System.Windows.Forms.Label()
 		Me.LBL_DVHeader = New System.Windows.Forms.Label()
-		Me.SSTab_CostDatabases = New CodeBase.WeltaRenPage()
+		Me.SSTab_CostDatabases = New CodeBase.RENVEVIATabPage()
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
 		Me.TVW_CostDBs = New System.Windows.Forms.TreeView()
 		Me.LBL_CostDB = New System.Windows.Forms.Label()

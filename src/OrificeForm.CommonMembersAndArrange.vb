@@ -144,7 +144,7 @@ Partial Friend Class OrificeForm
 			Return LBL_InitialTemperature
 		End Get
 	End Property
-	Public ReadOnly Property cTab_Specs As WeltaRenPage Implements iCommonJunctionForm.cTab_Specs
+	Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
 		Get
 			Return TAB_Notes
 		End Get

@@ -33,7 +33,7 @@ Partial Friend Class OrificeForm
     Public WithEvents Panel2 As System.Windows.Forms.Panel
     Public WithEvents GRA_Curve As CodeBase.RENVEVIAGraph
     Public WithEvents Panel3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
+    Public WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
     Private WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
@@ -71,7 +71,7 @@ Partial Friend Class OrificeForm
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
         Me.TAB_Specs = New CodeBase.RENVEVIATabControl()
-        Me.TAB_LossModel = New CodeBase.WeltaRenPage()
+        Me.TAB_LossModel = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox()
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox()
@@ -106,7 +106,7 @@ Partial Friend Class OrificeForm
         Me.OPT_Loss_Cd = New System.Windows.Forms.RadioButton()
         Me.TXT_Loss = New System.Windows.Forms.TextBox()
         Me.TAB_Curve = New CodeBase.RENVEVIATabControl()
-        Me.TAB_Curve_LossMultipliers = New CodeBase.WeltaRenPage()
+        Me.TAB_Curve_LossMultipliers = New CodeBase.RENVEVIATabPage()
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.BTN_EditLossGrid = New AFTButtonSplit()
@@ -123,13 +123,13 @@ Partial Friend Class OrificeForm
         Me.CMB_MultiplierDiameterUnits = New CodeBase.AFTComboBox()
         Me.TXT_Check = New System.Windows.Forms.TextBox()
         Me.BTN_GetNominalID = New System.Windows.Forms.Button()
-        Me.TAB_Curve_Graph = New CodeBase.WeltaRenPage()
+        Me.TAB_Curve_Graph = New CodeBase.RENVEVIATabPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.GRA_Curve = New RENVEVIAGraph()
         Me.LBL_MaxAxis = New System.Windows.Forms.Label()
         Me.TXT_MaxAxisValue = New System.Windows.Forms.TextBox()
         Me.BTN_UpdateGraph = New System.Windows.Forms.Button()
-        Me.TAB_Curve_ParametersAndConstants = New CodeBase.WeltaRenPage()
+        Me.TAB_Curve_ParametersAndConstants = New CodeBase.RENVEVIATabPage()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.IMG_Equation = New System.Windows.Forms.PictureBox()
         Me.GRD_Constants = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
@@ -143,7 +143,7 @@ Partial Friend Class OrificeForm
         Me.LBL_BackPressure = New System.Windows.Forms.Label()
         Me.LBL_BackTemperature = New System.Windows.Forms.Label()
         Me.OPT_BackPressureType_Head = New System.Windows.Forms.RadioButton()
-        Me.TAB_Optional = New CodeBase.WeltaRenPage()
+        Me.TAB_Optional = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel()
         Me.FRM_Display = New System.Windows.Forms.GroupBox()
         Me.CHK_DisplayName = New System.Windows.Forms.CheckBox()
@@ -166,7 +166,7 @@ Partial Friend Class OrificeForm
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
-        Me.TAB_DesignAlerts = New CodeBase.WeltaRenPage()
+        Me.TAB_DesignAlerts = New CodeBase.RENVEVIATabPage()
         Me._FRM_DesignAlerts = New System.Windows.Forms.Panel()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.BTN_DAInvert = New System.Windows.Forms.Button()
@@ -174,7 +174,7 @@ Partial Friend Class OrificeForm
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
         Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox()
-        Me.TAB_Sizing = New CodeBase.WeltaRenPage()
+        Me.TAB_Sizing = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
         Me.BTN_Constraints = New System.Windows.Forms.Button()
         Me.BTN_SizingSummary = New System.Windows.Forms.Button()
@@ -190,11 +190,11 @@ Partial Friend Class OrificeForm
         Me.OPT_IncludeCost_DoNotInclude = New System.Windows.Forms.RadioButton()
         Me.LBL_Constraints = New System.Windows.Forms.Label()
         Me.LBL_CostDBDesc = New System.Windows.Forms.Label()
-        Me.TAB_Notes = New CodeBase.WeltaRenPage()
+        Me.TAB_Notes = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel()
         Me.BTN_ClearText = New System.Windows.Forms.Button()
         Me.TXT_Notes = New System.Windows.Forms.TextBox()
-        Me.TAB_Status = New CodeBase.WeltaRenPage()
+        Me.TAB_Status = New CodeBase.RENVEVIATabPage()
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
         Me.LST_Undefined = New CodeBase.AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()

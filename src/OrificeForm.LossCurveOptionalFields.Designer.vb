@@ -6,14 +6,14 @@ Partial Class OrificeForm
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_LossMultipliers As WeltaRenPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
-    Public WithEvents TAB_Curve_Graph As WeltaRenPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
     Public WithEvents CMB_BackPressureUnits As AFTComboBox
@@ -26,7 +26,7 @@ Partial Class OrificeForm
     Public WithEvents FRM_ExitOrifice As System.Windows.Forms.GroupBox
     Public WithEvents LBL_Loss As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As WeltaRenPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
@@ -49,7 +49,7 @@ Partial Class OrificeForm
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents BTN_Constraints As System.Windows.Forms.Button
     Public WithEvents BTN_SizingSummary As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button

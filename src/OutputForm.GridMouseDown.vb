@@ -448,9 +448,9 @@ Partial Friend Class OutputForm
                                         CreateRightClickMenu("Copy", "J", Grid, e.Location)
                                 End Select
 
-                                ' DirectCast throws if the grid's parent is not an WeltaRenPage.
+                                ' DirectCast throws if the grid's parent is not an RENVEVIATabPage.
                                 ' Every grid on P3 must sit directly on one.
-                                If DirectCast(.Parent, WeltaRenPage).Text.Contains("Multiple Losses") Then
+                                If DirectCast(.Parent, RENVEVIATabPage).Text.Contains("Multiple Losses") Then
                                     'hide diagram menu items - no summary report error message
                                     mQuickGraph.Visible = False
                                     mChangeUnits.Visible = False
@@ -633,7 +633,7 @@ Partial Friend Class OutputForm
     End Sub
     Private Sub GRD_PipeOutput_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeOutput.MouseDown
         Dim JunctionNumber As Integer
-        Dim Tab As WeltaRenPage
+        Dim Tab As RENVEVIATabPage
         Dim GraphLocation As Point
         Global_MouseDown(Sender, e)
 

@@ -25,7 +25,7 @@ Partial Class OutputForm
         Me.s1 = New System.Windows.Forms.Splitter()
         Me.P1 = New CodeBase.AFTPanelXpand()
         Me.TAB_GeneralOutput = New CodeBase.RENVEVIATabControl()
-        Me.TAB_Warnings = New CodeBase.WeltaRenPage()
+        Me.TAB_Warnings = New CodeBase.RENVEVIATabPage()
         Me.LST_GeneralWarnings = New System.Windows.Forms.ListBox()
         Me.LBL_Directions = New System.Windows.Forms.Label()
         Me.LST_GeneralOutput = New System.Windows.Forms.ListBox()

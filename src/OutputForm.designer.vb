@@ -36,12 +36,12 @@ Partial Class OutputForm
     Public WithEvents LST_GeneralWarnings As System.Windows.Forms.ListBox
     Public WithEvents LST_GeneralOutput As System.Windows.Forms.ListBox
     Friend WithEvents TAB_GeneralOutput As RENVEVIATabControl
-    Friend WithEvents TAB_Warnings As WeltaRenPage
-    Friend WithEvents TAB_General As WeltaRenPage
+    Friend WithEvents TAB_Warnings As RENVEVIATabPage
+    Friend WithEvents TAB_General As RENVEVIATabPage
     Friend WithEvents TAB_PipeOutput As RENVEVIATabControl
-    Friend WithEvents TAB_Pipes As WeltaRenPage
+    Friend WithEvents TAB_Pipes As RENVEVIATabPage
     Friend WithEvents TAB_JunctionOutput As RENVEVIATabControl
-    Friend WithEvents TAB_All_Junctions As WeltaRenPage
+    Friend WithEvents TAB_All_Junctions As RENVEVIATabPage
     Friend WithEvents lbltop As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents pnlTabs As AFTPanel

@@ -24,7 +24,7 @@ Partial Friend Class OutputPreferenceForm
         Me.BTN_SetGridHeaderColor = New System.Windows.Forms.Button
         Me.BTN_DesignAlertSetColor = New System.Windows.Forms.Button
         Me.TAB_Output = New CodeBase.RENVEVIATabControl
-        Me.TAB_DisplayParameters = New CodeBase.WeltaRenPage
+        Me.TAB_DisplayParameters = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.FRM_Parameters = New System.Windows.Forms.Panel
         Me.txtFilter = New System.Windows.Forms.TextBox
@@ -40,12 +40,12 @@ Partial Friend Class OutputPreferenceForm
         Me.CHK_OutputFilter_Average = New System.Windows.Forms.CheckBox
         Me.CHK_OutputFilter_Other = New System.Windows.Forms.CheckBox
         Me.TAB_OutputTypeParameters = New CodeBase.RENVEVIATabControl
-        Me.TAB_OutputTypeParameters_Alphabetical = New CodeBase.WeltaRenPage
+        Me.TAB_OutputTypeParameters_Alphabetical = New CodeBase.RENVEVIATabPage
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.LST_OutputTypeParameters = New CodeBase.AFTListBox
         Me.PNL_NumFiltered = New CodeBase.AFTPanel
         Me.LBL_NumFiltered = New System.Windows.Forms.Label
-        Me.TAB_OutputTypeParameters_Categorized = New CodeBase.WeltaRenPage
+        Me.TAB_OutputTypeParameters_Categorized = New CodeBase.RENVEVIATabPage
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.TVW_OutputTypeParameters = New System.Windows.Forms.TreeView
         Me.PNL_TreeNumFiltered = New CodeBase.AFTPanel
@@ -58,7 +58,7 @@ Partial Friend Class OutputPreferenceForm
         Me.LVW_OutParamDescription = New System.Windows.Forms.ListView
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
-        Me.TAB_General = New CodeBase.WeltaRenPage
+        Me.TAB_General = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.CHK_ShowSizingParams = New System.Windows.Forms.CheckBox
         Me.CHK_ShowSolutionBal = New System.Windows.Forms.CheckBox
@@ -67,7 +67,7 @@ Partial Friend Class OutputPreferenceForm
         Me.LBL_Title = New System.Windows.Forms.Label
         Me.LBL_Documentation = New System.Windows.Forms.Label
         Me.LBL_GeneralOutput = New System.Windows.Forms.Label
-        Me.TAB_FormatAndAction = New CodeBase.WeltaRenPage
+        Me.TAB_FormatAndAction = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.FRM_ShowResultsDiagram = New System.Windows.Forms.GroupBox
         Me.CHK_ShowResultsDiagram = New System.Windows.Forms.CheckBox
@@ -115,7 +115,7 @@ Partial Friend Class OutputPreferenceForm
         Me.LBL_Limit = New System.Windows.Forms.Label
         Me.FRM_TimeFormat = New System.Windows.Forms.GroupBox
         Me.CMB_TimeFormat = New CodeBase.AFTComboBox
-        Me.TAB_ShowPipeJcts = New CodeBase.WeltaRenPage
+        Me.TAB_ShowPipeJcts = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
         Me.FRA_ShowPipes = New System.Windows.Forms.GroupBox
         Me.BTN_SelectPipes_All = New System.Windows.Forms.Button
@@ -129,7 +129,7 @@ Partial Friend Class OutputPreferenceForm
         Me.BTN_SelectJcts_Invert = New System.Windows.Forms.Button
         Me.LST_ShowJcts = New CodeBase.AFTCheckedListBox
         Me.LBL_JctCount = New System.Windows.Forms.Label
-        Me.TAB_JctDeltas = New CodeBase.WeltaRenPage
+        Me.TAB_JctDeltas = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
         Me.BTN_ClearAllDeltas = New System.Windows.Forms.Button
         Me.LST_Deltas = New CodeBase.AFTListBox
@@ -149,7 +149,7 @@ Partial Friend Class OutputPreferenceForm
         Me.LBL_Reorder_JctDeltas = New System.Windows.Forms.Label
         Me.LBL_Units = New System.Windows.Forms.Label
         Me.LBL_Parameter = New System.Windows.Forms.Label
-        Me.TAB_MultiScenario = New CodeBase.WeltaRenPage
+        Me.TAB_MultiScenario = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel
         Me.BTN_ClearColors = New System.Windows.Forms.Button
         Me.BTN_ChangeColor = New System.Windows.Forms.Button

@@ -12,7 +12,7 @@ Partial Class OutputPreferenceForm
     Public WithEvents LBL_ScenarioColor As System.Windows.Forms.Label
     Public WithEvents LBL_InOutDescription As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_MultiScenario As CodeBase.WeltaRenPage
+    Public WithEvents TAB_MultiScenario As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Output As CodeBase.RENVEVIATabControl
     Public WithEvents CHK_DB As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SaveControlFormat As System.Windows.Forms.Button

@@ -58,22 +58,22 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents CHK_OutputFilter_Average As System.Windows.Forms.CheckBox
     Public WithEvents CHK_OutputFilter_Other As System.Windows.Forms.CheckBox
     Public WithEvents LST_OutputTypeParameters As CodeBase.AFTListBox
-    Public WithEvents TAB_OutputTypeParameters_Alphabetical As CodeBase.WeltaRenPage
-    Public WithEvents TAB_OutputTypeParameters_Categorized As CodeBase.WeltaRenPage
+    Public WithEvents TAB_OutputTypeParameters_Alphabetical As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_OutputTypeParameters_Categorized As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_OutputTypeParameters As CodeBase.RENVEVIATabControl
     Public WithEvents GRD_OutputTypeParamsShown As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_Reorder_DisplayParameters As System.Windows.Forms.Label
     Public WithEvents LBL_AllOutputTypeParameters As System.Windows.Forms.Label
     Public WithEvents LBL_OutputTypeParamsShown As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_DisplayParameters As CodeBase.WeltaRenPage
+    Public WithEvents TAB_DisplayParameters As CodeBase.RENVEVIATabPage
     Public WithEvents TXT_Title As System.Windows.Forms.TextBox
     Public WithEvents TXT_ReferenceInfo As System.Windows.Forms.TextBox
     Public WithEvents LBL_Title As System.Windows.Forms.Label
     Public WithEvents LBL_Documentation As System.Windows.Forms.Label
     Public WithEvents LBL_GeneralOutput As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_General As CodeBase.WeltaRenPage
+    Public WithEvents TAB_General As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_LimitMessages As System.Windows.Forms.CheckBox
     Public WithEvents CMB_MaxMessages As CodeBase.AFTComboBox
     Public WithEvents LBL_MaxMessage As System.Windows.Forms.Label

@@ -9,7 +9,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents CMB_TimeFormat As AFTComboBox
     Public WithEvents FRM_TimeFormat As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FormatAndAction As WeltaRenPage
+    Public WithEvents TAB_FormatAndAction As RENVEVIATabPage
     Public WithEvents BTN_SelectSpecialPipes As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
@@ -31,7 +31,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents LBL_JctCount As System.Windows.Forms.Label
     Public WithEvents FRA_ShowJcts As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_ShowPipeJcts As WeltaRenPage
+    Public WithEvents TAB_ShowPipeJcts As RENVEVIATabPage
     Public WithEvents BTN_ClearAllDeltas As System.Windows.Forms.Button
     Public WithEvents LST_Deltas As AFTListBox
     Public WithEvents VSC_DeltaList As System.Windows.Forms.VScrollBar
@@ -51,7 +51,7 @@ Partial Friend Class OutputPreferenceForm
     Public WithEvents LBL_Units As Label
     Public WithEvents LBL_Parameter As Label
     Public WithEvents _FRM_TabFolder_4 As Panel
-    Public WithEvents TAB_JctDeltas As WeltaRenPage
+    Public WithEvents TAB_JctDeltas As RENVEVIATabPage
     Public WithEvents BTN_ChangeColor As Button
     Public WithEvents OPT_DisplayType_SelectedScenarios As RadioButton
     Public WithEvents OPT_DisplayType_CurrentScenario As RadioButton

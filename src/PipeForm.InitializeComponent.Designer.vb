@@ -11,7 +11,7 @@ Partial Class PipeForm
 		Me.BTN_SameAsPrev = New System.Windows.Forms.Button
 		Me.BTN_SetColors = New System.Windows.Forms.Button
 		Me.TAB_Specs = New CodeBase.RENVEVIATabControl
-		Me.TAB_PipeModel = New CodeBase.WeltaRenPage
+		Me.TAB_PipeModel = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.FRM_Wavespeed = New System.Windows.Forms.GroupBox
 		Me.TXT_RockSoilModRigidity = New System.Windows.Forms.TextBox
@@ -67,7 +67,7 @@ Partial Class PipeForm
 		Me.FRM_Length = New System.Windows.Forms.GroupBox
 		Me.TXT_Length = New System.Windows.Forms.TextBox
 		Me.CMB_Length = New CodeBase.AFTComboBox
-		Me.TAB_FittingsAndLosses = New CodeBase.WeltaRenPage
+		Me.TAB_FittingsAndLosses = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.LBL_TotalKTitle = New System.Windows.Forms.Label
 		Me.BTN_ClearAllEquivLength = New System.Windows.Forms.Button
@@ -95,7 +95,7 @@ Partial Class PipeForm
 		Me.LBL_Abbreviations_Dia_PctOpen = New System.Windows.Forms.Label
 		Me.LBL_Abbreviations = New System.Windows.Forms.Label
 		Me.LBL_EquivLength_Units = New System.Windows.Forms.Label
-		Me.TAB_HeatTransfer = New CodeBase.WeltaRenPage
+		Me.TAB_HeatTransfer = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
 		Me.TXT_HTAreaRatio = New System.Windows.Forms.TextBox
 		Me.LBL_HTAreaRatio = New System.Windows.Forms.Label
@@ -139,14 +139,14 @@ Partial Class PipeForm
 		Me.LBL_HeatTransferModel = New System.Windows.Forms.Label
 		Me.LBL_Resistance = New System.Windows.Forms.Label
 		Me.LBL_NumInsulations = New System.Windows.Forms.Label
-		Me.TAB_FluidProperties = New CodeBase.WeltaRenPage
+		Me.TAB_FluidProperties = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
 		Me.BTN_InfoVolBalance = New System.Windows.Forms.Button
 		Me.LBL_FluidPropInfo = New System.Windows.Forms.Label
 		Me.TXT_ViscosityData = New System.Windows.Forms.TextBox
 		Me.BTN_FluidProperties = New System.Windows.Forms.Button
 		Me.GRD_Fluid = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-		Me.TAB_DesignAlerts = New CodeBase.WeltaRenPage
+		Me.TAB_DesignAlerts = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel
 		Me.Label3 = New System.Windows.Forms.Label
 		Me.BTN_DAInvert = New System.Windows.Forms.Button
@@ -154,7 +154,7 @@ Partial Class PipeForm
 		Me.BTN_DANone = New System.Windows.Forms.Button
 		Me.BTN_DAManager = New System.Windows.Forms.Button
 		Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox
-		Me.TAB_Optional = New CodeBase.WeltaRenPage
+		Me.TAB_Optional = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_5 = New System.Windows.Forms.Panel
 		Me.FRM_RefPressure = New System.Windows.Forms.GroupBox
 		Me.CMB_RefPressureUpDown = New CodeBase.AFTComboBox
@@ -232,7 +232,7 @@ Partial Class PipeForm
 		Me.OPT_UpstreamSpecialLoss_UseMomentumMix = New System.Windows.Forms.RadioButton
 		Me.LBL_AngleUpstream = New System.Windows.Forms.Label
 		Me.LBL_AngleDownstream = New System.Windows.Forms.Label
-		Me.TAB_Sizing = New CodeBase.WeltaRenPage
+		Me.TAB_Sizing = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_6 = New System.Windows.Forms.Panel
 		Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button
 		Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button
@@ -263,11 +263,11 @@ Partial Class PipeForm
 		Me.LBL_Constraints = New System.Windows.Forms.Label
 		Me.LBL_CostDBDesc = New System.Windows.Forms.Label
 		Me.LBL_SizeRange = New System.Windows.Forms.Label
-		Me.TAB_Notes = New CodeBase.WeltaRenPage
+		Me.TAB_Notes = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_7 = New System.Windows.Forms.Panel
 		Me.BTN_ClearText = New System.Windows.Forms.Button
 		Me.TXT_Notes = New System.Windows.Forms.TextBox
-		Me.TAB_Status = New CodeBase.WeltaRenPage
+		Me.TAB_Status = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_8 = New System.Windows.Forms.Panel
 		Me.LST_Undefined = New CodeBase.AFTListBox
 		Me.LBL_Undefined = New System.Windows.Forms.Label

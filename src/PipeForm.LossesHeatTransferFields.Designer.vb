@@ -1,7 +1,7 @@
 Partial Class PipeForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents TAB_PipeModel As WeltaRenPage
+    Public WithEvents TAB_PipeModel As RENVEVIATabPage
     Public WithEvents TXT_TotalLosses As System.Windows.Forms.TextBox
     Public WithEvents BTN_Losses As System.Windows.Forms.Button
     Public WithEvents LST_Summary As AFTListBox
@@ -17,7 +17,7 @@ Partial Class PipeForm
     Public WithEvents LBL_Abbreviations_C_I_M As System.Windows.Forms.Label
     Public WithEvents LBL_Abbreviations_Crane_Idelchik_Miller As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FittingsAndLosses As WeltaRenPage
+    Public WithEvents TAB_FittingsAndLosses As RENVEVIATabPage
     Public WithEvents CMB_InsulationType As AFTComboBox
     Public WithEvents CMB_InsulationDataName As AFTComboBox
     Public WithEvents CMB_InsulationDataSource As AFTComboBox
@@ -43,14 +43,14 @@ Partial Class PipeForm
     Public WithEvents TXT_HTAreaRatio As System.Windows.Forms.TextBox
     Public WithEvents LBL_HTAreaRatio As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_HeatTransfer As WeltaRenPage
+    Public WithEvents TAB_HeatTransfer As RENVEVIATabPage
     Public WithEvents TXT_ViscosityData As System.Windows.Forms.TextBox
     Public WithEvents BTN_FluidProperties As System.Windows.Forms.Button
     Public WithEvents GRD_Fluid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FluidProperties As WeltaRenPage
+    Public WithEvents TAB_FluidProperties As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_DesignAlerts As WeltaRenPage
+    Public WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents CHK_PartiallyFull As System.Windows.Forms.CheckBox
     Public WithEvents TXT_PartiallyFull As System.Windows.Forms.TextBox
     Public WithEvents LBL_PartiallyFullExplanation As System.Windows.Forms.Label

@@ -18,15 +18,15 @@ Partial Class PipeForm
     Public WithEvents LBL_Constraints As System.Windows.Forms.Label
     Public WithEvents LBL_SizeRange As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Sizing As CodeBase.RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Notes As CodeBase.RENVEVIATabPage
     Public WithEvents LST_Undefined As CodeBase.AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_8 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Status As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button

@@ -24,7 +24,7 @@ Partial Class PipeOptimizationForm
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PipeOptimizationForm))
         Me.SSTab = New RENVEVIATabControl()
-        Me.TAB_SizeRangeSets = New WeltaRenPage()
+        Me.TAB_SizeRangeSets = New RENVEVIATabPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.FRM_DiscreteDiameter = New System.Windows.Forms.GroupBox()
         Me.OPT_RangeSet_Continuous = New System.Windows.Forms.RadioButton()
@@ -39,7 +39,7 @@ Partial Class PipeOptimizationForm
         Me.BTN_EditRangeSet = New System.Windows.Forms.Button()
         Me.LST_PipeSizeRangeDataSets = New AFTListBox()
         Me.BTN_CreatePipeSizeRangeDataSet = New System.Windows.Forms.Button()
-        Me.TAB_ConstraintSets = New WeltaRenPage()
+        Me.TAB_ConstraintSets = New RENVEVIATabPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.OPT_ShowConstraintParams_Selected = New System.Windows.Forms.RadioButton()
         Me.LBL_ConstraintSets = New System.Windows.Forms.Label()
@@ -482,8 +482,8 @@ Partial Class PipeOptimizationForm
 
     End Sub
     Friend WithEvents SSTab As RENVEVIATabControl
-    Friend WithEvents TAB_SizeRangeSets As WeltaRenPage
-    Friend WithEvents TAB_ConstraintSets As WeltaRenPage
+    Friend WithEvents TAB_SizeRangeSets As RENVEVIATabPage
+    Friend WithEvents TAB_ConstraintSets As RENVEVIATabPage
     Friend WithEvents BTN_EditRangeSet As System.Windows.Forms.Button
     Friend WithEvents BTN_CreatePipeSizeRangeDataSet As System.Windows.Forms.Button
     Friend WithEvents LBL_SizeRanges As System.Windows.Forms.Label

@@ -39,9 +39,9 @@ Partial Friend Class PressureJctForm
     End Get
   End Property
 
-  Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage Implements iCommonJunctionTransientForm.cTAB_FailureTransientData_ClosingTransient
+  Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements iCommonJunctionTransientForm.cTAB_FailureTransientData_ClosingTransient
     Get
-      cTAB_FailureTransientData_ClosingTransient = New WeltaRenPage
+      cTAB_FailureTransientData_ClosingTransient = New RENVEVIATabPage
     End Get
   End Property
 
@@ -69,9 +69,9 @@ Partial Friend Class PressureJctForm
     End Get
   End Property
 
-  Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As WeltaRenPage Implements iCommonJunctionTransientForm.cTAB_FailureTransientData_OpeningTransient
+  Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements iCommonJunctionTransientForm.cTAB_FailureTransientData_OpeningTransient
     Get
-      cTAB_FailureTransientData_OpeningTransient = New WeltaRenPage
+      cTAB_FailureTransientData_OpeningTransient = New RENVEVIATabPage
     End Get
   End Property
 

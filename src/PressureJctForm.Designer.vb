@@ -24,12 +24,12 @@ Partial Class PressureJctForm
 	Public WithEvents LBL_Fluid As Label
     Public WithEvents FRM_Pressure As GroupBox
     Public WithEvents _FRM_TabFolder_0 As Panel
-    Public WithEvents TAB_PressureModel As WeltaRenPage
+    Public WithEvents TAB_PressureModel As RENVEVIATabPage
     Public WithEvents CMB_ElevDeltaUnits As CodeBase.AFTComboBox
 	Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 	Public WithEvents _FRM_TabFolder_1 As Panel
-	Public WithEvents TAB_LossCoefficients As WeltaRenPage
+	Public WithEvents TAB_LossCoefficients As RENVEVIATabPage
     Public WithEvents CHK_Periodic As System.Windows.Forms.CheckBox
     Public WithEvents CHK_ChoppedSine As System.Windows.Forms.CheckBox
     Public WithEvents TXT_Frequency As System.Windows.Forms.TextBox
@@ -61,7 +61,7 @@ Partial Class PressureJctForm
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As CodeBase.RENVEVIATabPage
     Public WithEvents CMB_EventOperator_SecondEvent As CodeBase.AFTComboBox
     Public WithEvents CMB_EventSecondObject_SecondEvent As CodeBase.AFTComboBox
 

@@ -191,7 +191,7 @@ Partial Class PressureJctForm
     ''' <summary>
     ''' gets the notes tab page
     ''' </summary>
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             ' The interface member for the specs tab is answered with the notes tab, so shared
             ' code that targets the specs tab acts on the notes page of this form.
@@ -437,7 +437,7 @@ Partial Class PressureJctForm
     ''' The first and second event regions expose matching control sets, one member per suffix; the
     ''' transient interface requires each member for both events.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -516,7 +516,7 @@ Partial Class PressureJctForm
 #End Region
 
 #Region "Second Transient Event Tab"
-    Public ReadOnly Property cTAB_Event_SecondEvent As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -612,7 +612,7 @@ Partial Class PressureJctForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_TransientData_FirstTransient
         End Get
@@ -656,7 +656,7 @@ Partial Class PressureJctForm
     ''' Unlike the first transient region, no show-graph button or repeat checkbox is exposed here
     ''' for the second transient.
     ''' </summary>
-    Public ReadOnly Property cTAB_TransientData_SecondTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_TransientData_SecondTransient
         End Get

@@ -158,7 +158,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             ' cTab_Specs returns TAB_Notes, not a tab of its own. Shared code that selects, shows
             ' or hides the specs tab through this interface acts on the notes tab of this dialog.
@@ -445,7 +445,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -535,7 +535,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -637,7 +637,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_TransientData_FirstTransient
         End Get
@@ -675,7 +675,7 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_TransientData_SecondTransient
         End Get
@@ -728,11 +728,11 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
-            ' A new WeltaRenPage on each read, not one of this dialog's tabs. Adding, removing or
+            ' A new RENVEVIATabPage on each read, not one of this dialog's tabs. Adding, removing or
             ' selecting it does not change the dialog's tab set.
-            Return New WeltaRenPage()
+            Return New RENVEVIATabPage()
         End Get
     End Property
 
@@ -766,11 +766,11 @@ Partial Class PumpForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
-            ' A new WeltaRenPage on each read, not one of this dialog's tabs. Same behaviour as the
+            ' A new RENVEVIATabPage on each read, not one of this dialog's tabs. Same behaviour as the
             ' closing-transient tab.
-            Return New WeltaRenPage()
+            Return New RENVEVIATabPage()
         End Get
     End Property
 End Class

@@ -8,18 +8,18 @@ Partial Class PumpForm
     Public WithEvents FRM_Type As System.Windows.Forms.GroupBox
     Public WithEvents BTN_UpdateGraph_Pump As System.Windows.Forms.Button
     Public WithEvents TXT_MaxAxisValue_Pump As System.Windows.Forms.TextBox
-    Public WithEvents TAB_Curve_PumpGraph As WeltaRenPage
+    Public WithEvents TAB_Curve_PumpGraph As RENVEVIATabPage
     Public WithEvents TXT_MaxAxisValue_NPSHR As System.Windows.Forms.TextBox
     Public WithEvents BTN_UpdateGraph_NPSHR As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_NPSHRGraph As WeltaRenPage
+    Public WithEvents TAB_Curve_NPSHRGraph As RENVEVIATabPage
     Public WithEvents TXT_MaxAxisValue_Efficiency As System.Windows.Forms.TextBox
     Public WithEvents BTN_UpdateGraph_Efficiency As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_EfficiencyGraph As WeltaRenPage
+    Public WithEvents TAB_Curve_EfficiencyGraph As RENVEVIATabPage
     Public WithEvents LBL_AffinityExponent As System.Windows.Forms.Label
     Public WithEvents LBL_EndofCurve As System.Windows.Forms.Label
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents TXT_ImpellerTrim As System.Windows.Forms.TextBox
     Public WithEvents OPT_ImpellerRatio_RatioAsPercent As System.Windows.Forms.RadioButton
@@ -57,7 +57,7 @@ Partial Class PumpForm
     Public WithEvents LBL_AssignedFlowPressure As System.Windows.Forms.Label
     Public WithEvents FRM_AssignedFlowPressure As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_PumpModel As WeltaRenPage
+    Public WithEvents TAB_PumpModel As RENVEVIATabPage
     Public WithEvents OPT_Speed_Variable As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Speed_Fixed As System.Windows.Forms.RadioButton
     Public WithEvents CMB_ControlFlowTypeSlurry As AFTComboBox

@@ -31,7 +31,7 @@ Partial Friend Class PumpForm
     Public WithEvents TXT_SubmergedTemperature As System.Windows.Forms.TextBox
     Public WithEvents CMB_SubmergedTemperatureUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_SubmergedTemperature As System.Windows.Forms.Label
-    Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button

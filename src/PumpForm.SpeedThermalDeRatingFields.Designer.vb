@@ -24,7 +24,7 @@ Partial Class PumpForm
     Public WithEvents FRM_Speed As System.Windows.Forms.GroupBox
     Public WithEvents LBL_Speed As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_VariableSpeed As WeltaRenPage
+    Public WithEvents TAB_VariableSpeed As RENVEVIATabPage
     Public WithEvents TXT_ThermalPercentage As System.Windows.Forms.TextBox
     Public WithEvents OPT_HeatAddedType_PercentOfInefficiency As System.Windows.Forms.RadioButton
     Public WithEvents OPT_HeatAddedType_PercentOfIdeal As System.Windows.Forms.RadioButton
@@ -32,7 +32,7 @@ Partial Class PumpForm
     Public WithEvents CMB_ThermalPercentageUnits As AFTComboBox
     Public WithEvents FRM_Thermal As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Thermal As WeltaRenPage
+    Public WithEvents TAB_Thermal As RENVEVIATabPage
     Public WithEvents OPT_EffDerating_EffSameAsHead As System.Windows.Forms.RadioButton
     Public WithEvents TXT_EffDerating As System.Windows.Forms.TextBox
     Public WithEvents OPT_EffDerating_UserSpecified As System.Windows.Forms.RadioButton
@@ -50,7 +50,7 @@ Partial Class PumpForm
     Public WithEvents LBL_DeratePercentFines As System.Windows.Forms.Label
     Public WithEvents FRM_DeratingData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_DeRating As WeltaRenPage
+    Public WithEvents TAB_DeRating As RENVEVIATabPage
     Public WithEvents CMB_TorqueUnits As AFTComboBox
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton

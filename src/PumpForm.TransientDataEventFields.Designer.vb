@@ -3,12 +3,12 @@ Partial Class PumpForm
 
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_FirstTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_FirstTransient As RENVEVIATabPage
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents LBL_TorqueUnits As System.Windows.Forms.Label
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
@@ -30,7 +30,7 @@ Partial Class PumpForm
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
     Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
@@ -45,7 +45,7 @@ Partial Class PumpForm
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
     Public WithEvents TXT_RatedSpeed As System.Windows.Forms.TextBox
     Public WithEvents TXT_Inertia As System.Windows.Forms.TextBox
     Public WithEvents CMB_InertiaUnits As AFTComboBox

@@ -8,7 +8,7 @@ Partial Class PumpForm
     Public WithEvents IMG_AngleTypeEnabled_TypeA As System.Windows.Forms.PictureBox
     Public WithEvents IMG_AngleTypeEnabled_TypeB As System.Windows.Forms.PictureBox
     Public WithEvents FRM_EventTab_InertialData As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_InertialData As WeltaRenPage
+    Public WithEvents TAB_Event_InertialData As RENVEVIATabPage
     Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
@@ -17,7 +17,7 @@ Partial Class PumpForm
     Public WithEvents CMB_TransientModel As AFTComboBox
     Public WithEvents LBL_TransientModel As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As WeltaRenPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
 
     Public WithEvents CMB_NumPumps As AFTComboBox
     Public WithEvents OPT_MultiplePumps_OnePump As System.Windows.Forms.RadioButton

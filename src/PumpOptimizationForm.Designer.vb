@@ -24,7 +24,7 @@ Partial Class PumpOptimizationForm
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PumpOptimizationForm))
         Me.SSTab = New RENVEVIATabControl()
-        Me.TAB_PumpLists = New WeltaRenPage()
+        Me.TAB_PumpLists = New RENVEVIATabPage()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.LBL_PumpLists = New System.Windows.Forms.Label()
         Me.BTN_LoadPumpList = New System.Windows.Forms.Button()
@@ -41,7 +41,7 @@ Partial Class PumpOptimizationForm
         Me.BTN_CreatePumpList = New System.Windows.Forms.Button()
         Me.BTN_RenamePumpList = New System.Windows.Forms.Button()
         Me.BTN_DeletePumpList = New System.Windows.Forms.Button()
-        Me.TAB_ConstraintSets = New WeltaRenPage()
+        Me.TAB_ConstraintSets = New RENVEVIATabPage()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.OPT_ShowConstraintParams_Selected = New System.Windows.Forms.RadioButton()
         Me.LBL_ConstraintSets = New System.Windows.Forms.Label()
@@ -496,7 +496,7 @@ Partial Class PumpOptimizationForm
 
     End Sub
     Friend WithEvents SSTab As RENVEVIATabControl
-    Friend WithEvents TAB_PumpLists As WeltaRenPage
+    Friend WithEvents TAB_PumpLists As RENVEVIATabPage
     Friend WithEvents LBL_PumpLists As System.Windows.Forms.Label
     Friend WithEvents BTN_LoadPumpList As System.Windows.Forms.Button
     Friend WithEvents BTN_SavePumpListAll As System.Windows.Forms.Button
@@ -512,7 +512,7 @@ Partial Class PumpOptimizationForm
     Friend WithEvents LST_PumpListPumps As AFTListBox
     Friend WithEvents LST_AvailablePumps As AFTListBox
     Friend WithEvents LST_PumpLists As AFTListBox
-    Friend WithEvents TAB_ConstraintSets As WeltaRenPage
+    Friend WithEvents TAB_ConstraintSets As RENVEVIATabPage
     Public WithEvents OPT_ShowConstraintParams_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowConstraintParams_All As System.Windows.Forms.RadioButton
     Friend WithEvents BTN_EditConstraintSet As System.Windows.Forms.Button

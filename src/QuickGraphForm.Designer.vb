@@ -39,7 +39,7 @@ Partial Class QuickGraphForm
         Me.LBL_Text_6 = New System.Windows.Forms.Label()
         Me.LBL_Text_7 = New System.Windows.Forms.Label()
         Me.TabControl1 = New RENVEVIATabControl()
-        Me.TabPage1 = New WeltaRenPage()
+        Me.TabPage1 = New RENVEVIATabPage()
         CType(Me.GRA_Curve, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TabControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabControl1.SuspendLayout()
@@ -262,5 +262,5 @@ Partial Class QuickGraphForm
     Friend WithEvents LBL_Text_6 As System.Windows.Forms.Label
     Friend WithEvents LBL_Text_7 As System.Windows.Forms.Label
     Friend WithEvents TabControl1 As CodeBase.RENVEVIATabControl
-    Friend WithEvents TabPage1 As CodeBase.WeltaRenPage
+    Friend WithEvents TabPage1 As CodeBase.RENVEVIATabPage
 End Class

@@ -61,11 +61,11 @@ Public Class RENVEVIATabControl
       Me.SelectedTabPageIndex = value
     End Set
   End Property
-  Public Shadows Property SelectedTab As WeltaRenPage
+  Public Shadows Property SelectedTab As RENVEVIATabPage
     Get
       Return Me.SelectedTabPage
     End Get
-    Set(value As WeltaRenPage)
+    Set(value As RENVEVIATabPage)
       Me.SelectedTabPage = value
     End Set
   End Property
@@ -93,10 +93,10 @@ Public Class RENVEVIATabControl
 
   ''' <summary>
   ''' Searches the pages in order by Name, and the first match wins. Returns Nothing when no page
-  ''' matches. Every page must be an WeltaRenPage, or the loop cast fails.
+  ''' matches. Every page must be an RENVEVIATabPage, or the loop cast fails.
   ''' </summary>
-  Public Function TabPageFromKey(ByVal s As String) As WeltaRenPage
-    For Each Page As WeltaRenPage In Me.TabPages
+  Public Function TabPageFromKey(ByVal s As String) As RENVEVIATabPage
+    For Each Page As RENVEVIATabPage In Me.TabPages
       If Page.Name = s Then
         TabPageFromKey = Page
         Exit Function
@@ -114,14 +114,14 @@ Public Class WeltaRenPageCollection
   End Sub
 
   ''' <summary>
-  ''' Pages created through this collection are always WeltaRenPage, which the RENVEVIATabControl members rely on.
+  ''' Pages created through this collection are always RENVEVIATabPage, which the RENVEVIATabControl members rely on.
   ''' </summary>
   Protected Overrides Function CreatePage() As DevExpress.XtraTab.XtraTabPage
-    CreatePage = New WeltaRenPage
+    CreatePage = New RENVEVIATabPage
   End Function
 
 End Class
-Public Class WeltaRenPage
+Public Class RENVEVIATabPage
   Inherits DevExpress.XtraTab.XtraTabPage
 
   Public ReadOnly Property IsSelected As Boolean

@@ -10,7 +10,7 @@ Partial Friend Class ReliefValveForm
 	Implements iCommonJunctionForm, iSpecWinCurveData, iSpecWinOptimization
 
 	Private Sub CheckDesignAlertsOnTab()
-		Dim obj As WeltaRenPage
+		Dim obj As RENVEVIATabPage
 		obj = TAB_DesignAlerts
 		obj.Text = TAB_DesignAlerts.Text.Trim
 		' The tab shows image 3 while any design alert is checked and no image otherwise.

@@ -164,7 +164,7 @@ Partial Friend Class ReliefValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             ' The interface's specs tab maps to the notes page on this form.
             Return TAB_Notes

@@ -17,7 +17,7 @@ Partial Class ReliefValveForm
 	Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
 	Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Optional As WeltaRenPage
+	Public WithEvents TAB_Optional As RENVEVIATabPage
 	Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -33,14 +33,14 @@ Partial Class ReliefValveForm
 	Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
 	Public WithEvents LBL_Constraints As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Sizing As WeltaRenPage
+	Public WithEvents TAB_Sizing As RENVEVIATabPage
 	Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
 	Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Notes As WeltaRenPage
+	Public WithEvents TAB_Notes As RENVEVIATabPage
 	Public WithEvents LST_Undefined As AFTListBox
 	Public WithEvents LBL_Undefined As System.Windows.Forms.Label
 	Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-	Public WithEvents TAB_Status As WeltaRenPage
+	Public WithEvents TAB_Status As RENVEVIATabPage
 	Public WithEvents TAB_Specs As RENVEVIATabControl
 	Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 	Public WithEvents LBL_JctNumber As System.Windows.Forms.Label

@@ -10,7 +10,7 @@ Partial Class ReliefValveForm
     Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Friend WithEvents GRA_Curve As RENVEVIAGraph
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
-    Friend WithEvents TAB_LossModel As WeltaRenPage
+    Friend WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Constants As System.Windows.Forms.Button
     Public WithEvents OPT_Loss_KvVariable As System.Windows.Forms.RadioButton

@@ -18,7 +18,7 @@ Partial Friend Class ReliefValveForm
     Friend WithEvents FRM_ApplyLimits As System.Windows.Forms.GroupBox
     Friend WithEvents LBL_LossModelNote As System.Windows.Forms.Label
     Friend WithEvents LBL_TimeDataNote As System.Windows.Forms.Label
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Friend WithEvents FRM_RemoteSetPoints As System.Windows.Forms.GroupBox
     Friend WithEvents LBL_RemoteSetpoint_Low As System.Windows.Forms.Label
     Friend WithEvents LBL_RemoteSetpoint_High As System.Windows.Forms.Label

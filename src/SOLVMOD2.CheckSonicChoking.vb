@@ -200,7 +200,7 @@ Partial Module SOLVMOD2
                 Next RowNum
             End With
 
-            Dim tabPage As New WeltaRenPage
+            Dim tabPage As New RENVEVIATabPage
             With tabPage
                 .Name = "Sonic Choking"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Sonic Choking")

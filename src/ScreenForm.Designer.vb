@@ -45,12 +45,12 @@ Partial Class ScreenForm
   Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
   Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
   Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
-  Public WithEvents TAB_Curve_LossMultipliers As CodeBase.WeltaRenPage
+  Public WithEvents TAB_Curve_LossMultipliers As CodeBase.RENVEVIATabPage
   Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
   Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
   Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
-  Public WithEvents TAB_Curve_Graph As CodeBase.WeltaRenPage
+  Public WithEvents TAB_Curve_Graph As CodeBase.RENVEVIATabPage
   Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
   Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-  Public WithEvents TAB_Curve_ParametersAndConstants As CodeBase.WeltaRenPage
+  Public WithEvents TAB_Curve_ParametersAndConstants As CodeBase.RENVEVIATabPage
 End Class

@@ -139,7 +139,7 @@ Partial Friend Class ScreenForm
             cLBL_InitialTemperature = LBL_InitialTemperature
         End Get
     End Property
-    ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             ' The shared helpers get the Notes tab page through this member.
             cTab_Specs = TAB_Notes

@@ -76,7 +76,7 @@ Partial Friend Class ScreenForm
 	Friend WithEvents mCopy As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
 	Friend WithEvents GRA_Curve As CodeBase.RENVEVIAGraph
-	Friend WithEvents TAB_DesignAlerts As CodeBase.WeltaRenPage
+	Friend WithEvents TAB_DesignAlerts As CodeBase.RENVEVIATabPage
 	Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents Panel2 As System.Windows.Forms.Panel

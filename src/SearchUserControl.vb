@@ -233,12 +233,12 @@ Partial Friend Class SearchUserControl
             Case PrimaryWindowEnum.OUTPUT_WINDOW
                 Select Case obj
                     Case objtypesEnum.objtypePipe
-                        Dim tp As WeltaRenPage
+                        Dim tp As RENVEVIATabPage
                         For Each tp In FORMOutput.TAB_PipeOutput.TabPages
                             FindInGrid(tp, Tag)
                         Next
                     Case objtypesEnum.objtypeJct
-                        Dim tp As WeltaRenPage
+                        Dim tp As RENVEVIATabPage
                         For Each tp In FORMOutput.TAB_JunctionOutput.TabPages
                             FindInGrid(tp, Tag)
                         Next
@@ -246,12 +246,12 @@ Partial Friend Class SearchUserControl
             Case PrimaryWindowEnum.MODEL_DATA_WINDOW
                 Select Case obj
                     Case objtypesEnum.objtypePipe
-                        Dim tp As WeltaRenPage
+                        Dim tp As RENVEVIATabPage
                         For Each tp In FORMInput.TAB_MDPipes.TabPages
                             FindInGrid(tp, Tag)
                         Next
                     Case objtypesEnum.objtypeJct
-                        Dim tp As WeltaRenPage
+                        Dim tp As RENVEVIATabPage
                         For Each tp In FORMInput.TAB_MDJunctions.TabPages
                             FindInGrid(tp, Tag)
                         Next
@@ -265,7 +265,7 @@ Partial Friend Class SearchUserControl
     ''' prefix, then for the number followed by " - " (the rows of the ancestors display). Each grid
     ''' that matches is scrolled to that row and the whole row is selected.
     ''' </summary>
-    Sub FindInGrid(ByVal tab As WeltaRenPage, ByVal findInt As Integer)
+    Sub FindInGrid(ByVal tab As RENVEVIATabPage, ByVal findInt As Integer)
         For Each ctrl As Control In tab.Controls
             If TypeOf ctrl Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
                 Dim grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = ctrl

@@ -13,7 +13,7 @@ Partial Class SizingSummary
 		Me.BTN_Close = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.SSTab = New RENVEVIATabControl
-        Me.SSTAB_Diagram = New WeltaRenPage
+        Me.SSTAB_Diagram = New RENVEVIATabPage
         Me.pnlDiagram = New System.Windows.Forms.Panel
         Me.DiagramTree1 = New CodeBase.DiagramTreeView
         Me.IML_SSTab = New System.Windows.Forms.ImageList(Me.components)
@@ -25,7 +25,7 @@ Partial Class SizingSummary
         Me.Chk_CandidateSets = New System.Windows.Forms.CheckBox
         Me.chk_SizeCostAssign = New System.Windows.Forms.CheckBox
         Me.Label1 = New System.Windows.Forms.Label
-        Me.SSTab_Linking = New WeltaRenPage
+        Me.SSTab_Linking = New RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.TVW_Links = New System.Windows.Forms.TreeView
         Me.Panel1 = New System.Windows.Forms.Panel
@@ -36,15 +36,15 @@ Partial Class SizingSummary
         Me.LBL_NumberOfLinkedPipes = New System.Windows.Forms.Label
         Me.LBL_NumberOfLinkedPipesHdr = New System.Windows.Forms.Label
         Me.LBL_LinkHeader = New System.Windows.Forms.Label
-        Me.SSTab_RangeSets = New WeltaRenPage
+        Me.SSTab_RangeSets = New RENVEVIATabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.TVW_RangeSets = New System.Windows.Forms.TreeView
         Me.LBL_RangeSets = New System.Windows.Forms.Label
-        Me.SSTab_ConstraintSets = New WeltaRenPage
+        Me.SSTab_ConstraintSets = New RENVEVIATabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.TVW_Constraints = New System.Windows.Forms.TreeView
         Me.LBL_Constraints = New System.Windows.Forms.Label
-        Me.SSTab_CostDatabases = New WeltaRenPage
+        Me.SSTab_CostDatabases = New RENVEVIATabPage
         Me._FRM_TabFolder_3 = New System.Windows.Forms.Panel
         Me.TVW_CostDBs = New System.Windows.Forms.TreeView
         Me.LBL_CostDB = New System.Windows.Forms.Label

@@ -8,7 +8,7 @@ Partial Class SizingSummary
     Friend WithEvents mExpandAll As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mCollapseAll As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mExpandNodeChildrenSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SSTAB_Diagram As WeltaRenPage
+    Friend WithEvents SSTAB_Diagram As RENVEVIATabPage
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents pnlDiagram As System.Windows.Forms.Panel

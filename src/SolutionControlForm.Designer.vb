@@ -19,7 +19,7 @@ Partial Class SolutionControlForm
     Public WithEvents LBL_IsothermalTemperature As System.Windows.Forms.Label
     Public WithEvents LBL_SolutionExplanation As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_SolutionMethod As WeltaRenPage
+    Public WithEvents SSTab_SolutionMethod As RENVEVIATabPage
     Public WithEvents OPT_EnthalpyToleranceType_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Relative As System.Windows.Forms.TextBox

@@ -10,7 +10,7 @@ Partial Class SolutionControlForm
 	Public WithEvents Label3 As System.Windows.Forms.Label
 	Public WithEvents FRM_Pressure As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_Tolerance As WeltaRenPage
+	Public WithEvents SSTab_Tolerance As RENVEVIATabPage
 	Public WithEvents TXT_AutoDetect As System.Windows.Forms.TextBox
 	Public WithEvents TXT_MaxIterations As System.Windows.Forms.TextBox
 	Public WithEvents TXT_LocalIterations As System.Windows.Forms.TextBox
@@ -52,12 +52,12 @@ Partial Class SolutionControlForm
 	Public WithEvents CHK_NoFlowBalance As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_Disable As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_General As WeltaRenPage
+	Public WithEvents SSTab_General As RENVEVIATabPage
 	Public WithEvents TXT_SolverNonprogress As System.Windows.Forms.TextBox
 	Public WithEvents LBL_SolverNonprogress As System.Windows.Forms.Label
 	Public WithEvents FRM_SolverNonprogress As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-	Public WithEvents SSTab_OptimizationSpecific As WeltaRenPage
+	Public WithEvents SSTab_OptimizationSpecific As RENVEVIATabPage
 	Public WithEvents SSTab As RENVEVIATabControl
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button

@@ -53,7 +53,7 @@ Partial Friend Class SolutionControlForm
     Friend WithEvents mMaximumIterationData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mTemperatureLimitData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SSTab_SpecialControls As WeltaRenPage
+    Friend WithEvents SSTab_SpecialControls As RENVEVIATabPage
     Friend WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Friend WithEvents FRM_SlurryParams As System.Windows.Forms.GroupBox
     Friend WithEvents TXT_VsmMultiplier As System.Windows.Forms.TextBox

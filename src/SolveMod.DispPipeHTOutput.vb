@@ -27,7 +27,7 @@ Partial Module SolveMod
         Dim ShowResultsDiagramColumn As Integer
         Dim TempWidth1, TempWidth2 As Integer
         Dim TextFormat As String
-        Dim TabPage As WeltaRenPage
+        Dim TabPage As RENVEVIATabPage
         Dim TempValues() As Double
         Dim TempStrValues() As String
 
@@ -100,7 +100,7 @@ Partial Module SolveMod
 
         If SetupTables = True Then
 
-            TabPage = New WeltaRenPage()
+            TabPage = New RENVEVIATabPage()
             With TabPage
                 .Name = "Pipe_Heat_Transfer_Table"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Heat Transfer", "", "", "", "")

@@ -53,7 +53,7 @@ Partial Module SolveMod
         Dim MinAbsValue As Double
         Dim ScenarioColor As System.Drawing.Color
         Dim GridTab As RENVEVIATabControl
-        Dim GridTabPage As WeltaRenPage
+        Dim GridTabPage As RENVEVIATabPage
 
 
         If SetupOutput Then
@@ -153,7 +153,7 @@ Partial Module SolveMod
             If SetupOutput Then
                 GridTab = FORMOutput.TAB_PipeOutput
                 GridTab.Visible = False
-                GridTabPage = New WeltaRenPage
+                GridTabPage = New RENVEVIATabPage
                 GridTabPage.Name = "Pipe_Output_Table"
                 GridTabPage.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipes", "", "", "", "") 'Pipe Output
                 GridTabPage.Tag = ToSTR(0)
@@ -162,7 +162,7 @@ Partial Module SolveMod
                 GridTab.TabPages.Add(GridTabPage)
 
                 ' Create the Axial Points tab page
-                GridTabPage = New WeltaRenPage
+                GridTabPage = New RENVEVIATabPage
                 GridTabPage.Name = "Axial_Points_Table"
                 GridTabPage.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Axial Points", "", "", "", "") 'Axial Points
                 GridTabPage.Tag = ToSTR(-1)
@@ -396,7 +396,7 @@ ShowTransientResults:
         If IsAutomatedSizingUsedAny() Then
             If Optimization.PipeConstraints.NumConstraintSets > 0 Then
                 GridTab = FORMOutput.TAB_PipeOutput
-                GridTabPage = New WeltaRenPage
+                GridTabPage = New RENVEVIATabPage
                 GridTabPage.Name = "Pipe_Constraints"
                 GridTabPage.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupOPTIMIZATION, "Pipe Design Requirements", "", "", "", "")
                 GridTabPage.Tag = ToSTR(-3)
@@ -427,7 +427,7 @@ ShowTransientResults:
 
         If SetupOutput Then
         GridTab = FORMOutput.TAB_PipeOutput
-        GridTabPage = New WeltaRenPage
+        GridTabPage = New RENVEVIATabPage
         GridTabPage.Name = "Database_Sources"
         GridTabPage.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Database Sources", "", "", "", "")
         GridTabPage.Tag = ToSTR(-5)
@@ -717,7 +717,7 @@ ShowTransientResults:
                 ' The tab is added only during setup; later calls refill the grid in place.
                 If SetupOutput Then
                     GridTab = FORMOutput.TAB_PipeOutput
-                    GridTabPage = New WeltaRenPage
+                    GridTabPage = New RENVEVIATabPage
                     GridTabPage.Name = "Composition"
                     GridTabPage.Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Composition", "", "", "", "")
                     GridTabPage.Tag = ToSTR(-2)

@@ -73,7 +73,7 @@ Partial Module SolveMod
         FORMOutput.LST_EventMessagesByTime.Tag = CStr(1)
 
         With FORMOutput.TAB_GeneralOutput
-            Dim NewPage1 As New WeltaRenPage
+            Dim NewPage1 As New RENVEVIATabPage
             With NewPage1
                 .Name = "Event_Messages_By_Jct"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Event Messages By Jct", "", "", "", "")
@@ -83,7 +83,7 @@ Partial Module SolveMod
             End With
             FORMOutput.LST_EventMessagesByJct.Dock = DockStyle.Fill
             .TabPages.Add(NewPage1)
-            Dim NewPage2 As New WeltaRenPage
+            Dim NewPage2 As New RENVEVIATabPage
             With NewPage2
                 .Name = "Event_Messages_By_Time"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Event Messages By Time", "", "", "", "")

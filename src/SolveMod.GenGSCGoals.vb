@@ -16,7 +16,7 @@ Partial Module SolveMod
 	Private Sub DispGenGSCGoals(Optional ByRef SetupOutput As Boolean = True, Optional ByRef TimeStep As Integer = -1)
 
 		Dim GeneralTab As CodeBase.RENVEVIATabControl
-		Dim GSCTab As CodeBase.WeltaRenPage
+		Dim GSCTab As CodeBase.RENVEVIATabPage
 		Dim i, k As Integer
 		Dim UseAut, IsDiff As Boolean
 		Dim GoalsArray() As String
@@ -96,7 +96,7 @@ Partial Module SolveMod
             If SetupOutput Then
                 GeneralTab = FORMOutput.TAB_GeneralOutput
                 GeneralTab.Visible = False
-                GSCTab = New CodeBase.WeltaRenPage
+                GSCTab = New CodeBase.RENVEVIATabPage
                 With GSCTab
                     .Name = "GSC_Goals"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "GSC Goals")

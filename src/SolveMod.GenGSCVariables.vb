@@ -112,7 +112,7 @@ Partial Module SolveMod
 
             'Create GSC Tab 
 
-            Dim GSCTab As New WeltaRenPage
+            Dim GSCTab As New RENVEVIATabPage
 
             With GSCTab
                 .Name = "GSC_Variables"

@@ -40,7 +40,7 @@ Partial Module SolveMod
         Dim PreviousHeaderWidth As Integer
         Dim NewHeaderWidth As Integer
         Dim UnitIndex As Integer
-        Dim SummaryTab As WeltaRenPage
+        Dim SummaryTab As RENVEVIATabPage
 
         Dim MSOutputChk As Boolean
         Dim MSFlag As Boolean
@@ -119,7 +119,7 @@ Partial Module SolveMod
 
             If SetupOutput Then
                 With FORMOutput.TAB_GeneralOutput
-                    SummaryTab = New WeltaRenPage
+                    SummaryTab = New RENVEVIATabPage
                     With SummaryTab
                         .Name = "Heat_Exchanger_Summary"
                         .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupHEX_INFO, "Heat Exchanger Summary", "", "", "", "")

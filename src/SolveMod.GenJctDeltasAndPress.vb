@@ -33,9 +33,9 @@ Partial Module SolveMod
         If COMPDATA.OutputData.Digits > 5 Then COMPDATA.OutputData.Digits = 5
 
         NA = COMMON.GetSpecialOutputTextNA()
-        Dim Page As WeltaRenPage
+        Dim Page As RENVEVIATabPage
         With FORMOutput.TAB_GeneralOutput
-            Page = New WeltaRenPage
+            Page = New RENVEVIATabPage
             With Page
                 .Name = "Junction_Deltas"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_STATUS, "Junction Deltas")
@@ -276,7 +276,7 @@ Partial Module SolveMod
     Private Sub DispGenPFAData(Optional ByRef SetupOutput As Boolean = True, Optional ByRef TimeStep As Integer = -1)
 
         Dim st As String
-        Dim Page As WeltaRenPage
+        Dim Page As RENVEVIATabPage
 
         FORMMDI.displayStatus("Preparing Output -- PFA Results")
         ' Lets the status text repaint before the output is built.
@@ -284,7 +284,7 @@ Partial Module SolveMod
 
         If SetupOutput Then
             With FORMOutput.TAB_GeneralOutput
-                Page = New WeltaRenPage
+                Page = New RENVEVIATabPage
                 With Page
                     .Name = "Pulsation_Summary"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pulsation Summary")

@@ -36,7 +36,7 @@ Partial Module SolveMod
 		Dim varValues() As Double
 		Dim MaxVal, MinVal As Double
 		Dim tc As RENVEVIATabControl
-		Dim tt As WeltaRenPage
+		Dim tt As RENVEVIATabPage
 		Dim dummytext(), PName(), dummyobjname() As String
 		Dim ViscCorrectionsExist As Boolean
 		
@@ -178,7 +178,7 @@ Partial Module SolveMod
                 Next J
                 Err.Clear()
                 tc = GlobalMod.FORMOutput.TAB_GeneralOutput
-                tt = New WeltaRenPage
+                tt = New RENVEVIATabPage
                 With tt
                     .Name = "Compressor_Fan_Transient"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupPUMP_INFO, "Compressor/Fan Transient", "", "", "", "")

@@ -128,7 +128,7 @@ Partial Module SolveMod
         Err.Clear()
 
         With GlobalMod.FORMOutput.TAB_GeneralOutput
-            Dim TankTransientSummaryPage As New WeltaRenPage
+            Dim TankTransientSummaryPage As New RENVEVIATabPage
             With TankTransientSummaryPage
                 .Name = "Tank_Transient"
                 .Text = GlobalMod.LanguageObj.GetLangString(LangGroupEnum.langgroupTANK_INFO, "Tank Transient", "", "", "", "")

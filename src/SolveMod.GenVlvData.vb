@@ -60,7 +60,7 @@ Partial Module SolveMod
         Dim ValveSumGridRowText As String
         Dim ValveSumRowAllOutput() As String
         Dim ValveSumRowOutput() As Double
-        Dim STableInfo As WeltaRenPage
+        Dim STableInfo As RENVEVIATabPage
         Dim AddedRow As C1.Win.C1FlexGrid.Row
 
         Dim FlagOut As Integer
@@ -181,7 +181,7 @@ Partial Module SolveMod
                 'STABLE TABPAGE TO the TAB STRIP
                 '************************************************************************
                 With FORMOutput.TAB_GeneralOutput
-                    STableInfo = New WeltaRenPage
+                    STableInfo = New RENVEVIATabPage
                     With STableInfo
                         .Name = "Valve_Summary"
                         .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupVALVE_INFO, "Valve Summary", "", "", "", "")

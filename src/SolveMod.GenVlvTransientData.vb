@@ -260,7 +260,7 @@ Partial Module SolveMod
         Dim UnitIndex As Integer
         Dim TextValues() As String
         Dim Values() As Double
-        Dim NewTabPage As WeltaRenPage
+        Dim NewTabPage As RENVEVIATabPage
 
         ' Counts three-way valves twice, once per leg, as in UpdateAccumulatedData.
         NumValves = NumberOfComponentTypes(8) + NumberOfComponentTypes(9) + NumberOfComponentTypes(21) + NumberOfComponentTypes(10) + 2 * NumberOfComponentTypes(27)
@@ -358,7 +358,7 @@ Partial Module SolveMod
         Err.Clear()
 
         With FORMOutput.TAB_GeneralOutput
-            NewTabPage = New WeltaRenPage
+            NewTabPage = New RENVEVIATabPage
             With NewTabPage
                 .Name = "Valve_Transient"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupVALVE_INFO, "Valve Transient", "", "", "", "")

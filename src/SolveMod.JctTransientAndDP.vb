@@ -123,7 +123,7 @@ Partial Module SolveMod
 
             'Make a tab page for it.
             With FORMOutput.TAB_JunctionOutput
-                Dim TabPage As New WeltaRenPage
+                Dim TabPage As New RENVEVIATabPage
                 With TabPage
                     .Name = "Junction_Transient_Data"
                     .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Transient", "", "", "", "")

@@ -88,7 +88,7 @@ Partial Module SolveMod
 
         With FORMOutput.TAB_PipeOutput
             .Visible = False
-            Dim pipeOptTab = New WeltaRenPage()
+            Dim pipeOptTab = New RENVEVIATabPage()
             With pipeOptTab
                 .Name = "Pipe_Sized_Output_Table"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Sizing", "", "", "", "")

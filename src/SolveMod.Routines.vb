@@ -14,7 +14,7 @@ Partial Module SolveMod
     ''' </summary>
     Friend Sub ViewResults(ByVal ShowAllResults As Boolean, ByVal ShowOnlyEnergyResults As Boolean, ByVal ShowAllPipes As Boolean, ByVal TimeStep As Integer)
         Dim SetupOutput As Boolean
-        Dim Page As WeltaRenPage
+        Dim Page As RENVEVIATabPage
 
         If EXE_Mode Then On Error Resume Next
 
@@ -40,7 +40,7 @@ Partial Module SolveMod
             If ShowAllResults Then FORMOutput.ClearWarningLevel()
             FORMOutput.TAB_GeneralOutput.TabPages.Clear()
 
-            Page = New WeltaRenPage
+            Page = New RENVEVIATabPage
             With Page
                 .Name = "General_Output"
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "General")
@@ -107,7 +107,7 @@ Partial Module SolveMod
     ''' </summary>
     Private Sub DispJctResults()
         Dim Grid As OutputForm.JunctionOutputGrid
-        Dim Page As WeltaRenPage
+        Dim Page As RENVEVIATabPage
         Dim NumRows As Integer = MSJctOutput.NumItems
         Dim Col As Integer
         Dim Row As Integer
@@ -172,7 +172,7 @@ Partial Module SolveMod
             .AutoSizeCols()
         End With
 
-        Page = New WeltaRenPage
+        Page = New RENVEVIATabPage
         With Page
             .Name = "Junction_Output_Table"
             .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "All Junctions", "", "", "", "")

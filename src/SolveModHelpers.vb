@@ -30,7 +30,7 @@ Partial Module SolveMod
         Dim JctIntNumber() As Integer
         Dim JctElementIndex() As Integer
         Dim JctRowOutputStartIndex() As Integer
-        Dim tTabPage As WeltaRenPage
+        Dim tTabPage As RENVEVIATabPage
 
         '***********************************************************************************************************************************************************
         'First check if any heat exchangers are defined
@@ -158,7 +158,7 @@ Partial Module SolveMod
         Next ICase
         'Second, set up display in grid.
         Err.Clear()
-        tTabPage = New WeltaRenPage
+        tTabPage = New RENVEVIATabPage
         With tTabPage
             .Name = "Heat_Exchanger_Transient"
             .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupHEX_INFO, "Heat Exchanger Transient", "", "", "", "")

@@ -37,7 +37,7 @@ Friend Module Solver3
         Dim TimeText As String
         Dim sfmt As String
         Dim string1 As String
-        Dim tab1 As WeltaRenPage
+        Dim tab1 As RENVEVIATabPage
         Dim HeaderTextWidth, DataTextWidth As Integer
         Dim unitindex As Integer
         Dim MaxPipeIndexOutput As Integer
@@ -144,7 +144,7 @@ Friend Module Solver3
 
         '   add page to the TAB_PipeOutput tab
         With FORMOutput.TAB_PipeOutput
-            tab1 = New WeltaRenPage
+            tab1 = New RENVEVIATabPage
             With tab1
                 .Name = "Pipe_Transient_Results"  ' dont localize Me...control name
                 .Text = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Transient")

@@ -168,7 +168,7 @@ Partial Friend Class SprayForm
     ''' The member is named for a specs tab, but this form hands out TAB_Notes. Code that adds to or
     ''' reads from cTab_Specs works on the notes tab.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -449,7 +449,7 @@ Partial Friend Class SprayForm
     ''' The first and second event regions expose matching sets of controls, and shared code picks a
     ''' set by its suffix. Keep both sets complete and mapped the same way.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -541,7 +541,7 @@ Partial Friend Class SprayForm
 #End Region
 
 #Region " Second Event Tab "
-    Public ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get
@@ -645,7 +645,7 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_TransientData_FirstTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             Return TAB_TransientData_FirstTransient
         End Get
@@ -686,7 +686,7 @@ Partial Friend Class SprayForm
 #End Region
 
 #Region " Second Transient Startup Values "
-    Public ReadOnly Property cTAB_TransientData_SecondTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             Return TAB_TransientData_SecondTransient
         End Get

@@ -3,11 +3,11 @@ Partial Class SprayForm
 
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As CodeBase.WeltaRenPage
+    Public WithEvents TAB_TransientData_SecondTransient As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_TransientData As CodeBase.RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Transient As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents CMB_IconSize As CodeBase.AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
@@ -33,7 +33,7 @@ Partial Class SprayForm
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Optional As CodeBase.RENVEVIATabPage
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
@@ -49,15 +49,15 @@ Partial Class SprayForm
     Public WithEvents LBL_Constraints As System.Windows.Forms.Label
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Sizing As CodeBase.RENVEVIATabPage
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Notes As CodeBase.RENVEVIATabPage
     Public WithEvents LST_Undefined As CodeBase.AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Status As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Specs As CodeBase.RENVEVIATabControl
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_JctNumber As System.Windows.Forms.Label

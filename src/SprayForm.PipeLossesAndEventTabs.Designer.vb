@@ -3,7 +3,7 @@ Partial Class SprayForm
 
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_PipeLosses As CodeBase.WeltaRenPage
+    Public WithEvents TAB_PipeLosses As CodeBase.RENVEVIATabPage
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
@@ -25,7 +25,7 @@ Partial Class SprayForm
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As CodeBase.RENVEVIATabPage
     Public WithEvents CMB_EventOperator_SecondEvent As CodeBase.AFTComboBox
     Public WithEvents CMB_EventSecondObject_SecondEvent As CodeBase.AFTComboBox
     Public WithEvents CMB_EventSecondLocation_SecondEvent As CodeBase.AFTComboBox
@@ -40,7 +40,7 @@ Partial Class SprayForm
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Event_SecondEvent As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Event As CodeBase.RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
@@ -49,7 +49,7 @@ Partial Class SprayForm
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_FirstTransient As CodeBase.WeltaRenPage
+    Public WithEvents TAB_TransientData_FirstTransient As CodeBase.RENVEVIATabPage
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
 End Class

@@ -63,9 +63,9 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
-            Dim result As New WeltaRenPage
+            Dim result As New RENVEVIATabPage
 
             cTAB_FailureTransientData_ClosingTransient = result
 
@@ -110,9 +110,9 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
-            Dim result As New WeltaRenPage
+            Dim result As New RENVEVIATabPage
 
             cTAB_FailureTransientData_OpeningTransient = result
         End Get

@@ -81,10 +81,10 @@ Partial Class SprayForm
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
-    Public WithEvents TAB_Curve_Graph As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Curve_Graph As CodeBase.RENVEVIATabPage
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-    Public WithEvents TAB_Curve_ParametersAndConstants As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Curve_ParametersAndConstants As CodeBase.RENVEVIATabPage
     Public WithEvents TAB_Curve As CodeBase.RENVEVIATabControl
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
@@ -94,7 +94,7 @@ Partial Class SprayForm
     Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
     Public WithEvents LBL_SprinklerPer As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As CodeBase.WeltaRenPage
+    Public WithEvents TAB_LossModel As CodeBase.RENVEVIATabPage
     Public WithEvents CMB_ElevDeltaUnits As CodeBase.AFTComboBox
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
 End Class

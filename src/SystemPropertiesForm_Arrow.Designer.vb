@@ -15,7 +15,7 @@ Partial Class SystemPropertiesForm_Arrow
     Public WithEvents LBL_EnthalpyModel As System.Windows.Forms.Label
     Public WithEvents LBL_ProjectFluids As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_FluidData As WeltaRenPage
+    Public WithEvents SSTab_FluidData As RENVEVIATabPage
     Public WithEvents TXT_Gravity As System.Windows.Forms.TextBox
     Public WithEvents OPT_AccerelerationType_Gravitational As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AccerelerationType_Rotational As System.Windows.Forms.RadioButton
@@ -38,7 +38,7 @@ Partial Class SystemPropertiesForm_Arrow
     Public WithEvents FRM_Transition As System.Windows.Forms.GroupBox
     Public WithEvents LBL_AtmosphericPressure As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents SSTab_SystemData As WeltaRenPage
+    Public WithEvents SSTab_SystemData As RENVEVIATabPage
     Public WithEvents SSTab As RENVEVIATabControl
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button

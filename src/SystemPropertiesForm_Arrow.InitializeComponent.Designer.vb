@@ -18,7 +18,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Dim TreeNode1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("No Fluid Selected")
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
 		Me.SSTab = New CodeBase.RENVEVIATabControl
-		Me.SSTab_FluidData = New CodeBase.WeltaRenPage
+		Me.SSTab_FluidData = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.TXT_Z = New System.Windows.Forms.TextBox
 		Me.CMB_EquationOfState = New CodeBase.AFTComboBox
@@ -63,7 +63,7 @@ Partial Class SystemPropertiesForm_Arrow
 		Me.LBL_EqnofState = New System.Windows.Forms.Label
 		Me.LBL_EnthalpyModel = New System.Windows.Forms.Label
 		Me.LBL_ProjectFluids = New System.Windows.Forms.Label
-		Me.SSTab_SystemData = New CodeBase.WeltaRenPage
+		Me.SSTab_SystemData = New CodeBase.RENVEVIATabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.FRM_Environment = New System.Windows.Forms.GroupBox
 		Me.TXT_Gravity = New System.Windows.Forms.TextBox

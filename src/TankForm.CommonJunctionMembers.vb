@@ -13,7 +13,7 @@ Partial Class TankForm
     Public WithEvents TXT_LiquidElevation As System.Windows.Forms.TextBox
     Public WithEvents TXT_TankHeight As System.Windows.Forms.TextBox
     Public WithEvents CMB_TankHeightUnits As AFTComboBox
-    Public WithEvents TAB_TankModel As WeltaRenPage
+    Public WithEvents TAB_TankModel As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents CHK_BalanceTankConcentration As System.Windows.Forms.CheckBox
     Public WithEvents FRM_TankConditions As System.Windows.Forms.GroupBox
@@ -198,11 +198,11 @@ Partial Class TankForm
         End Get
     End Property
     ''' <summary>
-    ''' The interface asks for an WeltaRenPage, but TAB_Specs is declared as RENVEVIATabControl, so it cannot be
+    ''' The interface asks for an RENVEVIATabPage, but TAB_Specs is declared as RENVEVIATabControl, so it cannot be
     ''' returned here. Shared code gets TAB_Notes instead, and anything it does to "the specs page"
     ''' through this member lands on the notes page.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs() As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get
@@ -420,7 +420,7 @@ Partial Class TankForm
     ''' Every first-event member in this region has a second-event twin below. A control added to or
     ''' changed in one event set needs the matching change in the other.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             Return TAB_Event_FirstEvent
         End Get
@@ -495,7 +495,7 @@ Partial Class TankForm
             Return CMB_EventSecondLocation_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cTAB_Event_SecondEvent() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             Return TAB_Event_SecondEvent
         End Get

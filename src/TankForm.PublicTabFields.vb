@@ -10,15 +10,15 @@ Partial Class TankForm
     ''' These controls are Public, so code outside this assembly can reach them directly. Renaming
     ''' one, removing it or narrowing its access can break that code.
     ''' </summary>
-    Public WithEvents TAB_Status As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Status As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
     Public WithEvents LST_Undefined As CodeBase.AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
-    Public WithEvents TAB_Notes As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Notes As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
-    Public WithEvents TAB_Sizing As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Sizing As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     ''' <summary>
@@ -38,7 +38,7 @@ Partial Class TankForm
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
     Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
-    Public WithEvents TAB_Optional As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Optional As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
@@ -52,7 +52,7 @@ Partial Class TankForm
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
-    Public WithEvents TAB_Transient As CodeBase.WeltaRenPage
+    Public WithEvents TAB_Transient As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     ''' <summary>
@@ -62,7 +62,7 @@ Partial Class TankForm
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents TAB_TransientData As CodeBase.RENVEVIATabControl
-    Public WithEvents TAB_TransientData_FirstTransient As CodeBase.WeltaRenPage
+    Public WithEvents TAB_TransientData_FirstTransient As CodeBase.RENVEVIATabPage
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button

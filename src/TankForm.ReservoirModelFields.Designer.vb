@@ -16,7 +16,7 @@ Partial Class TankForm
     Public WithEvents GRD_TankVolume As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_ReservoirModel As WeltaRenPage
+    Public WithEvents TAB_ReservoirModel As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents CHK_SamePipeElev As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ReferenceElev As System.Windows.Forms.Label

@@ -2,7 +2,7 @@ Partial Class TankForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-    Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
     Friend WithEvents BTN_EditTransGrid_SecondTransient As AFTButtonSplit
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
@@ -14,7 +14,7 @@ Partial Class TankForm
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
     Public WithEvents TAB_Event As RENVEVIATabControl
-    Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
     Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
@@ -29,7 +29,7 @@ Partial Class TankForm
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
-    Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
     Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
     Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
@@ -49,7 +49,7 @@ Partial Class TankForm
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents CMB_TransientModel As AFTComboBox
     Public WithEvents LBL_TransientType As System.Windows.Forms.Label
-    Public WithEvents TAB_PipeDepthAndLossCoefficiencts As WeltaRenPage
+    Public WithEvents TAB_PipeDepthAndLossCoefficiencts As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents FRM_DepthType As System.Windows.Forms.GroupBox
     Public WithEvents OPT_TableTab_DepthType_Depth As System.Windows.Forms.RadioButton

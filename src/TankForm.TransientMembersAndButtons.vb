@@ -25,7 +25,7 @@ Partial Friend Class TankForm
 	Public WithEvents LBL_CustomList As System.Windows.Forms.Label
 #End Region
 
-	Public ReadOnly Property cTAB_TransientData_FirstTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+	Public ReadOnly Property cTAB_TransientData_FirstTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
 		Get
 			Return TAB_TransientData_FirstTransient
 		End Get
@@ -61,7 +61,7 @@ Partial Friend Class TankForm
 		End Get
 	End Property
 
-	Public ReadOnly Property cTAB_TransientData_SecondTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+	Public ReadOnly Property cTAB_TransientData_SecondTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
 		Get
 			Return TAB_TransientData_SecondTransient
 		End Get
@@ -109,9 +109,9 @@ Partial Friend Class TankForm
 		End Get
 	End Property
 
-	Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+	Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
 		Get
-			Return New WeltaRenPage()
+			Return New RENVEVIATabPage()
 		End Get
 	End Property
 
@@ -139,9 +139,9 @@ Partial Friend Class TankForm
 		End Get
 	End Property
 
-	Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As WeltaRenPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+	Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements JUNCTION.iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
 		Get
-			Return New WeltaRenPage()
+			Return New RENVEVIATabPage()
 		End Get
 	End Property
 
@@ -197,7 +197,7 @@ Partial Friend Class TankForm
 		' transient grid's Y data varies; otherwise the image is cleared with -1.
 		Dim EmptyRawData As CRawDataSet
 		Dim TotalStatus As Boolean
-		Dim TabObj As WeltaRenPage = TAB_Transient
+		Dim TabObj As RENVEVIATabPage = TAB_Transient
 
 		If OPT_ApplyTransient_None.Checked Then
 			' This is a throwaway data set with a single Y group, used only to test whether the

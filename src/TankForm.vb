@@ -27,7 +27,7 @@ Partial Friend Class TankForm
     Friend WithEvents LBL_JctNumber As System.Windows.Forms.Label
     Friend WithEvents LBL_Name As System.Windows.Forms.Label
     Friend WithEvents SSTab As RENVEVIATabControl
-    Friend WithEvents SSTabPage1 As CodeBase.WeltaRenPage
+    Friend WithEvents SSTabPage1 As CodeBase.RENVEVIATabPage
     Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mClear As System.Windows.Forms.ToolStripMenuItem
@@ -37,7 +37,7 @@ Partial Friend Class TankForm
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mChangeMaxDataPoints As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
 
     Friend WithEvents BTN_EditTransGrid_FirstTransient As AFTButtonSplit
 

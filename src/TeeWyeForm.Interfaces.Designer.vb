@@ -9,7 +9,7 @@ Partial Class TeeWyeForm
     Public WithEvents TXT_MaxKValue As System.Windows.Forms.TextBox
     Public WithEvents LBL_MaxKValue As System.Windows.Forms.Label
 
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
@@ -194,7 +194,7 @@ Partial Class TeeWyeForm
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get

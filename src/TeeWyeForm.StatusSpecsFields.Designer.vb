@@ -8,7 +8,7 @@ Partial Class TeeWyeForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Status As WeltaRenPage
+    Public WithEvents TAB_Status As RENVEVIATabPage
     Public WithEvents TAB_Specs As RENVEVIATabControl
     Public WithEvents LBL_CustomList As Label
     Public WithEvents LBL_SameAs As Label

@@ -23,7 +23,7 @@ Partial Class TeeWyeForm
     Public WithEvents LBL_Angle As System.Windows.Forms.Label
     Public WithEvents LBL_Degree As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_TeeWyeModel As WeltaRenPage
+    Public WithEvents TAB_TeeWyeModel As RENVEVIATabPage
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
@@ -46,7 +46,7 @@ Partial Class TeeWyeForm
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Optional As WeltaRenPage
+    Public WithEvents TAB_Optional As RENVEVIATabPage
     Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -55,11 +55,11 @@ Partial Class TeeWyeForm
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Sizing As WeltaRenPage
+    Public WithEvents TAB_Sizing As RENVEVIATabPage
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Notes As WeltaRenPage
+    Public WithEvents TAB_Notes As RENVEVIATabPage
     Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
 End Class

@@ -356,7 +356,7 @@ Partial Friend Class ValveForm
         'Multiple Pump two Transient tabs
         'Valves just have one, and this is always the frist one.
 
-        Dim ObjectTab As WeltaRenPage = TAB_Transient
+        Dim ObjectTab As RENVEVIATabPage = TAB_Transient
         Dim SaveMe As Boolean
 
         If OPT_ApplyTransient_None.Checked Then

@@ -34,9 +34,9 @@ Partial Friend Class ValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As WeltaRenPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
+    Public ReadOnly Property cTAB_FailureTransientData_ClosingTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_ClosingTransient
         Get
-            cTAB_FailureTransientData_ClosingTransient = New WeltaRenPage
+            cTAB_FailureTransientData_ClosingTransient = New RENVEVIATabPage
         End Get
     End Property
 
@@ -64,9 +64,9 @@ Partial Friend Class ValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As WeltaRenPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
+    Public ReadOnly Property cTAB_FailureTransientData_OpeningTransient() As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_FailureTransientData_OpeningTransient
         Get
-            cTAB_FailureTransientData_OpeningTransient = New WeltaRenPage
+            cTAB_FailureTransientData_OpeningTransient = New RENVEVIATabPage
         End Get
     End Property
 

@@ -66,9 +66,9 @@ Partial Class ValveForm
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
-    Public WithEvents TAB_Curve_LossMultipliers As WeltaRenPage
+    Public WithEvents TAB_Curve_LossMultipliers As RENVEVIATabPage
     Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
     Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
     Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
-    Public WithEvents TAB_Curve_Graph As WeltaRenPage
+    Public WithEvents TAB_Curve_Graph As RENVEVIATabPage
 End Class

@@ -177,7 +177,7 @@ Partial Class ValveForm
     ''' <summary>
     ''' Shared code that asks for cTab_Specs receives TAB_Notes from this form.
     ''' </summary>
-    Public ReadOnly Property cTab_Specs As WeltaRenPage Implements iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As RENVEVIATabPage Implements iCommonJunctionForm.cTab_Specs
         Get
             cTab_Specs = TAB_Notes
         End Get
@@ -518,7 +518,7 @@ Partial Class ValveForm
     ''' labels, parameter, operator, value, units, objects and locations. A control added to one set
     ''' needs its counterpart in the other, and in the interface.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_FirstEvent As WeltaRenPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
+    Public ReadOnly Property cTAB_Event_FirstEvent As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_FirstEvent
         Get
             cTAB_Event_FirstEvent = TAB_Event_FirstEvent
         End Get
@@ -612,7 +612,7 @@ Partial Class ValveForm
     ''' These second-event members pair with the first-event ones above. Keep the two sets in the
     ''' same shape.
     ''' </summary>
-    Public ReadOnly Property cTAB_Event_SecondEvent As WeltaRenPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
+    Public ReadOnly Property cTAB_Event_SecondEvent As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_Event_SecondEvent
         Get
             cTAB_Event_SecondEvent = TAB_Event_SecondEvent
         End Get
@@ -722,7 +722,7 @@ Partial Class ValveForm
     ''' The first-transient members are a tab, a panel, a grid, an edit button, a graph button and a
     ''' repeat check box. They mirror the second-transient set below.
     ''' </summary>
-    Public ReadOnly Property cTAB_TransientData_FirstTransient As WeltaRenPage Implements iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
+    Public ReadOnly Property cTAB_TransientData_FirstTransient As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_TransientData_FirstTransient
         Get
             cTAB_TransientData_FirstTransient = TAB_TransientData_FirstTransient
         End Get
@@ -766,7 +766,7 @@ Partial Class ValveForm
     ''' The second-transient members pair with the first-transient set. Any change to one block
     ''' belongs in the other as well.
     ''' </summary>
-    Public ReadOnly Property cTAB_TransientData_SecondTransient As WeltaRenPage Implements iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
+    Public ReadOnly Property cTAB_TransientData_SecondTransient As RENVEVIATabPage Implements iCommonJunctionTransientform.cTAB_TransientData_SecondTransient
         Get
             cTAB_TransientData_SecondTransient = TAB_TransientData_SecondTransient
         End Get

@@ -3,7 +3,7 @@ Partial Class ValveForm
 
     Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
-    Public WithEvents TAB_Curve_ParametersAndConstants As WeltaRenPage
+    Public WithEvents TAB_Curve_ParametersAndConstants As RENVEVIATabPage
     Public WithEvents TAB_Curve As RENVEVIATabControl
     Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
@@ -49,7 +49,7 @@ Partial Class ValveForm
 
 
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_LossModel As WeltaRenPage
+    Public WithEvents TAB_LossModel As RENVEVIATabPage
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox

@@ -46,7 +46,7 @@ Partial Class ValveForm
     Public WithEvents LBL_EquivLengthTable_Units As System.Windows.Forms.Label
     Public WithEvents OPT_ValveSource_EquivLength As System.Windows.Forms.RadioButton
     Public WithEvents LBL_EquivLength_Note As System.Windows.Forms.Label
-    Friend WithEvents TAB_DesignAlerts As WeltaRenPage
+    Friend WithEvents TAB_DesignAlerts As RENVEVIATabPage
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents BTN_DAInvert As System.Windows.Forms.Button

@@ -10,7 +10,7 @@ Partial Class ValveForm
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_FirstEvent As WeltaRenPage
+    Public WithEvents TAB_Event_FirstEvent As RENVEVIATabPage
     Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
     Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
     Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
@@ -25,7 +25,7 @@ Partial Class ValveForm
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
-    Public WithEvents TAB_Event_SecondEvent As WeltaRenPage
+    Public WithEvents TAB_Event_SecondEvent As RENVEVIATabPage
     Public WithEvents TAB_Event As RENVEVIATabControl
     Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
@@ -34,16 +34,16 @@ Partial Class ValveForm
     Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
     Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_FirstTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_FirstTransient As RENVEVIATabPage
     Public WithEvents CHK_RepeatTransient_SecondTransient As System.Windows.Forms.CheckBox
     Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
     Public WithEvents GRD_TransientData_SecondTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents FRM_TransientTab_SecondTransient As System.Windows.Forms.Panel
-    Public WithEvents TAB_TransientData_SecondTransient As WeltaRenPage
+    Public WithEvents TAB_TransientData_SecondTransient As RENVEVIATabPage
     Public WithEvents TAB_TransientData As RENVEVIATabControl
     Public WithEvents FRM_TransientData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_Transient As WeltaRenPage
+    Public WithEvents TAB_Transient As RENVEVIATabPage
     Public WithEvents BTN_ShowCVOpenPctGraph As System.Windows.Forms.Button
     Public WithEvents CMB_AutofillGrid As AFTComboBox
     Public WithEvents BTN_AutofillGrid As System.Windows.Forms.Button

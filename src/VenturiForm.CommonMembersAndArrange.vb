@@ -157,7 +157,7 @@ Partial Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cTab_Specs As CodeBase.WeltaRenPage Implements CodeBase.JUNCTION.iCommonJunctionForm.cTab_Specs
+    Public ReadOnly Property cTab_Specs As CodeBase.RENVEVIATabPage Implements CodeBase.JUNCTION.iCommonJunctionForm.cTab_Specs
         Get
             Return TAB_Notes
         End Get

@@ -18,7 +18,7 @@ Partial Class VisualOptionsForm
     ''' this assembly can read or replace them. Replacing one moves its Handles-bound events to the
     ''' new instance.
     ''' </summary>
-    Public WithEvents TAB_ColorMap As WeltaRenPage
+    Public WithEvents TAB_ColorMap As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents GrpBoxAutoColorMap As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
@@ -51,12 +51,12 @@ Partial Class VisualOptionsForm
     Public WithEvents BTN_RemoveColor_ClearAll As System.Windows.Forms.Button
     Public WithEvents LBL_InOutDescription_ColorMap As System.Windows.Forms.Label
     Public WithEvents BTN_RemoveColor_RemoveSetting As System.Windows.Forms.Button
-    Public WithEvents TAB_ShowSelected As WeltaRenPage
+    Public WithEvents TAB_ShowSelected As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents FRA_ShowJcts As System.Windows.Forms.GroupBox
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents LBL_InOutDescription_ShowSelected As System.Windows.Forms.Label
-    Public WithEvents TAB_GeneralDisplay As WeltaRenPage
+    Public WithEvents TAB_GeneralDisplay As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents FRM_TextOptions As System.Windows.Forms.GroupBox
     Public WithEvents LST_TextOptions As AFTCheckedListBox

@@ -11,7 +11,7 @@ Partial Class VisualOptionsForm
     Public WithEvents CMB_Digits As AFTComboBox
     Public WithEvents LBL_Digits As Label
     Public WithEvents LBL_InOutDescription_GeneralDisplay As Label
-    Public WithEvents TAB_DisplayParameters As WeltaRenPage
+    Public WithEvents TAB_DisplayParameters As RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Friend WithEvents LVW_OutParamDescription As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
