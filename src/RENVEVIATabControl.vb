@@ -106,7 +106,7 @@ Public Class RENVEVIATabControl
   End Function
 
 End Class
-Public Class WeltaRenPageCollection
+Public Class RENVEVIATabPageCollection
   Inherits DevExpress.XtraTab.XtraTabPageCollection
 
   Public Sub New(ByVal tabControl As RENVEVIATabControl)
