@@ -54,7 +54,7 @@ Partial Class GraphForm
             Case item Is tb_Gr_ShowJctOverlay
                 ShowJunctionLabels(tb_Gr_ShowJctOverlay.Checked)
             Case item Is tb_GR_Legend
-                CheckLegend(CType(item, SolvaDex).Checked)
+                CheckLegend(CType(item, RENVEVIABarButtonItem).Checked)
 
             Case item Is tb_gr_SaveAs
                 Dim graf As GraphForm

@@ -37,10 +37,10 @@ Partial Friend Class GraphForm
     End If
     CommonControls.SetFonts(Me)
 
-    ' All SolvaDex entries share CommandClick, so a new button of that type is wired
+    ' All RENVEVIABarButtonItem entries share CommandClick, so a new button of that type is wired
     ' up automatically.
     For Each ctl As BarItem In BarManager1.Items
-      If TypeOf ctl Is SolvaDex Then AddHandler ctl.ItemClick, AddressOf CommandClick
+      If TypeOf ctl Is RENVEVIABarButtonItem Then AddHandler ctl.ItemClick, AddressOf CommandClick
     Next
 
     AnimationMode = AnimationModeEnum.AnimationModeNotUsed

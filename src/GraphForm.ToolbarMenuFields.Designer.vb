@@ -14,63 +14,63 @@ Partial Class GraphForm
     Friend WithEvents lblLogarithmic As System.Windows.Forms.Label
     Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
     Friend WithEvents tsb_Graph_Results As DevExpress.XtraBars.Bar
-    Friend WithEvents tb_GR_SelectGraphData As CodeBase.SolvaDex
-    Friend WithEvents tb_GR_Copy As CodeBase.SolvaDex
-    Friend WithEvents tb_GR_CopyData As CodeBase.SolvaDex
+    Friend WithEvents tb_GR_SelectGraphData As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_GR_Copy As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_GR_CopyData As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmCopyData As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_CopyDataMenu As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_CopyDataandHeaders As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_ShowData As CodeBase.SolvaDex
-    Friend WithEvents tb_Gr_Label As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_ShowPointMarkers As CodeBase.SolvaDex
-    Friend WithEvents tb_GR_Legend As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_LegendShowCheckMarks As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_CrossHair As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_ShowRangeFinder As CodeBase.SolvaDex
-    Friend WithEvents tb_Gr_ShowJctOverlay As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_Zoom100 As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_CopyDataMenu As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CopyDataandHeaders As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ShowData As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Gr_Label As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ShowPointMarkers As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_GR_Legend As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_LegendShowCheckMarks As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CrossHair As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ShowRangeFinder As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Gr_ShowJctOverlay As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_Zoom100 As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmFormat As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_FormatQuick As CodeBase.SolvaDex
-    Friend WithEvents tb_Gr_FmtTitle As CodeBase.SolvaDex
-    Friend WithEvents tb_Gr_FmtAxisX As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FmtAxisY As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FmtAxisY2 As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FmtLegend As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FmtPlotLines As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_BackColor As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FontGet As CodeBase.SolvaDex
-    Friend WithEvents tb_ResetLast As CodeBase.SolvaDex
-    Friend WithEvents tb_ResetDefault As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_TimeShow As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_SaveAs As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_Save As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_SaveOverwrite As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_GraphGuide As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_FormatQuick As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Gr_FmtTitle As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Gr_FmtAxisX As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FmtAxisY As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FmtAxisY2 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FmtLegend As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FmtPlotLines As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_BackColor As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FontGet As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_ResetLast As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_ResetDefault As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeShow As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_SaveAs As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_Save As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_SaveOverwrite As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_GraphGuide As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
     Friend WithEvents cmGraph As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_ManageJunctionLabels As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_ManageJunctionLabels As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmGraphObject As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_Text As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_Font As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_Scale As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_LegendAlign As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_LegendDirection As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_Text As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_Font As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_Scale As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_LegendAlign As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_LegendDirection As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmAnnot As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_DeleteAnnot As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_CreateAnnotationforPoint As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_AddToPFATable As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_RemoveFromPFATable As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_DeleteAnnot As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CreateAnnotationforPoint As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_AddToPFATable As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_RemoveFromPFATable As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmData As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_FindMaximum As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FindMinimum As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_CopyPoint As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_CopySeries As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_FindMaximum As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FindMinimum As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CopyPoint As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_CopySeries As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmTimeLabel As CodeBase.RENVEVIABarSubItem
     Friend WithEvents cmPFA As CodeBase.RENVEVIABarSubItem
     Friend WithEvents cmJunction As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_gr_RemoveJunctionLabel As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_RemoveJunctionLabel As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_gr_timeUnits As CodeBase.RENVEVIABarSubItem
 End Class

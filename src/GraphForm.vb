@@ -9,18 +9,18 @@ Partial Friend Class GraphForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents tb_gr_Series As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_FormatDetail As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_showhide As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_AddNewTab As CodeBase.SolvaDex
-    Friend WithEvents tbtest As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_ShowHeader As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_TimeReset As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_GenerationDetails As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_ExportExcel As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_timeFontSize As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_TimeDecimals As CodeBase.SolvaDex
-    Friend WithEvents tb_gr_TimeDecimalPlaces As CodeBase.SolvaDex
+    Friend WithEvents tb_gr_Series As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_FormatDetail As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_showhide As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_AddNewTab As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tbtest As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ShowHeader As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeReset As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_GenerationDetails As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_ExportExcel As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_timeFontSize As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeDecimals As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_gr_TimeDecimalPlaces As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents cmCopyDatasi As DevExpress.XtraBars.PopupMenu
     Friend WithEvents cmGraphsi As DevExpress.XtraBars.PopupMenu
     Friend WithEvents cmGraphObjectsi As DevExpress.XtraBars.PopupMenu

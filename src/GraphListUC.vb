@@ -457,7 +457,7 @@ Partial Friend Class GraphListUC
             FORMMenus.tb_gr_MovetoGroup.CommandLinks.Clear()
             For Each gr As String In CurrentGraphGroups.Keys
                 If Not NewGraph.Group.Trim.ToUpper = gr.Trim.ToUpper Then
-                    Dim newb As New SolvaDex
+                    Dim newb As New RENVEVIABarButtonItem
                     If gr.Trim = "" Then
                         newb.Text = CurrentGraphGroups.Item(gr).DisplayName
                         newb.UserData = ""
@@ -469,7 +469,7 @@ Partial Friend Class GraphListUC
                     FORMMenus.tb_gr_MovetoGroup.CommandLinks.Add(newb)
                 End If
             Next
-            Dim grp As New SolvaDex
+            Dim grp As New RENVEVIABarButtonItem
             grp.Text = "<New Folder>"
             ' The separator is drawn only when folder entries precede it.
             If FORMMenus.tb_gr_MovetoGroup.CommandLinks.Count > 0 Then

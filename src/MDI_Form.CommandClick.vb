@@ -76,7 +76,7 @@ Partial Class MDI_Form
 
     ' Every case below matches by object identity, and the first match wins. A button that appears
     ' on both the menu and a toolbar must be listed once for each instance.
-    Dim c As SolvaDex = e.Item
+    Dim c As RENVEVIABarButtonItem = e.Item
 
     ' Reset note placement
     SetDrawToolsToUp()
@@ -819,7 +819,7 @@ Partial Class MDI_Form
       Case c Is TB_ARRANGE_SEGMENTPIPE_ADDREMOVE, c Is TB_ARRANGE_SEGMENTPIPE_ADD, c Is TB_ARRANGE_SEGMENTPIPE_REMOVE_ALL, c Is TB_ARRANGE_SEGMENTPIPE_REMOVE, c Is TB_ARRANGE_SEGMENTPIPE_MANAGER, c Is TB_ARRANGE_SEGMENTPIPE_REMOVE_ONE, c Is Remove2, c Is Remove3, c Is Remove4, c Is Remove5, c Is TB_ARRANGE_SEGMENTPIPE_ADD_ONE, c Is Segment2, c Is Segment3, c Is Segment4, c Is Segment5, c Is ts_sm_Arrange_Segments
         ' Segment buttons carry their segment count in UserData, so they all share one call. A new
         ' segment button needs its count set there.
-        Dim c1 As SolvaDex = c
+        Dim c1 As RENVEVIABarButtonItem = c
         SegmentPipes(c1.UserData, FORMWorkspace.DiagramWS, SegmentCornerEnum.None, False, UndoRedoMgr.ActionSetTypeEnum.actionSetPipeAddVertex)
 
       Case c Is SegmentBottom
@@ -1384,7 +1384,7 @@ Partial Class MDI_Form
       Case c Is TB_ALIGN
 
       Case c Is TB_ARRANGE_SEGMENTPIPE_ADDREMOVE
-        Dim c2 As SolvaDex = c
+        Dim c2 As RENVEVIABarButtonItem = c
         SegmentPipes(c2.UserData, FORMWorkspace.DiagramWS, SegmentCornerEnum.None, False, UndoRedoMgr.ActionSetTypeEnum.actionSetPipeAddVertex)
 
       Case c Is AlternateIconsToolStripMenuItem

@@ -134,7 +134,7 @@ Partial Friend Class MDI_Form
     End Sub
 
     Friend Sub MNU_EditUndo_SubItemClick(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim Item As SolvaDex = e.Item
+        Dim Item As RENVEVIABarButtonItem = e.Item
         ' The submenu item's UserData holds how many action sets to undo, e.g. 3 undoes the last
         ' three at once.
         Call UndoRedoManager.UndoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace, CInt(Item.UserData), False, True)
@@ -148,7 +148,7 @@ Partial Friend Class MDI_Form
         End Select
     End Sub
     Friend Sub MNU_EditRedo_SubItemClick(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim Item As SolvaDex = e.Item
+        Dim Item As RENVEVIABarButtonItem = e.Item
         ' UserData holds how many action sets to redo.
         Call UndoRedoManager.RedoActionSet(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace, CInt(Item.UserData), False)
         Call UpdateEditMenus()
@@ -648,7 +648,7 @@ Partial Friend Class MDI_Form
     ' Show Pipes in color based on jct
     Friend Sub MNU_OptimizationColorLinks(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Dim barbutton As DevExpress.XtraBars.BarButtonItem
-        Dim Item As SolvaDex = e.Item
+        Dim Item As RENVEVIABarButtonItem = e.Item
 
         For Each link As DevExpress.XtraBars.BarItemLink In FORMMenus.tb_Optimization_ColorLinks.CommandLinks
             barbutton = CType(link.Item, DevExpress.XtraBars.BarButtonItem)
@@ -690,7 +690,7 @@ Partial Friend Class MDI_Form
 
     Friend Sub MNU_ViewColorDR(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Dim barbutton As DevExpress.XtraBars.BarButtonItem
-        Dim Item As SolvaDex = e.Item
+        Dim Item As RENVEVIABarButtonItem = e.Item
 
         For Each link As DevExpress.XtraBars.BarItemLink In FORMMenus.tb_View_ColorDRs.CommandLinks
             barbutton = CType(link.Item, DevExpress.XtraBars.BarButtonItem)

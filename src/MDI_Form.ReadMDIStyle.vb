@@ -123,10 +123,10 @@ Partial Friend Class MDI_Form
 
         'add Click event handlers to all toolbar buttons
         For Each button As DevExpress.XtraBars.BarItem In BarManager1.Items
-            ' Only SolvaDex entries are routed to Command_Click. This runs once per Load;
+            ' Only RENVEVIABarButtonItem entries are routed to Command_Click. This runs once per Load;
             ' running it again would attach a second handler and fire Command_Click twice per
             ' click.
-            If TypeOf button Is SolvaDex Then AddHandler CType(button, SolvaDex).ItemClick, AddressOf Command_Click
+            If TypeOf button Is RENVEVIABarButtonItem Then AddHandler CType(button, RENVEVIABarButtonItem).ItemClick, AddressOf Command_Click
         Next
 
         'prevent end-user from using Customize dialog

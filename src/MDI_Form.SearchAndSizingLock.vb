@@ -38,7 +38,7 @@ Partial Friend Class MDI_Form
         Hidden = 11
     End Enum
 
-    Friend Sub MNU_EditGlobalJunctions(ByVal jct As SolvaDex)
+    Friend Sub MNU_EditGlobalJunctions(ByVal jct As RENVEVIABarButtonItem)
         'opens form to edit data for all Junctions in transient array
         If MaxJctIndex = 0 Then
             ShowMessage("Cannot open global edit because there are no junctions in the model.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
@@ -360,9 +360,9 @@ Partial Friend Class MDI_Form
     Friend Sub ScenarioCompareCurrentWithSibling(o As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
 
         ' Option Strict is off, so this conversion fails at run time if the handler is attached to
-        ' an item that is not an SolvaDex. The item's UserData selects the sibling
+        ' an item that is not an RENVEVIABarButtonItem. The item's UserData selects the sibling
         ' scenario.
-        Dim bbiHolder As SolvaDex = e.Item
+        Dim bbiHolder As RENVEVIABarButtonItem = e.Item
         Dim Siblings As Dictionary(Of Integer, String) = ScenarioMgr.GetScenarioSiblingsDictionary(False)
 
         Dim compScenario As New AncestralData

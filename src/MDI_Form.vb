@@ -35,106 +35,106 @@ Partial Friend Class MDI_Form
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents tb_Options_CustomizeGraph As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_About As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_WorkspacePreferences As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_ParameterandUnitPreferences As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_ToolbarandTooltips As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_language_Italian As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_Modules As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_language_German As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_language_Portuguese As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_language_English As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_language_Spanish As CodeBase.SolvaDex
-    Friend WithEvents tb_Options_language_French As CodeBase.SolvaDex
-    Friend WithEvents tb_File_Excel_Import As CodeBase.SolvaDex
-    Friend WithEvents tb_TB_File_ExportSPPID As CodeBase.SolvaDex
-    Friend WithEvents tb_File_saveas As CodeBase.SolvaDex
-    Friend WithEvents tb_TB_File_ImportSPPID As CodeBase.SolvaDex
-    Friend WithEvents tb_File_Previous2 As CodeBase.SolvaDex
-    Friend WithEvents tb_File_Previous1 As CodeBase.SolvaDex
-    Friend WithEvents tb_File_ExportPicture As CodeBase.SolvaDex
-    Friend WithEvents tb_File_LoadBackgroundPicture As CodeBase.SolvaDex
-    Friend WithEvents tb_File_Previous3 As CodeBase.SolvaDex
-    Friend WithEvents tb_File_Previous4 As CodeBase.SolvaDex
-    Friend WithEvents tb_File_importGraphData As CodeBase.SolvaDex
-    Friend WithEvents tb_File_exit As CodeBase.SolvaDex
-    Friend WithEvents tb_File_ExportInput As CodeBase.SolvaDex
-    Friend WithEvents tb_File_savegraphas As CodeBase.SolvaDex
-    Friend WithEvents tb_File_saveoutputas As CodeBase.SolvaDex
-    Friend WithEvents tb_File_SaveInput As CodeBase.SolvaDex
-    Friend WithEvents tb_File_savegraphdataas As CodeBase.SolvaDex
-    Friend WithEvents tb_File_exportoutput As CodeBase.SolvaDex
-    Friend WithEvents tb_File_merge As CodeBase.SolvaDex
-    Friend WithEvents tb_File_startBatchRun As CodeBase.SolvaDex
-    Friend WithEvents tb_View_CostSummary As CodeBase.SolvaDex
-    Friend WithEvents tb_View_AnnotationManager As CodeBase.SolvaDex
-    Friend WithEvents tb_View_CostAppManager As CodeBase.SolvaDex
+    Friend WithEvents tb_Options_CustomizeGraph As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_About As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_WorkspacePreferences As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_ParameterandUnitPreferences As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_ToolbarandTooltips As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_language_Italian As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_Modules As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_language_German As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_language_Portuguese As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_language_English As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_language_Spanish As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Options_language_French As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_Excel_Import As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_TB_File_ExportSPPID As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_saveas As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_TB_File_ImportSPPID As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_Previous2 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_Previous1 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_ExportPicture As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_LoadBackgroundPicture As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_Previous3 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_Previous4 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_importGraphData As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_exit As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_ExportInput As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_savegraphas As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_saveoutputas As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_SaveInput As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_savegraphdataas As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_exportoutput As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_merge As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_File_startBatchRun As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_CostSummary As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_AnnotationManager As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_CostAppManager As CodeBase.RENVEVIABarButtonItem
     ''' <summary>
     ''' A SubItem, distinct from tb_gr_MovetoGroup declared earlier; the two names differ by the gr_
     ''' part.
     ''' </summary>
     Friend WithEvents tb_MoveToGroup As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Optimization_PipeParameters As CodeBase.SolvaDex
-    Friend WithEvents tb_Optimization_PumpParameters As CodeBase.SolvaDex
-    Friend WithEvents tb_Optimization_ControlValveParameters As CodeBase.SolvaDex
-    Friend WithEvents tb_Optimization_GeneralJunctionParameters As CodeBase.SolvaDex
-    Friend WithEvents tb_Optimization_Linking As CodeBase.SolvaDex
+    Friend WithEvents tb_Optimization_PipeParameters As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Optimization_PumpParameters As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Optimization_ControlValveParameters As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Optimization_GeneralJunctionParameters As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Optimization_Linking As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_Optimization_ColorLinks As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Sizing_Summary As CodeBase.SolvaDex
-    Friend WithEvents TB_ARRANGE_NUDGE_UP As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_AddComponent As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_ComponentBrowse As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_FluidEdit As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_MaterialEdit As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_InsulationEdit As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_Fittings_Losses As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_SolidsEdit As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_CreatedCostDB As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_EnergyCost As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_KbaseBuild As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_KbaseEdit As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_KbaseRead As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_KbaseValidate As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_KbaseDelete As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_SuggestPump As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_DatabaseManager As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_ReviewContent As CodeBase.SolvaDex
-    Friend WithEvents tb_Database_Reinitialize As CodeBase.SolvaDex
-    Friend WithEvents tb_View_ScenarioManager As CodeBase.SolvaDex
-    Friend WithEvents tb_View_LastScenario As CodeBase.SolvaDex
-    Friend WithEvents tb_View_GenerateDisconnectScenario As CodeBase.SolvaDex
-    Friend WithEvents tb_View_OutputControl As CodeBase.SolvaDex
-    Friend WithEvents tb_View_PrintFormatOutput As CodeBase.SolvaDex
-    Friend WithEvents tb_View_ModelDataControl As CodeBase.SolvaDex
-    Friend WithEvents tb_View_PrintFormatInput As CodeBase.SolvaDex
-    Friend WithEvents tb_View_SelectGraphData As CodeBase.SolvaDex
-    Friend WithEvents tb_View_VisualReportControl As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_Contents As CodeBase.SolvaDex
+    Friend WithEvents tb_Sizing_Summary As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents TB_ARRANGE_NUDGE_UP As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_AddComponent As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_ComponentBrowse As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_FluidEdit As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_MaterialEdit As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_InsulationEdit As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_Fittings_Losses As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_SolidsEdit As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_CreatedCostDB As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_EnergyCost As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_KbaseBuild As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_KbaseEdit As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_KbaseRead As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_KbaseValidate As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_KbaseDelete As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_SuggestPump As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_DatabaseManager As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_ReviewContent As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Database_Reinitialize As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_ScenarioManager As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_LastScenario As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_GenerateDisconnectScenario As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_OutputControl As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_PrintFormatOutput As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_ModelDataControl As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_PrintFormatInput As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_SelectGraphData As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_View_VisualReportControl As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_Contents As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents ts_quickstartvideo As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Help_OptAssistant As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_Keyboard As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_HowtoOrder As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_ChangeDemoOption As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_Examples_English As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_Examples_SI As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_WebHome As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_WebSupport As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_WebLatest_Release As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_ContactInformation As CodeBase.SolvaDex
-    Friend WithEvents tb_Arrange_SortTables As CodeBase.SolvaDex
-    Friend WithEvents tb_Arrange_RotateIconRight As CodeBase.SolvaDex
-    Friend WithEvents tb_Arrange_RotateIconLeft As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_RENVEVIABlog As CodeBase.SolvaDex
-    Friend WithEvents tb_Tools_UndoSizing As CodeBase.SolvaDex
-    Friend WithEvents tb_Tools_ShowSizingStatus As CodeBase.SolvaDex
-    Friend WithEvents tb_Tools_ShowSizingSummary As CodeBase.SolvaDex
-    Friend WithEvents C1Command3 As CodeBase.SolvaDex
-    Friend WithEvents ts_UserGuides_ANSQuickStart_English As CodeBase.SolvaDex
-    Friend WithEvents ts_UserGuides_ANSQuickStart_Metric As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_ANSInfo As CodeBase.SolvaDex
-    Friend WithEvents IconSpecial As CodeBase.SolvaDex
-    Friend WithEvents IconDefault As CodeBase.SolvaDex
+    Friend WithEvents tb_Help_OptAssistant As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_Keyboard As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_HowtoOrder As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_ChangeDemoOption As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_Examples_English As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_Examples_SI As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_WebHome As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_WebSupport As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_WebLatest_Release As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_ContactInformation As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Arrange_SortTables As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Arrange_RotateIconRight As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Arrange_RotateIconLeft As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_RENVEVIABlog As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Tools_UndoSizing As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Tools_ShowSizingStatus As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Tools_ShowSizingSummary As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents C1Command3 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents ts_UserGuides_ANSQuickStart_English As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents ts_UserGuides_ANSQuickStart_Metric As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_ANSInfo As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents IconSpecial As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents IconDefault As CodeBase.RENVEVIABarButtonItem
     ''' <summary>
     ''' Common dialogs keep their properties between ShowDialog calls on the same instance. A
     ''' FileName, filter or colour chosen for one purpose is still set the next time unless it is
@@ -168,17 +168,17 @@ Partial Friend Class MDI_Form
     ''' Nothing when the box is empty.
     ''' </summary>
     Friend WithEvents Search As DevExpress.XtraBars.BarEditItem
-    Friend WithEvents tb_Workspace_Redo As CodeBase.SolvaDex
+    Friend WithEvents tb_Workspace_Redo As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
-    Friend WithEvents tb_Workspace_Magnifier As CodeBase.SolvaDex
+    Friend WithEvents tb_Workspace_Magnifier As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_Workspace_Magnifier_ZoomSize As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Workspace_Magnifier_ZoomSize50 As CodeBase.SolvaDex
-    Friend WithEvents tb_Workspace_Magnifier_ZoomSize100 As CodeBase.SolvaDex
-    Friend WithEvents tb_Workspace_Magnifier_ZoomSize200 As CodeBase.SolvaDex
+    Friend WithEvents tb_Workspace_Magnifier_ZoomSize50 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Workspace_Magnifier_ZoomSize100 As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Workspace_Magnifier_ZoomSize200 As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_Workspace_Magnifier_EyeSize As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Workspace_Magnifier_EyeSizeSmall As CodeBase.SolvaDex
-    Friend WithEvents tb_Workspace_Magnifier_EyeSizeMedium As CodeBase.SolvaDex
-    Friend WithEvents tb_Workspace_Magnifier_EyeSizeLarge As CodeBase.SolvaDex
+    Friend WithEvents tb_Workspace_Magnifier_EyeSizeSmall As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Workspace_Magnifier_EyeSizeMedium As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Workspace_Magnifier_EyeSizeLarge As CodeBase.RENVEVIABarButtonItem
     ''' <summary>
     ''' These popup menus show only when displayed on demand, like the other PopupMenu fields.
     ''' </summary>
@@ -187,47 +187,47 @@ Partial Friend Class MDI_Form
     Friend WithEvents tb_developer_theme_DEAD As DevExpress.XtraBars.SkinBarSubItem
     Friend WithEvents SkinDropDownButtonItem1 As DevExpress.XtraBars.SkinDropDownButtonItem
     Friend WithEvents ts_sm_Edit_SelectShortestPath As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents BTN_SplitPipeIntermediateElev As CodeBase.SolvaDex
+    Friend WithEvents BTN_SplitPipeIntermediateElev As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents ts_WorkspaceMagnifier As DevExpress.XtraBars.PopupMenu
     ''' <summary>
-    ''' This is declared as the plain DevExpress BarButtonItem, not SolvaDex, so this
+    ''' This is declared as the plain DevExpress BarButtonItem, not RENVEVIABarButtonItem, so this
     ''' field exposes only BarButtonItem members. A DirectCast to the RENVEVIA type throws, and a
     ''' TryCast gives Nothing, unless the object assigned here is actually one.
     ''' </summary>
     Friend WithEvents tb_NoteTest As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents tb_graphAll As CodeBase.SolvaDex
-    Friend WithEvents tb_P_AutoRotateIcon As CodeBase.SolvaDex
-    Friend WithEvents tb_P_NoSnap As CodeBase.SolvaDex
-    Friend WithEvents tb_Dev_GenerateLangXMLs As CodeBase.SolvaDex
-    Friend WithEvents tb_options_language_SpanishIberian As CodeBase.SolvaDex
+    Friend WithEvents tb_graphAll As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_P_AutoRotateIcon As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_P_NoSnap As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Dev_GenerateLangXMLs As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_options_language_SpanishIberian As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_P_CompareScenarios As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_CompareScen_Parent As CodeBase.SolvaDex
-    Friend WithEvents tb_CompareScen_Ancestors As CodeBase.SolvaDex
+    Friend WithEvents tb_CompareScen_Parent As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_CompareScen_Ancestors As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_CompareScen_Siblings As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_CompareScen_Custom As CodeBase.SolvaDex
+    Friend WithEvents tb_CompareScen_Custom As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_Tools_CompareScenarios As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Tools_MeVsParent As CodeBase.SolvaDex
-    Friend WithEvents tb_Tools_MyAncestors As CodeBase.SolvaDex
+    Friend WithEvents tb_Tools_MeVsParent As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Tools_MyAncestors As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_Tools_SiblingsMenu As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_Tools_OpenScenarioCompare As CodeBase.SolvaDex
+    Friend WithEvents tb_Tools_OpenScenarioCompare As CodeBase.RENVEVIABarButtonItem
     ''' <summary>
     ''' Like tb_NoteTest, this is a plain BarButtonItem rather than the RENVEVIA type used by the
     ''' other menu items.
     ''' </summary>
     Friend WithEvents MNU_Developer_DiagnosticWindow As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents tb_Tools_ModelDiagnostics As CodeBase.SolvaDex
-    Friend WithEvents tb_Help_Online As CodeBase.SolvaDex
-    Friend WithEvents ts_sm_Edit_SelectShortestPath_AtoB As CodeBase.SolvaDex
-    Friend WithEvents ts_sm_Edit_SelectShortestPath_BtoA As CodeBase.SolvaDex
-    Friend WithEvents tb_P_CreateForceSet As CodeBase.SolvaDex
-    Friend WithEvents tb_Analysis_AnalysisSetup As CodeBase.SolvaDex
-    Friend WithEvents tsbPointVR As CodeBase.SolvaDex
-    Friend WithEvents tsbPanVR As CodeBase.SolvaDex
-    Friend WithEvents tsbMagnifierVR As CodeBase.SolvaDex
-    Friend WithEvents TB_File_ExportForceFileAutoPIPE As CodeBase.SolvaDex
+    Friend WithEvents tb_Tools_ModelDiagnostics As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Help_Online As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents ts_sm_Edit_SelectShortestPath_AtoB As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents ts_sm_Edit_SelectShortestPath_BtoA As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_P_CreateForceSet As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_Analysis_AnalysisSetup As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tsbPointVR As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tsbPanVR As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tsbMagnifierVR As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents TB_File_ExportForceFileAutoPIPE As CodeBase.RENVEVIABarButtonItem
     Friend WithEvents tb_fluidPropViewer As CodeBase.RENVEVIABarSubItem
-    Friend WithEvents tb_propView_SC As CodeBase.SolvaDex
-    Friend WithEvents tb_propViewer_CP As CodeBase.SolvaDex
+    Friend WithEvents tb_propView_SC As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents tb_propViewer_CP As CodeBase.RENVEVIABarButtonItem
 
     ''' <summary>
     ''' These four are not declared WithEvents, so no Handles clause can bind to their events. Their

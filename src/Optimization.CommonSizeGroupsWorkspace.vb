@@ -307,7 +307,7 @@ Partial Module Optimization
 
     Friend Sub AddDesignRequirementToPipesFromWorkspace(ByVal o As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-        Dim sender As SolvaDex = e.Item
+        Dim sender As RENVEVIABarButtonItem = e.Item
 
         'For workspace changes get pipe index from selected pipe tag and pass to routine
         Dim SelectedPipeIndices() As Integer = Graph.GetSelectedPipeTags()
@@ -352,7 +352,7 @@ Partial Module Optimization
 
     Friend Sub ChangeSizingAssignmentsOnPipesFromWorkspace(ByVal o As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-        Dim sender As SolvaDex = e.Item
+        Dim sender As RENVEVIABarButtonItem = e.Item
 
         'For workspace changes get pipe index from selected pipe tag and pass to routine
         Dim SelectedPipeIndices() As Integer = Graph.GetSelectedPipeTags()
@@ -485,7 +485,7 @@ Partial Module Optimization
         If TypeOf o Is DevExpress.XtraBars.Bar Then
             CSGToAdd = CType(o, DevExpress.XtraBars.Bar).Text
         Else
-            CSGToAdd = CType(e.Item, SolvaDex).Text
+            CSGToAdd = CType(e.Item, RENVEVIABarButtonItem).Text
         End If
 
         For i = 1 To WkspGroups.NumGroups
@@ -674,7 +674,7 @@ Partial Module Optimization
 
     Friend Sub SelectCommonSizeGroupFromWorkspace(ByVal o As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-        Dim BtnItem As SolvaDex = e.Item
+        Dim BtnItem As RENVEVIABarButtonItem = e.Item
         SelectCSGOnWorkspace(BtnItem.UserData)
 
     End Sub

@@ -147,7 +147,7 @@ Module PRIMARY
     ''' MNU_OptimizationColorLinks handles them.
     ''' </summary>
     Friend Sub RefreshPipeColorsMenu()
-        Dim Item As SolvaDex
+        Dim Item As RENVEVIABarButtonItem
         Dim GroupIndex As Integer
 
         If EXE_Mode Then On Error Resume Next
@@ -184,8 +184,8 @@ Module PRIMARY
         End With
     End Sub
 
-    Private Function NewColorMenuItem(ByVal Caption As String, ByVal UserData As Integer, ByVal IsDown As Boolean, ByVal Handler As DevExpress.XtraBars.ItemClickEventHandler) As SolvaDex
-        Dim Item As New SolvaDex
+    Private Function NewColorMenuItem(ByVal Caption As String, ByVal UserData As Integer, ByVal IsDown As Boolean, ByVal Handler As DevExpress.XtraBars.ItemClickEventHandler) As RENVEVIABarButtonItem
+        Dim Item As New RENVEVIABarButtonItem
         Item.Text = Caption
         Item.UserData = UserData
         Item.Down = IsDown

@@ -4,7 +4,7 @@ Imports DevExpress.XtraBars
 ''' Wraps a toolbar button behind RENVEVIABarItem so callers can set text, visibility, enabled state
 ''' and separators without using XtraBars members directly.
 ''' </summary>
-Public Class SolvaDex
+Public Class RENVEVIABarButtonItem
     Inherits BarButtonItem
     Implements AFTBarItem
 
@@ -134,7 +134,7 @@ Public Class SolvaDex
 End Class
 
 ''' <summary>
-''' Sub-menu counterpart of SolvaDex, with the same Visible rules.
+''' Sub-menu counterpart of RENVEVIABarButtonItem, with the same Visible rules.
 ''' </summary>
 Public Class RENVEVIABarSubItem
     Inherits BarSubItem

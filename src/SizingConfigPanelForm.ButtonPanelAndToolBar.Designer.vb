@@ -29,7 +29,7 @@ Partial Class SizingConfigPanelForm
     Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
     Friend WithEvents BAR_SizingTools As DevExpress.XtraBars.Bar
     Friend WithEvents BTN_Lock As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents BTN_Undo As SolvaDex
+    Friend WithEvents BTN_Undo As RENVEVIABarButtonItem
     Friend WithEvents RepositoryItemTextEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Friend WithEvents RepositoryItemTextEdit5 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Friend WithEvents RepositoryItemZoomTrackBar3 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar

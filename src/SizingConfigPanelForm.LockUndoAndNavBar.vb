@@ -306,9 +306,9 @@ Partial Friend Class SizingConfigPanelForm
     End Sub
 
     Friend Sub MNU_Undo_SubItemClick(ByVal o As Object, ByVal e As ItemClickEventArgs)
-        ' The clicked item is converted to SolvaDex; an item of another type would fail
+        ' The clicked item is converted to RENVEVIABarButtonItem; an item of another type would fail
         ' here.
-        Dim subItem As SolvaDex = e.Item
+        Dim subItem As RENVEVIABarButtonItem = e.Item
 
         If CurrentButton = sizingpanelButtonsEnum.sizingpanelSizeCostAssignments Then
             Dim theControls() As Control = SplitContainerControl1.Panel1.Controls.Find("SizingCostAssignmentsUC", True)
@@ -322,7 +322,7 @@ Partial Friend Class SizingConfigPanelForm
     End Sub
 
     Friend Sub MNU_Redo_SubItemClick(ByVal o As Object, ByVal e As ItemClickEventArgs)
-        Dim subItem As SolvaDex = e.Item
+        Dim subItem As RENVEVIABarButtonItem = e.Item
 
         If CurrentButton = sizingpanelButtonsEnum.sizingpanelSizeCostAssignments Then
             Dim theControls() As Control = SplitContainerControl1.Panel1.Controls.Find("SizingCostAssignmentsUC", True)

@@ -57,7 +57,7 @@ Partial Friend Class SizingConfigPanelForm
     Friend WithEvents GRP_CostAssign As DevExpress.XtraNavBar.NavBarGroup
     Friend WithEvents GRP_Method As DevExpress.XtraNavBar.NavBarGroup
     Friend WithEvents GRP_DDCs As DevExpress.XtraNavBar.NavBarGroup
-    Friend WithEvents BTN_Redo As SolvaDex
+    Friend WithEvents BTN_Redo As RENVEVIABarButtonItem
     Friend WithEvents MNU_Undo As DevExpress.XtraBars.PopupMenu
     Friend WithEvents MNU_Redo As DevExpress.XtraBars.PopupMenu
     Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem

@@ -529,9 +529,9 @@ Partial Module WORKMOD
     ''' number of sets it undoes (or redoes), which MNU_EditUndo_SubItemClick and
     ''' MNU_EditRedo_SubItemClick pass on.
     ''' </summary>
-    Friend Sub LoadUndoRedoMenus(ByVal UndoItem As SolvaDex, ByVal UndoMenu As DevExpress.XtraBars.PopupMenu, ByVal RedoItem As SolvaDex, ByVal RedoMenu As DevExpress.XtraBars.PopupMenu, ByVal ListArchetype As UndoRedoMgr.actionListArchetypeEnum)
+    Friend Sub LoadUndoRedoMenus(ByVal UndoItem As RENVEVIABarButtonItem, ByVal UndoMenu As DevExpress.XtraBars.PopupMenu, ByVal RedoItem As RENVEVIABarButtonItem, ByVal RedoMenu As DevExpress.XtraBars.PopupMenu, ByVal ListArchetype As UndoRedoMgr.actionListArchetypeEnum)
         Dim Texts As List(Of String)
-        Dim Item As SolvaDex
+        Dim Item As RENVEVIABarButtonItem
         Dim i As Integer
 
         If EXE_Mode Then On Error Resume Next
@@ -543,7 +543,7 @@ Partial Module WORKMOD
             UndoMenu.ItemLinks.Clear()
             Texts = UndoRedoManager.GetAllActionSetsText(ListArchetype, UndoRedoMgr.actionListEnum.actionListUndo)
             For i = 0 To Texts.Count - 1
-                Item = New SolvaDex
+                Item = New RENVEVIABarButtonItem
                 Item.Text = Texts(i)
                 Item.UserData = i + 1
                 AddHandler Item.ItemClick, AddressOf FORMMDI.MNU_EditUndo_SubItemClick
@@ -555,7 +555,7 @@ Partial Module WORKMOD
             RedoMenu.ItemLinks.Clear()
             Texts = UndoRedoManager.GetAllActionSetsText(ListArchetype, UndoRedoMgr.actionListEnum.actionListRedo)
             For i = 0 To Texts.Count - 1
-                Item = New SolvaDex
+                Item = New RENVEVIABarButtonItem
                 Item.Text = Texts(i)
                 Item.UserData = i + 1
                 AddHandler Item.ItemClick, AddressOf FORMMDI.MNU_EditRedo_SubItemClick
