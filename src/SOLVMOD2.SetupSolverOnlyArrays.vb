@@ -175,7 +175,7 @@ Partial Module SOLVMOD2
         Else
 
             Dim FluidName As String
-            Dim Tuolumne As CFluid
+            Dim ProjFluid As CFluid
 
 
             'Get the molecular weight and specific gas constant for each of the fluids
@@ -207,34 +207,34 @@ Partial Module SOLVMOD2
 
                     Case DataBaseSourceParams.Project
 
-                        Tuolumne = SystemData.ProjectFluid(i)
-                        Mw_Prop(i) = Tuolumne.MolecularWeight
-                        Rg_Prop(i) = 1.9858532979618 / Tuolumne.MolecularWeight
+                        ProjFluid = SystemData.ProjectFluid(i)
+                        Mw_Prop(i) = ProjFluid.MolecularWeight
+                        Rg_Prop(i) = 1.9858532979618 / ProjFluid.MolecularWeight
 
-                        If UnitsExist(Tuolumne.TcUnits) Then
-                            Tc_Prop(i) = UNITS.ConvertTemperature(Tuolumne.TC, Tuolumne.TcUnits, "deg. R")
+                        If UnitsExist(ProjFluid.TcUnits) Then
+                            Tc_Prop(i) = UNITS.ConvertTemperature(ProjFluid.TC, ProjFluid.TcUnits, "deg. R")
                         End If
 
-                        If UnitsExist(Tuolumne.PcUnits) Then
-                            Pc_Prop(i) = UNITS.ConvertPressure(Tuolumne.PC, Tuolumne.PcUnits, "psia")
+                        If UnitsExist(ProjFluid.PcUnits) Then
+                            Pc_Prop(i) = UNITS.ConvertPressure(ProjFluid.PC, ProjFluid.PcUnits, "psia")
                         End If
 
                         ' No units, or a reference temperature of -99999 or below, leaves TRef at
                         ' 0.
-                        If UnitsExist(Tuolumne.TemperatureUnits) And Tuolumne.RefTemp > -99999 Then
-                            TRef_Prop(i) = UNITS.ConvertTemperature(Tuolumne.RefTemp, Tuolumne.TemperatureUnits, "deg. R")
+                        If UnitsExist(ProjFluid.TemperatureUnits) And ProjFluid.RefTemp > -99999 Then
+                            TRef_Prop(i) = UNITS.ConvertTemperature(ProjFluid.RefTemp, ProjFluid.TemperatureUnits, "deg. R")
                         Else
                             TRef_Prop(i) = 0
                         End If
 
-                        If UnitsExist(Tuolumne.RefEnthalpyUnits) Then
-                            HRef_Prop(i) = Tuolumne.RefEnthalpy * Convert_To_Btu_p_lbm(Tuolumne.RefEnthalpyUnits)
+                        If UnitsExist(ProjFluid.RefEnthalpyUnits) Then
+                            HRef_Prop(i) = ProjFluid.RefEnthalpy * Convert_To_Btu_p_lbm(ProjFluid.RefEnthalpyUnits)
                         Else
                             HRef_Prop(i) = 0
                         End If
 
                         ' Set Temperature Units for this fluid
-                        FluidName = Tuolumne.TemperatureUnits
+                        FluidName = ProjFluid.TemperatureUnits
                         ' A units string other than these four leaves Temp_Prop(i) unchanged.
                         Select Case FluidName
 
@@ -261,24 +261,24 @@ Partial Module SOLVMOD2
                         ' Each Number ends as the highest index j with a nonzero coefficient. It
                         ' stays 0 when only con(0) or no coefficient is set.
                         For j = 0 To 4
-                            If Tuolumne.SpecificHeatConstant(j) <> 0 And UnitsExist(Tuolumne.SpecificHeatUnits) Then
-                                cp_Prop(i).con(j) = Tuolumne.SpecificHeatConstant(j) * Convert_To_Btu_p_lbm_R(Tuolumne.SpecificHeatUnits)
+                            If ProjFluid.SpecificHeatConstant(j) <> 0 And UnitsExist(ProjFluid.SpecificHeatUnits) Then
+                                cp_Prop(i).con(j) = ProjFluid.SpecificHeatConstant(j) * Convert_To_Btu_p_lbm_R(ProjFluid.SpecificHeatUnits)
                                 cp_Prop(i).Number = j
                             End If
 
                             '''''''''''''''''''''''
                             ' Get Viscosity
                             '''''''''''''''''''''''
-                            If Tuolumne.ViscosityConstant(j) <> 0 And UnitsExist(Tuolumne.ViscosityUnits) Then
-                                mu_Prop(i).con(j) = Tuolumne.ViscosityConstant(j) * Convert_To_lbm_p_sec_ft(Tuolumne.ViscosityUnits)
+                            If ProjFluid.ViscosityConstant(j) <> 0 And UnitsExist(ProjFluid.ViscosityUnits) Then
+                                mu_Prop(i).con(j) = ProjFluid.ViscosityConstant(j) * Convert_To_lbm_p_sec_ft(ProjFluid.ViscosityUnits)
                                 If mu_Prop(i).con(j) <> 0 Then mu_Prop(i).Number = j
                             End If
 
                             '''''''''''''''''''''''''''''''
                             ' Get Thermal Conductivity
                             '''''''''''''''''''''''''''''''
-                            If Tuolumne.ThermalConductivityConstant(j) <> 0 And UnitsExist(Tuolumne.ThermalConductivityUnits) Then
-                                kt_Prop(i).con(j) = Tuolumne.ThermalConductivityConstant(j) * Convert_To_Btu_p_hr_ft_R(Tuolumne.ThermalConductivityUnits)
+                            If ProjFluid.ThermalConductivityConstant(j) <> 0 And UnitsExist(ProjFluid.ThermalConductivityUnits) Then
+                                kt_Prop(i).con(j) = ProjFluid.ThermalConductivityConstant(j) * Convert_To_Btu_p_hr_ft_R(ProjFluid.ThermalConductivityUnits)
                                 If kt_Prop(i).con(j) <> 0 Then kt_Prop(i).Number = j
                             End If
 
@@ -312,23 +312,23 @@ Partial Module SOLVMOD2
                         ''''''''''''''''''''''''''''''
                         ' Get Enthalpy
                         ''''''''''''''''''''''''''''''
-                        If UnitsExist(Tuolumne.EnthalpyUnits) Then
+                        If UnitsExist(ProjFluid.EnthalpyUnits) Then
                             'Get the conversion factor here to avoid redoing this conversion in each loop
-                            Cpg1 = Convert_To_Btu_p_lbm(Tuolumne.EnthalpyUnits)
+                            Cpg1 = Convert_To_Btu_p_lbm(ProjFluid.EnthalpyUnits)
                             ' Holds up to 10 pressure points. The first nonpositive pressure ends
                             ' the table, so NData counts only the leading run of points.
                             ReDim h_Prop(i).RefPressure(9), h_Prop(i).Number(9), h_Prop(i).con(9, 4)
                             For j = 0 To 9
 
-                                If Tuolumne.EnthalpyTablePressurePoint(j) > 0 Then
+                                If ProjFluid.EnthalpyTablePressurePoint(j) > 0 Then
                                     h_Prop(i).NData = h_Prop(i).NData + 1
 
 
                                     'pressures saved in project flas are saved as absolute to the Pressure_EnthalpyUnits flag
-                                    h_Prop(i).RefPressure(j) = UNITS.ConvertPressure(Tuolumne.EnthalpyTablePressurePoint(j), Tuolumne.Pressure_EnthalpyUnits, "psia", -1) 'Get reference pressure
+                                    h_Prop(i).RefPressure(j) = UNITS.ConvertPressure(ProjFluid.EnthalpyTablePressurePoint(j), ProjFluid.Pressure_EnthalpyUnits, "psia", -1) 'Get reference pressure
 
                                     For k = 0 To 4
-                                        h_Prop(i).con(j, k) = Tuolumne.EnthalpyConstant(j, k) * Cpg1
+                                        h_Prop(i).con(j, k) = ProjFluid.EnthalpyConstant(j, k) * Cpg1
                                         ' Number(j) is the highest nonzero coefficient order at
                                         ' that pressure.
                                         If h_Prop(i).con(j, k) <> 0 Then h_Prop(i).Number(j) = k 'Get highest order
@@ -343,24 +343,24 @@ Partial Module SOLVMOD2
                         ' Get Density Table
                         '''''''''''''''''''''''''''''''''''
 
-                        If UnitsExist(Tuolumne.DensityTableUnits) Then
+                        If UnitsExist(ProjFluid.DensityTableUnits) Then
 
                             'Get the conversion factor here to avoid redoing this conversion in each loop
                             Dim Rho_Con As Single
-                            Rho_Con = Convert_To_lbm_ft3(Tuolumne.DensityTableUnits)
+                            Rho_Con = Convert_To_lbm_ft3(ProjFluid.DensityTableUnits)
                             ReDim rho_Prop(i).RefPressure(9), rho_Prop(i).Number(9), rho_Prop(i).con(9, 4)
                             For j = 0 To 9
 
                                 ' This loop has no Exit For, so a positive point after a gap still
                                 ' counts toward NData. Gaps keep a RefPressure of 0.
-                                If Tuolumne.DensityPressurePoint(j) > 0 Then
+                                If ProjFluid.DensityPressurePoint(j) > 0 Then
 
                                     rho_Prop(i).NData = rho_Prop(i).NData + 1
 
                                     'pressures saved in project flas are saved as absolute to the Pressure_DensityUnits flag
-                                    rho_Prop(i).RefPressure(j) = UNITS.ConvertPressure(Tuolumne.DensityPressurePoint(j), Tuolumne.Pressure_DensityUnits, "psia", -1) 'Get reference pressure
+                                    rho_Prop(i).RefPressure(j) = UNITS.ConvertPressure(ProjFluid.DensityPressurePoint(j), ProjFluid.Pressure_DensityUnits, "psia", -1) 'Get reference pressure
                                     For k = 0 To 4
-                                        rho_Prop(i).con(j, k) = Tuolumne.DensityTableConstant(j, k) * Rho_Con
+                                        rho_Prop(i).con(j, k) = ProjFluid.DensityTableConstant(j, k) * Rho_Con
                                         If rho_Prop(i).con(j, k) <> 0 Then rho_Prop(i).Number(j) = k
 
                                     Next
@@ -371,7 +371,7 @@ Partial Module SOLVMOD2
                         End If
 
                 End Select
-                Tuolumne = Nothing
+                ProjFluid = Nothing
             Next
         End If ' End of the mixture limitation piece
         ' Plain mean of the pure-fluid gas constants, not weighted by fraction: 0.1102 and 0.0686
