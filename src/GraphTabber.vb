@@ -371,24 +371,24 @@ Partial Class GraphTabber
             gInfo.Changed = False
             If GraphTabInfos.Contains(gInfo.TextKey) = False Then GraphTabInfos.Add(gInfo.TextKey, gInfo)
 
-            Dim gInfigit = New GraphTabInfo
+            Dim gInfoMain = New GraphTabInfo
 
             Dim fGraph = tilerUC.GraphTilerMainUC1.Graph
 
-            If tilerUC.ActiveGraph Is fGraph And gInfo.Active = True Then gInfigit.Active = True
-            gInfigit.TextKey = fGraph.GraphGraphset.Name
-            gInfigit.ParentKey = fGraph.GraphGraphset.Name
+            If tilerUC.ActiveGraph Is fGraph And gInfo.Active = True Then gInfoMain.Active = True
+            gInfoMain.TextKey = fGraph.GraphGraphset.Name
+            gInfoMain.ParentKey = fGraph.GraphGraphset.Name
 
-            gInfigit.Level = 1
+            gInfoMain.Level = 1
 
 
             Dim gfList = fGraph.GetGraphs
 
             For Each gf As GraphForm In gfList
-                If gf.GraphGraphset.ChangedFormat Then gInfigit.Changed = True
+                If gf.GraphGraphset.ChangedFormat Then gInfoMain.Changed = True
             Next
-            gInfigit.Tab = doc
-            gInfigit.Graph = fGraph
+            gInfoMain.Tab = doc
+            gInfoMain.Graph = fGraph
 
             For Each gFormx As GraphForm In tilerUC.Graphs.Values
                 Dim gInfoA = New GraphTabInfo
@@ -408,8 +408,8 @@ Partial Class GraphTabber
                     Next
                 Else
                     gInfoA.ParentKey = tilerUC.GraphTilerMainUC1.Graph.GraphGraphset.Name
-                    gInfigit.StackedfromFolder = True
-                    gInfigit.Changed = False
+                    gInfoMain.StackedfromFolder = True
+                    gInfoMain.Changed = False
                     gInfoA.StackedfromFolder = True
                     gInfoA.Changed = False
                 End If
@@ -425,8 +425,8 @@ Partial Class GraphTabber
             ' Added after the loop because the structure is boxed as a copy when stored, so
             ' earlier changes made inside the loop must already be in place. For example, main
             ' graph A with a non-Fill graph C stores A as stacked and unchanged.
-            If gInfigit.TextKey <> "" Then
-                If GraphTabInfos.Contains(gInfigit.TextKey) = False Then GraphTabInfos.Add(gInfigit.TextKey, gInfigit)
+            If gInfoMain.TextKey <> "" Then
+                If GraphTabInfos.Contains(gInfoMain.TextKey) = False Then GraphTabInfos.Add(gInfoMain.TextKey, gInfoMain)
             End If
         Else
             gInfo.Level = 1
