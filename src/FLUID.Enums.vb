@@ -1,5 +1,4 @@
 Partial Module FLUID
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FluidTypes
         Mixture
     End Enum
@@ -11,7 +10,6 @@ Partial Module FLUID
     Public Enum BuiltInRefpropFluid
         Air = 6
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FluidKeyType
         Unmixed
         Mixture

@@ -1,24 +1,19 @@
 Partial Module GlobalMod
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum UnitsGroupEnum
         HPGroup
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PressTypeEnum
         PressType
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum slrViscosityModelEnum
         slurryViscNotSet
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ShowItemFlag
         ShowNum
         ShowName
         ShowSize
         ShowScheduleFlag
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eDisplayControlLevels
         Student
     End Enum
@@ -35,7 +30,6 @@ Partial Module GlobalMod
         typeHEX = 15
         typeTank = 2
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum archivevalOutputParamEnum
         archivevalPFTemperature
         archivevalPFDP
@@ -46,11 +40,9 @@ Partial Module GlobalMod
         archivevalJFTotalFluidToEnv
         archivevalJFTemperature
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum speccond
         special_FXDCMP_Virtual
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum gscObjectEnum
         gscDiameter
         gscPipe
@@ -81,15 +73,12 @@ Partial Module GlobalMod
         CvTyp = 104
         ReservTyp = 105
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeFrictionTypeEnum
         userSpecified
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeInsulationGeometryTypeEnum
         externalResistance = 1 ' ResistanceTypeEnum.External, the value of the same combo
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pipeHeatTransferModelTypeEnum
         Buried
     End Enum
@@ -134,15 +123,12 @@ Partial Module GlobalMod
         Imported_dataDB = 6
         dbcategorycustompump = 7
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum discrcostEnum
         discrcostNextHigherCost
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum relvalvelossEnum
         relvalvelossPressureLossCurve
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum lossktypeEnum
         lossktypeLoss3
         lossktypeNothing
@@ -153,24 +139,20 @@ Partial Module GlobalMod
         lossktypeSum
         lossktypeReliefValve
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum pflowtypeEnum
         pflowtypeVolume
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eHeatTransferModels
         ePipeHeatTransferCalculations
         eExternalTempHeatTransfer
         ePulpTPipeWallHeatTransfer
         ePipeWallRegionHeatTransfer
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eSolutionStatus
         ePressureFlowProblemFailed
         eHeatTransferProblemFailed
         eHeatTransferDidNotConverge
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ePipeOutputVariables
         evHeatFluxBasedOnID
         evHeatRateBasedOnID
@@ -179,60 +161,49 @@ Partial Module GlobalMod
         evHeatFlux
         evHeatRate
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveTypeEnum
         ValveLossMethod_Cv
         ValveLossMethod_Kv
         ValveLossMethod_KNoValve
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum BaseObjTypeEnum
         BaseObjJctFlowKnown
         BaseObjJctPump
         BaseObjJctControlValve
         BaseObjJctBranch
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpResultsEnum
         PumpSpecifyHead
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveResultsEnum
         ValveControlValve
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveLossTypeEum
         LtypeTableKV_Cv
         LtypeKvFactor
         LtypeReliefVentSilencer_RuptureDisk
         LtypeReliefVentSilencer_SpringOpen
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JunctionSpecialConditionEnum
         JctCal_Closed
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SpecialOutputIndexEnum
         SpecZeroFlowCondition
         SpecZeroValue
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum jctvalvetypeEnum
         RELIEF_DIRECT_BACKPRESS_SOLVER
         RELIEF_DIRECT_BACKPRESS_INPUT
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JctValveModelStatusEnum
         jctvalvestatusCONTROLDP_FOR_FULLY_OPEN
         jctvalvestatusCONTROLDP
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SpecialLossCoefficientTypes
         Rejunction
         Contraction
         Expansion
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum heattransferEnum
         rohsenWall
         HTTDPS
@@ -248,28 +219,23 @@ Partial Module GlobalMod
         Database_Chempak = 2
         Database_ASME = 4
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinReferenceEnumeration
         specwinCLReference
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinTemperatureOrEnthalpy
         specwinTemperature
         specwinEnthalpy
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinOptimize
         specwinOptimizeNone
         specwinOptimizeCostReportOnly
         specwinOptimizeAll
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinShowNameNumEnum
         specwinShowNumbers
         specwinShowNames
         specwinShowNamesAndNumbers
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinIconSize
         specwinIconSize200
         specwinIconSize150
@@ -278,32 +244,26 @@ Partial Module GlobalMod
         specwinIconSize50
         specwinIconSize25
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinJunctionSubType
         specwinPRVJct
         specwinTransitionJct
         specwinTankJct
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specwinFormsEnum
         specwinTank
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum venturilossTypeEnum
         venturilosstypeCd
         venturilosstypeK
         venturilosstypeResistance
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum longbaseareaEnum
         longbaseareaPipeArea
         longbaseareaLongUserInput
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum objsubtypesEnum
         jctsubtypeBase
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum lossTypeEnum
         losscd
         lossKminor
@@ -313,7 +273,6 @@ Partial Module GlobalMod
         HEAD_LOSS
         pipeSprayLinear = 6
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpCurveTypeEnum
         CUBIC
     End Enum

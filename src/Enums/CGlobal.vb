@@ -25,33 +25,26 @@ Public NotInheritable Class CGlobal
         jctBoundary = 103
         jctSolid = 104
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum OrificeLossTypeEnum
         orifLossTypeK
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ControlValveTypeENum
         CntrlValveFlowRateSpecified
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specialCondSolverENM
         sccCheckOpening
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum flowTypeENM
         flowTypePos
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum LossTypeENUM
         LossTypeK_Table
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ReliefValveTypeENUM
         PReliefValNeg
         PReliefValPos
         PReliefValBalanced
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ReliefValveEqnNumberENUM
         rvmVariableConstantCv
         rvmNumeric
@@ -62,15 +55,12 @@ Public NotInheritable Class CGlobal
         rvmNumericManualForwardBackwardCoefficients
         rvmBalanced
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum elbowTypeENM
         elbowTypeSmoothBend
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum passiveNormOpenClosedPos_TypeENUM
         Open
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ValveExitTypeENUM
         ExExitLossPosZ
     End Enum

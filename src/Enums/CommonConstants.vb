@@ -2,7 +2,6 @@ Public NotInheritable Class CommonConstants
     Public Const UNITPercent As Integer = 0
     Public Const MOTKWEFFICIENCY As Integer = 1
     Public Const UNITNone As Integer = 2
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum UNITSTYPEENUM
         utTime
         utPressure

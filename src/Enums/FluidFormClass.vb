@@ -6,11 +6,9 @@ Public NotInheritable Class FluidFormClass
         Chempak_DATABASE = 3
         RefProp_DATABASE = 6
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum GridCols
         MixtureFractionCol
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum GridRows
         FluidRow
     End Enum

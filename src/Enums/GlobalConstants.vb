@@ -4,7 +4,6 @@ Public NotInheritable Class GlobalConstants
     Public Const True_Renamed As Integer = -1
     Public Const CalculateOnlySpecifiedProperties As Integer = 3
     Public Const AllChemPakPropertiesConstant As Integer = 4
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eGeneralInfoTypes
         OutputFileTitle
         RunDateAndTime
@@ -13,7 +12,6 @@ Public NotInheritable Class GlobalConstants
         ScenarioNameOnly
         ScenarioNameAndFullPath
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eSystemDataTypes
         FluidName
         FluidAlias
@@ -23,11 +21,9 @@ Public NotInheritable Class GlobalConstants
         Viscosity
         VaporPressure
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum eProjectTextTypes
         OutputProjectGeneralInfo
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FluidTypeEnum
         ftUser
         ftREFPROPmixture
@@ -38,7 +34,6 @@ Public NotInheritable Class GlobalConstants
         ftSIFluidMix
         ftSIFluid
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum IndependentVariableTypeEnum
         TothSolid
         TSolid

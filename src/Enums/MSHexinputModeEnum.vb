@@ -1,4 +1,3 @@
-' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
 Public Enum MSHexinputModeEnum
     MSHEX_U_OVERALL_AND_BURST_AREA
     MSHEX_U_OVERALL_AND_AREA
