@@ -1,6 +1,6 @@
-' Enums of GlobalJctCommonForm that the code uses and no file declares.
+' Enums of GlobalJctCommonForm that the code uses.
 Partial Class GlobalJctCommonForm
-    ' Help topic of the form (Dialog.Get_Help); no line shows its number, so it takes VB's numbering.
+    ' Help topic of the form (Dialog.Get_Help).
     Private Enum HS
         GlobalJctCommon
     End Enum

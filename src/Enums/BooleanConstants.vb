@@ -1,4 +1,4 @@
-' Members as the code uses them. The flags they set read 1 as true and 0 as false (a CheckState is stored in
+' The flags they set read 1 as true and 0 as false (a CheckState is stored in
 ' OutputData.WrapHeaders; "TemperatureEnthalpyType = 1 'boolean convert to true"), and ElevationSpecified's
 ' third choice is 2.
 Public Enum BooleanConstants

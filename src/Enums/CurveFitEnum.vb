@@ -1,6 +1,5 @@
 ' A fluid's curve fit types hold these and CurveFitParamsEnum alike (SpecificHeatCurveFitType is read with both):
-' the polynomial is GasCp's 0, the default of a new fluid, and the X-Y data RawDataSet's 1. The other members are
-' used without a line that shows their values, so they take VB's numbering after them.
+' the polynomial is GasCp's 0, the default of a new fluid, and the X-Y data RawDataSet's 1.
 Public Enum CurveFitEnum
     CurveFitEquationInterpXY = 1
     UserDefinedVaporPressure

@@ -1,7 +1,6 @@
 ' The sources take the numbers SystemData.DatabaseSource holds (DatabaseSourceTypeEnum: standard 1, Chempak 2,
 ' ASME steam 4, REFPROP 6; the From names are read where the solver makes the same Chempak, steam and REFPROP
-' calls as GammaInPipe's arms 2, 4 and 6); the other members are used without a line that shows their values,
-' so they take VB's numbering after them.
+' calls as GammaInPipe's arms 2, 4 and 6).
 Public Enum DatabaseSourceEnum
     ARROW_Library = 1
     CHEMPAK = 2

@@ -1,6 +1,5 @@
 ' HeatTransferOn is the pipe model the solver compares with 1 in the sibling branches (the static temperature held
-' at ambient, SOLVMOD2.CalcPropKnownTPolyCon.vb); the other members are used without a line that shows their values, so they keep
-' the numbers VB gave them in order of first use.
+' at ambient, SOLVMOD2.CalcPropKnownTPolyCon.vb).
 Public Enum HeatTransferModels
     HeatTransferOn = 1
     LiquidConvection = 1

@@ -1,4 +1,4 @@
-' Members as the code uses them; Junction and Pipe carry the values of FindFrm's option tags (Junction "1", Pipe "0").
+' Junction and Pipe carry the values of FindFrm's option tags (Junction "1", Pipe "0").
 Public Enum NodeType
     Junction = 1
     Pipe = 0

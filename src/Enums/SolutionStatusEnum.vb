@@ -1,6 +1,6 @@
-' Members as the code uses them. The pipe statuses take the numbers SolveMod.MaxFlowAndPrintBatch's static pressure
+' The pipe statuses take the numbers SolveMod.MaxFlowAndPrintBatch's static pressure
 ' range checks test (8 computed elsewhere, 9 saturated, 10 transfer); a junction's 0 is normal
-' (SolveMod.DetermineLegStatus sets 0 for an open leg); the rest follow in order of first use.
+' (SolveMod.DetermineLegStatus sets 0 for an open leg).
 Public Enum SolutionStatusEnum
     StatusXfer = 10
     StatusComputedByNonAFT = 8

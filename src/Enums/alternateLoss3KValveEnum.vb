@@ -1,4 +1,4 @@
-' Members as the code uses them. The user-defined type is 11, its place in the valve 3-K type list
+' The user-defined type is 11, its place in the valve 3-K type list
 ' (JUNCTION.LoadDarby3KLossTypeText_Valves).
 Public Enum alternateLoss3KValveEnum
     user3KValve = 11

@@ -1,5 +1,4 @@
-' REFPROP takes the number SystemData.DatabaseSource holds for it (DatabaseSourceTypeEnum.Database_RefProp); no line
-' shows NIST_WTMC's value, so it takes VB's numbering after it.
+' REFPROP takes the number SystemData.DatabaseSource holds for it (DatabaseSourceTypeEnum.Database_RefProp).
 Public Enum eDatabaseSource
     REFPROP = 6
     NIST_WTMC

@@ -1,4 +1,4 @@
-' Members as the code uses them. VenturiForm makes its working junction with InitializeJctType(VenturiType),
+' VenturiForm makes its working junction with InitializeJctType(VenturiType),
 ' so VenturiType is the venturi junction type, 13 (JctType.jctVenturi).
 Public Enum eFieldDataType
     VenturiType = 13

@@ -1,4 +1,4 @@
-' Members as the code uses them. JUNCT and Pipe take the numbers CScenarioManager.MergeData and
+' JUNCT and Pipe take the numbers CScenarioManager.MergeData and
 ' CScenario.FindObjIndexInScenarioList give junctions (1) and pipes (2); PipeType and JctType those
 ' SelectSpecialForm reads (2 pipes only, 3 junctions only).
 Public Enum eObjectType

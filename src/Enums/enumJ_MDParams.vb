@@ -1,5 +1,4 @@
-' Members as the code uses them; no line shows their values, so they are numbered in order of first use, from 1 as
-' the pipe's parameters are: 0 marks a header row in the check box grids (CheckboxGrid_ routines).
+' Numbered from 1 as the pipe's parameters are: 0 marks a header row in the check box grids (CheckboxGrid_ routines).
 Public Enum enumJ_MDParams
     JctName = 1
     ElevPresent

@@ -1,5 +1,5 @@
-' Members as the code uses them. StandardProgramDatabase is stored in SystemData.DatabaseSource
-' (COMPDATA.OutputPrefDefaults.vb LoadSysDataDefaults), where 1 is the standard database; no line shows the others' values.
+' StandardProgramDatabase is stored in SystemData.DatabaseSource
+' (COMPDATA.OutputPrefDefaults.vb LoadSysDataDefaults), where 1 is the standard database.
 Public Enum fluidSourceEnum
     fluidSourceREFPROP9
     fluidSourceREFPROP10
