@@ -127,13 +127,13 @@ Friend Class CRawDataManager
         If String.Compare(OldKey, NewKey, True) = 0 Then Exit Sub
         For JctIndex = 1 To MaxJctIndex
             With JctObj(JctIndex)
-                If String.Compare(CStr(.RawDataFileName), OldKey, True) = 0 Then
+                If String.Compare(.RawDataFileName, OldKey, True) = 0 Then
                     .RawDataFileName = NewKey
                     ChangeRawDataRefsOnDataSetChange(.Number, ObjType, OldKey, NewKey)
                 End If
                 If .JctType = COMPDATA.ComponentTypeEnum.node_Pump Then
                     For k = 1 To .JPump.NumConfigs
-                        If String.Compare(CStr(.JPump.PumpConfig(k).RawDataFileName), OldKey, True) = 0 Then
+                        If String.Compare(.JPump.PumpConfig(k).RawDataFileName, OldKey, True) = 0 Then
                             .JPump.PumpConfig(k).RawDataFileName = NewKey
                             ChangeRawDataRefsOnDataSetChange(.Number, ObjType, OldKey, NewKey)
                         End If

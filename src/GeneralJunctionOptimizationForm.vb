@@ -912,7 +912,7 @@ Partial Friend Class GeneralJunctionOptimizationForm
         Try
             With GRD_ConstraintParams
                 If e.Col = 2 AndAlso Not String.IsNullOrEmpty(.EditText) Then
-                    If Not Double.TryParse(CStr(.EditText), New Double) Then
+                    If Not Double.TryParse(.EditText, New Double) Then
                         ErrorMessage = "Only real numbers allowed in this field."
                         Call ShowMessage(ErrorMessage,
                                          MessageBoxButtons.OK,
