@@ -490,9 +490,9 @@ Friend Class CRawDataSet
         Family = GetUnitFamilyIndexFromUnitName(Units)
         If Family < 0 Then Return Value
         Select Case Family
-            Case 6 'pressure
+            Case UnitTypeEnum.unitPressureType
                 Return ConvertPressure(Value, Units, UnitFamily(Family).BaseUnit, PAmbient)
-            Case 7 'temperature
+            Case UnitTypeEnum.unitTemperatureType
                 Return ConvertTemperature(Value, Units, "deg. R")
             Case Else
                 Return Value * CDbl(GetConversionFactor(Family, Units, UnitFamily(Family).BaseUnit))
