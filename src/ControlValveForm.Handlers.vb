@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ' Handlers of the control valve window's OK and Jump buttons, its "same as" list and the form's
-' double-click, written as the other junction windows have them.
+' double-click.
 Partial Friend Class ControlValveForm
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

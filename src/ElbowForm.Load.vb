@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Load routines of the elbow form that its own code calls, written after the sibling junction forms (VenturiForm, ControlValveForm).
+' Load routines of the elbow form that its own code calls.
 Partial Friend Class ElbowForm
 
     ''' <summary>Prepares the form before it is shown and loads the junction, as the sibling junction forms do.</summary>
