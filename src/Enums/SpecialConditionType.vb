@@ -1,5 +1,5 @@
-' A junction's SpecialCondition: 0 is none (the None option of the junction windows, JUNCTION.7), 1 closes the
-' junction (LegClosedByInternalJct), so it is no boundary, and 2 is the relief valve's other option (JUNCTION.7).
+' A junction's SpecialCondition: 0 is none (the None option of the junction windows, JUNCTION.LoadCommonJctData), 1 closes the
+' junction (LegClosedByInternalJct), so it is no boundary, and 2 is the relief valve's other option (JUNCTION.LoadCommonJctData).
 Public Enum SpecialConditionType
     Ignore = 1
     FROpen = 2
