@@ -26,8 +26,7 @@ Partial Friend Class GuideFormGraph
     ''' <summary>Keeps the guide beside the graph control panel of the main window.</summary>
     Friend Sub MoveForm()
         If FORMGraphData Is Nothing OrElse Not FORMGraphData.Visible Then Exit Sub
-        Dim p As Point = FORMGraphData.PointToScreen(New Point(FORMGraphData.Width, 0))
-        Me.Location = p
+        Me.Location = FORMGraphData.PointToScreen(New Point(FORMGraphData.Width, 0))
     End Sub
 
     Friend Sub HideTooltips()

@@ -156,8 +156,7 @@ Partial Module WORKMOD
         End If
         With New GridInfoForm
             ' The dialog opens only if the form accepted the pipe.
-            Dim OK As Boolean = .SetupFormForSplitPipeIntermediateElev(SelectedObjs.GetSelectedPipes(0))
-            If OK Then
+            If .SetupFormForSplitPipeIntermediateElev(SelectedObjs.GetSelectedPipes(0)) Then
                 Result = .ShowDialog(FORMMDI)
             End If
         End With
