@@ -45,7 +45,7 @@ Partial Module SolveMod
         If EXE_Mode Then On Error Resume Next
         Dim J As Integer
         For J = System.Math.Max(StartJctIndex, 1) To MaxJctIndex
-            If JctObj(J).JctType = 17 Then
+            If JctObj(J).JctType = jcttypePUMP Then
                 If JctObj(J).JPump.ViscosityCorrection <> 0 Then Return True
             End If
         Next J
