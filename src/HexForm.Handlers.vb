@@ -3,7 +3,7 @@ Option Explicit On
 
 ' The heat exchanger window's key handler (F2 and a double-click toggle the highlight of the
 ' fields the junction needs, F5 jumps to the next junction, F1 opens help), the connected pipe
-' labels that jump to their pipe, the icon size check box and the cost options, written as the
+' labels that jump to their pipe, the icon size check box and the cost options, as the
 ' other junction windows have them.
 Partial Friend Class HexForm
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Name of the perturbation derivative method, written beside the other method-name functions of
+' Name of the perturbation derivative method, beside the other method-name functions of
 ' this module (GetGSCSearchMethodText, GetGoalSeekMethodText, GetOptimizationMethodText).
 Partial Module Optimization
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Look-ups of a project pump list or control valve list by its name, written beside the routines
+' Look-ups of a project pump list or control valve list by its name, beside the routines
 ' of this module that load these lists (LoadPumpList, LoadCVList, whose list values are these
 ' indexes).
 Partial Module Optimization

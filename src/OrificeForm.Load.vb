@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Load routines of the orifice form that its own code calls, written after the sibling junction forms (VenturiForm, ControlValveForm).
+' Load routines of the orifice form that its own code calls, as in the sibling junction forms (VenturiForm, ControlValveForm).
 Partial Friend Class OrificeForm
 
     ''' <summary>Prepares the form before it is shown and loads the junction, as the sibling junction forms do.</summary>

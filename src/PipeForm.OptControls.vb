@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Sizing-tab control states of the pipe form that its own code calls, written after the sibling
+' Sizing-tab control states of the pipe form that its own code calls, like the sibling
 ' junction forms' optimize handlers (ControlValveForm, PumpForm) and this form's link handlers.
 Partial Friend Class PipeForm
 

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ' Change handler of the pump form that its own code attaches (impeller and speed selection,
-' impeller ratio and trim), written after the form's tab handler and the sibling forms' change
+' impeller ratio and trim), like the form's tab handler and the sibling forms' change
 ' handlers.
 Partial Friend Class PumpForm
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Redraw of the pump form's curve graphs that its own code calls, written after the shared curve
+' Redraw of the pump form's curve graphs that its own code calls, like the shared curve
 ' drawing of JUNCTION.DisplayCurveAFTGraph.
 Partial Friend Class PumpForm
 

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Close check and Optional-tab mark of the relief valve form that its own code calls, written after the sibling junction forms (VenturiForm, ValveForm).
+' Close check and Optional-tab mark of the relief valve form that its own code calls, as in the sibling junction forms (VenturiForm, ValveForm).
 Partial Friend Class ReliefValveForm
 
     ''' <summary>

@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
 
-' The screen form's standard screen type list and its loss factor, written from the form's own
-' code: the list order is the ScreenType order that JUNCTION.CalcScreen_K takes (0 square-edged
+' The screen form's standard screen type list and its loss factor.
+' The list order is the ScreenType order that JUNCTION.CalcScreen_K takes (0 square-edged
 ' orifice, 1 round-edged orifice, 2 wiremesh, 3 woven silk), and index 1 is the type that needs
 ' r/d (UpdateLossValue, OPT_ScreenType_Standard_CheckedChanged).
 Partial Friend Class ScreenForm

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Load routine of the spray form that its own code calls, written after the sibling junction forms (TankForm, VenturiForm).
+' Load routine of the spray form that its own code calls, as in the sibling junction forms (TankForm, VenturiForm).
 Partial Friend Class SprayForm
 
     ''' <summary>
