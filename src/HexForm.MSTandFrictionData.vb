@@ -11,8 +11,7 @@ Partial Friend Class HexForm
         '--------------------------------------------------------------------------------
         'purpose: moves data from junction object to screen boxes; the mirror of
         'TransferMSTandFrictionData. The callers pass 0 (window load) or 1 (after a new
-        'catalog diameter); the code shows nothing that tells these apart, so LoadMode is
-        'taken and not used.
+        'catalog diameter); LoadMode is taken and not used.
         ' -------------------------------------------------------------------------------
         If EXE_Mode = True Then On Error Resume Next
         '----------------------------------------------------------------------------

@@ -129,8 +129,7 @@ Partial Module PIPEMod
     ''' <summary>
     ''' Fills a material combo with "(User Specified)" (value 0) when AddUserSpecified, then every
     ''' pipe material, each entry's value its index in PipeMaterialList. Every caller passes False
-    ''' for the last two flags and the code shows nothing of what they select, so they are taken
-    ''' and not used.
+    ''' for the last two flags, which are taken and not used.
     ''' </summary>
     Friend Sub LoadPipeMaterialsIntoList(ByVal LocalCombo As AFTComboBox, ByVal AddUserSpecified As Boolean, ByVal Flag2 As Boolean, ByVal Flag3 As Boolean)
         Dim i As Integer

@@ -8,7 +8,7 @@ Partial Friend Class PipeForm
     ''' Moves the pipe's material/size/type and friction data into the window's boxes: the mirror
     ''' of TransferMSTandFrictionData. LoadMSTData plays the part of TransferMSTData. The callers
     ''' pass 0 (window load) or 2 (after a geometry change or the default friction data button);
-    ''' the code shows nothing that tells these apart, so LoadMode is taken and not used.
+    ''' LoadMode is taken and not used.
     ''' </summary>
     Private Sub LoadMSTandFrictionData(ByRef LocalPipeObj As CPipe, Optional ByRef LoadMSTData As Boolean = False, Optional ByVal LoadMode As Integer = 0)
         ' In EXE_Mode, any statement that raises an error is skipped, as in the transfer.
