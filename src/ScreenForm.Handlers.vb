@@ -177,7 +177,7 @@ Partial Friend Class ScreenForm
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        ' No line of the code gives this window's own help topic number; 0 opens the help at its start, as ControlValveForm does.
+        ' The window has no help topic of its own; 0 opens the help at its start, as ControlValveForm does.
         Call Get_Help(0)
     End Sub
 
