@@ -46,7 +46,7 @@ Partial Friend Class InputForm
         ' Junction grids, one per junction type valid for the application. They are made here, not
         ' in Load, because the model data fill can run before the window is first shown.
         GRDLST_JunctionInput.Clear()
-        For eJctIndex As Int32 = 0 To 29
+        For eJctIndex As Int32 = 0 To NumberofJunctionTypes
             If eJctIndex > 0 AndAlso IsJctTypeValidForApp(eJctIndex) Then
                 Dim newGrid As New RENVEVIAGrid
                 newGrid.Name = "GRD_JctInput" & ToSTR(eJctIndex)

@@ -46,12 +46,12 @@ Partial Module JUNCTION
     Private Const eventKV As Integer = GlobalMod.eventEnum.eventValveKv
     Private Const eventMulti As Integer = GlobalMod.eventEnum.eventMultiCondition
     Private Const CTYP_COMPFAN As Integer = 17
-    Private Const CTYP_CHECK As Integer = 10
-    Private Const CTYP_RELIEF As Integer = 21
-    Private Const CTYP_CONTROL As Integer = 9
-    Private Const CTYP_SPRAYDISCHARGE As Integer = 16
+    Private Const CTYP_CHECK As Integer = GlobalMod.JunctionTypeEnum.CHECK_VALVE
+    Private Const CTYP_RELIEF As Integer = GlobalMod.JunctionTypeEnum.RELIEF_VALVE
+    Private Const CTYP_CONTROL As Integer = GlobalMod.JunctionTypeEnum.CONTROL_VALVE
+    Private Const CTYP_SPRAYDISCHARGE As Integer = GlobalMod.JunctionTypeEnum.SPRAY
     ' Junction type numbers of GlobalMod.JunctionTypeEnum, as NumberOfComponentTypes counts them.
-    Private Const CTYP_TANK As Integer = 2
+    Private Const CTYP_TANK As Integer = GlobalMod.JunctionTypeEnum.TANK
     Private Const CTYP_PIPEAREA As Integer = 5
     Private Const CTYP_TRACKVALVE As Integer = 27
 End Module

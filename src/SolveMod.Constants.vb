@@ -76,25 +76,25 @@ Partial Module SolveMod
     Private Const eltypeABSFlowRate As Integer = 1
     Private Const eltypeStdFlowRateStdDens As Integer = 2
     Private Const jctOutputHeatCondBranch As Integer = 0
-    Private Const JCT_AREACHANGE As Integer = 5
+    Private Const JCT_AREACHANGE As Integer = GlobalMod.JunctionTypeEnum.AREA_CHANGE
     Private Const JCT_AREACHANGE_SIMPLE As Integer = 101
-    Private Const JCT_CHECKVALVE As Integer = 10
-    Private Const JCT_CONTROLVALVE As Integer = 9
+    Private Const JCT_CHECKVALVE As Integer = GlobalMod.JunctionTypeEnum.CHECK_VALVE
+    Private Const JCT_CONTROLVALVE As Integer = GlobalMod.JunctionTypeEnum.CONTROL_VALVE
     Private Const JCT_RUPTUREDISC As Integer = 102
     Private Const JCT_ELBOW_LOWERDWNST As Integer = 103
     ' Junction type numbers of GlobalMod.JunctionTypeEnum; the rest lie past MaxJctType.
-    Private Const JCT_FLOWKNOWN As Integer = 3
+    Private Const JCT_FLOWKNOWN As Integer = GlobalMod.JunctionTypeEnum.FLOW_KNOWN
     Private Const JCT_LINE As Integer = 104
-    Private Const JCT_GENCOMP As Integer = 20
-    Private Const JCT_HEATEXCH As Integer = 15
+    Private Const JCT_GENCOMP As Integer = GlobalMod.JunctionTypeEnum.GENCOMP
+    Private Const JCT_HEATEXCH As Integer = GlobalMod.JunctionTypeEnum.HEAT_EXCH
     Private Const JCT_INITIALCONDITION As Integer = 105
     Private Const JCT_LAMBERTW As Integer = 106
-    Private Const JCT_ORIFICE As Integer = 12
-    Private Const JCT_RELIEFVALVE As Integer = 21
-    Private Const JCT_SCREEN As Integer = 14
-    Private Const JCT_SPRAY As Integer = 16
-    Private Const JCT_VALVE As Integer = 8
-    Private Const JCT_VENTURI As Integer = 13
+    Private Const JCT_ORIFICE As Integer = GlobalMod.JunctionTypeEnum.ORIFICE
+    Private Const JCT_RELIEFVALVE As Integer = GlobalMod.JunctionTypeEnum.RELIEF_VALVE
+    Private Const JCT_SCREEN As Integer = GlobalMod.JunctionTypeEnum.SCREEN_LOSS
+    Private Const JCT_SPRAY As Integer = GlobalMod.JunctionTypeEnum.SPRAY
+    Private Const JCT_VALVE As Integer = GlobalMod.JunctionTypeEnum.VALVE
+    Private Const JCT_VENTURI As Integer = GlobalMod.JunctionTypeEnum.VENTURI
     ' A curve given as raw X-Y data, interpolated rather than fitted.
     Private Const CURVEFIT_RAWDATA As Integer = curvefittypeEnums.curvefittypeXYInterpolation
     Private Const CVKVEQUALSFIXED As Integer = 0
