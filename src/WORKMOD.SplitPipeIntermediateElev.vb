@@ -9,7 +9,6 @@ Partial Module WORKMOD
     Public Function globalToolTipText(jct As CJctCommon, ByVal ShowDataType As GlobalMod.PopUpConstants, ByVal ShowOutput As Boolean) As String
 
         globalToolTip.BackColor = Color.Azure
-        Dim HTMLstring As String
         Dim PopupSS As List(Of String())
         PopupSS = FillPopupJctData(jct, GlobalMod.PopUpConstants.popupSelectData, True)
 
@@ -58,8 +57,7 @@ Partial Module WORKMOD
 
         ' The outer table only lays out the title and content rows. The inner tables carry
         ' their own borders.
-        HTMLstring = ToHTMLTable(TotalArray, "", "style=""background-color: AliceBlue; width:100%""", "style=""vertical-align: top;""")
-        Return HTMLstring
+        Return ToHTMLTable(TotalArray, "", "style=""background-color: AliceBlue; width:100%""", "style=""vertical-align: top;""")
     End Function
     ''' <summary>
     ''' Checks whether connections have changed in the global Undo/Redo sense, and if so must clear the output windows and remove the corresponding items from the global Undo/Redo stack
