@@ -636,7 +636,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             _headerStrip.Items.Clear()
             For Each b In _groupDefaults.CustomHeaderButtons
                 Dim btn = b
-                Dim item As New ToolStripButton(CStr(btn.Caption)) With {.ToolTipText = CStr(btn.ToolTip), .Image = TryCast(btn.Image, Image)}
+                Dim item As New ToolStripButton(btn.Caption) With {.ToolTipText = btn.ToolTip, .Image = btn.Image}
                 item.DisplayStyle = If(item.Image Is Nothing, ToolStripItemDisplayStyle.Text, ToolStripItemDisplayStyle.Image)
                 AddHandler item.Click, Sub(s, e) RaiseEvent CustomHeaderButtonClick(Me, New CustomHeaderButtonEventArgs(btn, ActiveDocumentInternal))
                 _headerStrip.Items.Add(item)

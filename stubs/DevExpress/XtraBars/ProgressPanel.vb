@@ -75,7 +75,7 @@ Namespace DevExpress.XtraWaitForm
             Dim accent = If(_appearance.Options.UseForeColor, _appearance.ForeColor, SystemColors.Highlight)
             If WaitAnimationType = DevExpress.Utils.Animation.WaitingAnimatorType.Line Then
                 Dim barW = Math.Max(10, Width \ 4)
-                Dim x = CInt((_step * 8) Mod (Width + barW)) - barW
+                Dim x = (_step * 8) Mod (Width + barW) - barW
                 Using b As New SolidBrush(accent)
                     g.FillRectangle(b, x, Height - 4, barW, 3)
                 End Using
