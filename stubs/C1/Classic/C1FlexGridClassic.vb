@@ -655,7 +655,7 @@ Namespace C1.Win.C1FlexGrid.Classic
 
         Friend Overrides ReadOnly Property OutlineBarVisible As Boolean
             Get
-                Return _outlineBar <> 0
+                Return _outlineBar <> OutlineBarSettings.flexOutlineBarNone
             End Get
         End Property
 

@@ -1686,9 +1686,9 @@ Namespace C1.Win.C1FlexGrid
                 End Using
             End If
             Dim lines As Integer = If(isFixed, GridLinesFixedMode, GridLinesMode)
-            If (flags And DrawCellFlags.Border) <> 0 AndAlso lines <> 0 Then
+            If (flags And DrawCellFlags.Border) <> 0 AndAlso lines <> Classic.GridStyleSettings.flexGridNone Then
                 Using p As New Pen(If(isFixed, GridColorFixed, GridColor))
-                    If lines <> 4 Then g.DrawLine(p, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1)
+                    If lines <> Classic.GridStyleSettings.flexGridFlatHorz Then g.DrawLine(p, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom - 1)
                     g.DrawLine(p, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1)
                 End Using
             End If
