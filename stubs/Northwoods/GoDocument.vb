@@ -542,8 +542,7 @@ Namespace Northwoods.Go
             Dim b As RectangleF = If(obj Is Nothing, ComputeBounds(), obj.Bounds)
             If b.IsEmpty AndAlso b.X = 0 AndAlso b.Y = 0 Then Return
             If myBounds.Contains(b) Then Return
-            Dim r As RectangleF = If(myBounds.Width <= 0 AndAlso myBounds.Height <= 0, b, RectangleF.Union(myBounds, b))
-            Bounds = r
+            Bounds = If(myBounds.Width <= 0 AndAlso myBounds.Height <= 0, b, RectangleF.Union(myBounds, b))
         End Sub
 
         Friend Sub ObjectBoundsChanged(ByVal obj As GoObject)

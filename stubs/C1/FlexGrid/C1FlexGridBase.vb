@@ -1274,8 +1274,7 @@ Namespace C1.Win.C1FlexGrid
         Friend Function CellSelected(row As Integer, col As Integer) As Boolean
             If ListBoxSelection Then Return RowList(row).Selected OrElse (row = _row AndAlso col >= _fixedCols)
             If _row < 0 Then Return False
-            Dim s As CellRange = Selection
-            Return s.Contains(row, col)
+            Return Selection.Contains(row, col)
         End Function
 
         ''' <summary>Makes (row1, col1) the cursor and extends the selection to (row2, col2).</summary>
@@ -2418,8 +2417,7 @@ Namespace C1.Win.C1FlexGrid
             Else
                 ed.Parent = Me
             End If
-            Dim text As String = If(initialText, GetCellText(row, col))
-            EditTextCore = text
+            EditTextCore = If(initialText, GetCellText(row, col))
             If list = "..." AndAlso custom Is Nothing Then
                 _ellipsisButton = New Button With {.Text = "...", .FlatStyle = FlatStyle.System, .TabStop = False}
                 If CellButtonImage IsNot Nothing Then _ellipsisButton.Image = CellButtonImage : _ellipsisButton.Text = ""

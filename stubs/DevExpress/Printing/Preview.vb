@@ -41,8 +41,7 @@ Namespace DevExpress.XtraPrinting.Preview
             End Get
             Set(value As Object)
                 _source = value
-                Dim doc = TryCast(value, PrintDocument)
-                _printingSystem.PrintDocument = doc
+                _printingSystem.PrintDocument = TryCast(value, PrintDocument)
             End Set
         End Property
 

@@ -669,8 +669,7 @@ Namespace DevExpress.XtraSpreadsheet
             MyBase.OnMouseDoubleClick(e)
             Dim r, c As Integer
             If [ReadOnly] OrElse Not HitCell(e.Location, r, c) Then Return
-            Dim rect = CellRect(r, c)
-            _editor.Bounds = rect
+            _editor.Bounds = CellRect(r, c)
             _editor.Text = ActiveWorksheet.Cells(r, c).DisplayText
             _editor.Visible = True
             _editor.Focus()

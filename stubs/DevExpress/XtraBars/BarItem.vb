@@ -276,8 +276,7 @@ Namespace DevExpress.XtraBars
 
         ''' <summary>Copies this item's caption, image, state and look onto one ToolStripItem.</summary>
         Friend Overridable Sub ApplyView(link As BarItemLink, view As ToolStripItem, inMenu As Boolean)
-            Dim text = If(String.IsNullOrEmpty(link.Caption), StripHtml(_caption), link.Caption)
-            view.Text = text
+            view.Text = If(String.IsNullOrEmpty(link.Caption), StripHtml(_caption), link.Caption)
             Dim img = GetImage()
             view.Image = img
             view.Enabled = _enabled

@@ -123,8 +123,7 @@ Namespace DevExpress.XtraBars
                     AddHandler split.ButtonClick, Sub(s, e) OnClick(link)
                     dd = split
                 End If
-                Dim popup = _dropDownControl
-                dd.DropDown = popup.CreateDropDown()
+                dd.DropDown = _dropDownControl.CreateDropDown()
                 Return dd
             End If
             Return MyBase.CreateView(link, inMenu)

@@ -535,8 +535,7 @@ Namespace DevExpress.XtraTab
         ''' <summary>The headers' image list: the Images list first, then each page's own Image.</summary>
         Private Sub RebuildHeaderImages()
             _headerImages.Images.Clear()
-            Dim sz = If(_images IsNot Nothing, _images.ImageSize, New Size(16, 16))
-            _headerImages.ImageSize = sz
+            _headerImages.ImageSize = If(_images IsNot Nothing, _images.ImageSize, New Size(16, 16))
             If _images IsNot Nothing Then
                 For i = 0 To _images.Images.Count - 1
                     _headerImages.Images.Add(_images.Images(i))
