@@ -228,10 +228,10 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End If
             Dim Styles As New Dictionary(Of String, ICellStyle)
             For Each Sheet As Worksheet In mSheets
-                Dim Target_ As ISheet = Book.CreateSheet(Sheet.Name)
+                Dim TargetSheet As ISheet = Book.CreateSheet(Sheet.Name)
                 Dim Drawing As IDrawing = Nothing
                 For Each Entry In Sheet.CellsInOrder()
-                    Dim Row As IRow = If(Target_.GetRow(Entry.Row - 1), Target_.CreateRow(Entry.Row - 1))
+                    Dim Row As IRow = If(TargetSheet.GetRow(Entry.Row - 1), TargetSheet.CreateRow(Entry.Row - 1))
                     Dim Cell As ICell = Row.CreateCell(Entry.Column - 1)
                     Dim Value As Object = Entry.Data.Value
                     If Value Is Nothing Then
@@ -254,7 +254,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
                         Cell.CellStyle = Style
                     End If
                     If Entry.Data.Comment IsNot Nothing Then
-                        If Drawing Is Nothing Then Drawing = Target_.CreateDrawingPatriarch()
+                        If Drawing Is Nothing Then Drawing = TargetSheet.CreateDrawingPatriarch()
                         Dim Anchor As IClientAnchor = Book.GetCreationHelper().CreateClientAnchor()
                         Anchor.Col1 = Entry.Column : Anchor.Col2 = Entry.Column + 2
                         Anchor.Row1 = Entry.Row - 1 : Anchor.Row2 = Entry.Row + 2
@@ -264,7 +264,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
                     End If
                 Next
                 For Each Width In Sheet.ColumnWidths
-                    Target_.SetColumnWidth(Width.Key - 1, CInt(Math.Min(255, Math.Max(0, Width.Value)) * 256))
+                    TargetSheet.SetColumnWidth(Width.Key - 1, CInt(Math.Min(255, Math.Max(0, Width.Value)) * 256))
                 Next
             Next
             Using Stream As New FileStream(Target, FileMode.Create, FileAccess.Write)

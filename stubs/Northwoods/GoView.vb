@@ -766,9 +766,9 @@ Namespace Northwoods.Go
             For Each l As GoLayer In LayersTopDown(doc, view)
                 ls.Insert(0, l)
             Next
-            Dim tmp As New GoCollection()
-            GoDocument.PickInLayers(ls, rect, style, tmp, Integer.MaxValue)
-            For Each o As GoObject In tmp
+            Dim picked As New GoCollection()
+            GoDocument.PickInLayers(ls, rect, style, picked, Integer.MaxValue)
+            For Each o As GoObject In picked
                 If coll.Count >= max Then Exit For
                 If o IsNot myGrid Then coll.Add(o)
             Next
