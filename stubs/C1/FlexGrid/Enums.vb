@@ -1,5 +1,5 @@
 ' Stand-in for the enumerations of ComponentOne FlexGrid for WinForms (C1.Win.C1FlexGrid) that the
-' program's grids use. Written from the callers; values are this stand-in's own except where the
+' program's grids use. Values are this stand-in's own except where the
 ' callers compare against numbers (CheckEnum 4 = TSChecked, 5 = TSUnchecked, 6 = TSGrayed).
 Namespace C1.Win.C1FlexGrid
 
