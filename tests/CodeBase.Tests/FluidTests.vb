@@ -49,7 +49,7 @@ Public Class FluidTests
         Assert.Equal("True|False|Close|Air|True|Ideal Gas", seen)
         Assert.Equal(1, SystemData.NumberOfProjectFluids)
         Assert.Equal("Air", SystemData.ProjectFluid(1).FluidName)
-        Assert.Equal(CInt(DatabaseSourceTypeEnum.Database_AFTStandard), CInt(SystemData.DatabaseSource))
+        Assert.Equal(CInt(DatabaseSourceTypeEnum.Database_AFTStandard), SystemData.DatabaseSource)
     End Sub
 
 End Class

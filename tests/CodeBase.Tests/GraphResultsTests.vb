@@ -58,7 +58,7 @@ Public Class GraphResultsTests
             Dim sections As Integer = PipeObj(1).NumCompSections
             Assert.Equal(sections + 1, pressures.Points.Count)
             For n = 0 To sections
-                Assert.Equal(CDbl(InternalPipeResults(1, n).X), CDbl(pressures.Points(n).NumericalArgument), 2)
+                Assert.Equal(CDbl(InternalPipeResults(1, n).X), pressures.Points(n).NumericalArgument, 2)
                 Assert.Equal(CDbl(InternalPipeResults(1, n).P), pressures.Points(n).Values(0), 2)
             Next
             Assert.Equal(PipeObj(1).OutputPressureStatic(1), pressures.Points(0).Values(0), 2)

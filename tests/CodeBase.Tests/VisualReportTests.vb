@@ -180,7 +180,7 @@ Public Class VisualReportTests
     Private Shared Function PickPipeParameter(ByVal f As VisualOptionsForm, ByVal Name As String) As String
         Dim GRD As RENVEVIAGrid = f.GRD_PipeResults
         For Row As Integer = 0 To GRD.Rows - 1
-            If GRD.RowData(Row) <> "0" AndAlso CStr(GRD.TextMatrix(Row, 1)).StartsWith(Name & " (") Then
+            If GRD.RowData(Row) <> "0" AndAlso GRD.TextMatrix(Row, 1).StartsWith(Name & " (") Then
                 GetType(VisualOptionsForm).GetMethod("Grid_Results_Clicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {GRD, Row, 0})
                 Return GRD.TextMatrix(Row, 1)
             End If
