@@ -211,7 +211,7 @@ Public Class EventAndCheckTests
         Dim alert As New CDesignAlertItem
         alert.ObjType = COMPDATA.objtypesEnum.objtypePipe
         alert.Parameter = Enumerable.Range(0, PipeOutputParams.Length).First(Function(i) PipeOutputParams(i) IsNot Nothing AndAlso PipeOutputParams(i).OutputCtrlName = "Velocity Average")
-        alert.MinMax = 1
+        alert.MinMax = MaxMinEnum.MaxFlag
         alert.Value = 100
         alert.Units = "feet/sec"
         Assert.Equal("Max Velocity 100 feet/sec", alert.GetDisplayString())

@@ -100,7 +100,7 @@ Public Class JunctionWindowTests
         TestProgram.SetUpProgram()
         SolverTests.NewModel()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.CHECK_VALVE, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
-        JctObj(1).JCheckValve.BaseAreaType = 1
+        JctObj(1).JCheckValve.BaseAreaType = BaseAreaTypeEnum.baseareaDownstream
         Try
             Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), CheckValveForm).CMB_BaseAreaType.Text)
         Finally
@@ -115,7 +115,7 @@ Public Class JunctionWindowTests
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.GENCOMP, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.HEAT_EXCH, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.ELBOW, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
-        JctObj(1).JGenComp.BaseAreaType = 1
+        JctObj(1).JGenComp.BaseAreaType = BaseAreaTypeEnum.baseareaDownstream
         Try
             Assert.Equal("Downstream Pipe", CType(OpenAndRead(1), GeneralComponentForm).CMB_BaseAreaType.Text)
             ' The heat exchanger and the elbow show the first type.
