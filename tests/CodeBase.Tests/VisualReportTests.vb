@@ -35,7 +35,7 @@ Public Class VisualReportTests
                                        f.OPT_InputOutput_Output.PerformClick()
                                        f.CMB_Digits.SelectedIndex = f.CMB_Digits.FindStringExact("4")
                                        picked = PickPipeParameter(f, "Mass Flow Rate")
-                                       ' This build's window hides and disables Show (ArrangeForm, read-only); the test
+                                       ' The Viewer's window hides and disables Show (ArrangeForm, read-only); the test
                                        ' calls past it into the routine the Show button runs.
                                        GetType(VisualOptionsForm).GetMethod("BTN_Show_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.BTN_Show, EventArgs.Empty})
                                    Catch ex As Exception
