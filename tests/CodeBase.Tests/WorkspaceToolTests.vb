@@ -230,7 +230,7 @@ Public Class WorkspaceToolTests
     Public Sub RotatedJunctionsKeepTheirPipes()
         TestProgram.SetUpProgram()
         TwoTanks()
-        WorkspaceEditTestsAddPipe()
+        AddPipe()
         FORMWorkspace.SelectAll()
 
         ClickMenu(FORMMDI.tb_Arrange_RotateSelectionRight)
@@ -258,7 +258,7 @@ Public Class WorkspaceToolTests
     Public Sub RotatedRubberBandSelectionTakesTheLabels()
         TestProgram.SetUpProgram()
         TwoTanks()
-        WorkspaceEditTestsAddPipe()
+        AddPipe()
         FORMWorkspace.DiagramWS.Selection.Clear()
         Mouse("OnMouseDown", 40, 40)
         Mouse("OnMouseMove", 560, 160)
@@ -363,7 +363,7 @@ Public Class WorkspaceToolTests
     End Sub
 
     ' A pipe drawn from tank 1 to tank 2 and joined as the program joins a model.
-    Private Shared Sub WorkspaceEditTestsAddPipe()
+    Private Shared Sub AddPipe()
         MaxPipeIndex = MaxPipeIndex + 1
         ReDim Preserve PipeObj(MaxPipeIndex)
         PipeObj(MaxPipeIndex) = New CPipe
