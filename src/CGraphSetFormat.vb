@@ -213,12 +213,12 @@ Friend Class CGraphSetFormat
         AutoScaleX = GraphWindow.AutoScaleX
         AutoScaleY = GraphWindow.AutoScaleY
         AutoScaleY2 = GraphWindow.AutoScaleY2
-        HeaderText = CStr(GraphWindow.GraphHeader.Text)
-        XTitle = CStr(GraphWindow.GraphAxisX.Title.Text)
-        YTitle = CStr(GraphWindow.GraphAxisY.Title.Text)
-        Y2Title = CStr(GraphWindow.GraphAxisY2.Title.Text)
+        HeaderText = GraphWindow.GraphHeader.Text
+        XTitle = GraphWindow.GraphAxisX.Title.Text
+        YTitle = GraphWindow.GraphAxisY.Title.Text
+        Y2Title = GraphWindow.GraphAxisY2.Title.Text
         Annotations.Clear()
-        For Each ant As Object In CType(GraphWindow.GRA_Data, ChartControl).Annotations
+        For Each ant As Object In GraphWindow.GRA_Data.Annotations
             If TypeOf ant Is TextAnnotation AndAlso Not CStr(ant.Name).ToUpper.StartsWith("TEMP") Then
                 Annotations.Add(New Annotation(CType(ant, TextAnnotation)))
             End If
@@ -250,7 +250,7 @@ Friend Class CGraphSetFormat
         Dim Chart As ChartControl
 
         If GraphWindow Is Nothing Then Exit Sub
-        Chart = CType(GraphWindow.GRA_Data, ChartControl)
+        Chart = GraphWindow.GRA_Data
         For Each ant As Annotation In Annotations
             ant.AddTo(Chart)
         Next

@@ -64,7 +64,7 @@ Partial Friend Class CJctSpray
         Set(ByVal Value As Single)
             mvarRestrictedArea = Value
             If UnitsExist(mvarRestrictedAreaUnits) Then
-                RestrictedAreaSqFt = mvarRestrictedArea * UNITS.Convert_To_Feet_Squared(CStr(mvarRestrictedAreaUnits))
+                RestrictedAreaSqFt = mvarRestrictedArea * UNITS.Convert_To_Feet_Squared(mvarRestrictedAreaUnits)
             End If
         End Set
     End Property
