@@ -78,8 +78,8 @@ Friend Class CConstraintManager
             ID = CInt(TypeTable(Row, 0))
             Select Case ObjectType
                 Case -1 : Use = ID < 100
-                Case 17 : Use = ID >= 300 And ID < 400
-                Case 9 : Use = ID >= 200 And ID < 300
+                Case JunctionTypeEnum.PUMP : Use = ID >= 300 And ID < 400
+                Case JunctionTypeEnum.CONTROL_VALVE : Use = ID >= 200 And ID < 300
                 Case Else : Use = ID >= 100 And ID < 200
             End Select
             If Use Then mvarTypeRows.Add(Row)
@@ -249,8 +249,8 @@ Friend Class CConstraintManager
     ''' only; the general junction types to all.
     ''' </summary>
     Friend Function IsValidConstraint(ByVal JctType As Integer, ByVal ID As Integer) As Boolean
-        If ID >= 300 And ID < 400 Then Return JctType = 17
-        If ID >= 200 And ID < 300 Then Return JctType = 9
+        If ID >= 300 And ID < 400 Then Return JctType = JunctionTypeEnum.PUMP
+        If ID >= 200 And ID < 300 Then Return JctType = JunctionTypeEnum.CONTROL_VALVE
         Return True
     End Function
 

@@ -21,7 +21,7 @@ Friend Class CJctAreaChange
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 5
+            TypeNumber = JunctionTypeEnum.AREA_CHANGE
         End Get
     End Property
 

@@ -14,7 +14,7 @@ Friend Class CJctDeadEnd
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 11
+            TypeNumber = JunctionTypeEnum.DEAD_END
         End Get
     End Property
 

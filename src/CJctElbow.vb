@@ -25,7 +25,7 @@ Friend Class CJctElbow
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 6
+            TypeNumber = JunctionTypeEnum.ELBOW
         End Get
     End Property
 

@@ -17,7 +17,7 @@ Friend Class CJctGenComp
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 20
+            TypeNumber = JunctionTypeEnum.GENCOMP
         End Get
     End Property
 

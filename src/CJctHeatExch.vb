@@ -83,7 +83,7 @@ Friend Class CJctHeatExch
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 15
+            TypeNumber = JunctionTypeEnum.HEAT_EXCH
         End Get
     End Property
 

@@ -30,7 +30,7 @@ Friend Class CJctOrifice
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 12
+            TypeNumber = JunctionTypeEnum.ORIFICE
         End Get
     End Property
 

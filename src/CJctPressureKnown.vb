@@ -63,7 +63,7 @@ Friend Class CJctPressureKnown
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 4
+            TypeNumber = JunctionTypeEnum.PRESSURE_KNOWN
         End Get
     End Property
 

@@ -22,7 +22,7 @@ Friend Class CJctScreen
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 14
+            TypeNumber = JunctionTypeEnum.SCREEN_LOSS
         End Get
     End Property
 

@@ -20,7 +20,7 @@ Friend Class CJctSeparator
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 26
+            TypeNumber = JunctionTypeEnum.SEPARATOR_JCT
         End Get
     End Property
 

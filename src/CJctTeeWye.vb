@@ -32,7 +32,7 @@ Friend Class CJctTeeWye
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 7
+            TypeNumber = JunctionTypeEnum.TEE_AND_WYE
         End Get
     End Property
 

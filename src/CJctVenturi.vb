@@ -18,7 +18,7 @@ Friend Class CJctVenturi
 
     Protected Overrides ReadOnly Property TypeNumber() As Integer
         Get
-            TypeNumber = 13
+            TypeNumber = JunctionTypeEnum.VENTURI
         End Get
     End Property
 
