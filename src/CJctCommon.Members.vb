@@ -14,47 +14,47 @@ Partial Class CJctCommon
         If EXE_Mode Then On Error Resume Next
         ReleaseInternalType()
         Select Case LocalJctType
-            Case 5
+            Case JunctionTypeEnum.AREA_CHANGE
                 mvarAreaChange = New CJctAreaChange
-            Case 1
+            Case JunctionTypeEnum.BRANCH
                 mvarBranch = New CJctBranch
-            Case 10
+            Case JunctionTypeEnum.CHECK_VALVE
                 mvarCheckValve = New CJctCheckValve
-            Case 9
+            Case JunctionTypeEnum.CONTROL_VALVE
                 mvarControlValve = New CJctControlValve
-            Case 11
+            Case JunctionTypeEnum.DEAD_END
                 mvarDeadEnd = New CJctDeadEnd
-            Case 6
+            Case JunctionTypeEnum.ELBOW
                 mvarElbow = New CJctElbow
-            Case 3
+            Case JunctionTypeEnum.FLOW_KNOWN
                 mvarFlowKnown = New CJctFlowKnown
-            Case 20
+            Case JunctionTypeEnum.GENCOMP
                 mvarGenComp = New CJctGenComp
-            Case 15
+            Case JunctionTypeEnum.HEAT_EXCH
                 mvarHeatExch = New CJctHeatExch
-            Case 12
+            Case JunctionTypeEnum.ORIFICE
                 mvarOrifice = New CJctOrifice
-            Case 4
+            Case JunctionTypeEnum.PRESSURE_KNOWN
                 mvarPressureKnown = New CJctPressureKnown
-            Case 17
+            Case JunctionTypeEnum.PUMP
                 mvarPump = New CJctPump
-            Case 21
+            Case JunctionTypeEnum.RELIEF_VALVE
                 mvarReliefValve = New CJctReliefValve
-            Case 14
+            Case JunctionTypeEnum.SCREEN_LOSS
                 mvarScreen = New CJctScreen
-            Case 26
+            Case JunctionTypeEnum.SEPARATOR_JCT
                 mvarSeparator = New CJctSeparator
-            Case 16
+            Case JunctionTypeEnum.SPRAY
                 mvarSpray = New CJctSpray
-            Case 2
+            Case JunctionTypeEnum.TANK
                 mvarTank = New CJctTank
-            Case 7
+            Case JunctionTypeEnum.TEE_AND_WYE
                 mvarTeeWye = New CJctTeeWye
-            Case 27
+            Case JunctionTypeEnum.THREE_WAY_VALVE
                 mvarThreeWayValve = New CJctThreeWayValve
-            Case 8
+            Case JunctionTypeEnum.VALVE
                 mvarValve = New CJctValve
-            Case 13
+            Case JunctionTypeEnum.VENTURI
                 mvarVenturi = New CJctVenturi
         End Select
         SetInteralToJctType(LocalJctType, True)
@@ -63,27 +63,27 @@ Partial Class CJctCommon
     ''' <summary>The type object for a junction type number, Nothing for an unknown type.</summary>
     Private Function JctTypeObjFor(ByVal LocalJctType As Integer) As Object
         Select Case LocalJctType
-            Case 5 : Return mvarAreaChange
-            Case 1 : Return mvarBranch
-            Case 10 : Return mvarCheckValve
-            Case 9 : Return mvarControlValve
-            Case 11 : Return mvarDeadEnd
-            Case 6 : Return mvarElbow
-            Case 3 : Return mvarFlowKnown
-            Case 20 : Return mvarGenComp
-            Case 15 : Return mvarHeatExch
-            Case 12 : Return mvarOrifice
-            Case 4 : Return mvarPressureKnown
-            Case 17 : Return mvarPump
-            Case 21 : Return mvarReliefValve
-            Case 14 : Return mvarScreen
-            Case 26 : Return mvarSeparator
-            Case 16 : Return mvarSpray
-            Case 2 : Return mvarTank
-            Case 7 : Return mvarTeeWye
-            Case 27 : Return mvarThreeWayValve
-            Case 8 : Return mvarValve
-            Case 13 : Return mvarVenturi
+            Case JunctionTypeEnum.AREA_CHANGE : Return mvarAreaChange
+            Case JunctionTypeEnum.BRANCH : Return mvarBranch
+            Case JunctionTypeEnum.CHECK_VALVE : Return mvarCheckValve
+            Case JunctionTypeEnum.CONTROL_VALVE : Return mvarControlValve
+            Case JunctionTypeEnum.DEAD_END : Return mvarDeadEnd
+            Case JunctionTypeEnum.ELBOW : Return mvarElbow
+            Case JunctionTypeEnum.FLOW_KNOWN : Return mvarFlowKnown
+            Case JunctionTypeEnum.GENCOMP : Return mvarGenComp
+            Case JunctionTypeEnum.HEAT_EXCH : Return mvarHeatExch
+            Case JunctionTypeEnum.ORIFICE : Return mvarOrifice
+            Case JunctionTypeEnum.PRESSURE_KNOWN : Return mvarPressureKnown
+            Case JunctionTypeEnum.PUMP : Return mvarPump
+            Case JunctionTypeEnum.RELIEF_VALVE : Return mvarReliefValve
+            Case JunctionTypeEnum.SCREEN_LOSS : Return mvarScreen
+            Case JunctionTypeEnum.SEPARATOR_JCT : Return mvarSeparator
+            Case JunctionTypeEnum.SPRAY : Return mvarSpray
+            Case JunctionTypeEnum.TANK : Return mvarTank
+            Case JunctionTypeEnum.TEE_AND_WYE : Return mvarTeeWye
+            Case JunctionTypeEnum.THREE_WAY_VALVE : Return mvarThreeWayValve
+            Case JunctionTypeEnum.VALVE : Return mvarValve
+            Case JunctionTypeEnum.VENTURI : Return mvarVenturi
         End Select
         Return Nothing
     End Function
