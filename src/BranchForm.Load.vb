@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Load routine of the branch form that its own code calls, written after the sibling junction forms (TankForm, VenturiForm).
+' Load routine of the branch form, called from the form's own code.
 Partial Friend Class BranchForm
 
     ''' <summary>

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Text
 
 ''' <summary>
-''' What the junction types without a class of their own (area change, dead
+''' What the junction types built on this class (area change, dead
 ''' end, elbow, general component, heat exchanger, orifice, known pressure, screen, separator,
 ''' tee/wye, venturi) share: CJctCommon holds each of them as its internal object and calls the
 ''' members below late bound, the same way it calls CJctBranch or CJctValve. Each type lists its

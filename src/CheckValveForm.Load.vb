@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' The check valve window's load, valve data, read-only view and OK, Cancel and Jump buttons, written
-' as ValveForm has them for the same controls.
+' The check valve window's load, valve data, read-only view and OK, Cancel and Jump buttons.
 Partial Friend Class CheckValveForm
 
     Private Sub CheckValveForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
