@@ -7,7 +7,7 @@ Partial Friend Class CJctValve
     ''' A new valve takes two pipes, as the other two-pipe junction types set it when they are made.
     ''' </summary>
     Public Sub New()
-        JctTypeName = COMPDATA.JunctionTypeText(8)
+        JctTypeName = COMPDATA.JunctionTypeText(JunctionTypeEnum.VALVE)
         mvarMaxNumPipes = 2
         ' Its data version, as the other types set theirs: the first under which ParseJctTypeData reads
         ' what BuildJctTypeData writes (FD, FL and ID after the open percent table, Xt in its own field).

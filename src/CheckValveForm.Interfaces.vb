@@ -16,7 +16,7 @@ Partial Friend Class CheckValveForm
         JumpToPipeIndex = 0
         FormJctObj = New CJctCommon
         FormJctObj.ThisIsATempObj = True
-        FormJctObj.InitializeJctType(10)
+        FormJctObj.InitializeJctType(JunctionTypeEnum.CHECK_VALVE)
         JctObj(CurrentJctIndex).SetConnectedPipes(True)
         FormJctObj.CopyMeFrom(JctObj(CurrentJctIndex), 1)
         FormJctObj.JctIndex = CurrentJctIndex
