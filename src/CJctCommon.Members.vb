@@ -173,7 +173,7 @@ Partial Class CJctCommon
         Dim TypeObj As Object
         Dim Params() As Integer
         mvarMDStore = New Dictionary(Of Integer, Integer())
-        For t = 1 To 29
+        For t = 1 To NumberofJunctionTypes
             If LocalJctType = 0 Or LocalJctType = t Then
                 TypeObj = JctTypeObjFor(t)
                 If Not TypeObj Is Nothing Then
