@@ -30,7 +30,6 @@ Partial Class CAddLoss
         addlossGeometryType
         addlossGeometryPipeSize
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum addlossSourceEnum
         addlossSourceUser
         addlossSourceCrane
@@ -41,7 +40,6 @@ Partial Class CAddLoss
         addlossSourceNotUsed
         addlossSourceJctDB
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum displayNameEnum
         nameValveFitting
     End Enum

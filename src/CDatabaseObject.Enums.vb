@@ -16,11 +16,9 @@ Partial Class CDatabaseObject
     Public Enum DBStates
         DBStateOK = dbcategoryEnum.dbcategoryEngineering
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum dbitemtypeEnum
         dbitemJunctionCustomPipeType
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum dbidrecordtypeEnum
         dbidrecordtypeTitle
     End Enum

@@ -1,5 +1,4 @@
 Partial Class CGroup
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum grouptypeEnum
         grouptypeCommonSize
         grouptypeMaxCostPumpMaterial

@@ -1,5 +1,4 @@
 Partial Class CJctCommon
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpTypeEnum
         Impeller
     End Enum
@@ -66,7 +65,6 @@ Partial Class CJctCommon
         jcttypeVUP = 107
         jcttypeSGP = 108
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CopyToObjEnum
         copyFormToObjGen
         copyFormToObjKeepOutput
@@ -107,18 +105,15 @@ Partial Class CJctCommon
         THREE_WAY_VALVE = 27
         CVType = 101
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum specialsolverEnum
         specialsolverSPECIFIED_FLOW
         specialsolverBYPASS
         specialsolverSPECIFIED_PRESSURE
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum modelStatusEnum
         STATUS_ALONEDELETED
         STATUS_ALONEADDED
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ComponentType
         jctPBV
     End Enum
@@ -144,7 +139,6 @@ Partial Class CJctCommon
     Public Enum JunctionTypes
         TeeWye = 7
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum ShowOnWorkspaceEnum
         JctNodeHiddenButOnList
         JctNodeMustDeleteFromGoDocument

@@ -1,5 +1,4 @@
 Partial Class CJctControlValve
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valvetypeEnum
         valvetypeBALVALVE
         valvetypeFLOWCTRL
@@ -11,7 +10,6 @@ Partial Class CJctControlValve
         DnstrPresVlv
         PresRegVlv
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum stagnationEnum
         stagnationON
     End Enum

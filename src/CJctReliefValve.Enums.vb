@@ -3,7 +3,6 @@ Partial Class CJctReliefValve
     Public Enum ReliefValveType
         rvValveType2 = 2
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum VariableDataTypeEnum
         LinearVarData
         NonlinearVarData

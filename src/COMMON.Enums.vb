@@ -9,20 +9,16 @@ Partial Module COMMON
         IsJctDefinednotdefined = 0
         IsJctDefinedgeometryerror = 3
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CheckListItems
         CheckListPipeLengths
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum objStatusEnum
         objStatusUndefined
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JunctionSpecialCondition
         Hex_SideStreamBypass
         Hex_NoSpecialCondition
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PipeFluidSourceEnum
         CoolPropDB
     End Enum

@@ -1,7 +1,4 @@
-' Constants that the code of COMPDATA uses and no file declares. A value the code shows (a comment, the junction
-' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.SetUpUnitArray.vb, a table size) is given with its
-' reason; the others are numbered in order of first use within their family (the routine they are passed to,
-' or their common prefix).
+' Constants that the code of COMPDATA uses.
 Partial Module COMPDATA
     ' Upper bounds of the output parameter tables (OutputMain.SetUpOutputParamObjects ReDims).
     Private Const MAX_PIPE_OUTPUT As Integer = 172

@@ -67,15 +67,12 @@ Partial Module COMPDATA
         JctType_Dummy = 101
         JctType_Riser = 102
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum enumParamTypes
         ptypTransVariable
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CompDataEnum
         iJct_Energy
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum DataDisplayCategory
         Data_Orig
     End Enum
@@ -96,7 +93,6 @@ Partial Module COMPDATA
         jctReliefValve = 21
         jcttypeBOUNDARY = 101
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FlowType
         VOLUMETRICFLOW
         MASSFLOW
@@ -110,7 +106,6 @@ Partial Module COMPDATA
     Public Enum jTypeEnum
         jPump = 17
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum objectIndicesEnum
         objIndexPipeHTOutput
         objIndexPipeInternal
@@ -118,7 +113,6 @@ Partial Module COMPDATA
         objIndexPipeOutput
         objIndexPipeTransOutput
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum DBCategories
         gJunctionCosts
         gFlangeCosts
@@ -128,7 +122,6 @@ Partial Module COMPDATA
         gPipeCosts
         gPipeRangeSetCosts
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JctOptimizeFlags
         Optimize
     End Enum
@@ -148,36 +141,29 @@ Partial Module COMPDATA
         junctionHXer = 15
         junctionPump = 17
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valveStateEnum
         ccvClosed
         ccvOpen
         cReliefValveClosed
         cReliefValveOpen
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JctSpecialCondEnum
         cvAlwaysClosed
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum Leg_Type
         LegTypeDeadend
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valveClosingTypeENUM
         cvctOperatorSelected
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valveTypeEnum
         cvtEnterExitPlug
         cvtExitRadial
         cvtEnterExitExit
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valveCrackBlowdownPressureTypeEnum
         cvcbpPressure
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum optCoefficientlevelEnum
         CostNone
     End Enum

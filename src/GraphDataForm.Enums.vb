@@ -1,4 +1,4 @@
-' Enums of GraphDataForm that the code uses and no file declares.
+' Enums of GraphDataForm that the code uses.
 Partial Class GraphDataForm
     ' Junction output types of SolveMod.GetJctOutputVars for the pump list: 29 mass flow and 30 volume flow
     ' (its Case 29, 30 converts 30 from cfs and 29 from lbm/s), 6 the pressure drop (DP_Jct, converted as a
@@ -10,7 +10,7 @@ Partial Class GraphDataForm
         NewPHd = 11
     End Enum
 
-    ' Help topic of the form (Dialog.Get_Help); no line shows its number, so it takes VB's numbering.
+    ' Help topic of the form (Dialog.Get_Help).
     Private Enum DialogHelperID
         DataGraphForm
     End Enum

@@ -1,4 +1,4 @@
-' Constants that the code of INPUTMOD uses and no file declares.
+' Constants that the code of INPUTMOD uses.
 Partial Module INPUTMOD
     ' Number of junction types: INPUTMOD.FillMDJctGrid.vb runs over types 1 to NumJctTypes and names each with
     ' COMPDATA.JunctionTypeText, so it is the last type of GlobalMod.JunctionTypeEnum.

@@ -1,36 +1,29 @@
 Partial Module JUNCTION
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum JUNCTION_TYPE
         jtSpray
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PumpRelate
         Parallel
         Series
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FlowParameter
         LBMSec
         CFSec
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum PressureParameter
         PSIDiff
         FTHead
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum valvetypeEnum
         Internal
         [exit]
         InlineExit
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum OpenType
         SnapOpen
         SteppedOpen
         PressureOpen
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum CloseType
         SnapClose
         SteppedClose
@@ -42,7 +35,6 @@ Partial Module JUNCTION
         remoteinlet = 1
         remoteoutlet = 2
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum losstypeEnum
         LossCvConstant
         Kv_Constant
@@ -53,7 +45,6 @@ Partial Module JUNCTION
         losstypeKvVariable
         losstypeCdAConstant
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SpecialCondEnum
         None
         SpecialCond_UpstreamBlocked
@@ -62,7 +53,6 @@ Partial Module JUNCTION
         specialCondNone
         specialCondOpen
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum DirectEnum
         bAreaTypeDischarge_In
         bAreaTypeDischarge_Com

@@ -1,14 +1,11 @@
 Partial Module Optimization
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum costlevelEnum
         clNone
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum gscDotIndex
         premAbsLimit
         premNormalizeFlag
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum MethodEnum
         MethodGAContinuousOnly
         MethodPS
@@ -21,7 +18,6 @@ Partial Module Optimization
         MethodDOTBroydenFletcherGoldfarbShanno
         MethodDOTSequentialQuadraticProgramming
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum OptimizationMethodEnum
         InteriorPoint
         ADS

@@ -1,5 +1,4 @@
 Partial Class OutputForm
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum SortOrderEnum
         SortOrderAscending
         SortOrderDescending

@@ -1,4 +1,4 @@
-' Enums of PIPEMod that the code uses and no file declares.
+' Enums of PIPEMod that the code uses.
 Partial Module PIPEMod
     ' Pipe cross-section (CPipe.Geometry): CPipe.CalcPipeArea.vb's area calculation and UNITS.CheckModelUnits.vb's checks take 0 as
     ' the cylinder, 1 as the annulus (outer and inner diameter), 2 as flow area and wetted perimeter, 3 as

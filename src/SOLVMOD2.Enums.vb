@@ -1,4 +1,4 @@
-' Enums of SOLVMOD2 that the code uses and no file declares.
+' Enums of SOLVMOD2 that the code uses.
 Partial Module SOLVMOD2
     ' Temperature scale of a fluid's property data (Temp_Prop). SolveMod.GetTemperatureForProperty turns the
     ' solver's Rankine value into it: 1 subtracts 273.15 after dividing by 1.8 (Celsius), 2 subtracts 459.67

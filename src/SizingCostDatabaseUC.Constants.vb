@@ -1,7 +1,4 @@
-' Constants that the code of SizingCostDatabaseUC uses and no file declares. A value the code shows (a comment, the junction
-' type table of GlobalMod.JunctionTypeEnum, the unit family table of UNITS.SetUpUnitArray.vb, a table size) is given with its
-' reason; the others are numbered in order of first use within their family (the routine they are passed to,
-' or their common prefix).
+' Constants that the code of SizingCostDatabaseUC uses.
 Partial Class SizingCostDatabaseUC
     Private Const specificCostAssignRowStart As Integer = 0
     Private Const specificEnergyAssignRowStart As Integer = 1

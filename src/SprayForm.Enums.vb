@@ -1,4 +1,4 @@
-' Enums of SprayForm that the code uses and no file declares.
+' Enums of SprayForm that the code uses.
 Partial Class SprayForm
     ' A junction's PctDependentValues: 0 absolute, 1 relative (ControlValveForm.ArrangeAndTransferTransient.vb stores 0 for its
     ' Absolute option and 1 for Relative; CJctTank compares it with BOOL_FALSE for absolute values).

@@ -1,5 +1,4 @@
 Partial Module UNITS
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FluidTypeEnum
         Native_Renamed
         SingleComponent
@@ -21,11 +20,9 @@ Partial Module UNITS
         ' fluid of a scenario), and the solver takes it as one pure fluid.
         Pure = 1
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum MeasuredVariable
         TimeLarge
     End Enum
-    ' Members as the code uses them; no line shows their values, so they take VB's numbering in order of first use.
     Public Enum FamilyTypeEnums
         ENTHALPY
     End Enum

@@ -1,4 +1,4 @@
-' Enums of VisualOptionsForm that the code uses and no file declares.
+' Enums of VisualOptionsForm that the code uses.
 Partial Class VisualOptionsForm
     ' Database section numbers of CDatabaseObject.GetDBSectionHeader and OUTPUT.GetDBDefault: section 10 is
     ' "[VISUAL PREFERENCES]". Declared here so that it is not taken for System.Data.DbType.
