@@ -502,14 +502,14 @@ Partial Friend Class MDI_Form
             PrintLine(FileNum, "VisualTheme= " + currentTheme)
             ' The main tab style, secondary tab style and status bar style are always written as
             ' 0, whatever the current state.
-            PrintLine(FileNum, "MainTabStyle= " + CStr(0))
-            PrintLine(FileNum, "SecondaryTabStyle= " + CStr(0))
+            PrintLine(FileNum, "MainTabStyle= 0")
+            PrintLine(FileNum, "SecondaryTabStyle= 0")
 
             ' CStr on an enum writes its numeric value rather than its name, so the numbers must
             ' stay stable for saved files to read back.
             PrintLine(FileNum, "GridStyle= " + CStr(.GridStyle))
 
-            PrintLine(FileNum, "StatusBarStyle= " + "0")
+            PrintLine(FileNum, "StatusBarStyle= 0")
 
             ' CStr on a Boolean writes "True" or "False".
             PrintLine(FileNum, "ShowWindowTitles= " + CStr(.MDIShowTitles))
