@@ -602,15 +602,15 @@ Partial Friend Class AnnotationForm
             TempObj.GoAnnotation.Resizable = True
             TempObj.GoAnnotation.Movable = True
             TempObj.GoAnnotation.Line.lockedalign = CurrentGoAnnotation.Line.lockedalign
-            TempObj.ImageKeepAspect = Me.CurrentGoAnnotation.RENVEVIAAnnotation.ImageKeepAspect
-            TempObj.ImageStretch = Me.CurrentGoAnnotation.RENVEVIAAnnotation.ImageStretch
+            TempObj.ImageKeepAspect = Me.chkAspect.Checked
+            TempObj.ImageStretch = Me.chkStretch.Checked
             If Me.rbOrderTop.Checked Then
                 TempObj.ZOrder = 0
             Else
                 TempObj.ZOrder = -1
             End If
 
-            TempObj.ContentAlignment = Me.CurrentGoAnnotation.RENVEVIAAnnotation.ContentAlignment
+            TempObj.ContentAlignment = CType(Me.chkAlign.Value, ContentAlignment)
             ' The start-point selector wins over the alignment copied from the diagram object
             ' above.
             TempObj.GoAnnotation.Line.lockedalign = Me.chkStartPoint.Value

@@ -5,7 +5,7 @@ Imports System.Reflection
 ' diagram with the mouse; on mouse-up the annotation window opens for the box, its text is typed and
 ' OK pressed (from a timer, as the user does), and the annotation is in the manager and on the workspace,
 ' drawn: the workspace rendered into a bitmap shows dark pixels (text and border) inside its box where the
-' empty workspace had none.
+' empty workspace had none. Opened again, the settings it is given on its image tab are the ones it keeps.
 Public Class AnnotationTests
 
     <Fact>
@@ -13,6 +13,7 @@ Public Class AnnotationTests
         TestProgram.SetUpProgram()
         Dim before As Integer = COMPDATA.AnnotationMgr.NumAnnotations
         Dim shown As Form = Nothing
+        Dim fill As Action(Of AnnotationForm) = Sub(f) f.txtLabel.Text = "Annotation Test"
         Dim timer As New Timer()
         timer.Interval = 500
         AddHandler timer.Tick, Sub()
@@ -23,7 +24,7 @@ Public Class AnnotationTests
                                        shown = f
                                        Return
                                    End If
-                                   f.txtLabel.Text = "Annotation Test"
+                                   fill(f)
                                    f.BTN_OK.PerformClick()
                                    ' A window left open (OK refused) is cancelled, so the test never hangs.
                                    If f.Visible Then f.DialogResult = DialogResult.Cancel
@@ -37,7 +38,6 @@ Public Class AnnotationTests
         timer.Start()
         Mouse("OnMouseUp", 300, 200)
         timer.Stop()
-        timer.Dispose()
 
         Dim count As Integer = COMPDATA.AnnotationMgr.NumAnnotations
         Dim added As CAnnotation = COMPDATA.AnnotationMgr.Annotation(count)
@@ -50,6 +50,25 @@ Public Class AnnotationTests
             Dim b As RectangleF = added.GoAnnotation.Bounds
             darkAfter = DarkPixels(view, New Rectangle(view.ConvertDocToView(b.Location), Size.Round(b.Size)))
         End If
+
+        ' Opened again as a double-click opens it: the saved style is loaded with Use Default, the
+        ' text shown, keep-aspect and stretch toggled and the image set to the bottom right before OK.
+        Dim aspect, stretch As Boolean
+        fill = Sub(f)
+                   f.CMD_UseDefault.PerformClick()
+                   f.CHK_ShowText.Checked = True
+                   f.txtLabel.Text = "Annotation Test"
+                   aspect = Not f.chkAspect.Checked
+                   stretch = Not f.chkStretch.Checked
+                   f.chkAspect.Checked = aspect
+                   f.chkStretch.Checked = stretch
+                   f.chkAlign.Value = CInt(ContentAlignment.BottomRight)
+               End Sub
+        timer.Start()
+        If added IsNot Nothing Then COMPDATA.AnnotationMgr.DoAnnotationDoubleClick(1, added.GoAnnotation)
+        timer.Stop()
+        timer.Dispose()
+        Dim image As String = If(added Is Nothing, "", added.ImageKeepAspect & " " & added.ImageStretch & " " & added.ContentAlignment.ToString())
         SolverTests.NewModel()
         ' The tool is put down again, as the user does, when File > New left it picked.
         If FORMWorkspace.ToolboxAnnotation.Checked Then FORMWorkspace.ToolboxAnnotation.PerformClick()
@@ -59,6 +78,7 @@ Public Class AnnotationTests
         Assert.True(onWorkspace)
         Assert.Equal(0, darkBefore)
         Assert.True(darkAfter > 0, "no dark pixel inside the annotation's box")
+        Assert.Equal(aspect & " " & stretch & " BottomRight", image)
     End Sub
 
     ' Dark pixels (text or border) of the diagram, drawn as the window draws it, inside box (grown by one pixel for the border).
