@@ -595,8 +595,8 @@ Friend Class ActionSet
     End Sub
     ':::::::::::::::::::::::::::::::::
     Friend Sub UndoAction_RotateIcons(ByVal RefString As String)
-        ' Field 1 is the direction the icons were originally rotated. Fields 2 and up are junction
-        ' tags.
+        ' Field 1 is the direction the icons were last rotated; the opposite step records the
+        ' direction rotated here, under this set's type. Fields 2 and up are junction tags.
         Dim SplitString() As String = RefString.Split(CType(PARAM_SEP_TOKEN, Char))
         Dim RotateDirection As UndoRedoMgr.actionRotateIconDirectionEnum = CType(SplitString(1), UndoRedoMgr.actionRotateIconDirectionEnum)
 
@@ -613,14 +613,14 @@ Friend Class ActionSet
 
         '..Rotate selection and add undo action
         If RotateDirection = UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconLeft Then
-            ' Rotating the other way undoes the original rotation.
+            ' Rotating the other way reverses the last rotation.
             FORMMDI.MNU_ArrangeRotateRight(True)
-            GlobalMod.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconLeft,
-                                                                                    SelectedObjs.GetSelectedJctTags, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateIconLeft)
+            GlobalMod.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconRight,
+                                                                                    SelectedObjs.GetSelectedJctTags, Me.ActionSetType)
         Else
             FORMMDI.MNU_ArrangeRotateLeft(True)
-            GlobalMod.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconRight,
-                                                                                    SelectedObjs.GetSelectedJctTags, UndoRedoMgr.ActionSetTypeEnum.actionSetRotateIconRight)
+            GlobalMod.UndoRedoManager.AddAction_RotateIcons(UndoRedoMgr.actionRotateIconDirectionEnum.actionRotateIconLeft,
+                                                                                    SelectedObjs.GetSelectedJctTags, Me.ActionSetType)
         End If
 
     End Sub

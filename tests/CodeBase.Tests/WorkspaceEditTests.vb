@@ -93,6 +93,27 @@ Public Class WorkspaceEditTests
         ClickMenu(FORMMDI.tb_File_new)
     End Sub
 
+    ' Rotate Icons Left on a junction, undone and redone from the Edit menu: the redo turns the icon
+    ' left again, back to where the rotation first put it.
+    <Fact>
+    Public Sub RotateIconLeftUndoneAndRedone()
+        TestProgram.SetUpProgram()
+        BuildModel()
+        SelectObjects({1}, New Integer() {})
+
+        ClickMenu(FORMMDI.tb_Arrange_RotateIconLeft)
+        Dim rotated As Integer = JctObj(1).IconRotation
+        ClickMenu(FORMMDI.tb_Workspace_Undo)
+        Dim undone As Integer = JctObj(1).IconRotation
+        ClickMenu(FORMMDI.tb_Workspace_Redo)
+        Dim redone As Integer = JctObj(1).IconRotation
+
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+        ClickMenu(FORMMDI.tb_File_new)
+        Assert.NotEqual(rotated, undone)
+        Assert.Equal(rotated, redone)
+    End Sub
+
     ' Two tanks joined by a pipe and a branch on its own, placed as the workspace places them.
     Private Shared Sub BuildModel()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, False, "", "")
