@@ -390,6 +390,7 @@ Partial Module CommonControls
             I -= 1
         Loop
 
+        GRD.Visible = True
         Return I
     End Function
 
@@ -424,9 +425,8 @@ Partial Module CommonControls
             Else
                 GRD.SetCellCheck(iHeaderRow, 0, C1.Win.C1FlexGrid.CheckEnum.TSUnchecked)
             End If
-
-            GRD.Visible = True
         End If
+        GRD.Visible = True
     End Sub
 
 

@@ -189,4 +189,37 @@ Public Class ScenarioTests
         End Try
     End Sub
 
+    ' Tools > Compare Scenarios (custom) in a model with no pipes: the pipe list's Workspace button
+    ' picks none, and the pipe list stays on the window.
+    <Fact>
+    Public Sub CompareWorkspacePipesWithNoPipesKeepsThePipeList()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Dim Before, After As Boolean
+        Dim Closer As New Timer With {.Interval = 300}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f As AncestralData In Application.OpenForms.OfType(Of AncestralData).ToList()
+                                        With f.AncestralDataSelect
+                                            ' The objects-to-show section is opened, as its header's click opens it.
+                                            .ACC_PipesJctsToShow.Expanded = True
+                                            Application.DoEvents()
+                                            Before = .GRD_ShowPipes.Visible
+                                            .BTN_SelectPipes_Workspace.PerformClick()
+                                            After = .GRD_ShowPipes.Visible
+                                        End With
+                                        f.Close()
+                                    Next
+                                End Sub
+        Closer.Start()
+        Try
+            GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {FORMMDI.tb_CompareScen_Custom, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_CompareScen_Custom, FORMMDI.tb_CompareScen_Custom.Links(0))})
+        Finally
+            Closer.Stop()
+            SolverTests.NewModel()
+        End Try
+        Assert.True(Before, "the pipe list was not shown")
+        Assert.True(After, "the pipe list is gone")
+    End Sub
+
 End Class
