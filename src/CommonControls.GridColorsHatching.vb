@@ -491,13 +491,16 @@ Partial Friend Module CommonControls
                                     ByRef cellalignment As TextAlignEnum, ByVal row As Integer, ByVal col As Integer)
         '---Cell alignment
         Try
-            ' Unlike the other setters, this one has no AFTGrid check, so any grid gets an
-            ' AFTCellDataStruct as its cell data. A cell holding other data makes the cast throw
-            ' and is left unchanged.
-            Dim og As Object = SourceGrid.Cell(CellPropertySettings.flexcpData, row, col)
-            Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
-            cellData.Alignment = cellalignment
-            SourceGrid.Cell(CellPropertySettings.flexcpData, row, col) = cellData
+            If TypeOf SourceGrid Is RENVEVIAGrid Then
+                ' An AFTGrid cell holding other data makes the cast throw and is left unchanged.
+                Dim og As Object = SourceGrid.Cell(CellPropertySettings.flexcpData, row, col)
+                Dim cellData As RENVEVIAGrid.RENVEVIACellDataStruct = If(og Is Nothing, New RENVEVIAGrid.RENVEVIACellDataStruct(), CType(og, RENVEVIAGrid.RENVEVIACellDataStruct))
+                cellData.Alignment = cellalignment
+                SourceGrid.Cell(CellPropertySettings.flexcpData, row, col) = cellData
+            Else
+                ' Plain grids take the cell's own alignment; the two enums share their values.
+                SourceGrid.Cell(CellPropertySettings.flexcpAlignment, row, col) = cellalignment
+            End If
         Catch e As Exception
         End Try
 
