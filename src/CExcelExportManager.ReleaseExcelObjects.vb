@@ -85,6 +85,7 @@ Partial Friend Class CExcelExportManager
                 AddError(AFTAppName & " could not find a workbook to write to. Please try again.")
                 Exit Sub
             End If
+            Exit Sub
         End If
 
         'Look for a worksheet called Export Guide.

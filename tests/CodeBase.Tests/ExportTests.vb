@@ -73,4 +73,34 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ' A batch run that exports each scenario to a sheet of one workbook, where no scenario ran to its
+    ' export, ends with no workbook open: the batch's end (FinalizeBatchRun, as the batch window
+    ' calls it) shows the export report and puts the settings back as they were.
+    <Fact>
+    Public Sub BatchExportWithNoWorkbookEndsWithItsReport()
+        TestProgram.SetUpProgram()
+        Dim manager As New CExcelExportManager
+        manager.FileLocationType = 0
+        manager.BatchExportMode = 1
+        Assert.True(manager.SetupBatchRun())
+        Dim shown As New List(Of String)
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   shown.Add(f.Text)
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        Try
+            manager.FinalizeBatchRun()
+            Assert.Equal({"Excel Export Manager Report"}, shown.ToArray())
+            Assert.Equal(0, manager.FileLocationType)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
+
 End Class
