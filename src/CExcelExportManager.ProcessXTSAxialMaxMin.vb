@@ -195,8 +195,8 @@ Partial Friend Class CExcelExportManager
 
                 For ObjectCounterOrdinal As Integer = 0 To SortList.Count - 1
 
-                    ' OutputValue is cleared only once per object, not once per time step.
-                    ' Whatever text it holds carries over to later steps until it is replaced.
+                    ' OutputValue is cleared once per object. The Error text set below holds for
+                    ' every time step of the object; a marker's text holds for its own step only.
                     OutputValue = ""
 
                     If TextOnlyExportItem = False Then
@@ -233,6 +233,8 @@ Partial Friend Class CExcelExportManager
                             ' comparison, so it takes this path.
                             If Not (TempData(DataIndex) > GetSpecialOutputFlags(0, True)) Then
                                 OutputValue = GetSpecialOutputText(TempData(DataIndex))
+                            ElseIf DataCount >= 0 Then
+                                OutputValue = ""
                             End If
                         End If
 
@@ -493,6 +495,8 @@ Partial Friend Class CExcelExportManager
                         If TextOnlyExportItem = False Then
                             If Not (TempData(DataIndex) > GetSpecialOutputFlags(0, True)) Then
                                 OutputValue = GetSpecialOutputText(TempData(DataIndex))
+                            Else
+                                OutputValue = ""
                             End If
                         End If
 
