@@ -90,7 +90,8 @@ Partial Friend Class CostDatabaseForm
         ' of a material, installation or maintenance header, before any column index is recorded.
         For ColIDX As Integer = 4 To MaterialCostCategories.Length
             Dim xlCell As Excel.Range = xlWS.Cells(RowIndex, ColIDX)
-            Dim CurCategoryString As String = xlCell.Value.ToString() 'should never be null since all columns must have a header to exist in the file
+            If xlCell.Value Is Nothing Then Continue For
+            Dim CurCategoryString As String = xlCell.Value.ToString()
             Select Case CurCategoryString
                 Case MaterialCostCategories(3)
                     If HasMatlCost Then
@@ -250,7 +251,7 @@ Partial Friend Class CostDatabaseForm
                 'Even if these loops execute, there is a chance that the excel cost does not exist at a given row/column.
                 'Right now that just means that any cost not available does not get imported.
                 'Values that previously existed for that cost element will be retained.
-                If Not HasMatlGrpCost Then
+                If Not HasMatlGrpCost AndAlso colIDX_MatlCost > 0 Then
                     Dim ImportCostRange As Global.Microsoft.Office.Interop.Excel.Range = xlWS.Cells(RowIndex, colIDX_MatlCost)
                     If ImportCostRange.Value IsNot Nothing Then
                         Dim newValue As Single
@@ -261,7 +262,7 @@ Partial Friend Class CostDatabaseForm
                         End If
                     End If
                 End If
-                If Not HasInstallGrpCost Then
+                If Not HasInstallGrpCost AndAlso colIDX_InstallCost > 0 Then
                     Dim ImportCostRange As Global.Microsoft.Office.Interop.Excel.Range = xlWS.Cells(RowIndex, colIDX_InstallCost)
                     If ImportCostRange.Value IsNot Nothing Then
                         Dim newValue As Single
@@ -272,7 +273,7 @@ Partial Friend Class CostDatabaseForm
                         End If
                     End If
                 End If
-                If Not HasMtceGrpCost Then
+                If Not HasMtceGrpCost AndAlso colIDX_MtceCost > 0 Then
                     Dim ImportCostRange As Global.Microsoft.Office.Interop.Excel.Range = xlWS.Cells(RowIndex, colIDX_MtceCost)
                     If ImportCostRange.Value IsNot Nothing Then
                         Dim newValue As Single
@@ -288,31 +289,38 @@ Partial Friend Class CostDatabaseForm
 
             Else 'adding a brand new material and running through every column with data
 
-                Dim ImportCostRange As Global.Microsoft.Office.Interop.Excel.Range = xlWS.Cells(RowIndex, colIDX_MatlCost)
-                If ImportCostRange.Value IsNot Nothing Then
-                    Dim newValue As Single
-                    If Single.TryParse(ImportCostRange.Value.ToString, newValue) Then
-                        Dim MatlCostElemID As String = ""
-                        Dim CostID As Integer = GenerateCostID(optobjCostTypeEnum.optobjCostTypeMaterial, CostPer1, COMPDATA.objtypesEnum.objtypePipe)
-                        CostDB.AddPipeMaterialCost(TempMaterials, NumTempMaterials, CostDBFilename, ObjectType, ObjectRef, MatlCostElemID, CostID, MatlString, DensityString, KtString, s2, s3, s4, TableUsage, newValue, BasisOfCost, AddnlDesc)
+                Dim ImportCostRange As Global.Microsoft.Office.Interop.Excel.Range
+                If colIDX_MatlCost > 0 Then
+                    ImportCostRange = xlWS.Cells(RowIndex, colIDX_MatlCost)
+                    If ImportCostRange.Value IsNot Nothing Then
+                        Dim newValue As Single
+                        If Single.TryParse(ImportCostRange.Value.ToString, newValue) Then
+                            Dim MatlCostElemID As String = ""
+                            Dim CostID As Integer = GenerateCostID(optobjCostTypeEnum.optobjCostTypeMaterial, CostPer1, COMPDATA.objtypesEnum.objtypePipe)
+                            CostDB.AddPipeMaterialCost(TempMaterials, NumTempMaterials, CostDBFilename, ObjectType, ObjectRef, MatlCostElemID, CostID, MatlString, DensityString, KtString, s2, s3, s4, TableUsage, newValue, BasisOfCost, AddnlDesc)
+                        End If
                     End If
                 End If
-                ImportCostRange = xlWS.Cells(RowIndex, colIDX_InstallCost)
-                If ImportCostRange.Value IsNot Nothing Then
-                    Dim newValue As Single
-                    If Single.TryParse(ImportCostRange.Value.ToString, newValue) Then
-                        Dim InstallCostElemID As String = ""
-                        Dim CostID As Integer = GenerateCostID(optobjCostTypeEnum.optobjCostTypeInstallation, CostPer1, COMPDATA.objtypesEnum.objtypePipe)
-                        CostDB.AddPipeMaterialCost(TempMaterials, NumTempMaterials, CostDBFilename, ObjectType, ObjectRef, InstallCostElemID, CostID, MatlString, DensityString, KtString, s2, s3, s4, TableUsage, newValue, BasisOfCost, AddnlDesc)
+                If colIDX_InstallCost > 0 Then
+                    ImportCostRange = xlWS.Cells(RowIndex, colIDX_InstallCost)
+                    If ImportCostRange.Value IsNot Nothing Then
+                        Dim newValue As Single
+                        If Single.TryParse(ImportCostRange.Value.ToString, newValue) Then
+                            Dim InstallCostElemID As String = ""
+                            Dim CostID As Integer = GenerateCostID(optobjCostTypeEnum.optobjCostTypeInstallation, CostPer1, COMPDATA.objtypesEnum.objtypePipe)
+                            CostDB.AddPipeMaterialCost(TempMaterials, NumTempMaterials, CostDBFilename, ObjectType, ObjectRef, InstallCostElemID, CostID, MatlString, DensityString, KtString, s2, s3, s4, TableUsage, newValue, BasisOfCost, AddnlDesc)
+                        End If
                     End If
                 End If
-                ImportCostRange = xlWS.Cells(RowIndex, colIDX_MtceCost)
-                If ImportCostRange.Value IsNot Nothing Then
-                    Dim newValue As Single
-                    If Single.TryParse(ImportCostRange.Value.ToString, newValue) Then
-                        Dim MtceCostElemID As String = ""
-                        Dim CostID As Integer = GenerateCostID(optobjCostTypeEnum.optobjCostTypeMaintenance, CostPer2, COMPDATA.objtypesEnum.objtypePipe)
-                        CostDB.AddPipeMaterialCost(TempMaterials, NumTempMaterials, CostDBFilename, ObjectType, ObjectRef, MtceCostElemID, CostID, MatlString, DensityString, KtString, s2, s3, s4, TableUsage, newValue, BasisOfCost, AddnlDesc)
+                If colIDX_MtceCost > 0 Then
+                    ImportCostRange = xlWS.Cells(RowIndex, colIDX_MtceCost)
+                    If ImportCostRange.Value IsNot Nothing Then
+                        Dim newValue As Single
+                        If Single.TryParse(ImportCostRange.Value.ToString, newValue) Then
+                            Dim MtceCostElemID As String = ""
+                            Dim CostID As Integer = GenerateCostID(optobjCostTypeEnum.optobjCostTypeMaintenance, CostPer2, COMPDATA.objtypesEnum.objtypePipe)
+                            CostDB.AddPipeMaterialCost(TempMaterials, NumTempMaterials, CostDBFilename, ObjectType, ObjectRef, MtceCostElemID, CostID, MatlString, DensityString, KtString, s2, s3, s4, TableUsage, newValue, BasisOfCost, AddnlDesc)
+                        End If
                     End If
                 End If
 

@@ -127,6 +127,48 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' Cost Database > Import reads a material cost workbook that leaves out the optional installation
+    ' and maintenance columns, laid out as the export lays it out (units in B2 and B3, headers in row
+    ' 5): the material cost it holds is imported for the engineering database's pipe.
+    <Fact>
+    Public Sub CostDatabaseImportTakesAWorkbookWithoutOptionalCostColumns()
+        TestProgram.SetUpProgram()
+        Dim eng As String = Path.Combine(Path.GetTempPath(), "ImportEng" & Process.GetCurrentProcess().Id & ".dat")
+        Dim book As String = Path.Combine(Path.GetTempPath(), "ImportCosts" & Process.GetCurrentProcess().Id & ".xlsx")
+        System.IO.File.WriteAllLines(eng, {"TEST ENGINEERING", DatabaseObj(1).GetDBSectionHeader(3, False), "Number= 1", "0,Steel,2 inch,STD,2.067,inches"})
+        Dim xl As New Microsoft.Office.Interop.Excel.Application
+        Dim workbook As Microsoft.Office.Interop.Excel.Workbook = xl.Workbooks.Add()
+        Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = workbook.Worksheets(1)
+        sheet.Cells(2, 2).Value2 = "U.S. Dollars"
+        sheet.Cells(3, 2).Value2 = "feet"
+        Dim rows As String()() = {New String() {"Material Name", "Size", "Type", "Material"}, New String() {"Steel", "2 inch", "STD", "12.5"}}
+        For r As Integer = 0 To 1
+            For c As Integer = 0 To 3
+                sheet.Cells(5 + r, 1 + c).Value2 = rows(r)(c)
+            Next
+        Next
+        workbook.SaveAs(book)
+        Dim costs As New CostDatabaseForm
+        Dim SetField = Sub(Name As String, Value As Object) GetType(CostDatabaseForm).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(costs, Value)
+        Dim CallMethod = Sub(Name As String, Args As Object()) GetType(CostDatabaseForm).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(costs, Args)
+        Dim db As New CCostManager
+        BatchMode = True
+        Try
+            SetField("CostDB", db)
+            SetField("EngineeringDBFilename", eng)
+            CallMethod("LoadPipeMaterials", {})
+            CallMethod("ImportMaterialsFromExcel", {book})
+            Assert.Equal(1, db.NumberOfCostItems)
+            Assert.Equal("Steel", db.CostItem(1).MaterialName)
+            Assert.Equal(12.5F, db.CostItem(1).CostValue)
+        Finally
+            BatchMode = False
+            costs.Dispose()
+            System.IO.File.Delete(eng)
+            System.IO.File.Delete(book)
+        End Try
+    End Sub
+
     ' Database Manager > Delete Section rewrites the file without the section; the heading of the
     ' section that follows is kept once.
     <Fact>
