@@ -104,7 +104,7 @@ Partial Friend Class CJctCommon
 
             Dim VP As Boolean 'enough data to solve
             Dim cda1 As Double 'area * cd
-            Dim FC As Double 'fanno critical
+            Dim FC As Double = 63.3 'critical flow constant, the N6 of the choked flow capacity (IsFlowChokedAtJct)
             Dim CPD As Double  'cp/cv
             Dim PStatic As Double  'pressure static
             Dim RhoStatic As Single  'density

@@ -55,6 +55,41 @@ Public Class SolverTests
         End Try
     End Sub
 
+    ' A valve with a Cv between the two tanks: after the run, the junction's calculated CdA (what
+    ' the restriction outputs divide by) is the valve's effective flow area, above zero and below
+    ' the 2 in pipe's area.
+    <Fact>
+    Public Sub ValveWithCvHasACalculatedFlowArea()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VALVE, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SetTank(JctObj(1), 50)
+        SetTank(JctObj(2), 45)
+        With JctObj(3)
+            .Elevation = 0 : .ElevationUnits = "feet"
+            .InitialPressure = 47 : .InitialPressureUnits = "psia" : .InitialTemperature = 70 : .InitialTemperatureUnits = "deg. F"
+        End With
+        With JctObj(3).JValve
+            .LossType = LissTypeEnum.lissGlobal : .LossValueUser = 20 : .XTUser = 0.7
+        End With
+        AddPipe(JctObj(1), JctObj(3))
+        AddPipe(JctObj(3), JctObj(2))
+        AutoConnectAll(False)
+        For j = 1 To 3
+            DoFinalJctSpecXfer(j)
+        Next
+        SetFluidAir()
+        Try
+            RunAsBatch("SolverTests.aro")
+            Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+            Dim CdA As Double = JctObj(3).CdASolver(True)
+            Assert.True(CdA > 0 AndAlso CdA < Math.PI / 4 * (2 / 12) ^ 2, "the valve's calculated CdA is not a flow area within the pipe's: " & CdA)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
     ' The heat transfer through a jacketed pipe whose only layer is its wall: the 2 in pipe's 0.5 in
     ' wall of 10 Btu/hr-ft-R is a shell from the 1 in inner radius out to 1.5 in, so its conductance
     ' on the inner surface is k / (r ln(1.5 / 1)).
