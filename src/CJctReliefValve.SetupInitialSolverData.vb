@@ -191,6 +191,15 @@ Partial Class CJctReliefValve
                     RawDataSetCv.XUnits = "psid"
                 End If
             ElseIf RawDataSetIndex > 0 Then 'must have chosen from the database
+                ' Head data becomes a pressure with the fluid density (lbm/ft3), taken as
+                ' VariableCvKvOK takes it.
+                If (SystemData.VariableProperties = eVariableSubstanceProperty.vspConstantDensity Or SystemData.ConstantDensity) And UnitsExist(SystemData.DensityUnits) Then
+                    FlowSP = SystemData.Density * Convert_To_lbm_ft3(SystemData.DensityUnits)
+                ElseIf UnitsExist(PipeObj(JctObj(ParentJctIndex).PipeIndex(1)).FluidDensityUnits) Then
+                    FlowSP = PipeObj(JctObj(ParentJctIndex).PipeIndex(1)).FluidDensity * Convert_To_lbm_ft3(PipeObj(JctObj(ParentJctIndex).PipeIndex(1)).FluidDensityUnits)
+                ElseIf UnitsExist(SystemData.DensityUnits) Then
+                    FlowSP = SystemData.Density * Convert_To_lbm_ft3(SystemData.DensityUnits)
+                End If
                 RawDataSetCv.ResetNumYGroups(1)
                 With COMPDATA.RawDataManager.Item(RawDataSetIndex)
                     .XUnits = PressureUnits

@@ -90,6 +90,33 @@ Public Class SolverTests
         End Try
     End Sub
 
+    ' A relief valve whose Cv curve comes from a data set given against head (pressure type 0): the
+    ' run's set-up turns each head into a pressure difference with the fluid's density, so 10 ft
+    ' of a 62.4 lbm/ft3 constant density fluid is 10 * 62.4 / 144 psid.
+    <Fact>
+    Public Sub ReliefValveCvCurveInHeadTakesTheFluidDensity()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.RELIEF_VALVE, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Dim Data As CRawDataSet = RawDataManager(RawDataManager.CreateRawDataSet("SolverTestsCv"))
+        Data.ResetNumYGroups(1)
+        Data.AddXYData(0, 0, 1, 0, False)
+        Data.AddXYData(10, 5, 1, 0, False)
+        Dim Density As Single = SystemData.Density, Units As String = SystemData.DensityUnits, Constant As Integer = SystemData.ConstantDensity
+        Try
+            SystemData.ConstantDensity = 1 : SystemData.Density = 62.4 : SystemData.DensityUnits = "lbm/ft3"
+            JctObj(1).RawDataFileName = "SolverTestsCv"
+            With JctObj(1).JReliefValve
+                .CrackPressure = 10 : .CrackPressureUnits = "psid"
+                .LossType = 5 : .VariableDataType = 1 : .PressureType = 0 : .PressureUnits = "feet"
+            End With
+            JctObj(1).SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady)
+            Assert.Equal(10 * 62.4 / 144, JctObj(1).JReliefValve.RawDataSetCv.XValue(2), 3)
+        Finally
+            SystemData.ConstantDensity = Constant : SystemData.Density = Density : SystemData.DensityUnits = Units
+            NewModel()
+        End Try
+    End Sub
+
     ' The heat transfer through a jacketed pipe whose only layer is its wall: the 2 in pipe's 0.5 in
     ' wall of 10 Btu/hr-ft-R is a shell from the 1 in inner radius out to 1.5 in, so its conductance
     ' on the inner surface is k / (r ln(1.5 / 1)).
