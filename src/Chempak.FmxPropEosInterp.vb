@@ -241,6 +241,9 @@ Partial Module Chempak
         For L1 As Short = 1 To 11
             VKS(L1) = FMXVK(IRFMX, L1)
         Next L1
+        For L1 As Short = 1 To 11
+            SGS(L1) = FMXSG(IRFMX, L1)
+        Next L1
 
         For L1 As Short = 1 To 11
             PVPS(L1) = FMXPVP(IRFMX, L1)
