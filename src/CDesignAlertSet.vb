@@ -483,19 +483,31 @@ Friend Class CDesignAlertSet
         Dim ObjType As COMPDATA.objtypesEnum
         Dim ParamID As Integer
         Dim NumObjectsInFile As Integer
+        Dim FindIndex As Integer
 
         Try
             CurrentRecord += 1
             NumParamsInFile = OutFileRecs(CurrentRecord)
             ' Two records per parameter (ParamID, then ObjType) are read here before the item
-            ' reads its own. File parameter N is loaded into DesignAlertParam(N) by position, not
-            ' matched by ParamID.
+            ' reads its own. File parameter N is loaded into DesignAlertParam(N) when that one has
+            ' the same ParamID and type, else into the first parameter that has them; records of a
+            ' parameter the set no longer has are skipped.
             For RecIndex = 1 To NumParamsInFile
                 CurrentRecord += 1
                 ParamID = OutFileRecs(CurrentRecord)
                 CurrentRecord += 1
                 ObjType = OutFileRecs(CurrentRecord)
-                ParamIndex = RecIndex
+                ParamIndex = 0
+                If RecIndex <= Me.NumDesignAlertParams AndAlso Me.DesignAlertParam(RecIndex).Parameter = ParamID AndAlso Me.DesignAlertParam(RecIndex).ObjType = ObjType Then
+                    ParamIndex = RecIndex
+                Else
+                    For FindIndex = 1 To Me.NumDesignAlertParams
+                        If Me.DesignAlertParam(FindIndex).Parameter = ParamID AndAlso Me.DesignAlertParam(FindIndex).ObjType = ObjType Then
+                            ParamIndex = FindIndex
+                            Exit For
+                        End If
+                    Next
+                End If
                 If ParamIndex > 0 Then
                     Me.DesignAlertParam(ParamIndex).SetOutFileRecArray(NumRecords, OutFileRecs, ReadNumNumRecsPerObj, CurrentRecord)
                 Else
