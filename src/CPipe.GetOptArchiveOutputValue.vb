@@ -47,6 +47,7 @@ Partial Friend Class CPipe
             '*****************************************************************************
             Dim i As Integer
             Dim j As Integer
+            Dim NumConstParams As Integer
 
             Select Case InputType
                 Case 1 'ProcessType
@@ -236,13 +237,13 @@ Partial Friend Class CPipe
                         ' integer block after them is skipped so the strings that follow can be
                         ' reached.
                         GetIntegerData(ArchiveString, pos, Ignore, DummyInteger, ArchFileIntValue)
-                        ' This overwrites the instance field mvarMaxNumConstParams with the
-                        ' archived value, so calling this method changes object state.
-                        GetIntegerData(ArchiveString, pos, Ignore, mvarMaxNumConstParams, ArchFileIntValue)
+                        ' The archived column count goes to a local, so reading leaves the pipe's
+                        ' own constraint parameter count alone.
+                        GetIntegerData(ArchiveString, pos, Ignore, NumConstParams, ArchFileIntValue)
                         ' A count of zero or less skips the block entirely, which means nothing is
                         ' read for it.
                         For i = 1 To DummyInteger
-                            For j = 1 To mvarMaxNumConstParams
+                            For j = 1 To NumConstParams
                                 GetIntegerData(ArchiveString, pos, Ignore, IntegerData, ArchFileIntValue)
                             Next j
                         Next i
@@ -272,9 +273,9 @@ Partial Friend Class CPipe
                                 GetIntegerData(ArchiveString, pos, Ignore, DummyInteger, ArchFileIntValue)
                         End Select
                         GetIntegerData(ArchiveString, pos, Ignore, DummyInteger, ArchFileIntValue)
-                        GetIntegerData(ArchiveString, pos, Ignore, mvarMaxNumConstParams, ArchFileIntValue)
+                        GetIntegerData(ArchiveString, pos, Ignore, NumConstParams, ArchFileIntValue)
                         For i = 1 To DummyInteger
-                            For j = 1 To mvarMaxNumConstParams
+                            For j = 1 To NumConstParams
                                 GetIntegerData(ArchiveString, pos, Ignore, IntegerData, ArchFileIntValue)
                             Next j
                         Next i
@@ -305,9 +306,9 @@ Partial Friend Class CPipe
                                 GetIntegerData(ArchiveString, pos, Ignore, DummyInteger, ArchFileIntValue)
                         End Select
                         GetIntegerData(ArchiveString, pos, Ignore, DummyInteger, ArchFileIntValue)
-                        GetIntegerData(ArchiveString, pos, Ignore, mvarMaxNumConstParams, ArchFileIntValue)
+                        GetIntegerData(ArchiveString, pos, Ignore, NumConstParams, ArchFileIntValue)
                         For i = 1 To DummyInteger
-                            For j = 1 To mvarMaxNumConstParams
+                            For j = 1 To NumConstParams
                                 GetIntegerData(ArchiveString, pos, Ignore, IntegerData, ArchFileIntValue)
                             Next j
                         Next i
