@@ -476,7 +476,14 @@ ErrHandler:
 
 		End Select
 
-		' CalcVarSize is never assigned here, so this product is always zero.
+		' Each output section holds as many values as ReadParamOrderAndDesc counts per location:
+		' 2 without cavitation, 4 with it, and 3 more when SSLFlag is 2.
+		If CavitationModelUsed = 0 Then
+			CalcVarSize = 2
+		Else
+			CalcVarSize = 4
+		End If
+		If SSLFlag = 2 Then CalcVarSize = CalcVarSize + 3
 		SectionToUse = SectionToUse * CalcVarSize
 		GetPipeSectionIndex = SectionToUse
 
