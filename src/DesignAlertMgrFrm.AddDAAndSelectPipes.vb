@@ -171,9 +171,10 @@ Partial Friend Class DesignAlertMgrFrm
         Else    'existing set, make sure props are right (shouldn't really need to do this)
             With COMPDATA.DesignAlertMgr.DesignAlertSet(Me.CurrentDASetIndex)
                 .DASetName = sName
-                ' The object type comes from the combo box here. A new set takes it from the
-                ' working copy instead.
-                .DASetObjType = CMB_DAObjectType.SelectedValue
+                ' The object type comes from the working copy, as for a new set: the type combo's
+                ' handler keeps it in step with the combo, and it holds a type the combo does not
+                ' list.
+                .DASetObjType = FormDesignAlertSet.DASetObjType
                 .ActionType = ActionType
                 COMPDATA.DesignAlertMgr.DesignAlertSet(Me.CurrentDASetIndex).CopyMeFrom(FormDesignAlertSet, True, False)
             End With

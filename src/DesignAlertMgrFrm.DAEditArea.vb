@@ -417,7 +417,13 @@ Partial Friend Class DesignAlertMgrFrm
         If ObjTypeChangeCancel = True Then Exit Sub
 
         Dim LocalDAObjType As objtypesEnum
-        LocalDAObjType = CMB_DAObjectType.AFTListSelectedValue()
+        ' A type the combo does not list (force sets) leaves it with no selection, and the set
+        ' keeps its own type.
+        If CMB_DAObjectType.SelectedIndex < 0 Then
+            LocalDAObjType = FormDesignAlertSet.DASetObjType
+        Else
+            LocalDAObjType = CMB_DAObjectType.AFTListSelectedValue()
+        End If
 
         ' The prompt appears only when the set already has parameters and both the old and new
         ' types are valid (zero or more). A change from a negative type, or on an empty set, goes

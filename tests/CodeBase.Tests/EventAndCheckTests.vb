@@ -217,6 +217,37 @@ Public Class EventAndCheckTests
         Assert.Equal("Max Velocity 100 feet/sec", alert.GetDisplayString())
     End Sub
 
+    ' Tools > Design Alerts: a force set alert (a type the object type list leaves out) is edited
+    ' and updated without a prompt, and keeps its type and parameter.
+    <Fact>
+    Public Sub EditedForceSetAlertKeepsItsTypeAndParameter()
+        TestProgram.SetUpProgram()
+        Dim DAIndex As Integer = COMPDATA.DesignAlertMgr.CreateNewDASet("Force Alert", COMPDATA.objtypesEnum.objtypeForceSet, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        COMPDATA.DesignAlertMgr.DesignAlertSet(DAIndex).AddDAParameter(1, -1, 100, "lbf")
+        Dim seen As String = Nothing
+        Try
+            BatchMode = True
+            BatchErrorArray = Nothing
+            NumBatchErrorArray = 0
+            WithTimer(Sub(f)
+                          Dim d = TryCast(f, DesignAlertMgrFrm)
+                          If d Is Nothing OrElse seen IsNot Nothing Then Return
+                          d.TVW_ExistingDAs.SelectedNode = CommonControls.FindTreeNodeByNameKey(d.TVW_ExistingDAs, "da" & DAIndex)
+                          For Each name As String In {"BTN_EditDA_Click", "BTN_UpdateAddDA_Click"}
+                              GetType(DesignAlertMgrFrm).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, New Object() {d, EventArgs.Empty})
+                          Next
+                          With COMPDATA.DesignAlertMgr.DesignAlertSet(DAIndex)
+                              seen = .DASetObjType & "|" & .NumDesignAlertParams & "|" & NumBatchErrorArray
+                          End With
+                          d.Close()
+                      End Sub, Sub() ClickMenu(FORMMDI.tb_Tools_DesignAlerts))
+        Finally
+            COMPDATA.DesignAlertMgr.DeleteDesignAlert(DAIndex)
+            NewModel()
+        End Try
+        Assert.Equal(CInt(COMPDATA.objtypesEnum.objtypeForceSet) & "|1|0", seen)
+    End Sub
+
     ' Analysis > Calculate Cost, then Analysis > Cost Settings shows Calculate Costs.
     <Fact>
     Public Sub CostSettingsMatchTheCostMenu()
