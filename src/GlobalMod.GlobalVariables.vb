@@ -1396,13 +1396,15 @@ Partial Module GlobalMod
         modelIsSaved
         modelNotSavedDoNotEraseOutput 'used to indicate model is modified but output does not need to be erased
         modelNotSavedEraseOutputRequired 'indicates we must erase the output before running and save as modified.
-        ModelSaved_Undeterminable = 3
-        CancelClose = 4
-        ClearOutput = 5
-        ClearOutputAndAnyOutputSensitiveData = 6
-        ERROR_RETURN = 7
-        UserCanceledDataSaveAtClearOutputPrompt = 8
-        msUndefined = 9
+        'The junction windows name the -999 that GetSaveStateAndCheckForClearOutput_JunctionPropertyChanges
+        'returns when the user says no to clearing the output by these names.
+        ModelSaved_Undeterminable = -999
+        CancelClose = -999
+        ClearOutput = -999
+        ClearOutputAndAnyOutputSensitiveData = -999
+        ERROR_RETURN = -999
+        UserCanceledDataSaveAtClearOutputPrompt = -999
+        msUndefined = -999
     End Enum
 
     ''' <summary>

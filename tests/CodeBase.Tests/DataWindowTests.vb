@@ -96,6 +96,45 @@ Public Class DataWindowTests
         End Try
     End Sub
 
+    ' With output on screen, a typed pressure, OK and No at "Changing the model will clear the
+    ' current output" (BatchMode answers no): the window stays open and the tank keeps its pressure.
+    <Fact>
+    Public Sub TankWindowKeepsThePressureWhenTheUserKeepsTheOutput()
+        TestProgram.SetUpProgram()
+        OpenTwoTanks()
+        Dim before As Double = JctObj(1).JTank.SurfacePressure
+        Dim closed As Boolean = True
+        Try
+            Dim clicked As Boolean = False
+            Dim timer As New Timer()
+            timer.Interval = 500
+            AddHandler timer.Tick, Sub()
+                                       Dim f As TankForm = Application.OpenForms.OfType(Of TankForm)().FirstOrDefault()
+                                       If f Is Nothing Then Return
+                                       If clicked Then closed = False : f.DialogResult = DialogResult.Cancel : Return
+                                       clicked = True
+                                       f.TXT_TankPressure.Text = "65"
+                                       OutputData.IsThereOutput = 1
+                                       GeneralPref.ConfirmClearOutput = 1
+                                       BatchMode = True
+                                       f.BTN_OK.PerformClick()
+                                       BatchMode = False
+                                   End Sub
+            FORMWorkspace.WorkspaceJctIndex = 1
+            FORMWorkspace.WorkspacePipeIndex = 0
+            timer.Start()
+            OpenSpecWindow(0.0!, 0.0!, specwinUsageEnum.specwinUsageNormal)
+            timer.Stop()
+            timer.Dispose()
+            Assert.False(closed, "OK closed the window")
+            Assert.Equal(before, JctObj(1).JTank.SurfacePressure, 3)
+        Finally
+            BatchMode = False
+            OutputData.IsThereOutput = 0
+            NewModel()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TankWindowCopiesThePressureOfAnotherTank()
         TestProgram.SetUpProgram()
