@@ -124,9 +124,9 @@ Friend Class RENVEVIAFile
     Friend Function Find(ByVal s As String, ByVal part As Boolean) As Integer
         If part Then
             For Each key As String In Headers.Keys
-                If ToUpperAFT(key).StartsWith(ToUpperAFT(key)) Then
-                    s = key
-                    Exit For
+                If ToUpperAFT(key).StartsWith(ToUpperAFT(s)) Then
+                    mCurrentLine = Headers(key)
+                    Return mCurrentLine
                 End If
             Next
             Return -1

@@ -6,7 +6,8 @@ Imports System.IO
 ' second scenario made by the scenario manager. The model is written by what SaveBuildFile runs once
 ' its Viewer check (CheckDemoFileSave, which stays in force) lets a save go ahead, File > New clears
 ' it, and it is opened as the command line opens it (OldProject).
-' The pipe, the junctions, their data and the scenarios come back.
+' The pipe, the junctions, their data and the scenarios come back, the second scenario with its own
+' transient stop time.
 Public Class ModelFileTests
 
     <Fact>
@@ -27,6 +28,13 @@ Public Class ModelFileTests
         AutoConnectAll(False)
         Dim child As Integer = ScenarioMgr.CloneScenario(1, ScenarioMgr.Scenario(1).FullPath, False, "Second Case")
         Assert.True(child > 0, "the scenario manager made no second scenario")
+        ' The second scenario, loaded as the scenario manager loads it, gets its own transient stop
+        ' time; the base is loaded again before the save.
+        Dim basePath As String = ScenarioMgr.CurrentPathName
+        Dim childPath As String = ScenarioMgr.Scenario(child).FullPath
+        LoadScenario(childPath)
+        TransientControl.StopTime = 7.5
+        LoadScenario(basePath)
 
         Dim expectedJcts As List(Of String) = Enumerable.Range(1, MaxJctIndex).Select(Function(j) JctText(JctObj(j))).ToList()
         Dim expectedPipes As List(Of String) = Enumerable.Range(1, MaxPipeIndex).Select(Function(p) PipeText(PipeObj(p))).ToList()
@@ -49,6 +57,9 @@ Public Class ModelFileTests
             Assert.Equal(String.Join(vbLf, expectedScenarios), String.Join(vbLf, ScenarioNames()))
             Assert.Equal(String.Join(vbLf, expectedJcts), String.Join(vbLf, Enumerable.Range(1, MaxJctIndex).Select(Function(j) JctText(JctObj(j)))))
             Assert.Equal(String.Join(vbLf, expectedPipes), String.Join(vbLf, Enumerable.Range(1, MaxPipeIndex).Select(Function(p) PipeText(PipeObj(p)))))
+            ' The second scenario reads its own transient control section back.
+            LoadScenario(childPath)
+            Assert.Equal(7.5, TransientControl.StopTime, 3)
         Finally
             ' File > New afterwards, answered No to "Save changes?".
             ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
@@ -109,6 +120,25 @@ Public Class ModelFileTests
     Private Shared Function JctNumber(ByVal JctIndex As Integer) As String
         Return If(JctIndex > 0, CStr(JctObj(JctIndex).Number), "none")
     End Function
+
+    ' Load Scenario as the scenario manager runs it; the notice that the model's results file is
+    ' missing (it was never run) is closed as the user closes it.
+    Private Shared Sub LoadScenario(ByVal ScenarioPath As String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    Dim b As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.GetType().Name.Contains("MessageBox"))
+                                    If b IsNot Nothing Then b.Close()
+                                End Sub
+        Closer.Start()
+        Try
+            ScenarioMgr.UpdateCurrentScenario(True)
+            FORMWorkspace.ClearLastView()
+            ScenarioMgr.CurrentPathName = ScenarioPath
+            ScenarioMgr.LoadNewScenario(ScenarioPath, False)
+        Finally
+            Closer.Stop()
+        End Try
+    End Sub
 
     Private Shared Function ScenarioNames() As List(Of String)
         Return Enumerable.Range(1, ScenarioMgr.NumScenarios).Select(Function(s) ScenarioMgr.Scenario(s).FullPath).ToList()
