@@ -121,8 +121,8 @@ Partial Module Dialog
         Dim I As Long
 
         With List1
-            For I = 0 To .AFTList.Count
-                Print(FileNum, .AFTList.Item(I))
+            For I = 0 To .AFTList.Count - 1
+                PrintLine(FileNum, .AFTList.Item(I).Name)
             Next I
             Print(FileNum, "")
         End With
