@@ -103,9 +103,10 @@ Partial Public Class AncestralData
     Private Sub BTN_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Close.Click
 
         'set the general preference for all obj and for all params
-        GetDifferenceVisibilityMode()
-        ' GetDifferenceVisibilityMode runs first, so the saved toggle states match the mode the
-        ' grid was last shown with.
+        ' While the grid is showing, its mode is copied onto the toggles first, so the saved toggle
+        ' states match the mode the grid was last shown with. Back on the selection view they
+        ' already hold it, and before any comparison they hold the preferences read on load.
+        If ViewIsShowing Then GetDifferenceVisibilityMode()
         COMPDATA.GeneralPref.ScenCompareShowAllObjs = TOG_ShowNoDiffRows.IsOn
         COMPDATA.GeneralPref.ScenCompareShowAllParams = TOG_ShowCongruent.IsOn
         COMPDATA.GeneralPref.ScenCompareColorDifferences = TOG_ShowColors.IsOn

@@ -96,6 +96,32 @@ Public Class ScenarioTests
         End Try
     End Sub
 
+    ' Tools > Scenario Comparison opens on the selection view, with the preference that hides
+    ' parameters without differences. The user runs no comparison and clicks Close: the preference
+    ' stays as it was.
+    <Fact>
+    Public Sub ComparisonClosedBeforeComparingKeepsTheDifferencePreference()
+        TestProgram.SetUpProgram()
+        Dim Before As Boolean = COMPDATA.GeneralPref.ScenCompareShowAllParams
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f As AncestralData In Application.OpenForms.OfType(Of AncestralData).ToList()
+                                        Closer.Stop()
+                                        f.BTN_Close.PerformClick()
+                                    Next
+                                End Sub
+        Closer.Start()
+        Try
+            COMPDATA.GeneralPref.ScenCompareShowAllParams = False
+            GetType(MDI_Form).GetMethod("Command_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI, New Object() {FORMMDI.tb_Tools_OpenScenarioCompare, New DevExpress.XtraBars.ItemClickEventArgs(FORMMDI.tb_Tools_OpenScenarioCompare, FORMMDI.tb_Tools_OpenScenarioCompare.Links(0))})
+            Assert.False(COMPDATA.GeneralPref.ScenCompareShowAllParams, "Close saved the unshown grid's mode over the preference")
+        Finally
+            Closer.Stop()
+            COMPDATA.GeneralPref.ScenCompareShowAllParams = Before
+            IOFILES.Write_INI_GeneralPref()
+        End Try
+    End Sub
+
     ' Edit > Renumber Wizard in a child scenario, answered "Switch to Base Scenario", loads the base.
     <Fact>
     Public Sub RenumberWarningSwitchesToTheBaseScenario()
