@@ -253,7 +253,7 @@ LocalErrorHandler:
 			' The save state comes from comparing the junction against the build strings
 			' captured when the form was entered.
 			ModelSavedStateAfterClose = FormJctObj.GetSaveStateAndCheckForClearOutput_JunctionPropertyChanges(OutputDependentBuildStringUponEntry, FullBuildStringUponFormEntry)
-			'If the output and the save flag got cleared, then exit this routine
+			'If the user would not have the output cleared, then exit this routine
 			'cause we don't need it modifying it anymore.
 			If ModelSavedStateAfterClose = GlobalMod.ModelSaveFlagEnum.ClearOutputAndAnyOutputSensitiveData Then
 				' In this case the function returns False without copying the form object into

@@ -33,7 +33,7 @@ Partial Friend Class ValveForm
             If FormUsage = GlobalMod.specwinUsageEnum.specwinUsageNormal Then
                 ModelSavedStateAfterClose = FormJctObj.GetSaveStateAndCheckForClearOutput_JunctionPropertyChanges(OutputDependentBuildStringUponEntry, FullBuildStringUponFormEntry)
 
-                ' When output would have to be cleared, the saved state is reset to the current
+                ' When the user will not have the output cleared, the saved state is reset to the current
                 ' model flag and the close is refused. The stored junction stays unchanged.
                 If ModelSavedStateAfterClose = GlobalMod.ModelSaveFlagEnum.ClearOutput Then
                     ModelSavedStateAfterClose = GlobalMod.ModelSavedFlag
