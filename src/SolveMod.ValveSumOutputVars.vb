@@ -994,6 +994,7 @@ Friend Sub GetValveSumOutputVars(ByRef NumDataObjs As Integer, ByRef RowValveInd
                                             If JctObj(JctIndex).JValve.LossType = 0 Then
                                                 TempArray(TypeIndex) = .JValve.GetAreaFromCV(TempValue1)
                                             Else
+                                                TempValue4 = CodeBase.UNITS.Cv_To_Kv(TempValue1)
                                                 TempArray(TypeIndex) = .JValve.GetAreaFromCV(TempValue4)
                                             End If
                                             If TempArray(TypeIndex) > COMMON.GetSpecialOutputFlags(0, True) Then

@@ -247,4 +247,45 @@ Public Class SolverTests
         End With
     End Sub
 
+    ' A valve given by its Kv of 17 between the two tanks, with an open-percent table of Kv against
+    ' flow area (0.1 in2 for each unit of Kv): after the run, the valve summary's flow area column
+    ' reads the table at the valve's Kv, 1.7 in2.
+    <Fact>
+    Public Sub KvValveFlowAreaIsReadFromItsOpenPercentTable()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.VALVE, 300, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SetTank(JctObj(1), 50)
+        SetTank(JctObj(2), 45)
+        With JctObj(3)
+            .Elevation = 0 : .ElevationUnits = "feet"
+            .InitialPressure = 47 : .InitialPressureUnits = "psia" : .InitialTemperature = 70 : .InitialTemperatureUnits = "deg. F"
+        End With
+        With JctObj(3).JValve
+            .LossType = LissTypeEnum.lissKv : .LossValueUser = 17 : .XTUser = 0.7
+        End With
+        AddPipe(JctObj(1), JctObj(3))
+        AddPipe(JctObj(3), JctObj(2))
+        AutoConnectAll(False)
+        For j = 1 To 3
+            DoFinalJctSpecXfer(j)
+        Next
+        SetFluidAir()
+        Try
+            RunAsBatch("SolverTests.aro")
+            Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+            With JctObj(3).JValve.OpenPctInfo
+                .AddXYData(0, 0, 1) : .AddXYData(0, 0, 2, 1)
+                .AddXYData(100, 100, 1) : .AddXYData(100, 10, 2, 2)
+                .YUnits(2) = "inches2"
+            End With
+            Dim Rows() As Integer = {0, 3}, Area(1) As Double
+            GetValveSumOutputVars(1, Rows, Area, 10, "inches2", 1, True, -1, False)
+            Assert.Equal(1.7, Area(1), 3)
+        Finally
+            NewModel()
+        End Try
+    End Sub
+
 End Class
