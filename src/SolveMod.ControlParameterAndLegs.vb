@@ -311,9 +311,9 @@ Partial Module SolveMod
             If PressureTypeDiffential Then
                 Result = ParamVal * rho * 0.0069444438888889
             Else
-                ' For example, ParamVal 150, TargetElevation 100 and rho 62.4 give 50 * 62.4 *
-                ' pCon, which is about 0.673.
-                Result = (ParamVal - TargetElevation) * rho * pCon '(hp.  ignore flow and conversion constants here
+                ' For example, ParamVal 150, TargetElevation 100 and rho 62.4 give 50 * 62.4 /
+                ' 144, which is about 21.67 psi.
+                Result = (ParamVal - TargetElevation) * rho * 0.0069444438888889
             End If
         End If
 
