@@ -42,11 +42,17 @@ Partial Module SolveMod
         Dim MaxViolation As Single
 
         ' Steady runs fix the step range to 0..0, which makes the main solve loop run once.
+        ' Transient runs step from 0 to the transient control's last time step.
         If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady Then
             TransientFlag = False
             TransientStartStep = 0
             TransientLastStep = 0
             Call SetupInitialSolverData(analysisTypeEnum.analysisTypeSteady, True)
+        Else
+            TransientFlag = True
+            TransientStartStep = 0
+            TransientLastStep = TransientControl.TotalTimeSteps
+            Call SetupInitialSolverData(analysisTypeEnum.analysisTypeTransientXTS, True)
         End If
 
         Dim GSCFlag As Boolean
