@@ -686,6 +686,8 @@ IVInvalidEndExit:
             lval = x
         End If
 
+        ' The factor below 10000 needs P2, so P2 first takes the value it has at a factor of 1.
+        P2 = CommonNumbers.Sqrt(P1 ^ 2 - T1 / FP * ((mdot * 3600 / (Cv * Ob * lval)) ^ 2))
         'for 1000<=RE<10000
         If Rev >= 1000.0! And Rev < 10000.0! Then
             'eqn.20

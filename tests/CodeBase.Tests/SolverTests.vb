@@ -85,6 +85,10 @@ Public Class SolverTests
             Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
             Dim CdA As Double = JctObj(3).CdASolver(True)
             Assert.True(CdA > 0 AndAlso CdA < Math.PI / 4 * (2 / 12) ^ 2, "the valve's calculated CdA is not a flow area within the pipe's: " & CdA)
+            ' Below turbulent flow (valve Re 5000) the air's pressure downstream of a Cv 20 valve lies
+            ' between zero and the 50 psia upstream.
+            Dim P2 As Double = SOLVMOD2.CalcDownStream_Pressure_NonTurb(1, 2, 50, 530, 0.5, 5000, 20, 2, 0.9, 1, 0.7)
+            Assert.True(P2 > 0 AndAlso P2 < 50, "the valve's downstream pressure is not below its 50 psia upstream: " & P2)
         Finally
             NewModel()
         End Try
