@@ -40,8 +40,8 @@ Class PCFObjects
         Dim CnfFileAsString As String = My.Computer.FileSystem.ReadAllText(file)
         Dim CnfLines() As String = CnfFileAsString.Split(vbLf)
         ' Each top-level line adds the object under construction and starts a new one; the first
-        ' such line adds this None placeholder. The last object is added only when a later
-        ' top-level line follows, which the empty piece after a trailing line feed provides.
+        ' such line adds this None placeholder. The empty piece after a trailing line feed adds
+        ' the last object; without that line feed it is added after the loop.
         Dim pFCObject As New PCFObject(PCFObjectTypeEnum.None)
         Dim linecount As Integer = 1
         For Each line As String In CnfLines
@@ -124,6 +124,7 @@ Class PCFObjects
                 pFCObject.PCFOriginalType = line.Trim
             End If
         Next
+        If CnfLines(CnfLines.Length - 1).TrimEnd() <> "" Then Me.Add(pFCObject)
         ' Runs after all records are read, because the material lookup needs ITEM-CODE records
         ' that may follow the components.
         FinalizePFCProperties()
