@@ -463,7 +463,7 @@ Partial Module SOLVMOD2
             Else
                FluidNames = PureFluidNameAlias(i) & " (" & PureFluidNames(i) & ")"
             End If
-            Units = ParameterData.PreferredUnits(E_UN.MolecularWeight)
+            Units = ParameterData.PreferredUnits(FlowPropEnum.Gas_Constant_R)
             ValueSng = Mw_Prop(i)
             ValueStr = FormattedNumber(ValueSng, ValueSng, ValueSng, OutputData.Digits)
 

@@ -159,6 +159,33 @@ Public Class OutputWindowTests
         Next
     End Sub
 
+    ' The fluid lines of the general output for a fluid of the chemical property database: a pure
+    ' fluid of 28.97 amu with a gas constant of 0.06855 Btu/lbm-R shows it in ft-lbf/lbm-R when
+    ' those are the gas constant's preferred units.
+    <Fact>
+    Public Sub ChemicalDatabaseFluidShowsItsGasConstantInItsUnits()
+        TestProgram.SetUpProgram()
+        Dim Source = SystemData.DatabaseSource, Units As String = ParameterData.PreferredUnits(FlowPropEnum.Gas_Constant_R)
+        Dim messages As New List(Of String)
+        Dim timer As Timer = ImportPipingLayoutTests.MessageCloser(messages)
+        Try
+            SystemData.DatabaseSource = E_DBSource.Chempak
+            ParameterData.PreferredUnits(FlowPropEnum.Gas_Constant_R) = "ft-lbf/lbm-R"
+            NumberOfPureFluids = 1
+            PureFluidNames = {"", "Air"} : PureFluidNameAlias = {"", "Air"} : Mw_Prop = {0, 28.97} : Rg_Prop = {0, 0.06855}
+            FORMOutput.LST_GeneralOutput.Items.Clear()
+            SOLVMOD2.DispChempakFluidInfo()
+            Assert.Matches("Gas Constant =53\.3\d* ft-lbf/lbm-R$", CStr(FORMOutput.LST_GeneralOutput.Items(0)))
+        Finally
+            timer.Stop()
+            timer.Dispose()
+            SystemData.DatabaseSource = Source
+            ParameterData.PreferredUnits(FlowPropEnum.Gas_Constant_R) = Units
+            NumberOfPureFluids = 0
+            FORMOutput.LST_GeneralOutput.Items.Clear()
+        End Try
+    End Sub
+
 End Class
 
 ' Output Control (Common toolbar): each page lists the parameters of its own object type; the pipe
