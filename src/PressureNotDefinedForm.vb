@@ -38,11 +38,11 @@ Partial Friend Class PressureNotDefinedForm
 
     Private Sub PressureNotDefinedForm_Load(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         SetFonts(Me)
-        ' Load overwrites LBL_Message, so text set through IsSystemCurve or
-        ' IsAfterSpecialJctChange before the form loads is replaced by the general message.
+        ' The general message stands unless IsSystemCurve or IsAfterSpecialJctChange has put its
+        ' own message in LBL_Message before the form loads.
+        If Not (IsSystemCurve Or IsAfterSpecialJctChange) Then LBL_Message.Text = AFTAppName & " requires a pressure to be defined somewhere in the network to be used as a reference point.  Additional reference pressures must also be supplied in certain cases, such as upstream of a PRV.  Below is a list of the junctions that do not have a reference pressure defined on the upstream side, downstream side or both.  Please click on OK and correct the problems.  Click the Help button for additional information."
         IsSystemCurve = False
 
-        LBL_Message.Text = AFTAppName & " requires a pressure to be defined somewhere in the network to be used as a reference point.  Additional reference pressures must also be supplied in certain cases, such as upstream of a PRV.  Below is a list of the junctions that do not have a reference pressure defined on the upstream side, downstream side or both.  Please click on OK and correct the problems.  Click the Help button for additional information."
         SizeGridGeneric(GRD_PressuresNotDefined, 10, 0, False, False)
     End Sub
 
@@ -80,15 +80,15 @@ Partial Friend Class PressureNotDefinedForm
     End Property
     Dim mvarIsSystemCurve As Boolean
     ''' <summary>
-    ''' Writes the same field as IsSystemCurve, so setting this changes what IsSystemCurve returns.
-    ''' Its Get has no Return and gives False.
+    ''' True swaps in the message for a junction state change that left part of the system
+    ''' without a reference pressure; False leaves the label text as it is.
     ''' </summary>
     Friend Property IsAfterSpecialJctChange() As Boolean
         Get
-
+            Return mvarIsAfterSpecialJctChange
         End Get
         Set(ByVal Value As Boolean)
-            mvarIsSystemCurve = Value
+            mvarIsAfterSpecialJctChange = Value
             If Value Then
                 Dim message As String = AFTAppName & " has changed a junction state that has isolated part of the system."
                 message &= " This can happen, for example, when a valve closes or a pump starts operating in a controlled manner."
@@ -99,4 +99,5 @@ Partial Friend Class PressureNotDefinedForm
             End If
         End Set
     End Property
+    Dim mvarIsAfterSpecialJctChange As Boolean
 End Class

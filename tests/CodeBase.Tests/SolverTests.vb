@@ -149,6 +149,23 @@ Public Class SolverTests
         End Try
     End Sub
 
+    ' The window listing the junctions without a reference pressure, set up as the run's check sets
+    ' it up for a system curve and after a junction changed its state: it shows that case's message.
+    <Fact>
+    Public Sub PressureNotDefinedShowsTheMessageOfItsCase()
+        TestProgram.SetUpProgram()
+        For Each Curve As Boolean In {True, False}
+            Using form As New PressureNotDefinedForm
+                form.IsSystemCurve = Curve
+                form.IsAfterSpecialJctChange = Not Curve
+                form.Show()
+                Application.DoEvents()
+                Assert.Contains(If(Curve, "pump/system curve", "has changed a junction state"), form.LBL_Message.Text)
+                form.Close()
+            End Using
+        Next
+    End Sub
+
     ' The model: two tanks (50 and 20 psia) joined by one pipe, placed and connected as on the
     ' workspace, with air.
     Friend Shared Sub BuildTwoTanksModel()
