@@ -111,10 +111,10 @@ Public Class RENVEVIABarButtonItem
 
     Friend Property ToolTipText As String
         Get
-            Return Caption
+            Return Hint
         End Get
         Set(ByVal value As String)
-            Caption = value
+            Hint = value
         End Set
     End Property
 
@@ -242,10 +242,10 @@ Public Class RENVEVIABarSubItem
 
     Friend Property ToolTipText As String
         Get
-            Return Caption
+            Return Hint
         End Get
         Set(ByVal value As String)
-            Caption = value
+            Hint = value
         End Set
     End Property
 

@@ -64,6 +64,8 @@ Public Class GraphResultsTests
             Assert.Equal(PipeObj(1).OutputPressureStatic(1), pressures.Points(0).Values(0), 2)
             Assert.Equal(PipeObj(1).OutputPressureStatic(2), pressures.Points(sections).Values(0), 2)
             Assert.Equal("<" & pressureName & ">", "<" & pressures.LegendText & ">")
+            ' The graph window's Select Graph Parameters button keeps its caption and hints its tooltip.
+            Assert.Equal("Select &Graph Parameters...|Select Graph Parameters...", FORMGraph.tb_GR_SelectGraphData.Caption & "|" & FORMGraph.tb_GR_SelectGraphData.Hint)
         Finally
             SolverTests.NewModel()
         End Try
