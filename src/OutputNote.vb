@@ -224,7 +224,7 @@ Partial Public Class OutputNote
     End Sub
 
     Private Sub mDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mDelete.Click
-        txtNote.Clear()
+        txtNote.SelectedText = ""
     End Sub
 
     Private Sub mSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mSelectAll.Click

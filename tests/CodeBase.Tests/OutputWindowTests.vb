@@ -186,6 +186,29 @@ Public Class OutputWindowTests
         End Try
     End Sub
 
+    ' Add Note on a cell of the pipe table, text typed in, part of it selected: Delete on the note's
+    ' own menu removes that part only, and the note keeps the rest.
+    <Fact>
+    Public Sub NoteDeleteRemovesTheSelectionOnly()
+        TestProgram.SetUpProgram()
+        Dim file As String = OpenSavedResults()
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Application.DoEvents()
+            FORMOutput.GRD_PipeOutput.Row = 1
+            FORMOutput.GRD_PipeOutput.Col = 1
+            FORMOutput.mNoteAdd.Tag = FORMOutput.GRD_PipeOutput
+            FORMOutput.mNoteAdd.PerformClick()
+            NoteForm.txtNote.Text = "inlet flow checked"
+            NoteForm.txtNote.Select(6, 5)
+            NoteForm.mDelete.PerformClick()
+            Assert.Equal("inlet checked", OutputNotesMgr.NoteSelect(NoteForm.Note.NoteUniqueID).NoteText)
+        Finally
+            NoteForm.Hide()
+            CloseSavedResults(file)
+        End Try
+    End Sub
+
 End Class
 
 ' Output Control (Common toolbar): each page lists the parameters of its own object type; the pipe
