@@ -206,10 +206,11 @@ Partial Friend Class OutputForm
                             End If
                     End Select
                 Case COMPDATA.objtypesEnum.objtypeGSCVariable  'if not defined assume it is a Jct
-                    If GSCManager.VariableObj(ObjIndex).ObjectType = COMPDATA.objtypesEnum.objtypePipe Then
-                        ExportString = "P" & GlobalMod.PipeObj(ObjIndex).Number
+                    ' ObjIndex numbers the variable; its object is found by tag (ObjectType 0 is a pipe).
+                    If GSCManager.VariableObj(ObjIndex).ObjectType = 0 Then
+                        ExportString = "P" & GlobalMod.PipeObj(PipeIndexFromTag(GSCManager.VariableObj(ObjIndex).ObjectTag)).Number
                     Else
-                        ExportString = "J" & GlobalMod.JctObj(ObjIndex).Number
+                        ExportString = "J" & GlobalMod.JctObj(JctIndexFromTag(GSCManager.VariableObj(ObjIndex).ObjectTag)).Number
                     End If
 
 

@@ -209,6 +209,37 @@ Public Class OutputWindowTests
         End Try
     End Sub
 
+    ' A right-click on a row of the GSC variables table names the variable's own object in the Excel
+    ' export caption: variable 1 varies junction 2, variable 2 the pipe.
+    <Fact>
+    Public Sub GSCVariableRowCaptionNamesItsObject()
+        TestProgram.SetUpProgram()
+        Dim file As String = OpenSavedResults()
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Application.DoEvents()
+            With GSCManager
+                .VariableObj(.AddVariable()).ObjectType = JctObj(2).JctType
+                .VariableObj(1).ObjectTag = JctObj(2).Number
+                .VariableObj(.AddVariable()).ObjectTag = PipeObj(1).Number
+            End With
+            With FORMOutput.GRD_GSCVariables
+                .Rows = 3
+                .RowData(1) = 1
+                .RowData(2) = 2
+                .MouseDownCol = 0
+                GetType(OutputForm).GetField("QuickGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(FORMOutput, FORMOutput.GRD_GSCVariables)
+                Dim wording As Reflection.MethodInfo = GetType(OutputForm).GetMethod("GetWordingForExcelExportMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                .MouseDownRow = 1
+                Assert.Contains(" J2 Parameters", CStr(wording.Invoke(FORMOutput, New Object() {CExcelExportManager.ExportTypeEnum.grdExportTypeRow})))
+                .MouseDownRow = 2
+                Assert.Contains(" P1 Parameters", CStr(wording.Invoke(FORMOutput, New Object() {CExcelExportManager.ExportTypeEnum.grdExportTypeRow})))
+            End With
+        Finally
+            CloseSavedResults(file)
+        End Try
+    End Sub
+
 End Class
 
 ' Output Control (Common toolbar): each page lists the parameters of its own object type; the pipe
