@@ -379,6 +379,11 @@ Partial Friend Class OutputPreferenceForm
 						LocalParamID = COMPDATA.OutputData.DisplayOrderSlurryTrans(I).ParamID
 						If COMPDATA.SlurryTransOutputParams(LocalParamID).UnitType = UnitFamily Then COMPDATA.OutputData.DisplayOrderSlurryTrans(I).OutputDisplayUnits = NewUnits
 					Next I
+				Case COMPDATA.objtypesEnum.objtypeForceSet
+					For I = 1 To COMPDATA.OutputData.NumForceSumParamsUsed
+						LocalParamID = COMPDATA.OutputData.DisplayOrderForceSum(I).ParamID
+						If COMPDATA.ForceSumOutputParams(LocalParamID).UnitType = UnitFamily Then COMPDATA.OutputData.DisplayOrderForceSum(I).OutputDisplayUnits = NewUnits
+					Next I
 			End Select
 		Next ParamCounter
 		
