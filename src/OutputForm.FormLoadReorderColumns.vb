@@ -50,7 +50,7 @@ Partial Friend Class OutputForm
 
         mvarGridTagJct = "Junction Output"
         mvarGridTagJctTransient = "Junction Transient"
-        mvarGridTagPipeComposition = "Junction Composition"
+        mvarGridTagJctComposition = "Junction Composition"
         mvarGridTagJctOptimization = "Junction Sizing"
         ' The keys match the junction indices that get constraint grids in the loop below.
         mvarGridTagJctConstraints.Add(0, "Junction Design Requirements")
