@@ -173,6 +173,8 @@ Partial Friend Class OutputForm
                     ExportString = "P" & GlobalMod.PipeObj(ObjIndex).Number
                 Case COMPDATA.objtypesEnum.objtypeGSCGoal
                     'If it is a Pipe, Get tag from dictionary and look up by tag, then get number
+                    ' A goal's ObjectType is -1 for a group sum, -2 for a group max/min, 0 for a
+                    ' pipe and the junction type otherwise.
                     Select Case GSCManager.GoalObj(ObjIndex).ObjectType
                         ' Group goals show the tag text as stored, with no pipe or junction
                         ' lookup.
@@ -183,7 +185,7 @@ Partial Friend Class OutputForm
                         ' Object1Tag holds a pipe tag, not an index. It goes through CInt and
                         ' PipeIndexFromTag because ObjIndex here indexes GoalObj, not PipeObj.
                         ' A non-numeric tag makes CInt throw.
-                        Case COMPDATA.objtypesEnum.objtypePipe
+                        Case 0
                             Dim ObjectTag As Integer = CInt(GSCManager.GoalObj(ObjIndex).Object1Tag)
                             ExportString = "P" & GlobalMod.PipeObj(PipeIndexFromTag(ObjectTag)).Number
                             'Find the differential
@@ -194,8 +196,6 @@ Partial Friend Class OutputForm
                                 Dim DiffTag = CInt(GSCManager.GoalObj(ObjIndex).Object2Tag)
                                 ExportString = ExportString + " : " + "P" & GlobalMod.PipeObj(PipeIndexFromTag(DiffTag)).Number
                             End If
-                        ' This branch also catches goals whose type was never set, so they are
-                        ' labelled as junctions.
                         Case Else 'IF Not Defined or not pipe, assume it is a Jct
                             Dim ObjectTag As Integer = CInt(GSCManager.GoalObj(ObjIndex).Object1Tag)
                             ExportString = "J" & GlobalMod.JctObj(JctIndexFromTag(ObjectTag)).Number

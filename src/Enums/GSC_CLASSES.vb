@@ -1,6 +1,6 @@
 Public NotInheritable Class GSC_CLASSES
     Public Enum public_GSCGoalTypes
-        objtypeGroupofJcts
-        objtypeGroupofPipesMAX_MIN
+        objtypeGroupofJcts = -1
+        objtypeGroupofPipesMAX_MIN = -2
     End Enum
 End Class

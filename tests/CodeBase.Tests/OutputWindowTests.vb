@@ -209,10 +209,11 @@ Public Class OutputWindowTests
         End Try
     End Sub
 
-    ' A right-click on a row of the GSC variables table names the variable's own object in the Excel
-    ' export caption: variable 1 varies junction 2, variable 2 the pipe.
+    ' A right-click on a row of the GSC variables or goals table names the row's own object in the
+    ' Excel export caption: variable 1 varies junction 2, variable 2 the pipe; goal 1 is on the pipe,
+    ' goal 2 on the sum of a group.
     <Fact>
-    Public Sub GSCVariableRowCaptionNamesItsObject()
+    Public Sub GSCRowCaptionsNameTheirObjects()
         TestProgram.SetUpProgram()
         Dim file As String = OpenSavedResults()
         Try
@@ -234,6 +235,23 @@ Public Class OutputWindowTests
                 Assert.Contains(" J2 Parameters", CStr(wording.Invoke(FORMOutput, New Object() {CExcelExportManager.ExportTypeEnum.grdExportTypeRow})))
                 .MouseDownRow = 2
                 Assert.Contains(" P1 Parameters", CStr(wording.Invoke(FORMOutput, New Object() {CExcelExportManager.ExportTypeEnum.grdExportTypeRow})))
+            End With
+            With GSCManager
+                .GoalObj(.AddGoal()).Object1Tag = CStr(PipeObj(1).Number)
+                .GoalObj(.AddGoal()).ObjectType = -1
+                .GoalObj(2).Object1Tag = "Group A"
+            End With
+            With FORMOutput.GRD_GSCGoals
+                .Rows = 3
+                .RowData(1) = 1
+                .RowData(2) = 2
+                .MouseDownCol = 0
+                GetType(OutputForm).GetField("QuickGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(FORMOutput, FORMOutput.GRD_GSCGoals)
+                Dim wording As Reflection.MethodInfo = GetType(OutputForm).GetMethod("GetWordingForExcelExportMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                .MouseDownRow = 1
+                Assert.Contains(" P1 Parameters", CStr(wording.Invoke(FORMOutput, New Object() {CExcelExportManager.ExportTypeEnum.grdExportTypeRow})))
+                .MouseDownRow = 2
+                Assert.Contains(" Group Sum : Group A Parameters", CStr(wording.Invoke(FORMOutput, New Object() {CExcelExportManager.ExportTypeEnum.grdExportTypeRow})))
             End With
         Finally
             CloseSavedResults(file)
