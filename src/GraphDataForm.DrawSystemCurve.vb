@@ -184,8 +184,9 @@ Partial Friend Class GraphDataForm
         End Select
 
         ' The step is 5% of the baseline pressure; for example, 200 gives 10. A baseline pressure
-        ' of zero gives a zero step, so the bounding steps do not move the pressure.
+        ' of zero, such as a tank at 0 psig, steps by one unit of its pressure units instead.
         ZeroPressInc = CSng(0.05 * Math.Abs(SysCurvePressure))
+        If ZeroPressInc = 0.0! Then ZeroPressInc = 1.0!
         Select Case JctObj(SystemJctNumber).JctType
             Case JctEnum.Tank, JctEnum.PresKnown, JctEnum.Spray
                 'Adjust the pressure by a small increment - done to get pressure sensitivity w.r.t. flow.
