@@ -221,6 +221,7 @@ Partial Friend Class PumpGraphForm
             Select Case LocalConfig.EffCurveFitType
 
                 Case 1 'Calculated Curve
+                    ReDim TempArray(LocalConfig.NumEffCurveFitConsts - 1)
                     For index = 0 To LocalConfig.NumEffCurveFitConsts - 1
                         TempArray(index) = CSng((LocalConfig.EffCurveFitConstant(index) * PowerConversionFactor) / (FlowRateConversionFactor ^ index))
                     Next index

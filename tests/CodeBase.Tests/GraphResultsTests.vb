@@ -132,6 +132,51 @@ Public Class GraphResultsTests
         End With
     End Sub
 
+    ' A compressor/fan curve window for a pump whose efficiency fit has more constants (5) than its
+    ' performance fit (3): the window draws the efficiency curve beside the performance curve and
+    ' the operating point.
+    <Fact>
+    Public Sub PumpCurveWindowDrawsALongerEfficiencyFit()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Dim pump As CJctCommon = JctObj(1)
+        If pump.JPump.NumConfigs = 0 Then pump.JPump.AddPumpConfig()
+        pump.JPump.CurrentConfig = 1
+        With pump.JPump.PumpConfig(1)
+            .CurveFitType = 1
+            .NumCurveFitConsts = 3
+            .CurveFitConstant(0) = 100
+            .CurveFitConstant(2) = -0.01
+            .EffCurveFitType = 1
+            .NumEffCurveFitConsts = 5
+            For n = 0 To 4
+                .EffCurveFitConstant(n) = 10 - n
+            Next
+            .MaxGraphX = 100
+            .UpdateCheckForDataExist()
+        End With
+        Dim window As New PumpGraphForm
+        window.FormJctObj = pump
+        window.LocalPumpIndex = 1
+        window.ParameterSource = 1
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   If window.Visible Then window.Close()
+                               End Sub
+        timer.Start()
+        Try
+            window.ShowForm()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+            SolverTests.NewModel()
+        End Try
+        Dim curves As List(Of Series) = window.GRA_Curve.Series.Cast(Of Series)().ToList()
+        Assert.Equal(3, curves.Count)
+        Assert.Equal(10.0, curves(2).Points(0).Values(0), 3)
+    End Sub
+
     ' Opens the context menu of the profile page's first graph row, as a right click does, and
     ' clicks Text under its Parameter (0) or Units (1) item.
     Private Shared Sub PickFromGraphRowMenu(ByVal MenuItem As Integer, ByVal Text As String)
