@@ -391,6 +391,16 @@ Partial Friend Class GraphDataForm
                     ' × 0.9 × 0.95 = 684.
                     PumpData(count).FlowEndOfCurve = .PumpConfig(.CurrentConfig).RunoutFlow * PumpSpeed * .ImpellerRatio
                     If .PumpConfig(.CurrentConfig).RunoutFlowUnits <> PumpUnits Then
+                        ' Converted through CFS or lbm/s, with the density in the pump's first pipe
+                        ' between volumetric and mass flow, as GetRunoutFlow does.
+                        Dim Density As Single = SOLVMOD2.DensityStaticInPipe(JctObj(Idx).PipeIndex(1), 2, -1.0E+20)
+                        If .PumpConfig(.CurrentConfig).RunoutFlowType = FlowSelectionEnum.flowSelQ Then
+                            PumpData(count).FlowEndOfCurve *= UNITS.Convert_To_CFS(.PumpConfig(.CurrentConfig).RunoutFlowUnits)
+                            If cmb_PVSFlowType.SelectedIndex = 1 Then PumpData(count).FlowEndOfCurve *= Density * UNITS.Convert_from_lbm_s(PumpUnits) Else PumpData(count).FlowEndOfCurve *= UNITS.Convert_From_CFS(PumpUnits)
+                        Else
+                            PumpData(count).FlowEndOfCurve *= UNITS.Convert_To_lbm_s(.PumpConfig(.CurrentConfig).RunoutFlowUnits)
+                            If cmb_PVSFlowType.SelectedIndex = 1 Then PumpData(count).FlowEndOfCurve *= UNITS.Convert_from_lbm_s(PumpUnits) Else PumpData(count).FlowEndOfCurve *= UNITS.Convert_From_CFS(PumpUnits) / Density
+                        End If
                     End If
                 End If
 

@@ -177,6 +177,40 @@ Public Class GraphResultsTests
         Assert.Equal(10.0, curves(2).Points(0).Values(0), 3)
     End Sub
 
+    ' The compressor/fan vs. system curve page, mass flow in lbm/sec, for a pump between two tanks
+    ' whose runout flow is 60 lbm/min: its end of curve is 1 lbm/sec.
+    <Fact>
+    Public Sub PumpEndOfCurveIsInTheChosenFlowUnits()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 900, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SolverTests.AddPipe(JctObj(1), JctObj(2))
+        SolverTests.AddPipe(JctObj(2), JctObj(3))
+        AutoConnectAll(False)
+        With JctObj(2).JPump
+            If .NumConfigs = 0 Then .AddPumpConfig()
+            .CurrentConfig = 1
+            .PumpConfig(1).RunoutFlowType = FlowSelectionEnum.flowSelMdot
+            .PumpConfig(1).RunoutFlow = 60
+            .PumpConfig(1).RunoutFlowUnits = "lbm/min"
+        End With
+        Try
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_PvS
+                .ShowGraphTypes(.tab_Specs.SelectedTabPageIndex)
+                .cmb_PvSCurveType.SelectedIndex = 0
+                .cmb_PvSXUnits.SelectedIndex = .cmb_PvSXUnits.AFTListGetIndex("lbm/sec")
+                GetType(GraphDataForm).GetMethod("SetupPumpData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMGraphData, Nothing)
+                Dim pumps As Array = CType(GetType(GraphDataForm).GetField("PumpData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(FORMGraphData), Array)
+                Dim pump As Object = pumps.GetValue(1)
+                Assert.Equal(1.0, CDbl(pump.GetType().GetField("FlowEndOfCurve").GetValue(pump)), 4)
+            End With
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' Opens the context menu of the profile page's first graph row, as a right click does, and
     ' clicks Text under its Parameter (0) or Units (1) item.
     Private Shared Sub PickFromGraphRowMenu(ByVal MenuItem As Integer, ByVal Text As String)
