@@ -178,7 +178,7 @@ Public Class GraphResultsTests
     End Sub
 
     ' The compressor/fan vs. system curve page, mass flow in lbm/sec, for a pump between two tanks
-    ' whose runout flow is 60 lbm/min: its end of curve is 1 lbm/sec.
+    ' whose runout flow is 60 lbm/min: its end of curve is 1 lbm/sec, and it is a single pump.
     <Fact>
     Public Sub PumpEndOfCurveIsInTheChosenFlowUnits()
         TestProgram.SetUpProgram()
@@ -205,6 +205,8 @@ Public Class GraphResultsTests
                 Dim pumps As Array = CType(GetType(GraphDataForm).GetField("PumpData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(FORMGraphData), Array)
                 Dim pump As Object = pumps.GetValue(1)
                 Assert.Equal(1.0, CDbl(pump.GetType().GetField("FlowEndOfCurve").GetValue(pump)), 4)
+                ' A single (not multistage) pump, listed with the single pumps.
+                Assert.Equal(-1, CInt(pump.GetType().GetField("DownstreamJctForTakeoffCalcs").GetValue(pump)))
             End With
         Finally
             SolverTests.NewModel()
