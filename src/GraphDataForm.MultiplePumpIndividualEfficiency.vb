@@ -99,6 +99,8 @@ Partial Class GraphDataForm
             Maxspeed(i) = Densities(i) * COMPDATA.SystemData.Gravity * 0.0069444438888889
 
             pumpspeed2(i) = GetPumpSpeedLocal(JctIndex(i), False)
+            ' FlowEndOfCurve is already in the chosen flow units, so it is divided by 1.
+            MaxFlow(i) = 1
         Next
         Select Case COPResults
             Case 0 'Non-COP calculations

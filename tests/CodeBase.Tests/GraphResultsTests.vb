@@ -213,6 +213,49 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' The compressor/fan curve on the compressor/fan vs. system curve page, for a pump whose runout
+    ' flow is 1 lbm/sec, drawn from 0 to 3 lbm/sec: the curve stops at its end, 1 lbm/sec.
+    <Fact>
+    Public Sub PumpCurveStopsAtItsEndOfCurve()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 900, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SolverTests.AddPipe(JctObj(1), JctObj(2))
+        SolverTests.AddPipe(JctObj(2), JctObj(3))
+        AutoConnectAll(False)
+        With JctObj(2).JPump
+            If .NumConfigs = 0 Then .AddPumpConfig()
+            .CurrentConfig = 1
+            .PumpConfig(1).RunoutFlowType = FlowSelectionEnum.flowSelMdot
+            .PumpConfig(1).RunoutFlow = 1
+            .PumpConfig(1).RunoutFlowUnits = "lbm/sec"
+            .PumpConfig(1).CurveFitConstant(0) = 10
+        End With
+        Try
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_PvS
+                .ShowGraphTypes(.tab_Specs.SelectedTabPageIndex)
+                .cmb_PvSCurveType.SelectedIndex = 0
+                .cmb_PvSXUnits.SelectedIndex = .cmb_PvSXUnits.AFTListGetIndex("lbm/sec")
+                GetType(GraphDataForm).GetMethod("SetupPumpData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMGraphData, Nothing)
+                ' The pump picked in the single pump list.
+                .lst_PvSSinglePumps.BindStart()
+                .lst_PvSSinglePumps.AFTListAdd(JctObj(2).Name, JctObj(2).Number)
+                .lst_PvSSinglePumps.BindEnd()
+                .lst_PvSSinglePumps.SelectedIndex = 0
+                GetType(GraphDataForm).GetField("PumpCalcList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(FORMGraphData, New List(Of GraphMultiPump) From {New GraphMultiPump With {.Tag = JctObj(2).Number, .showCatalog = True}})
+                .txt_PvSFlowStart.Text = "0"
+                .txt_PvSFlowEnd.Text = "3"
+                .cmb_PvSDataPoints.Text = "4"
+                Dim curves As List(Of DevExpress.XtraCharts.Series) = .DrawMultiplePumpSystemCurveOnlyPumpsIndividual(True, False, False)
+                Assert.Equal(1.0, curves.SelectMany(Function(c) c.Points.Cast(Of SeriesPoint)()).Max(Function(pt) pt.NumericalArgument), 4)
+            End With
+        Finally
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
     ' Opens the context menu of the profile page's first graph row, as a right click does, and
     ' clicks Text under its Parameter (0) or Units (1) item.
     Private Shared Sub PickFromGraphRowMenu(ByVal MenuItem As Integer, ByVal Text As String)
