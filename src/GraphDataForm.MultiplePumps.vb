@@ -310,6 +310,12 @@ Partial Friend Class GraphDataForm
                         SolveMod.GetJctOutputVars(TempPump, 29, SysFlowUnits, 0, True, -1, False, 3)
                 End Select
                 HPValue = TempPump(JctNum(JCount))
+                ' Each pump's share of the listed pumps' summed flow, e.g. 30 and 10 give 0.75 and 0.25.
+                TotalFlow = 0
+                For PCtr = 1 To NumConfigs
+                    TotalFlow += TempPump(JctNum(PCtr))
+                Next
+                PumpPercentageCalc(JCount) = HPValue / TotalFlow
                 ExplainString = ExplainString & vbTab & CommonNumbers.FormattedNumber(HPValue, HPValue, HPValue, -1) & " " & SysFlowUnits
                 Select Case SysPressureParameter
                     Case 1
