@@ -165,7 +165,7 @@ Partial Class GraphDataForm
                     ' The end of the curve is scaled by the drawn speed over the actual speed. For
                     ' example, an actual speed of 0.8 drawn at full speed stretches the end flow
                     ' by 1/0.8 = 1.25.
-                    Xvals(i) = PumpData(i).FlowEndOfCurve / MaxFlow(i) * pumpspeed2(i) / UseCorrectedSpeed
+                    Xvals(i) = PumpData(GetPumpDataIndexFromJctTag(PumpCalcList.Item(i - 1).Tag)).FlowEndOfCurve / MaxFlow(i) * pumpspeed2(i) / UseCorrectedSpeed
                 Case Graph.AORPORProcessor.PumpSpeedEnum.MinSpeed
                     'show min speed
                     If JctObj(JctIndex(i)).JPump.MinPumpSpeed > 0 And JctObj(JctIndex(i)).JPump.MinPumpSpeed < 1 And PumpCalcList.Item(i - 1).ShowMin = True Then
@@ -174,7 +174,7 @@ Partial Class GraphDataForm
                     Else
                         pumpspeed2(i) = 1
                     End If
-                    Xvals(i) = PumpData(i).FlowEndOfCurve / MaxFlow(i) * pumpspeed2(i) / UseCorrectedSpeed
+                    Xvals(i) = PumpData(GetPumpDataIndexFromJctTag(PumpCalcList.Item(i - 1).Tag)).FlowEndOfCurve / MaxFlow(i) * pumpspeed2(i) / UseCorrectedSpeed
                 Case Else  ' on option
                     ' The actual-speed option draws the pump at its own speed, and only this case
                     ' can show corrected curves.
@@ -185,7 +185,7 @@ Partial Class GraphDataForm
                     If PumpCalcList.Item(i - 1).showCorrected = True Then
                         ShowCorrected(i) = True
                     End If
-                    Xvals(i) = PumpData(i).FlowEndOfCurve / MaxFlow(i)
+                    Xvals(i) = PumpData(GetPumpDataIndexFromJctTag(PumpCalcList.Item(i - 1).Tag)).FlowEndOfCurve / MaxFlow(i)
             End Select
         Next
 

@@ -167,8 +167,7 @@ Partial Friend Class GraphDataForm
 
         'Stores the index of the pump junction
         JCount = 0
-        ' PumpData is read by the same 1-based position as PumpCalcList, so it must have at least
-        ' NumConfigs + 1 entries in that order.
+        ' PumpData is found by each listed pump's junction number.
         For Each Pump As GraphMultiPump In PumpCalcList
             JCount = JCount + 1
             JctNum(JCount) = JctIndexFromTag(Pump.Tag)
@@ -176,7 +175,7 @@ Partial Friend Class GraphDataForm
                 PumpStationIndex(JCount) = GetPumpStationIndex(JctNum(JCount))
                 PumpIncludedInPlot(JCount) = Pump.showCorrection
             End If
-            SuctionP(JCount) = PumpData(JCount).FlowEndOfCurve
+            SuctionP(JCount) = PumpData(GetPumpDataIndexFromJctTag(Pump.Tag)).FlowEndOfCurve
             PumpCurveFound(JCount) = False
             If CompositeCurve = True Then
                 If String.IsNullOrEmpty(ExplainString) Then

@@ -213,25 +213,30 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
-    ' The compressor/fan curve on the compressor/fan vs. system curve page, for a pump whose runout
-    ' flow is 1 lbm/sec, drawn from 0 to 3 lbm/sec: the curve stops at its end, 1 lbm/sec.
+    ' The compressor/fan curve on the compressor/fan vs. system curve page, for the second of two
+    ' pumps, whose runout flow is 1 lbm/sec, drawn from 0 to 3 lbm/sec: the curve stops at its end,
+    ' 1 lbm/sec.
     <Fact>
     Public Sub PumpCurveStopsAtItsEndOfCurve()
         TestProgram.SetUpProgram()
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
         FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 900, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 400, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
         SolverTests.AddPipe(JctObj(1), JctObj(2))
         SolverTests.AddPipe(JctObj(2), JctObj(3))
         AutoConnectAll(False)
-        With JctObj(2).JPump
-            If .NumConfigs = 0 Then .AddPumpConfig()
-            .CurrentConfig = 1
-            .PumpConfig(1).RunoutFlowType = FlowSelectionEnum.flowSelMdot
-            .PumpConfig(1).RunoutFlow = 1
-            .PumpConfig(1).RunoutFlowUnits = "lbm/sec"
-            .PumpConfig(1).CurveFitConstant(0) = 10
-        End With
+        ' The pump drawn is the second of two; the first one's runout flow is 5 lbm/sec.
+        For Each pump As Integer In {2, 4}
+            With JctObj(pump).JPump
+                If .NumConfigs = 0 Then .AddPumpConfig()
+                .CurrentConfig = 1
+                .PumpConfig(1).RunoutFlowType = FlowSelectionEnum.flowSelMdot
+                .PumpConfig(1).RunoutFlow = If(pump = 2, 5, 1)
+                .PumpConfig(1).RunoutFlowUnits = "lbm/sec"
+                .PumpConfig(1).CurveFitConstant(0) = 10
+            End With
+        Next
         Try
             With FORMGraphData
                 .tab_Specs.SelectedTabPage = .tab_PvS
@@ -241,10 +246,10 @@ Public Class GraphResultsTests
                 GetType(GraphDataForm).GetMethod("SetupPumpData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMGraphData, Nothing)
                 ' The pump picked in the single pump list.
                 .lst_PvSSinglePumps.BindStart()
-                .lst_PvSSinglePumps.AFTListAdd(JctObj(2).Name, JctObj(2).Number)
+                .lst_PvSSinglePumps.AFTListAdd(JctObj(4).Name, JctObj(4).Number)
                 .lst_PvSSinglePumps.BindEnd()
                 .lst_PvSSinglePumps.SelectedIndex = 0
-                GetType(GraphDataForm).GetField("PumpCalcList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(FORMGraphData, New List(Of GraphMultiPump) From {New GraphMultiPump With {.Tag = JctObj(2).Number, .showCatalog = True}})
+                GetType(GraphDataForm).GetField("PumpCalcList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(FORMGraphData, New List(Of GraphMultiPump) From {New GraphMultiPump With {.Tag = JctObj(4).Number, .showCatalog = True}})
                 .txt_PvSFlowStart.Text = "0"
                 .txt_PvSFlowEnd.Text = "3"
                 .cmb_PvSDataPoints.Text = "4"
