@@ -28,9 +28,9 @@ Partial Friend Class MaterialEditForm
 		PropID = CMB_GraphPropertyTypes.AFTListSelectedValue
 		DBIndex = CInt(GetMaterialIndex)
 
-        ' Or evaluates both sides. Interpolated data (type 2) is also refused when the property
-        ' has no curve-fit constants.
-        If PipeMaterialList(DBIndex).NumCurveFitConsts(PropID) = 0 Or ((Not UnitsExist(PipeMaterialList(DBIndex).PropertyUnits(PropID)))) Then
+        ' A property without units, without constants, or for interpolated data (type 2) without
+        ' X-Y points, is refused.
+        If Not PipeMaterialList(DBIndex).DataExists(PropID) Then
             units = CMB_GraphPropertyTypes.Text & " not specified. Cannot show graph."
             Call ShowMessage(units, ButtonType:=MessageBoxButtons.OK, _
                              IconType:=MessageBoxIcon.Exclamation, _

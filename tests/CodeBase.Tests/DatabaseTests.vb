@@ -189,4 +189,44 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' Database > Material Edit > Graph on a property given as X-Y data (no constants) draws the data.
+    <Fact>
+    Public Sub MaterialEditGraphDrawsInterpolatedData()
+        WithUserDatabase(Sub()
+                             Dim copper As CPipeMaterial = Enumerable.Range(1, NumberOfPipeMaterials).Select(Function(m) PipeMaterialList(m)).First(Function(m) m.Name = "Copper Tube")
+                             copper.TemperatureUnits = "deg. F"
+                             copper.MaxTemp = 200
+                             copper.PropertyUnits(1) = "Btu/hr-ft-F"
+                             copper.CurveFitType(1) = 2
+                             Dim table As New CRawDataSet
+                             table.AddXYData(0, 200, 2)
+                             table.AddXYData(200, 180, 2)
+                             copper.CreateRawDataSet(table)
+                             Dim seen As String = Nothing
+                             Dim timer As New Timer()
+                             timer.Interval = 300
+                             AddHandler timer.Tick, Sub()
+                                                        Dim g = TryCast(Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal), QuickGraphForm)
+                                                        If g Is Nothing Then Return
+                                                        seen = g.LBL_Text_1.Text & "|" & g.GRA_Curve.Series(0).Points(0).Values(0)
+                                                        g.Close()
+                                                    End Sub
+                             BatchMode = True
+                             timer.Start()
+                             Try
+                                 Using f As New MaterialEditForm
+                                     f.Show()
+                                     Application.DoEvents()
+                                     f.TVW_Materials.SelectedNode = f.TVW_Materials.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Copper Tube")
+                                     f.BTN_Graph.PerformClick()
+                                 End Using
+                             Finally
+                                 timer.Stop()
+                                 timer.Dispose()
+                                 BatchMode = False
+                             End Try
+                             Assert.Equal("X-Y Interpolated Data, Thermal Conductivity (Btu/hr-ft-F) vs. Temperature (deg. F)|200", seen)
+                         End Sub)
+    End Sub
+
 End Class
