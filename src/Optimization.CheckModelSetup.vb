@@ -249,9 +249,9 @@ Partial Module Optimization
                         Dim InfoChildForm As New InfoForm
                         With InfoChildForm
                             .HelpTopic = 2515
-                            ' Keys are display row numbers and values are codes 1 or 2, so the
-                            ' list runs in row order. Each row is visited once, so Add never meets
-                            ' a duplicate key.
+                            ' Keys are the pipe indices of the rows and values are codes 1 or 2,
+                            ' so the list runs in pipe index order. Each row is a different pipe,
+                            ' so Add never meets a duplicate key.
                             Dim RangesAndPipeFlow As Collections.Generic.SortedList(Of Integer, Integer)
                             RangesAndPipeFlow = New Collections.Generic.SortedList(Of Integer, Integer)
                             Dim SameCode As Integer = 0
@@ -264,7 +264,7 @@ Partial Module Optimization
                                     ElseIf SameCode <> RangeGroups(PipeIndexFromRow(errs)) Then
                                         MultipleCodes = True
                                     End If
-                                    RangesAndPipeFlow.Add(errs, RangeGroups(PipeIndexFromRow(errs)))
+                                    RangesAndPipeFlow.Add(PipeIndexFromRow(errs), RangeGroups(PipeIndexFromRow(errs)))
                                 End If
                             Next
                             If (MultipleCodes) Or SameCode = 1 Then

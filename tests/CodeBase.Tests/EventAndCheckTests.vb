@@ -309,4 +309,43 @@ Public Class EventAndCheckTests
         Assert.Equal(DialogResult.None, result)
     End Sub
 
+    ' Sizing's model check lists the pipe whose material is outside its candidate set, also when the
+    ' pipes' rows (sorted by number: P2, P3) run in another order than the pipes (P3 added first).
+    <Fact>
+    Public Sub SizingCheckListsThePipeOutsideItsCandidateSet()
+        TestProgram.SetUpProgram()
+        Dim seen As String = Nothing
+        Dim expected As String = Nothing
+        Dim level As Integer = OptimizationData.OptimizeLevel
+        Try
+            SolverTests.BuildTwoTanksModel()
+            SolverTests.AddPipe(JctObj(1), JctObj(2))
+            PipeObj(1).Number = 3
+            ' Sizing in use, as the sizing module sets it (the Viewer has the module off).
+            GetType(MDI_Form).GetField("mvarAPS_ANS_SizingMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(FORMMDI, aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork)
+            OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize
+            OptimizationData.OptimizeLevel = 4
+            ReDim PipeSizeRange(1)
+            PipeSizeRange(1).Name = "Steel Set"
+            PipeSizeRange(1).Material = "Steel"
+            NumberOfProjectPipeSizeRanges = 1
+            PipeObj(1).OptimizeFlag = 1
+            PipeObj(1).PipeSizeRangeName = "Steel Set"
+            PipeObj(1).Material = "Copper"
+            SortOutputByTag()
+            expected = PipeObj(1).NumberAndName(True, 1, False)
+            WithTimer(Sub(f)
+                          Dim info = TryCast(f, InfoForm)
+                          If info Is Nothing Then Return
+                          seen = String.Join("|", info.LST_Info.Items.Cast(Of Object)().Take(2).Select(Function(o) o.ToString()))
+                          info.BTN_No.PerformClick()
+                      End Sub, Sub() CheckModelSetup(PipeIndexFromRow, JctIndexFromRow, True))
+        Finally
+            OptimizationData.OptimizeLevel = level
+            NumberOfProjectPipeSizeRanges = 0
+            NewModel()
+        End Try
+        Assert.Equal("These pipes have a different material than their assigned candidate set:|" & expected, seen)
+    End Sub
+
 End Class
