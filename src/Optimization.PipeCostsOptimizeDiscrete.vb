@@ -291,8 +291,8 @@ Partial Module Optimization
         End If
 
 
-        ' A form is created even when nothing is missing; it is used only if lines exist.
-        InfoForm = New InfoForm
+        ' Without the dialog the lines go to the shared info form, where the sizing assistant lists them.
+        If ShowInfoForm Then InfoForm = New InfoForm Else InfoForm = My.Forms.InfoForm
         If NumPipesNoCost > 0 And ShowInfoForm Then
             With InfoForm
                 .Text = "Insufficient Pipe Cost Data"
@@ -321,14 +321,14 @@ Partial Module Optimization
                     Exit Function
                 End If
             End With
-        ElseIf NumPipesNoCost > 0 Then ' just adding information to the optimization information dialogs
+        ElseIf NumPipesNoCost > 0 Then ' just adding information to the sizing assistant's list
             With InfoForm
                 For j = 1 To If(NumPipesNoCostFl, NumPipesNoCost, IUPIPEADTL + 5 + NumPipesNoInstallCost)
                     .LST_Info.AFTListAdd(InfoMsgs(j))
                 Next
             End With
         End If
-        InfoForm.Dispose()
+        If ShowInfoForm Then InfoForm.Dispose()
         ' 0 lets the optimization continue; -30 is returned only on cancel or in batch mode.
         CheckForPipeCosts = 0
     End Function

@@ -39,8 +39,8 @@ Partial Module Optimization
         Dim StartIndex2 As Integer
         Dim ObjectiveCategory As optobjCategoryEnum
 
-
-        ErrInfo = New InfoForm
+        ' Without the dialog the lines go to the shared info form, where the sizing assistant lists them.
+        If ShowInfoForm Then ErrInfo = New InfoForm Else ErrInfo = My.Forms.InfoForm
 
         ' With this on, a failing statement is skipped and the run goes on.
         If EXE_Mode And SolveMod.ErrorTrap Then On Error Resume Next
@@ -568,7 +568,7 @@ Partial Module Optimization
 
             End If
 
-            ' When ShowInfoForm is False, nothing is asked. The lines go into the form's list,
+            ' When ShowInfoForm is False, nothing is asked. The lines go into the shared form's list,
             ' after three blank entries if the list already holds items.
             If ShowInfoForm Then
 

@@ -444,7 +444,8 @@ Partial Module SolveMod
         Dim i As Integer
         ' Without any automated sizing in use, no dialog is shown at all.
         If IsAutomatedSizingUsedAny() = False Then Exit Sub
-        Dim xf As New InfoForm() 'Info form
+        My.Forms.InfoForm = Nothing ' drops lines that a check run without the assistant left there
+        Dim xf As InfoForm = My.Forms.InfoForm 'the shared info form, which the checks below fill
         With xf
             .HelpTopic = 2523
 
@@ -473,7 +474,7 @@ Partial Module SolveMod
                 SortOutputByTag()
 
                 ' The returned counts are discarded. Problems reach the user only through the
-                ' entries added to LST_Info.
+                ' entries each check adds to the shared form's LST_Info.
                 i = CheckForPipeCosts(PipeIndexFromRow, False)
 
                 i = SetAndCheckJctCosts(JctIndexFromRow, False)

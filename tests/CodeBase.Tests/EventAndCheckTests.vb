@@ -348,4 +348,37 @@ Public Class EventAndCheckTests
         Assert.Equal("These pipes have a different material than their assigned candidate set:|" & expected, seen)
     End Sub
 
+    ' The Automated Sizing Assistant lists a sized junction that lacks the goal's cost type (no cost
+    ' database is connected) instead of "No problems found with model.".
+    <Fact>
+    Public Sub SizingAssistantListsAJunctionWithoutItsCost()
+        TestProgram.SetUpProgram()
+        Dim seen As New List(Of String)
+        Dim saved As OptimizationInfo = OptimizationData
+        Dim expected As String = Nothing
+        Try
+            SolverTests.BuildTwoTanksModel()
+            GetType(MDI_Form).GetField("mvarAPS_ANS_SizingMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(FORMMDI, aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork)
+            OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize
+            OptimizationData.OptimizeLevel = 4
+            OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary
+            OptimizationData.NumObjectiveCostTypes = 1
+            OptimizationData.ObjectiveCostType = New optobjCostTypeEnum() {0, optobjCostTypeEnum.optobjCostTypeMaterial}
+            OptimizationData.InfoOnlyCostTypes = New List(Of optobjCostTypeEnum)
+            JctObj(1).JTank.OptimizeFlag = 2
+            expected = JctObj(1).NumberAndName(True, 1, False)
+            WithTimer(Sub(f)
+                          Dim info = TryCast(f, InfoForm)
+                          If info Is Nothing Then Return
+                          seen.AddRange(info.LST_Info.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          info.Close()
+                      End Sub, Sub() ShowOptimizationAssistant())
+        Finally
+            OptimizationData = saved
+            NewModel()
+        End Try
+        Assert.DoesNotContain("No problems found with model.", seen)
+        Assert.Contains(expected & " - Material", seen)
+    End Sub
+
 End Class
