@@ -1,3 +1,0 @@
-Public Enum E_UN
-    MolecularWeight
-End Enum
