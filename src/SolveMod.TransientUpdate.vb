@@ -508,6 +508,7 @@ Partial Module SolveMod
                                     JctSpray.CdASolver = GetControlParameterValue(JctIndex, NextTime, JctSpray.SteadyCdA, -1, -1, False, False, False, 1, 0)
                             End Select
                             If JctSpray.CdASolver > 0.0 Then
+                                Q1 = 1 / (2 * JctSpray.CdASolver ^ 2 * GetRhoAtSprayJct(JctIndex) * 32.17404 / 0.0069444438888889)
                             End If
                             ' Both state flips set JunctionMinorLossChangeFlag, so the pass after
                             ' the remap revisits this spray. A closed spray is marked with RSpray
