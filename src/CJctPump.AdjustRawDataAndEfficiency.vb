@@ -520,9 +520,8 @@ Partial Friend Class CJctPump
                     YIndex = 3
                     If .YValueSolverUnits(I, YIndex) > COMMON.GetSpecialOutputFlags(0, False) Then
                         YValue = .YValueSolverUnits(I, YIndex)
-                        ' Power is divided by the cube of speed here, not multiplied, and is
-                        ' written to data column 3.
-                        YValue = CSng(YValue / NewTurbineSpeed ^ 3)
+                        ' Power goes with the cube of speed, and is written to data column 3.
+                        YValue = CSng(YValue * NewTurbineSpeed ^ 3)
                         YValue = YValue * Me.getDensity() / GetCurveRefDensity()
                         AdjustedRawData.AdjustXYSolver(I, XValue, YValue, YIndex)
                     End If
