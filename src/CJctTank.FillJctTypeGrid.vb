@@ -150,7 +150,7 @@ Partial Friend Class CJctTank
             End If
         End If
 
-        If BalanceEnergy = -1 Then
+        If BalanceConcentration = -1 Then
             AddedRow = CommonControls.AddCheckBoxGridRow(GEGrid, "Concentration balance", "ON", 0, 107, "", False, "")
         Else
             AddedRow = CommonControls.AddCheckBoxGridRow(GEGrid, "Concentration balance", "OFF", 0, 107, "", False, "")

@@ -143,7 +143,9 @@ Public Class DataWindowTests
             ' In the lower tank's window the user picks the upper tank under Copy Data From Jct.,
             ' ticks Pressure in the window that comes up and clicks OK there.
             Dim picked As Boolean = False, ticked As Boolean = False
-            Dim shownPressure As String = ""
+            Dim shownPressure As String = "", concentration As String = ""
+            ' The upper tank balances energy but not concentration.
+            JctObj(1).JTank.BalanceEnergy = -1 : JctObj(1).JTank.BalanceConcentration = 0
             Dim timer As New Timer()
             timer.Interval = 500
             AddHandler timer.Tick, Sub()
@@ -154,6 +156,7 @@ Public Class DataWindowTests
                                            With same.GRD_SpecificPipeChanges
                                                For r As Integer = 0 To .Rows - 1
                                                    If .TextMatrix(r, 3) = "Pressure" Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                                                   If .TextMatrix(r, 3) = "Concentration balance" Then concentration = .TextMatrix(r, 4)
                                                Next
                                            End With
                                            same.BTN_OK.PerformClick()
@@ -176,6 +179,7 @@ Public Class DataWindowTests
             timer.Stop()
             timer.Dispose()
             Assert.Equal("50", shownPressure)
+            Assert.Equal("OFF", concentration)
         Finally
             NewModel()
         End Try
