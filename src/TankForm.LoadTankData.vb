@@ -90,8 +90,9 @@ Partial Friend Class TankForm
 			TXT_Elevation.Text = ToSTR(FormJctObj.Elevation)
 		End If
 
-        ' The heading gains the centerline note only under the centerline reference setting.
-        If SystemData.AccelerationSource = GlobalMod.specwinReferenceEnumeration.specwinCLReference Then
+        ' The heading gains the centerline note only under rotational acceleration, where
+        ' elevations are the radial distance from the rotation centerline.
+        If SystemData.AccelerationSource = AccelerationEnum.Rms Then
             FRM_Elevation.Text = FRM_Elevation.Text & " (Distance to Centerline)"
         End If
 		

@@ -61,6 +61,8 @@ Public Class DataWindowTests
             Assert.Equal("50", f.TXT_TankPressure.Text)
             Assert.Equal("psia", f.CMB_TankPressureUnits.Text)
             Assert.Equal("70", f.TXT_TankTemperature.Text)
+            ' Under gravitational acceleration the elevation is no distance to a centerline.
+            Assert.Equal("Ele&vation", f.FRM_Elevation.Text)
         Finally
             NewModel()
         End Try
