@@ -313,6 +313,8 @@ Partial Friend Class CalcCvVsTime
 
         If OPT_Type_Linear.Checked Then
             OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionLinear
+        ElseIf OPT_Type_EqualPercentage.Checked Then
+            OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionEqualPercentage
         ElseIf OPT_Type_Transferred.Checked Then
             ' Transferred data is returned as a user-defined profile, the same as entered data.
             OpenPctProfile = OpenPctProfileEnum.OpenPctProfileOptionUserDefined

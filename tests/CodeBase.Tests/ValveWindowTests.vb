@@ -136,7 +136,8 @@ Public Class ValveWindowTests
 
     ' The valve window sets up its Cv vs. time tool with the valve's open percent profile
     ' (SetUpFormBeforeLoad, as ValveForm does before showing it): the tool's open percent table
-    ' lists every point of the profile and takes the last Cv as the full open Cv.
+    ' lists every point of the profile and takes the last Cv as the full open Cv. Its Transfer
+    ' hands back the profile type the user picked.
     <Fact>
     Public Sub CvVsTimeToolListsTheValvesOpenPercentProfile()
         TestProgram.SetUpProgram()
@@ -153,6 +154,24 @@ Public Class ValveWindowTests
             Assert.Equal("80", tool.TXT_FullOpenLoss.Text)
         Finally
             tool.Dispose()
+        End Try
+        ' For a valve with no profile yet the user picks Equal Percentage, types the full open Cv
+        ' and increment (Fill Table), then a duration and step (Create), and clicks Transfer.
+        Dim made As New CalcCvVsTime
+        Dim keyUp As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Try
+            made.SetUpFormBeforeLoad(0, Nothing, False, CalcCvVsTime.cvtimeTypeEnum.cvtimeBoth, OpenPctProfileEnum.OpenPctProfileOptionUserDefined)
+            made.Show()
+            made.OPT_Type_EqualPercentage.Checked = True
+            For Each typed In {({made.TXT_FullOpenLoss, made.TXT_User_Increment}, made.BTN_FillTable), ({made.TXT_TransientDuration, made.TXT_TimeIncrement}, made.BTN_CreateCvVsTime)}
+                typed.Item1(0).Text = "80" : typed.Item1(1).Text = "10"
+                keyUp.Invoke(typed.Item1(1), New Object() {New KeyEventArgs(Keys.D0)})
+                typed.Item2.PerformClick()
+            Next
+            made.BTN_Transfer.PerformClick()
+            Assert.Equal(OpenPctProfileEnum.OpenPctProfileOptionEqualPercentage, made.OpenPctProfile)
+        Finally
+            made.Dispose()
         End Try
     End Sub
 
