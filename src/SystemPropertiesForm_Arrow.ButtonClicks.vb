@@ -502,7 +502,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
         Else
             WorkspaceChangeFlag = True
         End If
-        ModelSavedFlag = GlobalMod.ModelSaveFlagEnum.modelIsSaved
+        ModelSavedFlag = GlobalMod.ModelSaveFlagEnum.modelNotSavedEraseOutputRequired
         Call UnloadFormObjects()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()

@@ -52,4 +52,44 @@ Public Class FluidTests
         Assert.Equal(CInt(DatabaseSourceTypeEnum.Database_AFTStandard), SystemData.DatabaseSource)
     End Sub
 
+    ' OK in the window (hidden in the Viewer, pressed as its click runs) stores the fluid and leaves the
+    ' model marked as changed, so closing it asks to save.
+    <Fact>
+    Public Sub SystemPropertiesOkLeavesTheModelUnsaved()
+        TestProgram.SetUpProgram()
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "Air"
+        SystemData.NumberOfProjectFluids = 1
+        SystemData.DatabaseSource = DatabaseSourceTypeEnum.Database_AFTStandard
+        SystemData.StateModel = StateModelEnum.StateModelIdealGas
+        SystemData.EnthalpyModel = EnthalpyModelEnum.EnthalpyModelReference
+        ModelSavedFlag = ModelSaveFlagEnum.modelIsSaved
+
+        Dim shown As Form = Nothing
+        Dim timer As New Timer() With {.Interval = 500}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = TryCast(Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal), SystemPropertiesForm_Arrow)
+                                   If f Is Nothing Then Return
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   timer.Stop()
+                                   GetType(SystemPropertiesForm_Arrow).GetMethod("BTN_OK_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.BTN_OK, EventArgs.Empty})
+                                   If f.Visible Then f.BTN_Cancel.PerformClick()
+                               End Sub
+        timer.Start()
+        Try
+            Dim Item As DevExpress.XtraBars.BarItem = FORMMDI.tb_Analysis_SystemProperties
+            GetType(MDI_Form).GetMethod("Command_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, New Object() {Item, New DevExpress.XtraBars.ItemClickEventArgs(Item, Item.Links(0))})
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+
+        Assert.Equal(DialogResult.OK, shown.DialogResult)
+        Assert.NotEqual(ModelSaveFlagEnum.modelIsSaved, ModelSavedFlag)
+    End Sub
+
 End Class
