@@ -168,7 +168,9 @@ Partial Module Dialog
 
             'write superfile header line
             FileNum = FreeFile()
+            FileOpen(FileNum, SFPath, OpenMode.Output)
             PrintLine(FileNum, CommonStrings.ToUpperAFT(VERSION.GetAppVersionString(6)) & " SUPERFILE")
+            FileClose(FileNum)
 
         End If
 

@@ -76,4 +76,28 @@ Public Class MenuTests
         Return Parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
+    ' File > Create Superfile, a file name typed in its save dialog and Save clicked: the superfile is
+    ' written there, starting with its header line.
+    <Fact>
+    Public Sub FileSuperfileWritesThePickedFile()
+        TestProgram.SetUpProgram()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "MenuTests" & Process.GetCurrentProcess().Id & ".asf")
+        Dim timer As New Timer() With {.Interval = 500}
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   timer.Stop()
+                                   Controls(f).OfType(Of ComboBox)().First(Function(b) b.Text = "*.asf").Text = file
+                                   Controls(f).OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                               End Sub
+        timer.Start()
+        Try
+            FORMMDI.MNU_FileSuperfile()
+            Assert.EndsWith(" SUPERFILE", System.IO.File.ReadAllLines(file)(0))
+        Finally
+            timer.Dispose()
+            System.IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
