@@ -405,9 +405,10 @@ End Sub
     End If
 
     Try
-      ' Returns True only when the process reports exit code 0; any exception becomes False.
+      ' Returns True when the launch was handed to a running process, or the started process is still
+      ' running or reports exit code 0; any exception becomes False.
       P = System.Diagnostics.Process.Start(FullPathName, CmdParams)
-      If P.ExitCode = 0 Then
+      If P Is Nothing OrElse Not P.HasExited OrElse P.ExitCode = 0 Then
         Return True
       Else
         Return False

@@ -100,4 +100,11 @@ Public Class MenuTests
         End Try
     End Sub
 
+    ' The help menus open their guides and links through LaunchApp: a program that is still running
+    ' when it returns counts as launched.
+    <Fact>
+    Public Sub LaunchAppReportsARunningProgramAsLaunched()
+        Assert.True(COMMON.LaunchApp("/bin/sleep", 0, True, "2"))
+    End Sub
+
 End Class
