@@ -364,6 +364,15 @@ Module UserLog
                 LogTypeProtection = ProtectionModeSSL
                 ModeType = 5
 
+            Case logfileTypeEnum.logfilePFA
+                If YearNumber > 0 And MonthNumber > 0 Then
+                    LogFileName = AppName & " PFA Usage " & ToSTR(YearNumber) & "-" & Format(MonthNumber, "0#") & ".Log "
+                Else
+                    LogFileName = AppName & "PFAUser.log"
+                End If
+                LogTypeProtection = ProtectionModePFA
+                ModeType = 5
+
         End Select
 
         LogFilePath = BuildFilePath(LogFileName, ModeType, LogTypeProtection)
