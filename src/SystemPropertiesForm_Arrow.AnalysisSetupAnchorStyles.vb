@@ -18,9 +18,12 @@ Partial Friend Class SystemPropertiesForm_Arrow
                 ' its mixture data.
                 response = ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me, -1, MessageBoxDefaultButton.Button2, Nothing)
                 If response = System.Windows.Forms.DialogResult.No Then
-                    ' Declining selects the other database instead. If that unchecks this button,
-                    ' the handler runs again and leaves at the Checked test.
+                    ' Declining selects Chempak again, the one database that lists several project
+                    ' fluids, without running its handler, which would empty the tree. Unchecking this
+                    ' button runs this handler again, which leaves at the Checked test.
+                    RemoveHandler OPT_Database_Chempak.CheckedChanged, AddressOf OPT_Database_Chempak_CheckedChanged
                     OPT_Database_Chempak.Checked = True
+                    AddHandler OPT_Database_Chempak.CheckedChanged, AddressOf OPT_Database_Chempak_CheckedChanged
                     If OPT_Database_Chempak.Enabled = True And OPT_Database_Chempak.Visible = True Then OPT_Database_Chempak.Focus()
                     Exit Sub
                 End If

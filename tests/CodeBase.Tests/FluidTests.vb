@@ -92,4 +92,53 @@ Public Class FluidTests
         Assert.NotEqual(ModelSaveFlagEnum.modelIsSaved, ModelSavedFlag)
     End Sub
 
+    ' A model of two Chempak fluids; REFPROP is picked and its warning that the mixture information will
+    ' be lost is answered No: Chempak is selected again with both fluids kept.
+    <Fact>
+    Public Sub DecliningTheDatabaseSwitchKeepsTheProjectFluids()
+        TestProgram.SetUpProgram()
+        ReDim SystemData.ProjectFluid(2)
+        For i As Integer = 1 To 2
+            SystemData.ProjectFluid(i) = New CFluid
+            SystemData.ProjectFluid(i).FluidName = {"Water", "Ethanol"}(i - 1)
+            SystemData.ProjectFluid(i).CPFluid_IR = i
+        Next
+        SystemData.NumberOfProjectFluids = 2
+        SystemData.DatabaseSource = DatabaseSourceTypeEnum.Database_Chempak
+
+        Dim seen As String = Nothing
+        Dim shown As Form = Nothing
+        Dim answer As New Timer() With {.Interval = 300}
+        AddHandler answer.Tick, Sub()
+                                    Dim m As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal AndAlso o IsNot shown)
+                                    If m Is Nothing Then Return
+                                    answer.Stop()
+                                    m.Controls.OfType(Of Button)().First(Function(b) b.Text = "No").PerformClick()
+                                End Sub
+        Dim timer As New Timer() With {.Interval = 500}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = TryCast(Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal), SystemPropertiesForm_Arrow)
+                                   If f Is Nothing Then Return
+                                   If shown IsNot f Then
+                                       shown = f
+                                       Return
+                                   End If
+                                   timer.Stop()
+                                   answer.Start()
+                                   f.OPT_Database_RefProp.Checked = True
+                                   seen = f.OPT_Database_Chempak.Checked & "|" & String.Join(",", f.TVW_ProjectFluids.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                                   f.BTN_Cancel.PerformClick()
+                               End Sub
+        timer.Start()
+        Try
+            Dim Item As DevExpress.XtraBars.BarItem = FORMMDI.tb_Analysis_SystemProperties
+            GetType(MDI_Form).GetMethod("Command_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FORMMDI, New Object() {Item, New DevExpress.XtraBars.ItemClickEventArgs(Item, Item.Links(0))})
+        Finally
+            timer.Dispose()
+            answer.Dispose()
+        End Try
+
+        Assert.Equal("True|Water,Ethanol", seen)
+    End Sub
+
 End Class
