@@ -131,8 +131,8 @@ Partial Friend Class CostDatabaseForm
                        Convert_From_Feet(Units)
 
                 ElseIf CostPer = costperEnum.costperWeight Then
-                    CostValue = (CostValue / Convert_To_psid(NextCostItem.DependentUnits)) * _
-                       Convert_From_psid(Units)
+                    CostValue = (CostValue / Convert_To_lbm(NextCostItem.DependentUnits)) * _
+                       Convert_From_lbm(Units)
 
                 ElseIf CostPer = costperEnum.costperDiameter Then
                     CostValue = (CostValue / Convert_To_Feet(NextCostItem.DependentUnits)) * _

@@ -229,4 +229,58 @@ Public Class DatabaseTests
                          End Sub)
     End Sub
 
+    ' Cost Database > Export (materials) after importing a workbook of material costs per kg: the
+    ' export, in the mass units the program prefers, lists 10 U.S. Dollars per kg as that cost per
+    ' lbm.
+    <Fact>
+    Public Sub CostDatabaseExportConvertsAMaterialCostPerWeight()
+        TestProgram.SetUpProgram()
+        Dim eng As String = Path.Combine(Path.GetTempPath(), "ExportEng" & Process.GetCurrentProcess().Id & ".dat")
+        Dim book As String = Path.Combine(Path.GetTempPath(), "ExportCosts" & Process.GetCurrentProcess().Id & ".xlsx")
+        System.IO.File.WriteAllLines(eng, {"TEST ENGINEERING", DatabaseObj(1).GetDBSectionHeader(3, False), "Number= 1", "0,Steel,2 inch,STD,2.067,inches"})
+        Dim xl As New Microsoft.Office.Interop.Excel.Application
+        Dim workbook As Microsoft.Office.Interop.Excel.Workbook = xl.Workbooks.Add()
+        Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = workbook.Worksheets(1)
+        sheet.Cells(2, 2).Value2 = "U.S. Dollars"
+        sheet.Cells(3, 2).Value2 = "kg"
+        For c As Integer = 0 To 3
+            sheet.Cells(5, 1 + c).Value2 = {"Material Name", "Size", "Type", "Material"}(c)
+            sheet.Cells(6, 1 + c).Value2 = {"Steel", "2 inch", "STD", "10"}(c)
+        Next
+        workbook.SaveAs(book)
+        Dim costs As New CostDatabaseForm
+        Dim CallMethod = Sub(Name As String, Args As Object()) GetType(CostDatabaseForm).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(costs, Args)
+        Dim exported As ExcelExportData = Nothing
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)
+                                   If f Is Nothing Then Return
+                                   ' Any other message (a unit conversion's) is closed.
+                                   If TypeOf f Is ExcelPipeCostExportForm Then exported = CType(GetType(ExcelPipeCostExportForm).GetField("ExportData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ExcelExportData)
+                                   f.Close()
+                               End Sub
+        BatchMode = True
+        Try
+            GetType(CostDatabaseForm).GetField("CostDB", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(costs, New CCostManager)
+            GetType(CostDatabaseForm).GetField("EngineeringDBFilename", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(costs, eng)
+            CallMethod("LoadPipeMaterials", {})
+            CallMethod("ImportMaterialsFromExcel", {book})
+            ' The materials tab listed by size, then type.
+            costs.OPT_Sort_MaterialSizeType.Checked = True
+            timer.Start()
+            CallMethod("BTN_MaterialExport_Click", {costs.BTN_MaterialExport, EventArgs.Empty})
+            Assert.True(exported IsNot Nothing, "the export window did not open")
+            Dim row As Object() = exported.Items.First(Function(r) CStr(r(2)) = "STD")
+            Assert.Equal("lbm|4.536", ParameterData.PreferredUnits(28) & "|" & Math.Round(CSng(row(3)), 3))
+        Finally
+            timer.Stop()
+            timer.Dispose()
+            BatchMode = False
+            costs.Dispose()
+            System.IO.File.Delete(eng)
+            System.IO.File.Delete(book)
+        End Try
+    End Sub
+
 End Class
