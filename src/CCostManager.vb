@@ -2168,6 +2168,7 @@ InsertGroup:
             .UsedByJct = DoesCostApplyTo(NewCostID, 1)
             .UsedByPipe = DoesCostApplyTo(NewCostID, 2)
             .DependentUnits = NewDependentUnits
+            .IndependentUnits = NewIndependentUnits
             .CostValue = NewCostValue
             .MaterialName = NewMaterial
             .MaterialSize = NewMaterialSize

@@ -103,7 +103,8 @@ Public Class DatabaseTests
     End Sub
 
     ' Cost Database > Save writes the whole engineering database path, also one too long for its
-    ' label, so the parent is found when the file is opened again.
+    ' label, so the parent is found when the file is opened again, and a junction's cost with its
+    ' monetary units.
     <Fact>
     Public Sub CostDatabaseSaveWritesTheWholeEngineeringPath()
         TestProgram.SetUpProgram()
@@ -113,13 +114,16 @@ Public Class DatabaseTests
         Dim SetField = Sub(Name As String, Value As Object) GetType(CostDatabaseForm).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(costs, Value)
         BatchMode = True
         Try
-            SetField("CostDB", New CCostManager)
+            Dim db As New CCostManager
+            db.AddJctCost(file, 1, "Valve, Gate", "Gate", 10010110, "None", "None", "None", "U.S. Dollars", "None", "None", 0, 10, "None", "None")
+            SetField("CostDB", db)
             SetField("CostDBFilename", file)
             SetField("EngineeringDBFilename", eng)
             costs.LBL_EngineeringFilename.Text = TrimFileName(eng, 100)
             costs.TXT_Description.Text = "Test Costs"
             GetType(CostDatabaseForm).GetMethod("BTN_Save_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(costs, {costs.BTN_Save, EventArgs.Empty})
             Assert.Contains("EngDataFileName=" & eng, System.IO.File.ReadAllLines(file))
+            Assert.Contains(",Gate,10010110,U.S. Dollars,None,", System.IO.File.ReadAllText(file))
         Finally
             BatchMode = False
             costs.Dispose()
