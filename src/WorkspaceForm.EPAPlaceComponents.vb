@@ -320,10 +320,10 @@ Partial Friend Class WorkspaceForm
 
                                 If Unit = EPA_UnitType.Imperial Then
                                     GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.FlowUnits = "gal/min"
-                                    GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.FlowUnits = "feet"
+                                    GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.PressureUnits = "feet"
                                 Else
                                     GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.FlowUnits = "m3/hr"
-                                    GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.FlowUnits = "meters"
+                                    GlobalMod.JctObj(GlobalMod.MaxJctIndex).JPump.PressureUnits = "meters"
                                 End If
 
                                 ''Create raw data table from the XY

@@ -320,4 +320,26 @@ Public Class EPANetTests
         End With
     End Sub
 
+    ' An .inp file in GPM whose reservoir feeds junction 2 through pump 3 with a HEAD curve: the
+    ' pump comes in with its curve's flow in gal/min and its head in feet.
+    <Fact>
+    Public Sub ImportGivesAPumpItsCurvesFlowAndHeadUnits()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetPump" & Process.GetCurrentProcess().Id & ".inp")
+        System.IO.File.WriteAllLines(file, {"[JUNCTIONS]", " 2	10	0", "[RESERVOIRS]", " 1	200", "[PUMPS]", " 3	1	2	HEAD 1",
+                                            "[CURVES]", " 1	0	300", " 1	500	250", " 1	1000	150",
+                                            "[OPTIONS]", "Units	GPM", "[COORDINATES]", " 1	0	0", " 2	400	0", "[END]"})
+        Dim messages As New List(Of String)
+        Try
+            Assert.True(RunTransferWindow("MNU_File_ImportEPA", file, messages), "the EPANET import window did not open")
+            Dim pump As CJctCommon = JctObj.FirstOrDefault(Function(j) j IsNot Nothing AndAlso j.JctType = JunctionTypeEnum.PUMP)
+            Assert.True(pump IsNot Nothing, "no pump was imported; messages: " & String.Join(vbLf, messages))
+            Assert.Equal("gal/min|feet", pump.JPump.FlowUnits & "|" & pump.JPump.PressureUnits)
+        Finally
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
