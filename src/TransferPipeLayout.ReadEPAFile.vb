@@ -370,6 +370,11 @@ Partial Friend Class TransferPipeLayout
                         If objPCF.PCFObjectType = PCFObjectTypeEnum.Reducer Then
                             objPCF.PCFObjectTypeOverride = CType(-1, JunctionTypeEnum)
                         End If
+                    ElseIf obj = "ReliefValve" Then
+                        objPCF.PCFObjectTypeOverride = JunctionTypeEnum.RELIEF_VALVE
+                        If objPCF.PCFObjectType = PCFObjectTypeEnum.ReliefValve Then
+                            objPCF.PCFObjectTypeOverride = CType(-1, JunctionTypeEnum)
+                        End If
                     ElseIf obj = "Spray" Then
                         objPCF.PCFObjectTypeOverride = JunctionTypeEnum.SPRAY
                         If objPCF.PCFObjectType = PCFObjectTypeEnum.Spray Then
