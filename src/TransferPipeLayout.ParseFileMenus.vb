@@ -191,6 +191,8 @@ Partial Friend Class TransferPipeLayout
                         NewType = "Orifice"
                     Case JunctionTypeEnum.PUMP
                         NewType = "Pump"
+                    Case JunctionTypeEnum.RELIEF_VALVE
+                        NewType = "Relief Valve"
                     Case JunctionTypeEnum.AREA_CHANGE
                         NewType = "Area Change"
                     Case JunctionTypeEnum.SPRAY
