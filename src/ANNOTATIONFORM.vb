@@ -36,7 +36,7 @@ Partial Friend Class AnnotationForm
     Friend TempAnnotation As CodeBase.CAnnotation
     ''' <summary>
     ''' 1 for the workspace, 2 for the visual report, set in ShowAnnotation. ShowManagerAnnotation
-    ''' does not set it.
+    ''' takes it from the annotation it edits.
     ''' </summary>
     Dim OwnerForm As Integer
     ''' <summary>
@@ -277,6 +277,7 @@ Partial Friend Class AnnotationForm
             ' geometry code in BTN_OK that reads it.
             CurrentGoAnnotation = AnnotationMgr.Annotation(ObjIndex).GoAnnotation
             TempObj = AnnotationMgr.Annotation(ObjIndex)
+            OwnerForm = TempObj.OwnerForm
             Me.Text = "Edit Annotation"
             mvarFormUsageType = formusageEnum.formUsageManagerEdit
         End If
