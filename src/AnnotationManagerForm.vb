@@ -130,6 +130,8 @@ Partial Friend Class AnnotationManagerForm
 				' Clears every check box. A rebuild therefore drops the user's ticks unless
 				' LoadGrid restores them from Selected.
 				.Cell(CellPropertySettings.flexcpChecked, 1, 0, .Rows - 1, 0) = CellCheckedSettings.flexUnchecked
+				' Blanks the rows' text, so a rebuilt row keeps nothing of the annotation it held.
+				.Cell(CellPropertySettings.flexcpText, 1, 1, .Rows - 1, .Cols - 1) = ""
 			End If
 
 			.TextMatrix(0, 1) = ("Show" & vbCrLf & "Text")
