@@ -85,6 +85,11 @@ Partial Public Class AFTToolTip
 
     Private _parent As Control
     Private _control As Control
+    ''' <summary>
+    ''' The hovered ToolStripItem while tsiMouseEnter shows its tip, else Nothing: the tip's text,
+    ''' title, image and orientation then come from the item, not from its strip in _control.
+    ''' </summary>
+    Private _item As Object
 
     Private _animationSpeed As Integer
     Private _delay As Integer
@@ -153,9 +158,9 @@ Partial Public Class AFTToolTip
             RaiseEvent Popup(Me, args)
             toolTipSize = args.Size
         Else
-            Dim title As String = GetToolTipTitle(_control)
-            Dim text As String = GetToolTip(_control)
-            Dim img As Image = GetToolTipImage(_control)
+            Dim title As String = GetToolTipTitle(If(_item, _control))
+            Dim text As String = GetToolTip(If(_item, _control))
+            Dim img As Image = GetToolTipImage(If(_item, _control))
             toolTipSize = AFTToolTipRenderer.measureSize(title, text, img)
         End If
 
@@ -180,9 +185,9 @@ Partial Public Class AFTToolTip
             RaiseEvent Popup(Me, args)
             toolTipSize = args.Size
         Else
-            Dim title As String = GetToolTipTitle(_control)
-            Dim text As String = GetToolTip(_control)
-            Dim img As Image = GetToolTipImage(_control)
+            Dim title As String = GetToolTipTitle(If(_item, _control))
+            Dim text As String = GetToolTip(If(_item, _control))
+            Dim img As Image = GetToolTipImage(If(_item, _control))
 
             toolTipSize = AFTToolTipRenderer.measureSize(title, text, img)
         End If
@@ -207,9 +212,9 @@ Partial Public Class AFTToolTip
             RaiseEvent Popup(Me, args)
             toolTipSize = args.Size
         Else
-            Dim title As String = GetToolTipTitle(_control)
-            Dim text As String = GetToolTip(_control)
-            Dim img As Image = GetToolTipImage(_control)
+            Dim title As String = GetToolTipTitle(If(_item, _control))
+            Dim text As String = GetToolTip(If(_item, _control))
+            Dim img As Image = GetToolTipImage(If(_item, _control))
 
             toolTipSize = AFTToolTipRenderer.measureSize(title, text, img)
             ' Only the built-in rendering path applies the per-control orientation. In owner-draw
@@ -226,7 +231,7 @@ Partial Public Class AFTToolTip
     ''' height plus 15. The Top rows lift by the full tip height plus 15.
     ''' </summary>
     Private Sub SetAutoLocationFromToolTipOrientation(ByVal control As Control, ByRef tooltipBounds As Rectangle, ByVal tooltipSize As Size)
-        Dim alignment As ContentAlignment = GetToolTipOrientation(control)
+        Dim alignment As ContentAlignment = GetToolTipOrientation(If(_item, control))
 
         Try
             Select Case alignment
@@ -342,7 +347,7 @@ Partial Public Class AFTToolTip
     End Sub
 
     <DefaultValue("")> _
-    Public Function GetToolTipTitle(ByVal ctrl As Control) As String
+    Public Function GetToolTipTitle(ByVal ctrl As Object) As String
         Dim title As String
         title = _titles.Item(ctrl)
 
@@ -405,7 +410,7 @@ Partial Public Class AFTToolTip
 
     <DefaultValue(GetType(Image), "Nothing")> _
     <Editor(GetType(ImageEditor), GetType(UITypeEditor))> _
-    Public Function GetToolTipImage(ByVal ctrl As Control) As Image
+    Public Function GetToolTipImage(ByVal ctrl As Object) As Image
         Dim img As Image
 
         img = _images.Item(ctrl)
@@ -531,9 +536,9 @@ Partial Public Class AFTToolTip
 
             RaiseEvent Draw(Me, args)
         Else
-            Dim title As String = GetToolTipTitle(_control)
-            Dim text As String = GetToolTip(_control)
-            Dim img As Image = GetToolTipImage(_control)
+            Dim title As String = GetToolTipTitle(If(_item, _control))
+            Dim text As String = GetToolTip(If(_item, _control))
+            Dim img As Image = GetToolTipImage(If(_item, _control))
             AFTToolTipRenderer.drawToolTip(title, text, img, g, rect)
         End If
     End Sub
@@ -610,6 +615,7 @@ Partial Public Class AFTToolTip
         ' The strip becomes _control. GetCurrentParent returns Nothing for an item not currently
         ' on a strip, and _control.Height below would then fail.
         _control = tsi.GetCurrentParent()
+        _item = tsi
 
         Select Case _location
             Case ToolTipLocation.Auto
@@ -627,6 +633,7 @@ Partial Public Class AFTToolTip
                 sloc = _customLocation
                 show(_control, sloc)
         End Select
+        _item = Nothing
     End Sub
 
 
