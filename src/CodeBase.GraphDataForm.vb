@@ -996,8 +996,8 @@ Partial Friend Class GraphDataForm
                     Else
                         Me.opt_XTSTimeRange_UserSpecified.Checked = True
                     End If
-                    Me.txt_PvSFlowStart.Text = CStr(DataGraphSet.FlowRateStart)
-                    Me.txt_PvSFlowEnd.Text = CStr(DataGraphSet.FlowRateEnd)
+                    Me.txt_XTSTimeRangeStart.Text = CStr(DataGraphSet.FlowRateStart)
+                    Me.txt_XTSTimeRangeStop.Text = CStr(DataGraphSet.FlowRateEnd)
 
 
                     'setting the parameters 

@@ -274,4 +274,29 @@ Public Class GraphResultsTests
         Application.DoEvents()
     End Sub
 
+    ' A saved transient XTS graph with a user-specified time range of 2 to 5 seconds, loaded in the
+    ' Graph Control as the Graph List loads it (a message box on the way is answered OK): the XTS
+    ' page's start and stop boxes show 2 and 5.
+    <Fact>
+    Public Sub SavedXTSGraphTimeRangeIsLoaded()
+        TestProgram.SetUpProgram()
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal)?.Close()
+        timer.Start()
+        Dim saved As New CGraphSet
+        saved.GraphType = GraphDataForm.formusageEnum.formusageTransientXTSData
+        saved.FlowRateAuto = False
+        saved.FlowRateStart = "2"
+        saved.FlowRateEnd = "5"
+        saved.XUnits = "sec"
+        Try
+            FORMGraphData.GraphParamsLoad(saved.GetProperties())
+            Assert.Equal("2 to 5", FORMGraphData.txt_XTSTimeRangeStart.Text & " to " & FORMGraphData.txt_XTSTimeRangeStop.Text)
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
+
 End Class
