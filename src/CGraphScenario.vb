@@ -119,9 +119,9 @@ Friend Class CGraphScenario
             For Each ser As String In seriesstrings
                 If ser.Trim = "" Then GoTo skp
                 Dim dataser As New CGraphDataSeries(ser)
-                ' Restored series take their legend text as tag. After a reload, the tag checks in
-                ' GetAllSeries therefore match on legend text.
-                dataser.Tag = dataser.LegendText
+                ' Restored series keep their stored tag; one stored without a tag takes its legend
+                ' text.
+                If dataser.Tag = "" Then dataser.Tag = dataser.LegendText
 
                 Series.Add(dataser)
 skp:

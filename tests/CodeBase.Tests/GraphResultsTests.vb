@@ -299,4 +299,19 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' Graph List > Duplicate Graph copies a graph's scenario data as text and reads it back: a
+    ' series tagged "Efficiency 1" whose legend reads "Pump 1 eff." keeps its tag, which puts it on
+    ' the efficiency axis of a multi-scenario graph.
+    <Fact>
+    Public Sub DuplicatedScenarioSeriesKeepsItsTag()
+        TestProgram.SetUpProgram()
+        Dim series As Series = FORMGraph.GraphSeriesSwiftNew()
+        series.Tag = "Efficiency 1"
+        series.LegendText = "Pump 1 eff."
+        Dim old As New CGraphSet, copy As New CGraphSet
+        old.ScenarioData.Series.Add(New CGraphDataSeries(series))
+        copy.ScenarioData.SetProperties(old.ScenarioData.GetProperties)
+        Assert.Equal("Efficiency 1", CStr(copy.ScenarioData.GetAllSeries(True, False)(0).Tag))
+    End Sub
+
 End Class
