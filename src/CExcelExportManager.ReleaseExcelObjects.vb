@@ -21,7 +21,7 @@ Partial Friend Class CExcelExportManager
     Private Sub ExitExcelIfNeeded()
 
         If Me.IsNewInstanceOfExcel And (Me.ExcelApp IsNot Nothing) Then
-            Me.ExcelWorkbook.Close(False)
+            If Me.ExcelWorkbook IsNot Nothing Then Me.ExcelWorkbook.Close(False)
             Me.ExcelApp.Quit()
         ElseIf (Me.IsNewWorkbook) AndAlso (Me.ExcelWorkbook IsNot Nothing) Then
             Me.ExcelWorkbook.Close(False)
