@@ -1,3 +1,3 @@
 Public Enum UnitCODES
-    TimeUnits
+    TimeUnits = 24
 End Enum
