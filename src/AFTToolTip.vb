@@ -86,8 +86,9 @@ Partial Public Class AFTToolTip
     Private _parent As Control
     Private _control As Control
     ''' <summary>
-    ''' The hovered ToolStripItem while tsiMouseEnter shows its tip, else Nothing: the tip's text,
-    ''' title, image and orientation then come from the item, not from its strip in _control.
+    ''' The hovered ToolStripItem whose tip tsiMouseEnter shows, Nothing for a control's tip: the tip's
+    ''' text, title, image and orientation, also when it paints, come from the item, not from its strip
+    ''' in _control.
     ''' </summary>
     Private _item As Object
 
@@ -579,6 +580,7 @@ Partial Public Class AFTToolTip
     ''' </summary>
     Private Sub ctrlMouseEnter(ByVal sender As Object, ByVal e As EventArgs)
         _control = sender
+        _item = Nothing
 
         Select Case _location
             Case ToolTipLocation.Auto
@@ -633,7 +635,6 @@ Partial Public Class AFTToolTip
                 sloc = _customLocation
                 show(_control, sloc)
         End Select
-        _item = Nothing
     End Sub
 
 
