@@ -487,10 +487,12 @@ Partial Module OUTPUT
                        End If
                    Next
 
-                   ' Runs on every call that was not cancelled, including check-only calls. It
-                   ' does not depend on the ticks in the form, and it always takes PreferredUnits
-                   ' entry 24.
-                   OutputData.TimeFormat = ParameterData.PreferredUnits(24)
+                   ' Only a change call with the time family (PreferredUnits entry 24) ticked
+                   ' moves the time format to the preferred time unit; a check-only call and an
+                   ' unticked time family leave it as it is.
+                   If Not CheckUnitsOnly AndAlso frmModifyUnits.LST_Units.AFTListItemDataIsChecked(24) Then
+                       OutputData.TimeFormat = ParameterData.PreferredUnits(24)
+                   End If
 
                Catch ex As Exception
                    ' The exception is swallowed and the caller only sees False. Units already

@@ -358,6 +358,41 @@ Public Class OutputControlTests
         Assert.Equal(before, after)
     End Sub
 
+    ' Use Preferred Units with the time family unticked keeps the output's time unit (minutes, where
+    ' the preferred time unit is seconds).
+    <Fact>
+    Public Sub UsePreferredUnitsKeepsAnUntickedTimeUnit()
+        TestProgram.SetUpProgram()
+        COMPDATA.ParameterData.PreferredUnits(24) = "seconds"
+        COMPDATA.OutputData.TimeFormat = "minutes"
+        Dim done As Boolean = False
+        Dim untick As New Timer()
+        untick.Interval = 300
+        AddHandler untick.Tick, Sub()
+                                    Dim a As ApplyUnitsForm = Application.OpenForms.OfType(Of ApplyUnitsForm)().FirstOrDefault()
+                                    If a Is Nothing Then Return
+                                    a.LST_Units.SetItemChecked(a.LST_Units.AFTListGetIndex(24), False)
+                                    a.DialogResult = DialogResult.OK
+                                End Sub
+        Dim timer As New Timer()
+        timer.Interval = 300
+        AddHandler timer.Tick, Sub()
+                                   Dim f As OutputPreferenceForm = Application.OpenForms.OfType(Of OutputPreferenceForm)().FirstOrDefault()
+                                   If f Is Nothing OrElse done Then Return
+                                   done = True
+                                   untick.Start()
+                                   GetType(OutputPreferenceForm).GetMethod("BTN_UsePreferred_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.BTN_UsePreferred, EventArgs.Empty})
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        FORMMDI.MNU_AnalysisOutput()
+        timer.Dispose()
+        untick.Dispose()
+
+        Assert.True(done)
+        Assert.Equal("minutes", COMPDATA.OutputData.TimeFormat)
+    End Sub
+
 End Class
 
 ' Edit > Transfer Results to Initial on a model opened with its results: answered Yes, the pipe's
