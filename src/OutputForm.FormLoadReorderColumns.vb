@@ -539,14 +539,14 @@ Partial Friend Class OutputForm
                 Dim vRow As Int32 = .MouseDownRow
                 Dim vCol As Int32 = .MouseDownCol
                 ' -1 means the column has no output parameter, and then no unit form is shown.
-                Dim vOutputIndex As Int32 = FORMOutput.GetOutputParameterIndex(objtypesEnum.objtypeJct, vCol)
+                Dim vOutputIndex As Int32 = FORMOutput.GetOutputParameterIndex(objtypesEnum.objtypeJctTransient, vCol)
                 If vOutputIndex <> -1 Then
                     Dim crgForm As New UnitChangeForm
                     With crgForm
                         .ObjType = 32
                         .UsesUnits = JctTransOutputParams(vOutputIndex).UsesUnits
                         .OutputParameter = vOutputIndex
-                        .DisplayOrderIndex = OUTPUT.GetDisplayIndexFromColumn(OutputData.NumJctParamsUsed, OutputData.DisplayOrderJct, vCol)
+                        .DisplayOrderIndex = OUTPUT.GetDisplayIndexFromColumn(OutputData.NumJctTransParamsUsed, OutputData.DisplayOrderJctTrans, vCol)
                         .LocalTabIndex = FORMOutput.TAB_JunctionOutput.SelectedIndex
                         .ChangeColumn = vCol
                     End With
