@@ -321,7 +321,7 @@ InvalidCalculation:
     ''' </summary>
     Friend Sub DispGenHeatTransfer()
 
-        Dim localPreferredUnits As String = COMPDATA.ParameterData.PreferredUnits(CompdataParameterDataPreferredUnitsEnum.UNITS_FLOWRATE)
+        Dim localPreferredUnits As String = COMPDATA.ParameterData.PreferredUnits(25)
         Dim TotalSysHeat As Single = 0.0#
 
         For i As Integer = 1 To MaxPipeIndex
@@ -329,8 +329,8 @@ InvalidCalculation:
                 TotalSysHeat += .OutputFlowPipe * (.OutputEnthalpyStag(2) - .OutputEnthalpyStag(1))
             End With
         Next i
-        ' The sum is converted with the preferred flow-rate unit setting, and the same unit string
-        ' is shown after the number.
+        ' The sum is converted to the preferred heat-rate unit (family 25), and the same unit
+        ' string is shown after the number.
         TotalSysHeat = Convert_From_Btu_p_s(localPreferredUnits) * TotalSysHeat
 
         FORMOutput.LST_GeneralOutput.Items.Add(LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupOVERALL_VALUES, "Total Heat Transferred Into System", "", "", "", "") & "= " & FormattedNumber(TotalSysHeat, TotalSysHeat, TotalSysHeat, COMPDATA.OutputData.Digits) & " " & Trim(localPreferredUnits))

@@ -77,4 +77,30 @@ Public Class ResultsTests
         End Try
     End Sub
 
+    ' The general output's total heat transferred into the system is shown in the preferred heat-rate
+    ' unit (Btu/hr here), not in the preferred flow-rate unit.
+    <Fact>
+    Public Sub TotalHeatTransferredShowsAHeatRateUnit()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        FORMMDI.SetActiveForm(FORMOutput)
+        SolverTests.RunAsBatch("HeatTotalTests.aro")
+        ' The error form as the program leaves it after "don't show again".
+        Dim SavedMessageForm As GeneralOptionsForm = UNITS.UnitsConversionMessageForm
+        Dim MessageForm As New GeneralOptionsForm("", "")
+        MessageForm.RememberChecked = True
+        UNITS.UnitsConversionMessageForm = MessageForm
+        Try
+            ParameterData.PreferredUnits(25) = "Btu/hr"
+            SOLVMOD2.DispGenHeatTransfer()
+            Dim Line As String = FORMOutput.LST_GeneralOutput.Items(FORMOutput.LST_GeneralOutput.Items.Count - 1).ToString()
+            Assert.StartsWith("Total Heat Transferred Into System", Line)
+            Assert.EndsWith(" Btu/hr", Line)
+        Finally
+            UNITS.UnitsConversionMessageForm = SavedMessageForm
+            MessageForm.Dispose()
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
 End Class
