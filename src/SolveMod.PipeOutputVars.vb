@@ -2623,6 +2623,10 @@ Partial Module SolveMod
                             With PipeObj(Count2)
                                 Temps = GetLogMeanTemperature(.OutputPipeTemperature(1), .OutputPipeTemperature(2), .AmbientTemperatureDegR)
                                 If .HeatTransferModel = HeatTransferModelEnum.htConvect Or .HeatTransferModel = HeatTransferModelEnum.htConvectRad Or .HeatTransferModel = HeatTransferModelEnum.htConductionConvect Or .HeatTransferModel = HeatTransferModelEnum.htConductionConvectRad Then
+                                    ' The wall (ambient) temperature less the fluid's log mean
+                                    ' temperature, a difference in deg. R.
+                                    TempArray(Count) = .AmbientTemperatureDegR - Temps
+                                    If ConvertUnits Then TempArray(Count) = TempArray(Count) * CodeBase.UNITS.Convert_From_DeltaRankine(Units)
                                 Else
                                     ' Pipes without a convective model report 0.
                                     TempArray(Count) = 0.0#

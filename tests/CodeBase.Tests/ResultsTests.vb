@@ -103,4 +103,28 @@ Public Class ResultsTests
         End Try
     End Sub
 
+    ' Pipe output 92, the wall temperature's difference from the fluid, for the run's pipe once it has
+    ' a convective heat transfer model with 100 deg. F outside: the ambient temperature less the log
+    ' mean of the pipe's inlet and outlet temperatures.
+    <Fact>
+    Public Sub DeltaTFromWallIsGivenForAConvectivePipe()
+        TestProgram.SetUpProgram()
+        SolverTests.BuildTwoTanksModel()
+        SolverTests.RunAsBatch("DeltaTWallTests.aro")
+
+        Assert.Equal(SolverErrorEnum.NO_ERRORS, SolverError)
+        Dim Values() As Double = {0, -1.0E+30}
+        With PipeObj(1)
+            .HeatTransferModel = HeatTransferModelEnum.htConvect
+            .AmbientTemperatureUnits = "deg. F"
+            .AmbientTemperature = 100
+            GetPipeOutputVars(Values, 92, "", 1, False, False)
+            Dim Expected As Double = .AmbientTemperatureDegR - CSng(GetLogMeanTemperature(.OutputPipeTemperature(1), .OutputPipeTemperature(2), .AmbientTemperatureDegR))
+            Assert.Equal(Expected, Values(1), 3)
+            Assert.True(Expected > 1, "no difference to the wall: " & Expected)
+        End With
+
+        SolverTests.NewModel()
+    End Sub
+
 End Class
