@@ -1460,9 +1460,9 @@ Imports Northwoods.Go
                 For i As Integer = imagecount To AFTCustomPrintImages.Count - 1
                     Dim image As Image = AFTCustomPrintImages(i)
                     ' An image that does not fit below ptf starts a new page at the same
-                    ' index. An image taller than a whole page therefore never fits on any
-                    ' page.
-                    If ptf.Y + image.Height > e.MarginBounds.Bottom Then
+                    ' index. The first image of the run is already at the top of this page, so
+                    ' it is drawn even when it is taller than the page.
+                    If ptf.Y + image.Height > e.MarginBounds.Bottom And i > imagecount Then
                         pgCount = pgCount + 1
                         imagecount = i
                         e.HasMorePages = True
