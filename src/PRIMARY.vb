@@ -78,11 +78,12 @@ Module PRIMARY
             .tb_Output_TransferResultsToInitial.Enabled = HaveOutput
             .tb_File_saveoutputas.Enabled = HaveOutput And InTables
             ' The output and input exports take their sections from the output or the model data
-            ' window (PrintFormatForm.SetUpFormBeforeLoad), so they are offered there.
+            ' window (PrintFormatForm.SetUpFormBeforeLoad), so they are offered there; Save Input
+            ' Only As, on the model data window alone, whose sections are the input.
             .tb_File_exportoutput.Enabled = InTables
             .tb_File_ExportOutputToExcel.Enabled = InTables
             .tb_File_ExportInput.Enabled = InTables
-            .tb_File_SaveInput.Enabled = InTables
+            .tb_File_SaveInput.Enabled = Scheme = PrimaryWindowEnum.MODEL_DATA_WINDOW
             .tb_File_savegraphas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
             .tb_File_savegraphdataas.Enabled = Scheme = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
 

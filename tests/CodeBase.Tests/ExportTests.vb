@@ -103,4 +103,20 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ' File > Save Input Only As... saves the tables of the window it is clicked on (as Save Output As
+    ' does): on the Model Data window those are the input, on the output window the output, so it is
+    ' offered on the Model Data window only.
+    <Fact>
+    Public Sub SaveInputIsOfferedOnTheModelDataWindowOnly()
+        TestProgram.SetUpProgram()
+        Try
+            FORMMDI.SetActiveForm(FORMOutput)
+            Assert.False(FORMMDI.tb_File_SaveInput.Enabled)
+            FORMMDI.SetActiveForm(FORMInput)
+            Assert.True(FORMMDI.tb_File_SaveInput.Enabled)
+        Finally
+            FORMMDI.SetActiveForm(FORMWorkspace)
+        End Try
+    End Sub
+
 End Class
