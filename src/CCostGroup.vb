@@ -62,14 +62,14 @@ Friend Class CCostGroup
     End Property
 
     ''' <summary>
-    ''' Returns the first item with this CostID, or 0 when none matches; adding does not check for
-    ''' duplicate IDs.
+    ''' Returns the flat cost item list index of the first item with this CostID, or 0 when none
+    ''' matches; adding does not check for duplicate IDs.
     ''' </summary>
     Friend Function GetCostItemIndexFromGroup(ByVal CostID As Integer) As Integer
         If mvarNumberOfGroupCostItems > 0 Then
             For i As Integer = 1 To mvarNumberOfGroupCostItems
                 If mvarGroupCostItem(i).CostID = CostID Then
-                    GetCostItemIndexFromGroup = i
+                    GetCostItemIndexFromGroup = mvarGroupCostItem(i).Index
                     Exit Function
                 End If
             Next i

@@ -471,9 +471,9 @@ Friend Class CCostManager
                 For CostItemIndex = CostItemIndexFromGroup To (mvarNumberOfCostItems - 1)
                     ' Every item after the removed one moves down one slot. For example, removing
                     ' item 3 of 5 moves 4 to 3 and 5 to 4, clears slot 5 and leaves a count of 4.
-                    ' Any index held elsewhere for the moved items now refers to the next slot
-                    ' down.
+                    ' Each moved item's Index follows it to its new slot.
                     mvarCostItem(CostItemIndex) = mvarCostItem(CostItemIndex + 1)
+                    mvarCostItem(CostItemIndex).Index = CostItemIndex
                 Next CostItemIndex
                 mvarCostItem(mvarNumberOfCostItems) = Nothing
 

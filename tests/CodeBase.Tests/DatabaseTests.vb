@@ -287,4 +287,18 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' Removing a later junction's costs one by one (as the cost window's delete does) removes those
+    ' costs from the cost database's list, and leaves the first junction's cost in it.
+    <Fact>
+    Public Sub CostDatabaseRemovingAJunctionsCostsKeepsTheOtherJunctionsCost()
+        TestProgram.SetUpProgram()
+        Dim db As New CCostManager
+        db.AddJctCost("Costs.cst", 1, "Valve, Gate", "Gate", 10010110, "None", "None", "None", "U.S. Dollars", "None", "None", 0, 10, "None", "None")
+        db.AddJctCost("Costs.cst", 1, "Valve, Ball", "Ball 1", 10010110, "None", "None", "None", "U.S. Dollars", "None", "None", 0, 20, "None", "None")
+        db.AddJctCost("Costs.cst", 1, "Valve, Ball", "Ball 2", 10010210, "None", "None", "None", "U.S. Dollars", "None", "None", 0, 30, "None", "None")
+        db.RemoveCost(db.FindCostGroupIndex("Valve, Ball"), 10010110, True)
+        db.RemoveCost(db.FindCostGroupIndex("Valve, Ball"), 10010210, True)
+        Assert.Equal({"Gate"}, Enumerable.Range(1, db.NumberOfCostItems).Select(Function(i) db.CostItem(i).Name).ToArray())
+    End Sub
+
 End Class
