@@ -289,7 +289,7 @@ Partial Module Optimization
                                 .LST_Info.AFTListAdd(GlobalMod.PipeObj(RangeKVP.Key).NumberAndName(True, 1, False))
                             Next
                             ' When ShowInfoForm is False, the pipes found by the material, size
-                            ' and type check are neither offered for correction nor counted in the
+                            ' and type check are not offered for correction but are counted in the
                             ' returned value.
                             If ShowInfoForm Then
                                 .LST_Info.AFTListAdd("")
@@ -316,6 +316,8 @@ Partial Module Optimization
                                     Return CommonDatasets.OptOptionFlags.InvalidPipeRanges
                                 End If
 
+                            Else
+                                Diagnostics += CommonDatasets.OptOptionFlags.InvalidPipeRanges
                             End If
                         End With
                     End If

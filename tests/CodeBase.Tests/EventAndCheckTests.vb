@@ -381,4 +381,37 @@ Public Class EventAndCheckTests
         Assert.Contains(expected & " - Material", seen)
     End Sub
 
+    ' Sizing's model check run without its dialogs (as the Automated Sizing Assistant runs it) counts
+    ' the pipe whose material is outside its candidate set in its result: the flag for it comes on top
+    ' of what the check finds with that pipe not sized.
+    <Fact>
+    Public Sub SizingCheckWithoutDialogsCountsThePipeOutsideItsCandidateSet()
+        TestProgram.SetUpProgram()
+        Dim result As Integer = -1
+        Dim level As Integer = OptimizationData.OptimizeLevel
+        Try
+            SolverTests.BuildTwoTanksModel()
+            GetType(MDI_Form).GetField("mvarAPS_ANS_SizingMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(FORMMDI, aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork)
+            OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize
+            OptimizationData.OptimizeLevel = 4
+            ReDim PipeSizeRange(1)
+            PipeSizeRange(1).Name = "Steel Set"
+            PipeSizeRange(1).Material = "Steel"
+            NumberOfProjectPipeSizeRanges = 1
+            PipeObj(1).OptimizeFlag = 1
+            PipeObj(1).PipeSizeRangeName = "Steel Set"
+            PipeObj(1).Material = "Copper"
+            SortOutputByTag()
+            result = CheckModelSetup(PipeIndexFromRow, JctIndexFromRow, False)
+            ' Less what the same check finds with the pipe not sized.
+            PipeObj(1).OptimizeFlag = 0
+            result -= CheckModelSetup(PipeIndexFromRow, JctIndexFromRow, False)
+        Finally
+            OptimizationData.OptimizeLevel = level
+            NumberOfProjectPipeSizeRanges = 0
+            NewModel()
+        End Try
+        Assert.Equal(CInt(CommonDatasets.OptOptionFlags.InvalidPipeRanges), result)
+    End Sub
+
 End Class
