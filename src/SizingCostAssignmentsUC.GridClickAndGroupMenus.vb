@@ -581,8 +581,8 @@ Partial Class SizingCostAssignmentsUC
         ShowEditCSGButtonMenu()
     End Sub
     ''' <summary>
-    ''' Pipes list common size groups and pumps list pump max cost groups. For CVs, grouptype keeps
-    ''' its default value.
+    ''' Pipes list common size groups, pumps list pump max cost groups and CVs list CV max cost
+    ''' groups.
     ''' </summary>
     Private Sub UpdateGroupDropDownLists(CSGRow As Boolean)
         Dim grouptype As CGroup.grouptypeEnum
@@ -591,6 +591,8 @@ Partial Class SizingCostAssignmentsUC
                 grouptype = CGroup.grouptypeEnum.grouptypeCommonSize
             Case sizecostTypeEnum.sizecostPumps
                 grouptype = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
+            Case sizecostTypeEnum.sizecostCVs
+                grouptype = CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial
             Case Else
         End Select
         Dim iGrp As Integer

@@ -414,4 +414,24 @@ Public Class EventAndCheckTests
         Assert.Equal(CInt(CommonDatasets.OptOptionFlags.InvalidPipeRanges), result)
     End Sub
 
+    ' The Size/Cost Assignments grid's grouping menu (a right click on the group columns) with the
+    ' control valves shown lists the CV maximum cost group under Rename, not the common size group.
+    <Fact>
+    Public Sub SizeCostGroupingMenuForControlValvesListsTheirMaxCostGroup()
+        TestProgram.SetUpProgram()
+        Dim panel As New SizingCostAssignmentsUC
+        Dim listed As String() = Nothing
+        Try
+            WkspGroups.AddGroup("Pipe Set", CGroup.grouptypeEnum.grouptypeCommonSize, True)
+            WkspGroups.AddGroup("Valve Limit", CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial, True)
+            GetType(SizingCostAssignmentsUC).GetField("ActiveSizeCostObjType", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(panel, SizingCostAssignmentsUC.sizecostTypeEnum.sizecostCVs)
+            GetType(SizingCostAssignmentsUC).GetMethod("SetupEditGroupingMenus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(panel, {False})
+            listed = panel.mRenameGroup.DropDownItems.Cast(Of ToolStripItem)().Select(Function(o) o.Text).ToArray()
+        Finally
+            panel.Dispose()
+            NewModel()
+        End Try
+        Assert.Equal({"Valve Limit"}, listed)
+    End Sub
+
 End Class
