@@ -1,6 +1,6 @@
 Public NotInheritable Class CommonDatasets
     Public Enum OptOptionFlags
-        InvalidCustomSizeGroupName
+        InvalidCustomSizeGroupName = 1
         InvalidPipeRanges
         InvalidJunctionRanges
         NoEnergyCostsForPumpOperationCosts

@@ -434,4 +434,29 @@ Public Class EventAndCheckTests
         Assert.Equal({"Valve Limit"}, listed)
     End Sub
 
+    ' Sizing's model check counts a sized pipe whose candidate set is not in the model (renamed, say)
+    ' in its result, on top of what it finds with that pipe not sized.
+    <Fact>
+    Public Sub SizingCheckCountsThePipeWithoutACandidateSet()
+        TestProgram.SetUpProgram()
+        Dim result As Integer = -1
+        Dim level As Integer = OptimizationData.OptimizeLevel
+        Try
+            SolverTests.BuildTwoTanksModel()
+            GetType(MDI_Form).GetField("mvarAPS_ANS_SizingMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(FORMMDI, aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork)
+            OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize
+            OptimizationData.OptimizeLevel = 4
+            PipeObj(1).OptimizeFlag = 1
+            PipeObj(1).PipeSizeRangeName = "Renamed Set"
+            SortOutputByTag()
+            result = CheckModelSetup(PipeIndexFromRow, JctIndexFromRow, False)
+            PipeObj(1).OptimizeFlag = 0
+            result -= CheckModelSetup(PipeIndexFromRow, JctIndexFromRow, False)
+        Finally
+            OptimizationData.OptimizeLevel = level
+            NewModel()
+        End Try
+        Assert.True(result > 0, "the pipe without a candidate set is not counted")
+    End Sub
+
 End Class
