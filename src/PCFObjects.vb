@@ -844,6 +844,7 @@ Class PCFObjects
             End While
             If tempPCFList.Count = 0 Then
                 AllDone = True
+                Me.Add(WorkPcfObject)
             Else
                 Me.Add(WorkPcfObject)
                 WorkPcfObject = tempPCFList(0)
