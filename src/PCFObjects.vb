@@ -779,7 +779,7 @@ Class PCFObjects
         Next
 
         Dim centerpointslist = MakeCenterPointList()
-        Dim AllDone As Boolean = False
+        Dim AllDone As Boolean = tempPCFList.Count = 0
         Dim EndLooking As Boolean = False
 
         Dim PointStartLooking As Boolean = False
