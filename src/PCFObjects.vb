@@ -419,6 +419,7 @@ Class PCFObjects
                 work.FindPropertyElevation(CoordUnits)
 
                 itemcode = work.FindItemCode
+                material = ""
                 For Each itemcoderecord As PCFObject In Me
                     If itemcoderecord.PCFObjectType = PCFObjectTypeEnum.ItemCode Then
                         ' The rest of an ITEM-CODE header after its keyword is the code. The scan
