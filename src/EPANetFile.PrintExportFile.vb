@@ -12,14 +12,15 @@ Partial Friend Class EPANetFile
         ''' <summary>
         ''' Writes every section in a fixed order, and headers are written even when a section is
         ''' empty. Each element array must be allocated, because For Each over Nothing throws, and
-        ''' Nothing entries are skipped. CStr formats numbers with the current culture, so decimal
-        ''' separators follow the machine's regional settings.
+        ''' Nothing entries are skipped. Decimal numbers are written with a point, whatever the
+        ''' machine's regional settings.
         ''' </summary>
         Public Sub PrintExportFile(ByVal file As Integer) 'Prints Tables to an input file
             Dim iCurve As Integer
             Dim tjct As EPA_Jct, tRes As EPA_Reservoir, tTanks As EPA_Tank, tPipe As EPA_Pipe, tPump As EPA_Pump, tValve As EPA_Valve
             Dim tCurv As EPA_Curve, tEmit As EPA_Emitter, tCoord As EPA_Coordinate, tVert As EPA_Vertex, tLabel As EPA_Label
             Dim expFile As Integer
+            Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
             expFile = file
 
             Print(expFile, "[TITLE]" + ControlChars.CrLf)
@@ -30,7 +31,7 @@ Partial Friend Class EPANetFile
                 If Not tjct Is Nothing Then
                     ' The Pattern column is left empty by the two tabs, and the junction name
                     ' follows the ";" as a trailing comment.
-                    Print(expFile, " " & CStr(tjct.Number) + ControlChars.Tab + CStr(tjct.Elevation) + ControlChars.Tab + CStr(tjct.BaseDemand) + ControlChars.Tab + ControlChars.Tab + ";" + tjct.Name + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tjct.Number) + ControlChars.Tab + tjct.Elevation.ToString(inv) + ControlChars.Tab + tjct.BaseDemand.ToString(inv) + ControlChars.Tab + ControlChars.Tab + ";" + tjct.Name + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -39,7 +40,7 @@ Partial Friend Class EPANetFile
             Print(expFile, ";ID" + ControlChars.Tab + "Head" + ControlChars.Tab + "Pattern" + ControlChars.CrLf)
             For Each tRes In reservoirs
                 If Not tRes Is Nothing Then
-                    Print(expFile, " " & CStr(tRes.Number) + ControlChars.Tab + CStr(tRes.Head) + ControlChars.Tab + ";" + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tRes.Number) + ControlChars.Tab + tRes.Head.ToString(inv) + ControlChars.Tab + ";" + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -51,8 +52,8 @@ Partial Friend Class EPANetFile
                     ' blank. MinVol is always written as 0, and the diameter is rounded to 2
                     ' decimals.
                     If tTanks.CurveID.Length = 0 Then
-                        Print(expFile, " " & CStr(tTanks.Number) + ControlChars.Tab + CStr(tTanks.BottomElevation) + ControlChars.Tab + CStr(tTanks.InitWaterLvl) + ControlChars.Tab + CStr(tTanks.MinWaterLvl) + ControlChars.Tab + CStr(tTanks.MaxWaterLvl) + ControlChars.Tab + CStr(Math.Round(tTanks.Diameter, 2)) + ControlChars.Tab + CStr(0) + ControlChars.Tab + ControlChars.Tab + ";" + ControlChars.CrLf)
-                    Else : Print(expFile, " " & CStr(tTanks.Number) + ControlChars.Tab + CStr(tTanks.BottomElevation) + ControlChars.Tab + CStr(tTanks.InitWaterLvl) + ControlChars.Tab + CStr(tTanks.MinWaterLvl) + ControlChars.Tab + CStr(tTanks.MaxWaterLvl) + ControlChars.Tab + CStr(Math.Round(tTanks.Diameter, 2)) + ControlChars.Tab + CStr(0) + ControlChars.Tab + tTanks.CurveID + ControlChars.Tab + ";" + ControlChars.CrLf)
+                        Print(expFile, " " & CStr(tTanks.Number) + ControlChars.Tab + tTanks.BottomElevation.ToString(inv) + ControlChars.Tab + tTanks.InitWaterLvl.ToString(inv) + ControlChars.Tab + tTanks.MinWaterLvl.ToString(inv) + ControlChars.Tab + tTanks.MaxWaterLvl.ToString(inv) + ControlChars.Tab + Math.Round(tTanks.Diameter, 2).ToString(inv) + ControlChars.Tab + CStr(0) + ControlChars.Tab + ControlChars.Tab + ";" + ControlChars.CrLf)
+                    Else : Print(expFile, " " & CStr(tTanks.Number) + ControlChars.Tab + tTanks.BottomElevation.ToString(inv) + ControlChars.Tab + tTanks.InitWaterLvl.ToString(inv) + ControlChars.Tab + tTanks.MinWaterLvl.ToString(inv) + ControlChars.Tab + tTanks.MaxWaterLvl.ToString(inv) + ControlChars.Tab + Math.Round(tTanks.Diameter, 2).ToString(inv) + ControlChars.Tab + CStr(0) + ControlChars.Tab + tTanks.CurveID + ControlChars.Tab + ";" + ControlChars.CrLf)
                     End If
                 End If
             Next
@@ -64,7 +65,7 @@ Partial Friend Class EPANetFile
                     ' Diameter and roughness are rounded to 5 decimals. MinorLoss is always
                     ' written as 0, whatever the pipe holds. Status is written as its enum member
                     ' name.
-                    Print(expFile, " " & CStr(tPipe.Number) + ControlChars.Tab + CStr(tPipe.UpstreamNumber) + ControlChars.Tab + CStr(tPipe.DownstreamNumber) + ControlChars.Tab + CStr(tPipe.Length) + ControlChars.Tab + CStr(Math.Round(tPipe.Diameter, 5)) + "        " + ControlChars.Tab + CStr(Math.Round(tPipe.Roughness, 5)) + " " + ControlChars.Tab + "0       " + ControlChars.Tab + tPipe.Status.ToString + ControlChars.Tab + ";" + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tPipe.Number) + ControlChars.Tab + CStr(tPipe.UpstreamNumber) + ControlChars.Tab + CStr(tPipe.DownstreamNumber) + ControlChars.Tab + tPipe.Length.ToString(inv) + ControlChars.Tab + Math.Round(tPipe.Diameter, 5).ToString(inv) + "        " + ControlChars.Tab + Math.Round(tPipe.Roughness, 5).ToString(inv) + " " + ControlChars.Tab + "0       " + ControlChars.Tab + tPipe.Status.ToString + ControlChars.Tab + ";" + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -84,7 +85,7 @@ Partial Friend Class EPANetFile
             For Each tValve In valves
                 If Not tValve Is Nothing Then
                     ' ValveType is written as its enum member name, for example CV.
-                    Print(expFile, " " & CStr(tValve.Number) + ControlChars.Tab + CStr(tValve.StartNode) + ControlChars.Tab + CStr(tValve.EndNode) + ControlChars.Tab + CStr(tValve.Diameter) + ControlChars.Tab + tValve.ValveType.ToString + ControlChars.Tab + CStr(tValve.ValveSetting) + ControlChars.Tab + ";" + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tValve.Number) + ControlChars.Tab + CStr(tValve.StartNode) + ControlChars.Tab + CStr(tValve.EndNode) + ControlChars.Tab + tValve.Diameter.ToString(inv) + ControlChars.Tab + tValve.ValveType.ToString + ControlChars.Tab + tValve.ValveSetting.ToString(inv) + ControlChars.Tab + ";" + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -101,8 +102,8 @@ Partial Friend Class EPANetFile
                         ' must be at least as long as XValues.
                         If tCurv.XValues(iCurve) > GetSpecialOutputFlags() Then
                             If tCurv.YValues(iCurve) > GetSpecialOutputFlags() Then
-                                Print(expFile, tCurv.CurveID & vbTab & CStr(tCurv.XValues(iCurve)) & vbTab & CStr(tCurv.YValues(iCurve)) + ControlChars.CrLf)
-                            Else : Print(expFile, tCurv.CurveID & vbTab & CStr(tCurv.XValues(iCurve)) + ControlChars.CrLf)
+                                Print(expFile, tCurv.CurveID & vbTab & tCurv.XValues(iCurve).ToString(inv) & vbTab & tCurv.YValues(iCurve).ToString(inv) + ControlChars.CrLf)
+                            Else : Print(expFile, tCurv.CurveID & vbTab & tCurv.XValues(iCurve).ToString(inv) + ControlChars.CrLf)
                             End If
                         End If
                     Next
@@ -113,7 +114,7 @@ Partial Friend Class EPANetFile
             Print(expFile, ";ID" + vbTab + "Flow Coefficient" + ControlChars.CrLf)
             For Each tEmit In emitters
                 If Not tEmit Is Nothing Then
-                    Print(expFile, " " & CStr(tEmit.Number) + ControlChars.Tab + CStr(tEmit.FlowCoefficient) + ControlChars.Tab + ";" + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tEmit.Number) + ControlChars.Tab + tEmit.FlowCoefficient.ToString(inv) + ControlChars.Tab + ";" + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -131,29 +132,29 @@ Partial Friend Class EPANetFile
             Print(expFile, ControlChars.CrLf)
             Print(expFile, "[OPTIONS]" + ControlChars.CrLf)
             ' options must be set before export. HeadLossModel and Quality are written as they
-            ' are, and the other values go through CStr.
+            ' are, the other values go through CStr, and decimals are written with a point.
             Print(expFile, "Units            " + ControlChars.Tab + CStr(options.Units) + ControlChars.CrLf)
             Print(expFile, "Headloss         " + ControlChars.Tab + options.HeadLossModel + ControlChars.CrLf)
-            Print(expFile, "Specific Gravity " + ControlChars.Tab + CStr(options.SysSpecGrav) + ControlChars.CrLf)
-            Print(expFile, "Viscosity        " + ControlChars.Tab + CStr(options.SysViscosity) + ControlChars.CrLf)
+            Print(expFile, "Specific Gravity " + ControlChars.Tab + options.SysSpecGrav.ToString(inv) + ControlChars.CrLf)
+            Print(expFile, "Viscosity        " + ControlChars.Tab + options.SysViscosity.ToString(inv) + ControlChars.CrLf)
             Print(expFile, "Trials           " + ControlChars.Tab + CStr(options.Trials) + ControlChars.CrLf)
-            Print(expFile, "Accuracy         " + ControlChars.Tab + CStr(options.Accuracy) + ControlChars.CrLf)
+            Print(expFile, "Accuracy         " + ControlChars.Tab + options.Accuracy.ToString(inv) + ControlChars.CrLf)
             Print(expFile, "CHECKFREQ        " + ControlChars.Tab + CStr(options.CheckFrequency) + ControlChars.CrLf)
             Print(expFile, "MAXCHECK         " + ControlChars.Tab + CStr(options.MaxCheck) + ControlChars.CrLf)
             Print(expFile, "DAMPLIMIT        " + ControlChars.Tab + CStr(options.DampLimit) + ControlChars.CrLf)
             Print(expFile, "Unbalanced       " + ControlChars.Tab + CStr(options.ActionIfUnbalanced) + ControlChars.CrLf)
             Print(expFile, "Pattern          " + ControlChars.Tab + CStr(options.Pattern) + ControlChars.CrLf)
-            Print(expFile, "Demand Multiplier" + ControlChars.Tab + CStr(options.DemandMult) + ControlChars.CrLf)
-            Print(expFile, "Emitter Exponent " + ControlChars.Tab + CStr(options.EmitterExp) + ControlChars.CrLf)
+            Print(expFile, "Demand Multiplier" + ControlChars.Tab + options.DemandMult.ToString(inv) + ControlChars.CrLf)
+            Print(expFile, "Emitter Exponent " + ControlChars.Tab + options.EmitterExp.ToString(inv) + ControlChars.CrLf)
             Print(expFile, "Quality          " + ControlChars.Tab + options.Quality + ControlChars.CrLf)
-            Print(expFile, "Diffusivity      " + ControlChars.Tab + CStr(options.Diffusivity) + ControlChars.CrLf)
-            Print(expFile, "Tolerance        " + ControlChars.Tab + CStr(options.Tolerance) + ControlChars.CrLf)
+            Print(expFile, "Diffusivity      " + ControlChars.Tab + options.Diffusivity.ToString(inv) + ControlChars.CrLf)
+            Print(expFile, "Tolerance        " + ControlChars.Tab + options.Tolerance.ToString(inv) + ControlChars.CrLf)
             Print(expFile, ControlChars.CrLf)
             Print(expFile, "[COORDINATES]" + ControlChars.CrLf)
             Print(expFile, ";Node" + ControlChars.Tab + "X-Coord" + ControlChars.Tab + "Y-Coord" + ControlChars.CrLf)
             For Each tCoord In coord
                 If Not tCoord Is Nothing Then
-                    Print(expFile, " " & CStr(tCoord.Number) + ControlChars.Tab + CStr(tCoord.X) + ControlChars.Tab + CStr(tCoord.Y) + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tCoord.Number) + ControlChars.Tab + tCoord.X.ToString(inv) + ControlChars.Tab + tCoord.Y.ToString(inv) + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -161,7 +162,7 @@ Partial Friend Class EPANetFile
             Print(expFile, ";Link ID" + ControlChars.Tab + "X-Coord" + ControlChars.Tab + "Y-Coord" + ControlChars.CrLf)
             For Each tVert In vertices
                 If Not tVert Is Nothing Then
-                    Print(expFile, " " & CStr(tVert.Number) + ControlChars.Tab + CStr(tVert.X) + ControlChars.Tab + CStr(tVert.Y) + ControlChars.CrLf)
+                    Print(expFile, " " & CStr(tVert.Number) + ControlChars.Tab + tVert.X.ToString(inv) + ControlChars.Tab + tVert.Y.ToString(inv) + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)
@@ -171,7 +172,7 @@ Partial Friend Class EPANetFile
                 If Not tLabel Is Nothing Then
                     ' Character 34 is the double quote, so the label text is written enclosed in
                     ' quotes.
-                    Print(expFile, CStr(tLabel.X) + ControlChars.Tab + CStr(tLabel.Y) + ControlChars.Tab + Convert.ToChar(34) & CStr(tLabel.Text) & Convert.ToChar(34) + ControlChars.CrLf)
+                    Print(expFile, tLabel.X.ToString(inv) + ControlChars.Tab + tLabel.Y.ToString(inv) + ControlChars.Tab + Convert.ToChar(34) & CStr(tLabel.Text) & Convert.ToChar(34) + ControlChars.CrLf)
                 End If
             Next
             Print(expFile, ControlChars.CrLf)

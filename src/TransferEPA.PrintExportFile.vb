@@ -6,10 +6,11 @@ Partial Class TransferEPA
         ''' <summary>
         ''' Writes every section in a fixed order, even when its array holds no entries. Each array
         ''' must be non-Nothing, because For Each on Nothing throws. Nothing entries are skipped.
-        ''' Numbers are turned into text with the current culture's format.
+        ''' Decimal numbers are written with a point, whatever the machine's regional settings.
         ''' </summary>
         Public Sub PrintExportFile(ByVal file As Integer)
             Dim i As Integer
+            Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
             Print(file, "[TITLE]" & vbCrLf)
             Print(file, vbCrLf)
@@ -20,7 +21,7 @@ Partial Class TransferEPA
                 If jct IsNot Nothing Then
                     ' The double tab leaves the Pattern column empty. The junction name follows
                     ' ";" as an inline comment, so it does not count as a data field.
-                    Print(file, " " & jct.Number & vbTab & jct.Elevation & vbTab & jct.BaseDemand & vbTab & vbTab & ";" & jct.Name & vbCrLf)
+                    Print(file, " " & jct.Number & vbTab & jct.Elevation.ToString(inv) & vbTab & jct.BaseDemand.ToString(inv) & vbTab & vbTab & ";" & jct.Name & vbCrLf)
                 End If
             Next
 
@@ -30,7 +31,7 @@ Partial Class TransferEPA
             Print(file, ";ID" & vbTab & "Head" & vbTab & "Pattern" & vbCrLf)
             For Each res As EPANetFile.EPA_Reservoir In reservoirs
                 If res IsNot Nothing Then
-                    Print(file, " " & res.Number & vbTab & res.Head & vbTab & ";" & vbCrLf)
+                    Print(file, " " & res.Number & vbTab & res.Head.ToString(inv) & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -45,9 +46,9 @@ Partial Class TransferEPA
                     If tnk.CurveID.Length = 0 Then
                         ' The diameter is rounded to two places, so 12.3478 is written as 12.35.
                         ' MinVol is always written as 0.
-                        Print(file, " " & tnk.Number & vbTab & tnk.BottomElevation & vbTab & tnk.InitWaterLvl & vbTab & tnk.MinWaterLvl & vbTab & tnk.MaxWaterLvl & vbTab & Math.Round(tnk.Diameter, 2) & vbTab & 0 & vbTab & vbTab & ";" & vbCrLf)
+                        Print(file, " " & tnk.Number & vbTab & tnk.BottomElevation.ToString(inv) & vbTab & tnk.InitWaterLvl.ToString(inv) & vbTab & tnk.MinWaterLvl.ToString(inv) & vbTab & tnk.MaxWaterLvl.ToString(inv) & vbTab & Math.Round(tnk.Diameter, 2).ToString(inv) & vbTab & 0 & vbTab & vbTab & ";" & vbCrLf)
                     Else
-                        Print(file, " " & tnk.Number & vbTab & tnk.BottomElevation & vbTab & tnk.InitWaterLvl & vbTab & tnk.MinWaterLvl & vbTab & tnk.MaxWaterLvl & vbTab & Math.Round(tnk.Diameter, 2) & vbTab & 0 & vbTab & tnk.CurveID & vbTab & ";" & vbCrLf)
+                        Print(file, " " & tnk.Number & vbTab & tnk.BottomElevation.ToString(inv) & vbTab & tnk.InitWaterLvl.ToString(inv) & vbTab & tnk.MinWaterLvl.ToString(inv) & vbTab & tnk.MaxWaterLvl.ToString(inv) & vbTab & Math.Round(tnk.Diameter, 2).ToString(inv) & vbTab & 0 & vbTab & tnk.CurveID & vbTab & ";" & vbCrLf)
                     End If
                 End If
             Next
@@ -57,8 +58,8 @@ Partial Class TransferEPA
             Print(file, ";ID" & vbTab & "Node1" & vbTab & "Node2" & vbTab & "Length" & vbTab & "Diameter" & vbTab & "Roughness" & vbTab & "MinorLoss" & vbTab & "Status" & vbCrLf)
             For Each pipe As EPANetFile.EPA_Pipe In pipes
                 If pipe IsNot Nothing Then
-                    Print(file, " " & pipe.Number & vbTab & pipe.UpstreamNumber & vbTab & pipe.DownstreamNumber & vbTab & pipe.Length & vbTab & Math.Round(pipe.Diameter, 5) &
-                          "        " & vbTab & Math.Round(pipe.Roughness, 5) & " " & vbTab & pipe.MinorLoss & "       " & vbTab & pipe.Status.ToString & vbTab & ";" & vbCrLf)
+                    Print(file, " " & pipe.Number & vbTab & pipe.UpstreamNumber & vbTab & pipe.DownstreamNumber & vbTab & pipe.Length.ToString(inv) & vbTab & Math.Round(pipe.Diameter, 5).ToString(inv) &
+                          "        " & vbTab & Math.Round(pipe.Roughness, 5).ToString(inv) & " " & vbTab & pipe.MinorLoss.ToString(inv) & "       " & vbTab & pipe.Status.ToString & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -82,7 +83,7 @@ Partial Class TransferEPA
             Print(file, ";ID" & vbTab & "Node1" & vbTab & "Node2" & vbTab & "Diameter" & vbTab & "Valve Type" & vbTab & "Valve Setting" & vbCrLf)
             For Each valve As EPANetFile.EPA_Valve In valves
                 If valve IsNot Nothing Then
-                    Print(file, " " & valve.Number & vbTab & valve.StartNode & vbTab & valve.EndNode & vbTab & valve.Diameter & vbTab & valve.ValveType.ToString & vbTab & valve.ValveSetting & vbTab & ";" & vbCrLf)
+                    Print(file, " " & valve.Number & vbTab & valve.StartNode & vbTab & valve.EndNode & vbTab & valve.Diameter.ToString(inv) & vbTab & valve.ValveType.ToString & vbTab & valve.ValveSetting.ToString(inv) & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -102,9 +103,9 @@ Partial Class TransferEPA
                         ' as long as XValues, or indexing throws.
                         If curve.XValues(i) > COMMON.GetSpecialOutputFlags(0, True) Then
                             If curve.YValues(i) > COMMON.GetSpecialOutputFlags(0, True) Then
-                                Print(file, curve.CurveID & vbTab & curve.XValues(i) & vbTab & curve.YValues(i) & vbCrLf)
+                                Print(file, curve.CurveID & vbTab & curve.XValues(i).ToString(inv) & vbTab & curve.YValues(i).ToString(inv) & vbCrLf)
                             Else
-                                Print(file, curve.CurveID & vbTab & curve.XValues(i) & vbCrLf)
+                                Print(file, curve.CurveID & vbTab & curve.XValues(i).ToString(inv) & vbCrLf)
                             End If
                         End If
                     Next
@@ -116,7 +117,7 @@ Partial Class TransferEPA
             Print(file, ";ID" & vbTab & "Flow Coefficient" & vbCrLf)
             For Each emitter As EPANetFile.EPA_Emitter In emitters
                 If emitter IsNot Nothing Then
-                    Print(file, " " & emitter.Number & vbTab & emitter.FlowCoefficient & vbTab & ";" & vbCrLf)
+                    Print(file, " " & emitter.Number & vbTab & emitter.FlowCoefficient.ToString(inv) & vbTab & ";" & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -137,27 +138,27 @@ Partial Class TransferEPA
             Print(file, "[OPTIONS]" & vbCrLf)
             Print(file, "Units            " & vbTab & options.Units & vbCrLf)
             Print(file, "Headloss         " & vbTab & options.HeadLossModel & vbCrLf)
-            Print(file, "Specific Gravity " & vbTab & options.SysSpecGrav & vbCrLf)
-            Print(file, "Viscosity        " & vbTab & options.SysViscosity & vbCrLf)
+            Print(file, "Specific Gravity " & vbTab & options.SysSpecGrav.ToString(inv) & vbCrLf)
+            Print(file, "Viscosity        " & vbTab & options.SysViscosity.ToString(inv) & vbCrLf)
             Print(file, "Trials           " & vbTab & options.Trials & vbCrLf)
-            Print(file, "Accuracy         " & vbTab & options.Accuracy & vbCrLf)
+            Print(file, "Accuracy         " & vbTab & options.Accuracy.ToString(inv) & vbCrLf)
             Print(file, "CHECKFREQ        " & vbTab & options.CheckFrequency & vbCrLf)
             Print(file, "MAXCHECK         " & vbTab & options.MaxCheck & vbCrLf)
             Print(file, "DAMPLIMIT        " & vbTab & options.DampLimit & vbCrLf)
             Print(file, "Unbalanced       " & vbTab & options.ActionIfUnbalanced & vbCrLf)
             Print(file, "Pattern          " & vbTab & options.Pattern & vbCrLf)
-            Print(file, "Demand Multiplier" & vbTab & options.DemandMult & vbCrLf)
-            Print(file, "Emitter Exponent " & vbTab & options.EmitterExp & vbCrLf)
+            Print(file, "Demand Multiplier" & vbTab & options.DemandMult.ToString(inv) & vbCrLf)
+            Print(file, "Emitter Exponent " & vbTab & options.EmitterExp.ToString(inv) & vbCrLf)
             Print(file, "Quality          " & vbTab & options.Quality & vbCrLf)
-            Print(file, "Diffusivity      " & vbTab & options.Diffusivity & vbCrLf)
-            Print(file, "Tolerance        " & vbTab & options.Tolerance & vbCrLf)
+            Print(file, "Diffusivity      " & vbTab & options.Diffusivity.ToString(inv) & vbCrLf)
+            Print(file, "Tolerance        " & vbTab & options.Tolerance.ToString(inv) & vbCrLf)
             Print(file, vbCrLf)
 
             Print(file, "[COORDINATES]" & vbCrLf)
             Print(file, ";Node" & vbTab & "X-Coord" & vbTab & "Y-Coord" & vbCrLf)
             For Each crd As EPANetFile.EPA_Coordinate In coord
                 If crd IsNot Nothing Then
-                    Print(file, " " & crd.Number & vbTab & crd.X & vbTab & crd.Y & vbCrLf)
+                    Print(file, " " & crd.Number & vbTab & crd.X.ToString(inv) & vbTab & crd.Y.ToString(inv) & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -166,7 +167,7 @@ Partial Class TransferEPA
             Print(file, ";Link ID" & vbTab & "X-Coord" & vbTab & "Y-Coord" & vbCrLf)
             For Each vertex As EPANetFile.EPA_Vertex In vertices
                 If vertex IsNot Nothing Then
-                    Print(file, " " & vertex.Number & vbTab & vertex.X & vbTab & vertex.Y & vbCrLf)
+                    Print(file, " " & vertex.Number & vbTab & vertex.X.ToString(inv) & vbTab & vertex.Y.ToString(inv) & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)
@@ -177,7 +178,7 @@ Partial Class TransferEPA
                 If label IsNot Nothing Then
                     ' Convert.ToChar(34) is the double quote, so the label text is quoted and any
                     ' spaces in it stay part of one field.
-                    Print(file, label.X & vbTab & label.Y & vbTab & Convert.ToChar(34) & label.Text & Convert.ToChar(34) & vbCrLf)
+                    Print(file, label.X.ToString(inv) & vbTab & label.Y.ToString(inv) & vbTab & Convert.ToChar(34) & label.Text & Convert.ToChar(34) & vbCrLf)
                 End If
             Next
             Print(file, vbCrLf)

@@ -342,4 +342,30 @@ Public Class EPANetTests
         End Try
     End Sub
 
+    ' The EPANET export on a machine whose regional settings write decimals with a comma (German):
+    ' the .inp file holds its decimals with a point, as EPANET reads them.
+    <Fact>
+    Public Sub ExportWritesDecimalsWithAPointUnderACommaLocale()
+        TestProgram.SetUpProgram()
+        SolverTests.NewModel()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.BRANCH, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        AddPipe(JctObj(1), JctObj(2))
+        AutoConnectAll(False)
+        Dim file As String = Path.Combine(Path.GetTempPath(), "EPANetComma" & Process.GetCurrentProcess().Id & ".inp")
+        Dim messages As New List(Of String)
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Assert.True(RunTransferWindow("MNU_File_ExportEPA", file, messages), "the EPANET export window did not open")
+            Dim lines As String() = System.IO.File.ReadAllLines(file)
+            Assert.Equal("0.001", lines.First(Function(l) l.StartsWith("Accuracy")).Split(ControlChars.Tab)(1).Trim())
+            Assert.DoesNotContain(",", String.Join("|", Section(lines, "[PIPES]").Single()))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            SolverTests.NewModel()
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
