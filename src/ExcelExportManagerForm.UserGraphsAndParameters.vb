@@ -160,7 +160,7 @@ Partial Friend Class ExcelExportManagerForm
             ListToAddTo.Add(New ExcelExportParameterInformation(12, LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupEXCEL_INFO, "Fluid Vapor Pressure", "", "", "", "")))
             ListToAddTo.Add(New ExcelExportParameterInformation(13, LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupEXCEL_INFO, "All General Area Information", "", "", "", "")))
 
-            ListToAddTo.Add(New ExcelExportParameterInformation(13, LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupGENERAL, "Database Sources", "", "", "", "")))
+            ListToAddTo.Add(New ExcelExportParameterInformation(14, LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupGENERAL, "Database Sources", "", "", "", "")))
 
 
         End If

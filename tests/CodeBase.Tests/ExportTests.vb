@@ -119,4 +119,21 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ' The Excel export manager's General source, whose Parameter list names "Database Sources" after
+    ' "All General Area Information": the ID the grid stores for "Database Sources" names it again
+    ' when the row is shown from that ID.
+    <Fact>
+    Public Sub ExcelGeneralDatabaseSourcesKeepsItsName()
+        TestProgram.SetUpProgram()
+        Dim form As New ExcelExportManagerForm
+        Try
+            form.SetInitialInfo()
+            Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim id As Object = GetType(ExcelExportManagerForm).GetMethod("GetParameterIDFromOutputControlName", flags).Invoke(form, New Object() {-9999, "Database Sources"})
+            Assert.Equal("Database Sources", GetType(ExcelExportManagerForm).GetMethod("GetOutputControlNameFromParameterID", flags).Invoke(form, New Object() {CType(-9999, COMPDATA.objtypesEnum), id, 0}))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
 End Class
