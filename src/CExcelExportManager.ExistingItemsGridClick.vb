@@ -300,6 +300,9 @@ Partial Friend Class CExcelExportManager
             Case objtypesEnum.objtypePipeInternal
                 ColDisplayOrderList = OutputData.DisplayOrderPipeInternal
                 ColReferenceList = PipeInternalParams
+            Case objtypesEnum.objtypePipeTransientMaxMin
+                ColDisplayOrderList = OutputData.DisplayOrderPipeTrans
+                ColReferenceList = PipeTransOutputParams
             Case CodeBase.COMPDATA.objtypesEnum.objtypeJct
                 ColDisplayOrderList = OutputData.DisplayOrderJct
                 ColReferenceList = COMPDATA.JctOutputParams
