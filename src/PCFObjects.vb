@@ -359,7 +359,7 @@ Class PCFObjects
 
                     Dim mydiameter = work.PropDiameter
                     If mydiameter < CalcSmallestPipeDiameterOverride Then
-                        ignoredpcflist.Add(work)
+                        If Not ignoredpcflist.Contains(work) Then ignoredpcflist.Add(work)
                     Else
                         If mydiameter < shortestobjectdiameter Then shortestobjectdiameter = mydiameter
                     End If
