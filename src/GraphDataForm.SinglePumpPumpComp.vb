@@ -57,6 +57,7 @@ Partial Friend Class GraphDataForm
 		' Only the first selected pump is plotted.
 		PumpIndexSingle = tvw_PVSMultiPump.GetPumps(GraphDatMultiPump.GetPumpsEnum.Selected, False) _
 	(0).index
+		If EnableMisaVoFeatures And ShowCorrectedCurves Then Stationindex = GetPumpStationIndex(PumpIndexSingle)
 		XCurveUnits = Me.cmb_PvSXUnits.Text
 		YCurveUnits = Me.cmb_PvSYUnits.Text
 

@@ -314,4 +314,59 @@ Public Class GraphResultsTests
         Assert.Equal("Efficiency 1", CStr(copy.ScenarioData.GetAllSeries(True, False)(0).Tag))
     End Sub
 
+    ' The corrected compressor/fan curve of the second of two pumps, each in its own pump station
+    ' whose piping loss is 1 psid (first station) and 3 psid (second): each corrected point lies
+    ' 3 psid below the uncorrected one, the second station's loss, not the first's.
+    <Fact>
+    Public Sub CorrectedPumpCurveTakesItsOwnStationsPipingLoss()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 900, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 400, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SolverTests.AddPipe(JctObj(1), JctObj(2))
+        SolverTests.AddPipe(JctObj(2), JctObj(3))
+        SolverTests.AddPipe(JctObj(1), JctObj(4))
+        SolverTests.AddPipe(JctObj(4), JctObj(3))
+        AutoConnectAll(False)
+        Dim stations As New List(Of PumpStationClass)
+        For Each pump As Integer In {2, 4}
+            With JctObj(pump).JPump
+                If .NumConfigs = 0 Then .AddPumpConfig()
+                .CurrentConfig = 1
+                .PumpConfig(1).CurveFitConstant(0) = 10
+            End With
+            Dim station As New PumpStationClass With {.PumpJctIndex = pump, .PumpStationPipingdP = New CRawDataSet}
+            station.PumpStationPipingdP.AddXYData(0, If(pump = 2, 1, 3))
+            stations.Add(station)
+        Next
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        EnableMisaVoFeatures = True
+        Try
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_PvS
+                .ShowGraphTypes(.tab_Specs.SelectedTabPageIndex)
+                .cmb_PvSCurveType.SelectedIndex = 0
+                .cmb_PvSXUnits.SelectedIndex = .cmb_PvSXUnits.AFTListGetIndex("lbm/sec")
+                .cmb_PvSYUnits.SelectedIndex = .cmb_PvSYUnits.AFTListGetIndex("psid")
+                GetType(GraphDataForm).GetMethod("SetupPumpData", flags).Invoke(FORMGraphData, Nothing)
+                .lst_PvSSinglePumps.BindStart()
+                .lst_PvSSinglePumps.AFTListAdd(JctObj(4).Name, JctObj(4).Number)
+                .lst_PvSSinglePumps.BindEnd()
+                .lst_PvSSinglePumps.SelectedIndex = 0
+                .tvw_PVSMultiPump.AddPumps(New Dictionary(Of Integer, String) From {{JctObj(4).Number, JctObj(4).Name}})
+                GetType(GraphDataForm).GetField("PumpCalcList", flags).SetValue(FORMGraphData, New List(Of GraphMultiPump) From {New GraphMultiPump With {.Tag = JctObj(4).Number, .index = 4, .showCatalog = True, .showCorrected = True}})
+                GetType(GraphDataForm).GetField("PumpStationInfo", flags).SetValue(FORMGraphData, stations)
+                .txt_PvSFlowStart.Text = "0"
+                .txt_PvSFlowEnd.Text = "3"
+                .cmb_PvSDataPoints.Text = "4"
+                Dim curves As List(Of Series) = CType(GetType(GraphDataForm).GetMethod("DrawSinglePumpSystemCurveOnlyPumpComp", flags).Invoke(FORMGraphData, New Object() {True, True, False, Graph.AORPORProcessor.PumpSpeedEnum.None}), List(Of Series))
+                Assert.Equal(3.0, curves(0).Points(0).Values(0) - curves(1).Points(0).Values(0), 3)
+            End With
+        Finally
+            EnableMisaVoFeatures = False
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
 End Class
