@@ -114,22 +114,22 @@ Partial Friend Class PumpGraphForm
             PressureUnitsConvFact = UNITS.ConvertPressure(1.0!, LocalPump.PressureUnits, DesiredHeadType, -1)
 
             ' For disambiguation between volumetric and mass flow, we need to distinguish in the code below as well.
-            If (OperatingFlowType = CInt(CONTROLLED_UNITS.enumFlowType.Volume)) Then
+            If (OperatingFlowType = CInt(CONTROLLED_UNITS.enumFlowType.Mass)) Then
                 If LocalPump.FlowType = 1 Then
-                    FlowRateConversionFactor = UNITS.GetConversionFactor(enumParameterType.Flow, LocalPump.FlowUnits, DesiredFlowType)
+                    FlowRateConversionFactor = UNITS.GetConversionFactor(enumParameterType.MassFlow, LocalPump.FlowUnits, DesiredFlowType)
                 ElseIf LocalPump.FlowType = 0 Then
                     ' The factor joins the density with the two unit conversions so a curve stored
                     ' on one flow basis plots on the other. It depends on OperatingDensity being
                     ' set before the form is shown.
                     FlowRateConversionFactor = Me.OperatingDensity * UNITS.Convert_To_CFS(LocalPump.FlowUnits) * UNITS.Convert_from_lbm_s(DesiredFlowType)
                 End If
-            ElseIf (OperatingFlowType = CInt(CONTROLLED_UNITS.enumFlowType.Mass)) Then
+            ElseIf (OperatingFlowType = CInt(CONTROLLED_UNITS.enumFlowType.Volume)) Then
                 If LocalPump.FlowType = 1 Then
                     ' This divides by OperatingDensity, so a zero density gives an infinite Single
                     ' factor rather than an error.
                     FlowRateConversionFactor = UNITS.Convert_To_lbm_s(LocalPump.FlowUnits) * UNITS.Convert_From_CFS(DesiredFlowType) / Me.OperatingDensity
                 Else
-                    FlowRateConversionFactor = UNITS.GetConversionFactor(enumParameterType.MassFlow, LocalPump.FlowUnits, DesiredFlowType)
+                    FlowRateConversionFactor = UNITS.GetConversionFactor(enumParameterType.Flow, LocalPump.FlowUnits, DesiredFlowType)
                 End If
             End If
 

@@ -1,7 +1,7 @@
 Public Enum enumParameterType
-    Flow
-    MassFlow
-    Pressure
-    FanPower
+    Flow = 4
+    MassFlow = 5
+    Pressure = 11
+    FanPower = 3
     HydPower
 End Enum

@@ -369,4 +369,45 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' A compressor/fan curve window opened for a volume operating flow, of a pump whose curve is
+    ' stored by mass flow to 100 lbm/sec, and then for a mass operating flow, of the pump's curve
+    ' stored by volume flow to 100 ft3/sec, at a density of 50 lbm/ft3: the curve runs to 2 ft3/sec
+    ' and to 5000 lbm/sec, shown in the preferred gal/min and lbm/hr.
+    <Fact>
+    Public Sub PumpCurveWindowPlotsTheCurveOnTheOperatingFlowBasis()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        Dim pump As CJctCommon = JctObj(1)
+        If pump.JPump.NumConfigs = 0 Then pump.JPump.AddPumpConfig()
+        pump.JPump.CurrentConfig = 1
+        pump.JPump.PressureUnits = "psid"
+        With pump.JPump.PumpConfig(1)
+            .CurveFitType = 1
+            .NumCurveFitConsts = 1
+            .CurveFitConstant(0) = 10
+            .MaxGraphX = 100
+            .UpdateCheckForDataExist()
+        End With
+        Dim preferred As String() = CType(ParameterData.PreferredUnits.Clone(), String())
+        ParameterData.PreferredUnits(enumParameterType.Flow) = "gal/min"
+        ParameterData.PreferredUnits(enumParameterType.MassFlow) = "lbm/hr"
+        ParameterData.PreferredUnits(enumParameterType.Pressure) = "psid"
+        Try
+            For Each curveFlowType As Integer In {1, 0}
+                pump.JPump.FlowType = curveFlowType
+                pump.JPump.FlowUnits = If(curveFlowType = 1, "lbm/sec", "ft3/sec")
+                Dim window As New PumpGraphForm With {.FormJctObj = pump, .LocalPumpIndex = 1, .ParameterSource = 0, .OperatingFlowType = 1 - curveFlowType, .OperatingDensity = 50}
+                ' The window, and any message on the way (the pump has no power units), is closed.
+                Dim timer As Timer = ImportPipingLayoutTests.MessageCloser(New List(Of String))
+                window.ShowForm()
+                timer.Stop()
+                timer.Dispose()
+                Assert.Equal(If(curveFlowType = 1, 2 * 448.831, 5000 * 3600), window.GRA_Curve.Series(0).Points.Cast(Of SeriesPoint)().Last().NumericalArgument, 0)
+            Next
+        Finally
+            ParameterData.PreferredUnits = preferred
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
 End Class
