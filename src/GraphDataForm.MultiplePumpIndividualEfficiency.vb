@@ -27,6 +27,7 @@ Partial Class GraphDataForm
         Dim MultiPumpCurve As Boolean, YOffset() As Single
         Dim UseCorrectedSpeed As Single
 
+        On Error GoTo ErrorTrap
         NumPumpCurvesToDraw = PumpCalcList.Count
         ' Exit Function returns Nothing here, not an empty list.
         If NumPumpCurvesToDraw = 0 Then Exit Function
@@ -480,6 +481,7 @@ overload1Error:
         ErrorFlag = True
         Return IndividualCurveList
 
+ErrorTrap:
         ErrorFlag = True
         Call MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
         Resume overload1Error

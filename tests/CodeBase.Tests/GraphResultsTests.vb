@@ -410,4 +410,43 @@ Public Class GraphResultsTests
         End Try
     End Sub
 
+    ' Corrected compressor/fan curves drawn pump by pump when no pump station could be set up for
+    ' the pump: the draw fails with a message and reports the error, where the error escaped it.
+    <Fact>
+    Public Sub PumpByPumpCurvesReportAPumpWithoutAStation()
+        TestProgram.SetUpProgram()
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 100, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.PUMP, 500, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        FORMWorkspace.JunctionDragEnd(JunctionTypeEnum.TANK, 900, 100, WorkspaceForm.CtrlKeyDownEnum.None, True, Nothing, "")
+        SolverTests.AddPipe(JctObj(1), JctObj(2))
+        SolverTests.AddPipe(JctObj(2), JctObj(3))
+        AutoConnectAll(False)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        EnableMisaVoFeatures = True
+        Try
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_PvS
+                .ShowGraphTypes(.tab_Specs.SelectedTabPageIndex)
+                .cmb_PvSCurveType.SelectedIndex = 0
+                GetType(GraphDataForm).GetMethod("SetupPumpData", flags).Invoke(FORMGraphData, Nothing)
+                .lst_PvSSinglePumps.BindStart()
+                .lst_PvSSinglePumps.AFTListAdd(JctObj(2).Name, JctObj(2).Number)
+                .lst_PvSSinglePumps.BindEnd()
+                .lst_PvSSinglePumps.SelectedIndex = 0
+                GetType(GraphDataForm).GetField("PumpCalcList", flags).SetValue(FORMGraphData, New List(Of GraphMultiPump) From {New GraphMultiPump With {.Tag = JctObj(2).Number, .showCatalog = True, .showCorrected = True}})
+                GetType(GraphDataForm).GetField("PumpStationInfo", flags).SetValue(FORMGraphData, New List(Of PumpStationClass))
+                .txt_PvSFlowStart.Text = "0"
+                .txt_PvSFlowEnd.Text = "3"
+                .cmb_PvSDataPoints.Text = "4"
+                Dim failed As Boolean = False, messages As Integer = FORMGraph.ErrorMessages.Count
+                .DrawMultiplePumpSystemCurveOnlyPumpsIndividual(True, True, failed)
+                Assert.True(failed)
+                Assert.Equal(messages + 1, FORMGraph.ErrorMessages.Count)
+            End With
+        Finally
+            EnableMisaVoFeatures = False
+            SolverTests.NewModel()
+        End Try
+    End Sub
+
 End Class
